@@ -1,0 +1,73 @@
+Namespace TaiChk6
+Partial Class AttributeEditForm
+    Inherits System.Windows.Forms.Form
+
+    Friend WithEvents Radio帖数125 As System.Windows.Forms.RadioButton
+    Friend WithEvents Radio帖数10h As System.Windows.Forms.RadioButton
+    Friend WithEvents Radio帖数10v As System.Windows.Forms.RadioButton
+    Friend WithEvents Radio帖数8 As System.Windows.Forms.RadioButton
+    Friend WithEvents Radio帖数6h As System.Windows.Forms.RadioButton
+    Friend WithEvents Radio帖数6v As System.Windows.Forms.RadioButton
+    Friend WithEvents Radio帖数45 As System.Windows.Forms.RadioButton
+    Friend WithEvents Radio帖数3h As System.Windows.Forms.RadioButton
+    Friend WithEvents Radio帖数3v As System.Windows.Forms.RadioButton
+    Friend WithEvents Radio帖数2 As System.Windows.Forms.RadioButton
+    Friend WithEvents Radio帖数1h As System.Windows.Forms.RadioButton
+    Friend WithEvents Radio帖数1v As System.Windows.Forms.RadioButton
+    Friend WithEvents Radio帖数05 As System.Windows.Forms.RadioButton
+    Friend WithEvents Radio帖数直 As System.Windows.Forms.RadioButton
+    Friend WithEvents Radio面積重心考慮無 As System.Windows.Forms.RadioButton
+    Friend WithEvents Radio面積考慮有重心考慮無 As System.Windows.Forms.RadioButton
+    Friend WithEvents Radio面積重心考慮有 As System.Windows.Forms.RadioButton
+    Friend WithEvents Label通り芯元 As System.Windows.Forms.Label
+    Friend WithEvents Label16 As System.Windows.Forms.Label
+    Friend WithEvents Label15 As System.Windows.Forms.Label
+    Friend WithEvents Label14 As System.Windows.Forms.Label
+    Friend WithEvents Text任意軸名 As System.Windows.Forms.TextBox
+    Friend WithEvents Label13 As System.Windows.Forms.Label
+    Friend WithEvents Label12 As System.Windows.Forms.Label
+    Friend WithEvents Text回転角度 As System.Windows.Forms.TextBox
+    Friend WithEvents Label性能壁倍率 As System.Windows.Forms.Label
+    Friend WithEvents Radio面材0 As System.Windows.Forms.RadioButton
+    Friend WithEvents Radio面材16 As System.Windows.Forms.RadioButton
+    Friend WithEvents Radio面材15 As System.Windows.Forms.RadioButton
+    Friend WithEvents Radio面材14 As System.Windows.Forms.RadioButton
+    Friend WithEvents Radio面材13 As System.Windows.Forms.RadioButton
+    Friend WithEvents Radio面材12 As System.Windows.Forms.RadioButton
+    Friend WithEvents Radio面材11 As System.Windows.Forms.RadioButton
+    Friend WithEvents Radio面材10 As System.Windows.Forms.RadioButton
+    Friend WithEvents Radio面材9 As System.Windows.Forms.RadioButton
+    Friend WithEvents Label31 As System.Windows.Forms.Label
+    Friend WithEvents Label30 As System.Windows.Forms.Label
+    Friend WithEvents Radio面材7 As System.Windows.Forms.RadioButton
+    Friend WithEvents Radio面材6 As System.Windows.Forms.RadioButton
+    Friend WithEvents Radio面材5 As System.Windows.Forms.RadioButton
+    Friend WithEvents Radio面材4 As System.Windows.Forms.RadioButton
+    Friend WithEvents Radio面材3 As System.Windows.Forms.RadioButton
+    Friend WithEvents Radio面材2 As System.Windows.Forms.RadioButton
+    Friend WithEvents Radio面材8 As System.Windows.Forms.RadioButton
+    Friend WithEvents Radio面材1 As System.Windows.Forms.RadioButton
+    Friend WithEvents Button設定 As System.Windows.Forms.Button
+    Friend WithEvents Button終了 As System.Windows.Forms.Button
+    Friend WithEvents ToolTip1 As System.Windows.Forms.ToolTip
+    Friend WithEvents Timer1 As System.Windows.Forms.Timer
+    Friend WithEvents Group壁番号 As System.Windows.Forms.GroupBox
+    Friend WithEvents Radio壁複仕様20 As System.Windows.Forms.RadioButton
+    Friend WithEvents Radio壁複仕様19 As System.Windows.Forms.RadioButton
+    Friend WithEvents Radio壁複仕様18 As System.Windows.Forms.RadioButton
+    Friend WithEvents Radio壁複仕様17 As System.Windows.Forms.RadioButton
+    Friend WithEvents Radio壁複仕様16 As System.Windows.Forms.RadioButton
+    Friend WithEvents Radio壁複仕様15 As System.Windows.Forms.RadioButton
+    Friend WithEvents Radio壁複仕様14 As System.Windows.Forms.RadioButton
+    Friend WithEvents Radio壁複仕様13 As System.Windows.Forms.RadioButton
+    Friend WithEvents Radio壁複仕様12 As System.Windows.Forms.RadioButton
+    Friend WithEvents Radio壁複仕様11 As System.Windows.Forms.RadioButton
+    Friend WithEvents Radio壁複仕様10 As System.Windows.Forms.RadioButton
+    Friend WithEvents Radio壁複仕様09 As System.Windows.Forms.RadioButton
+    Friend WithEvents Radio壁複仕様08 As System.Windows.Forms.RadioButton
+    Friend WithEvents Radio壁複仕様07 As System.Windows.Forms.RadioButton
+    Friend WithEvents Radio壁複仕様06 As System.Windows.Forms.RadioButton
+    Friend WithEvents Radio壁複仕様05 As System.Windows.Forms.RadioButton
+    Friend WithEvents Radio壁複仕様04 As System.Windows.Forms.RadioButton
+End Class
+End Namespace

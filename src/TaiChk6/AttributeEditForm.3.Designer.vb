@@ -1,0 +1,74 @@
+Namespace TaiChk6
+Partial Class AttributeEditForm
+    Inherits System.Windows.Forms.Form
+
+    Friend WithEvents Radio壁複仕様03 As System.Windows.Forms.RadioButton
+    Friend WithEvents Radio壁複仕様02 As System.Windows.Forms.RadioButton
+    Friend WithEvents Radio壁複仕様01 As System.Windows.Forms.RadioButton
+    Friend WithEvents Radio壁複仕様T As System.Windows.Forms.RadioButton
+    Friend WithEvents Radio壁複仕様S As System.Windows.Forms.RadioButton
+    Friend WithEvents Radio壁複仕様R As System.Windows.Forms.RadioButton
+    Friend WithEvents Radio壁複仕様Q As System.Windows.Forms.RadioButton
+    Friend WithEvents Radio壁複仕様P As System.Windows.Forms.RadioButton
+    Friend WithEvents Radio壁複仕様O As System.Windows.Forms.RadioButton
+    Friend WithEvents Radio壁複仕様N As System.Windows.Forms.RadioButton
+    Friend WithEvents Radio壁複仕様M As System.Windows.Forms.RadioButton
+    Friend WithEvents Radio壁複仕様L As System.Windows.Forms.RadioButton
+    Friend WithEvents Radio壁複仕様K As System.Windows.Forms.RadioButton
+    Friend WithEvents Radio壁複仕様J As System.Windows.Forms.RadioButton
+    Friend WithEvents Radio壁複仕様I As System.Windows.Forms.RadioButton
+    Friend WithEvents Radio壁複仕様H As System.Windows.Forms.RadioButton
+    Friend WithEvents Radio壁複仕様G As System.Windows.Forms.RadioButton
+    Friend WithEvents Radio壁複仕様F As System.Windows.Forms.RadioButton
+    Friend WithEvents Radio壁複仕様E As System.Windows.Forms.RadioButton
+    Friend WithEvents Radio壁複仕様D As System.Windows.Forms.RadioButton
+    Friend WithEvents Radio壁複仕様C As System.Windows.Forms.RadioButton
+    Friend WithEvents Radio壁複仕様B As System.Windows.Forms.RadioButton
+    Friend WithEvents Radio壁複仕様A As System.Windows.Forms.RadioButton
+    Friend WithEvents Group開口低減 As System.Windows.Forms.GroupBox
+    Friend WithEvents GroupBox4 As System.Windows.Forms.GroupBox
+    Friend WithEvents Radio開口種2 As System.Windows.Forms.RadioButton
+    Friend WithEvents Radio開口種1 As System.Windows.Forms.RadioButton
+    Friend WithEvents GroupBox3 As System.Windows.Forms.GroupBox
+    Friend WithEvents Radio開口幅2 As System.Windows.Forms.RadioButton
+    Friend WithEvents Radio開口幅1 As System.Windows.Forms.RadioButton
+    Friend WithEvents Label1 As System.Windows.Forms.Label
+    Friend WithEvents Label火打面積 As System.Windows.Forms.Label
+    Friend WithEvents Radio火打無 As System.Windows.Forms.RadioButton
+    Friend WithEvents Radio火打25 As System.Windows.Forms.RadioButton
+    Friend WithEvents Radio火打22 As System.Windows.Forms.RadioButton
+    Friend WithEvents Radio火打21 As System.Windows.Forms.RadioButton
+    Friend WithEvents Radio火打20 As System.Windows.Forms.RadioButton
+    Friend WithEvents Radio火打19 As System.Windows.Forms.RadioButton
+    Friend WithEvents Radio火打24 As System.Windows.Forms.RadioButton
+    Friend WithEvents Radio火打23 As System.Windows.Forms.RadioButton
+    Friend WithEvents Group接合部仕様 As System.Windows.Forms.GroupBox
+    Friend WithEvents Check接仕変改修 As System.Windows.Forms.CheckBox
+    Friend WithEvents Radio接仕変4 As System.Windows.Forms.RadioButton
+    Friend WithEvents Radio接仕変3 As System.Windows.Forms.RadioButton
+    Friend WithEvents Radio接仕変2 As System.Windows.Forms.RadioButton
+    Friend WithEvents Radio接仕変1 As System.Windows.Forms.RadioButton
+    Friend WithEvents Group基礎仕様 As System.Windows.Forms.GroupBox
+    Friend WithEvents Check基仕変改修 As System.Windows.Forms.CheckBox
+    Friend WithEvents Radio基仕変3 As System.Windows.Forms.RadioButton
+    Friend WithEvents Radio基仕変2 As System.Windows.Forms.RadioButton
+    Friend WithEvents Radio基仕変1 As System.Windows.Forms.RadioButton
+    Friend WithEvents Group独立柱 As System.Windows.Forms.GroupBox
+    Friend WithEvents GroupBox13 As System.Windows.Forms.GroupBox
+    Friend WithEvents DropWallYLGroup As System.Windows.Forms.GroupBox
+    Friend WithEvents Radio垂壁LY2 As System.Windows.Forms.RadioButton
+    Friend WithEvents Radio垂壁LY1 As System.Windows.Forms.RadioButton
+    Friend WithEvents DropWallYGroup As System.Windows.Forms.GroupBox
+    Friend WithEvents Radio垂壁厚Y3 As System.Windows.Forms.RadioButton
+    Friend WithEvents Radio垂壁厚Y2 As System.Windows.Forms.RadioButton
+    Friend WithEvents Radio垂壁厚Y1 As System.Windows.Forms.RadioButton
+    Friend WithEvents GroupBox10 As System.Windows.Forms.GroupBox
+    Friend WithEvents DropWallXLGroup As System.Windows.Forms.GroupBox
+    Friend WithEvents Radio垂壁LX2 As System.Windows.Forms.RadioButton
+    Friend WithEvents Radio垂壁LX1 As System.Windows.Forms.RadioButton
+    Friend WithEvents DropWallXGroup As System.Windows.Forms.GroupBox
+    Friend WithEvents Radio垂壁厚X3 As System.Windows.Forms.RadioButton
+    Friend WithEvents Radio垂壁厚X2 As System.Windows.Forms.RadioButton
+    Friend WithEvents Radio垂壁厚X1 As System.Windows.Forms.RadioButton
+End Class
+End Namespace

@@ -1,0 +1,76 @@
+Namespace TaiChk6
+Partial Class AttributeEditForm
+    Inherits System.Windows.Forms.Form
+
+    Friend WithEvents GroupBox9 As System.Windows.Forms.GroupBox
+    Friend WithEvents Radio柱材質3 As System.Windows.Forms.RadioButton
+    Friend WithEvents Radio柱材質2 As System.Windows.Forms.RadioButton
+    Friend WithEvents Radio柱材質1 As System.Windows.Forms.RadioButton
+    Friend WithEvents GroupBox8 As System.Windows.Forms.GroupBox
+    Friend WithEvents Radio柱小径6 As System.Windows.Forms.RadioButton
+    Friend WithEvents Radio柱小径5 As System.Windows.Forms.RadioButton
+    Friend WithEvents Radio柱小径2 As System.Windows.Forms.RadioButton
+    Friend WithEvents Radio柱小径4 As System.Windows.Forms.RadioButton
+    Friend WithEvents Radio柱小径1 As System.Windows.Forms.RadioButton
+    Friend WithEvents Group制震金具 As System.Windows.Forms.GroupBox
+    Friend WithEvents Label制震金具 As System.Windows.Forms.Label
+    Friend WithEvents Button制震金具 As System.Windows.Forms.Button
+    Friend WithEvents Label17 As System.Windows.Forms.Label
+    Friend WithEvents Label10 As System.Windows.Forms.Label
+    Friend WithEvents Label7 As System.Windows.Forms.Label
+    Friend WithEvents Text制震金具4 As System.Windows.Forms.TextBox
+    Friend WithEvents Text制震金具3 As System.Windows.Forms.TextBox
+    Friend WithEvents Text制震金具2 As System.Windows.Forms.TextBox
+    Friend WithEvents Text制震金具1 As System.Windows.Forms.TextBox
+    Friend WithEvents Combo制震金具 As System.Windows.Forms.ComboBox
+    Friend WithEvents Radio柱小径3 As System.Windows.Forms.RadioButton
+    Friend WithEvents Label18 As System.Windows.Forms.Label
+    Friend WithEvents Radio垂壁厚Y6 As System.Windows.Forms.RadioButton
+    Friend WithEvents Radio垂壁厚Y5 As System.Windows.Forms.RadioButton
+    Friend WithEvents Radio垂壁厚Y4 As System.Windows.Forms.RadioButton
+    Friend WithEvents Label19 As System.Windows.Forms.Label
+    Friend WithEvents Radio垂壁厚X6 As System.Windows.Forms.RadioButton
+    Friend WithEvents Radio垂壁厚X5 As System.Windows.Forms.RadioButton
+    Friend WithEvents Radio垂壁厚X4 As System.Windows.Forms.RadioButton
+    Friend WithEvents Group垂腰壁 As System.Windows.Forms.GroupBox
+    Friend WithEvents Group垂腰壁X As System.Windows.Forms.GroupBox
+    Friend WithEvents Radio垂腰壁X3 As System.Windows.Forms.RadioButton
+    Friend WithEvents Radio垂腰壁X2 As System.Windows.Forms.RadioButton
+    Friend WithEvents Radio垂腰壁X1 As System.Windows.Forms.RadioButton
+    Friend WithEvents Group垂腰壁Y As System.Windows.Forms.GroupBox
+    Friend WithEvents Radio垂腰壁Y3 As System.Windows.Forms.RadioButton
+    Friend WithEvents Radio垂腰壁Y2 As System.Windows.Forms.RadioButton
+    Friend WithEvents Radio垂腰壁Y1 As System.Windows.Forms.RadioButton
+    Friend WithEvents Radio火打27 As System.Windows.Forms.RadioButton
+    Friend WithEvents Radio火打26 As System.Windows.Forms.RadioButton
+    Friend WithEvents Group壁内法高 As System.Windows.Forms.GroupBox
+    Friend WithEvents Label22 As System.Windows.Forms.Label
+    Friend WithEvents Text壁内法高 As System.Windows.Forms.TextBox
+    Friend WithEvents Check接合部仕様 As System.Windows.Forms.CheckBox
+    Friend WithEvents Check基礎仕様 As System.Windows.Forms.CheckBox
+    Friend WithEvents Check壁内法高 As System.Windows.Forms.CheckBox
+    Friend WithEvents Label24 As System.Windows.Forms.Label
+    Friend WithEvents Label23 As System.Windows.Forms.Label
+    Friend WithEvents Label火打面積2 As System.Windows.Forms.Label
+    Friend WithEvents Label20 As System.Windows.Forms.Label
+    Friend WithEvents Label火打面積1 As System.Windows.Forms.Label
+    Friend WithEvents Radio面材33 As System.Windows.Forms.RadioButton
+    Friend WithEvents Radio面材32 As System.Windows.Forms.RadioButton
+    Friend WithEvents Radio面材31 As System.Windows.Forms.RadioButton
+    Friend WithEvents Radio面材18 As System.Windows.Forms.RadioButton
+    Friend WithEvents Radio面材17 As System.Windows.Forms.RadioButton
+    Friend WithEvents Label21 As System.Windows.Forms.Label
+    Friend WithEvents Group外面材要素高 As System.Windows.Forms.GroupBox
+    Friend WithEvents Check外面材要素高 As System.Windows.Forms.CheckBox
+    Friend WithEvents Label25 As System.Windows.Forms.Label
+    Friend WithEvents Text外面材要素高 As System.Windows.Forms.TextBox
+    Friend WithEvents Group内面材要素高 As System.Windows.Forms.GroupBox
+    Friend WithEvents Check内面材要素高 As System.Windows.Forms.CheckBox
+    Friend WithEvents Label26 As System.Windows.Forms.Label
+    Friend WithEvents Text内面材要素高 As System.Windows.Forms.TextBox
+    Friend WithEvents Check壁番号 As System.Windows.Forms.CheckBox
+    Friend WithEvents Check開口低減の根拠 As System.Windows.Forms.CheckBox
+    Friend WithEvents Button計算 As System.Windows.Forms.Button
+    Friend WithEvents ListBox7 As System.Windows.Forms.ListBox
+End Class
+End Namespace

@@ -1,0 +1,72 @@
+Namespace TaiChk6
+Partial Class AttributeEditForm
+    Inherits System.Windows.Forms.Form
+
+    Friend WithEvents Group基準点 As System.Windows.Forms.GroupBox
+    Friend WithEvents Group大きさ As System.Windows.Forms.GroupBox
+    Friend WithEvents Group基準座標 As System.Windows.Forms.GroupBox
+    Friend WithEvents Panel1 As System.Windows.Forms.Panel
+    Friend WithEvents RadioBaseRd As System.Windows.Forms.RadioButton
+    Friend WithEvents RadioBaseCd As System.Windows.Forms.RadioButton
+    Friend WithEvents RadioBaseLd As System.Windows.Forms.RadioButton
+    Friend WithEvents RadioBaseRm As System.Windows.Forms.RadioButton
+    Friend WithEvents RadioBaseCm As System.Windows.Forms.RadioButton
+    Friend WithEvents RadioBaseLm As System.Windows.Forms.RadioButton
+    Friend WithEvents RadioBaseRu As System.Windows.Forms.RadioButton
+    Friend WithEvents RadioBaseCu As System.Windows.Forms.RadioButton
+    Friend WithEvents RadioBaseLu As System.Windows.Forms.RadioButton
+    Friend WithEvents RadioButtonXDirection As System.Windows.Forms.RadioButton
+    Friend WithEvents RadioButtonYDirection As System.Windows.Forms.RadioButton
+    Friend WithEvents Button6 As System.Windows.Forms.Button
+    Friend WithEvents Button3 As System.Windows.Forms.Button
+    Friend WithEvents Button5 As System.Windows.Forms.Button
+    Friend WithEvents Button2 As System.Windows.Forms.Button
+    Friend WithEvents Button4 As System.Windows.Forms.Button
+    Friend WithEvents Button7 As System.Windows.Forms.Button
+    Friend WithEvents Label4 As System.Windows.Forms.Label
+    Friend WithEvents Label3 As System.Windows.Forms.Label
+    Friend WithEvents Label2 As System.Windows.Forms.Label
+    Friend WithEvents Button1 As System.Windows.Forms.Button
+    Friend WithEvents Text斜め軸増減 As System.Windows.Forms.TextBox
+    Friend WithEvents TextYDirectionChange As System.Windows.Forms.TextBox
+    Friend WithEvents TextXDirectionChange As System.Windows.Forms.TextBox
+    Friend WithEvents Text斜め軸長 As System.Windows.Forms.TextBox
+    Friend WithEvents TextYDirectionLength As System.Windows.Forms.TextBox
+    Friend WithEvents TextXDirectionLength As System.Windows.Forms.TextBox
+    Friend WithEvents Label6 As System.Windows.Forms.Label
+    Friend WithEvents Label5 As System.Windows.Forms.Label
+    Friend WithEvents TextYCoordOffset As System.Windows.Forms.TextBox
+    Friend WithEvents TextYCoordBase As System.Windows.Forms.TextBox
+    Friend WithEvents TextXCoordOffset As System.Windows.Forms.TextBox
+    Friend WithEvents TextXCoordBase As System.Windows.Forms.TextBox
+    Friend WithEvents Group部屋種類 As System.Windows.Forms.GroupBox
+    Friend WithEvents Group物置高 As System.Windows.Forms.GroupBox
+    Friend WithEvents Group部屋名 As System.Windows.Forms.GroupBox
+    Friend WithEvents Group筋かい方向 As System.Windows.Forms.GroupBox
+    Friend WithEvents Group帖数 As System.Windows.Forms.GroupBox
+    Friend WithEvents Group通芯名 As System.Windows.Forms.GroupBox
+    Friend WithEvents Group回転 As System.Windows.Forms.GroupBox
+    Friend WithEvents Check回転 As System.Windows.Forms.CheckBox
+    Friend WithEvents Group床属性 As System.Windows.Forms.GroupBox
+    Friend WithEvents Group性能壁倍率 As System.Windows.Forms.GroupBox
+    Friend WithEvents Group水平構面 As System.Windows.Forms.GroupBox
+    Friend WithEvents Group火打梁 As System.Windows.Forms.GroupBox
+    Friend WithEvents RadioButton13 As System.Windows.Forms.RadioButton
+    Friend WithEvents RadioButton12 As System.Windows.Forms.RadioButton
+    Friend WithEvents RadioButton11 As System.Windows.Forms.RadioButton
+    Friend WithEvents RadioButton10 As System.Windows.Forms.RadioButton
+    Friend WithEvents RadioButton9 As System.Windows.Forms.RadioButton
+    Friend WithEvents Label11 As System.Windows.Forms.Label
+    Friend WithEvents Label物置最大高 As System.Windows.Forms.Label
+    Friend WithEvents Label9 As System.Windows.Forms.Label
+    Friend WithEvents Label8 As System.Windows.Forms.Label
+    Friend WithEvents Text物置高 As System.Windows.Forms.TextBox
+    Friend WithEvents ButtonRadio部屋名Bal As System.Windows.Forms.Button
+    Friend WithEvents Button部屋名削除 As System.Windows.Forms.Button
+    Friend WithEvents Button部屋名追加 As System.Windows.Forms.Button
+    Friend WithEvents Check部屋名非表示 As System.Windows.Forms.CheckBox
+    Friend WithEvents Combo部屋名 As System.Windows.Forms.ComboBox
+    Friend WithEvents Radio筋かい変更有 As System.Windows.Forms.RadioButton
+    Friend WithEvents Radio筋かい変更無 As System.Windows.Forms.RadioButton
+End Class
+End Namespace

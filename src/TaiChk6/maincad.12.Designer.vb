@@ -1,0 +1,77 @@
+Namespace TaiChk6
+Partial Public Class maincad
+    Inherits System.Windows.Forms.Form
+
+    Friend WithEvents RadioButton壁13 As System.Windows.Forms.RadioButton
+    Friend WithEvents RadioButton壁12 As System.Windows.Forms.RadioButton
+    Friend WithEvents RadioButton壁11 As System.Windows.Forms.RadioButton
+    Friend WithEvents GroupBox38 As System.Windows.Forms.GroupBox
+    Friend WithEvents Label壁複先初 As System.Windows.Forms.Label
+    Friend WithEvents Label壁複元後 As System.Windows.Forms.Label
+    Friend WithEvents Label壁複元初 As System.Windows.Forms.Label
+    Friend WithEvents Radio壁複先初 As System.Windows.Forms.RadioButton
+    Friend WithEvents Radio壁複元後 As System.Windows.Forms.RadioButton
+    Friend WithEvents Radio壁複元初 As System.Windows.Forms.RadioButton
+    Friend WithEvents Radio壁複仕様20 As System.Windows.Forms.RadioButton
+    Friend WithEvents Radio壁複仕様19 As System.Windows.Forms.RadioButton
+    Friend WithEvents Radio壁複仕様18 As System.Windows.Forms.RadioButton
+    Friend WithEvents Radio壁複仕様17 As System.Windows.Forms.RadioButton
+    Friend WithEvents Radio壁複仕様16 As System.Windows.Forms.RadioButton
+    Friend WithEvents Radio壁複仕様15 As System.Windows.Forms.RadioButton
+    Friend WithEvents Radio壁複仕様14 As System.Windows.Forms.RadioButton
+    Friend WithEvents Radio壁複仕様13 As System.Windows.Forms.RadioButton
+    Friend WithEvents Radio壁複仕様12 As System.Windows.Forms.RadioButton
+    Friend WithEvents Radio壁複仕様11 As System.Windows.Forms.RadioButton
+    Friend WithEvents Radio壁複仕様10 As System.Windows.Forms.RadioButton
+    Friend WithEvents Radio壁複仕様09 As System.Windows.Forms.RadioButton
+    Friend WithEvents Radio壁複仕様08 As System.Windows.Forms.RadioButton
+    Friend WithEvents Radio壁複仕様07 As System.Windows.Forms.RadioButton
+    Friend WithEvents Radio壁複仕様06 As System.Windows.Forms.RadioButton
+    Friend WithEvents Radio壁複仕様05 As System.Windows.Forms.RadioButton
+    Friend WithEvents Radio壁複仕様04 As System.Windows.Forms.RadioButton
+    Friend WithEvents Radio壁複仕様03 As System.Windows.Forms.RadioButton
+    Friend WithEvents Radio壁複仕様02 As System.Windows.Forms.RadioButton
+    Friend WithEvents Radio壁複仕様01 As System.Windows.Forms.RadioButton
+    Friend WithEvents Button壁表示切替 As System.Windows.Forms.Button
+    Friend WithEvents RadioButton制震壁 As System.Windows.Forms.RadioButton
+    Friend WithEvents RadioButton垂れ壁 As System.Windows.Forms.RadioButton
+    Friend WithEvents Panel計算内容変更 As System.Windows.Forms.Panel
+    Friend WithEvents Button計内変戻る As System.Windows.Forms.Button
+    Friend WithEvents Button計内変方法 As System.Windows.Forms.Button
+    Friend WithEvents Label245 As System.Windows.Forms.Label
+    Friend WithEvents Label244 As System.Windows.Forms.Label
+    Friend WithEvents Label243 As System.Windows.Forms.Label
+    Friend WithEvents Label242 As System.Windows.Forms.Label
+    Friend WithEvents Panel形状割係 As System.Windows.Forms.Panel
+    Friend WithEvents ShapeFactorText3 As System.Windows.Forms.TextBox
+    Friend WithEvents ShapeFactorText2 As System.Windows.Forms.TextBox
+    Friend WithEvents ShapeFactorText1 As System.Windows.Forms.TextBox
+    Friend WithEvents Button形状割係 As System.Windows.Forms.Button
+    Friend WithEvents Label252 As System.Windows.Forms.Label
+    Friend WithEvents Label251 As System.Windows.Forms.Label
+    Friend WithEvents Label250 As System.Windows.Forms.Label
+    Friend WithEvents Label249 As System.Windows.Forms.Label
+    Friend WithEvents Label248 As System.Windows.Forms.Label
+    Friend WithEvents Label247 As System.Windows.Forms.Label
+    Friend WithEvents Label246 As System.Windows.Forms.Label
+    Friend WithEvents Panel壁仕様設定新 As System.Windows.Forms.Panel
+    Friend WithEvents WallSpecButton30 As System.Windows.Forms.Button
+    Friend WithEvents WallSpecButton10 As System.Windows.Forms.Button
+    Friend WithEvents WallSpecButton11 As System.Windows.Forms.Button
+    Friend WithEvents WallSpecButton21 As System.Windows.Forms.Button
+    Friend WithEvents WallSpecButton31 As System.Windows.Forms.Button
+    Friend WithEvents Button壁仕設新設定 As System.Windows.Forms.Button
+    Friend WithEvents Button壁仕設新戻る As System.Windows.Forms.Button
+    Friend WithEvents Label256 As System.Windows.Forms.Label
+    Friend WithEvents Label255 As System.Windows.Forms.Label
+    Friend WithEvents Label254 As System.Windows.Forms.Label
+    Friend WithEvents Label壁仕設新 As System.Windows.Forms.Label
+    Friend WithEvents WallSpecCombo3 As System.Windows.Forms.ComboBox
+    Friend WithEvents WallSpecCombo2 As System.Windows.Forms.ComboBox
+    Friend WithEvents WallSpecCombo1 As System.Windows.Forms.ComboBox
+    Friend WithEvents Group接合仕様低減 As System.Windows.Forms.GroupBox
+    Friend WithEvents WallSpecRadio3 As System.Windows.Forms.RadioButton
+    Friend WithEvents WallSpecRadio2 As System.Windows.Forms.RadioButton
+    Friend WithEvents WallSpecRadio1 As System.Windows.Forms.RadioButton
+End Class
+End Namespace

@@ -1,0 +1,70 @@
+Namespace TaiChk6
+Partial Class maincad
+    Inherits System.Windows.Forms.Form
+
+    Friend WithEvents Panel壁仕様変更表 As System.Windows.Forms.Panel
+    Friend WithEvents Label263 As System.Windows.Forms.Label
+    Friend WithEvents WallSpecInput40 As System.Windows.Forms.TextBox
+    Friend WithEvents Button壁仕変戻る As System.Windows.Forms.Button
+    Friend WithEvents Button壁仕変設定 As System.Windows.Forms.Button
+    Friend WithEvents Button壁仕変クリア As System.Windows.Forms.Button
+    Friend WithEvents WallSpecInput22 As System.Windows.Forms.TextBox
+    Friend WithEvents Label262 As System.Windows.Forms.Label
+    Friend WithEvents Label261 As System.Windows.Forms.Label
+    Friend WithEvents WallSpecInput33 As System.Windows.Forms.TextBox
+    Friend WithEvents WallSpecInput23 As System.Windows.Forms.TextBox
+    Friend WithEvents WallSpecInput13 As System.Windows.Forms.TextBox
+    Friend WithEvents Label260 As System.Windows.Forms.Label
+    Friend WithEvents WallSpecInput31 As System.Windows.Forms.TextBox
+    Friend WithEvents WallSpecInput21 As System.Windows.Forms.TextBox
+    Friend WithEvents WallSpecInput11 As System.Windows.Forms.TextBox
+    Friend WithEvents GroupBox40 As System.Windows.Forms.GroupBox
+    Friend WithEvents Radio壁仕変筋902 As System.Windows.Forms.RadioButton
+    Friend WithEvents Radio壁仕変筋452 As System.Windows.Forms.RadioButton
+    Friend WithEvents Radio壁仕変筋302 As System.Windows.Forms.RadioButton
+    Friend WithEvents Radio壁仕変筋90 As System.Windows.Forms.RadioButton
+    Friend WithEvents Radio壁仕変筋45 As System.Windows.Forms.RadioButton
+    Friend WithEvents Radio壁仕変筋30 As System.Windows.Forms.RadioButton
+    Friend WithEvents Radio壁仕変筋なし As System.Windows.Forms.RadioButton
+    Friend WithEvents WallSpecInput30 As System.Windows.Forms.TextBox
+    Friend WithEvents WallSpecInput20 As System.Windows.Forms.TextBox
+    Friend WithEvents WallSpecInput10 As System.Windows.Forms.TextBox
+    Friend WithEvents Label257 As System.Windows.Forms.Label
+    Friend WithEvents Label258 As System.Windows.Forms.Label
+    Friend WithEvents Label259 As System.Windows.Forms.Label
+    Friend WithEvents Panel耐震Converter As System.Windows.Forms.Panel
+    Friend WithEvents SeismicConClearButton As System.Windows.Forms.Button
+    Friend WithEvents SeismicConUnknownButton As System.Windows.Forms.Button
+    Friend WithEvents SeismicConTotalLabel As System.Windows.Forms.Label
+    Friend WithEvents Label270 As System.Windows.Forms.Label
+    Friend WithEvents SeismicConLabel3 As System.Windows.Forms.Label
+    Friend WithEvents SeismicConLabel2 As System.Windows.Forms.Label
+    Friend WithEvents SeismicConLabel1 As System.Windows.Forms.Label
+    Friend WithEvents Label264 As System.Windows.Forms.Label
+    Friend WithEvents Label265 As System.Windows.Forms.Label
+    Friend WithEvents Label266 As System.Windows.Forms.Label
+    Friend WithEvents SeismicConCombo3 As System.Windows.Forms.ComboBox
+    Friend WithEvents SeismicConCombo2 As System.Windows.Forms.ComboBox
+    Friend WithEvents SeismicConCombo1 As System.Windows.Forms.ComboBox
+    Friend WithEvents Panel精密荷重設定 As System.Windows.Forms.Panel
+    Friend WithEvents GroupBox41 As System.Windows.Forms.GroupBox
+    Friend WithEvents Label281 As System.Windows.Forms.Label
+    Friend WithEvents PreciseLoadFloor1Input7 As System.Windows.Forms.TextBox
+    Friend WithEvents PreciseLoadFloor2Input7 As System.Windows.Forms.TextBox
+    Friend WithEvents PreciseLoadFloor3Input7 As System.Windows.Forms.TextBox
+    Friend WithEvents Label280 As System.Windows.Forms.Label
+    Friend WithEvents PreciseLoadFloor1Input6 As System.Windows.Forms.TextBox
+    Friend WithEvents PreciseLoadFloor2Input6 As System.Windows.Forms.TextBox
+    Friend WithEvents PreciseLoadFloor3Input6 As System.Windows.Forms.TextBox
+    Friend WithEvents Label279 As System.Windows.Forms.Label
+    Friend WithEvents PreciseLoadFloor1Input5 As System.Windows.Forms.TextBox
+    Friend WithEvents PreciseLoadFloor2Input5 As System.Windows.Forms.TextBox
+    Friend WithEvents PreciseLoadFloor3Input5 As System.Windows.Forms.TextBox
+    Friend WithEvents Label278 As System.Windows.Forms.Label
+    Friend WithEvents PreciseLoadFloor1Input4 As System.Windows.Forms.TextBox
+    Friend WithEvents PreciseLoadFloor2Input4 As System.Windows.Forms.TextBox
+    Friend WithEvents PreciseLoadFloor3Input4 As System.Windows.Forms.TextBox
+    Friend WithEvents Label277 As System.Windows.Forms.Label
+    Friend WithEvents PreciseLoadFloor1Input3 As System.Windows.Forms.TextBox
+End Class
+End Namespace

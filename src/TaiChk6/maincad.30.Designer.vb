@@ -1,0 +1,4 @@
+Namespace TaiChk6
+Partial Public Class maincad
+End Class
+End Namespace

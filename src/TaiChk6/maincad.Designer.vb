@@ -1,0 +1,77 @@
+Namespace TaiChk6
+Partial Class maincad
+    Inherits System.Windows.Forms.Form
+
+    Friend WithEvents RadioButton特殊S As System.Windows.Forms.RadioButton
+    Friend WithEvents RadioButton特殊R As System.Windows.Forms.RadioButton
+    Friend WithEvents RadioButton特殊Q As System.Windows.Forms.RadioButton
+    Friend WithEvents RadioButton特殊P As System.Windows.Forms.RadioButton
+    Friend WithEvents RadioButton特殊O As System.Windows.Forms.RadioButton
+    Friend WithEvents RadioButton特殊N As System.Windows.Forms.RadioButton
+    Friend WithEvents RadioButton特殊M As System.Windows.Forms.RadioButton
+    Friend WithEvents RadioButton特殊L As System.Windows.Forms.RadioButton
+    Friend WithEvents RadioButton特殊K As System.Windows.Forms.RadioButton
+    Friend WithEvents RadioButton特殊J As System.Windows.Forms.RadioButton
+    Friend WithEvents RadioButton特殊I As System.Windows.Forms.RadioButton
+    Friend WithEvents ToolStrip新規作成 As System.Windows.Forms.ToolStripButton
+    Friend WithEvents ToolStrip開く As System.Windows.Forms.ToolStripButton
+    Friend WithEvents ToolStrip保存 As System.Windows.Forms.ToolStripButton
+    Friend WithEvents ToolStripSeparator1 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents ToolStrip印刷 As System.Windows.Forms.ToolStripButton
+    Friend WithEvents ToolStripSeparator2 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents ToolStrip再表示 As System.Windows.Forms.ToolStripButton
+    Friend WithEvents ToolStrip戻る As System.Windows.Forms.ToolStripButton
+    Friend WithEvents ToolStripSeparator3 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents ToolStrip標準 As System.Windows.Forms.ToolStripButton
+    Friend WithEvents ZoomInButton1 As System.Windows.Forms.ToolStripButton
+    Friend WithEvents ToolStrip縮小 As System.Windows.Forms.ToolStripButton
+    Friend WithEvents ZoomInButton2 As System.Windows.Forms.ToolStripButton
+    Friend WithEvents ToolStrip上移動 As System.Windows.Forms.ToolStripButton
+    Friend WithEvents ToolStrip下移動 As System.Windows.Forms.ToolStripButton
+    Friend WithEvents ToolStrip左移動 As System.Windows.Forms.ToolStripButton
+    Friend WithEvents ToolStrip右移動 As System.Windows.Forms.ToolStripButton
+    Friend WithEvents ToolStripSeparator4 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents YAxisFrameButton As System.Windows.Forms.ToolStripButton
+    Friend WithEvents ToolStripSeparator5 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents ToolStripヘルプ As System.Windows.Forms.ToolStripButton
+    Friend WithEvents ファイルToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents 編集ToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents 表示ToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents 印刷ToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents 環境設定ToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ヘルプToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents 新規作成ToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripSeparator6 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents 上書き保存ToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents 名前を付けて保存ToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripSeparator7 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents ToolStripSeparator8 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents LoadBackupDataMenu As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents 読込バックデータ保存ToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents LoadNewDxfMenu As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents LoadSavedDataMenu As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents 読込バックデータ破棄ToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripSeparator9 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents ExportDxfMenu As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripSeparator10 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents 壁重複整理ToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents 部屋整理ToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripSeparator11 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents 終了ToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents 戻るToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents 選択解除ToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents 属性編集ToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripSeparator12 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents 原点移動ToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents 移動するToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents AllDataMenu As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents 表示階ToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents 前に戻すToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents MoveTwoPointsMenu As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents MoveItemTwoMenu As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents AllDataTwoMenu As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents FloorViewTwoMenu As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents UndoTwoMenu As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripSeparator13 As System.Windows.Forms.ToolStripSeparator
+End Class
+End Namespace
