@@ -2,7 +2,7 @@ Option Strict Off
 Imports App.Startup
 Imports StructuralCalc
 
-Namespace TaiCheck
+Namespace TaiChk6
 Partial Public Class SankozuSansyo
     Inherits System.Windows.Forms.Form
 

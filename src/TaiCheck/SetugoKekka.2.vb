@@ -1,7 +1,7 @@
 Imports StructuralCalc
 Imports App.Startup
 
-Namespace TaiCheck
+Namespace TaiChk6
 Partial Public Class SetugoKekka
     Inherits System.Windows.Forms.Form
 

@@ -1,4 +1,4 @@
-Namespace TaiCheck
+Namespace TaiChk6
 <Global.Microsoft.VisualBasic.CompilerServices.DesignerGenerated()> _
 Partial Public Class SetugoKekka
     Inherits System.Windows.Forms.Form

@@ -2,7 +2,7 @@ Imports System.Drawing.Drawing2D
 Imports StructuralCalc
 Imports StructuralCalc.SharedState
 
-Namespace TaiCheck
+Namespace TaiChk6
 Partial Public Class insatu
     Inherits System.Windows.Forms.Form
 

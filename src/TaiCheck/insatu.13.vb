@@ -1,4 +1,4 @@
-Namespace TaiCheck
+Namespace TaiChk6
 Partial Public Class insatu
     Inherits Form
 

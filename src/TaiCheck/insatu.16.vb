@@ -1,7 +1,7 @@
 Imports App.Startup
 Imports StructuralCalc
 
-Namespace TaiCheck
+Namespace TaiChk6
 Partial Public Class insatu
     Inherits System.Windows.Forms.Form
 

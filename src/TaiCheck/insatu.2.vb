@@ -3,7 +3,7 @@ Option Explicit On
 
 Imports StructuralCalc
 
-Namespace TaiCheck
+Namespace TaiChk6
 Partial Public Class insatu
     Inherits System.Windows.Forms.Form
 

@@ -5,7 +5,7 @@ Imports VB = Microsoft.VisualBasic
 Imports System.Drawing.Printing
 Imports StructuralCalc
 
-Namespace TaiCheck
+Namespace TaiChk6
 Partial Public Class insatu
     Inherits System.Windows.Forms.Form
 

@@ -2,7 +2,7 @@ Imports System.Drawing.Text.TextRenderingHint
 Imports System.Drawing.Printing
 Imports System.Drawing
 Imports StructuralCalc
-Namespace TaiCheck
+Namespace TaiChk6
 Partial Public Class insatu
     Inherits System.Windows.Forms.Form
 

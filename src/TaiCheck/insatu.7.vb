@@ -5,7 +5,7 @@ Imports System.Drawing.Drawing2D
 Imports Microsoft.VisualBasic.PowerPacks
 Imports StructuralCalc
 
-Namespace TaiCheck
+Namespace TaiChk6
 Partial Public Class insatu
     Inherits System.Windows.Forms.Form
 #Region " 印刷（画面印刷）関連"

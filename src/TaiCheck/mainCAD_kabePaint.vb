@@ -1,7 +1,7 @@
 Imports System.Math 'Mathクラスのメソッドを直接使用できるようにする
 Imports StructuralCalc
 
-Namespace TaiCheck
+Namespace TaiChk6
 Partial Public Class maincad
     Inherits System.Windows.Forms.Form
 

@@ -4,7 +4,7 @@ Option Explicit On
 Imports System.Math
 Imports StructuralCalc
 
-Namespace TaiCheck
+Namespace TaiChk6
 Partial Public Class maincad
     Inherits System.Windows.Forms.Form
 

@@ -1,6 +1,6 @@
 Imports StructuralCalc
 
-Namespace TaiCheck
+Namespace TaiChk6
 Partial Public Class maincad
     Inherits System.Windows.Forms.Form
 

@@ -1,4 +1,4 @@
-Namespace TaiCheck
+Namespace TaiChk6
 Partial Public Class maincad
     Inherits System.Windows.Forms.Form
 

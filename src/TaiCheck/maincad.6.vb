@@ -1,7 +1,7 @@
 Imports Microsoft.Win32
 Imports StructuralCalc
 
-Namespace TaiCheck
+Namespace TaiChk6
 Partial Public Class maincad
     Inherits System.Windows.Forms.Form
 
