@@ -253,12 +253,12 @@ Partial Module SharedState
         My.Forms.maincad.LabelＱR層.Text = ""
         ' The RC totals are cleared and hidden together with their companion labels. A later step
         ' that shows them must set both their Text and their Visible.
-        My.Forms.maincad.LabelΣＷR層RC.Text = ""
-        My.Forms.maincad.LabelΣＷ3層RC.Text = ""
-        My.Forms.maincad.LabelΣＷR層RC2.Visible = False
-        My.Forms.maincad.LabelΣＷR層RC.Visible = False
-        My.Forms.maincad.LabelΣＷ3層RC2.Visible = False
-        My.Forms.maincad.LabelΣＷ3層RC.Visible = False
+        My.Forms.maincad.SeismicWeightRoofRcLabel.Text = ""
+        My.Forms.maincad.SeismicWeight3StoryRcLabel.Text = ""
+        My.Forms.maincad.SeismicWeightRoofRc2Label.Visible = False
+        My.Forms.maincad.SeismicWeightRoofRcLabel.Visible = False
+        My.Forms.maincad.SeismicWeight3StoryRc2Label.Visible = False
+        My.Forms.maincad.SeismicWeight3StoryRcLabel.Visible = False
 
         ' Both group boxes are set to a fixed width of 435 pixels. This runs whatever width they
         ' had before, so the summary area always starts from the same layout.
@@ -280,7 +280,7 @@ Partial Module SharedState
         My.Forms.maincad.Labelα3層.Text = ""
         My.Forms.maincad.LabelＡ3層.Text = ""
         My.Forms.maincad.LabelＣ3層.Text = ""
-        My.Forms.maincad.LabelＱ3層.Text = ""
+        My.Forms.maincad.ShearQ3FloorLabel.Text = ""
 
         My.Forms.maincad.Label屋根重量2層.Text = ""
         My.Forms.maincad.Label太陽Ｐ重量2層.Text = ""

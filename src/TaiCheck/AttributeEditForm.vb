@@ -7,7 +7,7 @@ Partial Public Class AttributeEditForm
     ''' A to T give 21 to 40, so option C gives 23 and matches KabeYoso row 22. It is only written
     ''' in work style 112, and it keeps its old value when no option is checked.
     ''' </summary>
-    Private _countThree As Integer
+    Private _countThree As Integer = 1
     ''' <summary>
     ''' True only when the checked option's KabeYoso column 1 text contains Messages.jnp().
     ''' CheckWallSpecMatch recalculates it on every call.

@@ -21,11 +21,6 @@ Partial Public Class SetugoKekka
     Private _savedState As Object
     Private _filterValue As Object
     Private _sourceData As Object
-    Private _calcSkipped As Boolean
-    Private _currentCode As String = ""
-    Private _hasChanged As Boolean
-    Private _dragOrigin As Point
-    Private _pageIndex As Integer
 
     ''' <summary>
     ''' Every control field stays Nothing until InitializeComponent runs, so nothing may touch the

@@ -4,7 +4,6 @@ Namespace TaiChk6
 Partial Class insatu
     Inherits System.Windows.Forms.Form
 
-    Private _lastState
 
     ''' <summary>
     ''' Draws the version and diagnosis lines above PTop, five watermark copies, and the page number

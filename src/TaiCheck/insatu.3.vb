@@ -4,14 +4,6 @@ Namespace TaiChk6
     Partial Public Class insatu
         Inherits System.Windows.Forms.Form
 
-        Private _sheetKind As Integer
-        Private _leftOffset As Integer
-        Private _topOffset As Integer
-        Private _versionPrefix As Object
-        Private _pageNumber As Integer
-        Private _sheetCounts As Object()
-        Private _layoutMode As Object
-        Private _currentText As String
 
 #Region "印刷"
         Private Sub DrawPage6(ByVal g As Graphics)

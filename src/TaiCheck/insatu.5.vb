@@ -4,15 +4,11 @@ Namespace TaiChk6
 Partial Public Class insatu
     Inherits Form
 
-    Dim _sectionIndex As Integer
     ''' <summary>
     ''' This is the vertical drawing cursor shared with the other routines on the form. This routine
     ''' reads it and advances it.
     ''' </summary>
     Dim _currentY As Single
-    Dim _startY As Single
-    Dim _bottomOffset, _blockStartY As Single
-    Dim _isAlternate As Boolean
 
 #Region "自己付加 Koumoku追加"
     ''' <summary>

@@ -5,10 +5,6 @@ Partial Public Class insatu
 
     Inherits System.Windows.Forms.Form
 
-    Dim _originX As Object
-    Dim _originY As Object
-    Dim _markerA As Object
-    Dim _layoutContext As Object
 
 
     ''' <summary>

@@ -4,12 +4,6 @@ Namespace TaiChk6
 Partial Public Class insatu
     Inherits System.Windows.Forms.Form
 
-    Private _axisDisplay As Integer
-    Private _layoutData As Object
-    Private _sheetData As Object
-    Private _cachedFeedSetting As Object
-    Private _feedOffsetSetting As Object
-    Private _labelSource As Object
 
     ''' <summary>
     ''' Re-enables the main window and writes this window's print choices into KankyoSettei slots 60

@@ -4,7 +4,6 @@ Namespace TaiChk6
 Partial Public Class maincad
     Inherits System.Windows.Forms.Form
 
-    Dim _rowIndex As Integer
     ''' <summary>
     ''' Writes one text label for row _rowIndex of CadData to open file _fileNumber, and writes
     ''' nothing unless SetugoKekkaKeisanCHK is set and column 20 is zero.

@@ -6,11 +6,6 @@ Partial Public Class maincad
 
     Private ClickX As Object
     Private BaseOffset As Object
-    Private _hitIndex As Integer
-    Private _scaledWidth As Integer
-    Private _pointXs() As Object
-    Private _pointYs() As Object
-    Private _startTime As DateTime
 
 #Region "スコアカウント処理"
     ''' <summary>

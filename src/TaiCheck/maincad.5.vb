@@ -3,8 +3,6 @@ Partial Public Class maincad
     Inherits Form
 
     ' CAD用変数
-    Dim _flipped As Boolean                  ' 下階表示チェック
-    Dim _currentStage As Integer                  ' ３層階判定
 
     ' 部屋名描画処理（自社）
     Private Sub DrawRoomNames2()

@@ -4,14 +4,8 @@ Namespace TaiChk6
 Partial Public Class maincad
     Inherits System.Windows.Forms.Form
 
-    Dim _isCreatingNewFile As Boolean
-    Dim _basePath As String
     Dim _settingsDirty As Boolean
-    Dim _fileNumber As Integer
-    Dim _isExporting As Boolean
     Dim _launchCount As Integer
-    Dim _fileIndex As Integer
-    Dim _fileNames() As String
 
     ''' <summary>
     ''' The file is written only when it is missing, so an existing file is never overwritten. The

@@ -38,8 +38,8 @@ Public Class ArchitectForm
         Text住所１.Text = maincad.Text設計住所１.Text
         Text住所２.Text = maincad.Text設計住所２.Text
         Text事務所登録.Text = maincad.Text設計事登録.Text
-        Text事務所名１.Text = maincad.Text設計事名１.Text
-        Text事務所名２.Text = maincad.Text設計事名２.Text
+        Text事務所名１.Text = maincad.ProjectNameTextBox1.Text
+        Text事務所名２.Text = maincad.ProjectNameTextBox2.Text
         Text資格.Text = maincad.Text設計資格.Text
         Text氏名.Text = maincad.Text設計氏名.Text
         Text電話番号.Text = maincad.Text設計電話.Text
@@ -153,8 +153,8 @@ Errsyori1:
         maincad.Text設計住所１.Text = Text住所１.Text
         maincad.Text設計住所２.Text = Text住所２.Text
         maincad.Text設計事登録.Text = Text事務所登録.Text
-        maincad.Text設計事名１.Text = Text事務所名１.Text
-        maincad.Text設計事名２.Text = Text事務所名２.Text
+        maincad.ProjectNameTextBox1.Text = Text事務所名１.Text
+        maincad.ProjectNameTextBox2.Text = Text事務所名２.Text
         maincad.Text設計資格.Text = Text資格.Text
         maincad.Text設計氏名.Text = Text氏名.Text
         maincad.Text設計電話.Text = Text電話番号.Text

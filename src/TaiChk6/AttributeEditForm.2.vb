@@ -18,7 +18,6 @@ Partial Public Class AttributeEditForm
     ''' Bounds are upper indexes, so this is 2 rows by 8 columns of Object.
     ''' </summary>
     Dim _gridCells(1, 7)
-    Dim _countThree As Integer = 1
     Dim _flagFive As Boolean = False
 
     Dim _flagSix As Boolean = False

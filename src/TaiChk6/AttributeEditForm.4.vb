@@ -49,7 +49,7 @@ Partial Public Class AttributeEditForm
                     End If
                 End If
                 MyServices.Forms.maincad.Group原点.Enabled = True
-                MyServices.Forms.maincad.RadioButtonＸ方向.Checked = True
+                MyServices.Forms.maincad.XDirection.Checked = True
             Else
                 ReclassifyCadLines()
                 MapCadTypes()

@@ -106,7 +106,6 @@ Partial Public Class AttributeEditForm
     Private _canvasWidth As Integer
     Private _canvasHeight As Integer
     Private _countFour As Integer
-    Private _flagFour As Boolean
 
 End Class
 End Namespace

@@ -5,8 +5,6 @@ Namespace TaiChk6
 Partial Public Class maincad
 	Inherits System.Windows.Forms.Form
 	
-	Dim ClickX, BaseOffset As Object
-	Dim _graphics As Graphics
     Private Sub HitTestLine()
         Dim i As Integer
         Dim ed As System.Drawing.Rectangle

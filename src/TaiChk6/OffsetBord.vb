@@ -267,9 +267,9 @@ Public Class OffsetBord
         MyServices.Forms.maincad.ToolStrip開く.Enabled = True
         MyServices.Forms.maincad.ToolStrip保存.Enabled = True
         MyServices.Forms.maincad.ToolStrip標準.Enabled = True
-        MyServices.Forms.maincad.ToolStrip拡大１.Enabled = True
+        MyServices.Forms.maincad.ZoomInButton1.Enabled = True
         MyServices.Forms.maincad.ToolStrip縮小.Enabled = True
-        MyServices.Forms.maincad.ToolStrip拡大２.Enabled = True
+        MyServices.Forms.maincad.ZoomInButton2.Enabled = True
         MyServices.Forms.maincad.ToolStrip上移動.Enabled = True
         MyServices.Forms.maincad.ToolStrip下移動.Enabled = True
         MyServices.Forms.maincad.ToolStrip左移動.Enabled = True

@@ -41,6 +41,15 @@ Partial Class SankozuSansyo
     Friend WithEvents Check調査樋材３ As System.Windows.Forms.CheckBox
     Friend WithEvents Check調査樋材２ As System.Windows.Forms.CheckBox
     Friend WithEvents Check調査樋材１ As System.Windows.Forms.CheckBox
+    Friend WithEvents Text調査備考 As System.Windows.Forms.TextBox
+    Friend WithEvents Text調査吹抜縦 As System.Windows.Forms.TextBox
+    Friend WithEvents Text調査吹抜横 As System.Windows.Forms.TextBox
+    Friend WithEvents RadioAtrium1 As System.Windows.Forms.RadioButton
+    Friend WithEvents RadioAtrium2 As System.Windows.Forms.RadioButton
+    Friend WithEvents Label89 As System.Windows.Forms.Label
+    Friend WithEvents Label90 As System.Windows.Forms.Label
+    Friend WithEvents Label91 As System.Windows.Forms.Label
+    Friend WithEvents Label92 As System.Windows.Forms.Label
     Friend WithEvents GroupBox25 As System.Windows.Forms.GroupBox
     Friend WithEvents GroupBox24 As System.Windows.Forms.GroupBox
     Friend WithEvents GroupBox23 As System.Windows.Forms.GroupBox

@@ -39,6 +39,15 @@ Partial Class SankozuSansyo
     Friend WithEvents PublicLoanRadio1 As System.Windows.Forms.RadioButton
     Friend WithEvents DisasterCheck2 As System.Windows.Forms.CheckBox
     Friend WithEvents DisasterCheck1 As System.Windows.Forms.CheckBox
+    Friend WithEvents TabControl1 As System.Windows.Forms.TabControl
+    Friend WithEvents TabPage1 As System.Windows.Forms.TabPage
+    Friend WithEvents TabPage2 As System.Windows.Forms.TabPage
+    Friend WithEvents TabPage3 As System.Windows.Forms.TabPage
+    Friend WithEvents TabPage4 As System.Windows.Forms.TabPage
+    Friend WithEvents TabPage5 As System.Windows.Forms.TabPage
+    Friend WithEvents TabPage6 As System.Windows.Forms.TabPage
+    Friend WithEvents Panel1 As System.Windows.Forms.Panel
+    Friend WithEvents Panel3 As System.Windows.Forms.Panel
     Friend WithEvents Panel2 As System.Windows.Forms.Panel
     Friend WithEvents Label81 As System.Windows.Forms.Label
     Friend WithEvents GroupBox31 As System.Windows.Forms.GroupBox

@@ -24,6 +24,38 @@ Partial Class SankozuSansyo
     Friend WithEvents Radio聞取基礎３ As System.Windows.Forms.RadioButton
     Friend WithEvents Radio聞取基礎２ As System.Windows.Forms.RadioButton
     Friend WithEvents Radio聞取基礎１ As System.Windows.Forms.RadioButton
+    Friend WithEvents GroupBox32 As System.Windows.Forms.GroupBox
+    Friend WithEvents GroupBox33 As System.Windows.Forms.GroupBox
+    Friend WithEvents GroupBox34 As System.Windows.Forms.GroupBox
+    Friend WithEvents GroupBox35 As System.Windows.Forms.GroupBox
+    Friend WithEvents GroupBox36 As System.Windows.Forms.GroupBox
+    Friend WithEvents RadioFireBrace11 As System.Windows.Forms.RadioButton
+    Friend WithEvents RadioFireBrace12 As System.Windows.Forms.RadioButton
+    Friend WithEvents RadioFireBrace13 As System.Windows.Forms.RadioButton
+    Friend WithEvents RadioFireBrace21 As System.Windows.Forms.RadioButton
+    Friend WithEvents RadioFireBrace22 As System.Windows.Forms.RadioButton
+    Friend WithEvents RadioPlywood1 As System.Windows.Forms.RadioButton
+    Friend WithEvents RadioPlywood2 As System.Windows.Forms.RadioButton
+    Friend WithEvents RadioPlywood3 As System.Windows.Forms.RadioButton
+    Friend WithEvents RadioLowerRoofMetal1 As System.Windows.Forms.RadioButton
+    Friend WithEvents RadioLowerRoofMetal2 As System.Windows.Forms.RadioButton
+    Friend WithEvents RadioLowerRoofMetal3 As System.Windows.Forms.RadioButton
+    Friend WithEvents RadioConcreteBlockFence1 As System.Windows.Forms.RadioButton
+    Friend WithEvents RadioConcreteBlockFence2 As System.Windows.Forms.RadioButton
+    Friend WithEvents RadioConcreteBlockFence3 As System.Windows.Forms.RadioButton
+    Friend WithEvents RadioInterviewBrace1 As System.Windows.Forms.RadioButton
+    Friend WithEvents RadioInterviewBrace2 As System.Windows.Forms.RadioButton
+    Friend WithEvents RadioInterviewBrace3 As System.Windows.Forms.RadioButton
+    Friend WithEvents CheckInterviewOther1 As System.Windows.Forms.CheckBox
+    Friend WithEvents CheckInterviewOther2 As System.Windows.Forms.CheckBox
+    Friend WithEvents CheckInterviewOther3 As System.Windows.Forms.CheckBox
+    Friend WithEvents CheckInterviewOther4 As System.Windows.Forms.CheckBox
+    Friend WithEvents CheckInterviewOther5 As System.Windows.Forms.CheckBox
+    Friend WithEvents CheckInterviewOther6 As System.Windows.Forms.CheckBox
+    Friend WithEvents CheckInterviewOther7 As System.Windows.Forms.CheckBox
+    Friend WithEvents Text聞取他 As System.Windows.Forms.TextBox
+    Friend WithEvents Label103 As System.Windows.Forms.Label
+    Friend WithEvents Label105 As System.Windows.Forms.Label
     Friend WithEvents GroupBox41 As System.Windows.Forms.GroupBox
     Friend WithEvents Label101 As System.Windows.Forms.Label
     Friend WithEvents Label104 As System.Windows.Forms.Label

@@ -23,99 +23,99 @@ Partial Public Class SankozuSansyo
             ' mismatch jumps to the prompt. Ｂ存 items and 内存５０ are not compared here; see the gated
             ' block further down. If neither age radio is ticked, this whole comparison is skipped
             ' and only the detail check below runs.
-            If maincad.Radio劣化１０年未満.Checked = True Then
-                If (AgedStorageCheck10.Checked = True Or AgedStorageCheck20.Checked = True) And maincad.Check劣化１０未満１.Checked = False Then
+            If maincad.DeteriorationUnder10YearsRadio.Checked = True Then
+                If (AgedStorageCheck10.Checked = True Or AgedStorageCheck20.Checked = True) And maincad.CheckDegradation10Under1.Checked = False Then
                     GoTo jj1
-                ElseIf AgedStorageCheck10.Checked = False And AgedStorageCheck20.Checked = False And maincad.Check劣化１０未満１.Checked = True Then
+                ElseIf AgedStorageCheck10.Checked = False And AgedStorageCheck20.Checked = False And maincad.CheckDegradation10Under1.Checked = True Then
                     GoTo jj1
-                ElseIf AgedStorageCheck30.Checked = True And maincad.Check劣化１０未満２.Checked = False Then
+                ElseIf AgedStorageCheck30.Checked = True And maincad.CheckDegradation10Under2.Checked = False Then
                     GoTo jj1
-                ElseIf AgedStorageCheck30.Checked = False And maincad.Check劣化１０未満２.Checked = True Then
+                ElseIf AgedStorageCheck30.Checked = False And maincad.CheckDegradation10Under2.Checked = True Then
                     GoTo jj1
-                ElseIf AgedStorageCheck40.Checked = True And maincad.Check劣化１０未満３.Checked = False Then
+                ElseIf AgedStorageCheck40.Checked = True And maincad.DeteriorationUnder10Check3.Checked = False Then
                     GoTo jj1
-                ElseIf AgedStorageCheck40.Checked = False And maincad.Check劣化１０未満３.Checked = True Then
+                ElseIf AgedStorageCheck40.Checked = False And maincad.DeteriorationUnder10Check3.Checked = True Then
                     GoTo jj1
-                ElseIf (AgedStorageCheck50.Checked = True Or AgedStorageCheck60.Checked = True Or AgedStorageCheck70.Checked = True Or AgedStorageCheck80.Checked = True) And maincad.Check劣化１０未満４.Checked = False Then
+                ElseIf (AgedStorageCheck50.Checked = True Or AgedStorageCheck60.Checked = True Or AgedStorageCheck70.Checked = True Or AgedStorageCheck80.Checked = True) And maincad.CheckDegradation10Under4.Checked = False Then
                     GoTo jj1
-                ElseIf AgedStorageCheck50.Checked = False And AgedStorageCheck60.Checked = False And AgedStorageCheck70.Checked = False And AgedStorageCheck80.Checked = False And maincad.Check劣化１０未満４.Checked = True Then
+                ElseIf AgedStorageCheck50.Checked = False And AgedStorageCheck60.Checked = False And AgedStorageCheck70.Checked = False And AgedStorageCheck80.Checked = False And maincad.CheckDegradation10Under4.Checked = True Then
                     GoTo jj1
-                ElseIf AgedStorageCheck90.Checked = True And maincad.Check劣化１０未満５.Checked = False Then
+                ElseIf AgedStorageCheck90.Checked = True And maincad.CheckDegradation10Under5.Checked = False Then
                     GoTo jj1
-                ElseIf AgedStorageCheck90.Checked = False And maincad.Check劣化１０未満５.Checked = True Then
+                ElseIf AgedStorageCheck90.Checked = False And maincad.CheckDegradation10Under5.Checked = True Then
                     GoTo jj1
-                ElseIf Check老朽内存１０.Checked = True And maincad.Check劣化１０未満６.Checked = False Then
+                ElseIf Check老朽内存１０.Checked = True And maincad.CheckDegradation10Under6.Checked = False Then
                     GoTo jj1
-                ElseIf Check老朽内存１０.Checked = False And maincad.Check劣化１０未満６.Checked = True Then
+                ElseIf Check老朽内存１０.Checked = False And maincad.CheckDegradation10Under6.Checked = True Then
                     GoTo jj1
-                ElseIf (Check老朽内存２０.Checked = True Or Check老朽内存３０.Checked = True) And maincad.Check劣化１０未満７.Checked = False Then
+                ElseIf (Check老朽内存２０.Checked = True Or Check老朽内存３０.Checked = True) And maincad.CheckDegradation10Under7.Checked = False Then
                     GoTo jj1
-                ElseIf Check老朽内存２０.Checked = False And Check老朽内存３０.Checked = False And maincad.Check劣化１０未満７.Checked = True Then
+                ElseIf Check老朽内存２０.Checked = False And Check老朽内存３０.Checked = False And maincad.CheckDegradation10Under7.Checked = True Then
                     GoTo jj1
-                ElseIf Check老朽内存４０.Checked = True And maincad.Check劣化１０未満８.Checked = False Then
+                ElseIf Check老朽内存４０.Checked = True And maincad.CheckDegradation10Under8.Checked = False Then
                     GoTo jj1
-                ElseIf Check老朽内存４０.Checked = False And maincad.Check劣化１０未満８.Checked = True Then
+                ElseIf Check老朽内存４０.Checked = False And maincad.CheckDegradation10Under8.Checked = True Then
                     GoTo jj1
-                ElseIf (Check老朽内存６０.Checked = True Or Check老朽内存７０.Checked = True) And maincad.Check劣化１０未満９.Checked = False Then
+                ElseIf (Check老朽内存６０.Checked = True Or Check老朽内存７０.Checked = True) And maincad.CheckDegradation10Under9.Checked = False Then
                     GoTo jj1
-                ElseIf Check老朽内存６０.Checked = False And Check老朽内存７０.Checked = False And maincad.Check劣化１０未満９.Checked = True Then
+                ElseIf Check老朽内存６０.Checked = False And Check老朽内存７０.Checked = False And maincad.CheckDegradation10Under9.Checked = True Then
                     GoTo jj1
                 End If
-            ElseIf maincad.Radio劣化１０年以上.Checked = True Then
+            ElseIf maincad.DeteriorationOver10YearsRadio.Checked = True Then
                 ' Under 10年以上 there are thirteen boxes. The first five match the 10年未満 mapping.
                 ' Ｂ存１０ to ３０ share box 6, Ｂ存４０ is box 7 and Ｂ存５０ is box 8. The 内存 items take boxes
                 ' 9 to 13, with 内存５０ on box 12.
-                If (AgedStorageCheck10.Checked = True Or AgedStorageCheck20.Checked = True) And maincad.Check劣化１０以上１.Checked = False Then
+                If (AgedStorageCheck10.Checked = True Or AgedStorageCheck20.Checked = True) And maincad.CheckDegradation10OrAbove1.Checked = False Then
                     GoTo jj2
-                ElseIf AgedStorageCheck10.Checked = False And AgedStorageCheck20.Checked = False And maincad.Check劣化１０以上１.Checked = True Then
+                ElseIf AgedStorageCheck10.Checked = False And AgedStorageCheck20.Checked = False And maincad.CheckDegradation10OrAbove1.Checked = True Then
                     GoTo jj2
-                ElseIf AgedStorageCheck30.Checked = True And maincad.Check劣化１０以上２.Checked = False Then
+                ElseIf AgedStorageCheck30.Checked = True And maincad.CheckDegradation10OrAbove2.Checked = False Then
                     GoTo jj2
-                ElseIf AgedStorageCheck30.Checked = False And maincad.Check劣化１０以上２.Checked = True Then
+                ElseIf AgedStorageCheck30.Checked = False And maincad.CheckDegradation10OrAbove2.Checked = True Then
                     GoTo jj2
-                ElseIf AgedStorageCheck40.Checked = True And maincad.Check劣化１０以上３.Checked = False Then
+                ElseIf AgedStorageCheck40.Checked = True And maincad.DeteriorationAtLeast10Check3.Checked = False Then
                     GoTo jj2
-                ElseIf AgedStorageCheck40.Checked = False And maincad.Check劣化１０以上３.Checked = True Then
+                ElseIf AgedStorageCheck40.Checked = False And maincad.DeteriorationAtLeast10Check3.Checked = True Then
                     GoTo jj2
-                ElseIf (AgedStorageCheck50.Checked = True Or AgedStorageCheck60.Checked = True Or AgedStorageCheck70.Checked = True Or AgedStorageCheck80.Checked = True) And maincad.Check劣化１０以上４.Checked = False Then
+                ElseIf (AgedStorageCheck50.Checked = True Or AgedStorageCheck60.Checked = True Or AgedStorageCheck70.Checked = True Or AgedStorageCheck80.Checked = True) And maincad.CheckDegradation10OrAbove4.Checked = False Then
                     GoTo jj2
-                ElseIf AgedStorageCheck50.Checked = False And AgedStorageCheck60.Checked = False And AgedStorageCheck70.Checked = False And AgedStorageCheck80.Checked = False And maincad.Check劣化１０以上４.Checked = True Then
+                ElseIf AgedStorageCheck50.Checked = False And AgedStorageCheck60.Checked = False And AgedStorageCheck70.Checked = False And AgedStorageCheck80.Checked = False And maincad.CheckDegradation10OrAbove4.Checked = True Then
                     GoTo jj2
-                ElseIf AgedStorageCheck90.Checked = True And maincad.Check劣化１０以上５.Checked = False Then
+                ElseIf AgedStorageCheck90.Checked = True And maincad.CheckDegradation10OrAbove5.Checked = False Then
                     GoTo jj2
-                ElseIf AgedStorageCheck90.Checked = False And maincad.Check劣化１０以上５.Checked = True Then
+                ElseIf AgedStorageCheck90.Checked = False And maincad.CheckDegradation10OrAbove5.Checked = True Then
                     GoTo jj2
-                ElseIf (Check老朽Ｂ存１０.Checked = True Or Check老朽Ｂ存２０.Checked = True Or Check老朽Ｂ存３０.Checked = True) And maincad.Check劣化１０以上６.Checked = False Then
+                ElseIf (Check老朽Ｂ存１０.Checked = True Or Check老朽Ｂ存２０.Checked = True Or Check老朽Ｂ存３０.Checked = True) And maincad.CheckDegradation10OrAbove6.Checked = False Then
                     GoTo jj2
-                ElseIf Check老朽Ｂ存１０.Checked = False And Check老朽Ｂ存２０.Checked = False And Check老朽Ｂ存３０.Checked = False And maincad.Check劣化１０以上６.Checked = True Then
+                ElseIf Check老朽Ｂ存１０.Checked = False And Check老朽Ｂ存２０.Checked = False And Check老朽Ｂ存３０.Checked = False And maincad.CheckDegradation10OrAbove6.Checked = True Then
                     GoTo jj2
-                ElseIf AgedStorageBCheck40.Checked = True And maincad.Check劣化１０以上７.Checked = False Then
+                ElseIf AgedStorageBCheck40.Checked = True And maincad.CheckDegradation10OrAbove7.Checked = False Then
                     GoTo jj2
-                ElseIf AgedStorageBCheck40.Checked = False And maincad.Check劣化１０以上７.Checked = True Then
+                ElseIf AgedStorageBCheck40.Checked = False And maincad.CheckDegradation10OrAbove7.Checked = True Then
                     GoTo jj2
-                ElseIf AgedStorageBCheck50.Checked = True And maincad.Check劣化１０以上８.Checked = False Then
+                ElseIf AgedStorageBCheck50.Checked = True And maincad.CheckDegradation10OrAbove8.Checked = False Then
                     GoTo jj2
-                ElseIf AgedStorageBCheck50.Checked = False And maincad.Check劣化１０以上８.Checked = True Then
+                ElseIf AgedStorageBCheck50.Checked = False And maincad.CheckDegradation10OrAbove8.Checked = True Then
                     GoTo jj2
-                ElseIf Check老朽内存１０.Checked = True And maincad.Check劣化１０以上９.Checked = False Then
+                ElseIf Check老朽内存１０.Checked = True And maincad.CheckDegradation10OrAbove9.Checked = False Then
                     GoTo jj2
-                ElseIf Check老朽内存１０.Checked = False And maincad.Check劣化１０以上９.Checked = True Then
+                ElseIf Check老朽内存１０.Checked = False And maincad.CheckDegradation10OrAbove9.Checked = True Then
                     GoTo jj2
-                ElseIf (Check老朽内存２０.Checked = True Or Check老朽内存３０.Checked = True) And maincad.Check劣化１０以上１０.Checked = False Then
+                ElseIf (Check老朽内存２０.Checked = True Or Check老朽内存３０.Checked = True) And maincad.CheckDegradation10OrAbove10.Checked = False Then
                     GoTo jj2
-                ElseIf Check老朽内存２０.Checked = False And Check老朽内存３０.Checked = False And maincad.Check劣化１０以上１０.Checked = True Then
+                ElseIf Check老朽内存２０.Checked = False And Check老朽内存３０.Checked = False And maincad.CheckDegradation10OrAbove10.Checked = True Then
                     GoTo jj2
-                ElseIf Check老朽内存４０.Checked = True And maincad.Check劣化１０以上１１.Checked = False Then
+                ElseIf Check老朽内存４０.Checked = True And maincad.CheckDegradation10OrAbove11.Checked = False Then
                     GoTo jj2
-                ElseIf Check老朽内存４０.Checked = False And maincad.Check劣化１０以上１１.Checked = True Then
+                ElseIf Check老朽内存４０.Checked = False And maincad.CheckDegradation10OrAbove11.Checked = True Then
                     GoTo jj2
-                ElseIf Check老朽内存５０.Checked = True And maincad.Check劣化１０以上１２.Checked = False Then
+                ElseIf Check老朽内存５０.Checked = True And maincad.CheckDegradation10OrAbove12.Checked = False Then
                     GoTo jj2
-                ElseIf Check老朽内存５０.Checked = False And maincad.Check劣化１０以上１２.Checked = True Then
+                ElseIf Check老朽内存５０.Checked = False And maincad.CheckDegradation10OrAbove12.Checked = True Then
                     GoTo jj2
-                ElseIf (Check老朽内存６０.Checked = True Or Check老朽内存７０.Checked = True) And maincad.Check劣化１０以上１３.Checked = False Then
+                ElseIf (Check老朽内存６０.Checked = True Or Check老朽内存７０.Checked = True) And maincad.CheckDegradation10OrAbove13.Checked = False Then
                     GoTo jj2
-                ElseIf Check老朽内存６０.Checked = False And Check老朽内存７０.Checked = False And maincad.Check劣化１０以上１３.Checked = True Then
+                ElseIf Check老朽内存６０.Checked = False And Check老朽内存７０.Checked = False And maincad.CheckDegradation10OrAbove13.Checked = True Then
                     GoTo jj2
                 End If
             End If
@@ -126,116 +126,116 @@ Partial Public Class SankozuSansyo
             ' 点数４ ticked and every other 点数 box clear.
             If (AgedStorageCheck11.Checked = True Or AgedStorageCheck12.Checked = True Or AgedStorageCheck13.Checked = True Or AgedStorageCheck14.Checked = True _
             Or AgedStorageCheck15.Checked = True Or AgedStorageCheck21.Checked = True Or AgedStorageCheck22.Checked = True Or AgedStorageCheck23.Checked = True _
-            Or AgedStorageCheck24.Checked = True) And maincad.Check劣化点数１.Checked = False Then
+            Or AgedStorageCheck24.Checked = True) And maincad.CheckDegradationPoints1.Checked = False Then
                 GoTo jj1
             ElseIf AgedStorageCheck11.Checked = False And AgedStorageCheck12.Checked = False And AgedStorageCheck13.Checked = False And AgedStorageCheck14.Checked = False _
             And AgedStorageCheck15.Checked = False And AgedStorageCheck21.Checked = False And AgedStorageCheck22.Checked = False And AgedStorageCheck23.Checked = False _
-            And AgedStorageCheck24.Checked = False And maincad.Check劣化点数１.Checked = True Then
+            And AgedStorageCheck24.Checked = False And maincad.CheckDegradationPoints1.Checked = True Then
                 GoTo jj1
             ElseIf (AgedStorageCheck31.Checked = True Or AgedStorageCheck32.Checked = True Or AgedStorageCheck33.Checked = True Or AgedStorageCheck34.Checked = True _
-            Or AgedStorageCheck35.Checked = True) And maincad.Check劣化点数２.Checked = False Then
+            Or AgedStorageCheck35.Checked = True) And maincad.CheckDegradationPoints2.Checked = False Then
                 GoTo jj1
             ElseIf AgedStorageCheck31.Checked = False And AgedStorageCheck32.Checked = False And AgedStorageCheck33.Checked = False And AgedStorageCheck34.Checked = False _
-            And AgedStorageCheck35.Checked = False And maincad.Check劣化点数２.Checked = True Then
+            And AgedStorageCheck35.Checked = False And maincad.CheckDegradationPoints2.Checked = True Then
                 GoTo jj1
             ElseIf (AgedStorageCheck41.Checked = True Or AgedStorageCheck42.Checked = True Or AgedStorageCheck43.Checked = True Or AgedStorageCheck44.Checked = True _
-            Or AgedStorageCheck45.Checked = True) And maincad.Check劣化点数３.Checked = False Then
+            Or AgedStorageCheck45.Checked = True) And maincad.DeteriorationPointsCheck3.Checked = False Then
                 GoTo jj1
             ElseIf AgedStorageCheck41.Checked = False And AgedStorageCheck42.Checked = False And AgedStorageCheck43.Checked = False And AgedStorageCheck44.Checked = False _
-            And AgedStorageCheck45.Checked = False And maincad.Check劣化点数３.Checked = True Then
+            And AgedStorageCheck45.Checked = False And maincad.DeteriorationPointsCheck3.Checked = True Then
                 GoTo jj1
             ElseIf (AgedStorageCheck51.Checked = True Or AgedStorageCheck52.Checked = True Or AgedStorageCheck53.Checked = True Or AgedStorageCheck54.Checked = True Or AgedStorageCheck55.Checked = True Or AgedStorageCheck56.Checked = True _
              Or AgedStorageCheck61.Checked = True Or AgedStorageCheck62.Checked = True Or AgedStorageCheck63.Checked = True Or AgedStorageCheck64.Checked = True Or AgedStorageCheck65.Checked = True _
              Or AgedStorageCheck71.Checked = True Or AgedStorageCheck72.Checked = True Or AgedStorageCheck73.Checked = True Or AgedStorageCheck74.Checked = True Or AgedStorageCheck75.Checked = True Or AgedStorageCheck76.Checked = True Or AgedStorageCheck77.Checked = True _
-             Or AgedStorageCheck81.Checked = True Or AgedStorageCheck82.Checked = True Or AgedStorageCheck83.Checked = True) And maincad.Check劣化点数４.Checked = False Then
+             Or AgedStorageCheck81.Checked = True Or AgedStorageCheck82.Checked = True Or AgedStorageCheck83.Checked = True) And maincad.CheckDegradationPoints4.Checked = False Then
                 GoTo jj1
             ElseIf AgedStorageCheck51.Checked = False And AgedStorageCheck52.Checked = False And AgedStorageCheck53.Checked = False And AgedStorageCheck54.Checked = False And AgedStorageCheck55.Checked = False And AgedStorageCheck56.Checked = False _
             And AgedStorageCheck61.Checked = False And AgedStorageCheck62.Checked = False And AgedStorageCheck63.Checked = False And AgedStorageCheck64.Checked = False _
             And AgedStorageCheck65.Checked = False And AgedStorageCheck71.Checked = False And AgedStorageCheck72.Checked = False And AgedStorageCheck73.Checked = False And AgedStorageCheck74.Checked = False _
             And AgedStorageCheck75.Checked = False And AgedStorageCheck76.Checked = False And AgedStorageCheck77.Checked = False And AgedStorageCheck81.Checked = False _
-            And AgedStorageCheck82.Checked = False And AgedStorageCheck83.Checked = False And maincad.Check劣化点数４.Checked = True Then
+            And AgedStorageCheck82.Checked = False And AgedStorageCheck83.Checked = False And maincad.CheckDegradationPoints4.Checked = True Then
                 GoTo jj1
             ElseIf (AgedStorageCheck91.Checked = True Or AgedStorageCheck92.Checked = True Or AgedStorageCheck93.Checked = True Or AgedStorageCheck94.Checked = True _
-            Or AgedStorageCheck95.Checked = True) And maincad.Check劣化点数５.Checked = False Then
+            Or AgedStorageCheck95.Checked = True) And maincad.CheckDegradationPoints5.Checked = False Then
                 GoTo jj1
             ElseIf AgedStorageCheck91.Checked = False And AgedStorageCheck92.Checked = False And AgedStorageCheck93.Checked = False And AgedStorageCheck94.Checked = False _
-            And AgedStorageCheck95.Checked = False And maincad.Check劣化点数５.Checked = True Then
+            And AgedStorageCheck95.Checked = False And maincad.CheckDegradationPoints5.Checked = True Then
                 GoTo jj1
             ElseIf (AgedStorageBCheck11.Checked = True Or AgedStorageBCheck12.Checked = True Or AgedStorageBCheck13.Checked = True Or AgedStorageBCheck14.Checked = True Or AgedStorageBCheck15.Checked = True _
              Or AgedStorageBCheck16.Checked = True Or AgedStorageBCheck21.Checked = True Or AgedStorageBCheck22.Checked = True Or AgedStorageBCheck23.Checked = True Or AgedStorageBCheck24.Checked = True Or AgedStorageBCheck25.Checked = True _
              Or AgedStorageBCheck31.Checked = True Or AgedStorageBCheck32.Checked = True Or AgedStorageBCheck33.Checked = True Or AgedStorageBCheck34.Checked = True Or AgedStorageBCheck35.Checked = True Or AgedStorageBCheck36.Checked = True Or AgedStorageBCheck37.Checked = True) _
-            And maincad.Check劣化点数６.Checked = False Then
+            And maincad.CheckDegradationPoints6.Checked = False Then
                 GoTo jj1
             ElseIf AgedStorageBCheck11.Checked = False And AgedStorageBCheck12.Checked = False And AgedStorageBCheck13.Checked = False And AgedStorageBCheck14.Checked = False And AgedStorageBCheck15.Checked = False _
             And AgedStorageBCheck16.Checked = False And AgedStorageBCheck21.Checked = False And AgedStorageBCheck22.Checked = False And AgedStorageBCheck23.Checked = False _
             And AgedStorageBCheck24.Checked = False And AgedStorageBCheck25.Checked = False And AgedStorageBCheck31.Checked = False And AgedStorageBCheck32.Checked = False And AgedStorageBCheck33.Checked = False _
             And AgedStorageBCheck34.Checked = False And AgedStorageBCheck35.Checked = False And AgedStorageBCheck36.Checked = False And AgedStorageBCheck37.Checked = False _
-            And maincad.Check劣化点数６.Checked = True Then
+            And maincad.CheckDegradationPoints6.Checked = True Then
                 GoTo jj1
             ElseIf (AgedStorageBCheck41.Checked = True Or AgedStorageBCheck42.Checked = True Or AgedStorageBCheck43.Checked = True Or AgedStorageBCheck44.Checked = True) _
-            And maincad.Check劣化点数７.Checked = False Then
+            And maincad.CheckDegradationPoints7.Checked = False Then
                 GoTo jj1
             ElseIf AgedStorageBCheck41.Checked = False And AgedStorageBCheck42.Checked = False And AgedStorageBCheck43.Checked = False And AgedStorageBCheck44.Checked = False _
-            And maincad.Check劣化点数７.Checked = True Then
+            And maincad.CheckDegradationPoints7.Checked = True Then
                 GoTo jj1
-            ElseIf (AgedStorageBCheck51.Checked = True Or AgedStorageBCheck52.Checked = True) And maincad.Check劣化点数８.Checked = False Then
+            ElseIf (AgedStorageBCheck51.Checked = True Or AgedStorageBCheck52.Checked = True) And maincad.CheckDegradationPoints8.Checked = False Then
                 GoTo jj1
-            ElseIf AgedStorageBCheck51.Checked = False And AgedStorageBCheck52.Checked = False And maincad.Check劣化点数８.Checked = True Then
+            ElseIf AgedStorageBCheck51.Checked = False And AgedStorageBCheck52.Checked = False And maincad.CheckDegradationPoints8.Checked = True Then
                 GoTo jj1
             ElseIf (Check老朽内存１１.Checked = True Or Check老朽内存１２.Checked = True Or Check老朽内存１３.Checked = True Or Check老朽内存１４.Checked = True) _
-            And maincad.Check劣化点数９.Checked = False Then
+            And maincad.CheckDegradationPoints9.Checked = False Then
                 GoTo jj1
             ElseIf Check老朽内存１１.Checked = False And Check老朽内存１２.Checked = False And Check老朽内存１３.Checked = False And Check老朽内存１４.Checked = False _
-            And maincad.Check劣化点数９.Checked = True Then
+            And maincad.CheckDegradationPoints9.Checked = True Then
                 GoTo jj1
             ElseIf (Check老朽内存２１.Checked = True Or Check老朽内存２２.Checked = True Or Check老朽内存３１.Checked = True Or Check老朽内存３２.Checked = True Or Check老朽内存３３.Checked = True Or Check老朽内存３４.Checked = True _
-             Or Check老朽内存３５.Checked = True Or Check老朽内存３６.Checked = True) And maincad.Check劣化点数１０.Checked = False Then
+             Or Check老朽内存３５.Checked = True Or Check老朽内存３６.Checked = True) And maincad.CheckDegradationPoints10.Checked = False Then
                 GoTo jj1
             ElseIf Check老朽内存２１.Checked = False And Check老朽内存２２.Checked = False And Check老朽内存３１.Checked = False And Check老朽内存３２.Checked = False And Check老朽内存３３.Checked = False And Check老朽内存３４.Checked = False _
-            And Check老朽内存３５.Checked = False And Check老朽内存３６.Checked = False And maincad.Check劣化点数１０.Checked = True Then
+            And Check老朽内存３５.Checked = False And Check老朽内存３６.Checked = False And maincad.CheckDegradationPoints10.Checked = True Then
                 GoTo jj1
-            ElseIf (Check老朽内存４１.Checked = True Or Check老朽内存４２.Checked = True Or Check老朽内存４３.Checked = True) And maincad.Check劣化点数１１.Checked = False Then
+            ElseIf (Check老朽内存４１.Checked = True Or Check老朽内存４２.Checked = True Or Check老朽内存４３.Checked = True) And maincad.CheckDegradationPoints11.Checked = False Then
                 GoTo jj1
             ElseIf Check老朽内存４１.Checked = False And Check老朽内存４２.Checked = False And Check老朽内存４３.Checked = False _
-            And maincad.Check劣化点数１１.Checked = True Then
+            And maincad.CheckDegradationPoints11.Checked = True Then
                 GoTo jj1
-            ElseIf (Check老朽内存５１.Checked = True Or Check老朽内存５２.Checked = True Or Check老朽内存５３.Checked = True) And maincad.Check劣化点数１２.Checked = False Then
+            ElseIf (Check老朽内存５１.Checked = True Or Check老朽内存５２.Checked = True Or Check老朽内存５３.Checked = True) And maincad.CheckDegradationPoints12.Checked = False Then
                 GoTo jj1
             ElseIf Check老朽内存５１.Checked = False And Check老朽内存５２.Checked = False And Check老朽内存５３.Checked = False _
-            And maincad.Check劣化点数１２.Checked = True Then
+            And maincad.CheckDegradationPoints12.Checked = True Then
                 GoTo jj1
             ElseIf (Check老朽内存６１.Checked = True Or Check老朽内存７１.Checked = True Or Check老朽内存７２.Checked = True Or Check老朽内存７３.Checked = True) _
-            And maincad.Check劣化点数１３.Checked = False Then
+            And maincad.CheckDegradationPoints13.Checked = False Then
                 GoTo jj1
             ElseIf Check老朽内存６１.Checked = False And Check老朽内存７１.Checked = False And Check老朽内存７２.Checked = False And Check老朽内存７３.Checked = False _
-            And maincad.Check劣化点数１３.Checked = True Then
+            And maincad.CheckDegradationPoints13.Checked = True Then
                 GoTo jj1
             End If
-            If maincad.Radio劣化１０年未満.Checked = True Then
+            If maincad.DeteriorationUnder10YearsRadio.Checked = True Then
                 ' Reaching here means 点数１ to １３ already match the detail items, so this gate
                 ' reflects the form as well as the main screen. Ｂ存 headline items and 内存５０ are
                 ' compared only when one of these 点数 boxes is ticked; otherwise differences in
                 ' them do not trigger the prompt. The write-back further down uses the same gate.
-                If maincad.Check劣化点数１.Checked = True Or maincad.Check劣化点数２.Checked = True Or maincad.Check劣化点数３.Checked = True _
-                Or maincad.Check劣化点数４.Checked = True Or maincad.Check劣化点数５.Checked = True Or maincad.Check劣化点数９.Checked = True Or maincad.Check劣化点数１０.Checked = True _
-                Or maincad.Check劣化点数１１.Checked = True Or maincad.Check劣化点数１３.Checked = True Then
+                If maincad.CheckDegradationPoints1.Checked = True Or maincad.CheckDegradationPoints2.Checked = True Or maincad.DeteriorationPointsCheck3.Checked = True _
+                Or maincad.CheckDegradationPoints4.Checked = True Or maincad.CheckDegradationPoints5.Checked = True Or maincad.CheckDegradationPoints9.Checked = True Or maincad.CheckDegradationPoints10.Checked = True _
+                Or maincad.CheckDegradationPoints11.Checked = True Or maincad.CheckDegradationPoints13.Checked = True Then
                     ' Under 10年未満 these pairs map Ｂ存１０ to ３０ onto 10未満１０, Ｂ存４０ onto １１, Ｂ存５０ onto
                     ' １２ and 内存５０ onto １３, the same mapping the gated write-back uses.
-                    If (Check老朽Ｂ存１０.Checked = True Or Check老朽Ｂ存２０.Checked = True Or Check老朽Ｂ存３０.Checked = True) And maincad.Check劣化１０未満１０.Checked = False Then
+                    If (Check老朽Ｂ存１０.Checked = True Or Check老朽Ｂ存２０.Checked = True Or Check老朽Ｂ存３０.Checked = True) And maincad.DeteriorationBelow10Check10.Checked = False Then
                         GoTo jj1
-                    ElseIf Check老朽Ｂ存１０.Checked = False And Check老朽Ｂ存２０.Checked = False And Check老朽Ｂ存３０.Checked = False And maincad.Check劣化１０未満１０.Checked = True Then
+                    ElseIf Check老朽Ｂ存１０.Checked = False And Check老朽Ｂ存２０.Checked = False And Check老朽Ｂ存３０.Checked = False And maincad.DeteriorationBelow10Check10.Checked = True Then
                         GoTo jj1
-                    ElseIf AgedStorageBCheck40.Checked = True And maincad.Check劣化１０未満１１.Checked = False Then
+                    ElseIf AgedStorageBCheck40.Checked = True And maincad.DeteriorationBelow10Check11.Checked = False Then
                         GoTo jj1
-                    ElseIf AgedStorageBCheck40.Checked = False And maincad.Check劣化１０未満１１.Checked = True Then
+                    ElseIf AgedStorageBCheck40.Checked = False And maincad.DeteriorationBelow10Check11.Checked = True Then
                         GoTo jj1
-                    ElseIf AgedStorageBCheck50.Checked = True And maincad.Check劣化１０未満１２.Checked = False Then
+                    ElseIf AgedStorageBCheck50.Checked = True And maincad.DeteriorationBelow10Check12.Checked = False Then
                         GoTo jj1
-                    ElseIf AgedStorageBCheck50.Checked = False And maincad.Check劣化１０未満１２.Checked = True Then
+                    ElseIf AgedStorageBCheck50.Checked = False And maincad.DeteriorationBelow10Check12.Checked = True Then
                         GoTo jj1
-                    ElseIf Check老朽内存５０.Checked = True And maincad.Check劣化１０未満１３.Checked = False Then
+                    ElseIf Check老朽内存５０.Checked = True And maincad.DeteriorationBelow10Check13.Checked = False Then
                         GoTo jj1
-                    ElseIf Check老朽内存５０.Checked = False And maincad.Check劣化１０未満１３.Checked = True Then
+                    ElseIf Check老朽内存５０.Checked = False And maincad.DeteriorationBelow10Check13.Checked = True Then
                         GoTo jj1
                     End If
                 End If
@@ -258,119 +258,119 @@ Partial Public Class SankozuSansyo
                 ' are cleared as well as new ones added. The mapping matches the comparison above;
                 ' for example, AgedStorageCheck60 alone under 10年未満 sets 10未満４ True, whatever the
                 ' state of 50, 70 and 80.
-                If maincad.Radio劣化１０年未満.Checked = True Then
+                If maincad.DeteriorationUnder10YearsRadio.Checked = True Then
                     If AgedStorageCheck10.Checked = True Or AgedStorageCheck20.Checked = True Then
-                        maincad.Check劣化１０未満１.Checked = True
+                        maincad.CheckDegradation10Under1.Checked = True
                     Else
-                        maincad.Check劣化１０未満１.Checked = False
+                        maincad.CheckDegradation10Under1.Checked = False
                     End If
                     If AgedStorageCheck30.Checked = True Then
-                        maincad.Check劣化１０未満２.Checked = True
+                        maincad.CheckDegradation10Under2.Checked = True
                     Else
-                        maincad.Check劣化１０未満２.Checked = False
+                        maincad.CheckDegradation10Under2.Checked = False
                     End If
                     If AgedStorageCheck40.Checked = True Then
-                        maincad.Check劣化１０未満３.Checked = True
+                        maincad.DeteriorationUnder10Check3.Checked = True
                     Else
-                        maincad.Check劣化１０未満３.Checked = False
+                        maincad.DeteriorationUnder10Check3.Checked = False
                     End If
                     If AgedStorageCheck50.Checked = True Or AgedStorageCheck60.Checked = True Or AgedStorageCheck70.Checked = True Or AgedStorageCheck80.Checked = True Then
-                        maincad.Check劣化１０未満４.Checked = True
+                        maincad.CheckDegradation10Under4.Checked = True
                     Else
-                        maincad.Check劣化１０未満４.Checked = False
+                        maincad.CheckDegradation10Under4.Checked = False
                     End If
                     If AgedStorageCheck90.Checked = True Then
-                        maincad.Check劣化１０未満５.Checked = True
+                        maincad.CheckDegradation10Under5.Checked = True
                     Else
-                        maincad.Check劣化１０未満５.Checked = False
+                        maincad.CheckDegradation10Under5.Checked = False
                     End If
                     If Check老朽内存１０.Checked = True Then
-                        maincad.Check劣化１０未満６.Checked = True
+                        maincad.CheckDegradation10Under6.Checked = True
                     Else
-                        maincad.Check劣化１０未満６.Checked = False
+                        maincad.CheckDegradation10Under6.Checked = False
                     End If
                     If Check老朽内存２０.Checked = True Or Check老朽内存３０.Checked = True Then
-                        maincad.Check劣化１０未満７.Checked = True
+                        maincad.CheckDegradation10Under7.Checked = True
                     Else
-                        maincad.Check劣化１０未満７.Checked = False
+                        maincad.CheckDegradation10Under7.Checked = False
                     End If
                     If Check老朽内存４０.Checked = True Then
-                        maincad.Check劣化１０未満８.Checked = True
+                        maincad.CheckDegradation10Under8.Checked = True
                     Else
-                        maincad.Check劣化１０未満８.Checked = False
+                        maincad.CheckDegradation10Under8.Checked = False
                     End If
                     If Check老朽内存６０.Checked = True Or Check老朽内存７０.Checked = True Then
-                        maincad.Check劣化１０未満９.Checked = True
+                        maincad.CheckDegradation10Under9.Checked = True
                     Else
-                        maincad.Check劣化１０未満９.Checked = False
+                        maincad.CheckDegradation10Under9.Checked = False
                     End If
-                ElseIf maincad.Radio劣化１０年以上.Checked = True Then
+                ElseIf maincad.DeteriorationOver10YearsRadio.Checked = True Then
                     ' Under 10年以上, Ｂ存 items and 内存５０ are written directly into boxes 6, 7, 8 and
                     ' 12, with no gate and no change to any Enabled state.
                     If AgedStorageCheck10.Checked = True Or AgedStorageCheck20.Checked = True Then
-                        maincad.Check劣化１０以上１.Checked = True
+                        maincad.CheckDegradation10OrAbove1.Checked = True
                     Else
-                        maincad.Check劣化１０以上１.Checked = False
+                        maincad.CheckDegradation10OrAbove1.Checked = False
                     End If
                     If AgedStorageCheck30.Checked = True Then
-                        maincad.Check劣化１０以上２.Checked = True
+                        maincad.CheckDegradation10OrAbove2.Checked = True
                     Else
-                        maincad.Check劣化１０以上２.Checked = False
+                        maincad.CheckDegradation10OrAbove2.Checked = False
                     End If
                     If AgedStorageCheck40.Checked = True Then
-                        maincad.Check劣化１０以上３.Checked = True
+                        maincad.DeteriorationAtLeast10Check3.Checked = True
                     Else
-                        maincad.Check劣化１０以上３.Checked = False
+                        maincad.DeteriorationAtLeast10Check3.Checked = False
                     End If
                     If AgedStorageCheck50.Checked = True Or AgedStorageCheck60.Checked = True Or AgedStorageCheck70.Checked = True Or AgedStorageCheck80.Checked = True Then
-                        maincad.Check劣化１０以上４.Checked = True
+                        maincad.CheckDegradation10OrAbove4.Checked = True
                     Else
-                        maincad.Check劣化１０以上４.Checked = False
+                        maincad.CheckDegradation10OrAbove4.Checked = False
                     End If
                     If AgedStorageCheck90.Checked = True Then
-                        maincad.Check劣化１０以上５.Checked = True
+                        maincad.CheckDegradation10OrAbove5.Checked = True
                     Else
-                        maincad.Check劣化１０以上５.Checked = False
+                        maincad.CheckDegradation10OrAbove5.Checked = False
                     End If
                     If Check老朽Ｂ存１０.Checked = True Or Check老朽Ｂ存２０.Checked = True Or Check老朽Ｂ存３０.Checked = True Then
-                        maincad.Check劣化１０以上６.Checked = True
+                        maincad.CheckDegradation10OrAbove6.Checked = True
                     Else
-                        maincad.Check劣化１０以上６.Checked = False
+                        maincad.CheckDegradation10OrAbove6.Checked = False
                     End If
                     If AgedStorageBCheck40.Checked = True Then
-                        maincad.Check劣化１０以上７.Checked = True
+                        maincad.CheckDegradation10OrAbove7.Checked = True
                     Else
-                        maincad.Check劣化１０以上７.Checked = False
+                        maincad.CheckDegradation10OrAbove7.Checked = False
                     End If
                     If AgedStorageBCheck50.Checked = True Then
-                        maincad.Check劣化１０以上８.Checked = True
+                        maincad.CheckDegradation10OrAbove8.Checked = True
                     Else
-                        maincad.Check劣化１０以上８.Checked = False
+                        maincad.CheckDegradation10OrAbove8.Checked = False
                     End If
                     If Check老朽内存１０.Checked = True Then
-                        maincad.Check劣化１０以上９.Checked = True
+                        maincad.CheckDegradation10OrAbove9.Checked = True
                     Else
-                        maincad.Check劣化１０以上９.Checked = False
+                        maincad.CheckDegradation10OrAbove9.Checked = False
                     End If
                     If Check老朽内存２０.Checked = True Or Check老朽内存３０.Checked = True Then
-                        maincad.Check劣化１０以上１０.Checked = True
+                        maincad.CheckDegradation10OrAbove10.Checked = True
                     Else
-                        maincad.Check劣化１０以上１０.Checked = False
+                        maincad.CheckDegradation10OrAbove10.Checked = False
                     End If
                     If Check老朽内存４０.Checked = True Then
-                        maincad.Check劣化１０以上１１.Checked = True
+                        maincad.CheckDegradation10OrAbove11.Checked = True
                     Else
-                        maincad.Check劣化１０以上１１.Checked = False
+                        maincad.CheckDegradation10OrAbove11.Checked = False
                     End If
                     If Check老朽内存５０.Checked = True Then
-                        maincad.Check劣化１０以上１２.Checked = True
+                        maincad.CheckDegradation10OrAbove12.Checked = True
                     Else
-                        maincad.Check劣化１０以上１２.Checked = False
+                        maincad.CheckDegradation10OrAbove12.Checked = False
                     End If
                     If Check老朽内存６０.Checked = True Or Check老朽内存７０.Checked = True Then
-                        maincad.Check劣化１０以上１３.Checked = True
+                        maincad.CheckDegradation10OrAbove13.Checked = True
                     Else
-                        maincad.Check劣化１０以上１３.Checked = False
+                        maincad.CheckDegradation10OrAbove13.Checked = False
                     End If
                 End If
                 ' The 点数 boxes are written under either age radio, and also when neither radio is
@@ -378,124 +378,124 @@ Partial Public Class SankozuSansyo
                 If AgedStorageCheck11.Checked = True Or AgedStorageCheck12.Checked = True Or AgedStorageCheck13.Checked = True Or AgedStorageCheck14.Checked = True _
                 Or AgedStorageCheck15.Checked = True Or AgedStorageCheck21.Checked = True Or AgedStorageCheck22.Checked = True Or AgedStorageCheck23.Checked = True _
                 Or AgedStorageCheck24.Checked = True Then
-                    maincad.Check劣化点数１.Checked = True
+                    maincad.CheckDegradationPoints1.Checked = True
                 Else
-                    maincad.Check劣化点数１.Checked = False
+                    maincad.CheckDegradationPoints1.Checked = False
                 End If
                 If AgedStorageCheck31.Checked = True Or AgedStorageCheck32.Checked = True Or AgedStorageCheck33.Checked = True Or AgedStorageCheck34.Checked = True _
                 Or AgedStorageCheck35.Checked = True Then
-                    maincad.Check劣化点数２.Checked = True
+                    maincad.CheckDegradationPoints2.Checked = True
                 Else
-                    maincad.Check劣化点数２.Checked = False
+                    maincad.CheckDegradationPoints2.Checked = False
                 End If
                 If AgedStorageCheck41.Checked = True Or AgedStorageCheck42.Checked = True Or AgedStorageCheck43.Checked = True Or AgedStorageCheck44.Checked = True _
                 Or AgedStorageCheck45.Checked = True Then
-                    maincad.Check劣化点数３.Checked = True
+                    maincad.DeteriorationPointsCheck3.Checked = True
                 Else
-                    maincad.Check劣化点数３.Checked = False
+                    maincad.DeteriorationPointsCheck3.Checked = False
                 End If
                 If AgedStorageCheck51.Checked = True Or AgedStorageCheck52.Checked = True Or AgedStorageCheck53.Checked = True Or AgedStorageCheck54.Checked = True Or AgedStorageCheck55.Checked = True Or AgedStorageCheck56.Checked = True _
                  Or AgedStorageCheck61.Checked = True Or AgedStorageCheck62.Checked = True Or AgedStorageCheck63.Checked = True Or AgedStorageCheck64.Checked = True Or AgedStorageCheck65.Checked = True _
                  Or AgedStorageCheck71.Checked = True Or AgedStorageCheck72.Checked = True Or AgedStorageCheck73.Checked = True Or AgedStorageCheck74.Checked = True Or AgedStorageCheck75.Checked = True Or AgedStorageCheck76.Checked = True Or AgedStorageCheck77.Checked = True _
                  Or AgedStorageCheck81.Checked = True Or AgedStorageCheck82.Checked = True Or AgedStorageCheck83.Checked = True Then
-                    maincad.Check劣化点数４.Checked = True
+                    maincad.CheckDegradationPoints4.Checked = True
                 Else
-                    maincad.Check劣化点数４.Checked = False
+                    maincad.CheckDegradationPoints4.Checked = False
                 End If
                 If AgedStorageCheck91.Checked = True Or AgedStorageCheck92.Checked = True Or AgedStorageCheck93.Checked = True Or AgedStorageCheck94.Checked = True _
                 Or AgedStorageCheck95.Checked = True Then
-                    maincad.Check劣化点数５.Checked = True
+                    maincad.CheckDegradationPoints5.Checked = True
                 Else
-                    maincad.Check劣化点数５.Checked = False
+                    maincad.CheckDegradationPoints5.Checked = False
                 End If
                 If AgedStorageBCheck11.Checked = True Or AgedStorageBCheck12.Checked = True Or AgedStorageBCheck13.Checked = True Or AgedStorageBCheck14.Checked = True Or AgedStorageBCheck15.Checked = True _
                  Or AgedStorageBCheck16.Checked = True Or AgedStorageBCheck21.Checked = True Or AgedStorageBCheck22.Checked = True Or AgedStorageBCheck23.Checked = True Or AgedStorageBCheck24.Checked = True Or AgedStorageBCheck25.Checked = True _
                  Or AgedStorageBCheck31.Checked = True Or AgedStorageBCheck32.Checked = True Or AgedStorageBCheck33.Checked = True Or AgedStorageBCheck34.Checked = True Or AgedStorageBCheck35.Checked = True Or AgedStorageBCheck36.Checked = True Or AgedStorageBCheck37.Checked = True Then
-                    maincad.Check劣化点数６.Checked = True
+                    maincad.CheckDegradationPoints6.Checked = True
                 Else
-                    maincad.Check劣化点数６.Checked = False
+                    maincad.CheckDegradationPoints6.Checked = False
                 End If
                 If AgedStorageBCheck41.Checked = True Or AgedStorageBCheck42.Checked = True Or AgedStorageBCheck43.Checked = True Or AgedStorageBCheck44.Checked = True Then
-                    maincad.Check劣化点数７.Checked = True
+                    maincad.CheckDegradationPoints7.Checked = True
                 Else
-                    maincad.Check劣化点数７.Checked = False
+                    maincad.CheckDegradationPoints7.Checked = False
                 End If
                 If AgedStorageBCheck51.Checked = True Or AgedStorageBCheck52.Checked = True Then
-                    maincad.Check劣化点数８.Checked = True
+                    maincad.CheckDegradationPoints8.Checked = True
                 Else
-                    maincad.Check劣化点数８.Checked = False
+                    maincad.CheckDegradationPoints8.Checked = False
                 End If
                 If Check老朽内存１１.Checked = True Or Check老朽内存１２.Checked = True Or Check老朽内存１３.Checked = True Or Check老朽内存１４.Checked = True Then
-                    maincad.Check劣化点数９.Checked = True
+                    maincad.CheckDegradationPoints9.Checked = True
                 Else
-                    maincad.Check劣化点数９.Checked = False
+                    maincad.CheckDegradationPoints9.Checked = False
                 End If
                 If Check老朽内存２１.Checked = True Or Check老朽内存２２.Checked = True Or Check老朽内存３１.Checked = True Or Check老朽内存３２.Checked = True Or Check老朽内存３３.Checked = True Or Check老朽内存３４.Checked = True Or Check老朽内存３５.Checked = True _
                     Or Check老朽内存３６.Checked = True Then
-                    maincad.Check劣化点数１０.Checked = True
+                    maincad.CheckDegradationPoints10.Checked = True
                 Else
-                    maincad.Check劣化点数１０.Checked = False
+                    maincad.CheckDegradationPoints10.Checked = False
                 End If
                 If Check老朽内存４１.Checked = True Or Check老朽内存４２.Checked = True Or Check老朽内存４３.Checked = True Then
-                    maincad.Check劣化点数１１.Checked = True
+                    maincad.CheckDegradationPoints11.Checked = True
                 Else
-                    maincad.Check劣化点数１１.Checked = False
+                    maincad.CheckDegradationPoints11.Checked = False
                 End If
                 If Check老朽内存５１.Checked = True Or Check老朽内存５２.Checked = True Or Check老朽内存５３.Checked = True Then
-                    maincad.Check劣化点数１２.Checked = True
+                    maincad.CheckDegradationPoints12.Checked = True
                 Else
-                    maincad.Check劣化点数１２.Checked = False
+                    maincad.CheckDegradationPoints12.Checked = False
                 End If
                 If Check老朽内存６１.Checked = True Or Check老朽内存７１.Checked = True Or Check老朽内存７２.Checked = True Or Check老朽内存７３.Checked = True Then
-                    maincad.Check劣化点数１３.Checked = True
+                    maincad.CheckDegradationPoints13.Checked = True
                 Else
-                    maincad.Check劣化点数１３.Checked = False
+                    maincad.CheckDegradationPoints13.Checked = False
                 End If
                 ' This block must stay after the 点数 write-back above, because its gate reads the
                 ' values just written there. The gate lists 点数 1 to 5, 9, 10, 11 and 13 and leaves
                 ' out 6, 7, 8 and 12, which are exactly the boxes this block rewrites, so the
                 ' gate's result does not depend on them. Under 10年以上, or when none of the gate
                 ' boxes ends up ticked, the Enabled state of 6, 7, 8 and 12 is left as it was.
-                If maincad.Radio劣化１０年未満.Checked = True _
-                    AndAlso (maincad.Check劣化点数１.Checked = True Or maincad.Check劣化点数２.Checked = True Or maincad.Check劣化点数３.Checked = True _
-                Or maincad.Check劣化点数４.Checked = True Or maincad.Check劣化点数５.Checked = True Or maincad.Check劣化点数９.Checked = True Or maincad.Check劣化点数１０.Checked = True _
-                Or maincad.Check劣化点数１１.Checked = True Or maincad.Check劣化点数１３.Checked = True) Then
+                If maincad.DeteriorationUnder10YearsRadio.Checked = True _
+                    AndAlso (maincad.CheckDegradationPoints1.Checked = True Or maincad.CheckDegradationPoints2.Checked = True Or maincad.DeteriorationPointsCheck3.Checked = True _
+                Or maincad.CheckDegradationPoints4.Checked = True Or maincad.CheckDegradationPoints5.Checked = True Or maincad.CheckDegradationPoints9.Checked = True Or maincad.CheckDegradationPoints10.Checked = True _
+                Or maincad.CheckDegradationPoints11.Checked = True Or maincad.CheckDegradationPoints13.Checked = True) Then
                     ' This overrides the value set for 点数６ above. For example, under 10年未満 with
                     ' AgedStorageBCheck11 ticked but Ｂ存１０, ２０ and ３０ all clear, 点数６ is first set
                     ' True and then unticked and disabled here.
                     If Check老朽Ｂ存１０.Checked = True Or Check老朽Ｂ存２０.Checked = True Or Check老朽Ｂ存３０.Checked = True Then
-                        maincad.Check劣化１０未満１０.Checked = True
-                        maincad.Check劣化点数６.Enabled = True
+                        maincad.DeteriorationBelow10Check10.Checked = True
+                        maincad.CheckDegradationPoints6.Enabled = True
                     Else
-                        maincad.Check劣化１０未満１０.Checked = False
+                        maincad.DeteriorationBelow10Check10.Checked = False
                         ' A box is unticked whenever it is disabled here, so no disabled 点数 box
                         ' keeps a tick; the same pairing holds for 7, 8 and 12 below.
-                        maincad.Check劣化点数６.Enabled = False
-                        maincad.Check劣化点数６.Checked = False
+                        maincad.CheckDegradationPoints6.Enabled = False
+                        maincad.CheckDegradationPoints6.Checked = False
                     End If
                     If AgedStorageBCheck40.Checked = True Then
-                        maincad.Check劣化１０未満１１.Checked = True
-                        maincad.Check劣化点数７.Enabled = True
+                        maincad.DeteriorationBelow10Check11.Checked = True
+                        maincad.CheckDegradationPoints7.Enabled = True
                     Else
-                        maincad.Check劣化１０未満１１.Checked = False
-                        maincad.Check劣化点数７.Enabled = False
-                        maincad.Check劣化点数７.Checked = False
+                        maincad.DeteriorationBelow10Check11.Checked = False
+                        maincad.CheckDegradationPoints7.Enabled = False
+                        maincad.CheckDegradationPoints7.Checked = False
                     End If
                     If AgedStorageBCheck50.Checked = True Then
-                        maincad.Check劣化１０未満１２.Checked = True
-                        maincad.Check劣化点数８.Enabled = True
+                        maincad.DeteriorationBelow10Check12.Checked = True
+                        maincad.CheckDegradationPoints8.Enabled = True
                     Else
-                        maincad.Check劣化１０未満１２.Checked = False
-                        maincad.Check劣化点数８.Enabled = False
-                        maincad.Check劣化点数８.Checked = False
+                        maincad.DeteriorationBelow10Check12.Checked = False
+                        maincad.CheckDegradationPoints8.Enabled = False
+                        maincad.CheckDegradationPoints8.Checked = False
                     End If
                     If Check老朽内存５０.Checked = True Then
-                        maincad.Check劣化１０未満１３.Checked = True
-                        maincad.Check劣化点数１２.Enabled = True
+                        maincad.DeteriorationBelow10Check13.Checked = True
+                        maincad.CheckDegradationPoints12.Enabled = True
                     Else
-                        maincad.Check劣化１０未満１３.Checked = False
-                        maincad.Check劣化点数１２.Enabled = False
-                        maincad.Check劣化点数１２.Checked = False
+                        maincad.DeteriorationBelow10Check13.Checked = False
+                        maincad.CheckDegradationPoints12.Enabled = False
+                        maincad.CheckDegradationPoints12.Checked = False
                     End If
                 End If
                 ' Shown only after a confirmed write-back.

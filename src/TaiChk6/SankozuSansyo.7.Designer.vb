@@ -2,6 +2,29 @@ Namespace TaiChk6
 Partial Class SankozuSansyo
     Inherits System.Windows.Forms.Form
 
+    Friend WithEvents Text診断技術者１ As System.Windows.Forms.TextBox
+    Friend WithEvents Text診断技術者２ As System.Windows.Forms.TextBox
+    Friend WithEvents Text診断技術者３ As System.Windows.Forms.TextBox
+    Friend WithEvents Text診断技術者４ As System.Windows.Forms.TextBox
+    Friend WithEvents Text診断技術者５ As System.Windows.Forms.TextBox
+    Friend WithEvents Text診断技術者６ As System.Windows.Forms.TextBox
+    Friend WithEvents Text診断技術者７ As System.Windows.Forms.TextBox
+    Friend WithEvents Text診断技術者８ As System.Windows.Forms.TextBox
+    Friend WithEvents Text診断技術者９ As System.Windows.Forms.TextBox
+    Friend WithEvents Text診断技術者１０ As System.Windows.Forms.TextBox
+    Friend WithEvents Text診断技術者１１ As System.Windows.Forms.TextBox
+    Friend WithEvents Text診断技術者１２ As System.Windows.Forms.TextBox
+    Friend WithEvents Text診断技術者１３ As System.Windows.Forms.TextBox
+    Friend WithEvents Text診断技術者１４ As System.Windows.Forms.TextBox
+    Friend WithEvents Text市町村受付１ As System.Windows.Forms.TextBox
+    Friend WithEvents Text市町村受付２ As System.Windows.Forms.TextBox
+    Friend WithEvents Text市町村受付３ As System.Windows.Forms.TextBox
+    Friend WithEvents Text市町村受付４ As System.Windows.Forms.TextBox
+    Friend WithEvents Text市町村受付５ As System.Windows.Forms.TextBox
+    Friend WithEvents Text市町村受付６ As System.Windows.Forms.TextBox
+    Friend WithEvents Radio建築士１ As System.Windows.Forms.RadioButton
+    Friend WithEvents Radio建築士２ As System.Windows.Forms.RadioButton
+    Friend WithEvents Radio建築士３ As System.Windows.Forms.RadioButton
     Friend WithEvents Button診断技術者読込 As System.Windows.Forms.Button
     Friend WithEvents Button診断技術者登録 As System.Windows.Forms.Button
     Friend WithEvents LabelSeismicWallYLocation As System.Windows.Forms.Label
@@ -11,6 +34,13 @@ Partial Class SankozuSansyo
     Friend WithEvents LineShape107 As Microsoft.VisualBasic.PowerPacks.LineShape
     Friend WithEvents LineShape79 As Microsoft.VisualBasic.PowerPacks.LineShape
     Friend WithEvents LineShape76 As Microsoft.VisualBasic.PowerPacks.LineShape
+    Friend WithEvents Panel制震金具表 As System.Windows.Forms.Panel
+    Friend WithEvents Label制震１倍率 As System.Windows.Forms.Label
+    Friend WithEvents Label制震２倍率 As System.Windows.Forms.Label
+    Friend WithEvents Label制震Ｘ１箇所 As System.Windows.Forms.Label
+    Friend WithEvents Label制震Ｙ１箇所 As System.Windows.Forms.Label
+    Friend WithEvents Label制震Ｘ２箇所 As System.Windows.Forms.Label
+    Friend WithEvents Label制震Ｙ２箇所 As System.Windows.Forms.Label
     Friend WithEvents Label制震壁倍率 As System.Windows.Forms.Label
     Friend WithEvents Label184 As System.Windows.Forms.Label
     Friend WithEvents Panel設定ボタン As System.Windows.Forms.Panel
@@ -21,7 +51,7 @@ Partial Class SankozuSansyo
     Friend WithEvents Text調査外壁材 As System.Windows.Forms.TextBox
     Friend WithEvents Panel7 As System.Windows.Forms.Panel
     Friend WithEvents Label196 As System.Windows.Forms.Label
-    Friend WithEvents ButtonShortSideSurcharge1 As System.Windows.Forms.Button
+    Friend WithEvents Button短辺割増１ As System.Windows.Forms.Button
     Friend WithEvents Label195 As System.Windows.Forms.Label
     Friend WithEvents ComboBox1 As System.Windows.Forms.ComboBox
     Friend WithEvents Label194 As System.Windows.Forms.Label
@@ -36,7 +66,7 @@ Partial Class SankozuSansyo
     Friend WithEvents Label185 As System.Windows.Forms.Label
     Friend WithEvents Label45 As System.Windows.Forms.Label
     Friend WithEvents Label14 As System.Windows.Forms.Label
-    Friend WithEvents ButtonShortSideSurcharge2 As System.Windows.Forms.Button
+    Friend WithEvents Button短辺割増２ As System.Windows.Forms.Button
     Friend WithEvents Label197 As System.Windows.Forms.Label
     Friend WithEvents GroupFreeTextY As System.Windows.Forms.GroupBox
     Friend WithEvents DataGridViewFreeY As System.Windows.Forms.DataGridView
@@ -54,6 +84,27 @@ Partial Class SankozuSansyo
     Friend WithEvents Label208 As System.Windows.Forms.Label
     Friend WithEvents Label209 As System.Windows.Forms.Label
     Friend WithEvents Text報告年2 As System.Windows.Forms.TextBox
+    Friend WithEvents Group重心剛心 As System.Windows.Forms.GroupBox
+    Friend WithEvents ListView1 As System.Windows.Forms.ListView
+    Friend WithEvents Label重剛心差Ｘ方向 As System.Windows.Forms.Label
+    Friend WithEvents Label重剛心差Ｙ方向 As System.Windows.Forms.Label
+    Friend WithEvents Group直下率 As System.Windows.Forms.GroupBox
+    Friend WithEvents LabelＸ直下率 As System.Windows.Forms.Label
+    Friend WithEvents LabelＹ直下率 As System.Windows.Forms.Label
+    Friend WithEvents LabelＸ直下率判定 As System.Windows.Forms.Label
+    Friend WithEvents LabelＹ直下率判定 As System.Windows.Forms.Label
+    Friend WithEvents Group隅部両方向 As System.Windows.Forms.GroupBox
+    Friend WithEvents Label隅両率 As System.Windows.Forms.Label
+    Friend WithEvents Label隅両率判定 As System.Windows.Forms.Label
+    Friend WithEvents Group隅部片方向 As System.Windows.Forms.GroupBox
+    Friend WithEvents Label隅片率 As System.Windows.Forms.Label
+    Friend WithEvents Label隅片率判定 As System.Windows.Forms.Label
+    Friend WithEvents Panel隅部判定表 As System.Windows.Forms.Panel
+    Friend WithEvents Label隅部注意書 As System.Windows.Forms.Label
+    Friend WithEvents Group階数 As System.Windows.Forms.GroupBox
+    Friend WithEvents Radio１階 As System.Windows.Forms.RadioButton
+    Friend WithEvents Radio２階 As System.Windows.Forms.RadioButton
+    Friend WithEvents Radio３階 As System.Windows.Forms.RadioButton
     Friend WithEvents Label柱直下率判定 As System.Windows.Forms.Label
     Friend WithEvents Label柱直下率 As System.Windows.Forms.Label
     Friend WithEvents Label202 As System.Windows.Forms.Label

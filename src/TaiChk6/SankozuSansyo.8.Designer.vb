@@ -5,6 +5,7 @@ Partial Class SankozuSansyo
     Friend WithEvents Group軒上外壁説明R As System.Windows.Forms.GroupBox
     Friend WithEvents Label845 As System.Windows.Forms.Label
     Friend WithEvents Text軒上外壁説明R As System.Windows.Forms.TextBox
+    Friend WithEvents Panel建告1460 As System.Windows.Forms.Panel
     Friend WithEvents Group建告1460 As System.Windows.Forms.GroupBox
     Friend WithEvents Label222 As System.Windows.Forms.Label
     Friend WithEvents Label221 As System.Windows.Forms.Label

@@ -2,6 +2,13 @@ Namespace TaiChk6
 Partial Class SankozuSansyo
     Inherits System.Windows.Forms.Form
 
+    Friend WithEvents Text調査申込名称 As System.Windows.Forms.TextBox
+    Friend WithEvents Text調査申込所在地 As System.Windows.Forms.TextBox
+    Friend WithEvents Radio調査申込持家 As System.Windows.Forms.RadioButton
+    Friend WithEvents Radio調査申込借家 As System.Windows.Forms.RadioButton
+    Friend WithEvents Radio調査申込専住 As System.Windows.Forms.RadioButton
+    Friend WithEvents Radio調査申込併住 As System.Windows.Forms.RadioButton
+    Friend WithEvents Radio調査申込他 As System.Windows.Forms.RadioButton
     Friend WithEvents Text調査申込電話 As System.Windows.Forms.TextBox
     Friend WithEvents Label33 As System.Windows.Forms.Label
     Friend WithEvents Text調査申込住所 As System.Windows.Forms.TextBox
@@ -26,6 +33,14 @@ Partial Class SankozuSansyo
     Friend WithEvents Label13 As System.Windows.Forms.Label
     Friend WithEvents Label12 As System.Windows.Forms.Label
     Friend WithEvents Label11 As System.Windows.Forms.Label
+    Friend WithEvents CheckRetainingWall1 As System.Windows.Forms.CheckBox
+    Friend WithEvents CheckRetainingWall2 As System.Windows.Forms.CheckBox
+    Friend WithEvents CheckRetainingWall3 As System.Windows.Forms.CheckBox
+    Friend WithEvents CheckRetainingWall4 As System.Windows.Forms.CheckBox
+    Friend WithEvents CheckCliff1 As System.Windows.Forms.CheckBox
+    Friend WithEvents CheckCliff2 As System.Windows.Forms.CheckBox
+    Friend WithEvents CheckCliff3 As System.Windows.Forms.CheckBox
+    Friend WithEvents CheckCliff4 As System.Windows.Forms.CheckBox
     Friend WithEvents GroupBox13 As System.Windows.Forms.GroupBox
     Friend WithEvents GroupBox12 As System.Windows.Forms.GroupBox
     Friend WithEvents GroupBox11 As System.Windows.Forms.GroupBox

@@ -10,7 +10,7 @@ Partial Public Class SetugoKekka
     ''' <summary>
     ''' Scratch text reused for every string drawn. After drawing, it holds the last text written.
     ''' </summary>
-    Dim _currentCode As String
+    Dim _currentCode As String = ""
 
     ''' <summary>
     ''' 形状データ（表）

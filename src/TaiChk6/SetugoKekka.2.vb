@@ -70,7 +70,7 @@ Partial Public Class SetugoKekka
         App.Startup.MyServices.Forms.maincad.ToolStrip３階.Image = My.Resources.Resources.Group3Image1
         App.Startup.MyServices.Forms.maincad.ToolStrip計算結果.Image = My.Resources.Resources.keisan01
         App.Startup.MyServices.Forms.maincad.ToolStripＸ方向軸組.Image = My.Resources.Resources.Xjiku1
-        App.Startup.MyServices.Forms.maincad.ToolStripＹ方向軸組.Image = My.Resources.Resources.Yjiku1
+        App.Startup.MyServices.Forms.maincad.YAxisFrameButton.Image = My.Resources.Resources.Yjiku1
         App.Startup.MyServices.Forms.maincad.ToolStrip斜め軸組.Image = My.Resources.Resources.Njiku1
         '********************************************************************
 
@@ -191,8 +191,8 @@ Partial Public Class SetugoKekka
             If StructuralCalc.SharedState.WorkStyle = 18 Then App.Startup.MyServices.Forms.maincad.RadioButton平行複写.Checked = False
             If StructuralCalc.SharedState.WorkStyle = 19 Then App.Startup.MyServices.Forms.maincad.RadioButton単柱.Checked = False
             If StructuralCalc.SharedState.WorkStyle = 20 Then App.Startup.MyServices.Forms.maincad.RadioButton梁配置.Checked = False
-            If StructuralCalc.SharedState.WorkStyle = 21 Then App.Startup.MyServices.Forms.maincad.RadioButtonＸ方向.Checked = False
-            If StructuralCalc.SharedState.WorkStyle = 22 Then App.Startup.MyServices.Forms.maincad.RadioButtonＹ方向.Checked = False
+            If StructuralCalc.SharedState.WorkStyle = 21 Then App.Startup.MyServices.Forms.maincad.XDirection.Checked = False
+            If StructuralCalc.SharedState.WorkStyle = 22 Then App.Startup.MyServices.Forms.maincad.YDirection.Checked = False
             If StructuralCalc.SharedState.WorkStyle = 23 Then App.Startup.MyServices.Forms.maincad.RadioButton通し柱.Checked = False
             If StructuralCalc.SharedState.WorkStyle = 24 Then App.Startup.MyServices.Forms.maincad.RadioButton出隅柱.Checked = False
             If StructuralCalc.SharedState.WorkStyle = 31 Then App.Startup.MyServices.Forms.maincad.RadioButton多角入力.Checked = False
@@ -283,8 +283,8 @@ Partial Public Class SetugoKekka
             If StructuralCalc.SharedState.WorkStyle = 18 Then App.Startup.MyServices.Forms.maincad.RadioButton平行複写.Checked = True
             If StructuralCalc.SharedState.WorkStyle = 19 Then App.Startup.MyServices.Forms.maincad.RadioButton単柱.Checked = True
             If StructuralCalc.SharedState.WorkStyle = 20 Then App.Startup.MyServices.Forms.maincad.RadioButton梁配置.Checked = True
-            If StructuralCalc.SharedState.WorkStyle = 21 Then App.Startup.MyServices.Forms.maincad.RadioButtonＸ方向.Checked = True
-            If StructuralCalc.SharedState.WorkStyle = 22 Then App.Startup.MyServices.Forms.maincad.RadioButtonＹ方向.Checked = True
+            If StructuralCalc.SharedState.WorkStyle = 21 Then App.Startup.MyServices.Forms.maincad.XDirection.Checked = True
+            If StructuralCalc.SharedState.WorkStyle = 22 Then App.Startup.MyServices.Forms.maincad.YDirection.Checked = True
             If StructuralCalc.SharedState.WorkStyle = 23 Then App.Startup.MyServices.Forms.maincad.RadioButton通し柱.Checked = True
             If StructuralCalc.SharedState.WorkStyle = 24 Then App.Startup.MyServices.Forms.maincad.RadioButton出隅柱.Checked = True
             If StructuralCalc.SharedState.WorkStyle = 31 Then App.Startup.MyServices.Forms.maincad.RadioButton多角入力.Checked = True
@@ -345,8 +345,8 @@ Partial Public Class SetugoKekka
             ' These file items are enabled without conditions. Only the load-history item above
             ' depends on KOJIFOLDACount being above zero.
             App.Startup.MyServices.Forms.maincad.読込バックデータ保存ToolStripMenuItem.Enabled = True
-            App.Startup.MyServices.Forms.maincad.ＤＸＦ出力ToolStripMenuItem.Enabled = True
-            App.Startup.MyServices.Forms.maincad.バックＤＡＴＡ読込ToolStripMenuItem.Enabled = True
+            App.Startup.MyServices.Forms.maincad.ExportDxfMenu.Enabled = True
+            App.Startup.MyServices.Forms.maincad.LoadBackupDataMenu.Enabled = True
 
             App.Startup.MyServices.Forms.maincad.編集ToolStripMenuItem.Enabled = True
             App.Startup.MyServices.Forms.maincad.表示ToolStripMenuItem.Enabled = True
@@ -367,16 +367,16 @@ Partial Public Class SetugoKekka
             App.Startup.MyServices.Forms.maincad.ToolStrip再表示.Enabled = True
             App.Startup.MyServices.Forms.maincad.ToolStrip戻る.Enabled = True
             App.Startup.MyServices.Forms.maincad.ToolStrip標準.Enabled = True
-            App.Startup.MyServices.Forms.maincad.ToolStrip拡大１.Enabled = True
+            App.Startup.MyServices.Forms.maincad.ZoomInButton1.Enabled = True
             App.Startup.MyServices.Forms.maincad.ToolStrip縮小.Enabled = True
-            App.Startup.MyServices.Forms.maincad.ToolStrip拡大２.Enabled = True
+            App.Startup.MyServices.Forms.maincad.ZoomInButton2.Enabled = True
             App.Startup.MyServices.Forms.maincad.ToolStrip上移動.Enabled = True
             App.Startup.MyServices.Forms.maincad.ToolStrip下移動.Enabled = True
             App.Startup.MyServices.Forms.maincad.ToolStrip左移動.Enabled = True
             App.Startup.MyServices.Forms.maincad.ToolStrip右移動.Enabled = True
             App.Startup.MyServices.Forms.maincad.ToolStrip計算結果.Enabled = True
             App.Startup.MyServices.Forms.maincad.ToolStripＸ方向軸組.Enabled = True
-            App.Startup.MyServices.Forms.maincad.ToolStripＹ方向軸組.Enabled = True
+            App.Startup.MyServices.Forms.maincad.YAxisFrameButton.Enabled = True
             App.Startup.MyServices.Forms.maincad.ToolStrip斜め軸組.Enabled = True
             App.Startup.MyServices.Forms.maincad.TabControl1.Enabled = True
             App.Startup.MyServices.Forms.maincad.Button接合金物一覧.Enabled = True
@@ -459,7 +459,7 @@ Partial Public Class SetugoKekka
             App.Startup.MyServices.Forms.maincad.ToolStrip３階.Image = My.Resources.Resources.Group3Image1
             App.Startup.MyServices.Forms.maincad.ToolStrip計算結果.Image = My.Resources.Resources.keisan01
             App.Startup.MyServices.Forms.maincad.ToolStripＸ方向軸組.Image = My.Resources.Resources.Xjiku1
-            App.Startup.MyServices.Forms.maincad.ToolStripＹ方向軸組.Image = My.Resources.Resources.Yjiku1
+            App.Startup.MyServices.Forms.maincad.YAxisFrameButton.Image = My.Resources.Resources.Yjiku1
             App.Startup.MyServices.Forms.maincad.ToolStrip斜め軸組.Image = My.Resources.Resources.Njiku1
             ' Only Kaisu values 1, 2 and 3 highlight a floor button. Any other value leaves every
             ' floor button with its plain image.

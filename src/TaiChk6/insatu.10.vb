@@ -922,7 +922,7 @@ Partial Public Class insatu
         g.DrawString(_currentText, 表題, Brushes.Black, 文字位置X, 文字位置Y)
         ' Findings are printed only for a checked part. An unchecked part shows UncheckedMark, and
         ' any text in its findings box is not printed.
-        If maincad.Check精密部位１.Checked = True Then
+        If maincad.CheckPrecisionPart1.Checked = True Then
             _currentText = Messages.CheckedMark
             文字サイズS = g.MeasureString(_currentText, 表題, 5000, Ａ_Ｂ以下区画)
             文字位置X = ((SharedState.PLeft + 7.5) * 1.0# - 文字サイズS.Width / 2) * 1.0#
@@ -932,7 +932,7 @@ Partial Public Class insatu
             ' WrapTextToLines takes no arguments. The findings text and the 66 limit are placed in
             ' _currentText and _byteLimit first, and the result is read back from _lineCount and
             ' _lineBuffer.
-            _currentText = maincad.Text精密部位所見１.Text
+            _currentText = maincad.TextPrecisionPartFinding1.Text
             _byteLimit = 66
             WrapTextToLines()
             ' Lines are spaced 3.5 apart from the row's first text centre, so a third line sits at
@@ -968,14 +968,14 @@ Partial Public Class insatu
         文字位置X = SharedState.PLeft + 17
         文字位置Y = _currentY - 文字サイズS.Height / 2
         g.DrawString(_currentText, 表題, Brushes.Black, 文字位置X, 文字位置Y)
-        If maincad.Check精密部位２.Checked = True Then
+        If maincad.CheckPrecisionPart2.Checked = True Then
             _currentText = Messages.CheckedMark
             文字サイズS = g.MeasureString(_currentText, 表題, 5000, Ａ_Ｂ以下区画)
             文字位置X = ((SharedState.PLeft + 7.5) * 1.0# - 文字サイズS.Width / 2) * 1.0#
             文字位置Y = _currentY - 文字サイズS.Height / 2
             g.DrawString(_currentText, 表題, Brushes.Black, 文字位置X, 文字位置Y)
 
-            _currentText = maincad.Text精密部位所見２.Text
+            _currentText = maincad.TextPrecisionPartFinding2.Text
             _byteLimit = 66
             WrapTextToLines()
             If _lineCount > 3 Then
@@ -1004,14 +1004,14 @@ Partial Public Class insatu
         文字位置X = SharedState.PLeft + 17
         文字位置Y = _currentY - 文字サイズS.Height / 2
         g.DrawString(_currentText, 表題, Brushes.Black, 文字位置X, 文字位置Y)
-        If maincad.Check精密部位３.Checked = True Then
+        If maincad.CheckPrecisionPart3.Checked = True Then
             _currentText = Messages.CheckedMark
             文字サイズS = g.MeasureString(_currentText, 表題, 5000, Ａ_Ｂ以下区画)
             文字位置X = ((SharedState.PLeft + 7.5) * 1.0# - 文字サイズS.Width / 2) * 1.0#
             文字位置Y = _currentY - 文字サイズS.Height / 2
             g.DrawString(_currentText, 表題, Brushes.Black, 文字位置X, 文字位置Y)
 
-            _currentText = maincad.Text精密部位所見３.Text
+            _currentText = maincad.TextPrecisionPartFinding3.Text
             _byteLimit = 66
             WrapTextToLines()
             If _lineCount > 3 Then
@@ -1040,14 +1040,14 @@ Partial Public Class insatu
         文字位置X = SharedState.PLeft + 17
         文字位置Y = _currentY - 文字サイズS.Height / 2
         g.DrawString(_currentText, 表題, Brushes.Black, 文字位置X, 文字位置Y)
-        If maincad.Check精密部位４.Checked = True Then
+        If maincad.CheckPrecisionPart4.Checked = True Then
             _currentText = Messages.CheckedMark
             文字サイズS = g.MeasureString(_currentText, 表題, 5000, Ａ_Ｂ以下区画)
             文字位置X = ((SharedState.PLeft + 7.5) * 1.0# - 文字サイズS.Width / 2) * 1.0#
             文字位置Y = _currentY - 文字サイズS.Height / 2
             g.DrawString(_currentText, 表題, Brushes.Black, 文字位置X, 文字位置Y)
 
-            _currentText = maincad.Text精密部位所見４.Text
+            _currentText = maincad.TextPrecisionPartFinding4.Text
             _byteLimit = 66
             WrapTextToLines()
             If _lineCount > 3 Then
@@ -1076,14 +1076,14 @@ Partial Public Class insatu
         文字位置X = SharedState.PLeft + 17
         文字位置Y = _currentY - 文字サイズS.Height / 2
         g.DrawString(_currentText, 表題, Brushes.Black, 文字位置X, 文字位置Y)
-        If maincad.Check精密部位５.Checked = True Then
+        If maincad.CheckPrecisionPart5.Checked = True Then
             _currentText = Messages.CheckedMark
             文字サイズS = g.MeasureString(_currentText, 表題, 5000, Ａ_Ｂ以下区画)
             文字位置X = ((SharedState.PLeft + 7.5) * 1.0# - 文字サイズS.Width / 2) * 1.0#
             文字位置Y = _currentY - 文字サイズS.Height / 2
             g.DrawString(_currentText, 表題, Brushes.Black, 文字位置X, 文字位置Y)
 
-            _currentText = maincad.Text精密部位所見５.Text
+            _currentText = maincad.TextPrecisionPartFinding5.Text
             _byteLimit = 66
             WrapTextToLines()
             If _lineCount > 3 Then
@@ -1112,14 +1112,14 @@ Partial Public Class insatu
         文字位置X = SharedState.PLeft + 17
         文字位置Y = _currentY - 文字サイズS.Height / 2
         g.DrawString(_currentText, 表題, Brushes.Black, 文字位置X, 文字位置Y)
-        If maincad.Check精密部位６.Checked = True Then
+        If maincad.CheckPrecisionPart6.Checked = True Then
             _currentText = Messages.CheckedMark
             文字サイズS = g.MeasureString(_currentText, 表題, 5000, Ａ_Ｂ以下区画)
             文字位置X = ((SharedState.PLeft + 7.5) * 1.0# - 文字サイズS.Width / 2) * 1.0#
             文字位置Y = _currentY - 文字サイズS.Height / 2
             g.DrawString(_currentText, 表題, Brushes.Black, 文字位置X, 文字位置Y)
 
-            _currentText = maincad.Text精密部位所見６.Text
+            _currentText = maincad.TextPrecisionPartFinding6.Text
             _byteLimit = 66
             WrapTextToLines()
             If _lineCount > 3 Then

@@ -423,7 +423,7 @@ Private Sub Comboプリンター_TextChanged(ByVal sender As System.Object, ByVa
             ' Val of an empty box is 0, so a missing floor height counts as within 3.2. For
             ' example, heights 2.9, 2.8 and blank give 2.9, 2.8 and 0, so the wall-height plan is
             ' disabled when TasetuTiku is 1.
-            If StructuralCalc.SharedState.TasetuTiku = 1 And Val(My.Forms.maincad.Text階高１階.Text) <= 3.2 And Val(My.Forms.maincad.Text階高２階.Text) <= 3.2 And Val(My.Forms.maincad.Text階高３階.Text) <= 3.2 Then
+            If StructuralCalc.SharedState.TasetuTiku = 1 And Val(My.Forms.maincad.StoryHeightFirstFloorTextBox.Text) <= 3.2 And Val(My.Forms.maincad.StoryHeightSecondFloorTextBox.Text) <= 3.2 And Val(My.Forms.maincad.StoryHeightThirdFloorTextBox.Text) <= 3.2 Then
                 Check平面壁高さ.Checked = False
                 Check平面壁高さ.Enabled = False
             Else

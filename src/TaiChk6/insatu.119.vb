@@ -1179,9 +1179,9 @@ L16:
             If floorMode = 3 Then
                 ' The storey height is divided by 1000 and formatted with Kmk215, so 2900 prints
                 ' as 2.9. The first pass uses 階高３階 and the second 階高２階.
-                weight = Val(maincad.Text階高３階.Text) / 1000
+                weight = Val(maincad.StoryHeightThirdFloorTextBox.Text) / 1000
             ElseIf floorMode = 4 Then
-                weight = Val(maincad.Text階高２階.Text) / 1000
+                weight = Val(maincad.StoryHeightSecondFloorTextBox.Text) / 1000
             End If
             _currentText = Format(weight, Kmk215)
             textSize = g.MeasureString(_currentText, textFont, 1000, strFormat)
@@ -1496,9 +1496,9 @@ L17:
             If floorMode = 3 Then
                 ' Same storey height conversion as the exterior wall: divided by 1000 and
                 ' formatted with Kmk215.
-                weight = Val(maincad.Text階高３階.Text) / 1000
+                weight = Val(maincad.StoryHeightThirdFloorTextBox.Text) / 1000
             ElseIf floorMode = 4 Then
-                weight = Val(maincad.Text階高２階.Text) / 1000
+                weight = Val(maincad.StoryHeightSecondFloorTextBox.Text) / 1000
             End If
             _currentText = Format(weight, Kmk215)
             textSize = g.MeasureString(_currentText, textFont, 1000, strFormat)

@@ -148,7 +148,7 @@ Partial Public Class insatu
         g.DrawString(_currentText, myfont, Brushes.Black, xpos, ypos)
         ' jzj marks a checked item and jzk an unchecked one. The mark is centred at PLeft + 7.5,
         ' the middle of the 15-wide column whose divider is drawn after the frame closes.
-        If My.Forms.maincad.Check精密地盤１.Checked = True Then
+        If My.Forms.maincad.PrecisionGroundCheck1.Checked = True Then
             _currentText = Messages.jzj()
         Else
             _currentText = Messages.jzk()
@@ -165,7 +165,7 @@ Partial Public Class insatu
         _currentText = Messages.kjf()
         xpos = SharedState.PLeft + 20 : ypos = _currentY - mySize.Height / 2
         g.DrawString(_currentText, myfont, Brushes.Black, xpos, ypos)
-        If My.Forms.maincad.Check精密地盤２.Checked = True Then
+        If My.Forms.maincad.PrecisionGroundCheck2.Checked = True Then
             _currentText = Messages.jzj()
         Else
             _currentText = Messages.jzk()
@@ -181,7 +181,7 @@ Partial Public Class insatu
         _currentText = Messages.kjg()
         xpos = SharedState.PLeft + 20 : ypos = _currentY - mySize.Height / 2
         g.DrawString(_currentText, myfont, Brushes.Black, xpos, ypos)
-        If My.Forms.maincad.Check精密地盤３.Checked = True Then
+        If My.Forms.maincad.PrecisionGroundCheck3.Checked = True Then
             _currentText = Messages.jzj()
         Else
             _currentText = Messages.jzk()
@@ -197,7 +197,7 @@ Partial Public Class insatu
         _currentText = Messages.kjh()
         xpos = SharedState.PLeft + 20 : ypos = _currentY - mySize.Height / 2
         g.DrawString(_currentText, myfont, Brushes.Black, xpos, ypos)
-        If My.Forms.maincad.Check精密地盤４.Checked = True Then
+        If My.Forms.maincad.PrecisionGroundCheck4.Checked = True Then
             _currentText = Messages.jzj()
         Else
             _currentText = Messages.jzk()
@@ -213,7 +213,7 @@ Partial Public Class insatu
         _currentText = Messages.kji()
         xpos = SharedState.PLeft + 20 : ypos = _currentY - mySize.Height / 2
         g.DrawString(_currentText, myfont, Brushes.Black, xpos, ypos)
-        If My.Forms.maincad.Check精密地盤５.Checked = True Then
+        If My.Forms.maincad.PrecisionGroundCheck5.Checked = True Then
             _currentText = Messages.jzj()
         Else
             _currentText = Messages.jzk()
@@ -228,7 +228,7 @@ Partial Public Class insatu
         _currentText = Messages.kjj()
         xpos = SharedState.PLeft + 20 : ypos = _currentY - mySize.Height / 2
         g.DrawString(_currentText, myfont, Brushes.Black, xpos, ypos)
-        If My.Forms.maincad.Check精密地盤６.Checked = True Then
+        If My.Forms.maincad.PrecisionGroundCheck6.Checked = True Then
             _currentText = Messages.jzj()
         Else
             _currentText = Messages.jzk()
@@ -247,7 +247,7 @@ Partial Public Class insatu
         _currentText = Messages.khz()
         xpos = SharedState.PLeft + 20 : ypos = _currentY - mySize.Height / 2
         g.DrawString(_currentText, myfont, Brushes.Black, xpos, ypos)
-        If My.Forms.maincad.Check精密地盤７.Checked = True Then
+        If My.Forms.maincad.PrecisionGroundCheck7.Checked = True Then
             _currentText = Messages.jzj()
             mySize = g.MeasureString(_currentText, myfont, 5000, fmt)
             xpos = SharedState.PLeft + 7.5 - mySize.Width / 2
@@ -351,7 +351,7 @@ Partial Public Class insatu
         ' Each condition row holds three choices. The mark is isc when its radio button is checked
         ' and jnu otherwise. It is centred at 33, 83 or 133, three units right of the column lines
         ' at 30, 80 and 130. The choice text starts two units after the mark.
-        If My.Forms.maincad.Radio基礎良い１.Checked = True Then
+        If My.Forms.maincad.BasicGoodRadio1.Checked = True Then
             _currentText = Messages.isc()
         Else
             _currentText = Messages.jnu()
@@ -365,7 +365,7 @@ Partial Public Class insatu
         xpos = SharedState.PLeft + 35 : ypos = _currentY - mySize.Height / 2
         g.DrawString(_currentText, myfont, Brushes.Black, xpos, ypos)
 
-        If My.Forms.maincad.Radio基礎良い２.Checked = True Then
+        If My.Forms.maincad.BasicGoodRadio2.Checked = True Then
             _currentText = Messages.isc()
         Else
             _currentText = Messages.jnu()
@@ -378,7 +378,7 @@ Partial Public Class insatu
         xpos = SharedState.PLeft + 85 : ypos = _currentY - mySize.Height / 2
         g.DrawString(_currentText, myfont, Brushes.Black, xpos, ypos)
 
-        If My.Forms.maincad.Radio基礎良い３.Checked = True Then
+        If My.Forms.maincad.BasicGoodRadio3.Checked = True Then
             _currentText = Messages.isc()
         Else
             _currentText = Messages.jnu()
@@ -403,7 +403,7 @@ Partial Public Class insatu
         mySize = g.MeasureString(_currentText, myfont, 5000, fmt)
         xpos = SharedState.PLeft + 15 - mySize.Width / 2 : ypos = _currentY - mySize.Height / 2
         g.DrawString(_currentText, myfont, Brushes.Black, xpos, ypos)
-        If My.Forms.maincad.Radio基礎やや悪１.Checked = True Then
+        If My.Forms.maincad.BasicSomewhatPoorRadio1.Checked = True Then
             _currentText = Messages.isc()
         Else
             _currentText = Messages.jnu()
@@ -416,7 +416,7 @@ Partial Public Class insatu
         xpos = SharedState.PLeft + 35 : ypos = _currentY - mySize.Height / 2
         g.DrawString(_currentText, myfont, Brushes.Black, xpos, ypos)
 
-        If My.Forms.maincad.Radio基礎やや悪２.Checked = True Then
+        If My.Forms.maincad.BasicSomewhatPoorRadio2.Checked = True Then
             _currentText = Messages.isc()
         Else
             _currentText = Messages.jnu()
@@ -429,7 +429,7 @@ Partial Public Class insatu
         xpos = SharedState.PLeft + 85 : ypos = _currentY - mySize.Height / 2
         g.DrawString(_currentText, myfont, Brushes.Black, xpos, ypos)
 
-        If My.Forms.maincad.Radio基礎やや悪３.Checked = True Then
+        If My.Forms.maincad.BasicSomewhatPoorRadio3.Checked = True Then
             _currentText = Messages.isc()
         Else
             _currentText = Messages.jnu()
@@ -453,7 +453,7 @@ Partial Public Class insatu
         mySize = g.MeasureString(_currentText, myfont, 5000, fmt)
         xpos = SharedState.PLeft + 15 - mySize.Width / 2 : ypos = _currentY - mySize.Height / 2
         g.DrawString(_currentText, myfont, Brushes.Black, xpos, ypos)
-        If My.Forms.maincad.Radio基礎非常悪１.Checked = True Then
+        If My.Forms.maincad.BasicVeryPoorRadio1.Checked = True Then
             _currentText = Messages.isc()
         Else
             _currentText = Messages.jnu()
@@ -467,7 +467,7 @@ Partial Public Class insatu
         _currentText = Messages.kka()
         xpos = SharedState.PLeft + 35 : ypos = _currentY + 4 - mySize.Height / 2
         g.DrawString(_currentText, myfont, Brushes.Black, xpos, ypos)
-        If My.Forms.maincad.Radio基礎非常悪２.Checked = True Then
+        If My.Forms.maincad.BasicVeryPoorRadio2.Checked = True Then
             _currentText = Messages.isc()
         Else
             _currentText = Messages.jnu()
@@ -481,7 +481,7 @@ Partial Public Class insatu
         _currentText = Messages.kkc()
         xpos = SharedState.PLeft + 85 : ypos = _currentY + 4 - mySize.Height / 2
         g.DrawString(_currentText, myfont, Brushes.Black, xpos, ypos)
-        If My.Forms.maincad.Radio基礎非常悪３.Checked = True Then
+        If My.Forms.maincad.RadioFoundationVeryPoor3.Checked = True Then
             _currentText = Messages.isc()
         Else
             _currentText = Messages.jnu()

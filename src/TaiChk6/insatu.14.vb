@@ -151,7 +151,7 @@ Partial Public Class insatu
         yyy = _currentY - pt.Height / 2  '  Y座標
         aa.DrawString(_currentText, drawFont, Brushes.Black, xxx, yyy)
         ' A checked box draws one mark in the first column, and an unchecked box draws the other.
-        If MyServices.Forms.maincad.Check精密構面１.Checked = True Then
+        If MyServices.Forms.maincad.PrecisionPlaneCheck1.Checked = True Then
             _currentText = Messages.jzj()
         Else
             _currentText = Messages.jzk()
@@ -169,7 +169,7 @@ Partial Public Class insatu
         xxx = SharedState.PLeft + 20 '  X座標
         yyy = _currentY - pt.Height / 2 '  Y座標
         aa.DrawString(_currentText, drawFont, Brushes.Black, xxx, yyy)
-        If MyServices.Forms.maincad.Check精密構面２.Checked = True Then
+        If MyServices.Forms.maincad.PrecisionPlaneCheck2.Checked = True Then
             _currentText = Messages.jzj()
         Else
             _currentText = Messages.jzk()
@@ -185,7 +185,7 @@ Partial Public Class insatu
         xxx = SharedState.PLeft + 20 '  X座標
         yyy = _currentY - pt.Height / 2 '  Y座標
         aa.DrawString(_currentText, drawFont, Brushes.Black, xxx, yyy)
-        If MyServices.Forms.maincad.Check精密構面３.Checked = True Then
+        If MyServices.Forms.maincad.PrecisionPlaneCheck3.Checked = True Then
             _currentText = Messages.jzj()
         Else
             _currentText = Messages.jzk()
@@ -201,7 +201,7 @@ Partial Public Class insatu
         xxx = SharedState.PLeft + 20 '  X座標
         yyy = _currentY - pt.Height / 2 '  Y座標
         aa.DrawString(_currentText, drawFont, Brushes.Black, xxx, yyy)
-        If MyServices.Forms.maincad.Check精密構面４.Checked = True Then
+        If MyServices.Forms.maincad.PrecisionPlaneCheck4.Checked = True Then
             _currentText = Messages.jzj()
         Else
             _currentText = Messages.jzk()
@@ -217,7 +217,7 @@ Partial Public Class insatu
         xxx = SharedState.PLeft + 20 '  X座標
         yyy = _currentY - pt.Height / 2 '  Y座標
         aa.DrawString(_currentText, drawFont, Brushes.Black, xxx, yyy)
-        If MyServices.Forms.maincad.Check精密構面５.Checked = True Then
+        If MyServices.Forms.maincad.PrecisionPlaneCheck5.Checked = True Then
             _currentText = Messages.jzj()
         Else
             _currentText = Messages.jzk()
@@ -235,7 +235,7 @@ Partial Public Class insatu
         xxx = SharedState.PLeft + 20 '  X座標
         yyy = _currentY - pt.Height / 2 '  Y座標
         aa.DrawString(_currentText, drawFont, Brushes.Black, xxx, yyy)
-        If MyServices.Forms.maincad.Check精密構面６.Checked = True Then
+        If MyServices.Forms.maincad.PrecisionPlaneCheck6.Checked = True Then
             _currentText = Messages.jzj()
             pt = aa.MeasureString(_currentText, drawFont, 5000, strFormat9)
             xxx = SharedState.PLeft + 7.5 - pt.Width / 2 '  X座標
@@ -311,7 +311,7 @@ Partial Public Class insatu
         xxx = SharedState.PLeft + 20 '  X座標
         yyy = _currentY - pt.Height / 2 '  Y座標
         aa.DrawString(_currentText, drawFont, Brushes.Black, xxx, yyy)
-        If MyServices.Forms.maincad.Check精密横架材１.Checked = True Then
+        If MyServices.Forms.maincad.CheckPrecisionBeamMaterial1.Checked = True Then
             _currentText = Messages.jzj()
         Else
             _currentText = Messages.jzk()
@@ -328,7 +328,7 @@ Partial Public Class insatu
         xxx = SharedState.PLeft + 20 '  X座標
         yyy = _currentY - pt.Height / 2 '  Y座標
         aa.DrawString(_currentText, drawFont, Brushes.Black, xxx, yyy)
-        If MyServices.Forms.maincad.Check精密横架材２.Checked = True Then
+        If MyServices.Forms.maincad.PrecisionFramingCheck2.Checked = True Then
             _currentText = Messages.jzj()
         Else
             _currentText = Messages.jzk()
@@ -344,7 +344,7 @@ Partial Public Class insatu
         xxx = SharedState.PLeft + 20 '  X座標
         yyy = _currentY - pt.Height / 2 '  Y座標
         aa.DrawString(_currentText, drawFont, Brushes.Black, xxx, yyy)
-        If MyServices.Forms.maincad.Check精密横架材３.Checked = True Then
+        If MyServices.Forms.maincad.PrecisionFramingCheck3.Checked = True Then
             _currentText = Messages.jzj()
         Else
             _currentText = Messages.jzk()
@@ -362,7 +362,7 @@ Partial Public Class insatu
         xxx = SharedState.PLeft + 20 '  X座標
         yyy = _currentY - pt.Height / 2 '  Y座標
         aa.DrawString(_currentText, drawFont, Brushes.Black, xxx, yyy)
-        If MyServices.Forms.maincad.Check精密横架材４.Checked = True Then
+        If MyServices.Forms.maincad.PrecisionFramingCheck4.Checked = True Then
             _currentText = Messages.jzj()
             pt = aa.MeasureString(_currentText, drawFont, 5000, strFormat9)
             xxx = SharedState.PLeft + 7.5 - pt.Width / 2 '  X座標
@@ -467,7 +467,7 @@ Partial Public Class insatu
         xxx = SharedState.PLeft + 35 '  X座標
         yyy = _currentY - pt.Height / 2 '  Y座標
         aa.DrawString(_currentText, drawFont, Brushes.Black, xxx, yyy)
-        If MyServices.Forms.maincad.Check屋根落下棟瓦１.Checked = True Then
+        If MyServices.Forms.maincad.RoofFallingRidgeTile1CheckBox.Checked = True Then
             _currentText = Messages.jzj()
         Else
             _currentText = Messages.jzk()
@@ -490,7 +490,7 @@ Partial Public Class insatu
         ' into one cell.
         aa.DrawLine(P1, SharedState.PLeft + 60, _currentY, SharedState.PLeft + 180, _currentY)
         _currentY = _currentY + 3.5
-        If MyServices.Forms.maincad.Check屋根落下棟瓦２.Checked = True Then
+        If MyServices.Forms.maincad.RoofFallingRidgeTile2CheckBox.Checked = True Then
             _currentText = Messages.jzj()
         Else
             _currentText = Messages.jzk()
@@ -516,7 +516,7 @@ Partial Public Class insatu
         xxx = SharedState.PLeft + 35 '  X座標
         yyy = _currentY - pt.Height / 2 '  Y座標
         aa.DrawString(_currentText, drawFont, Brushes.Black, xxx, yyy)
-        If MyServices.Forms.maincad.Check屋根落下平瓦１.Checked = True Then
+        If MyServices.Forms.maincad.RoofFallingFlatTile1CheckBox.Checked = True Then
             _currentText = Messages.jzj()
         Else
             _currentText = Messages.jzk()
@@ -536,7 +536,7 @@ Partial Public Class insatu
         _currentY = _currentY + 3.5
         aa.DrawLine(P1, SharedState.PLeft + 60, _currentY, SharedState.PLeft + 180, _currentY)
         _currentY = _currentY + 3.5
-        If MyServices.Forms.maincad.Check屋根落下平瓦２.Checked = True Then
+        If MyServices.Forms.maincad.RoofFallingFlatTile2CheckBox.Checked = True Then
             _currentText = Messages.jzj()
         Else
             _currentText = Messages.jzk()
@@ -556,7 +556,7 @@ Partial Public Class insatu
         _currentY = _currentY + 3.5
         aa.DrawLine(P1, SharedState.PLeft + 60, _currentY, SharedState.PLeft + 180, _currentY)
         _currentY = _currentY + 3.5
-        If MyServices.Forms.maincad.Check屋根落下平瓦３.Checked = True Then
+        If MyServices.Forms.maincad.RoofFallingFlatTile3CheckBox.Checked = True Then
             _currentText = Messages.jzj()
         Else
             _currentText = Messages.jzk()

@@ -276,7 +276,7 @@ Namespace TaiChk6
                 _currentText = Messages.juy()
                 ' Val reads the leading number of each text box. An empty or non-numeric box
                 ' counts as 0 and never triggers the added juz() text.
-                If Val(maincad.Text階高１階.Text) > 2.8 Or Val(maincad.Text階高２階.Text) > 2.8 Or Val(maincad.Text階高３階.Text) > 2.8 Then
+                If Val(maincad.StoryHeightFirstFloorTextBox.Text) > 2.8 Or Val(maincad.StoryHeightSecondFloorTextBox.Text) > 2.8 Or Val(maincad.StoryHeightThirdFloorTextBox.Text) > 2.8 Then
                     _currentText = _currentText & Messages.juz()
                 End If
 
@@ -541,25 +541,25 @@ Namespace TaiChk6
             ' These radio checks are separate Ifs. If more than one is checked, the last listed
             ' wins. If none is checked, the character taken from Label基礎仕様 remains the text and is
             ' drawn again at +70.
-            If maincad.Radio基礎鉄筋１.Checked Then
+            If maincad.FoundationRebarRadio1.Checked Then
                 _currentText = Messages.jwl()
             End If
-            If maincad.Radio基礎鉄筋２.Checked Then
+            If maincad.FoundationRebarRadio2.Checked Then
                 _currentText = Messages.jwm()
             End If
-            If maincad.Radio基礎無筋１.Checked Then
+            If maincad.FoundationPlainRadio1.Checked Then
                 _currentText = Messages.jwn()
             End If
-            If maincad.Radio基礎無筋３.Checked Then
+            If maincad.FoundationUnreinforcedRadio3.Checked Then
                 _currentText = Messages.jwo()
             End If
-            If maincad.Radio基礎無筋２.Checked Then
+            If maincad.FoundationPlainRadio2.Checked Then
                 _currentText = Messages.jwp()
             End If
-            If maincad.Radio基礎玉石１.Checked Then
+            If maincad.FoundationCobbleRadio1.Checked Then
                 _currentText = Messages.jwq()
             End If
-            If maincad.Radio基礎玉石２.Checked Then
+            If maincad.FoundationCobbleRadio2.Checked Then
                 _currentText = Messages.jwr()
             End If
             If maincad.Radio基礎その他.Checked Then
@@ -1124,7 +1124,7 @@ Pass__:
             If SharedState.KanaKeisanCHK = 0 Then
                 GoTo 1200
             End If
-            If Val(maincad.Text階高１階.Text) <= 3.2 And Val(maincad.Text階高２階.Text) <= 3.2 And Val(maincad.Text階高３階.Text) <= 3.2 Then
+            If Val(maincad.StoryHeightFirstFloorTextBox.Text) <= 3.2 And Val(maincad.StoryHeightSecondFloorTextBox.Text) <= 3.2 And Val(maincad.StoryHeightThirdFloorTextBox.Text) <= 3.2 Then
                 GoTo 1200
             End If
 

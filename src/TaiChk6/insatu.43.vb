@@ -42,32 +42,32 @@ Partial Public Class insatu
         ' it. While it stays False, the diagonal strokes drawn further down cross out cells in the
         ' 135–150 column.
         Dim Fflag As Boolean = False
-        If My.Forms.maincad.Radio劣化１０年未満.Checked Then
-            If My.Forms.maincad.Check劣化点数１.Checked Then
+        If My.Forms.maincad.DeteriorationUnder10YearsRadio.Checked Then
+            If My.Forms.maincad.CheckDegradationPoints1.Checked Then
                 Fflag = True
             End If
-            If My.Forms.maincad.Check劣化点数２.Checked Then
+            If My.Forms.maincad.CheckDegradationPoints2.Checked Then
                 Fflag = True
             End If
-            If My.Forms.maincad.Check劣化点数３.Checked Then
+            If My.Forms.maincad.DeteriorationPointsCheck3.Checked Then
                 Fflag = True
             End If
-            If My.Forms.maincad.Check劣化点数４.Checked Then
+            If My.Forms.maincad.CheckDegradationPoints4.Checked Then
                 Fflag = True
             End If
-            If My.Forms.maincad.Check劣化点数５.Checked Then
+            If My.Forms.maincad.CheckDegradationPoints5.Checked Then
                 Fflag = True
             End If
-            If My.Forms.maincad.Check劣化点数９.Checked Then
+            If My.Forms.maincad.CheckDegradationPoints9.Checked Then
                 Fflag = True
             End If
-            If My.Forms.maincad.Check劣化点数１０.Checked Then
+            If My.Forms.maincad.CheckDegradationPoints10.Checked Then
                 Fflag = True
             End If
-            If My.Forms.maincad.Check劣化点数１１.Checked Then
+            If My.Forms.maincad.CheckDegradationPoints11.Checked Then
                 Fflag = True
             End If
-            If My.Forms.maincad.Check劣化点数１３.Checked Then
+            If My.Forms.maincad.CheckDegradationPoints13.Checked Then
                 Fflag = True
             End If
         End If
@@ -241,21 +241,21 @@ Partial Public Class insatu
         ' Marks go in three columns: under ten years centred on 142.5 (135–150), ten years or more
         ' on 157.5 (150–165), and points on 172.5 (165–180). Each one is drawn only when the
         ' matching box on the main form is ticked.
-        If My.Forms.maincad.Check劣化１０未満１.Checked Then
+        If My.Forms.maincad.CheckDegradation10Under1.Checked Then
             _currentText = Messages.hno
             MS = g.MeasureString(_currentText, FONT, 5000, SF)
             xx = (SharedState.PLeft + 142.5) - (MS.Width / 2)
             yy = _currentY + 3 - MS.Height / 2
             g.DrawString(_currentText, FONT, Brushes.Black, xx, yy)
         End If
-        If My.Forms.maincad.Check劣化１０以上１.Checked Then
+        If My.Forms.maincad.CheckDegradation10OrAbove1.Checked Then
             _currentText = Messages.hno
             MS = g.MeasureString(_currentText, FONT, 5000, SF)
             xx = (SharedState.PLeft + 157.5) - (MS.Width / 2)
             yy = _currentY + 3 - MS.Height / 2
             g.DrawString(_currentText, FONT, Brushes.Black, xx, yy)
         End If
-        If My.Forms.maincad.Check劣化点数１.Checked Then
+        If My.Forms.maincad.CheckDegradationPoints1.Checked Then
             _currentText = Messages.hno
             MS = g.MeasureString(_currentText, FONT, 5000, SF)
             xx = (SharedState.PLeft + 172.5) - (MS.Width / 2)
@@ -303,21 +303,21 @@ Partial Public Class insatu
         xx = SharedState.PLeft + 63
         yy = _currentY - MS.Height / 2
         g.DrawString(_currentText, FONT, Brushes.Black, xx, yy)
-        If My.Forms.maincad.Check劣化１０未満２.Checked Then
+        If My.Forms.maincad.CheckDegradation10Under2.Checked Then
             _currentText = Messages.hno
             MS = g.MeasureString(_currentText, FONT, 5000, SF)
             xx = (SharedState.PLeft + 142.5) - (MS.Width / 2)
             yy = _currentY - MS.Height / 2
             g.DrawString(_currentText, FONT, Brushes.Black, xx, yy)
         End If
-        If My.Forms.maincad.Check劣化１０以上２.Checked Then
+        If My.Forms.maincad.CheckDegradation10OrAbove2.Checked Then
             _currentText = Messages.hno
             MS = g.MeasureString(_currentText, FONT, 5000, SF)
             xx = (SharedState.PLeft + 157.5) - (MS.Width / 2)
             yy = _currentY - MS.Height / 2
             g.DrawString(_currentText, FONT, Brushes.Black, xx, yy)
         End If
-        If My.Forms.maincad.Check劣化点数２.Checked Then
+        If My.Forms.maincad.CheckDegradationPoints2.Checked Then
             _currentText = Messages.hno
             MS = g.MeasureString(_currentText, FONT, 5000, SF)
             xx = (SharedState.PLeft + 172.5) - (MS.Width / 2)
@@ -343,21 +343,21 @@ Partial Public Class insatu
         yy = _currentY - MS.Height / 2
         g.DrawString(_currentText, FONT, Brushes.Black, xx, yy)
 
-        If My.Forms.maincad.Check劣化１０未満３.Checked Then
+        If My.Forms.maincad.DeteriorationUnder10Check3.Checked Then
             _currentText = Messages.hno
             MS = g.MeasureString(_currentText, FONT, 5000, SF)
             xx = (SharedState.PLeft + 142.5) - (MS.Width / 2)
             yy = _currentY - MS.Height / 2
             g.DrawString(_currentText, FONT, Brushes.Black, xx, yy)
         End If
-        If My.Forms.maincad.Check劣化１０以上３.Checked Then
+        If My.Forms.maincad.DeteriorationAtLeast10Check3.Checked Then
             _currentText = Messages.hno
             MS = g.MeasureString(_currentText, FONT, 5000, SF)
             xx = (SharedState.PLeft + 157.5) - (MS.Width / 2)
             yy = _currentY - MS.Height / 2
             g.DrawString(_currentText, FONT, Brushes.Black, xx, yy)
         End If
-        If My.Forms.maincad.Check劣化点数３.Checked Then
+        If My.Forms.maincad.DeteriorationPointsCheck3.Checked Then
             _currentText = Messages.hno
             MS = g.MeasureString(_currentText, FONT, 5000, SF)
             xx = (SharedState.PLeft + 172.5) - (MS.Width / 2)
@@ -397,7 +397,7 @@ Partial Public Class insatu
         yy = _currentY + 3.5 - MS.Height / 2
         g.DrawString(_currentText, FONT, Brushes.Black, xx, yy)
 
-        If My.Forms.maincad.Check劣化１０未満４.Checked Then
+        If My.Forms.maincad.CheckDegradation10Under4.Checked Then
             _currentText = Messages.ª
             MS = g.MeasureString(_currentText, FONT, 5000, SF)
             xx = (SharedState.PLeft + 142.5) - (MS.Width / 2)
@@ -406,14 +406,14 @@ Partial Public Class insatu
             yy = _currentY + 12.5 - MS.Height / 2
             g.DrawString(_currentText, FONT, Brushes.Black, xx, yy)
         End If
-        If My.Forms.maincad.Check劣化１０以上４.Checked Then
+        If My.Forms.maincad.CheckDegradation10OrAbove4.Checked Then
             _currentText = Messages.ª
             MS = g.MeasureString(_currentText, FONT, 5000, SF)
             xx = (SharedState.PLeft + 157.5) - (MS.Width / 2)
             yy = _currentY + 12.5 - MS.Height / 2
             g.DrawString(_currentText, FONT, Brushes.Black, xx, yy)
         End If
-        If My.Forms.maincad.Check劣化点数４.Checked Then
+        If My.Forms.maincad.CheckDegradationPoints4.Checked Then
             _currentText = Messages.ª
             MS = g.MeasureString(_currentText, FONT, 5000, SF)
             xx = (SharedState.PLeft + 172.5) - (MS.Width / 2)
@@ -499,21 +499,21 @@ Partial Public Class insatu
         g.DrawString(_currentText, FONT, Brushes.Black, xx, yy)
 
 
-        If My.Forms.maincad.Check劣化１０未満５.Checked Then
+        If My.Forms.maincad.CheckDegradation10Under5.Checked Then
             _currentText = Messages.hno
             MS = g.MeasureString(_currentText, FONT, 5000, SF)
             xx = (SharedState.PLeft + 142.5) - (MS.Width / 2)
             yy = _currentY - MS.Height / 2
             g.DrawString(_currentText, FONT, Brushes.Black, xx, yy)
         End If
-        If My.Forms.maincad.Check劣化１０以上５.Checked Then
+        If My.Forms.maincad.CheckDegradation10OrAbove5.Checked Then
             _currentText = Messages.hno
             MS = g.MeasureString(_currentText, FONT, 5000, SF)
             xx = (SharedState.PLeft + 157.5) - (MS.Width / 2)
             yy = _currentY - MS.Height / 2
             g.DrawString(_currentText, FONT, Brushes.Black, xx, yy)
         End If
-        If My.Forms.maincad.Check劣化点数５.Checked Then
+        If My.Forms.maincad.CheckDegradationPoints5.Checked Then
             _currentText = Messages.hno
             MS = g.MeasureString(_currentText, FONT, 5000, SF)
             xx = (SharedState.PLeft + 172.5) - (MS.Width / 2)
@@ -589,14 +589,14 @@ Partial Public Class insatu
         yy = _currentY + 3.5 - MS.Height / 2
         g.DrawString(_currentText, FONT, Brushes.Black, xx, yy)
 
-        If My.Forms.maincad.Check劣化１０未満１０.Checked Then
+        If My.Forms.maincad.DeteriorationBelow10Check10.Checked Then
             _currentText = Messages.hnq
             MS = g.MeasureString(_currentText, FONT, 5000, SF)
             xx = (SharedState.PLeft + 142.5) - (MS.Width / 2)
             yy = _currentY - MS.Height / 2
             g.DrawString(_currentText, FONT, Brushes.Black, xx, yy)
         End If
-        If My.Forms.maincad.Check劣化１０以上６.Checked Then
+        If My.Forms.maincad.CheckDegradation10OrAbove6.Checked Then
             _currentText = Messages.hnq
             MS = g.MeasureString(_currentText, FONT, 5000, SF)
             xx = (SharedState.PLeft + 157.5) - (MS.Width / 2)
@@ -605,7 +605,7 @@ Partial Public Class insatu
             yy = _currentY + 9.5 - MS.Height / 2
             g.DrawString(_currentText, FONT, Brushes.Black, xx, yy)
         End If
-        If My.Forms.maincad.Check劣化点数６.Checked Then
+        If My.Forms.maincad.CheckDegradationPoints6.Checked Then
             _currentText = Messages.hnq
             MS = g.MeasureString(_currentText, FONT, 5000, SF)
             xx = (SharedState.PLeft + 172.5) - (MS.Width / 2)
@@ -684,21 +684,21 @@ Partial Public Class insatu
         yy = _currentY + 3.5 - MS.Height / 2
         g.DrawString(_currentText, FONT, Brushes.Black, xx, yy)
 
-        If My.Forms.maincad.Check劣化１０未満１１.Checked Then
+        If My.Forms.maincad.DeteriorationBelow10Check11.Checked Then
             _currentText = Messages.hnq
             MS = g.MeasureString(_currentText, FONT, 5000, SF)
             xx = (SharedState.PLeft + 142.5) - (MS.Width / 2)
             yy = _currentY - MS.Height / 2
             g.DrawString(_currentText, FONT, Brushes.Black, xx, yy)
         End If
-        If My.Forms.maincad.Check劣化１０以上７.Checked Then
+        If My.Forms.maincad.CheckDegradation10OrAbove7.Checked Then
             _currentText = Messages.hnq
             MS = g.MeasureString(_currentText, FONT, 5000, SF)
             xx = (SharedState.PLeft + 157.5) - (MS.Width / 2)
             yy = _currentY + 1.75 - MS.Height / 2
             g.DrawString(_currentText, FONT, Brushes.Black, xx, yy)
         End If
-        If My.Forms.maincad.Check劣化点数７.Checked Then
+        If My.Forms.maincad.CheckDegradationPoints7.Checked Then
             _currentText = Messages.hnq
             MS = g.MeasureString(_currentText, FONT, 5000, SF)
             xx = (SharedState.PLeft + 172.5) - (MS.Width / 2)
@@ -738,21 +738,21 @@ Partial Public Class insatu
         yy = _currentY + 3.5 - MS.Height / 2
         g.DrawString(_currentText, FONT, Brushes.Black, xx, yy)
 
-        If My.Forms.maincad.Check劣化１０未満１２.Checked Then
+        If My.Forms.maincad.DeteriorationBelow10Check12.Checked Then
             _currentText = Messages.hnq
             MS = g.MeasureString(_currentText, FONT, 5000, SF)
             xx = (SharedState.PLeft + 142.5) - (MS.Width / 2)
             yy = _currentY - MS.Height / 2
             g.DrawString(_currentText, FONT, Brushes.Black, xx, yy)
         End If
-        If My.Forms.maincad.Check劣化１０以上８.Checked Then
+        If My.Forms.maincad.CheckDegradation10OrAbove8.Checked Then
             _currentText = Messages.hnq
             MS = g.MeasureString(_currentText, FONT, 5000, SF)
             xx = (SharedState.PLeft + 157.5) - (MS.Width / 2)
             yy = _currentY + 1.75 - MS.Height / 2
             g.DrawString(_currentText, FONT, Brushes.Black, xx, yy)
         End If
-        If My.Forms.maincad.Check劣化点数８.Checked Then
+        If My.Forms.maincad.CheckDegradationPoints8.Checked Then
             _currentText = Messages.hnq
             MS = g.MeasureString(_currentText, FONT, 5000, SF)
             xx = (SharedState.PLeft + 172.5) - (MS.Width / 2)
@@ -800,21 +800,21 @@ Partial Public Class insatu
         yy = _currentY - MS.Height / 2
         g.DrawString(_currentText, FONT, Brushes.Black, xx, yy)
 
-        If My.Forms.maincad.Check劣化１０未満６.Checked Then
+        If My.Forms.maincad.CheckDegradation10Under6.Checked Then
             _currentText = Messages.hno
             MS = g.MeasureString(_currentText, FONT, 5000, SF)
             xx = (SharedState.PLeft + 142.5) - (MS.Width / 2)
             yy = _currentY - MS.Height / 2
             g.DrawString(_currentText, FONT, Brushes.Black, xx, yy)
         End If
-        If My.Forms.maincad.Check劣化１０以上９.Checked Then
+        If My.Forms.maincad.CheckDegradation10OrAbove9.Checked Then
             _currentText = Messages.hno
             MS = g.MeasureString(_currentText, FONT, 5000, SF)
             xx = (SharedState.PLeft + 157.5) - (MS.Width / 2)
             yy = _currentY - MS.Height / 2
             g.DrawString(_currentText, FONT, Brushes.Black, xx, yy)
         End If
-        If My.Forms.maincad.Check劣化点数９.Checked Then
+        If My.Forms.maincad.CheckDegradationPoints9.Checked Then
             _currentText = Messages.hno
             MS = g.MeasureString(_currentText, FONT, 5000, SF)
             xx = (SharedState.PLeft + 172.5) - (MS.Width / 2)
@@ -841,21 +841,21 @@ Partial Public Class insatu
         yy = _currentY - MS.Height / 2
         g.DrawString(_currentText, FONT, Brushes.Black, xx, yy)
 
-        If My.Forms.maincad.Check劣化１０未満７.Checked Then
+        If My.Forms.maincad.CheckDegradation10Under7.Checked Then
             _currentText = Messages.hno
             MS = g.MeasureString(_currentText, FONT, 5000, SF)
             xx = (SharedState.PLeft + 142.5) - (MS.Width / 2)
             yy = _currentY + 4.75 - MS.Height / 2
             g.DrawString(_currentText, FONT, Brushes.Black, xx, yy)
         End If
-        If My.Forms.maincad.Check劣化１０以上１０.Checked Then
+        If My.Forms.maincad.CheckDegradation10OrAbove10.Checked Then
             _currentText = Messages.hno
             MS = g.MeasureString(_currentText, FONT, 5000, SF)
             xx = (SharedState.PLeft + 157.5) - (MS.Width / 2)
             yy = _currentY + 4.75 - MS.Height / 2
             g.DrawString(_currentText, FONT, Brushes.Black, xx, yy)
         End If
-        If My.Forms.maincad.Check劣化点数１０.Checked Then
+        If My.Forms.maincad.CheckDegradationPoints10.Checked Then
             _currentText = Messages.hno
             MS = g.MeasureString(_currentText, FONT, 5000, SF)
             xx = (SharedState.PLeft + 172.5) - (MS.Width / 2)
@@ -902,21 +902,21 @@ Partial Public Class insatu
         yy = _currentY - MS.Height / 2
         g.DrawString(_currentText, FONT, Brushes.Black, xx, yy)
 
-        If My.Forms.maincad.Check劣化１０未満８.Checked Then
+        If My.Forms.maincad.CheckDegradation10Under8.Checked Then
             _currentText = Messages.hno
             MS = g.MeasureString(_currentText, FONT, 5000, SF)
             xx = (SharedState.PLeft + 142.5) - (MS.Width / 2)
             yy = _currentY - MS.Height / 2
             g.DrawString(_currentText, FONT, Brushes.Black, xx, yy)
         End If
-        If My.Forms.maincad.Check劣化１０以上１１.Checked Then
+        If My.Forms.maincad.CheckDegradation10OrAbove11.Checked Then
             _currentText = Messages.hno
             MS = g.MeasureString(_currentText, FONT, 5000, SF)
             xx = (SharedState.PLeft + 157.5) - (MS.Width / 2)
             yy = _currentY - MS.Height / 2
             g.DrawString(_currentText, FONT, Brushes.Black, xx, yy)
         End If
-        If My.Forms.maincad.Check劣化点数１１.Checked Then
+        If My.Forms.maincad.CheckDegradationPoints11.Checked Then
             _currentText = Messages.hno
             MS = g.MeasureString(_currentText, FONT, 5000, SF)
             xx = (SharedState.PLeft + 172.5) - (MS.Width / 2)
@@ -939,21 +939,21 @@ Partial Public Class insatu
         yy = _currentY - MS.Height / 2
         g.DrawString(_currentText, FONT, Brushes.Black, xx, yy)
 
-        If My.Forms.maincad.Check劣化１０未満１３.Checked Then
+        If My.Forms.maincad.DeteriorationBelow10Check13.Checked Then
             _currentText = Messages.hnq
             MS = g.MeasureString(_currentText, FONT, 5000, SF)
             xx = (SharedState.PLeft + 142.5) - (MS.Width / 2)
             yy = _currentY - MS.Height / 2
             g.DrawString(_currentText, FONT, Brushes.Black, xx, yy)
         End If
-        If My.Forms.maincad.Check劣化１０以上１２.Checked Then
+        If My.Forms.maincad.CheckDegradation10OrAbove12.Checked Then
             _currentText = Messages.hnq
             MS = g.MeasureString(_currentText, FONT, 5000, SF)
             xx = (SharedState.PLeft + 157.5) - (MS.Width / 2)
             yy = _currentY - MS.Height / 2
             g.DrawString(_currentText, FONT, Brushes.Black, xx, yy)
         End If
-        If My.Forms.maincad.Check劣化点数１２.Checked Then
+        If My.Forms.maincad.CheckDegradationPoints12.Checked Then
             _currentText = Messages.hnq
             MS = g.MeasureString(_currentText, FONT, 5000, SF)
             xx = (SharedState.PLeft + 172.5) - (MS.Width / 2)
@@ -988,21 +988,21 @@ Partial Public Class insatu
         yy = _currentY + 3.5 - MS.Height / 2
         g.DrawString(_currentText, FONT, Brushes.Black, xx, yy)
 
-        If My.Forms.maincad.Check劣化１０未満９.Checked Then
+        If My.Forms.maincad.CheckDegradation10Under9.Checked Then
             _currentText = Messages.hno
             MS = g.MeasureString(_currentText, FONT, 5000, SF)
             xx = (SharedState.PLeft + 142.5) - (MS.Width / 2)
             yy = _currentY + 1.75 - MS.Height / 2
             g.DrawString(_currentText, FONT, Brushes.Black, xx, yy)
         End If
-        If My.Forms.maincad.Check劣化１０以上１３.Checked Then
+        If My.Forms.maincad.CheckDegradation10OrAbove13.Checked Then
             _currentText = Messages.hno
             MS = g.MeasureString(_currentText, FONT, 5000, SF)
             xx = (SharedState.PLeft + 157.5) - (MS.Width / 2)
             yy = _currentY + 1.75 - MS.Height / 2
             g.DrawString(_currentText, FONT, Brushes.Black, xx, yy)
         End If
-        If My.Forms.maincad.Check劣化点数１３.Checked Then
+        If My.Forms.maincad.CheckDegradationPoints13.Checked Then
             _currentText = Messages.hno
             MS = g.MeasureString(_currentText, FONT, 5000, SF)
             xx = (SharedState.PLeft + 172.5) - (MS.Width / 2)
@@ -1027,12 +1027,12 @@ Partial Public Class insatu
         g.DrawString(_currentText, FONT, Brushes.Black, xx, yy)
         ' The totals are printed from the text shown on the main form's labels. Nothing is
         ' recalculated here, so they show whatever those labels held when printing ran.
-        _currentText = My.Forms.maincad.Label劣化１０未満計.Text
+        _currentText = My.Forms.maincad.LabelDegradationUnderTotal.Text
         MS = g.MeasureString(_currentText, FONT, 5000, SF)
         xx = (SharedState.PLeft + 142.5) - (MS.Width / 2)
         yy = _currentY - MS.Height / 2
         g.DrawString(_currentText, FONT, Brushes.Black, xx, yy)
-        _currentText = My.Forms.maincad.Label劣化１０以上計.Text
+        _currentText = My.Forms.maincad.LabelDegradationOrAboveTotal.Text
         MS = g.MeasureString(_currentText, FONT, 5000, SF)
         xx = (SharedState.PLeft + 157.5) - (MS.Width / 2)
         yy = _currentY - MS.Height / 2

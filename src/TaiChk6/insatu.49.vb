@@ -1931,7 +1931,7 @@ Partial Public Class insatu
                 ' stops at the first character that is not part of a number, and gives 0 for empty
                 ' text. The X and Y rows of each floor read the same label, so both show the same
                 ' figure.
-                _currentText = Format(Val(My.Forms.maincad.Label精必３階Qr.Text), Messages.ieo)
+                _currentText = Format(Val(My.Forms.maincad.RequiredFloor3Qr.Text), Messages.ieo)
                 _currentText = Space(10 - Len(_currentText)) & _currentText
                 '文字のサイズを取得
                 strSize = gr.MeasureString(_currentText, FONT4, 5000, stF)
@@ -2043,7 +2043,7 @@ Partial Public Class insatu
                 '文字を描く  
                 gr.DrawString(_currentText, FONT4, Brushes.Black, sngX, sngY)
 
-                _currentText = Format(Val(My.Forms.maincad.Label精必３階Qr.Text), Messages.ieo)
+                _currentText = Format(Val(My.Forms.maincad.RequiredFloor3Qr.Text), Messages.ieo)
                 _currentText = Space(10 - Len(_currentText)) & _currentText
                 '文字のサイズを取得
                 strSize = gr.MeasureString(_currentText, FONT4, 5000, stF)
@@ -2203,7 +2203,7 @@ Partial Public Class insatu
             '文字を描く  
             gr.DrawString(_currentText, FONT4, Brushes.Black, sngX, sngY)
             If My.Forms.maincad.Check非木造割増2.Checked = False Then
-                _currentText = Format(Val(My.Forms.maincad.Label精必２階Qr.Text), Messages.ieo)
+                _currentText = Format(Val(My.Forms.maincad.RequiredFloor2Qr.Text), Messages.ieo)
             Else
                 _currentText = Messages.jfo()
             End If
@@ -2356,7 +2356,7 @@ Partial Public Class insatu
             '文字を描く  
             gr.DrawString(_currentText, FONT4, Brushes.Black, sngX, sngY)
             If My.Forms.maincad.Check非木造割増2.Checked = False Then
-                _currentText = Format(Val(My.Forms.maincad.Label精必２階Qr.Text), Messages.ieo)
+                _currentText = Format(Val(My.Forms.maincad.RequiredFloor2Qr.Text), Messages.ieo)
             Else
                 _currentText = Messages.jfo()
             End If
@@ -2519,7 +2519,7 @@ Partial Public Class insatu
         gr.DrawString(_currentText, FONT4, Brushes.Black, sngX, sngY)
 
         If My.Forms.maincad.Check非木造割増1.Checked = False Then
-            _currentText = Format(Val(My.Forms.maincad.Label精必１階Qr.Text), Messages.ieo)
+            _currentText = Format(Val(My.Forms.maincad.RequiredFloor1Qr.Text), Messages.ieo)
         Else
             _currentText = Messages.jfo()
         End If
@@ -2667,7 +2667,7 @@ Partial Public Class insatu
         gr.DrawString(_currentText, FONT4, Brushes.Black, sngX, sngY)
 
         If My.Forms.maincad.Check非木造割増1.Checked = False Then
-            _currentText = Format(Val(My.Forms.maincad.Label精必１階Qr.Text), Messages.ieo)
+            _currentText = Format(Val(My.Forms.maincad.RequiredFloor1Qr.Text), Messages.ieo)
         Else
             _currentText = Messages.jfo()
         End If

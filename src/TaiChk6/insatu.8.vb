@@ -1007,7 +1007,7 @@ L0:
         x = SharedState.PLeft + 5
         wdth = _currentY - (Sizeh.Height / 2)
         aa.DrawString(_currentText, mojif, Brushes.Black, x, wdth)
-        If My.Forms.maincad.Radio地盤良い２.Checked Then
+        If My.Forms.maincad.GroundQualityGoodRadio.Checked Then
             _currentText = Messages.isc
         Else
             _currentText = ""
@@ -1050,7 +1050,7 @@ L0:
         x = SharedState.PLeft + 43
         wdth = _currentY - (Sizeh.Height / 2)
         aa.DrawString(_currentText, mojif, Brushes.Black, x, wdth)
-        If My.Forms.maincad.Radio地盤悪い１.Checked Then
+        If My.Forms.maincad.GroundBadRadio1.Checked Then
             _currentText = Messages.isc
         Else
             _currentText = ""
@@ -1084,7 +1084,7 @@ L0:
         x = SharedState.PLeft + 43
         wdth = _currentY - (Sizeh.Height / 2)
         aa.DrawString(_currentText, mojif, Brushes.Black, x, wdth)
-        If My.Forms.maincad.Radio地盤悪い２.Checked Then
+        If My.Forms.maincad.GroundBadRadio2.Checked Then
             _currentText = Messages.isc
         Else
             _currentText = ""
@@ -1103,7 +1103,7 @@ L0:
         x = SharedState.PLeft + 43
         wdth = _currentY - (Sizeh.Height / 2)
         aa.DrawString(_currentText, mojif, Brushes.Black, x, wdth)
-        If My.Forms.maincad.Radio地盤悪い３.Checked Then
+        If My.Forms.maincad.GroundBadRadio3.Checked Then
             _currentText = Messages.isc
         Else
             _currentText = ""
@@ -1200,7 +1200,7 @@ L0:
         x = SharedState.PLeft + 43
         wdth = _currentY - (Sizeh.Height / 2)
         aa.DrawString(_currentText, mojif, Brushes.Black, x, wdth)
-        If My.Forms.maincad.Radio地形がけ１.Checked Then
+        If My.Forms.maincad.TerrainCutRadio1.Checked Then
             _currentText = Messages.isc
         Else
             _currentText = ""
@@ -1219,7 +1219,7 @@ L0:
         x = SharedState.PLeft + 43
         wdth = _currentY - (Sizeh.Height / 2)
         aa.DrawString(_currentText, mojif, Brushes.Black, x, wdth)
-        If My.Forms.maincad.Radio地形がけ２.Checked Then
+        If My.Forms.maincad.TerrainCutRadio2.Checked Then
             _currentText = Messages.isc
         Else
             _currentText = ""
@@ -1238,7 +1238,7 @@ L0:
         x = SharedState.PLeft + 43
         wdth = _currentY - (Sizeh.Height / 2)
         aa.DrawString(_currentText, mojif, Brushes.Black, x, wdth)
-        If My.Forms.maincad.Radio地形がけ３.Checked Then
+        If My.Forms.maincad.TerrainCutRadio3.Checked Then
             _currentText = Messages.isc
         Else
             _currentText = ""
@@ -1300,7 +1300,7 @@ L0:
         x = SharedState.PLeft + 43
         wdth = _currentY - (Sizeh.Height / 2)
         aa.DrawString(_currentText, mojif, Brushes.Black, x, wdth)
-        If My.Forms.maincad.Radio基礎鉄筋１.Checked Then
+        If My.Forms.maincad.FoundationRebarRadio1.Checked Then
             _currentText = Messages.isc
         Else
             _currentText = ""
@@ -1333,7 +1333,7 @@ L0:
         x = SharedState.PLeft + 43
         wdth = _currentY - (Sizeh.Height / 2)
         aa.DrawString(_currentText, mojif, Brushes.Black, x, wdth)
-        If My.Forms.maincad.Radio基礎鉄筋２.Checked Then
+        If My.Forms.maincad.FoundationRebarRadio2.Checked Then
             _currentText = Messages.isc
         Else
             _currentText = ""
@@ -1358,7 +1358,7 @@ L0:
         x = SharedState.PLeft + 43
         wdth = _currentY - (Sizeh.Height / 2)
         aa.DrawString(_currentText, mojif, Brushes.Black, x, wdth)
-        If My.Forms.maincad.Radio基礎無筋１.Checked Then
+        If My.Forms.maincad.FoundationPlainRadio1.Checked Then
             _currentText = Messages.isc
         Else
             _currentText = ""
@@ -1378,7 +1378,7 @@ L0:
         x = SharedState.PLeft + 43
         wdth = _currentY - (Sizeh.Height / 2)
         aa.DrawString(_currentText, mojif, Brushes.Black, x, wdth)
-        If My.Forms.maincad.Radio基礎無筋３.Checked Then
+        If My.Forms.maincad.FoundationUnreinforcedRadio3.Checked Then
             _currentText = Messages.isc
         Else
             _currentText = ""
@@ -1398,7 +1398,7 @@ L0:
         x = SharedState.PLeft + 43
         wdth = _currentY - (Sizeh.Height / 2)
         aa.DrawString(_currentText, mojif, Brushes.Black, x, wdth)
-        If My.Forms.maincad.Radio基礎無筋２.Checked Then
+        If My.Forms.maincad.FoundationPlainRadio2.Checked Then
             _currentText = Messages.isc
         Else
             _currentText = ""
@@ -1423,7 +1423,7 @@ L0:
         wdth = _currentY - (Sizeh.Height / 2)
         aa.DrawString(_currentText, mojif, Brushes.Black, x, wdth)
 
-        If My.Forms.maincad.Radio基礎玉石１.Checked Then
+        If My.Forms.maincad.FoundationCobbleRadio1.Checked Then
             _currentText = Messages.isc
         Else
             _currentText = ""
@@ -1443,7 +1443,7 @@ L0:
         x = SharedState.PLeft + 43
         wdth = _currentY - (Sizeh.Height / 2)
         aa.DrawString(_currentText, mojif, Brushes.Black, x, wdth)
-        If My.Forms.maincad.Radio基礎玉石２.Checked Then
+        If My.Forms.maincad.FoundationCobbleRadio2.Checked Then
             _currentText = Messages.isc
         Else
             _currentText = ""

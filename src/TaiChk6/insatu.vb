@@ -113,7 +113,6 @@ Partial Public Class insatu
     Dim _hardwareCounts() As Integer = New Integer(3) {}
     Dim _statusText As String = ""
     Dim _leftOffset2 As Single
-    Dim _currentY As Single
     Dim _startY As Single
     Dim _bottomOffset As Single
     Dim _blockStartY As Single

@@ -208,7 +208,7 @@ Partial Public Class keisan_kekka
         maincad.ToolStrip３階.Image = My.Resources.Group3Image1
         maincad.ToolStrip計算結果.Image = My.Resources.keisan01
         maincad.ToolStripＸ方向軸組.Image = My.Resources.Xjiku1
-        maincad.ToolStripＹ方向軸組.Image = My.Resources.Yjiku1
+        maincad.YAxisFrameButton.Image = My.Resources.Yjiku1
         maincad.ToolStrip斜め軸組.Image = My.Resources.Njiku1
         '2014/2/18
         Select Case SharedState.Kaisu

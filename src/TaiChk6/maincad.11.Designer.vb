@@ -64,10 +64,10 @@ Partial Class maincad
     Friend WithEvents GroupBox51 As System.Windows.Forms.GroupBox
     Friend WithEvents Label228 As System.Windows.Forms.Label
     Friend WithEvents Label227 As System.Windows.Forms.Label
-    Friend WithEvents TextYaizuConsultant4 As System.Windows.Forms.TextBox
-    Friend WithEvents TextYaizuConsultant3 As System.Windows.Forms.TextBox
-    Friend WithEvents TextYaizuConsultant2 As System.Windows.Forms.TextBox
-    Friend WithEvents TextYaizuConsultant1 As System.Windows.Forms.TextBox
+    Friend WithEvents TextCylatixConsultant4 As System.Windows.Forms.TextBox
+    Friend WithEvents TextCylatixConsultant3 As System.Windows.Forms.TextBox
+    Friend WithEvents TextCylatixConsultant2 As System.Windows.Forms.TextBox
+    Friend WithEvents TextCylatixConsultant1 As System.Windows.Forms.TextBox
     Friend WithEvents Label238 As System.Windows.Forms.Label
     Friend WithEvents Label234 As System.Windows.Forms.Label
     Friend WithEvents Label172 As System.Windows.Forms.Label

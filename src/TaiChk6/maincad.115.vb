@@ -153,10 +153,10 @@ Err2:
         SharedState.Komoku(11) = ProjectNameTextBox2.Text
         SharedState.Komoku(14) = Text建物仕様屋根.Text
         SharedState.Komoku(15) = Text建物仕様外壁.Text
-        SharedState.Komoku(16) = TextYaizuConsultant1.Text
-        SharedState.Komoku(17) = TextYaizuConsultant2.Text
-        SharedState.Komoku(18) = TextYaizuConsultant3.Text
-        SharedState.Komoku(19) = TextYaizuConsultant4.Text
+        SharedState.Komoku(16) = TextCylatixConsultant1.Text
+        SharedState.Komoku(17) = TextCylatixConsultant2.Text
+        SharedState.Komoku(18) = TextCylatixConsultant3.Text
+        SharedState.Komoku(19) = TextCylatixConsultant4.Text
 
         ' The soft-ground factor applies only when JibanSyurui is 2 and the box is checked. Any
         ' other case resets it to 1.

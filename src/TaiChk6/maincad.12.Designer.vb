@@ -55,11 +55,11 @@ Partial Public Class maincad
     Friend WithEvents Label247 As System.Windows.Forms.Label
     Friend WithEvents Label246 As System.Windows.Forms.Label
     Friend WithEvents Panel壁仕様設定新 As System.Windows.Forms.Panel
-    Friend WithEvents WallSpecButton30 As System.Windows.Forms.Button
-    Friend WithEvents WallSpecButton10 As System.Windows.Forms.Button
-    Friend WithEvents WallSpecButton11 As System.Windows.Forms.Button
+    Friend WithEvents Button壁仕設新３０ As System.Windows.Forms.Button
+    Friend WithEvents Button壁仕設新１０ As System.Windows.Forms.Button
+    Friend WithEvents Button壁仕設新１１ As System.Windows.Forms.Button
     Friend WithEvents WallSpecButton21 As System.Windows.Forms.Button
-    Friend WithEvents WallSpecButton31 As System.Windows.Forms.Button
+    Friend WithEvents Button壁仕設新３１ As System.Windows.Forms.Button
     Friend WithEvents Button壁仕設新設定 As System.Windows.Forms.Button
     Friend WithEvents Button壁仕設新戻る As System.Windows.Forms.Button
     Friend WithEvents Label256 As System.Windows.Forms.Label

@@ -35,17 +35,17 @@ Partial Class maincad
     Friend WithEvents Panel耐震Converter As System.Windows.Forms.Panel
     Friend WithEvents SeismicConClearButton As System.Windows.Forms.Button
     Friend WithEvents SeismicConUnknownButton As System.Windows.Forms.Button
-    Friend WithEvents SeismicConTotalLabel As System.Windows.Forms.Label
+    Friend WithEvents Label耐震Ｃｏｎ合計 As System.Windows.Forms.Label
     Friend WithEvents Label270 As System.Windows.Forms.Label
-    Friend WithEvents SeismicConLabel3 As System.Windows.Forms.Label
-    Friend WithEvents SeismicConLabel2 As System.Windows.Forms.Label
-    Friend WithEvents SeismicConLabel1 As System.Windows.Forms.Label
+    Friend WithEvents Label耐震Ｃｏｎ３ As System.Windows.Forms.Label
+    Friend WithEvents Label耐震Ｃｏｎ２ As System.Windows.Forms.Label
+    Friend WithEvents Label耐震Ｃｏｎ１ As System.Windows.Forms.Label
     Friend WithEvents Label264 As System.Windows.Forms.Label
     Friend WithEvents Label265 As System.Windows.Forms.Label
     Friend WithEvents Label266 As System.Windows.Forms.Label
-    Friend WithEvents SeismicConCombo3 As System.Windows.Forms.ComboBox
-    Friend WithEvents SeismicConCombo2 As System.Windows.Forms.ComboBox
-    Friend WithEvents SeismicConCombo1 As System.Windows.Forms.ComboBox
+    Friend WithEvents Combo耐震Ｃｏｎ３ As System.Windows.Forms.ComboBox
+    Friend WithEvents Combo耐震Ｃｏｎ２ As System.Windows.Forms.ComboBox
+    Friend WithEvents Combo耐震Ｃｏｎ１ As System.Windows.Forms.ComboBox
     Friend WithEvents Panel精密荷重設定 As System.Windows.Forms.Panel
     Friend WithEvents GroupBox41 As System.Windows.Forms.GroupBox
     Friend WithEvents Label281 As System.Windows.Forms.Label

@@ -2,7 +2,6 @@ Namespace TaiChk6
 Partial Public Class maincad
     Inherits Form
 
-    Dim LoadCase As Object
 
     ''' <summary>
     ''' Locks the menus, tool strip, tab control and group boxes, fills the precise load panel from

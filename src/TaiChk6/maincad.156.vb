@@ -110,7 +110,7 @@ Partial Public Class maincad
         Exit Sub
     End Sub
 
-    Private Sub ShowWallSpec(sender As Object, e As EventArgs) Handles Button壁訂正Ｔ.Click, Button壁訂正Ｓ.Click, Button壁訂正Ｒ.Click, Button壁訂正Ｑ.Click, Button壁訂正Ｐ.Click, Button壁訂正Ｏ.Click, Button壁訂正Ｎ.Click, Button壁訂正Ｍ.Click, Button壁訂正Ｌ.Click, Button壁訂正Ｋ.Click, Button壁訂正Ｊ.Click, Button壁訂正Ｉ.Click, Button壁訂正Ｈ.Click, Button壁訂正Ｇ.Click, Button壁訂正Ｆ.Click, Button壁訂正Ｅ.Click, Button壁訂正Ｄ.Click, Button壁訂正Ｃ.Click, Button壁訂正Ｂ.Click, Button壁訂正Ａ.Click
+    Private Sub ShowWallSpec(sender As Object, e As EventArgs) Handles WallCorrectionTButton.Click, WallCorrectionSButton.Click, WallCorrectionRButton.Click, WallCorrectionQButton.Click, WallCorrectionPButton.Click, WallCorrectionOButton.Click, WallCorrectionNButton.Click, WallCorrectionMButton.Click, WallCorrectionLButton.Click, WallCorrectionKButton.Click, WallCorrectionJButton.Click, WallCorrectionIButton.Click, WallCorrectionHButton.Click, WallCorrectionGButton.Click, WallCorrectionFButton.Click, WallCorrectionEButton.Click, WallCorrectionDButton.Click, WallCorrectionCButton.Click, WallCorrectionBButton.Click, WallCorrectionAButton.Click
         ' Twenty buttons (A to T) share this handler. Tag plus ItemOffset minus 1 gives the row.
         ' For example, Tag 1 with ItemOffset 20 gives row 20.
         SelectedRow = sender.Tag + ItemOffset - 1

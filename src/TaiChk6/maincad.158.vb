@@ -24,7 +24,7 @@ Partial Public Class maincad
     End Sub
 
 
-    Private Sub LoadRoomNameEditor(ByVal sender As Object, ByVal e As System.EventArgs) Handles Button壁仕設新１１.Click, Button壁仕設新２１.Click, Button壁仕設新３１.Click
+    Private Sub LoadRoomNameEditor(ByVal sender As Object, ByVal e As System.EventArgs) Handles Button壁仕設新１１.Click, WallSpecButton21.Click, Button壁仕設新３１.Click
         Dim strBuffer As String = ""
 
         Label344.Visible = True

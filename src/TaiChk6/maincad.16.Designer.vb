@@ -73,6 +73,7 @@ Partial Class maincad
     Friend WithEvents Radio精密基礎2 As System.Windows.Forms.RadioButton
     Friend WithEvents Radio精密基礎1 As System.Windows.Forms.RadioButton
     Friend WithEvents Group精密劣化 As System.Windows.Forms.GroupBox
+    Friend WithEvents Group劣化低減係数 As System.Windows.Forms.GroupBox
     Friend WithEvents Radio精密劣化3 As System.Windows.Forms.RadioButton
     Friend WithEvents Radio精密劣化2 As System.Windows.Forms.RadioButton
     Friend WithEvents Radio精密劣化1 As System.Windows.Forms.RadioButton

@@ -528,10 +528,10 @@ Partial Public Class maincad
             Text設計資格.Left = ProjectNameTextBox2.Left
             ' Reports 1 to 3 blank the four consultant fields. Report 4 is the only one that keeps
             ' them, and the only one that shows GroupBox51.
-            TextYaizuConsultant1.Text = ""
-            TextYaizuConsultant2.Text = ""
-            TextYaizuConsultant3.Text = ""
-            TextYaizuConsultant4.Text = ""
+            TextCylatixConsultant1.Text = ""
+            TextCylatixConsultant2.Text = ""
+            TextCylatixConsultant3.Text = ""
+            TextCylatixConsultant4.Text = ""
 
             '報告書２
         ElseIf ReportRadio2.Checked Then
@@ -549,10 +549,10 @@ Partial Public Class maincad
             Text設計電話.Text = ""
             Text設計資格.Width = 345
             Text設計資格.Left = ProjectNameTextBox2.Left
-            TextYaizuConsultant1.Text = ""
-            TextYaizuConsultant2.Text = ""
-            TextYaizuConsultant3.Text = ""
-            TextYaizuConsultant4.Text = ""
+            TextCylatixConsultant1.Text = ""
+            TextCylatixConsultant2.Text = ""
+            TextCylatixConsultant3.Text = ""
+            TextCylatixConsultant4.Text = ""
             ' Report 2 is the only report that disables GroupBox50; the other three re-enable it.
             GroupBox50.Enabled = False
             GroupBox51.Visible = False
@@ -566,10 +566,10 @@ Partial Public Class maincad
             Label172.Visible = False
             Text設計資格.Width = 345
             Text設計資格.Left = ProjectNameTextBox2.Left
-            TextYaizuConsultant1.Text = ""
-            TextYaizuConsultant2.Text = ""
-            TextYaizuConsultant3.Text = ""
-            TextYaizuConsultant4.Text = ""
+            TextCylatixConsultant1.Text = ""
+            TextCylatixConsultant2.Text = ""
+            TextCylatixConsultant3.Text = ""
+            TextCylatixConsultant4.Text = ""
             '報告書４
         ElseIf ReportRadio4.Checked Then
             ' Report 4 shows GroupBox51 and Label172. It leaves the consultant and designer text

@@ -97,7 +97,7 @@ Partial Public Class maincad
     ''' therefore also runs its branch when it raises CheckedChanged. Stack values outside 1 to 4
     ''' only move the focus.
     ''' </summary>
-    Private Sub HandleReportTypeChanged(sender As Object, e As EventArgs) Handles Radio報告書１.CheckedChanged, Radio報告書３.CheckedChanged, Radio報告書２.CheckedChanged, Radio報告書４.CheckedChanged
+    Private Sub HandleReportTypeChanged(sender As Object, e As EventArgs) Handles ReportRadio1.CheckedChanged, ReportFormRadio.CheckedChanged, ReportRadio2.CheckedChanged, ReportRadio4.CheckedChanged
         Select Case sender.Stack
             Case 1
                 SharedState.HokokusyoBango = 1

@@ -19,8 +19,45 @@ Partial Class maincad
     Friend WithEvents Label42 As System.Windows.Forms.Label
     Friend WithEvents Label231 As System.Windows.Forms.Label
     Friend WithEvents DeteriorationPointsCheck3 As System.Windows.Forms.CheckBox
+    Friend WithEvents CheckDegradationPoints1 As System.Windows.Forms.CheckBox
+    Friend WithEvents CheckDegradationPoints2 As System.Windows.Forms.CheckBox
+    Friend WithEvents CheckDegradationPoints4 As System.Windows.Forms.CheckBox
+    Friend WithEvents CheckDegradationPoints5 As System.Windows.Forms.CheckBox
+    Friend WithEvents CheckDegradationPoints6 As System.Windows.Forms.CheckBox
+    Friend WithEvents CheckDegradationPoints7 As System.Windows.Forms.CheckBox
+    Friend WithEvents CheckDegradationPoints8 As System.Windows.Forms.CheckBox
+    Friend WithEvents CheckDegradationPoints9 As System.Windows.Forms.CheckBox
+    Friend WithEvents CheckDegradationPoints10 As System.Windows.Forms.CheckBox
+    Friend WithEvents CheckDegradationPoints11 As System.Windows.Forms.CheckBox
+    Friend WithEvents CheckDegradationPoints12 As System.Windows.Forms.CheckBox
+    Friend WithEvents CheckDegradationPoints13 As System.Windows.Forms.CheckBox
+    Friend WithEvents Label劣化点数 As System.Windows.Forms.Label
+    Friend WithEvents Label劣化計算 As System.Windows.Forms.Label
+    Friend WithEvents Label劣化計算値 As System.Windows.Forms.Label
     Friend WithEvents DeteriorationAtLeast10Check3 As System.Windows.Forms.CheckBox
+    Friend WithEvents CheckDegradation10OrAbove1 As System.Windows.Forms.CheckBox
+    Friend WithEvents CheckDegradation10OrAbove2 As System.Windows.Forms.CheckBox
+    Friend WithEvents CheckDegradation10OrAbove4 As System.Windows.Forms.CheckBox
+    Friend WithEvents CheckDegradation10OrAbove5 As System.Windows.Forms.CheckBox
+    Friend WithEvents CheckDegradation10OrAbove6 As System.Windows.Forms.CheckBox
+    Friend WithEvents CheckDegradation10OrAbove7 As System.Windows.Forms.CheckBox
+    Friend WithEvents CheckDegradation10OrAbove8 As System.Windows.Forms.CheckBox
+    Friend WithEvents CheckDegradation10OrAbove9 As System.Windows.Forms.CheckBox
+    Friend WithEvents CheckDegradation10OrAbove10 As System.Windows.Forms.CheckBox
+    Friend WithEvents CheckDegradation10OrAbove11 As System.Windows.Forms.CheckBox
+    Friend WithEvents CheckDegradation10OrAbove12 As System.Windows.Forms.CheckBox
+    Friend WithEvents CheckDegradation10OrAbove13 As System.Windows.Forms.CheckBox
+    Friend WithEvents LabelDegradationOrAboveTotal As System.Windows.Forms.Label
     Friend WithEvents DeteriorationUnder10Check3 As System.Windows.Forms.CheckBox
+    Friend WithEvents CheckDegradation10Under1 As System.Windows.Forms.CheckBox
+    Friend WithEvents CheckDegradation10Under2 As System.Windows.Forms.CheckBox
+    Friend WithEvents CheckDegradation10Under4 As System.Windows.Forms.CheckBox
+    Friend WithEvents CheckDegradation10Under5 As System.Windows.Forms.CheckBox
+    Friend WithEvents CheckDegradation10Under6 As System.Windows.Forms.CheckBox
+    Friend WithEvents CheckDegradation10Under7 As System.Windows.Forms.CheckBox
+    Friend WithEvents CheckDegradation10Under8 As System.Windows.Forms.CheckBox
+    Friend WithEvents CheckDegradation10Under9 As System.Windows.Forms.CheckBox
+    Friend WithEvents LabelDegradationUnderTotal As System.Windows.Forms.Label
     Friend WithEvents Label評点X As System.Windows.Forms.Label
     Friend WithEvents Label評点Y As System.Windows.Forms.Label
     Friend WithEvents Label評点表Y As System.Windows.Forms.Label

@@ -160,7 +160,7 @@ Partial Public Class maincad
 
     End Sub
 
-    Private Sub UpdateLoadDataMenuState(sender As Object, e As EventArgs) Handles バックＤＡＴＡ読込ToolStripMenuItem.MouseEnter
+    Private Sub UpdateLoadDataMenuState(sender As Object, e As EventArgs) Handles LoadBackupDataMenu.MouseEnter
         Dim strPath As String
         Dim strFileName As String
 

@@ -9,7 +9,7 @@ Partial Public Class maincad
 
         ' Every item is hidden first so items left over from a longer earlier list do not stay
         ' visible.
-        readHistoryToolStripMenuItem.Enabled = False
+        読込履歴ToolStripMenuItem.Enabled = False
         readHistory01ToolStripMenuItem.Visible = False
         readHistory02ToolStripMenuItem.Visible = False
         readHistory03ToolStripMenuItem.Visible = False
@@ -101,7 +101,7 @@ Partial Public Class maincad
             Next
             ' The clear item and the parent menu are shown only when at least one entry exists.
             clearReadHistoryToolStripMenuItem.Visible = True
-            readHistoryToolStripMenuItem.Enabled = True
+            読込履歴ToolStripMenuItem.Enabled = True
 
 
         End If
@@ -130,7 +130,7 @@ Partial Public Class maincad
         SharedState.KOJIFOLDACount = 0
 
         ' This is the same hidden state RefreshHistoryMenu produces for an empty list.
-        readHistoryToolStripMenuItem.Enabled = False
+        読込履歴ToolStripMenuItem.Enabled = False
         readHistory01ToolStripMenuItem.Visible = False
         readHistory02ToolStripMenuItem.Visible = False
         readHistory03ToolStripMenuItem.Visible = False
@@ -240,7 +240,7 @@ m_next1:
         Else
             ' With no history file the list stays empty, the count stays 0, and the menu is
             ' disabled.
-            readHistoryToolStripMenuItem.Enabled = False
+            読込履歴ToolStripMenuItem.Enabled = False
             Return
         End If
 

@@ -7,7 +7,7 @@ Partial Public Class maincad
     ''' <summary>
     ''' Left click opens a recent-file entry; right click removes it from the 20-slot history.
     ''' </summary>
-    Private Sub HandleRecentFileClick(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles 読込履歴01ToolStripMenuItem.MouseUp, 読込履歴02ToolStripMenuItem.MouseUp, 読込履歴03ToolStripMenuItem.MouseUp, 読込履歴04ToolStripMenuItem.MouseUp, 読込履歴05ToolStripMenuItem.MouseUp, 読込履歴06ToolStripMenuItem.MouseUp, 読込履歴07ToolStripMenuItem.MouseUp, 読込履歴08ToolStripMenuItem.MouseUp, 読込履歴09ToolStripMenuItem.MouseUp, 読込履歴10ToolStripMenuItem.MouseUp, 読込履歴11ToolStripMenuItem.MouseUp, 読込履歴12ToolStripMenuItem.MouseUp, 読込履歴13ToolStripMenuItem.MouseUp, 読込履歴14ToolStripMenuItem.MouseUp, 読込履歴15ToolStripMenuItem.MouseUp, 読込履歴16ToolStripMenuItem.MouseUp, 読込履歴17ToolStripMenuItem.MouseUp, 読込履歴18ToolStripMenuItem.MouseUp, 読込履歴19ToolStripMenuItem.MouseUp, 読込履歴20ToolStripMenuItem.MouseUp
+    Private Sub HandleRecentFileClick(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles readHistory01ToolStripMenuItem.MouseUp, readHistory02ToolStripMenuItem.MouseUp, readHistory03ToolStripMenuItem.MouseUp, readHistory04ToolStripMenuItem.MouseUp, readHistory05ToolStripMenuItem.MouseUp, readHistory06ToolStripMenuItem.MouseUp, readHistory07ToolStripMenuItem.MouseUp, readHistory08ToolStripMenuItem.MouseUp, readHistory09ToolStripMenuItem.MouseUp, readHistory10ToolStripMenuItem.MouseUp, readHistory11ToolStripMenuItem.MouseUp, readHistory12ToolStripMenuItem.MouseUp, readHistory13ToolStripMenuItem.MouseUp, readHistory14ToolStripMenuItem.MouseUp, readHistory15ToolStripMenuItem.MouseUp, readHistory16ToolStripMenuItem.MouseUp, readHistory17ToolStripMenuItem.MouseUp, readHistory18ToolStripMenuItem.MouseUp, readHistory19ToolStripMenuItem.MouseUp, readHistory20ToolStripMenuItem.MouseUp
         Dim index As Integer
         Dim count As Integer
         Dim remaining() As String
@@ -440,11 +440,11 @@ Partial Public Class maincad
     ''' <summary>
     ''' Focus returns to the panel so the combo stops receiving later keys and wheel turns.
     ''' </summary>
-    Private Sub FocusWallSpecPanel(ByVal sender As Object, ByVal e As System.EventArgs) Handles Combo壁仕設新１.MouseLeave, Combo壁仕設新２.MouseLeave, Combo壁仕設新３.MouseLeave
+    Private Sub FocusWallSpecPanel(ByVal sender As Object, ByVal e As System.EventArgs) Handles WallSpecCombo1.MouseLeave, WallSpecCombo2.MouseLeave, WallSpecCombo3.MouseLeave
         Me.ActiveControl = Panel壁仕様設定新
     End Sub
 
-    Private Sub FocusWallSpecPanelSecond(ByVal sender As Object, ByVal e As System.EventArgs) Handles Combo壁仕設新１.SelectedIndexChanged, Combo壁仕設新２.SelectedIndexChanged, Combo壁仕設新３.SelectedIndexChanged
+    Private Sub FocusWallSpecPanelSecond(ByVal sender As Object, ByVal e As System.EventArgs) Handles WallSpecCombo1.SelectedIndexChanged, WallSpecCombo2.SelectedIndexChanged, WallSpecCombo3.SelectedIndexChanged
         Me.ActiveControl = Panel壁仕様設定新
     End Sub
 

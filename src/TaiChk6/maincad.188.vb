@@ -196,7 +196,7 @@ Partial Public Class maincad
     ''' Derives an N-value for each storey from the beam-to-beam height and shows it in the
     ''' N-correction boxes.
     ''' </summary>
-    Private Sub UpdateStructuralNValues(sender As Object, e As EventArgs) Handles ButtonＮ値補正.Click
+    Private Sub UpdateStructuralNValues(sender As Object, e As EventArgs) Handles NValueCorrectionButton.Click
         ' This limit is checked on the first and second storeys whatever storey count is selected.
         If Val(BeamStoryHeightFirstFloorTextBox.Text) > 4 Or Val(BeamStoryHeightSecondFloorTextBox.Text) > 4 Then
             MessageBox.Show(Messages.KaidanMsg11(), Messages.CaptionKaidanMsg2(), MessageBoxButtons.OK, MessageBoxIcon.Exclamation, MessageBoxDefaultButton.Button1)

@@ -3,23 +3,23 @@ Partial Class maincad
     Inherits System.Windows.Forms.Form
 
     Friend WithEvents label363 As System.Windows.Forms.Label
-    Friend WithEvents numeric1FloorWallRatioAreaRight As System.Windows.Forms.NumericUpDown
-    Friend WithEvents numeric1FloorWallRatioAreaLeft As System.Windows.Forms.NumericUpDown
-    Friend WithEvents label1FloorWallRatioAreaBottom As System.Windows.Forms.Label
-    Friend WithEvents label1FloorWallRatioAreaTop As System.Windows.Forms.Label
+    Friend WithEvents Numeric１階壁率面積右 As System.Windows.Forms.NumericUpDown
+    Friend WithEvents Numeric１階壁率面積左 As System.Windows.Forms.NumericUpDown
+    Friend WithEvents Label１階壁率面積下 As System.Windows.Forms.Label
+    Friend WithEvents Label１階壁率面積上 As System.Windows.Forms.Label
     Friend WithEvents label364 As System.Windows.Forms.Label
     Friend WithEvents label365 As System.Windows.Forms.Label
-    Friend WithEvents numeric1FloorWallRatioAreaBottom As System.Windows.Forms.NumericUpDown
-    Friend WithEvents numeric1FloorWallRatioAreaTop As System.Windows.Forms.NumericUpDown
-    Friend WithEvents checkDeteriorationRounding As System.Windows.Forms.CheckBox
+    Friend WithEvents Numeric１階壁率面積下 As System.Windows.Forms.NumericUpDown
+    Friend WithEvents Numeric１階壁率面積上 As System.Windows.Forms.NumericUpDown
+    Friend WithEvents Check劣化切捨 As System.Windows.Forms.CheckBox
     Friend WithEvents columnMetalFittingCorrection1FloorToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
     Friend WithEvents disclaimerToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
     Friend WithEvents toolStripSeparator37 As System.Windows.Forms.ToolStripSeparator
-    Friend WithEvents selectAllTextToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
-    Friend WithEvents floorRigidityRangeBaseCoatToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
-    Friend WithEvents buttonDeteriorationDegreeDifference As System.Windows.Forms.Button
+    Friend WithEvents テキスト全選択ToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents 床剛性範囲下地塗ToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents Button劣化度差違 As System.Windows.Forms.Button
     Friend WithEvents toolStripSeparator43 As System.Windows.Forms.ToolStripSeparator
-    Friend WithEvents readHistoryToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents 読込履歴ToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
     Friend WithEvents readHistory01ToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
     Friend WithEvents readHistory02ToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
     Friend WithEvents readHistory03ToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
@@ -44,31 +44,35 @@ Partial Class maincad
     Friend WithEvents frameAndListToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
     Friend WithEvents startupFaultToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
     Friend WithEvents listBox7 As System.Windows.Forms.ListBox
-    Friend WithEvents radioButtonBoundaryLine As System.Windows.Forms.RadioButton
-    Friend WithEvents floorRigidityListToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents RadioButton境界線 As System.Windows.Forms.RadioButton
+    Friend WithEvents 床剛性一覧表ToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
     Friend WithEvents redFrameErrorToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
     Friend WithEvents dxfExportCurrentFloorToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
     Friend WithEvents dxfExportAllFloorsToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
     Friend WithEvents listBox8 As System.Windows.Forms.ListBox
     Friend WithEvents groupBox34 As System.Windows.Forms.GroupBox
-    Friend WithEvents textFoundationSample As System.Windows.Forms.TextBox
-    Friend WithEvents buttonFoundationSampleSave As System.Windows.Forms.Button
+    Friend WithEvents Text地盤基礎サンプル As System.Windows.Forms.TextBox
+    Friend WithEvents Button地盤サンプル保存 As System.Windows.Forms.Button
     Friend WithEvents label201 As System.Windows.Forms.Label
-    Friend WithEvents labelFoundationSpecDF As System.Windows.Forms.Label
-    Friend WithEvents buttonBraceStrengthCalculation As System.Windows.Forms.Button
+    Friend WithEvents Label基礎仕様DF As System.Windows.Forms.Label
+    Friend WithEvents Button筋かい耐力計算 As System.Windows.Forms.Button
 
-    Friend WithEvents wallSpecPrecisionWindowSweepToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
-    Friend WithEvents gridDisplayToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
-    Friend WithEvents auxiliaryLineExtensionToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
-    Friend WithEvents auxiliaryLineConnectionToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
-    Friend WithEvents radioJointGeneral21 As System.Windows.Forms.RadioButton
-    Friend WithEvents buttonStoryHeightRecall As System.Windows.Forms.Button
-    Friend WithEvents panelStoryHeightSettings As System.Windows.Forms.Panel
-    Friend WithEvents buttonStoryHeightSettings As System.Windows.Forms.Button
+    Friend WithEvents 壁仕様精密窓掃出ToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents グリッド表示ToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents 補助線延長ToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents 補助線連結ToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents Radio接合一般21 As System.Windows.Forms.RadioButton
+    Friend WithEvents Radio接合一般1 As System.Windows.Forms.RadioButton
+    Friend WithEvents Radio接合一般2 As System.Windows.Forms.RadioButton
+    Friend WithEvents Radio接合一般3 As System.Windows.Forms.RadioButton
+    Friend WithEvents Radio接合一般4 As System.Windows.Forms.RadioButton
+    Friend WithEvents Button階高呼出 As System.Windows.Forms.Button
+    Friend WithEvents Panel階高設定 As System.Windows.Forms.Panel
+    Friend WithEvents Button階高設定 As System.Windows.Forms.Button
     Friend WithEvents groupBox56 As System.Windows.Forms.GroupBox
-    Friend WithEvents buttonInterJoistSpanCalculation As System.Windows.Forms.Button
+    Friend WithEvents Button横架材間計算 As System.Windows.Forms.Button
     Friend WithEvents groupBox58 As System.Windows.Forms.GroupBox
-    Friend WithEvents textFraming3Floor As System.Windows.Forms.TextBox
+    Friend WithEvents Text横架３階 As System.Windows.Forms.TextBox
     Friend WithEvents label370 As System.Windows.Forms.Label
     Friend WithEvents label366 As System.Windows.Forms.Label
 End Class

@@ -53,7 +53,10 @@ Partial Class maincad
     Friend WithEvents ToolStripSeparator28 As System.Windows.Forms.ToolStripSeparator
     Friend WithEvents Label378 As System.Windows.Forms.Label
     Friend WithEvents Radio必耐略算偏心2 As System.Windows.Forms.RadioButton
+    Friend WithEvents Radio必耐基準施行 As System.Windows.Forms.RadioButton
+    Friend WithEvents Radio必耐略算偏心1 As System.Windows.Forms.RadioButton
     Friend WithEvents Radio必耐精算重量 As System.Windows.Forms.RadioButton
+    Friend WithEvents Button基準施行床荷重 As System.Windows.Forms.Button
     Friend WithEvents TabPage10 As System.Windows.Forms.TabPage
     Friend WithEvents TabPage11 As System.Windows.Forms.TabPage
     Friend WithEvents JointPrecision3FloorRadio21 As System.Windows.Forms.RadioButton

@@ -2,67 +2,67 @@ Namespace TaiChk6
 Partial Class maincad
     Inherits System.Windows.Forms.Form
 
-    Friend WithEvents textSolarPLoad2 As System.Windows.Forms.TextBox
-    Friend WithEvents textSolarPWeight2 As System.Windows.Forms.TextBox
+    Friend WithEvents Text太陽Ｐ荷重2 As System.Windows.Forms.TextBox
+    Friend WithEvents Text太陽Ｐ重量2 As System.Windows.Forms.TextBox
     Friend WithEvents label415 As System.Windows.Forms.Label
     Friend WithEvents label416 As System.Windows.Forms.Label
     Friend WithEvents label417 As System.Windows.Forms.Label
     Friend WithEvents label418 As System.Windows.Forms.Label
-    Friend WithEvents textRoofLiveLoad2 As System.Windows.Forms.TextBox
+    Friend WithEvents Text屋根積載2 As System.Windows.Forms.TextBox
     Friend WithEvents label419 As System.Windows.Forms.Label
     Friend WithEvents groupBox65 As System.Windows.Forms.GroupBox
-    Friend WithEvents textAtticSeismicWeight2 As System.Windows.Forms.TextBox
-    Friend WithEvents textAtticSeismicLive2 As System.Windows.Forms.TextBox
-    Friend WithEvents buttonAtticAreaCalc2 As System.Windows.Forms.Button
-    Friend WithEvents buttonAtticWeightCalc2 As System.Windows.Forms.Button
-    Friend WithEvents textAtticArea2 As System.Windows.Forms.TextBox
+    Friend WithEvents Text小屋裏地震時重量2 As System.Windows.Forms.TextBox
+    Friend WithEvents Text小屋裏地震時積載2 As System.Windows.Forms.TextBox
+    Friend WithEvents Button小屋裏面積計算2 As System.Windows.Forms.Button
+    Friend WithEvents Button小屋裏重量計算2 As System.Windows.Forms.Button
+    Friend WithEvents Text小屋裏面積2 As System.Windows.Forms.TextBox
     Friend WithEvents label420 As System.Windows.Forms.Label
-    Friend WithEvents textAtticLive2 As System.Windows.Forms.TextBox
+    Friend WithEvents Text小屋裏積載2 As System.Windows.Forms.TextBox
     Friend WithEvents label421 As System.Windows.Forms.Label
-    Friend WithEvents textAtticLoad2 As System.Windows.Forms.TextBox
-    Friend WithEvents textAtticWeight2 As System.Windows.Forms.TextBox
+    Friend WithEvents Text小屋裏荷重2 As System.Windows.Forms.TextBox
+    Friend WithEvents Text小屋裏重量2 As System.Windows.Forms.TextBox
     Friend WithEvents label422 As System.Windows.Forms.Label
     Friend WithEvents label423 As System.Windows.Forms.Label
     Friend WithEvents label424 As System.Windows.Forms.Label
-    Friend WithEvents textRoofAdoptedWeight2 As System.Windows.Forms.TextBox
-    Friend WithEvents textRoofFinishWeight21 As System.Windows.Forms.TextBox
-    Friend WithEvents textRoofPitchFactor2 As System.Windows.Forms.TextBox
+    Friend WithEvents Text屋根採用重量2 As System.Windows.Forms.TextBox
+    Friend WithEvents Text屋根仕上重量21 As System.Windows.Forms.TextBox
+    Friend WithEvents Text屋根勾配係数2 As System.Windows.Forms.TextBox
     Friend WithEvents label425 As System.Windows.Forms.Label
     Friend WithEvents label426 As System.Windows.Forms.Label
     Friend WithEvents label427 As System.Windows.Forms.Label
     Friend WithEvents label428 As System.Windows.Forms.Label
-    Friend WithEvents textRoofFinishWeight23 As System.Windows.Forms.TextBox
-    Friend WithEvents textRoofFinishWeight22 As System.Windows.Forms.TextBox
+    Friend WithEvents Text屋根仕上重量23 As System.Windows.Forms.TextBox
+    Friend WithEvents Text屋根仕上重量22 As System.Windows.Forms.TextBox
     Friend WithEvents label429 As System.Windows.Forms.Label
     Friend WithEvents label430 As System.Windows.Forms.Label
     Friend WithEvents label431 As System.Windows.Forms.Label
     Friend WithEvents label432 As System.Windows.Forms.Label
-    Friend WithEvents textEavesProjectionFactor2 As System.Windows.Forms.TextBox
-    Friend WithEvents textRoofUnitWeight2 As System.Windows.Forms.TextBox
-    Friend WithEvents buttonRoofUnitWeightCalc2 As System.Windows.Forms.Button
-    Friend WithEvents buttonRoofWeightCalc2 As System.Windows.Forms.Button
-    Friend WithEvents buttonRoofAreaCalc2 As System.Windows.Forms.Button
-    Friend WithEvents textRoofWeight2 As System.Windows.Forms.TextBox
-    Friend WithEvents textRoofArea2 As System.Windows.Forms.TextBox
+    Friend WithEvents Text軒の出係数2 As System.Windows.Forms.TextBox
+    Friend WithEvents Text屋根単位重量2 As System.Windows.Forms.TextBox
+    Friend WithEvents Button屋根単位重量計算2 As System.Windows.Forms.Button
+    Friend WithEvents Button屋根重量計算2 As System.Windows.Forms.Button
+    Friend WithEvents Button屋根面積計算2 As System.Windows.Forms.Button
+    Friend WithEvents Text屋根重量2 As System.Windows.Forms.TextBox
+    Friend WithEvents Text屋根面積2 As System.Windows.Forms.TextBox
     Friend WithEvents groupBox66 As System.Windows.Forms.GroupBox
-    Friend WithEvents buttonRoofPitchCalc2 As System.Windows.Forms.Button
-    Friend WithEvents labelRoofPitch2 As System.Windows.Forms.Label
-    Friend WithEvents textRoofPitch2 As System.Windows.Forms.TextBox
-    Friend WithEvents radioRoofPitch20 As System.Windows.Forms.RadioButton
-    Friend WithEvents radioRoofPitch21 As System.Windows.Forms.RadioButton
+    Friend WithEvents Button屋根勾配計算2 As System.Windows.Forms.Button
+    Friend WithEvents Label屋根勾配2 As System.Windows.Forms.Label
+    Friend WithEvents Text屋根勾配2 As System.Windows.Forms.TextBox
+    Friend WithEvents Radio屋根勾配20 As System.Windows.Forms.RadioButton
+    Friend WithEvents Radio屋根勾配21 As System.Windows.Forms.RadioButton
     Friend WithEvents groupBox67 As System.Windows.Forms.GroupBox
-    Friend WithEvents labelEavesProjection2 As System.Windows.Forms.Label
-    Friend WithEvents textEavesProjection2 As System.Windows.Forms.TextBox
-    Friend WithEvents buttonDetailBuildingSideCalc2 As System.Windows.Forms.Button
-    Friend WithEvents radioEavesProjection20 As System.Windows.Forms.RadioButton
-    Friend WithEvents radioEavesProjection21 As System.Windows.Forms.RadioButton
+    Friend WithEvents Label軒の出2 As System.Windows.Forms.Label
+    Friend WithEvents Text軒の出2 As System.Windows.Forms.TextBox
+    Friend WithEvents Button詳細建物辺長計算2 As System.Windows.Forms.Button
+    Friend WithEvents Radio軒の出20 As System.Windows.Forms.RadioButton
+    Friend WithEvents Radio軒の出21 As System.Windows.Forms.RadioButton
     Friend WithEvents groupBox68 As System.Windows.Forms.GroupBox
-    Friend WithEvents textRoofFinish20 As System.Windows.Forms.TextBox
-    Friend WithEvents radioRoofFinish20 As System.Windows.Forms.RadioButton
-    Friend WithEvents radioRoofFinish24 As System.Windows.Forms.RadioButton
-    Friend WithEvents radioRoofFinish23 As System.Windows.Forms.RadioButton
-    Friend WithEvents radioRoofFinish22 As System.Windows.Forms.RadioButton
-    Friend WithEvents radioRoofFinish21 As System.Windows.Forms.RadioButton
+    Friend WithEvents Text屋根仕上20 As System.Windows.Forms.TextBox
+    Friend WithEvents Radio屋根仕上20 As System.Windows.Forms.RadioButton
+    Friend WithEvents Radio屋根仕上24 As System.Windows.Forms.RadioButton
+    Friend WithEvents Radio屋根仕上23 As System.Windows.Forms.RadioButton
+    Friend WithEvents Radio屋根仕上22 As System.Windows.Forms.RadioButton
+    Friend WithEvents Radio屋根仕上21 As System.Windows.Forms.RadioButton
     Friend WithEvents label433 As System.Windows.Forms.Label
     Friend WithEvents label434 As System.Windows.Forms.Label
     Friend WithEvents shapeContainer15 As Microsoft.VisualBasic.PowerPacks.ShapeContainer
@@ -76,28 +76,28 @@ Partial Class maincad
     Friend WithEvents lineShape230 As Microsoft.VisualBasic.PowerPacks.LineShape
     Friend WithEvents lineShape231 As Microsoft.VisualBasic.PowerPacks.LineShape
     Friend WithEvents lineShape232 As Microsoft.VisualBasic.PowerPacks.LineShape
-    Friend WithEvents groupRoofWeight1 As System.Windows.Forms.GroupBox
+    Friend WithEvents Group屋根重量1 As System.Windows.Forms.GroupBox
     Friend WithEvents label876 As System.Windows.Forms.Label
-    Friend WithEvents buttonGroundBearingRegister2 As System.Windows.Forms.Button
+    Friend WithEvents Button地耐力登録2 As System.Windows.Forms.Button
     Friend WithEvents label820 As System.Windows.Forms.Label
-    Friend WithEvents labelSecondFloorArea As System.Windows.Forms.Label
-    Friend WithEvents textRoofFloorArea1 As System.Windows.Forms.TextBox
-    Friend WithEvents textRoofUnitWeight11 As System.Windows.Forms.TextBox
+    Friend WithEvents Label2階面積 As System.Windows.Forms.Label
+    Friend WithEvents Text屋根床面積1 As System.Windows.Forms.TextBox
+    Friend WithEvents Text屋根単位重量11 As System.Windows.Forms.TextBox
     Friend WithEvents label435 As System.Windows.Forms.Label
-    Friend WithEvents groupDetailBuildingSide1 As System.Windows.Forms.GroupBox
+    Friend WithEvents Group詳細建物辺長1 As System.Windows.Forms.GroupBox
     Friend WithEvents label786 As System.Windows.Forms.Label
     Friend WithEvents label782 As System.Windows.Forms.Label
-    Friend WithEvents textDetailBuildingLongSide1 As System.Windows.Forms.TextBox
-    Friend WithEvents textDetailBuildingShortSide1 As System.Windows.Forms.TextBox
-    Friend WithEvents checkUncalculated As System.Windows.Forms.CheckBox
+    Friend WithEvents Text詳細建物長辺長1 As System.Windows.Forms.TextBox
+    Friend WithEvents Text詳細建物短辺長1 As System.Windows.Forms.TextBox
+    Friend WithEvents Check未計算 As System.Windows.Forms.CheckBox
     Friend WithEvents label436 As System.Windows.Forms.Label
-    Friend WithEvents textRoofFinishWeight14 As System.Windows.Forms.TextBox
-    Friend WithEvents textRoofArea01 As System.Windows.Forms.TextBox
-    Friend WithEvents buttonRoofSnowCalc1 As System.Windows.Forms.Button
-    Friend WithEvents textRoofSeismicWeight1 As System.Windows.Forms.TextBox
-    Friend WithEvents textRoofSeismicUnitWeight1 As System.Windows.Forms.TextBox
+    Friend WithEvents Text屋根仕上重量14 As System.Windows.Forms.TextBox
+    Friend WithEvents Text屋根面積01 As System.Windows.Forms.TextBox
+    Friend WithEvents Button屋根積雪計算1 As System.Windows.Forms.Button
+    Friend WithEvents Text屋根地震時重量1 As System.Windows.Forms.TextBox
+    Friend WithEvents Text屋根地震時単位重量1 As System.Windows.Forms.TextBox
     Friend WithEvents label437 As System.Windows.Forms.Label
-    Friend WithEvents textRoofSeismicLive1 As System.Windows.Forms.TextBox
-    Friend WithEvents textRoofFinishWeight15 As System.Windows.Forms.TextBox
+    Friend WithEvents Text屋根地震時積載1 As System.Windows.Forms.TextBox
+    Friend WithEvents Text屋根仕上重量15 As System.Windows.Forms.TextBox
 End Class
 End Namespace

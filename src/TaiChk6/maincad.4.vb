@@ -63,7 +63,7 @@ Partial Public Class maincad
     Friend WithEvents DeteriorationBelow10Check10 As System.Windows.Forms.CheckBox
     Friend WithEvents サブパネルToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
     Friend WithEvents サブパネルButton As System.Windows.Forms.Button
-    Friend WithEvents Button壁仕設新クリア As System.Windows.Forms.Button
+    Friend WithEvents WallSpecNewClearButton As System.Windows.Forms.Button
     Friend WithEvents GroupBox37 As System.Windows.Forms.GroupBox
     Friend WithEvents Button他転記1 As System.Windows.Forms.Button
     Friend WithEvents Button75転記1 As System.Windows.Forms.Button

@@ -11,8 +11,28 @@ Partial Class maincad
     Friend WithEvents Label1 As System.Windows.Forms.Label
     Friend WithEvents Check軟弱地盤 As System.Windows.Forms.CheckBox
     Friend WithEvents Group上部構造評点一般 As System.Windows.Forms.GroupBox
+    Friend WithEvents Button評点再計算 As System.Windows.Forms.Button
     Friend WithEvents GroupBox22 As System.Windows.Forms.GroupBox
     Friend WithEvents Group必要耐力一般 As System.Windows.Forms.GroupBox
+    Friend WithEvents Label必K1 As System.Windows.Forms.Label
+    Friend WithEvents Label必K1数値 As System.Windows.Forms.Label
+    Friend WithEvents Label必K2 As System.Windows.Forms.Label
+    Friend WithEvents Label必K2数値 As System.Windows.Forms.Label
+    Friend WithEvents Label必K3 As System.Windows.Forms.Label
+    Friend WithEvents Label必K3数値 As System.Windows.Forms.Label
+    Friend WithEvents Label必K4 As System.Windows.Forms.Label
+    Friend WithEvents Label必K4数値 As System.Windows.Forms.Label
+    Friend WithEvents Label必K5 As System.Windows.Forms.Label
+    Friend WithEvents Label必K5数値 As System.Windows.Forms.Label
+    Friend WithEvents Label必K6 As System.Windows.Forms.Label
+    Friend WithEvents Label必K6数値 As System.Windows.Forms.Label
+    Friend WithEvents Label必Rf1 As System.Windows.Forms.Label
+    Friend WithEvents Label必Rf1数値 As System.Windows.Forms.Label
+    Friend WithEvents Label必Rf2 As System.Windows.Forms.Label
+    Friend WithEvents Label必Rf2数値 As System.Windows.Forms.Label
+    Friend WithEvents Label必耐地域 As System.Windows.Forms.Label
+    Friend WithEvents Label必耐軟弱地 As System.Windows.Forms.Label
+    Friend WithEvents Label必耐非木割 As System.Windows.Forms.Label
     Friend WithEvents Group切り上げ As System.Windows.Forms.GroupBox
     Friend WithEvents GroupBox19 As System.Windows.Forms.GroupBox
     Friend WithEvents GroupBox17 As System.Windows.Forms.GroupBox

@@ -36,36 +36,43 @@ Partial Class maincad
     Friend WithEvents Label評2階Y判定 As System.Windows.Forms.Label
     Friend WithEvents Label評2階X判定 As System.Windows.Forms.Label
     Friend WithEvents Label評3階Y判定 As System.Windows.Forms.Label
+    Friend WithEvents Label評3階X判定 As System.Windows.Forms.Label
     Friend WithEvents Label評1階Y点 As System.Windows.Forms.Label
     Friend WithEvents Label評1階X点 As System.Windows.Forms.Label
     Friend WithEvents Label評2階Y点 As System.Windows.Forms.Label
     Friend WithEvents Label評2階X点 As System.Windows.Forms.Label
     Friend WithEvents Label評3階Y点 As System.Windows.Forms.Label
+    Friend WithEvents Label評3階X点 As System.Windows.Forms.Label
     Friend WithEvents Label評1階YQr As System.Windows.Forms.Label
     Friend WithEvents Label評1階XQr As System.Windows.Forms.Label
     Friend WithEvents Label評2階YQr As System.Windows.Forms.Label
     Friend WithEvents Label評2階XQr As System.Windows.Forms.Label
     Friend WithEvents Label評3階YQr As System.Windows.Forms.Label
+    Friend WithEvents Label評3階XQr As System.Windows.Forms.Label
     Friend WithEvents Label評1階YPd As System.Windows.Forms.Label
     Friend WithEvents Label評1階XPd As System.Windows.Forms.Label
     Friend WithEvents Label評2階YPd As System.Windows.Forms.Label
     Friend WithEvents Label評2階XPd As System.Windows.Forms.Label
     Friend WithEvents Label評3階YPd As System.Windows.Forms.Label
+    Friend WithEvents Label評3階XPd As System.Windows.Forms.Label
     Friend WithEvents Label評1階YD As System.Windows.Forms.Label
     Friend WithEvents Label評1階XD As System.Windows.Forms.Label
     Friend WithEvents Label評2階YD As System.Windows.Forms.Label
     Friend WithEvents Label評2階XD As System.Windows.Forms.Label
     Friend WithEvents Label評3階YD As System.Windows.Forms.Label
+    Friend WithEvents Label評3階XD As System.Windows.Forms.Label
     Friend WithEvents Label評1階YE As System.Windows.Forms.Label
     Friend WithEvents Label評1階XE As System.Windows.Forms.Label
     Friend WithEvents Label評2階YE As System.Windows.Forms.Label
     Friend WithEvents Label評2階XE As System.Windows.Forms.Label
     Friend WithEvents Label評3階YE As System.Windows.Forms.Label
+    Friend WithEvents Label評3階XE As System.Windows.Forms.Label
     Friend WithEvents Label評1階YP As System.Windows.Forms.Label
     Friend WithEvents Label評1階XP As System.Windows.Forms.Label
     Friend WithEvents Label評2階YP As System.Windows.Forms.Label
     Friend WithEvents Label評2階XP As System.Windows.Forms.Label
     Friend WithEvents Label評3階YP As System.Windows.Forms.Label
+    Friend WithEvents Label評3階XP As System.Windows.Forms.Label
     Friend WithEvents Group上部構造評点精密 As System.Windows.Forms.GroupBox
     Friend WithEvents Label精評1階Y判定 As System.Windows.Forms.Label
     Friend WithEvents Label精評1階X判定 As System.Windows.Forms.Label

@@ -316,11 +316,11 @@ Partial Public Class maincad
             LabelRequired2FFloor.Text = Format(SharedState.SumYukaMenseki(2), Messages.ieo())
             LabelRequired3FFloor.Text = Format(SharedState.SumYukaMenseki(3), Messages.ieo())
         End If
-        LabelRequired1FRequiredCoef.Text = Format(SharedState.HituyoTAK(1), Messages.ieo())
+        Label必１階必耐係.Text = Format(SharedState.HituyoTAK(1), Messages.ieo())
         LabelRequired2FRequiredCoef.Text = Format(SharedState.HituyoTAK(2), Messages.ieo())
         LabelRequired3FRequiredCoef.Text = Format(SharedState.HituyoTAK(3), Messages.ieo())
 
-        LabelRequired1FProductCoef.Text = Format(SharedState.SekisetuTairyoku, Messages.ieo())
+        Label必１階積耐係.Text = Format(SharedState.SekisetuTairyoku, Messages.ieo())
         LabelRequired2FProductCoef.Text = Format(SharedState.SekisetuTairyoku, Messages.ieo())
         LabelRequired3FProductCoef.Text = Format(SharedState.SekisetuTairyoku, Messages.ieo())
 

@@ -67,6 +67,23 @@ Partial Class maincad
     Friend WithEvents RequiredFloor3 As System.Windows.Forms.Label
     Friend WithEvents RequiredFloor2 As System.Windows.Forms.Label
     Friend WithEvents RequiredFloor1 As System.Windows.Forms.Label
+    Friend WithEvents LabelRequired1FFloor As System.Windows.Forms.Label
+    Friend WithEvents Label必１階積耐係 As System.Windows.Forms.Label
+    Friend WithEvents LabelRequired1FQr As System.Windows.Forms.Label
+    Friend WithEvents Label必１階必耐係 As System.Windows.Forms.Label
+    Friend WithEvents Label必１階形割 As System.Windows.Forms.Label
+    Friend WithEvents LabelRequired2FFloor As System.Windows.Forms.Label
+    Friend WithEvents LabelRequired2FProductCoef As System.Windows.Forms.Label
+    Friend WithEvents LabelRequired2FQr As System.Windows.Forms.Label
+    Friend WithEvents LabelRequired2FRequiredCoef As System.Windows.Forms.Label
+    Friend WithEvents LabelRequired2FShapeRatio As System.Windows.Forms.Label
+    Friend WithEvents LabelRequired3FFloor As System.Windows.Forms.Label
+    Friend WithEvents LabelRequired3FProductCoef As System.Windows.Forms.Label
+    Friend WithEvents LabelRequired3FQr As System.Windows.Forms.Label
+    Friend WithEvents LabelRequired3FRequiredCoef As System.Windows.Forms.Label
+    Friend WithEvents LabelRequired3FShapeRatio As System.Windows.Forms.Label
+    Friend WithEvents LabelRequired2F As System.Windows.Forms.Label
+    Friend WithEvents LabelRequired3F As System.Windows.Forms.Label
     Friend WithEvents Label77 As System.Windows.Forms.Label
     Friend WithEvents Label78 As System.Windows.Forms.Label
     Friend WithEvents Label79 As System.Windows.Forms.Label

@@ -68,6 +68,9 @@ Partial Class maincad
     Friend WithEvents LineShape137 As Microsoft.VisualBasic.PowerPacks.LineShape
     Friend WithEvents Label181 As System.Windows.Forms.Label
     Friend WithEvents Label158 As System.Windows.Forms.Label
+    Friend WithEvents Label150 As System.Windows.Forms.Label
+    Friend WithEvents Label54 As System.Windows.Forms.Label
+    Friend WithEvents Label55 As System.Windows.Forms.Label
     Friend WithEvents GroundBadRadio3 As System.Windows.Forms.RadioButton
     Friend WithEvents GroundBadRadio2 As System.Windows.Forms.RadioButton
     Friend WithEvents GroundBadRadio1 As System.Windows.Forms.RadioButton

@@ -64,13 +64,13 @@ Partial Class maincad
     Friend WithEvents ToolStripSeparator12 As System.Windows.Forms.ToolStripSeparator
     Friend WithEvents 原点移動ToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
     Friend WithEvents 移動するToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
-    Friend WithEvents AllDataMenu As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents 全ＤＡＴＡToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
     Friend WithEvents 表示階ToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
     Friend WithEvents 前に戻すToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
     Friend WithEvents MoveTwoPointsMenu As System.Windows.Forms.ToolStripMenuItem
     Friend WithEvents MoveItemTwoMenu As System.Windows.Forms.ToolStripMenuItem
-    Friend WithEvents AllDataTwoMenu As System.Windows.Forms.ToolStripMenuItem
-    Friend WithEvents FloorViewTwoMenu As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents 全ＤＡＴＡ２ToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents 表示階２ToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
     Friend WithEvents UndoTwoMenu As System.Windows.Forms.ToolStripMenuItem
     Friend WithEvents ToolStripSeparator13 As System.Windows.Forms.ToolStripSeparator
 End Class

@@ -95,7 +95,6 @@ Partial Public Class maincad
     Private _markerSlots(3) As Object
     Private _overlaySlots(3) As Object
     Private _tagSlots(3) As Object
-    Private _isCalculating2 As Boolean = False
     ''' <summary>
     ''' WithEvents lets methods attach to this process's events with Handles; the Process object is
     ''' created along with the form.
