@@ -259,7 +259,7 @@ L1:
     End Sub
 
 
-    Private Sub FilterKeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles Text内面材要素高.KeyPress, Text外面材要素高.KeyPress, Text壁内法高.KeyPress, Text制震金具2.KeyPress, Text制震金具3.KeyPress, Text回転角度.KeyPress, Text物置高.KeyPress, TextＸ座標基準.KeyPress, TextＸ座標オフセット.KeyPress, TextＹ座標基準.KeyPress, TextＹ座標オフセット.KeyPress, TextXDirectionLength.KeyPress, TextYDirectionLength.KeyPress, Text斜め軸長.KeyPress, TextXDirectionChange.KeyPress, TextYDirectionChange.KeyPress, Text斜め軸増減.KeyPress
+    Private Sub FilterKeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles Text内面材要素高.KeyPress, Text外面材要素高.KeyPress, Text壁内法高.KeyPress, Text制震金具2.KeyPress, Text制震金具3.KeyPress, Text回転角度.KeyPress, Text物置高.KeyPress, TextXCoordBase.KeyPress, TextXCoordOffset.KeyPress, TextYCoordBase.KeyPress, TextYCoordOffset.KeyPress, TextXDirectionLength.KeyPress, TextYDirectionLength.KeyPress, Text斜め軸長.KeyPress, TextXDirectionChange.KeyPress, TextYDirectionChange.KeyPress, Text斜め軸増減.KeyPress
         ' Any character outside KeyMin..KeyMax that is not one of the three allowed keys is
         ' discarded. Setting Handled stops it from reaching the box.
         If (CStr(e.KeyChar) < Messages.KeyMin() Or CStr(e.KeyChar) > Messages.KeyMax()) And CStr(e.KeyChar) <> Messages.AllowedKey1() And CStr(e.KeyChar) <> Messages.AllowedKey2() And CStr(e.KeyChar) <> Messages.AllowedKey3() Then

@@ -749,10 +749,10 @@ Partial Public Class kankyo
     '許可されていない文字の入力禁止
     Private Sub RestrictKeyInput(ByVal sender As System.Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles Text作図誤差.KeyPress, Text吸着距離.KeyPress, Textグリッド寸法.KeyPress,
                                                                                               Text表示座標.KeyPress, Text自動保存時間.KeyPress,
-                                                                                              Text剛低略２Ｙ.KeyPress, Text剛低略２Ｘ.KeyPress,
-                                                                                              Text剛低略３Ｙ.KeyPress, Text剛低略３Ｘ.KeyPress,
-                                                                                              Text剛低基２Ｙ.KeyPress, Text剛低基２Ｘ.KeyPress,
-                                                                                              Text剛低基３Ｙ.KeyPress, Text剛低基３Ｘ.KeyPress,
+                                                                                              RigidLow2YTextBox.KeyPress, RigidLow2XTextBox.KeyPress,
+                                                                                              RigidLow3YTextBox.KeyPress, RigidLow3XTextBox.KeyPress,
+                                                                                              RigidBase2YTextBox.KeyPress, RigidBase2XTextBox.KeyPress,
+                                                                                              RigidBase3YTextBox.KeyPress, RigidBase3XTextBox.KeyPress,
                                                                                               Text斜め壁誤差.KeyPress
 
         ' A key is dropped only when it lies outside the range from Messages.П() to Messages.hrp()

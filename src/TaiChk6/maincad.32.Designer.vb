@@ -7,79 +7,6 @@ Partial Class maincad
         Me._components = New System.ComponentModel.Container()
         Dim radioSetPanel1 As New System.Windows.Forms.Panel()
         Dim radioSetPanel2 As New System.Windows.Forms.Panel()
-        Dim radioSetPanel3 As New System.Windows.Forms.Panel()
-        Dim radioSetPanel4 As New System.Windows.Forms.Panel()
-        Dim radioSetPanel5 As New System.Windows.Forms.Panel()
-        Dim radioSetPanel6 As New System.Windows.Forms.Panel()
-        Dim radioSetPanel7 As New System.Windows.Forms.Panel()
-        Dim radioSetPanel8 As New System.Windows.Forms.Panel()
-        Dim radioSetPanel9 As New System.Windows.Forms.Panel()
-        Dim radioSetPanel10 As New System.Windows.Forms.Panel()
-        Dim radioSetPanel11 As New System.Windows.Forms.Panel()
-        Dim radioSetPanel12 As New System.Windows.Forms.Panel()
-        Dim radioSetPanel13 As New System.Windows.Forms.Panel()
-        Dim radioSetPanel14 As New System.Windows.Forms.Panel()
-        Dim radioSetPanel15 As New System.Windows.Forms.Panel()
-        Dim radioSetPanel16 As New System.Windows.Forms.Panel()
-        Dim radioSetPanel17 As New System.Windows.Forms.Panel()
-        Dim radioSetPanel18 As New System.Windows.Forms.Panel()
-        Dim radioSetPanel19 As New System.Windows.Forms.Panel()
-        Dim radioSetPanel20 As New System.Windows.Forms.Panel()
-        Dim radioSetPanel21 As New System.Windows.Forms.Panel()
-        Dim radioSetPanel22 As New System.Windows.Forms.Panel()
-        Dim radioSetPanel23 As New System.Windows.Forms.Panel()
-        Dim radioSetPanel24 As New System.Windows.Forms.Panel()
-        Dim radioSetPanel25 As New System.Windows.Forms.Panel()
-        Dim radioSetPanel26 As New System.Windows.Forms.Panel()
-        Dim radioSetPanel27 As New System.Windows.Forms.Panel()
-        Dim radioSetPanel28 As New System.Windows.Forms.Panel()
-        Dim radioSetPanel29 As New System.Windows.Forms.Panel()
-        Dim radioSetPanel30 As New System.Windows.Forms.Panel()
-        Dim radioSetPanel31 As New System.Windows.Forms.Panel()
-        Dim radioSetPanel32 As New System.Windows.Forms.Panel()
-        Dim radioSetPanel33 As New System.Windows.Forms.Panel()
-        Dim radioSetPanel34 As New System.Windows.Forms.Panel()
-        Dim radioSetPanel35 As New System.Windows.Forms.Panel()
-        Dim radioSetPanel36 As New System.Windows.Forms.Panel()
-        Dim radioSetPanel37 As New System.Windows.Forms.Panel()
-        Dim radioSetPanel38 As New System.Windows.Forms.Panel()
-        Dim radioSetPanel39 As New System.Windows.Forms.Panel()
-        Dim radioSetPanel40 As New System.Windows.Forms.Panel()
-        Dim radioSetPanel41 As New System.Windows.Forms.Panel()
-        Dim radioSetPanel42 As New System.Windows.Forms.Panel()
-        Dim radioSetPanel43 As New System.Windows.Forms.Panel()
-        Dim radioSetPanel44 As New System.Windows.Forms.Panel()
-        Dim radioSetPanel45 As New System.Windows.Forms.Panel()
-        Dim radioSetPanel46 As New System.Windows.Forms.Panel()
-        Dim radioSetPanel47 As New System.Windows.Forms.Panel()
-        Dim radioSetPanel48 As New System.Windows.Forms.Panel()
-        Dim radioSetPanel49 As New System.Windows.Forms.Panel()
-        Dim radioSetPanel50 As New System.Windows.Forms.Panel()
-        Dim radioSetPanel51 As New System.Windows.Forms.Panel()
-        Dim radioSetPanel52 As New System.Windows.Forms.Panel()
-        Dim radioSetPanel53 As New System.Windows.Forms.Panel()
-        Dim radioSetPanel54 As New System.Windows.Forms.Panel()
-        Dim radioSetPanel55 As New System.Windows.Forms.Panel()
-        Dim radioSetPanel56 As New System.Windows.Forms.Panel()
-        Dim radioSetPanel57 As New System.Windows.Forms.Panel()
-        Dim radioSetPanel58 As New System.Windows.Forms.Panel()
-        Dim radioSetPanel59 As New System.Windows.Forms.Panel()
-        Dim radioSetPanel60 As New System.Windows.Forms.Panel()
-        Dim radioSetPanel61 As New System.Windows.Forms.Panel()
-        Dim radioSetPanel62 As New System.Windows.Forms.Panel()
-        Dim radioSetPanel63 As New System.Windows.Forms.Panel()
-        Dim radioSetPanel64 As New System.Windows.Forms.Panel()
-        Dim radioSetPanel65 As New System.Windows.Forms.Panel()
-        Dim radioSetPanel66 As New System.Windows.Forms.Panel()
-        Dim radioSetPanel67 As New System.Windows.Forms.Panel()
-        Dim radioSetPanel68 As New System.Windows.Forms.Panel()
-        Dim radioSetPanel69 As New System.Windows.Forms.Panel()
-        Dim radioSetPanel70 As New System.Windows.Forms.Panel()
-        Dim radioSetPanel71 As New System.Windows.Forms.Panel()
-        Dim radioSetPanel72 As New System.Windows.Forms.Panel()
-        Dim radioSetPanel73 As New System.Windows.Forms.Panel()
-        Dim radioSetPanel74 As New System.Windows.Forms.Panel()
-        Dim radioSetPanel75 As New System.Windows.Forms.Panel()
         Me.RadioButton特殊S = New System.Windows.Forms.RadioButton()
         Me.RadioButton特殊R = New System.Windows.Forms.RadioButton()
         Me.RadioButton特殊Q = New System.Windows.Forms.RadioButton()
@@ -3231,7 +3158,7 @@ Partial Class maincad
         Me.編集ToolStripMenuItem.DropDownItems.AddRange(New System.Windows.Forms.ToolStripItem() {Me.戻るToolStripMenuItem, Me.選択解除ToolStripMenuItem, Me.属性編集ToolStripMenuItem, Me.ToolStripSeparator12, Me.原点移動ToolStripMenuItem, Me.ToolStripSeparator13, Me.補助線全削除ToolStripMenuItem, Me.ToolStripSeparator14, Me.四角床全削除ToolStripMenuItem, Me.三角床全削除ToolStripMenuItem, Me.小屋裏物置全削除ToolStripMenuItem, Me.部屋線消去全削除ToolStripMenuItem, Me.耐力壁全削除ToolStripMenuItem, Me.斜め壁削除ToolStripMenuItem, Me.単柱全削除ToolStripMenuItem, Me.通し柱全削除ToolStripMenuItem, Me.出隅柱全削除ToolStripMenuItem, Me.梁全削除ToolStripMenuItem, Me.通り芯全削除ToolStripMenuItem, Me.火打全削除ToolStripMenuItem, Me.制震金全削除ToolStripMenuItem, Me.垂壁全削除ToolStripMenuItem, Me.床剛性全削除ToolStripMenuItem, Me.ToolStripSeparator24, Me.面積ライン削除ToolStripMenuItem, Me.壁長ライン削除ToolStripMenuItem, Me.ToolStripSeparator20, Me.表示座標範囲外削除ToolStripMenuItem, Me.表示座標範囲線削除ToolStripMenuItem, Me.誤差50mm未満ToolStripMenuItem, Me.誤差100mm未満ToolStripMenuItem, Me.ToolStripSeparator29, Me.室名リストの修正ToolStripMenuItem, Me.通り芯一括作成ToolStripMenuItem, Me.通芯任意一括ToolStripMenuItem, Me.通芯座標一括ToolStripMenuItem, Me.補助線延長ToolStripMenuItem, Me.補助線連結ToolStripMenuItem})
         Me.編集ToolStripMenuItem.Name = "編集ToolStripMenuItem"
         Me.編集ToolStripMenuItem.Text = "編集"
-        Me.表示ToolStripMenuItem.DropDownItems.AddRange(New System.Windows.Forms.ToolStripItem() {Me.補助線表示ToolStripMenuItem, Me.部屋名表示ToolStripMenuItem, Me.グリッド表示ToolStripMenuItem, Me.ToolStripSeparator26, Me.通芯表示ToolStripMenuItem, Me.ToolStripSeparator27, Me.標準壁表示ToolStripMenuItem, Me.改修壁表示ToolStripMenuItem, Me.接合部表示ToolStripMenuItem, Me.基礎表示ToolStripMenuItem, Me.劣化表示ToolStripMenuItem, Me.斜め壁表示ToolStripMenuItem, Me.横架材上端高ToolStripMenuItem, Me.筋かい方向表示ToolStripMenuItem, Me.耐力壁配置確認ToolStripMenuItem, Me.直下壁柱ToolStripMenuItem, Me.ToolStripSeparator30, Me.一般表示ToolStripMenuItem, Me.一般バックデータ表示ToolStripMenuItem, Me.バックデータ表示ToolStripMenuItem, Me.ToolStripSeparator31, Me.床小屋裏床剛性入力時柱壁表示ToolStripMenuItem, Me.床入力時塗床表示ToolStripMenuItem, Me.ToolStripSeparator33, Me.許容偏心距離表示ToolStripMenuItem, Me.重心剛心の基点距離ToolStripMenuItem, Me.ToolStripSeparator34, Me.表示座標範囲線表示ToolStripMenuItem, Me.建物外周３ｍ線表示ToolStripMenuItem, Me.分割ライン表示ToolStripMenuItem, Me.ToolStripSeparator42, Me.サブパネルToolStripMenuItem, Me.壁入替ToolStripMenuItem, Me.ヘルプToolStripMenuItem1})
+        Me.表示ToolStripMenuItem.DropDownItems.AddRange(New System.Windows.Forms.ToolStripItem() {Me.補助線表示ToolStripMenuItem, Me.部屋名表示ToolStripMenuItem, Me.グリッド表示ToolStripMenuItem, Me.ToolStripSeparator26, Me.通芯表示ToolStripMenuItem, Me.ToolStripSeparator27, Me.標準壁表示ToolStripMenuItem, Me.改修壁表示ToolStripMenuItem, Me.接合部表示ToolStripMenuItem, Me.基礎表示ToolStripMenuItem, Me.劣化表示ToolStripMenuItem, Me.斜め壁表示ToolStripMenuItem, Me.横架材上端高ToolStripMenuItem, Me.筋かい方向表示ToolStripMenuItem, Me.耐力壁配置確認ToolStripMenuItem, Me.直下壁柱ToolStripMenuItem, Me.ToolStripSeparator30, Me.一般表示ToolStripMenuItem, Me.一般バックデータ表示ToolStripMenuItem, Me.バックデータ表示ToolStripMenuItem, Me.ToolStripSeparator31, Me.床小屋裏床剛性入力時柱壁表示ToolStripMenuItem, Me.床入力時塗床表示ToolStripMenuItem, Me.ToolStripSeparator33, Me.許容偏心距離表示ToolStripMenuItem, Me.重心剛心の基点距離ToolStripMenuItem, Me.ToolStripSeparator34, Me.表示座標範囲線表示ToolStripMenuItem, Me.建物外周３ｍ線表示ToolStripMenuItem, Me.分割ライン表示ToolStripMenuItem, Me.ToolStripSeparator42, Me.サブパネルToolStripMenuItem, Me.壁入替ToolStripMenuItem})
         Me.表示ToolStripMenuItem.Name = "表示ToolStripMenuItem"
         Me.表示ToolStripMenuItem.Text = "表示"
         Me.印刷ToolStripMenuItem.Name = "印刷ToolStripMenuItem"
@@ -3239,7 +3166,7 @@ Partial Class maincad
         Me.環境設定ToolStripMenuItem.DropDownItems.AddRange(New System.Windows.Forms.ToolStripItem() {Me.環境設定内容ToolStripMenuItem, Me.ToolStripSeparator25, Me.環境設定削除ToolStripMenuItem})
         Me.環境設定ToolStripMenuItem.Name = "環境設定ToolStripMenuItem"
         Me.環境設定ToolStripMenuItem.Text = "環境設定"
-        Me.ヘルプToolStripMenuItem.DropDownItems.AddRange(New System.Windows.Forms.ToolStripItem() {Me.小屋裏物置の関係法令ToolStripMenuItem, Me.ToolStripSeparator35, Me.disclaimerToolStripMenuItem, Me.startupFaultToolStripMenuItem, Me.ToolStripSeparator38, Me.バージョン情報ToolStripMenuItem, Me.toolStripSeparator37, Me.テキスト全選択ToolStripMenuItem})
+        Me.ヘルプToolStripMenuItem.DropDownItems.AddRange(New System.Windows.Forms.ToolStripItem() {Me.ヘルプToolStripMenuItem1, Me.テキスト全選択ToolStripMenuItem, Me.toolStripSeparator37, Me.小屋裏物置の関係法令ToolStripMenuItem, Me.ToolStripSeparator35, Me.disclaimerToolStripMenuItem, Me.startupFaultToolStripMenuItem, Me.ToolStripSeparator38, Me.バージョン情報ToolStripMenuItem})
         Me.ヘルプToolStripMenuItem.Name = "ヘルプToolStripMenuItem"
         Me.ヘルプToolStripMenuItem.Text = "ヘルプ"
         Me.新規作成ToolStripMenuItem.Name = "新規作成ToolStripMenuItem"
@@ -3535,24 +3462,24 @@ Partial Class maincad
         Me.Radio壁複仕様A.Name = "Radio壁複仕様A"
         Me.Radio壁複仕様A.Text = "壁複仕様A"
         Me.Radio壁複仕様A.Tag = 21
-        Me.Group原点.Controls.AddRange(New System.Windows.Forms.Control() {Me.Radio原点右下, radioSetPanel1, radioSetPanel2, radioSetPanel3})
+        Me.Group原点.Controls.AddRange(New System.Windows.Forms.Control() {Me.Radio原点右下, Me.Radio原点左下, Me.Radio原点右上, Me.Radio原点左上})
         Me.Group原点.Location = New System.Drawing.Point(75, 80)
-        Me.Group原点.Size = New System.Drawing.Size(464, 66)
+        Me.Group原点.Size = New System.Drawing.Size(308, 42)
         Me.Group原点.Name = "Group原点"
         Me.Group原点.Text = "原点"
         Me.Radio原点右下.Location = New System.Drawing.Point(6, 18)
         Me.Radio原点右下.AutoSize = True
         Me.Radio原点右下.Name = "Radio原点右下"
         Me.Radio原点右下.Text = "原点右下"
-        Me.Radio原点左下.Location = New System.Drawing.Point(6, 6)
+        Me.Radio原点左下.Location = New System.Drawing.Point(80, 18)
         Me.Radio原点左下.AutoSize = True
         Me.Radio原点左下.Name = "Radio原点左下"
         Me.Radio原点左下.Text = "原点左下"
-        Me.Radio原点右上.Location = New System.Drawing.Point(6, 6)
+        Me.Radio原点右上.Location = New System.Drawing.Point(154, 18)
         Me.Radio原点右上.AutoSize = True
         Me.Radio原点右上.Name = "Radio原点右上"
         Me.Radio原点右上.Text = "原点右上"
-        Me.Radio原点左上.Location = New System.Drawing.Point(6, 6)
+        Me.Radio原点左上.Location = New System.Drawing.Point(228, 18)
         Me.Radio原点左上.AutoSize = True
         Me.Radio原点左上.Name = "Radio原点左上"
         Me.Radio原点左上.Text = "原点左上"
@@ -3728,46 +3655,46 @@ Partial Class maincad
         Me.Text特壁倍率.Location = New System.Drawing.Point(6, 18)
         Me.Text特壁倍率.Size = New System.Drawing.Size(70, 19)
         Me.Text特壁倍率.Name = "Text特壁倍率"
-        Me.Group特筋かい.Controls.AddRange(New System.Windows.Forms.Control() {Me.Radio特壁筋902, radioSetPanel4, radioSetPanel5, radioSetPanel6, radioSetPanel7, radioSetPanel8, radioSetPanel9, Me.ListBox3, Me.ListBox2, Me.ListBox4, Me.Label水平垂直})
+        Me.Group特筋かい.Controls.AddRange(New System.Windows.Forms.Control() {Me.Radio特壁筋902, Me.Radio特壁筋452, Me.Radio特壁筋302, Me.Radio特壁筋90, Me.Radio特壁筋45, Me.Radio特壁筋30, Me.Radio特壁筋なし, Me.ListBox3, Me.ListBox2, Me.ListBox4, Me.Label水平垂直})
         Me.Group特筋かい.Location = New System.Drawing.Point(75, 80)
-        Me.Group特筋かい.Size = New System.Drawing.Size(696, 160)
+        Me.Group特筋かい.Size = New System.Drawing.Size(701, 208)
         Me.Group特筋かい.Name = "Group特筋かい"
         Me.Group特筋かい.Text = "特筋かい"
         Me.Radio特壁筋902.Location = New System.Drawing.Point(6, 18)
         Me.Radio特壁筋902.AutoSize = True
         Me.Radio特壁筋902.Name = "Radio特壁筋902"
         Me.Radio特壁筋902.Text = "特壁筋902"
-        Me.Radio特壁筋452.Location = New System.Drawing.Point(6, 6)
+        Me.Radio特壁筋452.Location = New System.Drawing.Point(89, 18)
         Me.Radio特壁筋452.AutoSize = True
         Me.Radio特壁筋452.Name = "Radio特壁筋452"
         Me.Radio特壁筋452.Text = "特壁筋452"
-        Me.Radio特壁筋302.Location = New System.Drawing.Point(6, 6)
+        Me.Radio特壁筋302.Location = New System.Drawing.Point(172, 18)
         Me.Radio特壁筋302.AutoSize = True
         Me.Radio特壁筋302.Name = "Radio特壁筋302"
         Me.Radio特壁筋302.Text = "特壁筋302"
-        Me.Radio特壁筋90.Location = New System.Drawing.Point(6, 6)
+        Me.Radio特壁筋90.Location = New System.Drawing.Point(255, 18)
         Me.Radio特壁筋90.AutoSize = True
         Me.Radio特壁筋90.Name = "Radio特壁筋90"
         Me.Radio特壁筋90.Text = "特壁筋90"
-        Me.Radio特壁筋45.Location = New System.Drawing.Point(6, 6)
+        Me.Radio特壁筋45.Location = New System.Drawing.Point(331, 18)
         Me.Radio特壁筋45.AutoSize = True
         Me.Radio特壁筋45.Name = "Radio特壁筋45"
         Me.Radio特壁筋45.Text = "特壁筋45"
-        Me.Radio特壁筋30.Location = New System.Drawing.Point(6, 6)
+        Me.Radio特壁筋30.Location = New System.Drawing.Point(407, 18)
         Me.Radio特壁筋30.AutoSize = True
         Me.Radio特壁筋30.Name = "Radio特壁筋30"
         Me.Radio特壁筋30.Text = "特壁筋30"
-        Me.Radio特壁筋なし.Location = New System.Drawing.Point(6, 6)
+        Me.Radio特壁筋なし.Location = New System.Drawing.Point(483, 18)
         Me.Radio特壁筋なし.AutoSize = True
         Me.Radio特壁筋なし.Name = "Radio特壁筋なし"
         Me.Radio特壁筋なし.Text = "特壁筋なし"
-        Me.ListBox3.Location = New System.Drawing.Point(258, 64)
+        Me.ListBox3.Location = New System.Drawing.Point(569, 18)
         Me.ListBox3.Size = New System.Drawing.Size(120, 88)
         Me.ListBox3.Name = "ListBox3"
-        Me.ListBox2.Location = New System.Drawing.Point(384, 64)
+        Me.ListBox2.Location = New System.Drawing.Point(6, 112)
         Me.ListBox2.Size = New System.Drawing.Size(120, 88)
         Me.ListBox2.Name = "ListBox2"
-        Me.ListBox4.Location = New System.Drawing.Point(510, 64)
+        Me.ListBox4.Location = New System.Drawing.Point(132, 112)
         Me.ListBox4.Size = New System.Drawing.Size(120, 88)
         Me.ListBox4.Name = "ListBox4"
         Me.main_bord.Location = New System.Drawing.Point(75, 80)
@@ -3776,7 +3703,7 @@ Partial Class maincad
         Me.sub_bord.Location = New System.Drawing.Point(75, 80)
         Me.sub_bord.Size = New System.Drawing.Size(200, 100)
         Me.sub_bord.Name = "sub_bord"
-        Me.Label水平垂直.Location = New System.Drawing.Point(636, 64)
+        Me.Label水平垂直.Location = New System.Drawing.Point(258, 112)
         Me.Label水平垂直.AutoSize = True
         Me.Label水平垂直.Name = "Label水平垂直"
         Me.Label水平垂直.Text = "水平垂直"
@@ -4477,104 +4404,104 @@ Partial Class maincad
         Me.Group床仕様.Text = "床仕様"
         Me.Group接合部仕様.Controls.AddRange(New System.Windows.Forms.Control() {Me.GroupBox7, Me.GroupBox6, Me.GroupBox5, Me.GroupBox4, Me.Group最深積雪量, Me.Panel精密接合部仕様})
         Me.Group接合部仕様.Location = New System.Drawing.Point(6, 206)
-        Me.Group接合部仕様.Size = New System.Drawing.Size(729, 720)
+        Me.Group接合部仕様.Size = New System.Drawing.Size(729, 496)
         Me.Group接合部仕様.Name = "Group接合部仕様"
         Me.Group接合部仕様.Text = "接合部仕様"
         Me.Group接合部仕様.Enabled = False
         Me.GroupBox7.Location = New System.Drawing.Point(6, 18)
         Me.GroupBox7.Size = New System.Drawing.Size(120, 40)
         Me.GroupBox7.Name = "GroupBox7"
-        Me.GroupBox6.Controls.AddRange(New System.Windows.Forms.Control() {Me.Radio加筆改完了, radioSetPanel10, radioSetPanel11, radioSetPanel12, radioSetPanel13, radioSetPanel14})
+        Me.GroupBox6.Controls.AddRange(New System.Windows.Forms.Control() {Me.Radio加筆改完了, Me.Radio加筆改診断, Me.Radio加筆診断時, Me.Radio加筆補強後, Me.Radio加筆補強前, Me.Radio加筆無し})
         Me.GroupBox6.Location = New System.Drawing.Point(6, 64)
-        Me.GroupBox6.Size = New System.Drawing.Size(390, 112)
+        Me.GroupBox6.Size = New System.Drawing.Size(356, 64)
         Me.GroupBox6.Name = "GroupBox6"
         Me.Radio加筆改完了.Location = New System.Drawing.Point(6, 18)
         Me.Radio加筆改完了.AutoSize = True
         Me.Radio加筆改完了.Name = "Radio加筆改完了"
         Me.Radio加筆改完了.Text = "加筆改完了"
-        Me.Radio加筆改診断.Location = New System.Drawing.Point(6, 6)
+        Me.Radio加筆改診断.Location = New System.Drawing.Point(92, 18)
         Me.Radio加筆改診断.AutoSize = True
         Me.Radio加筆改診断.Name = "Radio加筆改診断"
         Me.Radio加筆改診断.Text = "加筆改診断"
-        Me.Radio加筆診断時.Location = New System.Drawing.Point(6, 6)
+        Me.Radio加筆診断時.Location = New System.Drawing.Point(178, 18)
         Me.Radio加筆診断時.AutoSize = True
         Me.Radio加筆診断時.Name = "Radio加筆診断時"
         Me.Radio加筆診断時.Text = "加筆診断時"
-        Me.Radio加筆補強後.Location = New System.Drawing.Point(6, 6)
+        Me.Radio加筆補強後.Location = New System.Drawing.Point(264, 18)
         Me.Radio加筆補強後.AutoSize = True
         Me.Radio加筆補強後.Name = "Radio加筆補強後"
         Me.Radio加筆補強後.Text = "加筆補強後"
-        Me.Radio加筆補強前.Location = New System.Drawing.Point(6, 6)
+        Me.Radio加筆補強前.Location = New System.Drawing.Point(6, 40)
         Me.Radio加筆補強前.AutoSize = True
         Me.Radio加筆補強前.Name = "Radio加筆補強前"
         Me.Radio加筆補強前.Text = "加筆補強前"
-        Me.Radio加筆無し.Location = New System.Drawing.Point(6, 6)
+        Me.Radio加筆無し.Location = New System.Drawing.Point(92, 40)
         Me.Radio加筆無し.AutoSize = True
         Me.Radio加筆無し.Name = "Radio加筆無し"
         Me.Radio加筆無し.Text = "加筆無し"
-        Me.GroupBox5.Controls.AddRange(New System.Windows.Forms.Control() {Me.Radio枠組工法, radioSetPanel15, radioSetPanel16})
-        Me.GroupBox5.Location = New System.Drawing.Point(6, 182)
-        Me.GroupBox5.Size = New System.Drawing.Size(338, 66)
+        Me.GroupBox5.Controls.AddRange(New System.Windows.Forms.Control() {Me.Radio枠組工法, Me.Radio伝統構法, Me.Radio在来軸組})
+        Me.GroupBox5.Location = New System.Drawing.Point(6, 134)
+        Me.GroupBox5.Size = New System.Drawing.Size(234, 42)
         Me.GroupBox5.Name = "GroupBox5"
         Me.Radio枠組工法.Location = New System.Drawing.Point(6, 18)
         Me.Radio枠組工法.AutoSize = True
         Me.Radio枠組工法.Name = "Radio枠組工法"
         Me.Radio枠組工法.Text = "枠組工法"
-        Me.Radio伝統構法.Location = New System.Drawing.Point(6, 6)
+        Me.Radio伝統構法.Location = New System.Drawing.Point(80, 18)
         Me.Radio伝統構法.AutoSize = True
         Me.Radio伝統構法.Name = "Radio伝統構法"
         Me.Radio伝統構法.Text = "伝統構法"
-        Me.Radio在来軸組.Location = New System.Drawing.Point(6, 6)
+        Me.Radio在来軸組.Location = New System.Drawing.Point(154, 18)
         Me.Radio在来軸組.AutoSize = True
         Me.Radio在来軸組.Name = "Radio在来軸組"
         Me.Radio在来軸組.Text = "在来軸組"
-        Me.GroupBox4.Controls.AddRange(New System.Windows.Forms.Control() {Me.Radio精密診断, radioSetPanel17, radioSetPanel18, radioSetPanel19, radioSetPanel20, radioSetPanel21, radioSetPanel22, radioSetPanel23, radioSetPanel24, radioSetPanel25})
-        Me.GroupBox4.Location = New System.Drawing.Point(6, 254)
-        Me.GroupBox4.Size = New System.Drawing.Size(394, 204)
+        Me.GroupBox4.Controls.AddRange(New System.Windows.Forms.Control() {Me.Radio精密診断, Me.Radio一般診断, Me.Radio建物階数, Me.Radio壁位置階数, Me.Radio接合金物計算無, Me.Radio接合金物計算有, Me.Radio必要耐力４５, Me.Radio必要耐力切上, Me.Radio積雪多雪, Me.Radio積雪一般})
+        Me.GroupBox4.Location = New System.Drawing.Point(6, 182)
+        Me.GroupBox4.Size = New System.Drawing.Size(330, 86)
         Me.GroupBox4.Name = "GroupBox4"
         Me.Radio精密診断.Location = New System.Drawing.Point(6, 18)
         Me.Radio精密診断.AutoSize = True
         Me.Radio精密診断.Name = "Radio精密診断"
         Me.Radio精密診断.Text = "精密診断"
-        Me.Radio一般診断.Location = New System.Drawing.Point(6, 6)
+        Me.Radio一般診断.Location = New System.Drawing.Point(80, 18)
         Me.Radio一般診断.AutoSize = True
         Me.Radio一般診断.Name = "Radio一般診断"
         Me.Radio一般診断.Text = "一般診断"
-        Me.Radio建物階数.Location = New System.Drawing.Point(6, 6)
+        Me.Radio建物階数.Location = New System.Drawing.Point(154, 18)
         Me.Radio建物階数.AutoSize = True
         Me.Radio建物階数.Name = "Radio建物階数"
         Me.Radio建物階数.Text = "建物階数"
-        Me.Radio壁位置階数.Location = New System.Drawing.Point(6, 6)
+        Me.Radio壁位置階数.Location = New System.Drawing.Point(228, 18)
         Me.Radio壁位置階数.AutoSize = True
         Me.Radio壁位置階数.Name = "Radio壁位置階数"
         Me.Radio壁位置階数.Text = "壁位置階数"
-        Me.Radio接合金物計算無.Location = New System.Drawing.Point(6, 6)
+        Me.Radio接合金物計算無.Location = New System.Drawing.Point(6, 40)
         Me.Radio接合金物計算無.AutoSize = True
         Me.Radio接合金物計算無.Name = "Radio接合金物計算無"
         Me.Radio接合金物計算無.Text = "接合金物計算無"
-        Me.Radio接合金物計算有.Location = New System.Drawing.Point(6, 6)
+        Me.Radio接合金物計算有.Location = New System.Drawing.Point(116, 40)
         Me.Radio接合金物計算有.AutoSize = True
         Me.Radio接合金物計算有.Name = "Radio接合金物計算有"
         Me.Radio接合金物計算有.Text = "接合金物計算有"
-        Me.Radio必要耐力４５.Location = New System.Drawing.Point(6, 6)
+        Me.Radio必要耐力４５.Location = New System.Drawing.Point(226, 40)
         Me.Radio必要耐力４５.AutoSize = True
         Me.Radio必要耐力４５.Name = "Radio必要耐力４５"
         Me.Radio必要耐力４５.Text = "必要耐力４５"
-        Me.Radio必要耐力切上.Location = New System.Drawing.Point(6, 6)
+        Me.Radio必要耐力切上.Location = New System.Drawing.Point(6, 62)
         Me.Radio必要耐力切上.AutoSize = True
         Me.Radio必要耐力切上.Name = "Radio必要耐力切上"
         Me.Radio必要耐力切上.Text = "必要耐力切上"
-        Me.Radio積雪多雪.Location = New System.Drawing.Point(6, 6)
+        Me.Radio積雪多雪.Location = New System.Drawing.Point(104, 62)
         Me.Radio積雪多雪.AutoSize = True
         Me.Radio積雪多雪.Name = "Radio積雪多雪"
         Me.Radio積雪多雪.Text = "積雪多雪"
-        Me.Radio積雪一般.Location = New System.Drawing.Point(6, 6)
+        Me.Radio積雪一般.Location = New System.Drawing.Point(178, 62)
         Me.Radio積雪一般.AutoSize = True
         Me.Radio積雪一般.Name = "Radio積雪一般"
         Me.Radio積雪一般.Text = "積雪一般"
-        Me.Group最深積雪量.Controls.AddRange(New System.Windows.Forms.Control() {Me.Text最深積雪量, Me.Radio地域係数07, Me.Radio地域係数08, Me.Radio地域係数09, radioSetPanel26, Me.Button形状割増係数, Me.Label形状割1, Me.Label形状割2, Me.Label形状割3, Me.Text形状割増１階, Me.Text形状割増２階, Me.Text形状割増３階, Me.Check４ｍ吹抜, radioSetPanel27, Me.Button接合係数一括変換})
-        Me.Group最深積雪量.Location = New System.Drawing.Point(6, 464)
-        Me.Group最深積雪量.Size = New System.Drawing.Size(394, 162)
+        Me.Group最深積雪量.Controls.AddRange(New System.Windows.Forms.Control() {Me.Text最深積雪量, Me.Radio地域係数07, Me.Radio地域係数08, Me.Radio地域係数09, Me.Radio地域係数10, Me.Radio地域係数12, Me.Button形状割増係数, Me.Label形状割1, Me.Label形状割2, Me.Label形状割3, Me.Text形状割増１階, Me.Text形状割増２階, Me.Text形状割増３階, Me.Check４ｍ吹抜, Me.Radio床仕様３, Me.Radio床仕様２, Me.Radio床仕様１, Me.Button接合係数一括変換})
+        Me.Group最深積雪量.Location = New System.Drawing.Point(6, 274)
+        Me.Group最深積雪量.Size = New System.Drawing.Size(376, 128)
         Me.Group最深積雪量.Name = "Group最深積雪量"
         Me.Group最深積雪量.Text = "最深積雪量"
         Me.Text最深積雪量.Location = New System.Drawing.Point(6, 18)
@@ -4592,61 +4519,61 @@ Partial Class maincad
         Me.Radio地域係数09.AutoSize = True
         Me.Radio地域係数09.Name = "Radio地域係数09"
         Me.Radio地域係数09.Text = "地域係数09"
-        Me.Radio地域係数10.Location = New System.Drawing.Point(6, 6)
+        Me.Radio地域係数10.Location = New System.Drawing.Point(6, 43)
         Me.Radio地域係数10.AutoSize = True
         Me.Radio地域係数10.Name = "Radio地域係数10"
         Me.Radio地域係数10.Text = "地域係数10"
-        Me.Radio地域係数12.Location = New System.Drawing.Point(94, 6)
+        Me.Radio地域係数12.Location = New System.Drawing.Point(94, 43)
         Me.Radio地域係数12.AutoSize = True
         Me.Radio地域係数12.Name = "Radio地域係数12"
         Me.Radio地域係数12.Text = "地域係数12"
-        Me.Button形状割増係数.Location = New System.Drawing.Point(200, 43)
+        Me.Button形状割増係数.Location = New System.Drawing.Point(182, 43)
         Me.Button形状割増係数.Size = New System.Drawing.Size(84, 23)
         Me.Button形状割増係数.Name = "Button形状割増係数"
         Me.Button形状割増係数.Text = "形状割増係数"
-        Me.Label形状割1.Location = New System.Drawing.Point(290, 43)
+        Me.Label形状割1.Location = New System.Drawing.Point(272, 43)
         Me.Label形状割1.AutoSize = True
         Me.Label形状割1.Name = "Label形状割1"
         Me.Label形状割1.Text = "形状割1"
-        Me.Label形状割2.Location = New System.Drawing.Point(339, 43)
+        Me.Label形状割2.Location = New System.Drawing.Point(321, 43)
         Me.Label形状割2.AutoSize = True
         Me.Label形状割2.Name = "Label形状割2"
         Me.Label形状割2.Text = "形状割2"
-        Me.Label形状割3.Location = New System.Drawing.Point(6, 89)
+        Me.Label形状割3.Location = New System.Drawing.Point(6, 72)
         Me.Label形状割3.AutoSize = True
         Me.Label形状割3.Name = "Label形状割3"
         Me.Label形状割3.Text = "形状割3"
-        Me.Text形状割増１階.Location = New System.Drawing.Point(55, 89)
+        Me.Text形状割増１階.Location = New System.Drawing.Point(55, 72)
         Me.Text形状割増１階.Size = New System.Drawing.Size(70, 19)
         Me.Text形状割増１階.Name = "Text形状割増１階"
-        Me.Text形状割増２階.Location = New System.Drawing.Point(131, 89)
+        Me.Text形状割増２階.Location = New System.Drawing.Point(131, 72)
         Me.Text形状割増２階.Size = New System.Drawing.Size(70, 19)
         Me.Text形状割増２階.Name = "Text形状割増２階"
-        Me.Text形状割増３階.Location = New System.Drawing.Point(207, 89)
+        Me.Text形状割増３階.Location = New System.Drawing.Point(207, 72)
         Me.Text形状割増３階.Size = New System.Drawing.Size(70, 19)
         Me.Text形状割増３階.Name = "Text形状割増３階"
-        Me.Check４ｍ吹抜.Location = New System.Drawing.Point(283, 89)
+        Me.Check４ｍ吹抜.Location = New System.Drawing.Point(283, 72)
         Me.Check４ｍ吹抜.AutoSize = True
         Me.Check４ｍ吹抜.Name = "Check４ｍ吹抜"
         Me.Check４ｍ吹抜.Text = "４ｍ吹抜"
-        Me.Radio床仕様３.Location = New System.Drawing.Point(6, 6)
+        Me.Radio床仕様３.Location = New System.Drawing.Point(6, 97)
         Me.Radio床仕様３.AutoSize = True
         Me.Radio床仕様３.Name = "Radio床仕様３"
         Me.Radio床仕様３.Text = "床仕様３"
-        Me.Radio床仕様２.Location = New System.Drawing.Point(80, 6)
+        Me.Radio床仕様２.Location = New System.Drawing.Point(80, 97)
         Me.Radio床仕様２.AutoSize = True
         Me.Radio床仕様２.Name = "Radio床仕様２"
         Me.Radio床仕様２.Text = "床仕様２"
-        Me.Radio床仕様１.Location = New System.Drawing.Point(154, 6)
+        Me.Radio床仕様１.Location = New System.Drawing.Point(154, 97)
         Me.Radio床仕様１.AutoSize = True
         Me.Radio床仕様１.Name = "Radio床仕様１"
         Me.Radio床仕様１.Text = "床仕様１"
-        Me.Button接合係数一括変換.Location = New System.Drawing.Point(246, 114)
+        Me.Button接合係数一括変換.Location = New System.Drawing.Point(228, 97)
         Me.Button接合係数一括変換.Size = New System.Drawing.Size(108, 23)
         Me.Button接合係数一括変換.Name = "Button接合係数一括変換"
         Me.Button接合係数一括変換.Text = "接合係数一括変換"
         Me.Panel精密接合部仕様.Controls.AddRange(New System.Windows.Forms.Control() {Me.Label評1階X, Me.Label評2階Y, Me.Label評2階X, Me.Label評3階Y, Me.Label評3階X, Me.Label45, Me.Label評1階, Me.Label評2階, Me.Label評3階, Me.Label41, Me.ShapeContainer2, Me.Label評1階Y判定, Me.Label評1階X判定, Me.Label評2階Y判定, Me.Label評2階X判定, Me.Label評3階Y判定, Me.Label評3階X判定, Me.Label評1階Y点, Me.Label評1階X点, Me.Label評2階Y点, Me.Label評2階X点, Me.Label評3階Y点, Me.Label評3階X点, Me.Label評1階YQr, Me.Label評1階XQr, Me.Label評2階YQr, Me.Label評2階XQr, Me.Label評3階YQr, Me.Label評3階XQr, Me.Label評1階YPd, Me.Label評1階XPd, Me.Label評2階YPd, Me.Label評2階XPd, Me.Label評3階YPd, Me.Label評3階XPd, Me.Label評1階YD, Me.Label評1階XD, Me.Label評2階YD, Me.Label評2階XD, Me.Label評3階YD, Me.Label評3階XD, Me.Label評1階YE, Me.Label評1階XE, Me.Label評2階YE, Me.Label評2階XE, Me.Label評3階YE, Me.Label評3階XE, Me.Label評1階YP, Me.Label評1階XP, Me.Label評2階YP, Me.Label評2階XP, Me.Label評3階YP, Me.Label評3階XP})
-        Me.Panel精密接合部仕様.Location = New System.Drawing.Point(6, 632)
+        Me.Panel精密接合部仕様.Location = New System.Drawing.Point(6, 408)
         Me.Panel精密接合部仕様.Size = New System.Drawing.Size(711, 80)
         Me.Panel精密接合部仕様.Name = "Panel精密接合部仕様"
         Me.Label評1階X.Location = New System.Drawing.Point(6, 6)
@@ -4949,7 +4876,7 @@ Partial Class maincad
         Me.Label評3階XP.Name = "Label評3階XP"
         Me.Label評3階XP.Text = "評3階XP"
         Me.Group上部構造評点精密.Controls.AddRange(New System.Windows.Forms.Control() {Me.Label精評1階Y判定, Me.Label精評1階X判定, Me.Label精評2階Y判定, Me.Label精評2階X判定, Me.Label精評3階Y判定, Me.Label精評1階Y点, Me.Label精評1階X点, Me.Label精評2階Y点, Me.Label精評2階X点, Me.Label精評3階Y点, Me.Label精評1階YQd, Me.Label精評1階XQd, Me.Label精評2階YQd, Me.Label精評2階XQd, Me.Label精評3階YQd, Me.Label精評1階YFef, Me.Label精評1階XFef, Me.Label精評2階YFef, Me.Label精評2階XFef, Me.Label精評3階YFef, Me.Label精評1階YFep, Me.Label精評1階XFep, Me.Label精評2階YFep, Me.Label精評2階XFep, Me.Label精評3階YFep, Me.Label精評1階YFs, Me.Label精評1階XFs, Me.Label精評2階YFs, Me.Label精評2階XFs, Me.Label精評3階YFs, Me.Label精評1階YQw, Me.Label精評1階XQw, Me.Label精評2階YQw, Me.Label精評2階XQw, Me.Label精評3階YQw, Me.Label精評3階XQd, Me.Label精評3階XFef, Me.Label精評3階X点, Me.Label精評3階XFep, Me.Label精評3階X判定, Me.Label精評3階XFs, Me.Label精評3階XQw, Me.Label88, Me.Label89, Me.Label100, Me.Label101, Me.Label102, Me.Label103, Me.Label104, Me.Label109, Me.Label110, Me.Label111, Me.Label115, Me.Label116, Me.Label118, Me.Label精評1階Y, Me.Label精評1階X, Me.Label精評2階Y, Me.Label精評2階X, Me.Label精評3階Y, Me.Label精評3階X, Me.Label136, Me.Label精評1階, Me.Label精評2階, Me.Label精評3階, Me.Label140, Me.ShapeContainer4})
-        Me.Group上部構造評点精密.Location = New System.Drawing.Point(6, 932)
+        Me.Group上部構造評点精密.Location = New System.Drawing.Point(6, 708)
         Me.Group上部構造評点精密.Size = New System.Drawing.Size(412, 218)
         Me.Group上部構造評点精密.Name = "Group上部構造評点精密"
         Me.Group上部構造評点精密.Text = "上部構造評点精密"
@@ -5296,7 +5223,7 @@ Partial Class maincad
         Me.LineShape76.Y2 = 26
         Me.LineShape76.Name = "LineShape76"
         Me.Group必要耐力精密.Controls.AddRange(New System.Windows.Forms.Control() {Me.RequiredFloor3Qr, Me.RequiredFloor2Qr, Me.RequiredFloor1Qr, Me.Label精必耐軟弱地, Me.RequiredFloor3A, Me.RequiredFloor1A, Me.RequiredFloor3Shape, Me.RequiredFloor3C, Me.RequiredFloor3Alpha, Me.RequiredFloor3Support, Me.RequiredFloor3Floor, Me.RequiredFloor2Shape, Me.RequiredFloor2C, Me.RequiredFloor2Alpha, Me.RequiredFloor2Support, Me.RequiredFloor2Floor, Me.RequiredFloor1Shape, Me.RequiredFloor1C, Me.Label精必耐Rt, Me.Label精必耐Z, Me.RequiredFloor2A, Me.RequiredFloor1Alpha, Me.RequiredFloor1Support, Me.RequiredFloor1Floor, Me.Label49, Me.Label50, Me.RequiredFloor3, Me.RequiredFloor2, Me.RequiredFloor1, Me.LabelRequired1FFloor, Me.Label必１階積耐係, Me.LabelRequired1FQr, Me.Label必１階必耐係, Me.Label必１階形割, Me.LabelRequired2FFloor, Me.LabelRequired2FProductCoef, Me.LabelRequired2FQr, Me.LabelRequired2FRequiredCoef, Me.LabelRequired2FShapeRatio, Me.LabelRequired3FFloor, Me.LabelRequired3FProductCoef, Me.LabelRequired3FQr, Me.LabelRequired3FRequiredCoef, Me.LabelRequired3FShapeRatio, Me.LabelRequired2F, Me.LabelRequired3F, Me.Label77, Me.Label78, Me.Label79, Me.Label82, Me.Label85, Me.Label121, Me.Label122, Me.Label123, Me.ShapeContainer5, Me.Label建物荷重, Me.Label建物仕様, Me.Label22, Me.Label21})
-        Me.Group必要耐力精密.Location = New System.Drawing.Point(6, 1156)
+        Me.Group必要耐力精密.Location = New System.Drawing.Point(6, 932)
         Me.Group必要耐力精密.Size = New System.Drawing.Size(412, 362)
         Me.Group必要耐力精密.Name = "Group必要耐力精密"
         Me.Group必要耐力精密.Text = "必要耐力精密"
@@ -5633,73 +5560,73 @@ Partial Class maincad
         Me.Label21.Location = New System.Drawing.Point(6, 342)
         Me.Label21.AutoSize = True
         Me.Label21.Name = "Label21"
-        Me.Panel2.Controls.AddRange(New System.Windows.Forms.Control() {Me.DeteriorationOver10YearsRadio, radioSetPanel28, Me.Label27, Me.Label26, Me.Label25, Me.Label24, Me.Label23, Me.Label20, Me.Label19, Me.Label18, Me.Label38, Me.Label37, Me.Label36, Me.Label35, Me.Label34, Me.Label33, Me.Label32, Me.Label31, Me.Label30, Me.Label29, Me.Label28})
+        Me.Panel2.Controls.AddRange(New System.Windows.Forms.Control() {Me.DeteriorationOver10YearsRadio, Me.DeteriorationUnder10YearsRadio, Me.Label27, Me.Label26, Me.Label25, Me.Label24, Me.Label23, Me.Label20, Me.Label19, Me.Label18, Me.Label38, Me.Label37, Me.Label36, Me.Label35, Me.Label34, Me.Label33, Me.Label32, Me.Label31, Me.Label30, Me.Label29, Me.Label28})
         Me.Panel2.Location = New System.Drawing.Point(6, 6)
-        Me.Panel2.Size = New System.Drawing.Size(705, 72)
+        Me.Panel2.Size = New System.Drawing.Size(701, 48)
         Me.Panel2.Name = "Panel2"
         Me.DeteriorationOver10YearsRadio.Location = New System.Drawing.Point(6, 6)
         Me.DeteriorationOver10YearsRadio.AutoSize = True
         Me.DeteriorationOver10YearsRadio.Name = "DeteriorationOver10YearsRadio"
         Me.DeteriorationOver10YearsRadio.Text = "Deterioration Over 10Years Radio"
-        Me.DeteriorationUnder10YearsRadio.Location = New System.Drawing.Point(6, 6)
+        Me.DeteriorationUnder10YearsRadio.Location = New System.Drawing.Point(256, 6)
         Me.DeteriorationUnder10YearsRadio.AutoSize = True
         Me.DeteriorationUnder10YearsRadio.Name = "DeteriorationUnder10YearsRadio"
         Me.DeteriorationUnder10YearsRadio.Text = "Deterioration Under 10Years Radio"
-        Me.Label27.Location = New System.Drawing.Point(531, 6)
+        Me.Label27.Location = New System.Drawing.Point(513, 6)
         Me.Label27.AutoSize = True
         Me.Label27.Name = "Label27"
-        Me.Label26.Location = New System.Drawing.Point(545, 6)
+        Me.Label26.Location = New System.Drawing.Point(527, 6)
         Me.Label26.AutoSize = True
         Me.Label26.Name = "Label26"
-        Me.Label25.Location = New System.Drawing.Point(559, 6)
+        Me.Label25.Location = New System.Drawing.Point(541, 6)
         Me.Label25.AutoSize = True
         Me.Label25.Name = "Label25"
-        Me.Label24.Location = New System.Drawing.Point(573, 6)
+        Me.Label24.Location = New System.Drawing.Point(555, 6)
         Me.Label24.AutoSize = True
         Me.Label24.Name = "Label24"
-        Me.Label23.Location = New System.Drawing.Point(587, 6)
+        Me.Label23.Location = New System.Drawing.Point(569, 6)
         Me.Label23.AutoSize = True
         Me.Label23.Name = "Label23"
-        Me.Label20.Location = New System.Drawing.Point(601, 6)
+        Me.Label20.Location = New System.Drawing.Point(583, 6)
         Me.Label20.AutoSize = True
         Me.Label20.Name = "Label20"
-        Me.Label19.Location = New System.Drawing.Point(615, 6)
+        Me.Label19.Location = New System.Drawing.Point(597, 6)
         Me.Label19.AutoSize = True
         Me.Label19.Name = "Label19"
-        Me.Label18.Location = New System.Drawing.Point(629, 6)
+        Me.Label18.Location = New System.Drawing.Point(611, 6)
         Me.Label18.AutoSize = True
         Me.Label18.Name = "Label18"
-        Me.Label38.Location = New System.Drawing.Point(643, 6)
+        Me.Label38.Location = New System.Drawing.Point(625, 6)
         Me.Label38.AutoSize = True
         Me.Label38.Name = "Label38"
-        Me.Label37.Location = New System.Drawing.Point(657, 6)
+        Me.Label37.Location = New System.Drawing.Point(639, 6)
         Me.Label37.AutoSize = True
         Me.Label37.Name = "Label37"
-        Me.Label36.Location = New System.Drawing.Point(671, 6)
+        Me.Label36.Location = New System.Drawing.Point(653, 6)
         Me.Label36.AutoSize = True
         Me.Label36.Name = "Label36"
-        Me.Label35.Location = New System.Drawing.Point(685, 6)
+        Me.Label35.Location = New System.Drawing.Point(667, 6)
         Me.Label35.AutoSize = True
         Me.Label35.Name = "Label35"
-        Me.Label34.Location = New System.Drawing.Point(6, 52)
+        Me.Label34.Location = New System.Drawing.Point(681, 6)
         Me.Label34.AutoSize = True
         Me.Label34.Name = "Label34"
-        Me.Label33.Location = New System.Drawing.Point(20, 52)
+        Me.Label33.Location = New System.Drawing.Point(6, 28)
         Me.Label33.AutoSize = True
         Me.Label33.Name = "Label33"
-        Me.Label32.Location = New System.Drawing.Point(34, 52)
+        Me.Label32.Location = New System.Drawing.Point(20, 28)
         Me.Label32.AutoSize = True
         Me.Label32.Name = "Label32"
-        Me.Label31.Location = New System.Drawing.Point(48, 52)
+        Me.Label31.Location = New System.Drawing.Point(34, 28)
         Me.Label31.AutoSize = True
         Me.Label31.Name = "Label31"
-        Me.Label30.Location = New System.Drawing.Point(62, 52)
+        Me.Label30.Location = New System.Drawing.Point(48, 28)
         Me.Label30.AutoSize = True
         Me.Label30.Name = "Label30"
-        Me.Label29.Location = New System.Drawing.Point(76, 52)
+        Me.Label29.Location = New System.Drawing.Point(62, 28)
         Me.Label29.AutoSize = True
         Me.Label29.Name = "Label29"
-        Me.Label28.Location = New System.Drawing.Point(90, 52)
+        Me.Label28.Location = New System.Drawing.Point(76, 28)
         Me.Label28.AutoSize = True
         Me.Label28.Name = "Label28"
         Me.LineShape136.X1 = 310
@@ -5845,9 +5772,9 @@ Partial Class maincad
         Me.Panel3.Location = New System.Drawing.Point(6, 6)
         Me.Panel3.Size = New System.Drawing.Size(120, 40)
         Me.Panel3.Name = "Panel3"
-        Me.GroupBox21.Controls.AddRange(New System.Windows.Forms.Control() {Me.Label171, Me.Label178, Me.Label177, Me.Label176, Me.Label175, Me.Label174, Me.Label173, Me.Label170, Me.Label161, Me.Label160, Me.Text地盤注意事項, Me.ShapeContainer7, Me.Label181, Me.Label158, Me.Label150, Me.Label54, Me.Label55, Me.GroundBadRadio3, radioSetPanel29, radioSetPanel30, radioSetPanel31, radioSetPanel32})
+        Me.GroupBox21.Controls.AddRange(New System.Windows.Forms.Control() {Me.Label171, Me.Label178, Me.Label177, Me.Label176, Me.Label175, Me.Label174, Me.Label173, Me.Label170, Me.Label161, Me.Label160, Me.Text地盤注意事項, Me.ShapeContainer7, Me.Label181, Me.Label158, Me.Label150, Me.Label54, Me.Label55, Me.GroundBadRadio3, Me.GroundBadRadio2, Me.GroundBadRadio1, Me.Radio地盤普通, Me.Radio地盤良い})
         Me.GroupBox21.Location = New System.Drawing.Point(132, 6)
-        Me.GroupBox21.Size = New System.Drawing.Size(334, 183)
+        Me.GroupBox21.Size = New System.Drawing.Size(316, 89)
         Me.GroupBox21.Name = "GroupBox21"
         Me.Label171.Location = New System.Drawing.Point(6, 18)
         Me.Label171.AutoSize = True
@@ -5959,28 +5886,28 @@ Partial Class maincad
         Me.GroundBadRadio3.AutoSize = True
         Me.GroundBadRadio3.Name = "GroundBadRadio3"
         Me.GroundBadRadio3.Text = "Ground Bad Radio 3"
-        Me.GroundBadRadio2.Location = New System.Drawing.Point(6, 6)
+        Me.GroundBadRadio2.Location = New System.Drawing.Point(158, 43)
         Me.GroundBadRadio2.AutoSize = True
         Me.GroundBadRadio2.Name = "GroundBadRadio2"
         Me.GroundBadRadio2.Text = "Ground Bad Radio 2"
-        Me.GroundBadRadio1.Location = New System.Drawing.Point(6, 6)
+        Me.GroundBadRadio1.Location = New System.Drawing.Point(6, 65)
         Me.GroundBadRadio1.AutoSize = True
         Me.GroundBadRadio1.Name = "GroundBadRadio1"
         Me.GroundBadRadio1.Text = "Ground Bad Radio 1"
-        Me.Radio地盤普通.Location = New System.Drawing.Point(6, 6)
+        Me.Radio地盤普通.Location = New System.Drawing.Point(158, 65)
         Me.Radio地盤普通.AutoSize = True
         Me.Radio地盤普通.Name = "Radio地盤普通"
         Me.Radio地盤普通.Text = "地盤普通"
-        Me.Radio地盤良い.Location = New System.Drawing.Point(6, 6)
+        Me.Radio地盤良い.Location = New System.Drawing.Point(232, 65)
         Me.Radio地盤良い.AutoSize = True
         Me.Radio地盤良い.Name = "Radio地盤良い"
         Me.Radio地盤良い.Text = "地盤良い"
-        Me.GroupBox24.Location = New System.Drawing.Point(472, 6)
+        Me.GroupBox24.Location = New System.Drawing.Point(454, 6)
         Me.GroupBox24.Size = New System.Drawing.Size(120, 40)
         Me.GroupBox24.Name = "GroupBox24"
-        Me.GroupBox25.Controls.AddRange(New System.Windows.Forms.Control() {Me.Button基礎仕様変換, Me.Label基礎仕様, Me.Label199, Me.Label198, Me.Label197, Me.Label196, Me.Radio基礎その他, radioSetPanel33, radioSetPanel34, Me.Label183, Me.Label184, Me.Label186, Me.Label187, Me.Label188, Me.Label189, Me.Label190, Me.Label191, Me.Label192, Me.Label193, Me.Label194, Me.Label195, Me.Text基礎注意事項, Me.ShapeContainer10})
-        Me.GroupBox25.Location = New System.Drawing.Point(6, 195)
-        Me.GroupBox25.Size = New System.Drawing.Size(619, 166)
+        Me.GroupBox25.Controls.AddRange(New System.Windows.Forms.Control() {Me.Button基礎仕様変換, Me.Label基礎仕様, Me.Label199, Me.Label198, Me.Label197, Me.Label196, Me.Radio基礎その他, Me.FoundationCobbleRadio2, Me.FoundationCobbleRadio1, Me.FoundationPlainRadio2, Me.FoundationPlainRadio1, Me.FoundationRebarRadio2, Me.FoundationRebarRadio1, Me.Label183, Me.Label184, Me.Label186, Me.Label187, Me.Label188, Me.Label189, Me.Label190, Me.Label191, Me.Label192, Me.Label193, Me.Label194, Me.Label195, Me.Text基礎注意事項, Me.ShapeContainer10})
+        Me.GroupBox25.Location = New System.Drawing.Point(6, 101)
+        Me.GroupBox25.Size = New System.Drawing.Size(407, 162)
         Me.GroupBox25.Name = "GroupBox25"
         Me.Button基礎仕様変換.Location = New System.Drawing.Point(6, 18)
         Me.Button基礎仕様変換.Size = New System.Drawing.Size(84, 23)
@@ -6006,67 +5933,67 @@ Partial Class maincad
         Me.Radio基礎その他.AutoSize = True
         Me.Radio基礎その他.Name = "Radio基礎その他"
         Me.Radio基礎その他.Text = "基礎その他"
-        Me.FoundationCobbleRadio2.Location = New System.Drawing.Point(6, 6)
+        Me.FoundationCobbleRadio2.Location = New System.Drawing.Point(6, 47)
         Me.FoundationCobbleRadio2.AutoSize = True
         Me.FoundationCobbleRadio2.Name = "FoundationCobbleRadio2"
         Me.FoundationCobbleRadio2.Text = "Foundation Cobble Radio 2"
-        Me.FoundationCobbleRadio1.Location = New System.Drawing.Point(6, 6)
+        Me.FoundationCobbleRadio1.Location = New System.Drawing.Point(6, 69)
         Me.FoundationCobbleRadio1.AutoSize = True
         Me.FoundationCobbleRadio1.Name = "FoundationCobbleRadio1"
         Me.FoundationCobbleRadio1.Text = "Foundation Cobble Radio 1"
-        Me.FoundationPlainRadio2.Location = New System.Drawing.Point(207, 6)
+        Me.FoundationPlainRadio2.Location = New System.Drawing.Point(207, 69)
         Me.FoundationPlainRadio2.AutoSize = True
         Me.FoundationPlainRadio2.Name = "FoundationPlainRadio2"
         Me.FoundationPlainRadio2.Text = "Foundation Plain Radio 2"
-        Me.FoundationPlainRadio1.Location = New System.Drawing.Point(207, 6)
+        Me.FoundationPlainRadio1.Location = New System.Drawing.Point(6, 91)
         Me.FoundationPlainRadio1.AutoSize = True
         Me.FoundationPlainRadio1.Name = "FoundationPlainRadio1"
         Me.FoundationPlainRadio1.Text = "Foundation Plain Radio 1"
-        Me.FoundationRebarRadio2.Location = New System.Drawing.Point(401, 6)
+        Me.FoundationRebarRadio2.Location = New System.Drawing.Point(200, 91)
         Me.FoundationRebarRadio2.AutoSize = True
         Me.FoundationRebarRadio2.Name = "FoundationRebarRadio2"
         Me.FoundationRebarRadio2.Text = "Foundation Rebar Radio 2"
-        Me.FoundationRebarRadio1.Location = New System.Drawing.Point(401, 6)
+        Me.FoundationRebarRadio1.Location = New System.Drawing.Point(6, 113)
         Me.FoundationRebarRadio1.AutoSize = True
         Me.FoundationRebarRadio1.Name = "FoundationRebarRadio1"
         Me.FoundationRebarRadio1.Text = "Foundation Rebar Radio 1"
-        Me.Label183.Location = New System.Drawing.Point(6, 139)
+        Me.Label183.Location = New System.Drawing.Point(200, 113)
         Me.Label183.AutoSize = True
         Me.Label183.Name = "Label183"
-        Me.Label184.Location = New System.Drawing.Point(20, 139)
+        Me.Label184.Location = New System.Drawing.Point(214, 113)
         Me.Label184.AutoSize = True
         Me.Label184.Name = "Label184"
-        Me.Label186.Location = New System.Drawing.Point(34, 139)
+        Me.Label186.Location = New System.Drawing.Point(228, 113)
         Me.Label186.AutoSize = True
         Me.Label186.Name = "Label186"
-        Me.Label187.Location = New System.Drawing.Point(48, 139)
+        Me.Label187.Location = New System.Drawing.Point(242, 113)
         Me.Label187.AutoSize = True
         Me.Label187.Name = "Label187"
-        Me.Label188.Location = New System.Drawing.Point(62, 139)
+        Me.Label188.Location = New System.Drawing.Point(256, 113)
         Me.Label188.AutoSize = True
         Me.Label188.Name = "Label188"
-        Me.Label189.Location = New System.Drawing.Point(76, 139)
+        Me.Label189.Location = New System.Drawing.Point(270, 113)
         Me.Label189.AutoSize = True
         Me.Label189.Name = "Label189"
-        Me.Label190.Location = New System.Drawing.Point(90, 139)
+        Me.Label190.Location = New System.Drawing.Point(284, 113)
         Me.Label190.AutoSize = True
         Me.Label190.Name = "Label190"
-        Me.Label191.Location = New System.Drawing.Point(104, 139)
+        Me.Label191.Location = New System.Drawing.Point(298, 113)
         Me.Label191.AutoSize = True
         Me.Label191.Name = "Label191"
-        Me.Label192.Location = New System.Drawing.Point(118, 139)
+        Me.Label192.Location = New System.Drawing.Point(312, 113)
         Me.Label192.AutoSize = True
         Me.Label192.Name = "Label192"
-        Me.Label193.Location = New System.Drawing.Point(132, 139)
+        Me.Label193.Location = New System.Drawing.Point(326, 113)
         Me.Label193.AutoSize = True
         Me.Label193.Name = "Label193"
-        Me.Label194.Location = New System.Drawing.Point(146, 139)
+        Me.Label194.Location = New System.Drawing.Point(340, 113)
         Me.Label194.AutoSize = True
         Me.Label194.Name = "Label194"
-        Me.Label195.Location = New System.Drawing.Point(160, 139)
+        Me.Label195.Location = New System.Drawing.Point(354, 113)
         Me.Label195.AutoSize = True
         Me.Label195.Name = "Label195"
-        Me.Text基礎注意事項.Location = New System.Drawing.Point(174, 139)
+        Me.Text基礎注意事項.Location = New System.Drawing.Point(6, 135)
         Me.Text基礎注意事項.Size = New System.Drawing.Size(70, 19)
         Me.Text基礎注意事項.Name = "Text基礎注意事項"
         Me.ShapeContainer10.Shapes.AddRange(New Microsoft.VisualBasic.PowerPacks.Shape() {Me.LineShape171, Me.LineShape170, Me.LineShape149, Me.LineShape160, Me.LineShape161, Me.LineShape162, Me.LineShape163, Me.LineShape164, Me.LineShape165, Me.LineShape166, Me.LineShape167, Me.LineShape168, Me.LineShape169})
@@ -6137,57 +6064,57 @@ Partial Class maincad
         Me.LineShape169.X2 = 60
         Me.LineShape169.Y2 = 58
         Me.LineShape169.Name = "LineShape169"
-        Me.GroupBox23.Controls.AddRange(New System.Windows.Forms.Control() {Me.TerrainCutRadio3, radioSetPanel35, radioSetPanel36, radioSetPanel37, Me.Label15, Me.Label16, Me.Label159, Me.Label162, Me.Label168, Me.Label169, Me.Label179, Me.Label180, Me.Label182, Me.Label185, Me.Text地形注意事項, Me.ShapeContainer9})
-        Me.GroupBox23.Location = New System.Drawing.Point(6, 367)
-        Me.GroupBox23.Size = New System.Drawing.Size(399, 137)
+        Me.GroupBox23.Controls.AddRange(New System.Windows.Forms.Control() {Me.TerrainCutRadio3, Me.TerrainCutRadio2, Me.TerrainCutRadio1, Me.Radio地形平坦, Me.Label15, Me.Label16, Me.Label159, Me.Label162, Me.Label168, Me.Label169, Me.Label179, Me.Label180, Me.Label182, Me.Label185, Me.Text地形注意事項, Me.ShapeContainer9})
+        Me.GroupBox23.Location = New System.Drawing.Point(6, 269)
+        Me.GroupBox23.Size = New System.Drawing.Size(385, 89)
         Me.GroupBox23.Name = "GroupBox23"
         Me.TerrainCutRadio3.Location = New System.Drawing.Point(6, 18)
         Me.TerrainCutRadio3.AutoSize = True
         Me.TerrainCutRadio3.Name = "TerrainCutRadio3"
         Me.TerrainCutRadio3.Text = "Terrain Cut Radio 3"
-        Me.TerrainCutRadio2.Location = New System.Drawing.Point(6, 6)
+        Me.TerrainCutRadio2.Location = New System.Drawing.Point(165, 18)
         Me.TerrainCutRadio2.AutoSize = True
         Me.TerrainCutRadio2.Name = "TerrainCutRadio2"
         Me.TerrainCutRadio2.Text = "Terrain Cut Radio 2"
-        Me.TerrainCutRadio1.Location = New System.Drawing.Point(6, 6)
+        Me.TerrainCutRadio1.Location = New System.Drawing.Point(6, 40)
         Me.TerrainCutRadio1.AutoSize = True
         Me.TerrainCutRadio1.Name = "TerrainCutRadio1"
         Me.TerrainCutRadio1.Text = "Terrain Cut Radio 1"
-        Me.Radio地形平坦.Location = New System.Drawing.Point(6, 6)
+        Me.Radio地形平坦.Location = New System.Drawing.Point(165, 40)
         Me.Radio地形平坦.AutoSize = True
         Me.Radio地形平坦.Name = "Radio地形平坦"
         Me.Radio地形平坦.Text = "地形平坦"
-        Me.Label15.Location = New System.Drawing.Point(309, 64)
+        Me.Label15.Location = New System.Drawing.Point(239, 40)
         Me.Label15.AutoSize = True
         Me.Label15.Name = "Label15"
-        Me.Label16.Location = New System.Drawing.Point(323, 64)
+        Me.Label16.Location = New System.Drawing.Point(253, 40)
         Me.Label16.AutoSize = True
         Me.Label16.Name = "Label16"
-        Me.Label159.Location = New System.Drawing.Point(337, 64)
+        Me.Label159.Location = New System.Drawing.Point(267, 40)
         Me.Label159.AutoSize = True
         Me.Label159.Name = "Label159"
-        Me.Label162.Location = New System.Drawing.Point(351, 64)
+        Me.Label162.Location = New System.Drawing.Point(281, 40)
         Me.Label162.AutoSize = True
         Me.Label162.Name = "Label162"
-        Me.Label168.Location = New System.Drawing.Point(365, 64)
+        Me.Label168.Location = New System.Drawing.Point(295, 40)
         Me.Label168.AutoSize = True
         Me.Label168.Name = "Label168"
-        Me.Label169.Location = New System.Drawing.Point(379, 64)
+        Me.Label169.Location = New System.Drawing.Point(309, 40)
         Me.Label169.AutoSize = True
         Me.Label169.Name = "Label169"
-        Me.Label179.Location = New System.Drawing.Point(6, 110)
+        Me.Label179.Location = New System.Drawing.Point(323, 40)
         Me.Label179.AutoSize = True
         Me.Label179.Name = "Label179"
-        Me.Label180.Location = New System.Drawing.Point(20, 110)
+        Me.Label180.Location = New System.Drawing.Point(337, 40)
         Me.Label180.AutoSize = True
         Me.Label180.Name = "Label180"
-        Me.Label182.Location = New System.Drawing.Point(34, 110)
+        Me.Label182.Location = New System.Drawing.Point(351, 40)
         Me.Label182.AutoSize = True
         Me.Label182.Name = "Label182"
-        Me.Label185.Location = New System.Drawing.Point(48, 110)
+        Me.Label185.Location = New System.Drawing.Point(365, 40)
         Me.Label185.AutoSize = True
         Me.Label185.Name = "Label185"
-        Me.Text地形注意事項.Location = New System.Drawing.Point(62, 110)
+        Me.Text地形注意事項.Location = New System.Drawing.Point(6, 62)
         Me.Text地形注意事項.Size = New System.Drawing.Size(70, 19)
         Me.Text地形注意事項.Name = "Text地形注意事項"
         Me.ShapeContainer9.Shapes.AddRange(New Microsoft.VisualBasic.PowerPacks.Shape() {Me.LineShape150, Me.LineShape151, Me.LineShape152, Me.LineShape153, Me.LineShape154, Me.LineShape155, Me.LineShape156, Me.LineShape157, Me.LineShape158, Me.LineShape159})
@@ -6245,7 +6172,7 @@ Partial Class maincad
         Me.LineShape159.Name = "LineShape159"
         Me.Panel4.Controls.AddRange(New System.Windows.Forms.Control() {Me.GroupBox26, Me.GroupBox27, Me.GroupBox28, Me.GroupBox29, Me.GroupBox30, Me.GroupBox31, Me.GroupBox51, Me.GroupBox38})
         Me.Panel4.Location = New System.Drawing.Point(6, 6)
-        Me.Panel4.Size = New System.Drawing.Size(699, 963)
+        Me.Panel4.Size = New System.Drawing.Size(699, 839)
         Me.Panel4.Name = "Panel4"
         Me.GroupBox26.Controls.AddRange(New System.Windows.Forms.Control() {Me.PrecisionGroundCheck6, Me.PrecisionGroundCheck5, Me.PrecisionGroundCheck4, Me.PrecisionGroundCheck3, Me.PrecisionGroundCheck2, Me.PrecisionGroundCheck1})
         Me.GroupBox26.Location = New System.Drawing.Point(6, 6)
@@ -6275,7 +6202,7 @@ Partial Class maincad
         Me.PrecisionGroundCheck1.AutoSize = True
         Me.PrecisionGroundCheck1.Name = "PrecisionGroundCheck1"
         Me.PrecisionGroundCheck1.Text = "Precision Ground Check 1"
-        Me.GroupBox27.Controls.AddRange(New System.Windows.Forms.Control() {Me.Text精密地盤所見, Me.PrecisionGroundCheck7, Me.Label206, Me.Label205, Me.Label204, Me.Label202, Me.ShapeContainer11, Me.Label214, Me.Label213, Me.Label212, Me.Label208, Me.BasicSomewhatPoorRadio3, Me.BasicGoodRadio3, radioSetPanel38, radioSetPanel39})
+        Me.GroupBox27.Controls.AddRange(New System.Windows.Forms.Control() {Me.Text精密地盤所見, Me.PrecisionGroundCheck7, Me.Label206, Me.Label205, Me.Label204, Me.Label202, Me.ShapeContainer11, Me.Label214, Me.Label213, Me.Label212, Me.Label208, Me.BasicSomewhatPoorRadio3, Me.BasicGoodRadio3, radioSetPanel1, radioSetPanel2})
         Me.GroupBox27.Location = New System.Drawing.Point(6, 98)
         Me.GroupBox27.Size = New System.Drawing.Size(584, 159)
         Me.GroupBox27.Name = "GroupBox27"
@@ -6454,50 +6381,50 @@ Partial Class maincad
         Me.CheckPrecisionBeamMaterial1.AutoSize = True
         Me.CheckPrecisionBeamMaterial1.Name = "CheckPrecisionBeamMaterial1"
         Me.CheckPrecisionBeamMaterial1.Text = "Precision Beam Material 1"
-        Me.GroupBox30.Controls.AddRange(New System.Windows.Forms.Control() {Me.Radio屋根落下該当無, radioSetPanel40, radioSetPanel41, Me.Label215, Me.Label216, Me.Label217, Me.Label218, Me.Label219, Me.Label220, Me.Label221, Me.Label222, Me.Label223, Me.Label224, Me.ShapeContainer12, radioSetPanel42})
+        Me.GroupBox30.Controls.AddRange(New System.Windows.Forms.Control() {Me.Radio屋根落下該当無, Me.Radio屋根落下金属, Me.Radio屋根落下瓦, Me.Label215, Me.Label216, Me.Label217, Me.Label218, Me.Label219, Me.Label220, Me.Label221, Me.Label222, Me.Label223, Me.Label224, Me.ShapeContainer12, Me.RadioFoundationVeryPoor3})
         Me.GroupBox30.Location = New System.Drawing.Point(6, 380)
-        Me.GroupBox30.Size = New System.Drawing.Size(402, 112)
+        Me.GroupBox30.Size = New System.Drawing.Size(404, 64)
         Me.GroupBox30.Name = "GroupBox30"
         Me.Radio屋根落下該当無.Location = New System.Drawing.Point(6, 18)
         Me.Radio屋根落下該当無.AutoSize = True
         Me.Radio屋根落下該当無.Name = "Radio屋根落下該当無"
         Me.Radio屋根落下該当無.Text = "屋根落下該当無"
-        Me.Radio屋根落下金属.Location = New System.Drawing.Point(6, 6)
+        Me.Radio屋根落下金属.Location = New System.Drawing.Point(116, 18)
         Me.Radio屋根落下金属.AutoSize = True
         Me.Radio屋根落下金属.Name = "Radio屋根落下金属"
         Me.Radio屋根落下金属.Text = "屋根落下金属"
-        Me.Radio屋根落下瓦.Location = New System.Drawing.Point(6, 6)
+        Me.Radio屋根落下瓦.Location = New System.Drawing.Point(214, 18)
         Me.Radio屋根落下瓦.AutoSize = True
         Me.Radio屋根落下瓦.Name = "Radio屋根落下瓦"
         Me.Radio屋根落下瓦.Text = "屋根落下瓦"
-        Me.Label215.Location = New System.Drawing.Point(368, 18)
+        Me.Label215.Location = New System.Drawing.Point(300, 18)
         Me.Label215.AutoSize = True
         Me.Label215.Name = "Label215"
-        Me.Label216.Location = New System.Drawing.Point(382, 18)
+        Me.Label216.Location = New System.Drawing.Point(314, 18)
         Me.Label216.AutoSize = True
         Me.Label216.Name = "Label216"
-        Me.Label217.Location = New System.Drawing.Point(6, 64)
+        Me.Label217.Location = New System.Drawing.Point(328, 18)
         Me.Label217.AutoSize = True
         Me.Label217.Name = "Label217"
-        Me.Label218.Location = New System.Drawing.Point(20, 64)
+        Me.Label218.Location = New System.Drawing.Point(342, 18)
         Me.Label218.AutoSize = True
         Me.Label218.Name = "Label218"
-        Me.Label219.Location = New System.Drawing.Point(34, 64)
+        Me.Label219.Location = New System.Drawing.Point(356, 18)
         Me.Label219.AutoSize = True
         Me.Label219.Name = "Label219"
-        Me.Label220.Location = New System.Drawing.Point(48, 64)
+        Me.Label220.Location = New System.Drawing.Point(370, 18)
         Me.Label220.AutoSize = True
         Me.Label220.Name = "Label220"
-        Me.Label221.Location = New System.Drawing.Point(62, 64)
+        Me.Label221.Location = New System.Drawing.Point(384, 18)
         Me.Label221.AutoSize = True
         Me.Label221.Name = "Label221"
-        Me.Label222.Location = New System.Drawing.Point(76, 64)
+        Me.Label222.Location = New System.Drawing.Point(6, 40)
         Me.Label222.AutoSize = True
         Me.Label222.Name = "Label222"
-        Me.Label223.Location = New System.Drawing.Point(90, 64)
+        Me.Label223.Location = New System.Drawing.Point(20, 40)
         Me.Label223.AutoSize = True
         Me.Label223.Name = "Label223"
-        Me.Label224.Location = New System.Drawing.Point(104, 64)
+        Me.Label224.Location = New System.Drawing.Point(34, 40)
         Me.Label224.AutoSize = True
         Me.Label224.Name = "Label224"
         Me.ShapeContainer12.Shapes.AddRange(New Microsoft.VisualBasic.PowerPacks.Shape() {Me.LineShape185, Me.LineShape186, Me.LineShape187, Me.LineShape188, Me.LineShape190, Me.LineShape191, Me.LineShape193, Me.LineShape194, Me.LineShape195, Me.LineShape196, Me.LineShape197})
@@ -6558,12 +6485,12 @@ Partial Class maincad
         Me.LineShape197.X2 = 420
         Me.LineShape197.Y2 = 66
         Me.LineShape197.Name = "LineShape197"
-        Me.RadioFoundationVeryPoor3.Location = New System.Drawing.Point(6, 6)
+        Me.RadioFoundationVeryPoor3.Location = New System.Drawing.Point(48, 40)
         Me.RadioFoundationVeryPoor3.AutoSize = True
         Me.RadioFoundationVeryPoor3.Name = "RadioFoundationVeryPoor3"
         Me.RadioFoundationVeryPoor3.Text = "Foundation Very Poor 3"
         Me.GroupBox31.Controls.AddRange(New System.Windows.Forms.Control() {Me.Label精密独立柱総本数, Me.Label精密独立柱損傷, Me.Label225, Me.Label207, Me.Button精密独立柱算定, Me.CheckPrecisionPart6, Me.CheckPrecisionPart5, Me.CheckPrecisionPart4, Me.CheckPrecisionPart3, Me.CheckPrecisionPart2, Me.CheckPrecisionPart1, Me.TextPrecisionPartFinding6, Me.TextPrecisionPartFinding5, Me.TextPrecisionPartFinding4, Me.TextPrecisionPartFinding3, Me.TextPrecisionPartFinding2, Me.TextPrecisionPartFinding1, Me.ShapeContainer13})
-        Me.GroupBox31.Location = New System.Drawing.Point(6, 498)
+        Me.GroupBox31.Location = New System.Drawing.Point(6, 450)
         Me.GroupBox31.Size = New System.Drawing.Size(392, 143)
         Me.GroupBox31.Name = "GroupBox31"
         Me.Label精密独立柱総本数.Location = New System.Drawing.Point(6, 18)
@@ -6690,7 +6617,7 @@ Partial Class maincad
         Me.LineShape189.Y2 = 74
         Me.LineShape189.Name = "LineShape189"
         Me.GroupBox51.Controls.AddRange(New System.Windows.Forms.Control() {Me.Label228, Me.Label227, Me.TextCylatixConsultant4, Me.TextCylatixConsultant3, Me.TextCylatixConsultant2, Me.TextCylatixConsultant1, Me.Label238, Me.Label234, Me.Label172})
-        Me.GroupBox51.Location = New System.Drawing.Point(6, 647)
+        Me.GroupBox51.Location = New System.Drawing.Point(6, 599)
         Me.GroupBox51.Size = New System.Drawing.Size(386, 45)
         Me.GroupBox51.Name = "GroupBox51"
         Me.Label228.Location = New System.Drawing.Point(6, 18)
@@ -6760,9 +6687,9 @@ Partial Class maincad
         Me.RadioButton壁11.AutoSize = True
         Me.RadioButton壁11.Name = "RadioButton壁11"
         Me.RadioButton壁11.Text = "壁11"
-        Me.GroupBox38.Controls.AddRange(New System.Windows.Forms.Control() {Me.Label壁複先初, Me.Label壁複元後, Me.Label壁複元初, Me.Radio壁複先初, radioSetPanel43, radioSetPanel44, radioSetPanel45, radioSetPanel46, radioSetPanel47, Me.Button壁表示切替})
-        Me.GroupBox38.Location = New System.Drawing.Point(6, 698)
-        Me.GroupBox38.Size = New System.Drawing.Size(646, 257)
+        Me.GroupBox38.Controls.AddRange(New System.Windows.Forms.Control() {Me.Label壁複先初, Me.Label壁複元後, Me.Label壁複元初, Me.Radio壁複先初, Me.Radio壁複元後, Me.Radio壁複元初, Me.Radio壁複仕様20, Me.Radio壁複仕様19, Me.Radio壁複仕様18, Me.Radio壁複仕様17, Me.Radio壁複仕様16, Me.Radio壁複仕様15, Me.Radio壁複仕様14, Me.Radio壁複仕様13, Me.Radio壁複仕様12, Me.Radio壁複仕様11, Me.Radio壁複仕様10, Me.Radio壁複仕様09, Me.Radio壁複仕様08, Me.Radio壁複仕様07, Me.Radio壁複仕様06, Me.Radio壁複仕様05, Me.Radio壁複仕様04, Me.Radio壁複仕様03, Me.Radio壁複仕様02, Me.Radio壁複仕様01, Me.Button壁表示切替})
+        Me.GroupBox38.Location = New System.Drawing.Point(6, 650)
+        Me.GroupBox38.Size = New System.Drawing.Size(396, 181)
         Me.GroupBox38.Name = "GroupBox38"
         Me.Label壁複先初.Location = New System.Drawing.Point(6, 18)
         Me.Label壁複先初.AutoSize = True
@@ -6780,115 +6707,115 @@ Partial Class maincad
         Me.Radio壁複先初.AutoSize = True
         Me.Radio壁複先初.Name = "Radio壁複先初"
         Me.Radio壁複先初.Text = "壁複先初"
-        Me.Radio壁複元後.Location = New System.Drawing.Point(6, 6)
+        Me.Radio壁複元後.Location = New System.Drawing.Point(242, 18)
         Me.Radio壁複元後.AutoSize = True
         Me.Radio壁複元後.Name = "Radio壁複元後"
         Me.Radio壁複元後.Text = "壁複元後"
-        Me.Radio壁複元初.Location = New System.Drawing.Point(6, 6)
+        Me.Radio壁複元初.Location = New System.Drawing.Point(316, 18)
         Me.Radio壁複元初.AutoSize = True
         Me.Radio壁複元初.Name = "Radio壁複元初"
         Me.Radio壁複元初.Text = "壁複元初"
-        Me.Radio壁複仕様20.Location = New System.Drawing.Point(6, 6)
+        Me.Radio壁複仕様20.Location = New System.Drawing.Point(6, 40)
         Me.Radio壁複仕様20.AutoSize = True
         Me.Radio壁複仕様20.Name = "Radio壁複仕様20"
         Me.Radio壁複仕様20.Text = "壁複仕様20"
         Me.Radio壁複仕様20.Tag = 20
-        Me.Radio壁複仕様19.Location = New System.Drawing.Point(6, 6)
+        Me.Radio壁複仕様19.Location = New System.Drawing.Point(94, 40)
         Me.Radio壁複仕様19.AutoSize = True
         Me.Radio壁複仕様19.Name = "Radio壁複仕様19"
         Me.Radio壁複仕様19.Text = "壁複仕様19"
         Me.Radio壁複仕様19.Tag = 19
-        Me.Radio壁複仕様18.Location = New System.Drawing.Point(94, 6)
+        Me.Radio壁複仕様18.Location = New System.Drawing.Point(182, 40)
         Me.Radio壁複仕様18.AutoSize = True
         Me.Radio壁複仕様18.Name = "Radio壁複仕様18"
         Me.Radio壁複仕様18.Text = "壁複仕様18"
         Me.Radio壁複仕様18.Tag = 18
-        Me.Radio壁複仕様17.Location = New System.Drawing.Point(182, 6)
+        Me.Radio壁複仕様17.Location = New System.Drawing.Point(270, 40)
         Me.Radio壁複仕様17.AutoSize = True
         Me.Radio壁複仕様17.Name = "Radio壁複仕様17"
         Me.Radio壁複仕様17.Text = "壁複仕様17"
         Me.Radio壁複仕様17.Tag = 17
-        Me.Radio壁複仕様16.Location = New System.Drawing.Point(270, 6)
+        Me.Radio壁複仕様16.Location = New System.Drawing.Point(6, 62)
         Me.Radio壁複仕様16.AutoSize = True
         Me.Radio壁複仕様16.Name = "Radio壁複仕様16"
         Me.Radio壁複仕様16.Text = "壁複仕様16"
         Me.Radio壁複仕様16.Tag = 16
-        Me.Radio壁複仕様15.Location = New System.Drawing.Point(358, 6)
+        Me.Radio壁複仕様15.Location = New System.Drawing.Point(94, 62)
         Me.Radio壁複仕様15.AutoSize = True
         Me.Radio壁複仕様15.Name = "Radio壁複仕様15"
         Me.Radio壁複仕様15.Text = "壁複仕様15"
         Me.Radio壁複仕様15.Tag = 15
-        Me.Radio壁複仕様14.Location = New System.Drawing.Point(446, 6)
+        Me.Radio壁複仕様14.Location = New System.Drawing.Point(182, 62)
         Me.Radio壁複仕様14.AutoSize = True
         Me.Radio壁複仕様14.Name = "Radio壁複仕様14"
         Me.Radio壁複仕様14.Text = "壁複仕様14"
         Me.Radio壁複仕様14.Tag = 14
-        Me.Radio壁複仕様13.Location = New System.Drawing.Point(534, 6)
+        Me.Radio壁複仕様13.Location = New System.Drawing.Point(270, 62)
         Me.Radio壁複仕様13.AutoSize = True
         Me.Radio壁複仕様13.Name = "Radio壁複仕様13"
         Me.Radio壁複仕様13.Text = "壁複仕様13"
         Me.Radio壁複仕様13.Tag = 13
-        Me.Radio壁複仕様12.Location = New System.Drawing.Point(6, 28)
+        Me.Radio壁複仕様12.Location = New System.Drawing.Point(6, 84)
         Me.Radio壁複仕様12.AutoSize = True
         Me.Radio壁複仕様12.Name = "Radio壁複仕様12"
         Me.Radio壁複仕様12.Text = "壁複仕様12"
         Me.Radio壁複仕様12.Tag = 12
-        Me.Radio壁複仕様11.Location = New System.Drawing.Point(94, 28)
+        Me.Radio壁複仕様11.Location = New System.Drawing.Point(94, 84)
         Me.Radio壁複仕様11.AutoSize = True
         Me.Radio壁複仕様11.Name = "Radio壁複仕様11"
         Me.Radio壁複仕様11.Text = "壁複仕様11"
         Me.Radio壁複仕様11.Tag = 11
-        Me.Radio壁複仕様10.Location = New System.Drawing.Point(182, 28)
+        Me.Radio壁複仕様10.Location = New System.Drawing.Point(182, 84)
         Me.Radio壁複仕様10.AutoSize = True
         Me.Radio壁複仕様10.Name = "Radio壁複仕様10"
         Me.Radio壁複仕様10.Text = "壁複仕様10"
         Me.Radio壁複仕様10.Tag = 10
-        Me.Radio壁複仕様09.Location = New System.Drawing.Point(6, 6)
+        Me.Radio壁複仕様09.Location = New System.Drawing.Point(270, 84)
         Me.Radio壁複仕様09.AutoSize = True
         Me.Radio壁複仕様09.Name = "Radio壁複仕様09"
         Me.Radio壁複仕様09.Text = "壁複仕様09"
         Me.Radio壁複仕様09.Tag = 9
-        Me.Radio壁複仕様08.Location = New System.Drawing.Point(94, 6)
+        Me.Radio壁複仕様08.Location = New System.Drawing.Point(6, 106)
         Me.Radio壁複仕様08.AutoSize = True
         Me.Radio壁複仕様08.Name = "Radio壁複仕様08"
         Me.Radio壁複仕様08.Text = "壁複仕様08"
         Me.Radio壁複仕様08.Tag = 8
-        Me.Radio壁複仕様07.Location = New System.Drawing.Point(182, 6)
+        Me.Radio壁複仕様07.Location = New System.Drawing.Point(94, 106)
         Me.Radio壁複仕様07.AutoSize = True
         Me.Radio壁複仕様07.Name = "Radio壁複仕様07"
         Me.Radio壁複仕様07.Text = "壁複仕様07"
         Me.Radio壁複仕様07.Tag = 7
-        Me.Radio壁複仕様06.Location = New System.Drawing.Point(270, 6)
+        Me.Radio壁複仕様06.Location = New System.Drawing.Point(182, 106)
         Me.Radio壁複仕様06.AutoSize = True
         Me.Radio壁複仕様06.Name = "Radio壁複仕様06"
         Me.Radio壁複仕様06.Text = "壁複仕様06"
         Me.Radio壁複仕様06.Tag = 6
-        Me.Radio壁複仕様05.Location = New System.Drawing.Point(358, 6)
+        Me.Radio壁複仕様05.Location = New System.Drawing.Point(270, 106)
         Me.Radio壁複仕様05.AutoSize = True
         Me.Radio壁複仕様05.Name = "Radio壁複仕様05"
         Me.Radio壁複仕様05.Text = "壁複仕様05"
         Me.Radio壁複仕様05.Tag = 5
-        Me.Radio壁複仕様04.Location = New System.Drawing.Point(446, 6)
+        Me.Radio壁複仕様04.Location = New System.Drawing.Point(6, 128)
         Me.Radio壁複仕様04.AutoSize = True
         Me.Radio壁複仕様04.Name = "Radio壁複仕様04"
         Me.Radio壁複仕様04.Text = "壁複仕様04"
         Me.Radio壁複仕様04.Tag = 4
-        Me.Radio壁複仕様03.Location = New System.Drawing.Point(534, 6)
+        Me.Radio壁複仕様03.Location = New System.Drawing.Point(94, 128)
         Me.Radio壁複仕様03.AutoSize = True
         Me.Radio壁複仕様03.Name = "Radio壁複仕様03"
         Me.Radio壁複仕様03.Text = "壁複仕様03"
         Me.Radio壁複仕様03.Tag = 3
-        Me.Radio壁複仕様02.Location = New System.Drawing.Point(6, 28)
+        Me.Radio壁複仕様02.Location = New System.Drawing.Point(182, 128)
         Me.Radio壁複仕様02.AutoSize = True
         Me.Radio壁複仕様02.Name = "Radio壁複仕様02"
         Me.Radio壁複仕様02.Text = "壁複仕様02"
         Me.Radio壁複仕様02.Tag = 2
-        Me.Radio壁複仕様01.Location = New System.Drawing.Point(94, 28)
+        Me.Radio壁複仕様01.Location = New System.Drawing.Point(270, 128)
         Me.Radio壁複仕様01.AutoSize = True
         Me.Radio壁複仕様01.Name = "Radio壁複仕様01"
         Me.Radio壁複仕様01.Text = "壁複仕様01"
         Me.Radio壁複仕様01.Tag = 1
-        Me.Button壁表示切替.Location = New System.Drawing.Point(6, 226)
+        Me.Button壁表示切替.Location = New System.Drawing.Point(6, 150)
         Me.Button壁表示切替.Size = New System.Drawing.Size(75, 23)
         Me.Button壁表示切替.Name = "Button壁表示切替"
         Me.Button壁表示切替.Text = "壁表示切替"
@@ -7023,20 +6950,20 @@ Partial Class maincad
         Me.WallSpecCombo1.Location = New System.Drawing.Point(354, 35)
         Me.WallSpecCombo1.Size = New System.Drawing.Size(120, 20)
         Me.WallSpecCombo1.Name = "WallSpecCombo1"
-        Me.Group接合仕様低減.Controls.AddRange(New System.Windows.Forms.Control() {Me.WallSpecRadio3, radioSetPanel48, radioSetPanel49})
+        Me.Group接合仕様低減.Controls.AddRange(New System.Windows.Forms.Control() {Me.WallSpecRadio3, Me.WallSpecRadio2, Me.WallSpecRadio1})
         Me.Group接合仕様低減.Location = New System.Drawing.Point(75, 80)
-        Me.Group接合仕様低減.Size = New System.Drawing.Size(483, 66)
+        Me.Group接合仕様低減.Size = New System.Drawing.Size(447, 42)
         Me.Group接合仕様低減.Name = "Group接合仕様低減"
         Me.Group接合仕様低減.Text = "接合仕様低減"
         Me.WallSpecRadio3.Location = New System.Drawing.Point(6, 18)
         Me.WallSpecRadio3.AutoSize = True
         Me.WallSpecRadio3.Name = "WallSpecRadio3"
         Me.WallSpecRadio3.Text = "Wall Spec Radio 3"
-        Me.WallSpecRadio2.Location = New System.Drawing.Point(6, 6)
+        Me.WallSpecRadio2.Location = New System.Drawing.Point(151, 18)
         Me.WallSpecRadio2.AutoSize = True
         Me.WallSpecRadio2.Name = "WallSpecRadio2"
         Me.WallSpecRadio2.Text = "Wall Spec Radio 2"
-        Me.WallSpecRadio1.Location = New System.Drawing.Point(6, 6)
+        Me.WallSpecRadio1.Location = New System.Drawing.Point(296, 18)
         Me.WallSpecRadio1.AutoSize = True
         Me.WallSpecRadio1.Name = "WallSpecRadio1"
         Me.WallSpecRadio1.Text = "Wall Spec Radio 1"
@@ -7102,55 +7029,55 @@ Partial Class maincad
         Me.WallSpecInput11.Location = New System.Drawing.Point(158, 35)
         Me.WallSpecInput11.Size = New System.Drawing.Size(70, 19)
         Me.WallSpecInput11.Name = "WallSpecInput11"
-        Me.GroupBox40.Controls.AddRange(New System.Windows.Forms.Control() {Me.Radio壁仕変筋902, radioSetPanel50, radioSetPanel51, radioSetPanel52, radioSetPanel53, radioSetPanel54, radioSetPanel55, Me.WallSpecInput30, Me.WallSpecInput20, Me.WallSpecInput10, Me.Label257, Me.Label258, Me.Label259})
+        Me.GroupBox40.Controls.AddRange(New System.Windows.Forms.Control() {Me.Radio壁仕変筋902, Me.Radio壁仕変筋452, Me.Radio壁仕変筋302, Me.Radio壁仕変筋90, Me.Radio壁仕変筋45, Me.Radio壁仕変筋30, Me.Radio壁仕変筋なし, Me.WallSpecInput30, Me.WallSpecInput20, Me.WallSpecInput10, Me.Label257, Me.Label258, Me.Label259})
         Me.GroupBox40.Location = New System.Drawing.Point(75, 80)
-        Me.GroupBox40.Size = New System.Drawing.Size(611, 112)
+        Me.GroupBox40.Size = New System.Drawing.Size(659, 67)
         Me.GroupBox40.Name = "GroupBox40"
         Me.GroupBox40.Enabled = False
         Me.Radio壁仕変筋902.Location = New System.Drawing.Point(6, 18)
         Me.Radio壁仕変筋902.AutoSize = True
         Me.Radio壁仕変筋902.Name = "Radio壁仕変筋902"
         Me.Radio壁仕変筋902.Text = "壁仕変筋902"
-        Me.Radio壁仕変筋452.Location = New System.Drawing.Point(6, 6)
+        Me.Radio壁仕変筋452.Location = New System.Drawing.Point(101, 18)
         Me.Radio壁仕変筋452.AutoSize = True
         Me.Radio壁仕変筋452.Name = "Radio壁仕変筋452"
         Me.Radio壁仕変筋452.Text = "壁仕変筋452"
-        Me.Radio壁仕変筋302.Location = New System.Drawing.Point(6, 6)
+        Me.Radio壁仕変筋302.Location = New System.Drawing.Point(196, 18)
         Me.Radio壁仕変筋302.AutoSize = True
         Me.Radio壁仕変筋302.Name = "Radio壁仕変筋302"
         Me.Radio壁仕変筋302.Text = "壁仕変筋302"
-        Me.Radio壁仕変筋90.Location = New System.Drawing.Point(6, 6)
+        Me.Radio壁仕変筋90.Location = New System.Drawing.Point(291, 18)
         Me.Radio壁仕変筋90.AutoSize = True
         Me.Radio壁仕変筋90.Name = "Radio壁仕変筋90"
         Me.Radio壁仕変筋90.Text = "壁仕変筋90"
-        Me.Radio壁仕変筋45.Location = New System.Drawing.Point(6, 6)
+        Me.Radio壁仕変筋45.Location = New System.Drawing.Point(379, 18)
         Me.Radio壁仕変筋45.AutoSize = True
         Me.Radio壁仕変筋45.Name = "Radio壁仕変筋45"
         Me.Radio壁仕変筋45.Text = "壁仕変筋45"
-        Me.Radio壁仕変筋30.Location = New System.Drawing.Point(6, 6)
+        Me.Radio壁仕変筋30.Location = New System.Drawing.Point(467, 18)
         Me.Radio壁仕変筋30.AutoSize = True
         Me.Radio壁仕変筋30.Name = "Radio壁仕変筋30"
         Me.Radio壁仕変筋30.Text = "壁仕変筋30"
-        Me.Radio壁仕変筋なし.Location = New System.Drawing.Point(6, 6)
+        Me.Radio壁仕変筋なし.Location = New System.Drawing.Point(555, 18)
         Me.Radio壁仕変筋なし.AutoSize = True
         Me.Radio壁仕変筋なし.Name = "Radio壁仕変筋なし"
         Me.Radio壁仕変筋なし.Text = "壁仕変筋なし"
-        Me.WallSpecInput30.Location = New System.Drawing.Point(258, 64)
+        Me.WallSpecInput30.Location = New System.Drawing.Point(6, 40)
         Me.WallSpecInput30.Size = New System.Drawing.Size(70, 19)
         Me.WallSpecInput30.Name = "WallSpecInput30"
-        Me.WallSpecInput20.Location = New System.Drawing.Point(334, 64)
+        Me.WallSpecInput20.Location = New System.Drawing.Point(82, 40)
         Me.WallSpecInput20.Size = New System.Drawing.Size(70, 19)
         Me.WallSpecInput20.Name = "WallSpecInput20"
-        Me.WallSpecInput10.Location = New System.Drawing.Point(410, 64)
+        Me.WallSpecInput10.Location = New System.Drawing.Point(158, 40)
         Me.WallSpecInput10.Size = New System.Drawing.Size(70, 19)
         Me.WallSpecInput10.Name = "WallSpecInput10"
-        Me.Label257.Location = New System.Drawing.Point(486, 64)
+        Me.Label257.Location = New System.Drawing.Point(234, 40)
         Me.Label257.AutoSize = True
         Me.Label257.Name = "Label257"
-        Me.Label258.Location = New System.Drawing.Point(500, 64)
+        Me.Label258.Location = New System.Drawing.Point(248, 40)
         Me.Label258.AutoSize = True
         Me.Label258.Name = "Label258"
-        Me.Label259.Location = New System.Drawing.Point(514, 64)
+        Me.Label259.Location = New System.Drawing.Point(262, 40)
         Me.Label259.AutoSize = True
         Me.Label259.Name = "Label259"
         Me.Panel耐震Converter.Controls.AddRange(New System.Windows.Forms.Control() {Me.SeismicConClearButton, Me.SeismicConUnknownButton, Me.Label耐震Ｃｏｎ合計, Me.Label270, Me.Label耐震Ｃｏｎ３, Me.Label耐震Ｃｏｎ２, Me.Label耐震Ｃｏｎ１, Me.Label264, Me.Label265, Me.Label266, Me.Combo耐震Ｃｏｎ３, Me.Combo耐震Ｃｏｎ２, Me.Combo耐震Ｃｏｎ１})
@@ -7919,7 +7846,7 @@ Partial Class maincad
         Me.床剛性全削除ToolStripMenuItem.Text = "床剛性全削除"
         Me.ToolStripSeparator24.Name = "ToolStripSeparator24"
         Me.Group支持重量計算.Controls.AddRange(New System.Windows.Forms.Control() {Me.Label290, Me.Label289, Me.Label支持１階面4, Me.Label支持１層面4, Me.Label支持２層面4, Me.Label支持３層面4, Me.Label支持１階面3, Me.Label支持１層面3, Me.Label支持２層面3, Me.Label支持３層面3, Me.Label支持１階面2, Me.Label支持１層面2, Me.Label支持２層面2, Me.Label支持３層面2, Me.Label支持１階面1, Me.Label支持１層面1, Me.Label支持２層面1, Me.Label支持３層面1, Me.Label95, Me.Label94, Me.Label93, Me.Label92, Me.Label91, Me.Label5, Me.Label4, Me.Label3})
-        Me.Group支持重量計算.Location = New System.Drawing.Point(6, 1524)
+        Me.Group支持重量計算.Location = New System.Drawing.Point(6, 1300)
         Me.Group支持重量計算.Size = New System.Drawing.Size(405, 92)
         Me.Group支持重量計算.Name = "Group支持重量計算"
         Me.Group支持重量計算.Text = "支持重量計算"
@@ -8017,40 +7944,40 @@ Partial Class maincad
         Me.Label3.Location = New System.Drawing.Point(177, 72)
         Me.Label3.AutoSize = True
         Me.Label3.Name = "Label3"
-        Me.GroupBox46.Controls.AddRange(New System.Windows.Forms.Control() {Me.Radio精密開口有, radioSetPanel56})
-        Me.GroupBox46.Location = New System.Drawing.Point(417, 1524)
-        Me.GroupBox46.Size = New System.Drawing.Size(224, 66)
+        Me.GroupBox46.Controls.AddRange(New System.Windows.Forms.Control() {Me.Radio精密開口有, Me.Radio精密開口無})
+        Me.GroupBox46.Location = New System.Drawing.Point(417, 1300)
+        Me.GroupBox46.Size = New System.Drawing.Size(184, 42)
         Me.GroupBox46.Name = "GroupBox46"
         Me.Radio精密開口有.Location = New System.Drawing.Point(6, 18)
         Me.Radio精密開口有.AutoSize = True
         Me.Radio精密開口有.Name = "Radio精密開口有"
         Me.Radio精密開口有.Text = "精密開口有"
         Me.Radio精密開口有.Enabled = False
-        Me.Radio精密開口無.Location = New System.Drawing.Point(6, 6)
+        Me.Radio精密開口無.Location = New System.Drawing.Point(92, 18)
         Me.Radio精密開口無.AutoSize = True
         Me.Radio精密開口無.Name = "Radio精密開口無"
         Me.Radio精密開口無.Text = "精密開口無"
         Me.Radio精密開口無.Enabled = False
         Me.Group精密開口.Controls.AddRange(New System.Windows.Forms.Control() {Me.GroupBox48, Me.Group精密接合, Me.Group精密基礎, Me.Group精密劣化})
-        Me.Group精密開口.Location = New System.Drawing.Point(6, 1622)
-        Me.Group精密開口.Size = New System.Drawing.Size(354, 262)
+        Me.Group精密開口.Location = New System.Drawing.Point(6, 1398)
+        Me.Group精密開口.Size = New System.Drawing.Size(354, 238)
         Me.Group精密開口.Name = "Group精密開口"
         Me.Group精密開口.Text = "精密開口"
         Me.Group精密開口.Enabled = False
-        Me.GroupBox48.Controls.AddRange(New System.Windows.Forms.Control() {Me.Radio精密開口掃出, radioSetPanel57})
+        Me.GroupBox48.Controls.AddRange(New System.Windows.Forms.Control() {Me.Radio精密開口掃出, Me.Radio精密開口窓})
         Me.GroupBox48.Location = New System.Drawing.Point(6, 18)
-        Me.GroupBox48.Size = New System.Drawing.Size(236, 66)
+        Me.GroupBox48.Size = New System.Drawing.Size(196, 42)
         Me.GroupBox48.Name = "GroupBox48"
         Me.Radio精密開口掃出.Location = New System.Drawing.Point(6, 18)
         Me.Radio精密開口掃出.AutoSize = True
         Me.Radio精密開口掃出.Name = "Radio精密開口掃出"
         Me.Radio精密開口掃出.Text = "精密開口掃出"
-        Me.Radio精密開口窓.Location = New System.Drawing.Point(6, 6)
+        Me.Radio精密開口窓.Location = New System.Drawing.Point(104, 18)
         Me.Radio精密開口窓.AutoSize = True
         Me.Radio精密開口窓.Name = "Radio精密開口窓"
         Me.Radio精密開口窓.Text = "精密開口窓"
         Me.Group精密接合.Controls.AddRange(New System.Windows.Forms.Control() {Me.Radio精密接合4, Me.Radio精密接合3, Me.Radio精密接合2, Me.Radio精密接合1})
-        Me.Group精密接合.Location = New System.Drawing.Point(6, 90)
+        Me.Group精密接合.Location = New System.Drawing.Point(6, 66)
         Me.Group精密接合.Size = New System.Drawing.Size(336, 42)
         Me.Group精密接合.Name = "Group精密接合"
         Me.Group精密接合.Text = "精密接合"
@@ -8071,7 +7998,7 @@ Partial Class maincad
         Me.Radio精密接合1.Name = "Radio精密接合1"
         Me.Radio精密接合1.Text = "精密接合1"
         Me.Group精密基礎.Controls.AddRange(New System.Windows.Forms.Control() {Me.Radio精密基礎3, Me.Radio精密基礎2, Me.Radio精密基礎1})
-        Me.Group精密基礎.Location = New System.Drawing.Point(6, 138)
+        Me.Group精密基礎.Location = New System.Drawing.Point(6, 114)
         Me.Group精密基礎.Size = New System.Drawing.Size(255, 42)
         Me.Group精密基礎.Name = "Group精密基礎"
         Me.Group精密基礎.Text = "精密基礎"
@@ -8088,7 +8015,7 @@ Partial Class maincad
         Me.Radio精密基礎1.Name = "Radio精密基礎1"
         Me.Radio精密基礎1.Text = "精密基礎1"
         Me.Group精密劣化.Controls.AddRange(New System.Windows.Forms.Control() {Me.Group劣化低減係数})
-        Me.Group精密劣化.Location = New System.Drawing.Point(6, 186)
+        Me.Group精密劣化.Location = New System.Drawing.Point(6, 162)
         Me.Group精密劣化.Size = New System.Drawing.Size(273, 68)
         Me.Group精密劣化.Name = "Group精密劣化"
         Me.Group精密劣化.Text = "精密劣化"
@@ -8112,7 +8039,7 @@ Partial Class maincad
         Me.Radio精密劣化1.Text = "精密劣化1"
         Me.Group精密Box.Controls.AddRange(New System.Windows.Forms.Control() {Me.Panel接合３階, Me.Panel接合２階, Me.Panel接合１階, Me.Panel7})
         Me.Group精密Box.Location = New System.Drawing.Point(75, 80)
-        Me.Group精密Box.Size = New System.Drawing.Size(719, 373)
+        Me.Group精密Box.Size = New System.Drawing.Size(719, 305)
         Me.Group精密Box.Name = "Group精密Box"
         Me.Group精密Box.Text = "精密Box"
         Me.Panel接合３階.Location = New System.Drawing.Point(6, 18)
@@ -8121,9 +8048,9 @@ Partial Class maincad
         Me.Panel接合２階.Location = New System.Drawing.Point(132, 18)
         Me.Panel接合２階.Size = New System.Drawing.Size(120, 40)
         Me.Panel接合２階.Name = "Panel接合２階"
-        Me.Panel接合１階.Controls.AddRange(New System.Windows.Forms.Control() {Me.Radio接合精密３階4, Me.Radio接合精密３階3, Me.Radio接合精密３階2, Me.Radio接合精密３階1, Me.JointPrecision3FLabel, radioSetPanel58, Me.JointPrecision2FLabel, radioSetPanel59, Me.JointPrecision1FLabel, Me.Button床面積内訳転写, Me.Label230, Me.Label43, Me.Label42, Me.Label231, Me.DeteriorationPointsCheck3, Me.CheckDegradationPoints1, Me.CheckDegradationPoints2, Me.CheckDegradationPoints4, Me.CheckDegradationPoints5, Me.CheckDegradationPoints6, Me.CheckDegradationPoints7, Me.CheckDegradationPoints8, Me.CheckDegradationPoints9, Me.CheckDegradationPoints10, Me.CheckDegradationPoints11, Me.CheckDegradationPoints12, Me.CheckDegradationPoints13, Me.Label劣化点数, Me.Label劣化計算, Me.Label劣化計算値, Me.DeteriorationAtLeast10Check3, Me.CheckDegradation10OrAbove1, Me.CheckDegradation10OrAbove2, Me.CheckDegradation10OrAbove4, Me.CheckDegradation10OrAbove5, Me.CheckDegradation10OrAbove6, Me.CheckDegradation10OrAbove7, Me.CheckDegradation10OrAbove8, Me.CheckDegradation10OrAbove9, Me.CheckDegradation10OrAbove10, Me.CheckDegradation10OrAbove11, Me.CheckDegradation10OrAbove12, Me.CheckDegradation10OrAbove13, Me.LabelDegradationOrAboveTotal, Me.DeteriorationUnder10Check3, Me.CheckDegradation10Under1, Me.CheckDegradation10Under2, Me.CheckDegradation10Under4, Me.CheckDegradation10Under5, Me.CheckDegradation10Under6, Me.CheckDegradation10Under7, Me.CheckDegradation10Under8, Me.CheckDegradation10Under9, Me.LabelDegradationUnderTotal, Me.Label評点X, Me.Label評点Y, Me.Label評点表Y, Me.Label評点表X, Me.Label精密調整係数, Me.Label232})
+        Me.Panel接合１階.Controls.AddRange(New System.Windows.Forms.Control() {Me.Radio接合精密３階4, Me.Radio接合精密３階3, Me.Radio接合精密３階2, Me.Radio接合精密３階1, Me.JointPrecision3FLabel, Me.JointPrecision2FRadio4, Me.JointPrecision2FRadio3, Me.JointPrecision2FRadio2, Me.JointPrecision2FRadio1, Me.JointPrecision2FLabel, Me.JointPrecision1FRadio4, Me.JointPrecision1FRadio3, Me.JointPrecision1FRadio2, Me.JointPrecision1FRadio1, Me.JointPrecision1FLabel, Me.Button床面積内訳転写, Me.Label230, Me.Label43, Me.Label42, Me.Label231, Me.DeteriorationPointsCheck3, Me.CheckDegradationPoints1, Me.CheckDegradationPoints2, Me.CheckDegradationPoints4, Me.CheckDegradationPoints5, Me.CheckDegradationPoints6, Me.CheckDegradationPoints7, Me.CheckDegradationPoints8, Me.CheckDegradationPoints9, Me.CheckDegradationPoints10, Me.CheckDegradationPoints11, Me.CheckDegradationPoints12, Me.CheckDegradationPoints13, Me.Label劣化点数, Me.Label劣化計算, Me.Label劣化計算値, Me.DeteriorationAtLeast10Check3, Me.CheckDegradation10OrAbove1, Me.CheckDegradation10OrAbove2, Me.CheckDegradation10OrAbove4, Me.CheckDegradation10OrAbove5, Me.CheckDegradation10OrAbove6, Me.CheckDegradation10OrAbove7, Me.CheckDegradation10OrAbove8, Me.CheckDegradation10OrAbove9, Me.CheckDegradation10OrAbove10, Me.CheckDegradation10OrAbove11, Me.CheckDegradation10OrAbove12, Me.CheckDegradation10OrAbove13, Me.LabelDegradationOrAboveTotal, Me.DeteriorationUnder10Check3, Me.CheckDegradation10Under1, Me.CheckDegradation10Under2, Me.CheckDegradation10Under4, Me.CheckDegradation10Under5, Me.CheckDegradation10Under6, Me.CheckDegradation10Under7, Me.CheckDegradation10Under8, Me.CheckDegradation10Under9, Me.LabelDegradationUnderTotal, Me.Label評点X, Me.Label評点Y, Me.Label評点表Y, Me.Label評点表X, Me.Label精密調整係数, Me.Label232})
         Me.Panel接合１階.Location = New System.Drawing.Point(6, 64)
-        Me.Panel接合１階.Size = New System.Drawing.Size(701, 255)
+        Me.Panel接合１階.Size = New System.Drawing.Size(701, 187)
         Me.Panel接合１階.Name = "Panel接合１階"
         Me.Panel接合１階.Enabled = False
         Me.Radio接合精密３階4.Location = New System.Drawing.Point(6, 6)
@@ -8146,247 +8073,247 @@ Partial Class maincad
         Me.JointPrecision3FLabel.AutoSize = True
         Me.JointPrecision3FLabel.Name = "JointPrecision3FLabel"
         Me.JointPrecision3FLabel.Text = "Joint Precision 3FLabel"
-        Me.JointPrecision2FRadio4.Location = New System.Drawing.Point(6, 6)
+        Me.JointPrecision2FRadio4.Location = New System.Drawing.Point(6, 28)
         Me.JointPrecision2FRadio4.AutoSize = True
         Me.JointPrecision2FRadio4.Name = "JointPrecision2FRadio4"
         Me.JointPrecision2FRadio4.Text = "Joint Precision 2FRadio 4"
-        Me.JointPrecision2FRadio3.Location = New System.Drawing.Point(207, 6)
+        Me.JointPrecision2FRadio3.Location = New System.Drawing.Point(207, 28)
         Me.JointPrecision2FRadio3.AutoSize = True
         Me.JointPrecision2FRadio3.Name = "JointPrecision2FRadio3"
         Me.JointPrecision2FRadio3.Text = "Joint Precision 2FRadio 3"
-        Me.JointPrecision2FRadio2.Location = New System.Drawing.Point(408, 6)
+        Me.JointPrecision2FRadio2.Location = New System.Drawing.Point(408, 28)
         Me.JointPrecision2FRadio2.AutoSize = True
         Me.JointPrecision2FRadio2.Name = "JointPrecision2FRadio2"
         Me.JointPrecision2FRadio2.Text = "Joint Precision 2FRadio 2"
-        Me.JointPrecision2FRadio1.Location = New System.Drawing.Point(6, 28)
+        Me.JointPrecision2FRadio1.Location = New System.Drawing.Point(6, 50)
         Me.JointPrecision2FRadio1.AutoSize = True
         Me.JointPrecision2FRadio1.Name = "JointPrecision2FRadio1"
         Me.JointPrecision2FRadio1.Text = "Joint Precision 2FRadio 1"
-        Me.JointPrecision2FLabel.Location = New System.Drawing.Point(6, 86)
+        Me.JointPrecision2FLabel.Location = New System.Drawing.Point(207, 50)
         Me.JointPrecision2FLabel.AutoSize = True
         Me.JointPrecision2FLabel.Name = "JointPrecision2FLabel"
         Me.JointPrecision2FLabel.Text = "Joint Precision 2FLabel"
-        Me.JointPrecision1FRadio4.Location = New System.Drawing.Point(6, 6)
+        Me.JointPrecision1FRadio4.Location = New System.Drawing.Point(374, 50)
         Me.JointPrecision1FRadio4.AutoSize = True
         Me.JointPrecision1FRadio4.Name = "JointPrecision1FRadio4"
         Me.JointPrecision1FRadio4.Text = "Joint Precision 1FRadio 4"
         Me.JointPrecision1FRadio4.Enabled = False
-        Me.JointPrecision1FRadio3.Location = New System.Drawing.Point(207, 6)
+        Me.JointPrecision1FRadio3.Location = New System.Drawing.Point(6, 72)
         Me.JointPrecision1FRadio3.AutoSize = True
         Me.JointPrecision1FRadio3.Name = "JointPrecision1FRadio3"
         Me.JointPrecision1FRadio3.Text = "Joint Precision 1FRadio 3"
         Me.JointPrecision1FRadio3.Enabled = False
-        Me.JointPrecision1FRadio2.Location = New System.Drawing.Point(408, 6)
+        Me.JointPrecision1FRadio2.Location = New System.Drawing.Point(207, 72)
         Me.JointPrecision1FRadio2.AutoSize = True
         Me.JointPrecision1FRadio2.Name = "JointPrecision1FRadio2"
         Me.JointPrecision1FRadio2.Text = "Joint Precision 1FRadio 2"
         Me.JointPrecision1FRadio2.Enabled = False
-        Me.JointPrecision1FRadio1.Location = New System.Drawing.Point(6, 28)
+        Me.JointPrecision1FRadio1.Location = New System.Drawing.Point(408, 72)
         Me.JointPrecision1FRadio1.AutoSize = True
         Me.JointPrecision1FRadio1.Name = "JointPrecision1FRadio1"
         Me.JointPrecision1FRadio1.Text = "Joint Precision 1FRadio 1"
         Me.JointPrecision1FRadio1.Enabled = False
-        Me.JointPrecision1FLabel.Location = New System.Drawing.Point(6, 162)
+        Me.JointPrecision1FLabel.Location = New System.Drawing.Point(6, 94)
         Me.JointPrecision1FLabel.AutoSize = True
         Me.JointPrecision1FLabel.Name = "JointPrecision1FLabel"
         Me.JointPrecision1FLabel.Text = "Joint Precision 1FLabel"
-        Me.Button床面積内訳転写.Location = New System.Drawing.Point(173, 162)
+        Me.Button床面積内訳転写.Location = New System.Drawing.Point(173, 94)
         Me.Button床面積内訳転写.Size = New System.Drawing.Size(96, 23)
         Me.Button床面積内訳転写.Name = "Button床面積内訳転写"
         Me.Button床面積内訳転写.Text = "床面積内訳転写"
-        Me.Label230.Location = New System.Drawing.Point(275, 162)
+        Me.Label230.Location = New System.Drawing.Point(275, 94)
         Me.Label230.AutoSize = True
         Me.Label230.Name = "Label230"
-        Me.Label43.Location = New System.Drawing.Point(289, 162)
+        Me.Label43.Location = New System.Drawing.Point(289, 94)
         Me.Label43.AutoSize = True
         Me.Label43.Name = "Label43"
-        Me.Label42.Location = New System.Drawing.Point(303, 162)
+        Me.Label42.Location = New System.Drawing.Point(303, 94)
         Me.Label42.AutoSize = True
         Me.Label42.Name = "Label42"
-        Me.Label231.Location = New System.Drawing.Point(317, 162)
+        Me.Label231.Location = New System.Drawing.Point(317, 94)
         Me.Label231.AutoSize = True
         Me.Label231.Name = "Label231"
-        Me.DeteriorationPointsCheck3.Location = New System.Drawing.Point(331, 162)
+        Me.DeteriorationPointsCheck3.Location = New System.Drawing.Point(331, 94)
         Me.DeteriorationPointsCheck3.AutoSize = True
         Me.DeteriorationPointsCheck3.Name = "DeteriorationPointsCheck3"
         Me.DeteriorationPointsCheck3.Text = "4"
-        Me.CheckDegradationPoints1.Location = New System.Drawing.Point(364, 162)
+        Me.CheckDegradationPoints1.Location = New System.Drawing.Point(364, 94)
         Me.CheckDegradationPoints1.AutoSize = True
         Me.CheckDegradationPoints1.Name = "CheckDegradationPoints1"
         Me.CheckDegradationPoints1.Text = "2"
-        Me.CheckDegradationPoints2.Location = New System.Drawing.Point(397, 162)
+        Me.CheckDegradationPoints2.Location = New System.Drawing.Point(397, 94)
         Me.CheckDegradationPoints2.AutoSize = True
         Me.CheckDegradationPoints2.Name = "CheckDegradationPoints2"
         Me.CheckDegradationPoints2.Text = "2"
-        Me.CheckDegradationPoints4.Location = New System.Drawing.Point(430, 162)
+        Me.CheckDegradationPoints4.Location = New System.Drawing.Point(430, 94)
         Me.CheckDegradationPoints4.AutoSize = True
         Me.CheckDegradationPoints4.Name = "CheckDegradationPoints4"
         Me.CheckDegradationPoints4.Text = "2"
-        Me.CheckDegradationPoints5.Location = New System.Drawing.Point(463, 162)
+        Me.CheckDegradationPoints5.Location = New System.Drawing.Point(463, 94)
         Me.CheckDegradationPoints5.AutoSize = True
         Me.CheckDegradationPoints5.Name = "CheckDegradationPoints5"
         Me.CheckDegradationPoints5.Text = "1"
-        Me.CheckDegradationPoints6.Location = New System.Drawing.Point(496, 162)
+        Me.CheckDegradationPoints6.Location = New System.Drawing.Point(496, 94)
         Me.CheckDegradationPoints6.AutoSize = True
         Me.CheckDegradationPoints6.Name = "CheckDegradationPoints6"
         Me.CheckDegradationPoints6.Text = "1"
-        Me.CheckDegradationPoints7.Location = New System.Drawing.Point(529, 162)
+        Me.CheckDegradationPoints7.Location = New System.Drawing.Point(529, 94)
         Me.CheckDegradationPoints7.AutoSize = True
         Me.CheckDegradationPoints7.Name = "CheckDegradationPoints7"
         Me.CheckDegradationPoints7.Text = "1"
-        Me.CheckDegradationPoints8.Location = New System.Drawing.Point(562, 162)
+        Me.CheckDegradationPoints8.Location = New System.Drawing.Point(562, 94)
         Me.CheckDegradationPoints8.AutoSize = True
         Me.CheckDegradationPoints8.Name = "CheckDegradationPoints8"
         Me.CheckDegradationPoints8.Text = "2"
-        Me.CheckDegradationPoints9.Location = New System.Drawing.Point(595, 162)
+        Me.CheckDegradationPoints9.Location = New System.Drawing.Point(595, 94)
         Me.CheckDegradationPoints9.AutoSize = True
         Me.CheckDegradationPoints9.Name = "CheckDegradationPoints9"
         Me.CheckDegradationPoints9.Text = "2"
-        Me.CheckDegradationPoints10.Location = New System.Drawing.Point(628, 162)
+        Me.CheckDegradationPoints10.Location = New System.Drawing.Point(628, 94)
         Me.CheckDegradationPoints10.AutoSize = True
         Me.CheckDegradationPoints10.Name = "CheckDegradationPoints10"
         Me.CheckDegradationPoints10.Text = "2"
-        Me.CheckDegradationPoints11.Location = New System.Drawing.Point(661, 162)
+        Me.CheckDegradationPoints11.Location = New System.Drawing.Point(661, 94)
         Me.CheckDegradationPoints11.AutoSize = True
         Me.CheckDegradationPoints11.Name = "CheckDegradationPoints11"
         Me.CheckDegradationPoints11.Text = "1"
-        Me.CheckDegradationPoints12.Location = New System.Drawing.Point(6, 191)
+        Me.CheckDegradationPoints12.Location = New System.Drawing.Point(6, 123)
         Me.CheckDegradationPoints12.AutoSize = True
         Me.CheckDegradationPoints12.Name = "CheckDegradationPoints12"
         Me.CheckDegradationPoints12.Text = "2"
-        Me.CheckDegradationPoints13.Location = New System.Drawing.Point(39, 191)
+        Me.CheckDegradationPoints13.Location = New System.Drawing.Point(39, 123)
         Me.CheckDegradationPoints13.AutoSize = True
         Me.CheckDegradationPoints13.Name = "CheckDegradationPoints13"
         Me.CheckDegradationPoints13.Text = "2"
-        Me.Label劣化点数.Location = New System.Drawing.Point(72, 191)
+        Me.Label劣化点数.Location = New System.Drawing.Point(72, 123)
         Me.Label劣化点数.AutoSize = True
         Me.Label劣化点数.Name = "Label劣化点数"
         Me.Label劣化点数.Text = "劣化点数"
-        Me.Label劣化計算.Location = New System.Drawing.Point(126, 191)
+        Me.Label劣化計算.Location = New System.Drawing.Point(126, 123)
         Me.Label劣化計算.AutoSize = True
         Me.Label劣化計算.Name = "Label劣化計算"
         Me.Label劣化計算.Text = "劣化計算"
-        Me.Label劣化計算値.Location = New System.Drawing.Point(180, 191)
+        Me.Label劣化計算値.Location = New System.Drawing.Point(180, 123)
         Me.Label劣化計算値.AutoSize = True
         Me.Label劣化計算値.Name = "Label劣化計算値"
         Me.Label劣化計算値.Text = "劣化計算値"
-        Me.DeteriorationAtLeast10Check3.Location = New System.Drawing.Point(246, 191)
+        Me.DeteriorationAtLeast10Check3.Location = New System.Drawing.Point(246, 123)
         Me.DeteriorationAtLeast10Check3.AutoSize = True
         Me.DeteriorationAtLeast10Check3.Name = "DeteriorationAtLeast10Check3"
         Me.DeteriorationAtLeast10Check3.Text = "4"
-        Me.CheckDegradation10OrAbove1.Location = New System.Drawing.Point(279, 191)
+        Me.CheckDegradation10OrAbove1.Location = New System.Drawing.Point(279, 123)
         Me.CheckDegradation10OrAbove1.AutoSize = True
         Me.CheckDegradation10OrAbove1.Name = "CheckDegradation10OrAbove1"
         Me.CheckDegradation10OrAbove1.Text = "2"
-        Me.CheckDegradation10OrAbove2.Location = New System.Drawing.Point(312, 191)
+        Me.CheckDegradation10OrAbove2.Location = New System.Drawing.Point(312, 123)
         Me.CheckDegradation10OrAbove2.AutoSize = True
         Me.CheckDegradation10OrAbove2.Name = "CheckDegradation10OrAbove2"
         Me.CheckDegradation10OrAbove2.Text = "2"
-        Me.CheckDegradation10OrAbove4.Location = New System.Drawing.Point(345, 191)
+        Me.CheckDegradation10OrAbove4.Location = New System.Drawing.Point(345, 123)
         Me.CheckDegradation10OrAbove4.AutoSize = True
         Me.CheckDegradation10OrAbove4.Name = "CheckDegradation10OrAbove4"
         Me.CheckDegradation10OrAbove4.Text = "2"
-        Me.CheckDegradation10OrAbove5.Location = New System.Drawing.Point(378, 191)
+        Me.CheckDegradation10OrAbove5.Location = New System.Drawing.Point(378, 123)
         Me.CheckDegradation10OrAbove5.AutoSize = True
         Me.CheckDegradation10OrAbove5.Name = "CheckDegradation10OrAbove5"
         Me.CheckDegradation10OrAbove5.Text = "1"
-        Me.CheckDegradation10OrAbove6.Location = New System.Drawing.Point(411, 191)
+        Me.CheckDegradation10OrAbove6.Location = New System.Drawing.Point(411, 123)
         Me.CheckDegradation10OrAbove6.AutoSize = True
         Me.CheckDegradation10OrAbove6.Name = "CheckDegradation10OrAbove6"
         Me.CheckDegradation10OrAbove6.Text = "1"
-        Me.CheckDegradation10OrAbove7.Location = New System.Drawing.Point(444, 191)
+        Me.CheckDegradation10OrAbove7.Location = New System.Drawing.Point(444, 123)
         Me.CheckDegradation10OrAbove7.AutoSize = True
         Me.CheckDegradation10OrAbove7.Name = "CheckDegradation10OrAbove7"
         Me.CheckDegradation10OrAbove7.Text = "1"
-        Me.CheckDegradation10OrAbove8.Location = New System.Drawing.Point(477, 191)
+        Me.CheckDegradation10OrAbove8.Location = New System.Drawing.Point(477, 123)
         Me.CheckDegradation10OrAbove8.AutoSize = True
         Me.CheckDegradation10OrAbove8.Name = "CheckDegradation10OrAbove8"
         Me.CheckDegradation10OrAbove8.Text = "2"
-        Me.CheckDegradation10OrAbove9.Location = New System.Drawing.Point(510, 191)
+        Me.CheckDegradation10OrAbove9.Location = New System.Drawing.Point(510, 123)
         Me.CheckDegradation10OrAbove9.AutoSize = True
         Me.CheckDegradation10OrAbove9.Name = "CheckDegradation10OrAbove9"
         Me.CheckDegradation10OrAbove9.Text = "2"
-        Me.CheckDegradation10OrAbove10.Location = New System.Drawing.Point(543, 191)
+        Me.CheckDegradation10OrAbove10.Location = New System.Drawing.Point(543, 123)
         Me.CheckDegradation10OrAbove10.AutoSize = True
         Me.CheckDegradation10OrAbove10.Name = "CheckDegradation10OrAbove10"
         Me.CheckDegradation10OrAbove10.Text = "2"
-        Me.CheckDegradation10OrAbove11.Location = New System.Drawing.Point(576, 191)
+        Me.CheckDegradation10OrAbove11.Location = New System.Drawing.Point(576, 123)
         Me.CheckDegradation10OrAbove11.AutoSize = True
         Me.CheckDegradation10OrAbove11.Name = "CheckDegradation10OrAbove11"
         Me.CheckDegradation10OrAbove11.Text = "1"
-        Me.CheckDegradation10OrAbove12.Location = New System.Drawing.Point(609, 191)
+        Me.CheckDegradation10OrAbove12.Location = New System.Drawing.Point(609, 123)
         Me.CheckDegradation10OrAbove12.AutoSize = True
         Me.CheckDegradation10OrAbove12.Name = "CheckDegradation10OrAbove12"
         Me.CheckDegradation10OrAbove12.Text = "2"
-        Me.CheckDegradation10OrAbove13.Location = New System.Drawing.Point(642, 191)
+        Me.CheckDegradation10OrAbove13.Location = New System.Drawing.Point(642, 123)
         Me.CheckDegradation10OrAbove13.AutoSize = True
         Me.CheckDegradation10OrAbove13.Name = "CheckDegradation10OrAbove13"
         Me.CheckDegradation10OrAbove13.Text = "2"
-        Me.LabelDegradationOrAboveTotal.Location = New System.Drawing.Point(6, 213)
+        Me.LabelDegradationOrAboveTotal.Location = New System.Drawing.Point(6, 145)
         Me.LabelDegradationOrAboveTotal.AutoSize = True
         Me.LabelDegradationOrAboveTotal.Name = "LabelDegradationOrAboveTotal"
         Me.LabelDegradationOrAboveTotal.Text = "Degradation Or Above Total"
-        Me.DeteriorationUnder10Check3.Location = New System.Drawing.Point(194, 213)
+        Me.DeteriorationUnder10Check3.Location = New System.Drawing.Point(194, 145)
         Me.DeteriorationUnder10Check3.AutoSize = True
         Me.DeteriorationUnder10Check3.Name = "DeteriorationUnder10Check3"
         Me.DeteriorationUnder10Check3.Text = "4"
-        Me.CheckDegradation10Under1.Location = New System.Drawing.Point(227, 213)
+        Me.CheckDegradation10Under1.Location = New System.Drawing.Point(227, 145)
         Me.CheckDegradation10Under1.AutoSize = True
         Me.CheckDegradation10Under1.Name = "CheckDegradation10Under1"
         Me.CheckDegradation10Under1.Text = "2"
-        Me.CheckDegradation10Under2.Location = New System.Drawing.Point(260, 213)
+        Me.CheckDegradation10Under2.Location = New System.Drawing.Point(260, 145)
         Me.CheckDegradation10Under2.AutoSize = True
         Me.CheckDegradation10Under2.Name = "CheckDegradation10Under2"
         Me.CheckDegradation10Under2.Text = "2"
-        Me.CheckDegradation10Under4.Location = New System.Drawing.Point(293, 213)
+        Me.CheckDegradation10Under4.Location = New System.Drawing.Point(293, 145)
         Me.CheckDegradation10Under4.AutoSize = True
         Me.CheckDegradation10Under4.Name = "CheckDegradation10Under4"
         Me.CheckDegradation10Under4.Text = "2"
-        Me.CheckDegradation10Under5.Location = New System.Drawing.Point(326, 213)
+        Me.CheckDegradation10Under5.Location = New System.Drawing.Point(326, 145)
         Me.CheckDegradation10Under5.AutoSize = True
         Me.CheckDegradation10Under5.Name = "CheckDegradation10Under5"
         Me.CheckDegradation10Under5.Text = "1"
-        Me.CheckDegradation10Under6.Location = New System.Drawing.Point(359, 213)
+        Me.CheckDegradation10Under6.Location = New System.Drawing.Point(359, 145)
         Me.CheckDegradation10Under6.AutoSize = True
         Me.CheckDegradation10Under6.Name = "CheckDegradation10Under6"
         Me.CheckDegradation10Under6.Text = "1"
-        Me.CheckDegradation10Under7.Location = New System.Drawing.Point(392, 213)
+        Me.CheckDegradation10Under7.Location = New System.Drawing.Point(392, 145)
         Me.CheckDegradation10Under7.AutoSize = True
         Me.CheckDegradation10Under7.Name = "CheckDegradation10Under7"
         Me.CheckDegradation10Under7.Text = "1"
-        Me.CheckDegradation10Under8.Location = New System.Drawing.Point(425, 213)
+        Me.CheckDegradation10Under8.Location = New System.Drawing.Point(425, 145)
         Me.CheckDegradation10Under8.AutoSize = True
         Me.CheckDegradation10Under8.Name = "CheckDegradation10Under8"
         Me.CheckDegradation10Under8.Text = "2"
-        Me.CheckDegradation10Under9.Location = New System.Drawing.Point(458, 213)
+        Me.CheckDegradation10Under9.Location = New System.Drawing.Point(458, 145)
         Me.CheckDegradation10Under9.AutoSize = True
         Me.CheckDegradation10Under9.Name = "CheckDegradation10Under9"
         Me.CheckDegradation10Under9.Text = "2"
-        Me.LabelDegradationUnderTotal.Location = New System.Drawing.Point(491, 213)
+        Me.LabelDegradationUnderTotal.Location = New System.Drawing.Point(491, 145)
         Me.LabelDegradationUnderTotal.AutoSize = True
         Me.LabelDegradationUnderTotal.Name = "LabelDegradationUnderTotal"
         Me.LabelDegradationUnderTotal.Text = "Degradation Under Total"
-        Me.Label評点X.Location = New System.Drawing.Point(658, 213)
+        Me.Label評点X.Location = New System.Drawing.Point(658, 145)
         Me.Label評点X.AutoSize = True
         Me.Label評点X.Name = "Label評点X"
         Me.Label評点X.Text = "評点X"
-        Me.Label評点Y.Location = New System.Drawing.Point(6, 235)
+        Me.Label評点Y.Location = New System.Drawing.Point(6, 167)
         Me.Label評点Y.AutoSize = True
         Me.Label評点Y.Name = "Label評点Y"
         Me.Label評点Y.Text = "評点Y"
-        Me.Label評点表Y.Location = New System.Drawing.Point(43, 235)
+        Me.Label評点表Y.Location = New System.Drawing.Point(43, 167)
         Me.Label評点表Y.AutoSize = True
         Me.Label評点表Y.Name = "Label評点表Y"
         Me.Label評点表Y.Text = "評点表Y"
-        Me.Label評点表X.Location = New System.Drawing.Point(92, 235)
+        Me.Label評点表X.Location = New System.Drawing.Point(92, 167)
         Me.Label評点表X.AutoSize = True
         Me.Label評点表X.Name = "Label評点表X"
         Me.Label評点表X.Text = "評点表X"
-        Me.Label精密調整係数.Location = New System.Drawing.Point(141, 235)
+        Me.Label精密調整係数.Location = New System.Drawing.Point(141, 167)
         Me.Label精密調整係数.AutoSize = True
         Me.Label精密調整係数.Name = "Label精密調整係数"
         Me.Label精密調整係数.Text = "精密調整係数"
-        Me.Label232.Location = New System.Drawing.Point(219, 235)
+        Me.Label232.Location = New System.Drawing.Point(219, 167)
         Me.Label232.AutoSize = True
         Me.Label232.Name = "Label232"
         Me.LineShape216.X1 = 430
@@ -8394,7 +8321,7 @@ Partial Class maincad
         Me.LineShape216.X2 = 450
         Me.LineShape216.Y2 = 74
         Me.LineShape216.Name = "LineShape216"
-        Me.Panel7.Location = New System.Drawing.Point(6, 325)
+        Me.Panel7.Location = New System.Drawing.Point(6, 257)
         Me.Panel7.Size = New System.Drawing.Size(120, 40)
         Me.Panel7.Name = "Panel7"
         Me.GroupBox32.Controls.AddRange(New System.Windows.Forms.Control() {Me.Label229, Me.Label報告申込住所, Me.Label報告申込氏名, Me.Label226, Me.Label200})
@@ -8422,9 +8349,9 @@ Partial Class maincad
         Me.Panel8.Location = New System.Drawing.Point(6, 6)
         Me.Panel8.Size = New System.Drawing.Size(228, 54)
         Me.Panel8.Name = "Panel8"
-        Me.GroupBox33.Controls.AddRange(New System.Windows.Forms.Control() {Me.Button報告書記入, Me.ReportRadio4, radioSetPanel60, radioSetPanel61})
+        Me.GroupBox33.Controls.AddRange(New System.Windows.Forms.Control() {Me.Button報告書記入, Me.ReportRadio4, Me.ReportRadio2, Me.ReportRadio1})
         Me.GroupBox33.Location = New System.Drawing.Point(6, 6)
-        Me.GroupBox33.Size = New System.Drawing.Size(359, 112)
+        Me.GroupBox33.Size = New System.Drawing.Size(341, 71)
         Me.GroupBox33.Name = "GroupBox33"
         Me.Button報告書記入.Location = New System.Drawing.Point(6, 18)
         Me.Button報告書記入.Size = New System.Drawing.Size(75, 23)
@@ -8434,20 +8361,20 @@ Partial Class maincad
         Me.ReportRadio4.AutoSize = True
         Me.ReportRadio4.Name = "ReportRadio4"
         Me.ReportRadio4.Text = "Report Radio 4"
-        Me.ReportRadio2.Location = New System.Drawing.Point(6, 6)
+        Me.ReportRadio2.Location = New System.Drawing.Point(211, 18)
         Me.ReportRadio2.AutoSize = True
         Me.ReportRadio2.Name = "ReportRadio2"
         Me.ReportRadio2.Text = "Report Radio 2"
-        Me.ReportRadio1.Location = New System.Drawing.Point(6, 6)
+        Me.ReportRadio1.Location = New System.Drawing.Point(6, 47)
         Me.ReportRadio1.AutoSize = True
         Me.ReportRadio1.Name = "ReportRadio1"
         Me.ReportRadio1.Text = "Report Radio 1"
         Me.Panel9.Controls.AddRange(New System.Windows.Forms.Control() {Me.GroupBox33, Me.Group無開口壁率})
         Me.Panel9.Location = New System.Drawing.Point(240, 6)
-        Me.Panel9.Size = New System.Drawing.Size(438, 510)
+        Me.Panel9.Size = New System.Drawing.Size(438, 469)
         Me.Panel9.Name = "Panel9"
         Me.Group無開口壁率.Controls.AddRange(New System.Windows.Forms.Control() {Me.Group無開口壁率X, Me.GroupBox9, Me.Group無開口壁率Y, Me.GroupBox35})
-        Me.Group無開口壁率.Location = New System.Drawing.Point(6, 124)
+        Me.Group無開口壁率.Location = New System.Drawing.Point(6, 83)
         Me.Group無開口壁率.Size = New System.Drawing.Size(420, 378)
         Me.Group無開口壁率.Name = "Group無開口壁率"
         Me.Group無開口壁率.Text = "無開口壁率"
@@ -9156,9 +9083,9 @@ Partial Class maincad
         Me.listBox8.Location = New System.Drawing.Point(75, 80)
         Me.listBox8.Size = New System.Drawing.Size(120, 88)
         Me.listBox8.Name = "listBox8"
-        Me.groupBox34.Controls.AddRange(New System.Windows.Forms.Control() {Me.Text地盤基礎サンプル, Me.Button地盤サンプル保存, Me.label201, Me.Label基礎仕様DF, Me.Button筋かい耐力計算, Me.Radio接合一般21, radioSetPanel62, Me.Button階高呼出})
+        Me.groupBox34.Controls.AddRange(New System.Windows.Forms.Control() {Me.Text地盤基礎サンプル, Me.Button地盤サンプル保存, Me.label201, Me.Label基礎仕様DF, Me.Button筋かい耐力計算, Me.Radio接合一般21, Me.Radio接合一般1, Me.Radio接合一般2, Me.Radio接合一般3, Me.Radio接合一般4, Me.Button階高呼出})
         Me.groupBox34.Location = New System.Drawing.Point(75, 80)
-        Me.groupBox34.Size = New System.Drawing.Size(529, 95)
+        Me.groupBox34.Size = New System.Drawing.Size(691, 78)
         Me.groupBox34.Name = "groupBox34"
         Me.groupBox34.Text = "Group Box 34"
         Me.Text地盤基礎サンプル.Location = New System.Drawing.Point(6, 18)
@@ -9193,23 +9120,23 @@ Partial Class maincad
         Me.Radio接合一般21.AutoSize = True
         Me.Radio接合一般21.Name = "Radio接合一般21"
         Me.Radio接合一般21.Text = "接合一般21"
-        Me.Radio接合一般1.Location = New System.Drawing.Point(6, 6)
+        Me.Radio接合一般1.Location = New System.Drawing.Point(523, 18)
         Me.Radio接合一般1.AutoSize = True
         Me.Radio接合一般1.Name = "Radio接合一般1"
         Me.Radio接合一般1.Text = "接合一般1"
-        Me.Radio接合一般2.Location = New System.Drawing.Point(87, 6)
+        Me.Radio接合一般2.Location = New System.Drawing.Point(604, 18)
         Me.Radio接合一般2.AutoSize = True
         Me.Radio接合一般2.Name = "Radio接合一般2"
         Me.Radio接合一般2.Text = "接合一般2"
-        Me.Radio接合一般3.Location = New System.Drawing.Point(168, 6)
+        Me.Radio接合一般3.Location = New System.Drawing.Point(6, 47)
         Me.Radio接合一般3.AutoSize = True
         Me.Radio接合一般3.Name = "Radio接合一般3"
         Me.Radio接合一般3.Text = "接合一般3"
-        Me.Radio接合一般4.Location = New System.Drawing.Point(249, 6)
+        Me.Radio接合一般4.Location = New System.Drawing.Point(87, 47)
         Me.Radio接合一般4.AutoSize = True
         Me.Radio接合一般4.Name = "Radio接合一般4"
         Me.Radio接合一般4.Text = "接合一般4"
-        Me.Button階高呼出.Location = New System.Drawing.Point(348, 47)
+        Me.Button階高呼出.Location = New System.Drawing.Point(168, 47)
         Me.Button階高呼出.Size = New System.Drawing.Size(75, 23)
         Me.Button階高呼出.Name = "Button階高呼出"
         Me.Button階高呼出.Text = "階高呼出"
@@ -9378,9 +9305,9 @@ Partial Class maincad
         Me.Label374.Location = New System.Drawing.Point(6, 18)
         Me.Label374.AutoSize = True
         Me.Label374.Name = "Label374"
-        Me.GroupBox57.Controls.AddRange(New System.Windows.Forms.Control() {Me.BeamStoryHeightThirdFloorTextBox, Me.Label375, Me.Label376, Me.Label377, Me.BeamStoryHeightSecondFloorTextBox, Me.BeamStoryHeightFirstFloorTextBox, Me.Label372, Me.Label378, Me.Radio必耐略算偏心2, radioSetPanel63, Me.Radio必耐略算偏心1, radioSetPanel64, Me.Button基準施行床荷重})
+        Me.GroupBox57.Controls.AddRange(New System.Windows.Forms.Control() {Me.BeamStoryHeightThirdFloorTextBox, Me.Label375, Me.Label376, Me.Label377, Me.BeamStoryHeightSecondFloorTextBox, Me.BeamStoryHeightFirstFloorTextBox, Me.Label372, Me.Label378, Me.Radio必耐略算偏心2, Me.Radio必耐基準施行, Me.Radio必耐略算偏心1, Me.Radio必耐精算重量, Me.Button基準施行床荷重})
         Me.GroupBox57.Location = New System.Drawing.Point(75, 80)
-        Me.GroupBox57.Size = New System.Drawing.Size(646, 112)
+        Me.GroupBox57.Size = New System.Drawing.Size(618, 74)
         Me.GroupBox57.Name = "GroupBox57"
         Me.BeamStoryHeightThirdFloorTextBox.Location = New System.Drawing.Point(6, 18)
         Me.BeamStoryHeightThirdFloorTextBox.Size = New System.Drawing.Size(70, 19)
@@ -9417,19 +9344,19 @@ Partial Class maincad
         Me.Radio必耐略算偏心2.AutoSize = True
         Me.Radio必耐略算偏心2.Name = "Radio必耐略算偏心2"
         Me.Radio必耐略算偏心2.Text = "必耐略算偏心2"
-        Me.Radio必耐基準施行.Location = New System.Drawing.Point(6, 6)
+        Me.Radio必耐基準施行.Location = New System.Drawing.Point(409, 18)
         Me.Radio必耐基準施行.AutoSize = True
         Me.Radio必耐基準施行.Name = "Radio必耐基準施行"
         Me.Radio必耐基準施行.Text = "必耐基準施行"
-        Me.Radio必耐略算偏心1.Location = New System.Drawing.Point(535, 18)
+        Me.Radio必耐略算偏心1.Location = New System.Drawing.Point(507, 18)
         Me.Radio必耐略算偏心1.AutoSize = True
         Me.Radio必耐略算偏心1.Name = "Radio必耐略算偏心1"
         Me.Radio必耐略算偏心1.Text = "必耐略算偏心1"
-        Me.Radio必耐精算重量.Location = New System.Drawing.Point(6, 6)
+        Me.Radio必耐精算重量.Location = New System.Drawing.Point(6, 43)
         Me.Radio必耐精算重量.AutoSize = True
         Me.Radio必耐精算重量.Name = "Radio必耐精算重量"
         Me.Radio必耐精算重量.Text = "必耐精算重量"
-        Me.Button基準施行床荷重.Location = New System.Drawing.Point(132, 64)
+        Me.Button基準施行床荷重.Location = New System.Drawing.Point(104, 43)
         Me.Button基準施行床荷重.Size = New System.Drawing.Size(96, 23)
         Me.Button基準施行床荷重.Name = "Button基準施行床荷重"
         Me.Button基準施行床荷重.Text = "基準施行床荷重"
@@ -9439,7 +9366,7 @@ Partial Class maincad
         Me.TabPage10.Size = New System.Drawing.Size(842, 574)
         Me.TabPage10.Name = "TabPage10"
         Me.TabPage10.Text = "Tab Page 10"
-        Me.TabPage11.Controls.AddRange(New System.Windows.Forms.Control() {Me.JointPrecision3FloorRadio21, radioSetPanel65, radioSetPanel66, Me.Group制震金具, Me.Group層せん断力2, Me.Group層せん断力1, Me.GroupBox89})
+        Me.TabPage11.Controls.AddRange(New System.Windows.Forms.Control() {Me.JointPrecision3FloorRadio21, Me.JointPrecision2FloorRadio21, Me.JointPrecision1FloorRadio21, Me.Group制震金具, Me.Group層せん断力2, Me.Group層せん断力1, Me.GroupBox89})
         Me.TabPage11.AutoScroll = True
         Me.TabPage11.Location = New System.Drawing.Point(4, 22)
         Me.TabPage11.Size = New System.Drawing.Size(842, 574)
@@ -9449,11 +9376,11 @@ Partial Class maincad
         Me.JointPrecision3FloorRadio21.AutoSize = True
         Me.JointPrecision3FloorRadio21.Name = "JointPrecision3FloorRadio21"
         Me.JointPrecision3FloorRadio21.Text = "Joint Precision 3Floor Radio 21"
-        Me.JointPrecision2FloorRadio21.Location = New System.Drawing.Point(6, 6)
+        Me.JointPrecision2FloorRadio21.Location = New System.Drawing.Point(249, 6)
         Me.JointPrecision2FloorRadio21.AutoSize = True
         Me.JointPrecision2FloorRadio21.Name = "JointPrecision2FloorRadio21"
         Me.JointPrecision2FloorRadio21.Text = "Joint Precision 2Floor Radio 21"
-        Me.JointPrecision1FloorRadio21.Location = New System.Drawing.Point(6, 6)
+        Me.JointPrecision1FloorRadio21.Location = New System.Drawing.Point(492, 6)
         Me.JointPrecision1FloorRadio21.AutoSize = True
         Me.JointPrecision1FloorRadio21.Name = "JointPrecision1FloorRadio21"
         Me.JointPrecision1FloorRadio21.Text = "Joint Precision 1Floor Radio 21"
@@ -12510,81 +12437,81 @@ Partial Class maincad
         Me.TabPage5.Size = New System.Drawing.Size(842, 574)
         Me.TabPage5.Name = "TabPage5"
         Me.TabPage5.Text = "Tab Page 5"
-        Me.GroupBox8.Controls.AddRange(New System.Windows.Forms.Control() {Me.Radio３種地盤, radioSetPanel67, radioSetPanel68})
-        Me.GroupBox8.Location = New System.Drawing.Point(6, 84)
-        Me.GroupBox8.Size = New System.Drawing.Size(338, 66)
+        Me.GroupBox8.Controls.AddRange(New System.Windows.Forms.Control() {Me.Radio３種地盤, Me.Radio２種地盤, Me.Radio１種地盤})
+        Me.GroupBox8.Location = New System.Drawing.Point(6, 60)
+        Me.GroupBox8.Size = New System.Drawing.Size(234, 42)
         Me.GroupBox8.Name = "GroupBox8"
         Me.Radio３種地盤.Location = New System.Drawing.Point(6, 18)
         Me.Radio３種地盤.AutoSize = True
         Me.Radio３種地盤.Name = "Radio３種地盤"
         Me.Radio３種地盤.Text = "３種地盤"
-        Me.Radio２種地盤.Location = New System.Drawing.Point(6, 6)
+        Me.Radio２種地盤.Location = New System.Drawing.Point(80, 18)
         Me.Radio２種地盤.AutoSize = True
         Me.Radio２種地盤.Name = "Radio２種地盤"
         Me.Radio２種地盤.Text = "２種地盤"
-        Me.Radio１種地盤.Location = New System.Drawing.Point(6, 6)
+        Me.Radio１種地盤.Location = New System.Drawing.Point(154, 18)
         Me.Radio１種地盤.AutoSize = True
         Me.Radio１種地盤.Name = "Radio１種地盤"
         Me.Radio１種地盤.Text = "１種地盤"
-        Me.GroupBox18.Location = New System.Drawing.Point(350, 84)
+        Me.GroupBox18.Location = New System.Drawing.Point(246, 60)
         Me.GroupBox18.Size = New System.Drawing.Size(120, 40)
         Me.GroupBox18.Name = "GroupBox18"
-        Me.GroupBox16.Location = New System.Drawing.Point(476, 84)
+        Me.GroupBox16.Location = New System.Drawing.Point(372, 60)
         Me.GroupBox16.Size = New System.Drawing.Size(120, 40)
         Me.GroupBox16.Name = "GroupBox16"
-        Me.GroupBox15.Location = New System.Drawing.Point(602, 84)
+        Me.GroupBox15.Location = New System.Drawing.Point(498, 60)
         Me.GroupBox15.Size = New System.Drawing.Size(120, 40)
         Me.GroupBox15.Name = "GroupBox15"
-        Me.GroupBox14.Location = New System.Drawing.Point(6, 156)
+        Me.GroupBox14.Location = New System.Drawing.Point(624, 60)
         Me.GroupBox14.Size = New System.Drawing.Size(120, 40)
         Me.GroupBox14.Name = "GroupBox14"
-        Me.GroupBox13.Controls.AddRange(New System.Windows.Forms.Control() {Me.Radio非常に重い建物, radioSetPanel69, radioSetPanel70, Me.Check９００未満算定, Me.Check非木造割増1, radioSetPanel71, radioSetPanel72, radioSetPanel73, Me.Text１間寸法, Me.Label13, radioSetPanel74, radioSetPanel75})
-        Me.GroupBox13.Location = New System.Drawing.Point(132, 156)
-        Me.GroupBox13.Size = New System.Drawing.Size(374, 204)
+        Me.GroupBox13.Controls.AddRange(New System.Windows.Forms.Control() {Me.Radio非常に重い建物, Me.Radio重い建物, Me.Radio軽い建物, Me.Check９００未満算定, Me.Check非木造割増1, Me.Radio３階建, Me.Radio２階建, Me.Radio平家建, Me.Text１間寸法, Me.Label13, Me.Radio偏心１５, Me.Radio偏心３０})
+        Me.GroupBox13.Location = New System.Drawing.Point(6, 108)
+        Me.GroupBox13.Size = New System.Drawing.Size(381, 89)
         Me.GroupBox13.Name = "GroupBox13"
         Me.Radio非常に重い建物.Location = New System.Drawing.Point(6, 18)
         Me.Radio非常に重い建物.AutoSize = True
         Me.Radio非常に重い建物.Name = "Radio非常に重い建物"
         Me.Radio非常に重い建物.Text = "非常に重い建物"
-        Me.Radio重い建物.Location = New System.Drawing.Point(6, 6)
+        Me.Radio重い建物.Location = New System.Drawing.Point(116, 18)
         Me.Radio重い建物.AutoSize = True
         Me.Radio重い建物.Name = "Radio重い建物"
         Me.Radio重い建物.Text = "重い建物"
-        Me.Radio軽い建物.Location = New System.Drawing.Point(6, 6)
+        Me.Radio軽い建物.Location = New System.Drawing.Point(190, 18)
         Me.Radio軽い建物.AutoSize = True
         Me.Radio軽い建物.Name = "Radio軽い建物"
         Me.Radio軽い建物.Text = "軽い建物"
-        Me.Check９００未満算定.Location = New System.Drawing.Point(6, 64)
+        Me.Check９００未満算定.Location = New System.Drawing.Point(264, 18)
         Me.Check９００未満算定.AutoSize = True
         Me.Check９００未満算定.Name = "Check９００未満算定"
         Me.Check９００未満算定.Text = "９００未満算定"
-        Me.Check非木造割増1.Location = New System.Drawing.Point(116, 64)
+        Me.Check非木造割増1.Location = New System.Drawing.Point(6, 40)
         Me.Check非木造割増1.AutoSize = True
         Me.Check非木造割増1.Name = "Check非木造割増1"
         Me.Check非木造割増1.Text = "非木造割増1"
-        Me.Radio３階建.Location = New System.Drawing.Point(6, 6)
+        Me.Radio３階建.Location = New System.Drawing.Point(99, 40)
         Me.Radio３階建.AutoSize = True
         Me.Radio３階建.Name = "Radio３階建"
         Me.Radio３階建.Text = "３階建"
-        Me.Radio２階建.Location = New System.Drawing.Point(6, 6)
+        Me.Radio２階建.Location = New System.Drawing.Point(161, 40)
         Me.Radio２階建.AutoSize = True
         Me.Radio２階建.Name = "Radio２階建"
         Me.Radio２階建.Text = "２階建"
-        Me.Radio平家建.Location = New System.Drawing.Point(6, 6)
+        Me.Radio平家建.Location = New System.Drawing.Point(223, 40)
         Me.Radio平家建.AutoSize = True
         Me.Radio平家建.Name = "Radio平家建"
         Me.Radio平家建.Text = "平家建"
-        Me.Text１間寸法.Location = New System.Drawing.Point(258, 110)
+        Me.Text１間寸法.Location = New System.Drawing.Point(285, 40)
         Me.Text１間寸法.Size = New System.Drawing.Size(70, 19)
         Me.Text１間寸法.Name = "Text１間寸法"
-        Me.Label13.Location = New System.Drawing.Point(334, 110)
+        Me.Label13.Location = New System.Drawing.Point(361, 40)
         Me.Label13.AutoSize = True
         Me.Label13.Name = "Label13"
-        Me.Radio偏心１５.Location = New System.Drawing.Point(6, 6)
+        Me.Radio偏心１５.Location = New System.Drawing.Point(6, 65)
         Me.Radio偏心１５.AutoSize = True
         Me.Radio偏心１５.Name = "Radio偏心１５"
         Me.Radio偏心１５.Text = "偏心１５"
-        Me.Radio偏心３０.Location = New System.Drawing.Point(6, 6)
+        Me.Radio偏心３０.Location = New System.Drawing.Point(80, 65)
         Me.Radio偏心３０.AutoSize = True
         Me.Radio偏心３０.Name = "Radio偏心３０"
         Me.Radio偏心３０.Text = "偏心３０"
@@ -12895,7 +12822,7 @@ Partial Class maincad
         Me.開くToolStripMenuItem.Name = "開くToolStripMenuItem"
         Me.開くToolStripMenuItem.Text = "開く"
         Me.Group制震金具.Controls.AddRange(New System.Windows.Forms.Control() {Me.Label625, Me.LabelＣ3層, Me.Label626, Me.LabelＡ3層, Me.Label627, Me.Labelα3層, Me.Label629, Me.LabelΣＷ3層, Me.Label630, Me.Label上外壁重量3層, Me.Label631, Me.Label632, Me.Label633, Me.Labelバル重量3層, Me.Label小屋裏重量3層, Me.Label太陽Ｐ重量3層, Me.Label屋根重量3層, Me.Label634})
-        Me.Group制震金具.Location = New System.Drawing.Point(6, 52)
+        Me.Group制震金具.Location = New System.Drawing.Point(6, 28)
         Me.Group制震金具.Size = New System.Drawing.Size(359, 56)
         Me.Group制震金具.Name = "Group制震金具"
         Me.Group制震金具.Text = "制震金具"
@@ -12963,7 +12890,7 @@ Partial Class maincad
         Me.Label634.AutoSize = True
         Me.Label634.Name = "Label634"
         Me.Group層せん断力2.Controls.AddRange(New System.Windows.Forms.Control() {Me.Label下外壁重量2層軒説, Me.Label下外壁重量2層軒上, Me.Label床重量2層, Me.Label637, Me.Label642, Me.Label644, Me.Label645, Me.Label小計重量2層, Me.Label下内壁重量2層, Me.Label下外壁重量2層, Me.Label647, Me.LabelＱ2層, Me.Label648, Me.Label上内壁重量2層, Me.Label649, Me.LabelＣ2層, Me.Label650, Me.LabelＡ2層, Me.Label651, Me.Labelα2層, Me.Label653, Me.LabelΣＷ2層, Me.Label654, Me.Label上外壁重量2層, Me.Label655, Me.Label656, Me.Label657, Me.Labelバル重量2層, Me.Label小屋裏重量2層, Me.Label太陽Ｐ重量2層, Me.Label屋根重量2層, Me.Label658})
-        Me.Group層せん断力2.Location = New System.Drawing.Point(371, 52)
+        Me.Group層せん断力2.Location = New System.Drawing.Point(371, 28)
         Me.Group層せん断力2.Size = New System.Drawing.Size(405, 92)
         Me.Group層せん断力2.Name = "Group層せん断力2"
         Me.Group層せん断力2.Text = "層せん断力2"
@@ -13081,7 +13008,7 @@ Partial Class maincad
         Me.Label658.AutoSize = True
         Me.Label658.Name = "Label658"
         Me.Group層せん断力1.Controls.AddRange(New System.Windows.Forms.Control() {Me.Label外壁重量R層軒説, Me.Label外壁重量R層軒上, Me.Text建物地震地域係数, Me.Label660, Me.Label661, Me.Label662, Me.Text建物軒高, Me.Text建物最高高, Me.Label663, Me.Labelせん断力C0, Me.Label固有周期, Me.Text建物高h, Me.Label667, Me.Label669, Me.Label一般木造住宅, Me.Label673, Me.Label674, Me.Label677, Me.LabelＱR層, Me.Label678, Me.Label小計重量R層, Me.Label679, Me.LabelＣR層, Me.Label680, Me.LabelＡR層, Me.Label681, Me.LabelαR層, Me.Label683, Me.LabelΣＷR層, Me.Label684, Me.Label内壁重量R層, Me.Label685, Me.Label686, Me.Label687, Me.Label外壁重量R層, Me.Label小屋裏重量R層, Me.Label太陽Ｐ重量R層, Me.Label屋根重量R層, Me.Label688, Me.Label698, Me.Text屋根床面積3, Me.Text屋根単位重量31, Me.Label697, Me.Label696, Me.Label695, Me.Text屋根仕上30, Me.Button外壁補助説明3, Me.Label689, Me.Label690, Me.Text軒上壁面積32, Me.Text軒上壁面積31, Me.Label691})
-        Me.Group層せん断力1.Location = New System.Drawing.Point(6, 150)
+        Me.Group層せん断力1.Location = New System.Drawing.Point(6, 126)
         Me.Group層せん断力1.Size = New System.Drawing.Size(406, 160)
         Me.Group層せん断力1.Name = "Group層せん断力1"
         Me.Group層せん断力1.Text = "層せん断力1"
@@ -13279,7 +13206,7 @@ Partial Class maincad
         Me.Label691.AutoSize = True
         Me.Label691.Name = "Label691"
         Me.GroupBox89.Controls.AddRange(New System.Windows.Forms.Control() {Me.Label692, Me.Text小屋裏面積21, Me.Label693, Me.Text小屋裏荷重21, Me.Label694, Me.Button屋根勾配計算3})
-        Me.GroupBox89.Location = New System.Drawing.Point(418, 150)
+        Me.GroupBox89.Location = New System.Drawing.Point(418, 126)
         Me.GroupBox89.Size = New System.Drawing.Size(303, 49)
         Me.GroupBox89.Name = "GroupBox89"
         Me.Label692.Location = New System.Drawing.Point(6, 18)
@@ -13301,231 +13228,12 @@ Partial Class maincad
         Me.Button屋根勾配計算3.Size = New System.Drawing.Size(91, 23)
         Me.Button屋根勾配計算3.Name = "Button屋根勾配計算3"
         Me.Button屋根勾配計算3.Text = "屋根勾配計算3"
-        radioSetPanel1.Controls.AddRange(New System.Windows.Forms.Control() {Me.Radio原点左下})
-        radioSetPanel1.Location = New System.Drawing.Point(80, 18)
-        radioSetPanel1.Size = New System.Drawing.Size(120, 40)
-        radioSetPanel2.Controls.AddRange(New System.Windows.Forms.Control() {Me.Radio原点右上})
-        radioSetPanel2.Location = New System.Drawing.Point(206, 18)
-        radioSetPanel2.Size = New System.Drawing.Size(120, 40)
-        radioSetPanel3.Controls.AddRange(New System.Windows.Forms.Control() {Me.Radio原点左上})
-        radioSetPanel3.Location = New System.Drawing.Point(332, 18)
-        radioSetPanel3.Size = New System.Drawing.Size(120, 40)
-        radioSetPanel4.Controls.AddRange(New System.Windows.Forms.Control() {Me.Radio特壁筋452})
-        radioSetPanel4.Location = New System.Drawing.Point(89, 18)
-        radioSetPanel4.Size = New System.Drawing.Size(120, 40)
-        radioSetPanel5.Controls.AddRange(New System.Windows.Forms.Control() {Me.Radio特壁筋302})
-        radioSetPanel5.Location = New System.Drawing.Point(215, 18)
-        radioSetPanel5.Size = New System.Drawing.Size(120, 40)
-        radioSetPanel6.Controls.AddRange(New System.Windows.Forms.Control() {Me.Radio特壁筋90})
-        radioSetPanel6.Location = New System.Drawing.Point(341, 18)
-        radioSetPanel6.Size = New System.Drawing.Size(120, 40)
-        radioSetPanel7.Controls.AddRange(New System.Windows.Forms.Control() {Me.Radio特壁筋45})
-        radioSetPanel7.Location = New System.Drawing.Point(467, 18)
-        radioSetPanel7.Size = New System.Drawing.Size(120, 40)
-        radioSetPanel8.Controls.AddRange(New System.Windows.Forms.Control() {Me.Radio特壁筋30})
-        radioSetPanel8.Location = New System.Drawing.Point(6, 64)
-        radioSetPanel8.Size = New System.Drawing.Size(120, 40)
-        radioSetPanel9.Controls.AddRange(New System.Windows.Forms.Control() {Me.Radio特壁筋なし})
-        radioSetPanel9.Location = New System.Drawing.Point(132, 64)
-        radioSetPanel9.Size = New System.Drawing.Size(120, 40)
-        radioSetPanel10.Controls.AddRange(New System.Windows.Forms.Control() {Me.Radio加筆改診断})
-        radioSetPanel10.Location = New System.Drawing.Point(92, 18)
-        radioSetPanel10.Size = New System.Drawing.Size(120, 40)
-        radioSetPanel11.Controls.AddRange(New System.Windows.Forms.Control() {Me.Radio加筆診断時})
-        radioSetPanel11.Location = New System.Drawing.Point(218, 18)
-        radioSetPanel11.Size = New System.Drawing.Size(120, 40)
-        radioSetPanel12.Controls.AddRange(New System.Windows.Forms.Control() {Me.Radio加筆補強後})
-        radioSetPanel12.Location = New System.Drawing.Point(6, 64)
-        radioSetPanel12.Size = New System.Drawing.Size(120, 40)
-        radioSetPanel13.Controls.AddRange(New System.Windows.Forms.Control() {Me.Radio加筆補強前})
-        radioSetPanel13.Location = New System.Drawing.Point(132, 64)
-        radioSetPanel13.Size = New System.Drawing.Size(120, 40)
-        radioSetPanel14.Controls.AddRange(New System.Windows.Forms.Control() {Me.Radio加筆無し})
-        radioSetPanel14.Location = New System.Drawing.Point(258, 64)
-        radioSetPanel14.Size = New System.Drawing.Size(120, 40)
-        radioSetPanel15.Controls.AddRange(New System.Windows.Forms.Control() {Me.Radio伝統構法})
-        radioSetPanel15.Location = New System.Drawing.Point(80, 18)
-        radioSetPanel15.Size = New System.Drawing.Size(120, 40)
-        radioSetPanel16.Controls.AddRange(New System.Windows.Forms.Control() {Me.Radio在来軸組})
-        radioSetPanel16.Location = New System.Drawing.Point(206, 18)
-        radioSetPanel16.Size = New System.Drawing.Size(120, 40)
-        radioSetPanel17.Controls.AddRange(New System.Windows.Forms.Control() {Me.Radio一般診断})
-        radioSetPanel17.Location = New System.Drawing.Point(80, 18)
-        radioSetPanel17.Size = New System.Drawing.Size(120, 40)
-        radioSetPanel18.Controls.AddRange(New System.Windows.Forms.Control() {Me.Radio建物階数})
-        radioSetPanel18.Location = New System.Drawing.Point(206, 18)
-        radioSetPanel18.Size = New System.Drawing.Size(120, 40)
-        radioSetPanel19.Controls.AddRange(New System.Windows.Forms.Control() {Me.Radio壁位置階数})
-        radioSetPanel19.Location = New System.Drawing.Point(6, 64)
-        radioSetPanel19.Size = New System.Drawing.Size(120, 40)
-        radioSetPanel20.Controls.AddRange(New System.Windows.Forms.Control() {Me.Radio接合金物計算無})
-        radioSetPanel20.Location = New System.Drawing.Point(132, 64)
-        radioSetPanel20.Size = New System.Drawing.Size(122, 40)
-        radioSetPanel21.Controls.AddRange(New System.Windows.Forms.Control() {Me.Radio接合金物計算有})
-        radioSetPanel21.Location = New System.Drawing.Point(260, 64)
-        radioSetPanel21.Size = New System.Drawing.Size(122, 40)
-        radioSetPanel22.Controls.AddRange(New System.Windows.Forms.Control() {Me.Radio必要耐力４５})
-        radioSetPanel22.Location = New System.Drawing.Point(6, 110)
-        radioSetPanel22.Size = New System.Drawing.Size(120, 40)
-        radioSetPanel23.Controls.AddRange(New System.Windows.Forms.Control() {Me.Radio必要耐力切上})
-        radioSetPanel23.Location = New System.Drawing.Point(132, 110)
-        radioSetPanel23.Size = New System.Drawing.Size(120, 40)
-        radioSetPanel24.Controls.AddRange(New System.Windows.Forms.Control() {Me.Radio積雪多雪})
-        radioSetPanel24.Location = New System.Drawing.Point(258, 110)
-        radioSetPanel24.Size = New System.Drawing.Size(120, 40)
-        radioSetPanel25.Controls.AddRange(New System.Windows.Forms.Control() {Me.Radio積雪一般})
-        radioSetPanel25.Location = New System.Drawing.Point(6, 156)
-        radioSetPanel25.Size = New System.Drawing.Size(120, 40)
-        radioSetPanel26.Controls.AddRange(New System.Windows.Forms.Control() {Me.Radio地域係数10, Me.Radio地域係数12})
-        radioSetPanel26.Location = New System.Drawing.Point(6, 43)
-        radioSetPanel26.Size = New System.Drawing.Size(188, 40)
-        radioSetPanel27.Controls.AddRange(New System.Windows.Forms.Control() {Me.Radio床仕様３, Me.Radio床仕様２, Me.Radio床仕様１})
-        radioSetPanel27.Location = New System.Drawing.Point(6, 114)
-        radioSetPanel27.Size = New System.Drawing.Size(234, 40)
-        radioSetPanel28.Controls.AddRange(New System.Windows.Forms.Control() {Me.DeteriorationUnder10YearsRadio})
-        radioSetPanel28.Location = New System.Drawing.Point(256, 6)
-        radioSetPanel28.Size = New System.Drawing.Size(269, 40)
-        radioSetPanel29.Controls.AddRange(New System.Windows.Forms.Control() {Me.GroundBadRadio2})
-        radioSetPanel29.Location = New System.Drawing.Point(158, 43)
-        radioSetPanel29.Size = New System.Drawing.Size(164, 40)
-        radioSetPanel30.Controls.AddRange(New System.Windows.Forms.Control() {Me.GroundBadRadio1})
-        radioSetPanel30.Location = New System.Drawing.Point(6, 89)
-        radioSetPanel30.Size = New System.Drawing.Size(164, 40)
-        radioSetPanel31.Controls.AddRange(New System.Windows.Forms.Control() {Me.Radio地盤普通})
-        radioSetPanel31.Location = New System.Drawing.Point(176, 89)
-        radioSetPanel31.Size = New System.Drawing.Size(120, 40)
-        radioSetPanel32.Controls.AddRange(New System.Windows.Forms.Control() {Me.Radio地盤良い})
-        radioSetPanel32.Location = New System.Drawing.Point(6, 135)
-        radioSetPanel32.Size = New System.Drawing.Size(120, 40)
-        radioSetPanel33.Controls.AddRange(New System.Windows.Forms.Control() {Me.FoundationCobbleRadio2, Me.FoundationPlainRadio2, Me.FoundationRebarRadio2})
-        radioSetPanel33.Location = New System.Drawing.Point(6, 47)
-        radioSetPanel33.Size = New System.Drawing.Size(601, 40)
-        radioSetPanel34.Controls.AddRange(New System.Windows.Forms.Control() {Me.FoundationCobbleRadio1, Me.FoundationPlainRadio1, Me.FoundationRebarRadio1})
-        radioSetPanel34.Location = New System.Drawing.Point(6, 93)
-        radioSetPanel34.Size = New System.Drawing.Size(601, 40)
-        radioSetPanel35.Controls.AddRange(New System.Windows.Forms.Control() {Me.TerrainCutRadio2})
-        radioSetPanel35.Location = New System.Drawing.Point(165, 18)
-        radioSetPanel35.Size = New System.Drawing.Size(171, 40)
-        radioSetPanel36.Controls.AddRange(New System.Windows.Forms.Control() {Me.TerrainCutRadio1})
-        radioSetPanel36.Location = New System.Drawing.Point(6, 64)
-        radioSetPanel36.Size = New System.Drawing.Size(171, 40)
-        radioSetPanel37.Controls.AddRange(New System.Windows.Forms.Control() {Me.Radio地形平坦})
-        radioSetPanel37.Location = New System.Drawing.Point(183, 64)
-        radioSetPanel37.Size = New System.Drawing.Size(120, 40)
-        radioSetPanel38.Controls.AddRange(New System.Windows.Forms.Control() {Me.BasicVeryPoorRadio2, Me.BasicSomewhatPoorRadio2, Me.BasicGoodRadio2})
-        radioSetPanel38.Location = New System.Drawing.Point(6, 65)
-        radioSetPanel38.Size = New System.Drawing.Size(566, 40)
-        radioSetPanel39.Controls.AddRange(New System.Windows.Forms.Control() {Me.BasicVeryPoorRadio1, Me.BasicSomewhatPoorRadio1, Me.BasicGoodRadio1})
-        radioSetPanel39.Location = New System.Drawing.Point(6, 111)
-        radioSetPanel39.Size = New System.Drawing.Size(566, 40)
-        radioSetPanel40.Controls.AddRange(New System.Windows.Forms.Control() {Me.Radio屋根落下金属})
-        radioSetPanel40.Location = New System.Drawing.Point(116, 18)
-        radioSetPanel40.Size = New System.Drawing.Size(120, 40)
-        radioSetPanel41.Controls.AddRange(New System.Windows.Forms.Control() {Me.Radio屋根落下瓦})
-        radioSetPanel41.Location = New System.Drawing.Point(242, 18)
-        radioSetPanel41.Size = New System.Drawing.Size(120, 40)
-        radioSetPanel42.Controls.AddRange(New System.Windows.Forms.Control() {Me.RadioFoundationVeryPoor3})
-        radioSetPanel42.Location = New System.Drawing.Point(118, 64)
-        radioSetPanel42.Size = New System.Drawing.Size(192, 40)
-        radioSetPanel43.Controls.AddRange(New System.Windows.Forms.Control() {Me.Radio壁複元後})
-        radioSetPanel43.Location = New System.Drawing.Point(242, 18)
-        radioSetPanel43.Size = New System.Drawing.Size(120, 40)
-        radioSetPanel44.Controls.AddRange(New System.Windows.Forms.Control() {Me.Radio壁複元初})
-        radioSetPanel44.Location = New System.Drawing.Point(6, 64)
-        radioSetPanel44.Size = New System.Drawing.Size(120, 40)
-        radioSetPanel45.Controls.AddRange(New System.Windows.Forms.Control() {Me.Radio壁複仕様20})
-        radioSetPanel45.Location = New System.Drawing.Point(132, 64)
-        radioSetPanel45.Size = New System.Drawing.Size(120, 40)
-        radioSetPanel46.Controls.AddRange(New System.Windows.Forms.Control() {Me.Radio壁複仕様19, Me.Radio壁複仕様18, Me.Radio壁複仕様17, Me.Radio壁複仕様16, Me.Radio壁複仕様15, Me.Radio壁複仕様14, Me.Radio壁複仕様13, Me.Radio壁複仕様12, Me.Radio壁複仕様11, Me.Radio壁複仕様10})
-        radioSetPanel46.Location = New System.Drawing.Point(6, 110)
-        radioSetPanel46.Size = New System.Drawing.Size(628, 52)
-        radioSetPanel47.Controls.AddRange(New System.Windows.Forms.Control() {Me.Radio壁複仕様09, Me.Radio壁複仕様08, Me.Radio壁複仕様07, Me.Radio壁複仕様06, Me.Radio壁複仕様05, Me.Radio壁複仕様04, Me.Radio壁複仕様03, Me.Radio壁複仕様02, Me.Radio壁複仕様01})
-        radioSetPanel47.Location = New System.Drawing.Point(6, 168)
-        radioSetPanel47.Size = New System.Drawing.Size(628, 52)
-        radioSetPanel48.Controls.AddRange(New System.Windows.Forms.Control() {Me.WallSpecRadio2})
-        radioSetPanel48.Location = New System.Drawing.Point(151, 18)
-        radioSetPanel48.Size = New System.Drawing.Size(157, 40)
-        radioSetPanel49.Controls.AddRange(New System.Windows.Forms.Control() {Me.WallSpecRadio1})
-        radioSetPanel49.Location = New System.Drawing.Point(314, 18)
-        radioSetPanel49.Size = New System.Drawing.Size(157, 40)
-        radioSetPanel50.Controls.AddRange(New System.Windows.Forms.Control() {Me.Radio壁仕変筋452})
-        radioSetPanel50.Location = New System.Drawing.Point(101, 18)
-        radioSetPanel50.Size = New System.Drawing.Size(120, 40)
-        radioSetPanel51.Controls.AddRange(New System.Windows.Forms.Control() {Me.Radio壁仕変筋302})
-        radioSetPanel51.Location = New System.Drawing.Point(227, 18)
-        radioSetPanel51.Size = New System.Drawing.Size(120, 40)
-        radioSetPanel52.Controls.AddRange(New System.Windows.Forms.Control() {Me.Radio壁仕変筋90})
-        radioSetPanel52.Location = New System.Drawing.Point(353, 18)
-        radioSetPanel52.Size = New System.Drawing.Size(120, 40)
-        radioSetPanel53.Controls.AddRange(New System.Windows.Forms.Control() {Me.Radio壁仕変筋45})
-        radioSetPanel53.Location = New System.Drawing.Point(479, 18)
-        radioSetPanel53.Size = New System.Drawing.Size(120, 40)
-        radioSetPanel54.Controls.AddRange(New System.Windows.Forms.Control() {Me.Radio壁仕変筋30})
-        radioSetPanel54.Location = New System.Drawing.Point(6, 64)
-        radioSetPanel54.Size = New System.Drawing.Size(120, 40)
-        radioSetPanel55.Controls.AddRange(New System.Windows.Forms.Control() {Me.Radio壁仕変筋なし})
-        radioSetPanel55.Location = New System.Drawing.Point(132, 64)
-        radioSetPanel55.Size = New System.Drawing.Size(120, 40)
-        radioSetPanel56.Controls.AddRange(New System.Windows.Forms.Control() {Me.Radio精密開口無})
-        radioSetPanel56.Location = New System.Drawing.Point(92, 18)
-        radioSetPanel56.Size = New System.Drawing.Size(120, 40)
-        radioSetPanel57.Controls.AddRange(New System.Windows.Forms.Control() {Me.Radio精密開口窓})
-        radioSetPanel57.Location = New System.Drawing.Point(104, 18)
-        radioSetPanel57.Size = New System.Drawing.Size(120, 40)
-        radioSetPanel58.Controls.AddRange(New System.Windows.Forms.Control() {Me.JointPrecision2FRadio4, Me.JointPrecision2FRadio3, Me.JointPrecision2FRadio2, Me.JointPrecision2FRadio1})
-        radioSetPanel58.Location = New System.Drawing.Point(6, 28)
-        radioSetPanel58.Size = New System.Drawing.Size(615, 52)
-        radioSetPanel59.Controls.AddRange(New System.Windows.Forms.Control() {Me.JointPrecision1FRadio4, Me.JointPrecision1FRadio3, Me.JointPrecision1FRadio2, Me.JointPrecision1FRadio1})
-        radioSetPanel59.Location = New System.Drawing.Point(6, 104)
-        radioSetPanel59.Size = New System.Drawing.Size(615, 52)
-        radioSetPanel60.Controls.AddRange(New System.Windows.Forms.Control() {Me.ReportRadio2})
-        radioSetPanel60.Location = New System.Drawing.Point(211, 18)
-        radioSetPanel60.Size = New System.Drawing.Size(136, 40)
-        radioSetPanel61.Controls.AddRange(New System.Windows.Forms.Control() {Me.ReportRadio1})
-        radioSetPanel61.Location = New System.Drawing.Point(6, 64)
-        radioSetPanel61.Size = New System.Drawing.Size(136, 40)
-        radioSetPanel62.Controls.AddRange(New System.Windows.Forms.Control() {Me.Radio接合一般1, Me.Radio接合一般2, Me.Radio接合一般3, Me.Radio接合一般4})
-        radioSetPanel62.Location = New System.Drawing.Point(6, 47)
-        radioSetPanel62.Size = New System.Drawing.Size(336, 40)
-        radioSetPanel63.Controls.AddRange(New System.Windows.Forms.Control() {Me.Radio必耐基準施行})
-        radioSetPanel63.Location = New System.Drawing.Point(409, 18)
-        radioSetPanel63.Size = New System.Drawing.Size(120, 40)
-        radioSetPanel64.Controls.AddRange(New System.Windows.Forms.Control() {Me.Radio必耐精算重量})
-        radioSetPanel64.Location = New System.Drawing.Point(6, 64)
-        radioSetPanel64.Size = New System.Drawing.Size(120, 40)
-        radioSetPanel65.Controls.AddRange(New System.Windows.Forms.Control() {Me.JointPrecision2FloorRadio21})
-        radioSetPanel65.Location = New System.Drawing.Point(249, 6)
-        radioSetPanel65.Size = New System.Drawing.Size(255, 40)
-        radioSetPanel66.Controls.AddRange(New System.Windows.Forms.Control() {Me.JointPrecision1FloorRadio21})
-        radioSetPanel66.Location = New System.Drawing.Point(510, 6)
-        radioSetPanel66.Size = New System.Drawing.Size(255, 40)
-        radioSetPanel67.Controls.AddRange(New System.Windows.Forms.Control() {Me.Radio２種地盤})
-        radioSetPanel67.Location = New System.Drawing.Point(80, 18)
-        radioSetPanel67.Size = New System.Drawing.Size(120, 40)
-        radioSetPanel68.Controls.AddRange(New System.Windows.Forms.Control() {Me.Radio１種地盤})
-        radioSetPanel68.Location = New System.Drawing.Point(206, 18)
-        radioSetPanel68.Size = New System.Drawing.Size(120, 40)
-        radioSetPanel69.Controls.AddRange(New System.Windows.Forms.Control() {Me.Radio重い建物})
-        radioSetPanel69.Location = New System.Drawing.Point(116, 18)
-        radioSetPanel69.Size = New System.Drawing.Size(120, 40)
-        radioSetPanel70.Controls.AddRange(New System.Windows.Forms.Control() {Me.Radio軽い建物})
-        radioSetPanel70.Location = New System.Drawing.Point(242, 18)
-        radioSetPanel70.Size = New System.Drawing.Size(120, 40)
-        radioSetPanel71.Controls.AddRange(New System.Windows.Forms.Control() {Me.Radio３階建})
-        radioSetPanel71.Location = New System.Drawing.Point(209, 64)
-        radioSetPanel71.Size = New System.Drawing.Size(120, 40)
-        radioSetPanel72.Controls.AddRange(New System.Windows.Forms.Control() {Me.Radio２階建})
-        radioSetPanel72.Location = New System.Drawing.Point(6, 110)
-        radioSetPanel72.Size = New System.Drawing.Size(120, 40)
-        radioSetPanel73.Controls.AddRange(New System.Windows.Forms.Control() {Me.Radio平家建})
-        radioSetPanel73.Location = New System.Drawing.Point(132, 110)
-        radioSetPanel73.Size = New System.Drawing.Size(120, 40)
-        radioSetPanel74.Controls.AddRange(New System.Windows.Forms.Control() {Me.Radio偏心１５})
-        radioSetPanel74.Location = New System.Drawing.Point(6, 156)
-        radioSetPanel74.Size = New System.Drawing.Size(120, 40)
-        radioSetPanel75.Controls.AddRange(New System.Windows.Forms.Control() {Me.Radio偏心３０})
-        radioSetPanel75.Location = New System.Drawing.Point(132, 156)
-        radioSetPanel75.Size = New System.Drawing.Size(120, 40)
+        radioSetPanel1.Controls.AddRange(New System.Windows.Forms.Control() {Me.BasicVeryPoorRadio2, Me.BasicSomewhatPoorRadio2, Me.BasicGoodRadio2})
+        radioSetPanel1.Location = New System.Drawing.Point(6, 65)
+        radioSetPanel1.Size = New System.Drawing.Size(566, 40)
+        radioSetPanel2.Controls.AddRange(New System.Windows.Forms.Control() {Me.BasicVeryPoorRadio1, Me.BasicSomewhatPoorRadio1, Me.BasicGoodRadio1})
+        radioSetPanel2.Location = New System.Drawing.Point(6, 111)
+        radioSetPanel2.Size = New System.Drawing.Size(566, 40)
         '
         'maincad
         '
