@@ -5,7 +5,7 @@ Partial Module SharedState
     ''' WHasiraSetugoTa, TasetuTiku, WKisoBunRui and SekisetuHukasa. It also sets the message in
     ''' WW部分階数検討. Kj is truncated to two decimals and capped at 1.
     ''' </summary>
-    Public Sub KabeTairyokuTeigen3()
+    Public Sub KabeTairyokuTeigen2()
         Dim RekkaSetugoTeigenKj0 As Single = 0
         Dim RekkaSetugoTeigenKj1 As Single = 0
         ' Reset so a fraction from an earlier call does not carry over, since only the interval

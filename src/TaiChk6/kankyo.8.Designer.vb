@@ -163,6 +163,7 @@ Partial Class kankyo
         Me.GroupBox18 = New System.Windows.Forms.GroupBox()
         Me.Checkプリンター設定 = New System.Windows.Forms.CheckBox()
         Me.Label18 = New System.Windows.Forms.Label()
+        Me.TabPage2 = New System.Windows.Forms.TabPage()
         Me.GroupBox17 = New System.Windows.Forms.GroupBox()
         Me.Comboプリンター = New System.Windows.Forms.ComboBox()
         Me.GroupBox16 = New System.Windows.Forms.GroupBox()
@@ -240,6 +241,7 @@ Partial Class kankyo
         Me.RadioＨＡＳＰ確認３ = New System.Windows.Forms.RadioButton()
         Me.RadioＨＡＳＰ確認２ = New System.Windows.Forms.RadioButton()
         Me.RadioＨＡＳＰ確認１ = New System.Windows.Forms.RadioButton()
+        Me.TabPage3 = New System.Windows.Forms.TabPage()
         Me.GroupBox10 = New System.Windows.Forms.GroupBox()
         Me.GroupBox11 = New System.Windows.Forms.GroupBox()
         Me.GridLineXRadio7 = New System.Windows.Forms.RadioButton()
@@ -294,6 +296,7 @@ Partial Class kankyo
         Me.ZoomRadio4 = New System.Windows.Forms.RadioButton()
         Me.ZoomRadio3 = New System.Windows.Forms.RadioButton()
         Me.ZoomRadio2 = New System.Windows.Forms.RadioButton()
+        Me.TabPage4 = New System.Windows.Forms.TabPage()
         Me.GroupBox7 = New System.Windows.Forms.GroupBox()
         Me.ScreenStandardRadio5 = New System.Windows.Forms.RadioButton()
         Me.ScreenStandardRadio4 = New System.Windows.Forms.RadioButton()
@@ -349,9 +352,6 @@ Partial Class kankyo
         Me.Label672 = New System.Windows.Forms.Label()
         Me.Text建物地震地域係数 = New System.Windows.Forms.TextBox()
         Me.Label674 = New System.Windows.Forms.Label()
-        Me.TabPage2 = New System.Windows.Forms.TabPage()
-        Me.TabPage3 = New System.Windows.Forms.TabPage()
-        Me.TabPage4 = New System.Windows.Forms.TabPage()
         Me.TabPage5 = New System.Windows.Forms.TabPage()
         Me.TabPage9 = New System.Windows.Forms.TabPage()
         Me.TabPage10 = New System.Windows.Forms.TabPage()
@@ -409,6 +409,7 @@ Partial Class kankyo
         Me.GroupBox40.SuspendLayout()
         Me.GroupBox22.SuspendLayout()
         Me.GroupBox18.SuspendLayout()
+        Me.TabPage2.SuspendLayout()
         Me.GroupBox17.SuspendLayout()
         Me.GroupBox16.SuspendLayout()
         Me.GroupBox15.SuspendLayout()
@@ -420,6 +421,7 @@ Partial Class kankyo
         Me.GroupBox41.SuspendLayout()
         Me.GroupBox73.SuspendLayout()
         Me.GroupBox72.SuspendLayout()
+        Me.TabPage3.SuspendLayout()
         Me.GroupBox10.SuspendLayout()
         Me.GroupBox11.SuspendLayout()
         Me.GroupBox13.SuspendLayout()
@@ -431,6 +433,7 @@ Partial Class kankyo
         Me.GroupBox2.SuspendLayout()
         Me.GroupBox1.SuspendLayout()
         Me.GroupBox8.SuspendLayout()
+        Me.TabPage4.SuspendLayout()
         Me.GroupBox7.SuspendLayout()
         Me.GroupBox21.SuspendLayout()
         Me.GroupBox24.SuspendLayout()
@@ -440,9 +443,6 @@ Partial Class kankyo
         Me.GroupBox35.SuspendLayout()
         Me.GroupBox33.SuspendLayout()
         Me.GroupBox27.SuspendLayout()
-        Me.TabPage2.SuspendLayout()
-        Me.TabPage3.SuspendLayout()
-        Me.TabPage4.SuspendLayout()
         Me.TabPage5.SuspendLayout()
         Me.TabPage9.SuspendLayout()
         Me.TabPage10.SuspendLayout()
@@ -531,7 +531,7 @@ Partial Class kankyo
         Me.GroupBox75.Controls.Add(Me.Label127)
         Me.GroupBox75.Controls.Add(Me.Label126)
         Me.GroupBox75.Controls.Add(Me.Label125)
-        Me.GroupBox75.Location = New System.Drawing.Point(6, 1250)
+        Me.GroupBox75.Location = New System.Drawing.Point(6, 386)
         Me.GroupBox75.Name = "GroupBox75"
         Me.GroupBox75.Size = New System.Drawing.Size(547, 99)
         Me.GroupBox75.Text = "75"
@@ -1052,7 +1052,7 @@ Partial Class kankyo
         Me.TabControl1.Controls.Add(Me.TabPage6)
         Me.TabControl1.Location = New System.Drawing.Point(0, 0)
         Me.TabControl1.Name = "TabControl1"
-        Me.TabControl1.Size = New System.Drawing.Size(563, 1244)
+        Me.TabControl1.Size = New System.Drawing.Size(541, 380)
         '
         'TabPage1
         '
@@ -1073,34 +1073,6 @@ Partial Class kankyo
         Me.TabPage1.Controls.Add(Me.GroupBox40)
         Me.TabPage1.Controls.Add(Me.GroupBox22)
         Me.TabPage1.Controls.Add(Me.GroupBox18)
-        Me.TabPage1.Controls.Add(Me.GroupBox17)
-        Me.TabPage1.Controls.Add(Me.GroupBox16)
-        Me.TabPage1.Controls.Add(Me.GroupBox15)
-        Me.TabPage1.Controls.Add(Me.GroupBox14)
-        Me.TabPage1.Controls.Add(Me.GroupBox30)
-        Me.TabPage1.Controls.Add(Me.GroupBox26)
-        Me.TabPage1.Controls.Add(Me.GroupBox38)
-        Me.TabPage1.Controls.Add(Me.GroupBox41)
-        Me.TabPage1.Controls.Add(Me.GroupBox73)
-        Me.TabPage1.Controls.Add(Me.GroupBox72)
-        Me.TabPage1.Controls.Add(Me.GroupBox10)
-        Me.TabPage1.Controls.Add(Me.GroupBox13)
-        Me.TabPage1.Controls.Add(Me.GroupBox6)
-        Me.TabPage1.Controls.Add(Me.GroupBox5)
-        Me.TabPage1.Controls.Add(Me.GroupBox4)
-        Me.TabPage1.Controls.Add(Me.GroupBox3)
-        Me.TabPage1.Controls.Add(Me.GroupBox2)
-        Me.TabPage1.Controls.Add(Me.GroupBox1)
-        Me.TabPage1.Controls.Add(Me.GroupBox8)
-        Me.TabPage1.Controls.Add(Me.GroupBox7)
-        Me.TabPage1.Controls.Add(Me.GroupBox21)
-        Me.TabPage1.Controls.Add(Me.GroupBox24)
-        Me.TabPage1.Controls.Add(Me.GroupBox23)
-        Me.TabPage1.Controls.Add(Me.GroupBox36)
-        Me.TabPage1.Controls.Add(Me.GroupBox28)
-        Me.TabPage1.Controls.Add(Me.GroupBox35)
-        Me.TabPage1.Controls.Add(Me.GroupBox33)
-        Me.TabPage1.Controls.Add(Me.GroupBox27)
         Me.TabPage1.Name = "TabPage1"
         Me.TabPage1.Text = "1"
         Me.TabPage1.UseVisualStyleBackColor = True
@@ -1750,10 +1722,26 @@ Partial Class kankyo
         Me.Label18.Size = New System.Drawing.Size(14, 13)
         Me.Label18.Text = "18"
         '
+        'TabPage2
+        '
+        Me.TabPage2.Controls.Add(Me.GroupBox17)
+        Me.TabPage2.Controls.Add(Me.GroupBox16)
+        Me.TabPage2.Controls.Add(Me.GroupBox15)
+        Me.TabPage2.Controls.Add(Me.GroupBox14)
+        Me.TabPage2.Controls.Add(Me.GroupBox30)
+        Me.TabPage2.Controls.Add(Me.GroupBox26)
+        Me.TabPage2.Controls.Add(Me.GroupBox38)
+        Me.TabPage2.Controls.Add(Me.GroupBox41)
+        Me.TabPage2.Controls.Add(Me.GroupBox73)
+        Me.TabPage2.Controls.Add(Me.GroupBox72)
+        Me.TabPage2.Name = "TabPage2"
+        Me.TabPage2.Text = "2"
+        Me.TabPage2.UseVisualStyleBackColor = True
+        '
         'GroupBox17
         '
         Me.GroupBox17.Controls.Add(Me.Comboプリンター)
-        Me.GroupBox17.Location = New System.Drawing.Point(6, 329)
+        Me.GroupBox17.Location = New System.Drawing.Point(6, 6)
         Me.GroupBox17.Name = "GroupBox17"
         Me.GroupBox17.Size = New System.Drawing.Size(132, 42)
         Me.GroupBox17.Text = "17"
@@ -1767,7 +1755,7 @@ Partial Class kankyo
         'GroupBox16
         '
         Me.GroupBox16.Controls.Add(Me.Check床重複)
-        Me.GroupBox16.Location = New System.Drawing.Point(141, 329)
+        Me.GroupBox16.Location = New System.Drawing.Point(141, 6)
         Me.GroupBox16.Name = "GroupBox16"
         Me.GroupBox16.Size = New System.Drawing.Size(66, 38)
         Me.GroupBox16.Text = "16"
@@ -1785,7 +1773,7 @@ Partial Class kankyo
         Me.GroupBox15.Controls.Add(Me.Label16)
         Me.GroupBox15.Controls.Add(Me.Text自動保存時間)
         Me.GroupBox15.Controls.Add(Me.Check自動保存)
-        Me.GroupBox15.Location = New System.Drawing.Point(210, 329)
+        Me.GroupBox15.Location = New System.Drawing.Point(210, 6)
         Me.GroupBox15.Name = "GroupBox15"
         Me.GroupBox15.Size = New System.Drawing.Size(165, 41)
         Me.GroupBox15.Text = "15"
@@ -1820,7 +1808,7 @@ Partial Class kankyo
         'GroupBox14
         '
         Me.GroupBox14.Controls.Add(Me.Checkフォームタイトル)
-        Me.GroupBox14.Location = New System.Drawing.Point(378, 329)
+        Me.GroupBox14.Location = New System.Drawing.Point(378, 6)
         Me.GroupBox14.Name = "GroupBox14"
         Me.GroupBox14.Size = New System.Drawing.Size(126, 38)
         Me.GroupBox14.Text = "14"
@@ -1835,7 +1823,7 @@ Partial Class kankyo
         'GroupBox30
         '
         Me.GroupBox30.Controls.Add(Me.Check精密有開口)
-        Me.GroupBox30.Location = New System.Drawing.Point(6, 374)
+        Me.GroupBox30.Location = New System.Drawing.Point(6, 51)
         Me.GroupBox30.Name = "GroupBox30"
         Me.GroupBox30.Size = New System.Drawing.Size(90, 38)
         Me.GroupBox30.Text = "30"
@@ -1851,7 +1839,7 @@ Partial Class kankyo
         '
         Me.GroupBox26.Controls.Add(Me.Label26)
         Me.GroupBox26.Controls.Add(Me.Check壁位置階数)
-        Me.GroupBox26.Location = New System.Drawing.Point(99, 374)
+        Me.GroupBox26.Location = New System.Drawing.Point(99, 51)
         Me.GroupBox26.Name = "GroupBox26"
         Me.GroupBox26.Size = New System.Drawing.Size(107, 38)
         Me.GroupBox26.Text = "26"
@@ -1875,7 +1863,7 @@ Partial Class kankyo
         Me.GroupBox38.Controls.Add(Me.Group壁仕様算定)
         Me.GroupBox38.Controls.Add(Me.RadioＮ値計算２)
         Me.GroupBox38.Controls.Add(Me.RadioＮ値計算１)
-        Me.GroupBox38.Location = New System.Drawing.Point(209, 374)
+        Me.GroupBox38.Location = New System.Drawing.Point(209, 51)
         Me.GroupBox38.Name = "GroupBox38"
         Me.GroupBox38.Size = New System.Drawing.Size(260, 79)
         Me.GroupBox38.Text = "38"
@@ -1974,7 +1962,7 @@ Partial Class kankyo
         Me.GroupBox41.Controls.Add(Me.Label50)
         Me.GroupBox41.Controls.Add(Me.Label49)
         Me.GroupBox41.Controls.Add(Me.Text仕様１金物１)
-        Me.GroupBox41.Location = New System.Drawing.Point(6, 456)
+        Me.GroupBox41.Location = New System.Drawing.Point(6, 133)
         Me.GroupBox41.Name = "GroupBox41"
         Me.GroupBox41.Size = New System.Drawing.Size(514, 108)
         Me.GroupBox41.Text = "41"
@@ -2300,7 +2288,7 @@ Partial Class kankyo
         'GroupBox73
         '
         Me.GroupBox73.Controls.Add(Me.CheckＨＡＳＰ起動同時終了)
-        Me.GroupBox73.Location = New System.Drawing.Point(6, 567)
+        Me.GroupBox73.Location = New System.Drawing.Point(6, 244)
         Me.GroupBox73.Name = "GroupBox73"
         Me.GroupBox73.Size = New System.Drawing.Size(150, 38)
         Me.GroupBox73.Text = "73"
@@ -2317,7 +2305,7 @@ Partial Class kankyo
         Me.GroupBox72.Controls.Add(Me.RadioＨＡＳＰ確認３)
         Me.GroupBox72.Controls.Add(Me.RadioＨＡＳＰ確認２)
         Me.GroupBox72.Controls.Add(Me.RadioＨＡＳＰ確認１)
-        Me.GroupBox72.Location = New System.Drawing.Point(159, 567)
+        Me.GroupBox72.Location = New System.Drawing.Point(159, 244)
         Me.GroupBox72.Name = "GroupBox72"
         Me.GroupBox72.Size = New System.Drawing.Size(108, 38)
         Me.GroupBox72.Text = "72"
@@ -2343,10 +2331,25 @@ Partial Class kankyo
         Me.RadioＨＡＳＰ確認１.Size = New System.Drawing.Size(30, 16)
         Me.RadioＨＡＳＰ確認１.Text = "１"
         '
+        'TabPage3
+        '
+        Me.TabPage3.Controls.Add(Me.GroupBox10)
+        Me.TabPage3.Controls.Add(Me.GroupBox13)
+        Me.TabPage3.Controls.Add(Me.GroupBox6)
+        Me.TabPage3.Controls.Add(Me.GroupBox5)
+        Me.TabPage3.Controls.Add(Me.GroupBox4)
+        Me.TabPage3.Controls.Add(Me.GroupBox3)
+        Me.TabPage3.Controls.Add(Me.GroupBox2)
+        Me.TabPage3.Controls.Add(Me.GroupBox1)
+        Me.TabPage3.Controls.Add(Me.GroupBox8)
+        Me.TabPage3.Name = "TabPage3"
+        Me.TabPage3.Text = "3"
+        Me.TabPage3.UseVisualStyleBackColor = True
+        '
         'GroupBox10
         '
         Me.GroupBox10.Controls.Add(Me.GroupBox11)
-        Me.GroupBox10.Location = New System.Drawing.Point(270, 567)
+        Me.GroupBox10.Location = New System.Drawing.Point(6, 6)
         Me.GroupBox10.Name = "GroupBox10"
         Me.GroupBox10.Size = New System.Drawing.Size(243, 117)
         Me.GroupBox10.Text = "10"
@@ -2417,7 +2420,7 @@ Partial Class kankyo
         'GroupBox13
         '
         Me.GroupBox13.Controls.Add(Me.GroupBox12)
-        Me.GroupBox13.Location = New System.Drawing.Point(6, 687)
+        Me.GroupBox13.Location = New System.Drawing.Point(252, 6)
         Me.GroupBox13.Name = "GroupBox13"
         Me.GroupBox13.Size = New System.Drawing.Size(243, 117)
         Me.GroupBox13.Text = "13"
@@ -2496,7 +2499,7 @@ Partial Class kankyo
         Me.GroupBox6.Controls.Add(Me.Radioグリッドやや濃)
         Me.GroupBox6.Controls.Add(Me.Radioグリッドやや淡)
         Me.GroupBox6.Controls.Add(Me.Radioグリッド淡)
-        Me.GroupBox6.Location = New System.Drawing.Point(252, 687)
+        Me.GroupBox6.Location = New System.Drawing.Point(6, 126)
         Me.GroupBox6.Name = "GroupBox6"
         Me.GroupBox6.Size = New System.Drawing.Size(261, 79)
         Me.GroupBox6.Text = "6"
@@ -2567,7 +2570,7 @@ Partial Class kankyo
         '
         Me.GroupBox5.Controls.Add(Me.Check許容偏心距離表示)
         Me.GroupBox5.Controls.Add(Me.Check矢印操作)
-        Me.GroupBox5.Location = New System.Drawing.Point(6, 807)
+        Me.GroupBox5.Location = New System.Drawing.Point(270, 126)
         Me.GroupBox5.Name = "GroupBox5"
         Me.GroupBox5.Size = New System.Drawing.Size(195, 38)
         Me.GroupBox5.Text = "5"
@@ -2593,7 +2596,7 @@ Partial Class kankyo
         Me.GroupBox4.Controls.Add(Me.ScaleRadio2)
         Me.GroupBox4.Controls.Add(Me.ScaleRadio1)
         Me.GroupBox4.Controls.Add(Me.ScaleRadio0)
-        Me.GroupBox4.Location = New System.Drawing.Point(204, 807)
+        Me.GroupBox4.Location = New System.Drawing.Point(6, 208)
         Me.GroupBox4.Name = "GroupBox4"
         Me.GroupBox4.Size = New System.Drawing.Size(183, 76)
         Me.GroupBox4.Text = "4"
@@ -2637,7 +2640,7 @@ Partial Class kankyo
         '
         Me.GroupBox3.Controls.Add(Me.Label1)
         Me.GroupBox3.Controls.Add(Me.Text吸着距離)
-        Me.GroupBox3.Location = New System.Drawing.Point(390, 807)
+        Me.GroupBox3.Location = New System.Drawing.Point(192, 208)
         Me.GroupBox3.Name = "GroupBox3"
         Me.GroupBox3.Size = New System.Drawing.Size(77, 41)
         Me.GroupBox3.Text = "3"
@@ -2659,7 +2662,7 @@ Partial Class kankyo
         '
         Me.GroupBox2.Controls.Add(Me.Label2)
         Me.GroupBox2.Controls.Add(Me.Text作図誤差)
-        Me.GroupBox2.Location = New System.Drawing.Point(470, 807)
+        Me.GroupBox2.Location = New System.Drawing.Point(272, 208)
         Me.GroupBox2.Name = "GroupBox2"
         Me.GroupBox2.Size = New System.Drawing.Size(77, 41)
         Me.GroupBox2.Text = "2"
@@ -2683,7 +2686,7 @@ Partial Class kankyo
         Me.GroupBox1.Controls.Add(Me.Radio原点左下)
         Me.GroupBox1.Controls.Add(Me.Radio原点右上)
         Me.GroupBox1.Controls.Add(Me.Radio原点左上)
-        Me.GroupBox1.Location = New System.Drawing.Point(6, 886)
+        Me.GroupBox1.Location = New System.Drawing.Point(6, 287)
         Me.GroupBox1.Name = "GroupBox1"
         Me.GroupBox1.Size = New System.Drawing.Size(216, 57)
         Me.GroupBox1.Text = "1"
@@ -2723,7 +2726,7 @@ Partial Class kankyo
         Me.GroupBox8.Controls.Add(Me.ZoomRadio4)
         Me.GroupBox8.Controls.Add(Me.ZoomRadio3)
         Me.GroupBox8.Controls.Add(Me.ZoomRadio2)
-        Me.GroupBox8.Location = New System.Drawing.Point(225, 886)
+        Me.GroupBox8.Location = New System.Drawing.Point(225, 287)
         Me.GroupBox8.Name = "GroupBox8"
         Me.GroupBox8.Size = New System.Drawing.Size(252, 57)
         Me.GroupBox8.Text = "8"
@@ -2763,6 +2766,21 @@ Partial Class kankyo
         Me.ZoomRadio2.Size = New System.Drawing.Size(78, 16)
         Me.ZoomRadio2.Text = "ZoomRadio2"
         '
+        'TabPage4
+        '
+        Me.TabPage4.Controls.Add(Me.GroupBox7)
+        Me.TabPage4.Controls.Add(Me.GroupBox21)
+        Me.TabPage4.Controls.Add(Me.GroupBox24)
+        Me.TabPage4.Controls.Add(Me.GroupBox23)
+        Me.TabPage4.Controls.Add(Me.GroupBox36)
+        Me.TabPage4.Controls.Add(Me.GroupBox28)
+        Me.TabPage4.Controls.Add(Me.GroupBox35)
+        Me.TabPage4.Controls.Add(Me.GroupBox33)
+        Me.TabPage4.Controls.Add(Me.GroupBox27)
+        Me.TabPage4.Name = "TabPage4"
+        Me.TabPage4.Text = "4"
+        Me.TabPage4.UseVisualStyleBackColor = True
+        '
         'GroupBox7
         '
         Me.GroupBox7.Controls.Add(Me.ScreenStandardRadio5)
@@ -2770,7 +2788,7 @@ Partial Class kankyo
         Me.GroupBox7.Controls.Add(Me.ScreenStandardRadio3)
         Me.GroupBox7.Controls.Add(Me.ScreenStandardRadio2)
         Me.GroupBox7.Controls.Add(Me.ScreenStandardRadio1)
-        Me.GroupBox7.Location = New System.Drawing.Point(6, 946)
+        Me.GroupBox7.Location = New System.Drawing.Point(6, 6)
         Me.GroupBox7.Name = "GroupBox7"
         Me.GroupBox7.Size = New System.Drawing.Size(150, 114)
         Me.GroupBox7.Text = "7"
@@ -2815,7 +2833,7 @@ Partial Class kankyo
         Me.GroupBox21.Controls.Add(Me.Label19)
         Me.GroupBox21.Controls.Add(Me.Check壁色黒)
         Me.GroupBox21.Controls.Add(Me.Check壁厚太く)
-        Me.GroupBox21.Location = New System.Drawing.Point(159, 946)
+        Me.GroupBox21.Location = New System.Drawing.Point(159, 6)
         Me.GroupBox21.Name = "GroupBox21"
         Me.GroupBox21.Size = New System.Drawing.Size(152, 38)
         Me.GroupBox21.Text = "21"
@@ -2847,7 +2865,7 @@ Partial Class kankyo
         Me.GroupBox24.Controls.Add(Me.Label21)
         Me.GroupBox24.Controls.Add(Me.Label20)
         Me.GroupBox24.Controls.Add(Me.Text表示座標)
-        Me.GroupBox24.Location = New System.Drawing.Point(314, 946)
+        Me.GroupBox24.Location = New System.Drawing.Point(314, 6)
         Me.GroupBox24.Name = "GroupBox24"
         Me.GroupBox24.Size = New System.Drawing.Size(113, 41)
         Me.GroupBox24.Text = "24"
@@ -2883,7 +2901,7 @@ Partial Class kankyo
         '
         Me.GroupBox23.Controls.Add(Me.RadioＭＳゴシック)
         Me.GroupBox23.Controls.Add(Me.MsMinchoRadio)
-        Me.GroupBox23.Location = New System.Drawing.Point(6, 1063)
+        Me.GroupBox23.Location = New System.Drawing.Point(6, 123)
         Me.GroupBox23.Name = "GroupBox23"
         Me.GroupBox23.Size = New System.Drawing.Size(171, 38)
         Me.GroupBox23.Text = "23"
@@ -2905,7 +2923,7 @@ Partial Class kankyo
         'GroupBox36
         '
         Me.GroupBox36.Controls.Add(Me.Label25)
-        Me.GroupBox36.Location = New System.Drawing.Point(180, 1063)
+        Me.GroupBox36.Location = New System.Drawing.Point(180, 123)
         Me.GroupBox36.Name = "GroupBox36"
         Me.GroupBox36.Size = New System.Drawing.Size(60, 35)
         Me.GroupBox36.Text = "36"
@@ -2920,7 +2938,7 @@ Partial Class kankyo
         'GroupBox28
         '
         Me.GroupBox28.Controls.Add(Me.Check基礎仕様表示)
-        Me.GroupBox28.Location = New System.Drawing.Point(243, 1063)
+        Me.GroupBox28.Location = New System.Drawing.Point(243, 123)
         Me.GroupBox28.Name = "GroupBox28"
         Me.GroupBox28.Size = New System.Drawing.Size(102, 38)
         Me.GroupBox28.Text = "28"
@@ -2937,7 +2955,7 @@ Partial Class kankyo
         Me.GroupBox35.Controls.Add(Me.Label42)
         Me.GroupBox35.Controls.Add(Me.Label41)
         Me.GroupBox35.Controls.Add(Me.Text斜め壁誤差)
-        Me.GroupBox35.Location = New System.Drawing.Point(348, 1063)
+        Me.GroupBox35.Location = New System.Drawing.Point(348, 123)
         Me.GroupBox35.Name = "GroupBox35"
         Me.GroupBox35.Size = New System.Drawing.Size(96, 41)
         Me.GroupBox35.Text = "35"
@@ -2965,7 +2983,7 @@ Partial Class kankyo
         'GroupBox33
         '
         Me.GroupBox33.Controls.Add(Me.ContinuousWallUnder900CheckBox)
-        Me.GroupBox33.Location = New System.Drawing.Point(6, 1107)
+        Me.GroupBox33.Location = New System.Drawing.Point(6, 167)
         Me.GroupBox33.Name = "GroupBox33"
         Me.GroupBox33.Size = New System.Drawing.Size(162, 38)
         Me.GroupBox33.Text = "33"
@@ -3005,7 +3023,7 @@ Partial Class kankyo
         Me.GroupBox27.Controls.Add(Me.Label672)
         Me.GroupBox27.Controls.Add(Me.Text建物地震地域係数)
         Me.GroupBox27.Controls.Add(Me.Label674)
-        Me.GroupBox27.Location = New System.Drawing.Point(171, 1107)
+        Me.GroupBox27.Location = New System.Drawing.Point(171, 167)
         Me.GroupBox27.Name = "GroupBox27"
         Me.GroupBox27.Size = New System.Drawing.Size(254, 101)
         Me.GroupBox27.Text = "27"
@@ -3209,24 +3227,6 @@ Partial Class kankyo
         Me.Label674.Name = "Label674"
         Me.Label674.Size = New System.Drawing.Size(20, 13)
         Me.Label674.Text = "674"
-        '
-        'TabPage2
-        '
-        Me.TabPage2.Name = "TabPage2"
-        Me.TabPage2.Text = "2"
-        Me.TabPage2.UseVisualStyleBackColor = True
-        '
-        'TabPage3
-        '
-        Me.TabPage3.Name = "TabPage3"
-        Me.TabPage3.Text = "3"
-        Me.TabPage3.UseVisualStyleBackColor = True
-        '
-        'TabPage4
-        '
-        Me.TabPage4.Name = "TabPage4"
-        Me.TabPage4.Text = "4"
-        Me.TabPage4.UseVisualStyleBackColor = True
         '
         'TabPage5
         '
@@ -3492,21 +3492,21 @@ Partial Class kankyo
         '
         'Button設定
         '
-        Me.Button設定.Location = New System.Drawing.Point(559, 1250)
+        Me.Button設定.Location = New System.Drawing.Point(559, 386)
         Me.Button設定.Name = "Button設定"
         Me.Button設定.Size = New System.Drawing.Size(38, 23)
         Me.Button設定.Text = "設定"
         '
         'Buttonキャンセル
         '
-        Me.Buttonキャンセル.Location = New System.Drawing.Point(603, 1250)
+        Me.Buttonキャンセル.Location = New System.Drawing.Point(603, 386)
         Me.Buttonキャンセル.Name = "Buttonキャンセル"
         Me.Buttonキャンセル.Size = New System.Drawing.Size(74, 23)
         Me.Buttonキャンセル.Text = "キャンセル"
         '
         'kankyo
         '
-        Me.ClientSize = New System.Drawing.Size(580, 1284)
+        Me.ClientSize = New System.Drawing.Size(580, 455)
         Me.Controls.Add(Me.GroupBox75)
         Me.Controls.Add(Me.TabControl1)
         Me.Controls.Add(Me.Button設定)
@@ -3525,9 +3525,6 @@ Partial Class kankyo
         Me.TabPage10.ResumeLayout(False)
         Me.TabPage9.ResumeLayout(False)
         Me.TabPage5.ResumeLayout(False)
-        Me.TabPage4.ResumeLayout(False)
-        Me.TabPage3.ResumeLayout(False)
-        Me.TabPage2.ResumeLayout(False)
         Me.GroupBox27.ResumeLayout(False)
         Me.GroupBox33.ResumeLayout(False)
         Me.GroupBox35.ResumeLayout(False)
@@ -3537,6 +3534,7 @@ Partial Class kankyo
         Me.GroupBox24.ResumeLayout(False)
         Me.GroupBox21.ResumeLayout(False)
         Me.GroupBox7.ResumeLayout(False)
+        Me.TabPage4.ResumeLayout(False)
         Me.GroupBox8.ResumeLayout(False)
         Me.GroupBox1.ResumeLayout(False)
         Me.GroupBox2.ResumeLayout(False)
@@ -3548,6 +3546,7 @@ Partial Class kankyo
         Me.GroupBox13.ResumeLayout(False)
         Me.GroupBox11.ResumeLayout(False)
         Me.GroupBox10.ResumeLayout(False)
+        Me.TabPage3.ResumeLayout(False)
         Me.GroupBox72.ResumeLayout(False)
         Me.GroupBox73.ResumeLayout(False)
         Me.GroupBox41.ResumeLayout(False)
@@ -3559,6 +3558,7 @@ Partial Class kankyo
         Me.GroupBox15.ResumeLayout(False)
         Me.GroupBox16.ResumeLayout(False)
         Me.GroupBox17.ResumeLayout(False)
+        Me.TabPage2.ResumeLayout(False)
         Me.GroupBox18.ResumeLayout(False)
         Me.GroupBox22.ResumeLayout(False)
         Me.GroupBox40.ResumeLayout(False)

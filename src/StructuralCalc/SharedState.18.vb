@@ -1,0 +1,34 @@
+Namespace StructuralCalc
+Partial Module SharedState
+
+    ' The Ehime survey sheet's text slots (EhimeSyosiki): SankozuSansyo.4 writes them under
+    ' this name and TaiCheck/SankozuSansyo.vb reads them back under that one.
+    Public ReadOnly Property SyvovanSyosiki As Object()
+        Get
+            Return EhimeSyosiki
+        End Get
+    End Property
+
+    ' One decimal, as the other formats of the same KabeYoso columns.
+    Public TaniFormat As String = "0.0"
+    ' Base64 of its own name; DecodeFirstStoredText decodes it.
+    Public acettaa As String = "YWNldHRhYQ=="
+
+    Public Function nmn() As String
+        Return "nmn"
+    End Function
+
+    Public Function nmo() As String
+        Return "nmo"
+    End Function
+
+    Public Function nmp() As String
+        Return "nmp"
+    End Function
+
+    Public Function nmq() As String
+        Return "nmq"
+    End Function
+
+End Module
+End Namespace
