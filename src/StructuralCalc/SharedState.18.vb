@@ -30,5 +30,9 @@ Partial Module SharedState
         Return "nmq"
     End Function
 
+    Public Function lzo() As String
+        Return "lzo"
+    End Function
+
 End Module
 End Namespace

@@ -1,5 +1,5 @@
 Namespace TaiChk6
-Partial Public Class ArchitectForm
+Partial Public Class sekeisya
     Inherits System.Windows.Forms.Form
 
     Private Function SekeiJimusyo() As String

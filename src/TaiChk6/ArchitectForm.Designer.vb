@@ -1,6 +1,6 @@
 Namespace TaiChk6
 <Global.Microsoft.VisualBasic.CompilerServices.DesignerGenerated()> _
-Partial Class ArchitectForm
+Partial Class sekeisya
     Inherits System.Windows.Forms.Form
 
     'フォームがコンポーネントの一覧をクリーンアップするために dispose をオーバーライドします。
@@ -24,7 +24,7 @@ Partial Class ArchitectForm
     <System.Diagnostics.DebuggerStepThrough()> _
     Private Sub InitializeComponent()
         Me.components = New System.ComponentModel.Container()
-        Dim resources As System.ComponentModel.ComponentResourceManager = New System.ComponentModel.ComponentResourceManager(GetType(ArchitectForm))
+        Dim resources As System.ComponentModel.ComponentResourceManager = New System.ComponentModel.ComponentResourceManager(GetType(sekeisya))
         Me.Text郵便番号 = New System.Windows.Forms.TextBox()
         Me.Text住所１ = New System.Windows.Forms.TextBox()
         Me.Text住所２ = New System.Windows.Forms.TextBox()

@@ -1,6 +1,6 @@
 Imports StructuralCalc
 Namespace TaiChk6
-Public Class ArchitectForm
+Public Class sekeisya
 
 #Region "変数の設定"
     ''' <summary>

@@ -1,4 +1,4 @@
-﻿Namespace TaiChk6
+Namespace TaiChk6
 Partial Class AttributeEditForm
     Inherits System.Windows.Forms.Form
 
@@ -155,58 +155,6 @@ Partial Class AttributeEditForm
         Me.Text内面材要素高 = New System.Windows.Forms.TextBox()
         Me.Button計算 = New System.Windows.Forms.Button()
         Me.ListBox7 = New System.Windows.Forms.ListBox()
-        Me.radioFaceMaterial35 = New System.Windows.Forms.RadioButton()
-        Me.radioFaceMaterial34 = New System.Windows.Forms.RadioButton()
-        Me.groupFloorHeightChange = New System.Windows.Forms.GroupBox()
-        Me.textFloorHeightChange = New System.Windows.Forms.TextBox()
-        Me.radioJointSpec21 = New System.Windows.Forms.RadioButton()
-        Me.buttonDefaultBeamSpacingCopy = New System.Windows.Forms.Button()
-        Me.checkBeamTopEnd = New System.Windows.Forms.CheckBox()
-        Me.groupDeterioration2 = New System.Windows.Forms.GroupBox()
-        Me.checkExteriorDeteriorationRepair = New System.Windows.Forms.CheckBox()
-        Me.radioExteriorDeterioration3 = New System.Windows.Forms.RadioButton()
-        Me.radioExteriorDeterioration2 = New System.Windows.Forms.RadioButton()
-        Me.radioExteriorDeterioration1 = New System.Windows.Forms.RadioButton()
-        Me.groupDeterioration3 = New System.Windows.Forms.GroupBox()
-        Me.checkMiddleDeteriorationRepair = New System.Windows.Forms.CheckBox()
-        Me.radioMiddleDeterioration3 = New System.Windows.Forms.RadioButton()
-        Me.radioMiddleDeterioration2 = New System.Windows.Forms.RadioButton()
-        Me.radioMiddleDeterioration1 = New System.Windows.Forms.RadioButton()
-        Me.groupDeterioration4 = New System.Windows.Forms.GroupBox()
-        Me.checkInnerDeteriorationRevision = New System.Windows.Forms.CheckBox()
-        Me.radioInnerDeterioration3 = New System.Windows.Forms.RadioButton()
-        Me.radioInnerDeterioration2 = New System.Windows.Forms.RadioButton()
-        Me.radioInnerDeterioration1 = New System.Windows.Forms.RadioButton()
-        Me.buttonBeamTopEnd = New System.Windows.Forms.Button()
-        Me.labelTensileJoint = New System.Windows.Forms.Label()
-        Me.textJointShortTermTensile = New System.Windows.Forms.TextBox()
-        Me.buttonColumnBaseJointNote = New System.Windows.Forms.Button()
-        Me.labelColumnBaseNote = New System.Windows.Forms.Label()
-        Me.textBoxOne = New System.Windows.Forms.TextBox()
-        Me.groupOpeningReductionFaceHeight = New System.Windows.Forms.GroupBox()
-        Me.labelOpeningHeight = New System.Windows.Forms.Label()
-        Me.labelOpeningWidth = New System.Windows.Forms.Label()
-        Me.textOpeningLowWall = New System.Windows.Forms.TextBox()
-        Me.textOpeningHangingWall = New System.Windows.Forms.TextBox()
-        Me.labelOpeningSill = New System.Windows.Forms.Label()
-        Me.labelOpeningLintel = New System.Windows.Forms.Label()
-        Me.checkOpeningReduction = New System.Windows.Forms.CheckBox()
-        Me.textExteriorDeterioration = New System.Windows.Forms.TextBox()
-        Me.textMiddleDeterioration = New System.Windows.Forms.TextBox()
-        Me.textInnerDeterioration = New System.Windows.Forms.TextBox()
-        Me.groupDeterioration1 = New System.Windows.Forms.GroupBox()
-        Me.checkAxisDeteriorationRepair = New System.Windows.Forms.CheckBox()
-        Me.radioAxisDeterioration3 = New System.Windows.Forms.RadioButton()
-        Me.radioAxisDeterioration2 = New System.Windows.Forms.RadioButton()
-        Me.radioAxisDeterioration1 = New System.Windows.Forms.RadioButton()
-        Me.groupDeterioration = New System.Windows.Forms.GroupBox()
-        Me.checkDeterioration = New System.Windows.Forms.CheckBox()
-        Me.checkDeteriorationRepair = New System.Windows.Forms.CheckBox()
-        Me.radioDeterioration3 = New System.Windows.Forms.RadioButton()
-        Me.radioDeterioration2 = New System.Windows.Forms.RadioButton()
-        Me.radioDeterioration1 = New System.Windows.Forms.RadioButton()
-        Me.buttonDefaultJoistTopCopy = New System.Windows.Forms.Button()
-        Me.buttonBuildingNotice1460 = New System.Windows.Forms.Button()
         Me.radioCount10v = New System.Windows.Forms.RadioButton()
         Me.Group基準点 = New System.Windows.Forms.GroupBox()
         Me.RadioBaseRd = New System.Windows.Forms.RadioButton()
@@ -381,7 +329,6 @@ Partial Class AttributeEditForm
         Me.Button建告1460呼出 = New System.Windows.Forms.Button()
         Me.ToolTip1 = New System.Windows.Forms.ToolTip(Me._components)
         Me.Timer1 = New System.Windows.Forms.Timer(Me._components)
-        Me.toolTipHelp = New System.Windows.Forms.ToolTip(Me._components)
         Me.ToolTip2 = New System.Windows.Forms.ToolTip(Me._components)
         Me.Group壁番号.SuspendLayout()
         Me.Group開口低減.SuspendLayout()
@@ -406,13 +353,6 @@ Partial Class AttributeEditForm
         Me.Group壁内法高.SuspendLayout()
         Me.Group外面材要素高.SuspendLayout()
         Me.Group内面材要素高.SuspendLayout()
-        Me.groupFloorHeightChange.SuspendLayout()
-        Me.groupDeterioration2.SuspendLayout()
-        Me.groupDeterioration3.SuspendLayout()
-        Me.groupDeterioration4.SuspendLayout()
-        Me.groupOpeningReductionFaceHeight.SuspendLayout()
-        Me.groupDeterioration1.SuspendLayout()
-        Me.groupDeterioration.SuspendLayout()
         Me.Group基準点.SuspendLayout()
         Me.Group大きさ.SuspendLayout()
         Me.Group基準座標.SuspendLayout()
@@ -1626,365 +1566,9 @@ Partial Class AttributeEditForm
         Me.ListBox7.Name = "ListBox7"
         Me.ListBox7.Size = New System.Drawing.Size(300, 30)
         '
-        'radioFaceMaterial35
-        '
-        Me.radioFaceMaterial35.Location = New System.Drawing.Point(6, 1314)
-        Me.radioFaceMaterial35.Name = "radioFaceMaterial35"
-        Me.radioFaceMaterial35.Size = New System.Drawing.Size(132, 16)
-        Me.radioFaceMaterial35.Text = "radioFaceMaterial35"
-        '
-        'radioFaceMaterial34
-        '
-        Me.radioFaceMaterial34.Location = New System.Drawing.Point(141, 1314)
-        Me.radioFaceMaterial34.Name = "radioFaceMaterial34"
-        Me.radioFaceMaterial34.Size = New System.Drawing.Size(132, 16)
-        Me.radioFaceMaterial34.Text = "radioFaceMaterial34"
-        '
-        'groupFloorHeightChange
-        '
-        Me.groupFloorHeightChange.Location = New System.Drawing.Point(276, 1314)
-        Me.groupFloorHeightChange.Name = "groupFloorHeightChange"
-        Me.groupFloorHeightChange.Size = New System.Drawing.Size(60, 26)
-        Me.groupFloorHeightChange.Text = "groupFloorHeightChange"
-        '
-        'textFloorHeightChange
-        '
-        Me.textFloorHeightChange.Location = New System.Drawing.Point(6, 1343)
-        Me.textFloorHeightChange.Name = "textFloorHeightChange"
-        Me.textFloorHeightChange.Size = New System.Drawing.Size(50, 19)
-        '
-        'radioJointSpec21
-        '
-        Me.radioJointSpec21.Location = New System.Drawing.Point(59, 1343)
-        Me.radioJointSpec21.Name = "radioJointSpec21"
-        Me.radioJointSpec21.Size = New System.Drawing.Size(114, 16)
-        Me.radioJointSpec21.Text = "radioJointSpec21"
-        '
-        'buttonDefaultBeamSpacingCopy
-        '
-        Me.buttonDefaultBeamSpacingCopy.Location = New System.Drawing.Point(6, 1365)
-        Me.buttonDefaultBeamSpacingCopy.Name = "buttonDefaultBeamSpacingCopy"
-        Me.buttonDefaultBeamSpacingCopy.Size = New System.Drawing.Size(182, 23)
-        Me.buttonDefaultBeamSpacingCopy.Text = "buttonDefaultBeamSpacingCopy"
-        '
-        'checkBeamTopEnd
-        '
-        Me.checkBeamTopEnd.Location = New System.Drawing.Point(191, 1365)
-        Me.checkBeamTopEnd.Name = "checkBeamTopEnd"
-        Me.checkBeamTopEnd.Size = New System.Drawing.Size(108, 16)
-        Me.checkBeamTopEnd.Text = "checkBeamTopEnd"
-        '
-        'groupDeterioration2
-        '
-        Me.groupDeterioration2.Location = New System.Drawing.Point(6, 1391)
-        Me.groupDeterioration2.Name = "groupDeterioration2"
-        Me.groupDeterioration2.Size = New System.Drawing.Size(60, 26)
-        Me.groupDeterioration2.Text = "groupDeterioration2"
-        '
-        'checkExteriorDeteriorationRepair
-        '
-        Me.checkExteriorDeteriorationRepair.Location = New System.Drawing.Point(69, 1391)
-        Me.checkExteriorDeteriorationRepair.Name = "checkExteriorDeteriorationRepair"
-        Me.checkExteriorDeteriorationRepair.Size = New System.Drawing.Size(210, 16)
-        Me.checkExteriorDeteriorationRepair.Text = "checkExteriorDeteriorationRepair"
-        '
-        'radioExteriorDeterioration3
-        '
-        Me.radioExteriorDeterioration3.Location = New System.Drawing.Point(6, 1420)
-        Me.radioExteriorDeterioration3.Name = "radioExteriorDeterioration3"
-        Me.radioExteriorDeterioration3.Size = New System.Drawing.Size(180, 16)
-        Me.radioExteriorDeterioration3.Text = "radioExteriorDeterioration3"
-        '
-        'radioExteriorDeterioration2
-        '
-        Me.radioExteriorDeterioration2.Location = New System.Drawing.Point(6, 1439)
-        Me.radioExteriorDeterioration2.Name = "radioExteriorDeterioration2"
-        Me.radioExteriorDeterioration2.Size = New System.Drawing.Size(180, 16)
-        Me.radioExteriorDeterioration2.Text = "radioExteriorDeterioration2"
-        '
-        'radioExteriorDeterioration1
-        '
-        Me.radioExteriorDeterioration1.Location = New System.Drawing.Point(6, 1458)
-        Me.radioExteriorDeterioration1.Name = "radioExteriorDeterioration1"
-        Me.radioExteriorDeterioration1.Size = New System.Drawing.Size(180, 16)
-        Me.radioExteriorDeterioration1.Text = "radioExteriorDeterioration1"
-        '
-        'groupDeterioration3
-        '
-        Me.groupDeterioration3.Location = New System.Drawing.Point(189, 1458)
-        Me.groupDeterioration3.Name = "groupDeterioration3"
-        Me.groupDeterioration3.Size = New System.Drawing.Size(60, 26)
-        Me.groupDeterioration3.Text = "groupDeterioration3"
-        '
-        'checkMiddleDeteriorationRepair
-        '
-        Me.checkMiddleDeteriorationRepair.Location = New System.Drawing.Point(6, 1487)
-        Me.checkMiddleDeteriorationRepair.Name = "checkMiddleDeteriorationRepair"
-        Me.checkMiddleDeteriorationRepair.Size = New System.Drawing.Size(198, 16)
-        Me.checkMiddleDeteriorationRepair.Text = "checkMiddleDeteriorationRepair"
-        '
-        'radioMiddleDeterioration3
-        '
-        Me.radioMiddleDeterioration3.Location = New System.Drawing.Point(6, 1506)
-        Me.radioMiddleDeterioration3.Name = "radioMiddleDeterioration3"
-        Me.radioMiddleDeterioration3.Size = New System.Drawing.Size(168, 16)
-        Me.radioMiddleDeterioration3.Text = "radioMiddleDeterioration3"
-        '
-        'radioMiddleDeterioration2
-        '
-        Me.radioMiddleDeterioration2.Location = New System.Drawing.Point(177, 1506)
-        Me.radioMiddleDeterioration2.Name = "radioMiddleDeterioration2"
-        Me.radioMiddleDeterioration2.Size = New System.Drawing.Size(168, 16)
-        Me.radioMiddleDeterioration2.Text = "radioMiddleDeterioration2"
-        '
-        'radioMiddleDeterioration1
-        '
-        Me.radioMiddleDeterioration1.Location = New System.Drawing.Point(6, 1525)
-        Me.radioMiddleDeterioration1.Name = "radioMiddleDeterioration1"
-        Me.radioMiddleDeterioration1.Size = New System.Drawing.Size(168, 16)
-        Me.radioMiddleDeterioration1.Text = "radioMiddleDeterioration1"
-        '
-        'groupDeterioration4
-        '
-        Me.groupDeterioration4.Location = New System.Drawing.Point(177, 1525)
-        Me.groupDeterioration4.Name = "groupDeterioration4"
-        Me.groupDeterioration4.Size = New System.Drawing.Size(60, 26)
-        Me.groupDeterioration4.Text = "groupDeterioration4"
-        '
-        'checkInnerDeteriorationRevision
-        '
-        Me.checkInnerDeteriorationRevision.Location = New System.Drawing.Point(6, 1554)
-        Me.checkInnerDeteriorationRevision.Name = "checkInnerDeteriorationRevision"
-        Me.checkInnerDeteriorationRevision.Size = New System.Drawing.Size(204, 16)
-        Me.checkInnerDeteriorationRevision.Text = "checkInnerDeteriorationRevision"
-        '
-        'radioInnerDeterioration3
-        '
-        Me.radioInnerDeterioration3.Location = New System.Drawing.Point(6, 1573)
-        Me.radioInnerDeterioration3.Name = "radioInnerDeterioration3"
-        Me.radioInnerDeterioration3.Size = New System.Drawing.Size(162, 16)
-        Me.radioInnerDeterioration3.Text = "radioInnerDeterioration3"
-        '
-        'radioInnerDeterioration2
-        '
-        Me.radioInnerDeterioration2.Location = New System.Drawing.Point(171, 1573)
-        Me.radioInnerDeterioration2.Name = "radioInnerDeterioration2"
-        Me.radioInnerDeterioration2.Size = New System.Drawing.Size(162, 16)
-        Me.radioInnerDeterioration2.Text = "radioInnerDeterioration2"
-        '
-        'radioInnerDeterioration1
-        '
-        Me.radioInnerDeterioration1.Location = New System.Drawing.Point(6, 1592)
-        Me.radioInnerDeterioration1.Name = "radioInnerDeterioration1"
-        Me.radioInnerDeterioration1.Size = New System.Drawing.Size(162, 16)
-        Me.radioInnerDeterioration1.Text = "radioInnerDeterioration1"
-        '
-        'buttonBeamTopEnd
-        '
-        Me.buttonBeamTopEnd.Location = New System.Drawing.Point(171, 1592)
-        Me.buttonBeamTopEnd.Name = "buttonBeamTopEnd"
-        Me.buttonBeamTopEnd.Size = New System.Drawing.Size(110, 23)
-        Me.buttonBeamTopEnd.Text = "buttonBeamTopEnd"
-        '
-        'labelTensileJoint
-        '
-        Me.labelTensileJoint.Location = New System.Drawing.Point(6, 1618)
-        Me.labelTensileJoint.Name = "labelTensileJoint"
-        Me.labelTensileJoint.Size = New System.Drawing.Size(104, 13)
-        Me.labelTensileJoint.Text = "labelTensileJoint"
-        '
-        'textJointShortTermTensile
-        '
-        Me.textJointShortTermTensile.Location = New System.Drawing.Point(113, 1618)
-        Me.textJointShortTermTensile.Name = "textJointShortTermTensile"
-        Me.textJointShortTermTensile.Size = New System.Drawing.Size(50, 19)
-        '
-        'buttonColumnBaseJointNote
-        '
-        Me.buttonColumnBaseJointNote.Location = New System.Drawing.Point(166, 1618)
-        Me.buttonColumnBaseJointNote.Name = "buttonColumnBaseJointNote"
-        Me.buttonColumnBaseJointNote.Size = New System.Drawing.Size(164, 23)
-        Me.buttonColumnBaseJointNote.Text = "buttonColumnBaseJointNote"
-        '
-        'labelColumnBaseNote
-        '
-        Me.labelColumnBaseNote.Location = New System.Drawing.Point(6, 1644)
-        Me.labelColumnBaseNote.Name = "labelColumnBaseNote"
-        Me.labelColumnBaseNote.Size = New System.Drawing.Size(116, 13)
-        Me.labelColumnBaseNote.Text = "labelColumnBaseNote"
-        '
-        'textBoxOne
-        '
-        Me.textBoxOne.Location = New System.Drawing.Point(125, 1644)
-        Me.textBoxOne.Name = "textBoxOne"
-        Me.textBoxOne.Size = New System.Drawing.Size(50, 19)
-        '
-        'groupOpeningReductionFaceHeight
-        '
-        Me.groupOpeningReductionFaceHeight.Location = New System.Drawing.Point(178, 1644)
-        Me.groupOpeningReductionFaceHeight.Name = "groupOpeningReductionFaceHeight"
-        Me.groupOpeningReductionFaceHeight.Size = New System.Drawing.Size(60, 26)
-        Me.groupOpeningReductionFaceHeight.Text = "groupOpeningReductionFaceHeight"
-        '
-        'labelOpeningHeight
-        '
-        Me.labelOpeningHeight.Location = New System.Drawing.Point(241, 1644)
-        Me.labelOpeningHeight.Name = "labelOpeningHeight"
-        Me.labelOpeningHeight.Size = New System.Drawing.Size(110, 13)
-        Me.labelOpeningHeight.Text = "labelOpeningHeight"
-        '
-        'labelOpeningWidth
-        '
-        Me.labelOpeningWidth.Location = New System.Drawing.Point(6, 1673)
-        Me.labelOpeningWidth.Name = "labelOpeningWidth"
-        Me.labelOpeningWidth.Size = New System.Drawing.Size(104, 13)
-        Me.labelOpeningWidth.Text = "labelOpeningWidth"
-        '
-        'textOpeningLowWall
-        '
-        Me.textOpeningLowWall.Location = New System.Drawing.Point(113, 1673)
-        Me.textOpeningLowWall.Name = "textOpeningLowWall"
-        Me.textOpeningLowWall.Size = New System.Drawing.Size(50, 19)
-        '
-        'textOpeningHangingWall
-        '
-        Me.textOpeningHangingWall.Location = New System.Drawing.Point(166, 1673)
-        Me.textOpeningHangingWall.Name = "textOpeningHangingWall"
-        Me.textOpeningHangingWall.Size = New System.Drawing.Size(50, 19)
-        '
-        'labelOpeningSill
-        '
-        Me.labelOpeningSill.Location = New System.Drawing.Point(219, 1673)
-        Me.labelOpeningSill.Name = "labelOpeningSill"
-        Me.labelOpeningSill.Size = New System.Drawing.Size(98, 13)
-        Me.labelOpeningSill.Text = "labelOpeningSill"
-        '
-        'labelOpeningLintel
-        '
-        Me.labelOpeningLintel.Location = New System.Drawing.Point(6, 1695)
-        Me.labelOpeningLintel.Name = "labelOpeningLintel"
-        Me.labelOpeningLintel.Size = New System.Drawing.Size(110, 13)
-        Me.labelOpeningLintel.Text = "labelOpeningLintel"
-        '
-        'checkOpeningReduction
-        '
-        Me.checkOpeningReduction.Location = New System.Drawing.Point(119, 1695)
-        Me.checkOpeningReduction.Name = "checkOpeningReduction"
-        Me.checkOpeningReduction.Size = New System.Drawing.Size(144, 16)
-        Me.checkOpeningReduction.Text = "checkOpeningReduction"
-        '
-        'textExteriorDeterioration
-        '
-        Me.textExteriorDeterioration.Location = New System.Drawing.Point(266, 1695)
-        Me.textExteriorDeterioration.Name = "textExteriorDeterioration"
-        Me.textExteriorDeterioration.Size = New System.Drawing.Size(50, 19)
-        '
-        'textMiddleDeterioration
-        '
-        Me.textMiddleDeterioration.Location = New System.Drawing.Point(6, 1717)
-        Me.textMiddleDeterioration.Name = "textMiddleDeterioration"
-        Me.textMiddleDeterioration.Size = New System.Drawing.Size(50, 19)
-        '
-        'textInnerDeterioration
-        '
-        Me.textInnerDeterioration.Location = New System.Drawing.Point(59, 1717)
-        Me.textInnerDeterioration.Name = "textInnerDeterioration"
-        Me.textInnerDeterioration.Size = New System.Drawing.Size(50, 19)
-        '
-        'groupDeterioration1
-        '
-        Me.groupDeterioration1.Location = New System.Drawing.Point(112, 1717)
-        Me.groupDeterioration1.Name = "groupDeterioration1"
-        Me.groupDeterioration1.Size = New System.Drawing.Size(60, 26)
-        Me.groupDeterioration1.Text = "groupDeterioration1"
-        '
-        'checkAxisDeteriorationRepair
-        '
-        Me.checkAxisDeteriorationRepair.Location = New System.Drawing.Point(6, 1746)
-        Me.checkAxisDeteriorationRepair.Name = "checkAxisDeteriorationRepair"
-        Me.checkAxisDeteriorationRepair.Size = New System.Drawing.Size(186, 16)
-        Me.checkAxisDeteriorationRepair.Text = "checkAxisDeteriorationRepair"
-        '
-        'radioAxisDeterioration3
-        '
-        Me.radioAxisDeterioration3.Location = New System.Drawing.Point(195, 1746)
-        Me.radioAxisDeterioration3.Name = "radioAxisDeterioration3"
-        Me.radioAxisDeterioration3.Size = New System.Drawing.Size(156, 16)
-        Me.radioAxisDeterioration3.Text = "radioAxisDeterioration3"
-        '
-        'radioAxisDeterioration2
-        '
-        Me.radioAxisDeterioration2.Location = New System.Drawing.Point(6, 1765)
-        Me.radioAxisDeterioration2.Name = "radioAxisDeterioration2"
-        Me.radioAxisDeterioration2.Size = New System.Drawing.Size(156, 16)
-        Me.radioAxisDeterioration2.Text = "radioAxisDeterioration2"
-        '
-        'radioAxisDeterioration1
-        '
-        Me.radioAxisDeterioration1.Location = New System.Drawing.Point(165, 1765)
-        Me.radioAxisDeterioration1.Name = "radioAxisDeterioration1"
-        Me.radioAxisDeterioration1.Size = New System.Drawing.Size(156, 16)
-        Me.radioAxisDeterioration1.Text = "radioAxisDeterioration1"
-        '
-        'groupDeterioration
-        '
-        Me.groupDeterioration.Location = New System.Drawing.Point(6, 1784)
-        Me.groupDeterioration.Name = "groupDeterioration"
-        Me.groupDeterioration.Size = New System.Drawing.Size(60, 26)
-        Me.groupDeterioration.Text = "groupDeterioration"
-        '
-        'checkDeterioration
-        '
-        Me.checkDeterioration.Location = New System.Drawing.Point(69, 1784)
-        Me.checkDeterioration.Name = "checkDeterioration"
-        Me.checkDeterioration.Size = New System.Drawing.Size(126, 16)
-        Me.checkDeterioration.Text = "checkDeterioration"
-        '
-        'checkDeteriorationRepair
-        '
-        Me.checkDeteriorationRepair.Location = New System.Drawing.Point(6, 1813)
-        Me.checkDeteriorationRepair.Name = "checkDeteriorationRepair"
-        Me.checkDeteriorationRepair.Size = New System.Drawing.Size(162, 16)
-        Me.checkDeteriorationRepair.Text = "checkDeteriorationRepair"
-        '
-        'radioDeterioration3
-        '
-        Me.radioDeterioration3.Location = New System.Drawing.Point(171, 1813)
-        Me.radioDeterioration3.Name = "radioDeterioration3"
-        Me.radioDeterioration3.Size = New System.Drawing.Size(132, 16)
-        Me.radioDeterioration3.Text = "radioDeterioration3"
-        '
-        'radioDeterioration2
-        '
-        Me.radioDeterioration2.Location = New System.Drawing.Point(6, 1832)
-        Me.radioDeterioration2.Name = "radioDeterioration2"
-        Me.radioDeterioration2.Size = New System.Drawing.Size(132, 16)
-        Me.radioDeterioration2.Text = "radioDeterioration2"
-        '
-        'radioDeterioration1
-        '
-        Me.radioDeterioration1.Location = New System.Drawing.Point(141, 1832)
-        Me.radioDeterioration1.Name = "radioDeterioration1"
-        Me.radioDeterioration1.Size = New System.Drawing.Size(132, 16)
-        Me.radioDeterioration1.Text = "radioDeterioration1"
-        '
-        'buttonDefaultJoistTopCopy
-        '
-        Me.buttonDefaultJoistTopCopy.Location = New System.Drawing.Point(6, 1851)
-        Me.buttonDefaultJoistTopCopy.Name = "buttonDefaultJoistTopCopy"
-        Me.buttonDefaultJoistTopCopy.Size = New System.Drawing.Size(164, 23)
-        Me.buttonDefaultJoistTopCopy.Text = "buttonDefaultJoistTopCopy"
-        '
-        'buttonBuildingNotice1460
-        '
-        Me.buttonBuildingNotice1460.Location = New System.Drawing.Point(173, 1851)
-        Me.buttonBuildingNotice1460.Name = "buttonBuildingNotice1460"
-        Me.buttonBuildingNotice1460.Size = New System.Drawing.Size(158, 23)
-        Me.buttonBuildingNotice1460.Text = "buttonBuildingNotice1460"
-        '
         'radioCount10v
         '
-        Me.radioCount10v.Location = New System.Drawing.Point(6, 1877)
+        Me.radioCount10v.Location = New System.Drawing.Point(6, 1314)
         Me.radioCount10v.Name = "radioCount10v"
         Me.radioCount10v.Size = New System.Drawing.Size(96, 16)
         Me.radioCount10v.Text = "radioCount10v"
@@ -2000,7 +1584,7 @@ Partial Class AttributeEditForm
         Me.Group基準点.Controls.Add(Me.RadioBaseRu)
         Me.Group基準点.Controls.Add(Me.RadioBaseCu)
         Me.Group基準点.Controls.Add(Me.RadioBaseLu)
-        Me.Group基準点.Location = New System.Drawing.Point(105, 1877)
+        Me.Group基準点.Location = New System.Drawing.Point(105, 1314)
         Me.Group基準点.Name = "Group基準点"
         Me.Group基準点.Size = New System.Drawing.Size(108, 76)
         Me.Group基準点.Text = "基準点"
@@ -2096,7 +1680,7 @@ Partial Class AttributeEditForm
         Me.Group大きさ.Controls.Add(Me.Text斜め軸長)
         Me.Group大きさ.Controls.Add(Me.TextYDirectionLength)
         Me.Group大きさ.Controls.Add(Me.TextXDirectionLength)
-        Me.Group大きさ.Location = New System.Drawing.Point(6, 1956)
+        Me.Group大きさ.Location = New System.Drawing.Point(6, 1393)
         Me.Group大きさ.Name = "Group大きさ"
         Me.Group大きさ.Size = New System.Drawing.Size(210, 93)
         Me.Group大きさ.Text = "大きさ"
@@ -2221,7 +1805,7 @@ Partial Class AttributeEditForm
         Me.Group基準座標.Controls.Add(Me.TextYCoordBase)
         Me.Group基準座標.Controls.Add(Me.TextXCoordOffset)
         Me.Group基準座標.Controls.Add(Me.TextXCoordBase)
-        Me.Group基準座標.Location = New System.Drawing.Point(6, 2052)
+        Me.Group基準座標.Location = New System.Drawing.Point(6, 1489)
         Me.Group基準座標.Name = "Group基準座標"
         Me.Group基準座標.Size = New System.Drawing.Size(198, 63)
         Me.Group基準座標.Text = "基準座標"
@@ -2269,7 +1853,7 @@ Partial Class AttributeEditForm
         '
         Me.Panel1.Controls.Add(Me.RadioButtonXDirection)
         Me.Panel1.Controls.Add(Me.RadioButtonYDirection)
-        Me.Panel1.Location = New System.Drawing.Point(207, 2052)
+        Me.Panel1.Location = New System.Drawing.Point(207, 1489)
         Me.Panel1.Name = "Panel1"
         Me.Panel1.Size = New System.Drawing.Size(84, 41)
         '
@@ -2296,7 +1880,7 @@ Partial Class AttributeEditForm
         Me.Group部屋種類.Controls.Add(Me.RadioButton11)
         Me.Group部屋種類.Controls.Add(Me.RadioButton10)
         Me.Group部屋種類.Controls.Add(Me.RadioButton9)
-        Me.Group部屋種類.Location = New System.Drawing.Point(6, 2118)
+        Me.Group部屋種類.Location = New System.Drawing.Point(6, 1555)
         Me.Group部屋種類.Name = "Group部屋種類"
         Me.Group部屋種類.Size = New System.Drawing.Size(108, 57)
         Me.Group部屋種類.Text = "部屋種類"
@@ -2349,7 +1933,7 @@ Partial Class AttributeEditForm
         Me.Group物置高.Controls.Add(Me.Label9)
         Me.Group物置高.Controls.Add(Me.Label8)
         Me.Group物置高.Controls.Add(Me.Text物置高)
-        Me.Group物置高.Location = New System.Drawing.Point(117, 2118)
+        Me.Group物置高.Location = New System.Drawing.Point(117, 1555)
         Me.Group物置高.Name = "Group物置高"
         Me.Group物置高.Size = New System.Drawing.Size(174, 41)
         Me.Group物置高.Text = "物置高"
@@ -2395,7 +1979,7 @@ Partial Class AttributeEditForm
         Me.Group部屋名.Controls.Add(Me.Button部屋名追加)
         Me.Group部屋名.Controls.Add(Me.Check部屋名非表示)
         Me.Group部屋名.Controls.Add(Me.Combo部屋名)
-        Me.Group部屋名.Location = New System.Drawing.Point(6, 2178)
+        Me.Group部屋名.Location = New System.Drawing.Point(6, 1615)
         Me.Group部屋名.Name = "Group部屋名"
         Me.Group部屋名.Size = New System.Drawing.Size(187, 94)
         Me.Group部屋名.Text = "部屋名"
@@ -2438,7 +2022,7 @@ Partial Class AttributeEditForm
         '
         Me.Group筋かい方向.Controls.Add(Me.Radio筋かい変更有)
         Me.Group筋かい方向.Controls.Add(Me.Radio筋かい変更無)
-        Me.Group筋かい方向.Location = New System.Drawing.Point(6, 2275)
+        Me.Group筋かい方向.Location = New System.Drawing.Point(6, 1712)
         Me.Group筋かい方向.Name = "Group筋かい方向"
         Me.Group筋かい方向.Size = New System.Drawing.Size(195, 38)
         Me.Group筋かい方向.Text = "筋かい方向"
@@ -2475,7 +2059,7 @@ Partial Class AttributeEditForm
         Me.Group帖数.Controls.Add(Me.Radio帖数1v)
         Me.Group帖数.Controls.Add(Me.Radio帖数05)
         Me.Group帖数.Controls.Add(Me.Radio帖数直)
-        Me.Group帖数.Location = New System.Drawing.Point(204, 2275)
+        Me.Group帖数.Location = New System.Drawing.Point(204, 1712)
         Me.Group帖数.Name = "Group帖数"
         Me.Group帖数.Size = New System.Drawing.Size(108, 133)
         Me.Group帖数.Text = "帖数"
@@ -2586,7 +2170,7 @@ Partial Class AttributeEditForm
         Me.Group通芯名.Controls.Add(Me.Label15)
         Me.Group通芯名.Controls.Add(Me.Label14)
         Me.Group通芯名.Controls.Add(Me.Text任意軸名)
-        Me.Group通芯名.Location = New System.Drawing.Point(6, 2411)
+        Me.Group通芯名.Location = New System.Drawing.Point(6, 1848)
         Me.Group通芯名.Name = "Group通芯名"
         Me.Group通芯名.Size = New System.Drawing.Size(166, 41)
         Me.Group通芯名.Text = "通芯名"
@@ -2631,7 +2215,7 @@ Partial Class AttributeEditForm
         Me.Group回転.Controls.Add(Me.Label12)
         Me.Group回転.Controls.Add(Me.Text回転角度)
         Me.Group回転.Controls.Add(Me.Check回転)
-        Me.Group回転.Location = New System.Drawing.Point(175, 2411)
+        Me.Group回転.Location = New System.Drawing.Point(175, 1848)
         Me.Group回転.Name = "Group回転"
         Me.Group回転.Size = New System.Drawing.Size(141, 41)
         Me.Group回転.Text = "回転"
@@ -2669,7 +2253,7 @@ Partial Class AttributeEditForm
         Me.Group床属性.Controls.Add(Me.Radio面積重心考慮無)
         Me.Group床属性.Controls.Add(Me.Radio面積考慮有重心考慮無)
         Me.Group床属性.Controls.Add(Me.Radio面積重心考慮有)
-        Me.Group床属性.Location = New System.Drawing.Point(6, 2455)
+        Me.Group床属性.Location = New System.Drawing.Point(6, 1892)
         Me.Group床属性.Name = "Group床属性"
         Me.Group床属性.Size = New System.Drawing.Size(150, 76)
         Me.Group床属性.Text = "床属性"
@@ -2701,7 +2285,7 @@ Partial Class AttributeEditForm
         'Group性能壁倍率
         '
         Me.Group性能壁倍率.Controls.Add(Me.Label性能壁倍率)
-        Me.Group性能壁倍率.Location = New System.Drawing.Point(159, 2455)
+        Me.Group性能壁倍率.Location = New System.Drawing.Point(159, 1892)
         Me.Group性能壁倍率.Name = "Group性能壁倍率"
         Me.Group性能壁倍率.Size = New System.Drawing.Size(74, 35)
         Me.Group性能壁倍率.Text = "性能壁倍率"
@@ -2742,7 +2326,7 @@ Partial Class AttributeEditForm
         Me.Group水平構面.Controls.Add(Me.Label21)
         Me.Group水平構面.Controls.Add(Me.Radio面材35)
         Me.Group水平構面.Controls.Add(Me.Radio面材34)
-        Me.Group水平構面.Location = New System.Drawing.Point(6, 2534)
+        Me.Group水平構面.Location = New System.Drawing.Point(6, 1971)
         Me.Group水平構面.Name = "Group水平構面"
         Me.Group水平構面.Size = New System.Drawing.Size(151, 133)
         Me.Group水平構面.Text = "水平構面"
@@ -2980,7 +2564,7 @@ Partial Class AttributeEditForm
         Me.Group火打梁.Controls.Add(Me.Label火打面積2)
         Me.Group火打梁.Controls.Add(Me.Label20)
         Me.Group火打梁.Controls.Add(Me.Label火打面積1)
-        Me.Group火打梁.Location = New System.Drawing.Point(160, 2534)
+        Me.Group火打梁.Location = New System.Drawing.Point(160, 1971)
         Me.Group火打梁.Name = "Group火打梁"
         Me.Group火打梁.Size = New System.Drawing.Size(85, 181)
         Me.Group火打梁.Text = "火打梁"
@@ -3111,7 +2695,7 @@ Partial Class AttributeEditForm
         Me.Group階高変更.Controls.Add(Me.Check横架材上端上端)
         Me.Group階高変更.Controls.Add(Me.Button横架材上端上端)
         Me.Group階高変更.Controls.Add(Me.Buttonデフォルト横架上上複写)
-        Me.Group階高変更.Location = New System.Drawing.Point(6, 2718)
+        Me.Group階高変更.Location = New System.Drawing.Point(6, 2155)
         Me.Group階高変更.Name = "Group階高変更"
         Me.Group階高変更.Size = New System.Drawing.Size(167, 93)
         Me.Group階高変更.Text = "階高変更"
@@ -3151,7 +2735,7 @@ Partial Class AttributeEditForm
         Me.Group劣化程度2.Controls.Add(Me.Radio外劣変2)
         Me.Group劣化程度2.Controls.Add(Me.Radio外劣変1)
         Me.Group劣化程度2.Controls.Add(Me.Text外面劣化)
-        Me.Group劣化程度2.Location = New System.Drawing.Point(176, 2718)
+        Me.Group劣化程度2.Location = New System.Drawing.Point(176, 2155)
         Me.Group劣化程度2.Name = "Group劣化程度2"
         Me.Group劣化程度2.Size = New System.Drawing.Size(90, 98)
         Me.Group劣化程度2.Text = "劣化程度2"
@@ -3200,7 +2784,7 @@ Partial Class AttributeEditForm
         Me.Group劣化程度3.Controls.Add(Me.Radio中劣変2)
         Me.Group劣化程度3.Controls.Add(Me.Radio中劣変1)
         Me.Group劣化程度3.Controls.Add(Me.Text中面劣化)
-        Me.Group劣化程度3.Location = New System.Drawing.Point(6, 2819)
+        Me.Group劣化程度3.Location = New System.Drawing.Point(6, 2256)
         Me.Group劣化程度3.Name = "Group劣化程度3"
         Me.Group劣化程度3.Size = New System.Drawing.Size(90, 98)
         Me.Group劣化程度3.Text = "劣化程度3"
@@ -3249,7 +2833,7 @@ Partial Class AttributeEditForm
         Me.Group劣化程度4.Controls.Add(Me.Radio内劣変2)
         Me.Group劣化程度4.Controls.Add(Me.Radio内劣変1)
         Me.Group劣化程度4.Controls.Add(Me.Text内面劣化)
-        Me.Group劣化程度4.Location = New System.Drawing.Point(99, 2819)
+        Me.Group劣化程度4.Location = New System.Drawing.Point(99, 2256)
         Me.Group劣化程度4.Name = "Group劣化程度4"
         Me.Group劣化程度4.Size = New System.Drawing.Size(90, 98)
         Me.Group劣化程度4.Text = "劣化程度4"
@@ -3297,7 +2881,7 @@ Partial Class AttributeEditForm
         Me.Group劣化程度1.Controls.Add(Me.Radio軸劣変3)
         Me.Group劣化程度1.Controls.Add(Me.Radio軸劣変2)
         Me.Group劣化程度1.Controls.Add(Me.Radio軸劣変1)
-        Me.Group劣化程度1.Location = New System.Drawing.Point(192, 2819)
+        Me.Group劣化程度1.Location = New System.Drawing.Point(192, 2256)
         Me.Group劣化程度1.Name = "Group劣化程度1"
         Me.Group劣化程度1.Size = New System.Drawing.Size(90, 76)
         Me.Group劣化程度1.Text = "劣化程度1"
@@ -3340,7 +2924,7 @@ Partial Class AttributeEditForm
         Me.Group劣化程度.Controls.Add(Me.Radio劣変3)
         Me.Group劣化程度.Controls.Add(Me.Radio劣変2)
         Me.Group劣化程度.Controls.Add(Me.Radio劣変1)
-        Me.Group劣化程度.Location = New System.Drawing.Point(6, 2920)
+        Me.Group劣化程度.Location = New System.Drawing.Point(6, 2357)
         Me.Group劣化程度.Name = "Group劣化程度"
         Me.Group劣化程度.Size = New System.Drawing.Size(201, 57)
         Me.Group劣化程度.Text = "劣化程度"
@@ -3383,7 +2967,7 @@ Partial Class AttributeEditForm
         '
         'Button建告1460呼出
         '
-        Me.Button建告1460呼出.Location = New System.Drawing.Point(210, 2920)
+        Me.Button建告1460呼出.Location = New System.Drawing.Point(210, 2357)
         Me.Button建告1460呼出.Name = "Button建告1460呼出"
         Me.Button建告1460呼出.Size = New System.Drawing.Size(86, 23)
         Me.Button建告1460呼出.Text = "建告1460呼出"
@@ -3405,58 +2989,6 @@ Partial Class AttributeEditForm
         Me.Controls.Add(Me.Group内面材要素高)
         Me.Controls.Add(Me.Button計算)
         Me.Controls.Add(Me.ListBox7)
-        Me.Controls.Add(Me.radioFaceMaterial35)
-        Me.Controls.Add(Me.radioFaceMaterial34)
-        Me.Controls.Add(Me.groupFloorHeightChange)
-        Me.Controls.Add(Me.textFloorHeightChange)
-        Me.Controls.Add(Me.radioJointSpec21)
-        Me.Controls.Add(Me.buttonDefaultBeamSpacingCopy)
-        Me.Controls.Add(Me.checkBeamTopEnd)
-        Me.Controls.Add(Me.groupDeterioration2)
-        Me.Controls.Add(Me.checkExteriorDeteriorationRepair)
-        Me.Controls.Add(Me.radioExteriorDeterioration3)
-        Me.Controls.Add(Me.radioExteriorDeterioration2)
-        Me.Controls.Add(Me.radioExteriorDeterioration1)
-        Me.Controls.Add(Me.groupDeterioration3)
-        Me.Controls.Add(Me.checkMiddleDeteriorationRepair)
-        Me.Controls.Add(Me.radioMiddleDeterioration3)
-        Me.Controls.Add(Me.radioMiddleDeterioration2)
-        Me.Controls.Add(Me.radioMiddleDeterioration1)
-        Me.Controls.Add(Me.groupDeterioration4)
-        Me.Controls.Add(Me.checkInnerDeteriorationRevision)
-        Me.Controls.Add(Me.radioInnerDeterioration3)
-        Me.Controls.Add(Me.radioInnerDeterioration2)
-        Me.Controls.Add(Me.radioInnerDeterioration1)
-        Me.Controls.Add(Me.buttonBeamTopEnd)
-        Me.Controls.Add(Me.labelTensileJoint)
-        Me.Controls.Add(Me.textJointShortTermTensile)
-        Me.Controls.Add(Me.buttonColumnBaseJointNote)
-        Me.Controls.Add(Me.labelColumnBaseNote)
-        Me.Controls.Add(Me.textBoxOne)
-        Me.Controls.Add(Me.groupOpeningReductionFaceHeight)
-        Me.Controls.Add(Me.labelOpeningHeight)
-        Me.Controls.Add(Me.labelOpeningWidth)
-        Me.Controls.Add(Me.textOpeningLowWall)
-        Me.Controls.Add(Me.textOpeningHangingWall)
-        Me.Controls.Add(Me.labelOpeningSill)
-        Me.Controls.Add(Me.labelOpeningLintel)
-        Me.Controls.Add(Me.checkOpeningReduction)
-        Me.Controls.Add(Me.textExteriorDeterioration)
-        Me.Controls.Add(Me.textMiddleDeterioration)
-        Me.Controls.Add(Me.textInnerDeterioration)
-        Me.Controls.Add(Me.groupDeterioration1)
-        Me.Controls.Add(Me.checkAxisDeteriorationRepair)
-        Me.Controls.Add(Me.radioAxisDeterioration3)
-        Me.Controls.Add(Me.radioAxisDeterioration2)
-        Me.Controls.Add(Me.radioAxisDeterioration1)
-        Me.Controls.Add(Me.groupDeterioration)
-        Me.Controls.Add(Me.checkDeterioration)
-        Me.Controls.Add(Me.checkDeteriorationRepair)
-        Me.Controls.Add(Me.radioDeterioration3)
-        Me.Controls.Add(Me.radioDeterioration2)
-        Me.Controls.Add(Me.radioDeterioration1)
-        Me.Controls.Add(Me.buttonDefaultJoistTopCopy)
-        Me.Controls.Add(Me.buttonBuildingNotice1460)
         Me.Controls.Add(Me.radioCount10v)
         Me.Controls.Add(Me.Group基準点)
         Me.Controls.Add(Me.Group大きさ)
@@ -3503,13 +3035,6 @@ Partial Class AttributeEditForm
         Me.Group基準座標.ResumeLayout(False)
         Me.Group大きさ.ResumeLayout(False)
         Me.Group基準点.ResumeLayout(False)
-        Me.groupDeterioration.ResumeLayout(False)
-        Me.groupDeterioration1.ResumeLayout(False)
-        Me.groupOpeningReductionFaceHeight.ResumeLayout(False)
-        Me.groupDeterioration4.ResumeLayout(False)
-        Me.groupDeterioration3.ResumeLayout(False)
-        Me.groupDeterioration2.ResumeLayout(False)
-        Me.groupFloorHeightChange.ResumeLayout(False)
         Me.Group内面材要素高.ResumeLayout(False)
         Me.Group外面材要素高.ResumeLayout(False)
         Me.Group壁内法高.ResumeLayout(False)

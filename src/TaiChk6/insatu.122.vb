@@ -8,6 +8,10 @@ Partial Public Class insatu
         Return "Medium1"
     End Function
 
+    Private Function ss(ByVal n As Integer) As String
+        Return "ss" & n
+    End Function
+
     Private Class moji
         Public Const Exinsatu1 As String = "Exinsatu1"
         Public Const XYFont1 As String = "XYFont1"

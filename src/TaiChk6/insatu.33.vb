@@ -25,7 +25,7 @@ Partial Public Class insatu
         fontSize = 9.0!
         printFont = New Font(SharedState.InsatuFont, fontSize, FontStyle.Regular)
         Dim x, y As Single
-        Dim format As New System.Drawing.StringFormat
+        Dim drawFormat As New System.Drawing.StringFormat
         ReDim columnWidths(4)
         Dim textSize As SizeF
         Dim noteText As String = ""
@@ -56,7 +56,7 @@ Partial Public Class insatu
         If _sectionIndex = 3 Then
             _currentText = Messages.jrd()
         End If
-        textSize = g.MeasureString(_currentText, printFont, 5000, format)
+        textSize = g.MeasureString(_currentText, printFont, 5000, drawFormat)
         ' The title is centred in the 180-wide box: a title 40 wide starts at PLeft + 70.
         x = SharedState.PLeft + (180.0! - textSize.Width) / 2.0!
         ' Subtracting half the height centres the text vertically on the line at _currentY.
@@ -71,7 +71,7 @@ Partial Public Class insatu
 
         _currentY = _currentY + 3
         _currentText = Messages.jre()
-        textSize = g.MeasureString(_currentText, printFont, 5000, format)
+        textSize = g.MeasureString(_currentText, printFont, 5000, drawFormat)
         ' These heading right edges (23, 46, 74, 94, 115, 138, 159) are the same right edges the
         ' row values use, so each heading lines up with its column.
         x = SharedState.PLeft + 23 - textSize.Width
@@ -79,37 +79,37 @@ Partial Public Class insatu
         g.DrawString(_currentText, printFont, Brushes.Black, x, y)
 
         _currentText = Messages.jrf()
-        textSize = g.MeasureString(_currentText, printFont, 5000, format)
+        textSize = g.MeasureString(_currentText, printFont, 5000, drawFormat)
         x = SharedState.PLeft + 46 - textSize.Width
         y = _currentY - textSize.Height / 2
         g.DrawString(_currentText, printFont, Brushes.Black, x, y)
 
         _currentText = Messages.jrg()
-        textSize = g.MeasureString(_currentText, printFont, 5000, format)
+        textSize = g.MeasureString(_currentText, printFont, 5000, drawFormat)
         x = SharedState.PLeft + 74 - textSize.Width
         y = _currentY - textSize.Height / 2
         g.DrawString(_currentText, printFont, Brushes.Black, x, y)
 
         _currentText = Messages.jrh()
-        textSize = g.MeasureString(_currentText, printFont, 5000, format)
+        textSize = g.MeasureString(_currentText, printFont, 5000, drawFormat)
         x = SharedState.PLeft + 94 - textSize.Width
         y = _currentY - textSize.Height / 2
         g.DrawString(_currentText, printFont, Brushes.Black, x, y)
 
         _currentText = Messages.jri()
-        textSize = g.MeasureString(_currentText, printFont, 5000, format)
+        textSize = g.MeasureString(_currentText, printFont, 5000, drawFormat)
         x = SharedState.PLeft + 115 - textSize.Width
         y = _currentY - textSize.Height / 2
         g.DrawString(_currentText, printFont, Brushes.Black, x, y)
 
         _currentText = Messages.jrj()
-        textSize = g.MeasureString(_currentText, printFont, 5000, format)
+        textSize = g.MeasureString(_currentText, printFont, 5000, drawFormat)
         x = SharedState.PLeft + 138 - textSize.Width
         y = _currentY - textSize.Height / 2
         g.DrawString(_currentText, printFont, Brushes.Black, x, y)
 
         _currentText = Messages.jrk()
-        textSize = g.MeasureString(_currentText, printFont, 5000, format)
+        textSize = g.MeasureString(_currentText, printFont, 5000, drawFormat)
         x = SharedState.PLeft + 159 - textSize.Width
         y = _currentY - textSize.Height / 2
         g.DrawString(_currentText, printFont, Brushes.Black, x, y)
@@ -159,14 +159,14 @@ Partial Public Class insatu
                     ' included in the measured width. Because x is the column edge minus that
                     ' width, the padding widens the text to the left without moving its right end.
                     _currentText = Space(10 - Len(_currentText)) & _currentText
-                    textSize = g.MeasureString(_currentText, printFont, 5000, format)
+                    textSize = g.MeasureString(_currentText, printFont, 5000, drawFormat)
                     x = SharedState.PLeft + 23 - textSize.Width
                     y = _currentY + (i - skipped) * 3
                     g.DrawString(_currentText, printFont, Brushes.Black, x, y)
 
                     _currentText = Format(SharedState.YukaSyuturyokuData1(i, 1) / 1000, Messages.jqt)
                     _currentText = Space(10 - Len(_currentText)) & _currentText
-                    textSize = g.MeasureString(_currentText, printFont, 5000, format)
+                    textSize = g.MeasureString(_currentText, printFont, 5000, drawFormat)
                     x = SharedState.PLeft + 46 - textSize.Width
                     y = _currentY + (i - skipped) * 3
                     g.DrawString(_currentText, printFont, Brushes.Black, x, y)
@@ -186,14 +186,14 @@ Partial Public Class insatu
                         End If
                         _currentText = Format(SharedState.YukaSyuturyokuData1(i, 0) / 1000, Messages.jqt)
                         _currentText = Space(10 - Len(_currentText)) & _currentText
-                        textSize = g.MeasureString(_currentText, printFont, 5000, format)
+                        textSize = g.MeasureString(_currentText, printFont, 5000, drawFormat)
                         x = SharedState.PLeft + 23 - textSize.Width
                         y = _currentY + (i - skipped) * 3
                         g.DrawString(_currentText, printFont, Brushes.Black, x, y)
 
                         _currentText = Format(SharedState.YukaSyuturyokuData1(i, 1) / 1000, Messages.jqt)
                         _currentText = Space(10 - Len(_currentText)) & _currentText
-                        textSize = g.MeasureString(_currentText, printFont, 5000, format)
+                        textSize = g.MeasureString(_currentText, printFont, 5000, drawFormat)
                         x = SharedState.PLeft + 46 - textSize.Width
                         y = _currentY + (i - skipped) * 3
                         g.DrawString(_currentText, printFont, Brushes.Black, x, y)
@@ -223,14 +223,14 @@ Partial Public Class insatu
                 If SharedState.YukaSyuturyokuData2(i, 5) = 2 Then
                     _currentText = Format(SharedState.YukaSyuturyokuData2(i, 0) / 1000, Messages.jqt)
                     _currentText = Space(10 - Len(_currentText)) & _currentText
-                    textSize = g.MeasureString(_currentText, printFont, 5000, format)
+                    textSize = g.MeasureString(_currentText, printFont, 5000, drawFormat)
                     x = SharedState.PLeft + 23 - textSize.Width
                     y = _currentY + (i - skipped) * 3
                     g.DrawString(_currentText, printFont, Brushes.Black, x, y)
 
                     _currentText = Format(SharedState.YukaSyuturyokuData2(i, 1) / 1000, Messages.jqt)
                     _currentText = Space(10 - Len(_currentText)) & _currentText
-                    textSize = g.MeasureString(_currentText, printFont, 5000, format)
+                    textSize = g.MeasureString(_currentText, printFont, 5000, drawFormat)
                     x = SharedState.PLeft + 46 - textSize.Width
                     y = _currentY + (i - skipped) * 3
                     g.DrawString(_currentText, printFont, Brushes.Black, x, y)
@@ -248,14 +248,14 @@ Partial Public Class insatu
                         End If
                         _currentText = Format(SharedState.YukaSyuturyokuData2(i, 0) / 1000, Messages.jqt)
                         _currentText = Space(10 - Len(_currentText)) & _currentText
-                        textSize = g.MeasureString(_currentText, printFont, 5000, format)
+                        textSize = g.MeasureString(_currentText, printFont, 5000, drawFormat)
                         x = SharedState.PLeft + 23 - textSize.Width
                         y = _currentY + (i - skipped) * 3
                         g.DrawString(_currentText, printFont, Brushes.Black, x, y)
 
                         _currentText = Format(SharedState.YukaSyuturyokuData2(i, 1) / 1000, Messages.jqt)
                         _currentText = Space(10 - Len(_currentText)) & _currentText
-                        textSize = g.MeasureString(_currentText, printFont, 5000, format)
+                        textSize = g.MeasureString(_currentText, printFont, 5000, drawFormat)
                         x = SharedState.PLeft + 46 - textSize.Width
                         y = _currentY + (i - skipped) * 3
                         g.DrawString(_currentText, printFont, Brushes.Black, x, y)
@@ -281,14 +281,14 @@ Partial Public Class insatu
                 If SharedState.YukaSyuturyokuData3(i, 5) = 2 Then
                     _currentText = Format(SharedState.YukaSyuturyokuData3(i, 0) / 1000, Messages.jqt)
                     _currentText = Space(10 - Len(_currentText)) & _currentText
-                    textSize = g.MeasureString(_currentText, printFont, 5000, format)
+                    textSize = g.MeasureString(_currentText, printFont, 5000, drawFormat)
                     x = SharedState.PLeft + 23 - textSize.Width
                     y = _currentY + (i - skipped) * 3
                     g.DrawString(_currentText, printFont, Brushes.Black, x, y)
 
                     _currentText = Format(SharedState.YukaSyuturyokuData3(i, 1) / 1000, Messages.jqt)
                     _currentText = Space(10 - Len(_currentText)) & _currentText
-                    textSize = g.MeasureString(_currentText, printFont, 5000, format)
+                    textSize = g.MeasureString(_currentText, printFont, 5000, drawFormat)
                     x = SharedState.PLeft + 46 - textSize.Width
                     y = _currentY + (i - skipped) * 3
                     g.DrawString(_currentText, printFont, Brushes.Black, x, y)
@@ -304,14 +304,14 @@ Partial Public Class insatu
                         printFont = New Font(SharedState.InsatuFont, fontSize, FontStyle.Regular)
                         _currentText = Format(SharedState.YukaSyuturyokuData3(i, 0) / 1000, Messages.jqt)
                         _currentText = Space(10 - Len(_currentText)) & _currentText
-                        textSize = g.MeasureString(_currentText, printFont, 5000, format)
+                        textSize = g.MeasureString(_currentText, printFont, 5000, drawFormat)
                         x = SharedState.PLeft + 23 - textSize.Width
                         y = _currentY + (i - skipped) * 3
                         g.DrawString(_currentText, printFont, Brushes.Black, x, y)
 
                         _currentText = Format(SharedState.YukaSyuturyokuData3(i, 1) / 1000, Messages.jqt)
                         _currentText = Space(10 - Len(_currentText)) & _currentText
-                        textSize = g.MeasureString(_currentText, printFont, 5000, format)
+                        textSize = g.MeasureString(_currentText, printFont, 5000, drawFormat)
                         x = SharedState.PLeft + 46 - textSize.Width
                         y = _currentY + (i - skipped) * 3
                         g.DrawString(_currentText, printFont, Brushes.Black, x, y)
@@ -348,7 +348,7 @@ Partial Public Class insatu
                 End If
             End If
             _currentText = Space(10 - Len(_currentText)) & _currentText
-            textSize = g.MeasureString(_currentText, printFont, 5000, format)
+            textSize = g.MeasureString(_currentText, printFont, 5000, drawFormat)
             x = SharedState.PLeft + 74 - textSize.Width
             y = _currentY + (i - skipped) * 3
             g.DrawString(_currentText, printFont, Brushes.Black, x, y)
@@ -386,7 +386,7 @@ Partial Public Class insatu
                 _currentText = Format(SharedState.YukaSyuturyokuData3(i, 2) / 1000, Messages.ihk)
             End If
             _currentText = Space(10 - Len(_currentText)) & _currentText
-            textSize = g.MeasureString(_currentText, printFont, 5000, format)
+            textSize = g.MeasureString(_currentText, printFont, 5000, drawFormat)
             x = SharedState.PLeft + 94 - textSize.Width
             y = _currentY + (i - skipped) * 3
             g.DrawString(_currentText, printFont, Brushes.Black, x, y)
@@ -416,7 +416,7 @@ Partial Public Class insatu
                 End If
             End If
             _currentText = Space(10 - Len(_currentText)) & _currentText
-            textSize = g.MeasureString(_currentText, printFont, 5000, format)
+            textSize = g.MeasureString(_currentText, printFont, 5000, drawFormat)
             x = SharedState.PLeft + 115 - textSize.Width
             y = _currentY + (i - skipped) * 3
             g.DrawString(_currentText, printFont, Brushes.Black, x, y)
@@ -450,7 +450,7 @@ Partial Public Class insatu
                 _currentText = Format(SharedState.YukaSyuturyokuData3(i, 3) / 1000, Messages.ihk)
             End If
             _currentText = Space(10 - Len(_currentText)) & _currentText
-            textSize = g.MeasureString(_currentText, printFont, 5000, format)
+            textSize = g.MeasureString(_currentText, printFont, 5000, drawFormat)
             x = SharedState.PLeft + 138 - textSize.Width
             y = _currentY + (i - skipped) * 3
             g.DrawString(_currentText, printFont, Brushes.Black, x, y)
@@ -480,7 +480,7 @@ Partial Public Class insatu
                 End If
             End If
             _currentText = Space(10 - Len(_currentText)) & _currentText
-            textSize = g.MeasureString(_currentText, printFont, 5000, format)
+            textSize = g.MeasureString(_currentText, printFont, 5000, drawFormat)
             x = SharedState.PLeft + 159 - textSize.Width
             y = _currentY + (i - skipped) * 3
             g.DrawString(_currentText, printFont, Brushes.Black, x, y)
@@ -614,7 +614,7 @@ L0:
             ' from 2.909. Section 2 moves every index up by one, using 3 over 2.
             _currentText = Messages.isd & Format(Fix(SharedState.SumKoryoMenseki(2) * 10000.0! * (1.0! - SharedState.HituyoTAK(2) / SharedState.HituyoTAK(1))) / 10000.0!, Messages.jqt)
             _currentText = Space(10 - Len(_currentText)) & _currentText
-            textSize = g.MeasureString(_currentText, printFont, 5000, format)
+            textSize = g.MeasureString(_currentText, printFont, 5000, drawFormat)
             x = SharedState.PLeft + 74 - textSize.Width
             y = _currentY
             g.DrawString(_currentText, printFont, Brushes.Black, x, y)
@@ -630,7 +630,7 @@ L0:
             g.DrawString(_currentText, printFont, Brushes.Black, x, y)
             _currentText = Messages.isd & Format(Fix(SharedState.SumKoryoMenseki(3) * 10000.0! * (1.0! - SharedState.HituyoTAK(3) / SharedState.HituyoTAK(2))) / 10000.0!, Messages.jqt)
             _currentText = Space(10 - Len(_currentText)) & _currentText
-            textSize = g.MeasureString(_currentText, printFont, 5000, format)
+            textSize = g.MeasureString(_currentText, printFont, 5000, drawFormat)
             x = SharedState.PLeft + 74 - textSize.Width
             y = _currentY
             g.DrawString(_currentText, printFont, Brushes.Black, x, y)
@@ -660,25 +660,25 @@ L0:
         g.DrawLine(linePen, SharedState.PLeft, _currentY, SharedState.PLeft + 180, _currentY)
         _currentY = _currentY + 3
         _currentText = Messages.jrs
-        textSize = g.MeasureString(_currentText, printFont, 5000, format)
+        textSize = g.MeasureString(_currentText, printFont, 5000, drawFormat)
         x = SharedState.PLeft + 1
         y = _currentY - textSize.Height / 2
         g.DrawString(_currentText, printFont, Brushes.Black, x, y)
 
         _currentText = Messages.jrt
-        textSize = g.MeasureString(_currentText, printFont, 5000, format)
+        textSize = g.MeasureString(_currentText, printFont, 5000, drawFormat)
         x = SharedState.PLeft + 74 - textSize.Width
         y = _currentY - textSize.Height / 2
         g.DrawString(_currentText, printFont, Brushes.Black, x, y)
 
         _currentText = Messages.jru
-        textSize = g.MeasureString(_currentText, printFont, 5000, format)
+        textSize = g.MeasureString(_currentText, printFont, 5000, drawFormat)
         x = SharedState.PLeft + 115 - textSize.Width
         y = _currentY - textSize.Height / 2
         g.DrawString(_currentText, printFont, Brushes.Black, x, y)
 
         _currentText = Messages.jrv
-        textSize = g.MeasureString(_currentText, printFont, 5000, format)
+        textSize = g.MeasureString(_currentText, printFont, 5000, drawFormat)
         x = SharedState.PLeft + 159 - textSize.Width
         y = _currentY - textSize.Height / 2
         g.DrawString(_currentText, printFont, Brushes.Black, x, y)
@@ -700,21 +700,21 @@ L0:
             _currentText = Format(SharedState.SumYukaMenseki(_sectionIndex), Messages.ieo)
         End If
         _currentText = Space(10 - Len(_currentText)) & _currentText
-        textSize = g.MeasureString(_currentText, printFont, 5000, format)
+        textSize = g.MeasureString(_currentText, printFont, 5000, drawFormat)
         x = SharedState.PLeft + 74 - textSize.Width
         y = _currentY - textSize.Height / 2
         g.DrawString(_currentText, printFont, Brushes.Black, x, y)
 
         _currentText = Format(SharedState.SumNX(_sectionIndex), Messages.ihk)
         _currentText = Space(10 - Len(_currentText)) & _currentText
-        textSize = g.MeasureString(_currentText, printFont, 5000, format)
+        textSize = g.MeasureString(_currentText, printFont, 5000, drawFormat)
         x = SharedState.PLeft + 115 - textSize.Width
         y = _currentY - textSize.Height / 2
         g.DrawString(_currentText, printFont, Brushes.Black, x, y)
 
         _currentText = Format(SharedState.SumNY(_sectionIndex), Messages.ihk)
         _currentText = Space(10 - Len(_currentText)) & _currentText
-        textSize = g.MeasureString(_currentText, printFont, 5000, format)
+        textSize = g.MeasureString(_currentText, printFont, 5000, drawFormat)
         x = SharedState.PLeft + 159 - textSize.Width
         y = _currentY - textSize.Height / 2
         g.DrawString(_currentText, printFont, Brushes.Black, x, y)
@@ -742,7 +742,7 @@ L0:
                 ' the rows.
                 _currentText = Format(Fix(SharedState.SumKoryoMenseki(2) * 10000.0! * (1.0! - SharedState.HituyoTAK(2) / SharedState.HituyoTAK(1))) / 10000.0!, Messages.jqt)
                 _currentText = Space(10 - Len(_currentText)) & _currentText
-                textSize = g.MeasureString(_currentText, printFont, 5000, format)
+                textSize = g.MeasureString(_currentText, printFont, 5000, drawFormat)
                 x = SharedState.PLeft + 74 - textSize.Width
                 y = _currentY - textSize.Height / 2
                 g.DrawString(_currentText, printFont, Brushes.Black, x, y)
@@ -759,7 +759,7 @@ L0:
                     _currentText = Format(SharedState.SumYukaMenseki(1) + SharedState.SumKoryoHoseiMenseki(1), Messages.ieo)
                 End If
                 _currentText = Space(10 - Len(_currentText)) & _currentText
-                textSize = g.MeasureString(_currentText, printFont, 5000, format)
+                textSize = g.MeasureString(_currentText, printFont, 5000, drawFormat)
                 x = SharedState.PLeft + 74 - textSize.Width
                 y = _currentY - textSize.Height / 2
                 g.DrawString(_currentText, printFont, Brushes.Black, x, y)
@@ -779,7 +779,7 @@ L0:
                     g.DrawString(_currentText, printFont, Brushes.Black, x, y)
                     _currentText = Format(Fix(SharedState.SumKoryoMenseki(3) * 10000.0! * (1.0! - SharedState.HituyoTAK(3) / SharedState.HituyoTAK(2))) / 10000.0!, Messages.jqt)
                     _currentText = Space(10 - Len(_currentText)) & _currentText
-                    textSize = g.MeasureString(_currentText, printFont, 5000, format)
+                    textSize = g.MeasureString(_currentText, printFont, 5000, drawFormat)
                     x = SharedState.PLeft + 74 - textSize.Width
                     y = _currentY - textSize.Height / 2
                     g.DrawString(_currentText, printFont, Brushes.Black, x, y)
@@ -795,7 +795,7 @@ L0:
                         _currentText = Format(SharedState.SumYukaMenseki(2) + SharedState.SumKoryoHoseiMenseki(2), Messages.ieo)
                     End If
                     _currentText = Space(10 - Len(_currentText)) & _currentText
-                    textSize = g.MeasureString(_currentText, printFont, 5000, format)
+                    textSize = g.MeasureString(_currentText, printFont, 5000, drawFormat)
                     x = SharedState.PLeft + 74 - textSize.Width
                     y = _currentY - textSize.Height / 2
                     g.DrawString(_currentText, printFont, Brushes.Black, x, y)
@@ -866,7 +866,7 @@ L0:
                         If SharedState.YukaSyuturyokuData2(i, 5) = 2 Then
                             _currentText = Format(SharedState.YukaSyuturyokuData2(i, 0) / 1000, Messages.jqt)
                             _currentText = Space(10 - Len(_currentText)) & _currentText
-                            textSize = g.MeasureString(_currentText, printFont, 5000, format)
+                            textSize = g.MeasureString(_currentText, printFont, 5000, drawFormat)
                             x = SharedState.PLeft + 23 - textSize.Width
                             y = _currentY + skipped * 3
 
@@ -881,7 +881,7 @@ L0:
                             End If
                             _currentText = Format(SharedState.YukaSyuturyokuData2(i, 1) / 1000, Messages.jqt)
                             _currentText = Space(10 - Len(_currentText)) & _currentText
-                            textSize = g.MeasureString(_currentText, printFont, 5000, format)
+                            textSize = g.MeasureString(_currentText, printFont, 5000, drawFormat)
                             x = SharedState.PLeft + 46 - textSize.Width
                             y = _currentY + skipped * 3
 
@@ -894,7 +894,7 @@ L0:
                                     fontSize = 6.0!
                                     printFont = New Font(SharedState.InsatuFont, fontSize, FontStyle.Regular)
                                     _currentText = Messages.jrm & SharedState.MaxKoyaTakasa(2)
-                                    textSize = g.MeasureString(_currentText, printFont, 5000, format)
+                                    textSize = g.MeasureString(_currentText, printFont, 5000, drawFormat)
                                     x = SharedState.PLeft + 1
                                     y = _currentY + skipped * 3 + 1.0!
 
@@ -906,7 +906,7 @@ L0:
                                 End If
                                 _currentText = Format(SharedState.YukaSyuturyokuData2(i, 0) / 1000, Messages.jqt)
                                 _currentText = Space(10 - Len(_currentText)) & _currentText
-                                textSize = g.MeasureString(_currentText, printFont, 5000, format)
+                                textSize = g.MeasureString(_currentText, printFont, 5000, drawFormat)
                                 x = SharedState.PLeft + 23 - textSize.Width
                                 y = _currentY + skipped * 3
                                 If (Not SharedState.YukamensekiKoryoChk) Or SharedState.TairyokuKeisan = 1 Then
@@ -914,7 +914,7 @@ L0:
                                 End If
                                 _currentText = Format(SharedState.YukaSyuturyokuData2(i, 1) / 1000, Messages.jqt)
                                 _currentText = Space(10 - Len(_currentText)) & _currentText
-                                textSize = g.MeasureString(_currentText, printFont, 5000, format)
+                                textSize = g.MeasureString(_currentText, printFont, 5000, drawFormat)
                                 x = SharedState.PLeft + 46 - textSize.Width
                                 y = _currentY + skipped * 3
                                 If (Not SharedState.YukamensekiKoryoChk) Or SharedState.TairyokuKeisan = 1 Then
@@ -924,7 +924,7 @@ L0:
                                 fontSize = 6.0!
                                 printFont = New Font(SharedState.InsatuFont, fontSize, FontStyle.Regular)
                                 _currentText = SharedState.YukaSyuturyokuData2(i, 1)
-                                textSize = g.MeasureString(_currentText, printFont, 5000, format)
+                                textSize = g.MeasureString(_currentText, printFont, 5000, drawFormat)
                                 x = SharedState.PLeft + 1
                                 y = _currentY + skipped * 3 + 0.5
                                 If (Not SharedState.YukamensekiKoryoChk) Or SharedState.TairyokuKeisan = 1 Then
@@ -943,7 +943,7 @@ L0:
                         If SharedState.YukaSyuturyokuData3(i, 5) = 2 Then
                             _currentText = Format(SharedState.YukaSyuturyokuData3(i, 0) / 1000, Messages.jqt)
                             _currentText = Space(10 - Len(_currentText)) & _currentText
-                            textSize = g.MeasureString(_currentText, printFont, 5000, format)
+                            textSize = g.MeasureString(_currentText, printFont, 5000, drawFormat)
                             x = SharedState.PLeft + 23 - textSize.Width
                             y = _currentY + skipped * 3
                             If (Not SharedState.YukamensekiKoryoChk) Or SharedState.TairyokuKeisan = 1 Then
@@ -951,7 +951,7 @@ L0:
                             End If
                             _currentText = Format(SharedState.YukaSyuturyokuData3(i, 1) / 1000, Messages.jqt)
                             _currentText = Space(10 - Len(_currentText)) & _currentText
-                            textSize = g.MeasureString(_currentText, printFont, 5000, format)
+                            textSize = g.MeasureString(_currentText, printFont, 5000, drawFormat)
                             x = SharedState.PLeft + 46 - textSize.Width
                             y = _currentY + skipped * 3
                             If (Not SharedState.YukamensekiKoryoChk) Or SharedState.TairyokuKeisan = 1 Then
@@ -962,7 +962,7 @@ L0:
                                 fontSize = 6.0!
                                 printFont = New Font(SharedState.InsatuFont, fontSize, FontStyle.Regular)
                                 _currentText = Messages.jrm & SharedState.MaxKoyaTakasa(3)
-                                textSize = g.MeasureString(_currentText, printFont, 5000, format)
+                                textSize = g.MeasureString(_currentText, printFont, 5000, drawFormat)
                                 x = SharedState.PLeft + 1
                                 y = _currentY + skipped * 3 + 1.0!
                                 If (Not SharedState.YukamensekiKoryoChk) Or SharedState.TairyokuKeisan = 1 Then
@@ -972,7 +972,7 @@ L0:
                                 printFont = New Font(SharedState.InsatuFont, fontSize, FontStyle.Regular)
                                 _currentText = Format(SharedState.YukaSyuturyokuData3(i, 0) / 1000, Messages.jqt)
                                 _currentText = Space(10 - Len(_currentText)) & _currentText
-                                textSize = g.MeasureString(_currentText, printFont, 5000, format)
+                                textSize = g.MeasureString(_currentText, printFont, 5000, drawFormat)
                                 x = SharedState.PLeft + 23 - textSize.Width
                                 y = _currentY + skipped * 3
                                 If (Not SharedState.YukamensekiKoryoChk) Or SharedState.TairyokuKeisan = 1 Then
@@ -980,7 +980,7 @@ L0:
                                 End If
                                 _currentText = Format(SharedState.YukaSyuturyokuData3(i, 1) / 1000, Messages.jqt)
                                 _currentText = Space(10 - Len(_currentText)) & _currentText
-                                textSize = g.MeasureString(_currentText, printFont, 5000, format)
+                                textSize = g.MeasureString(_currentText, printFont, 5000, drawFormat)
                                 x = SharedState.PLeft + 46 - textSize.Width
                                 y = _currentY + skipped * 3
                                 If (Not SharedState.YukamensekiKoryoChk) Or SharedState.TairyokuKeisan = 1 Then
@@ -990,7 +990,7 @@ L0:
                                 fontSize = 6.0!
                                 printFont = New Font(SharedState.InsatuFont, fontSize, FontStyle.Regular)
                                 _currentText = SharedState.YukaSyuturyokuData3(i, 1)
-                                textSize = g.MeasureString(_currentText, printFont, 5000, format)
+                                textSize = g.MeasureString(_currentText, printFont, 5000, drawFormat)
                                 x = SharedState.PLeft + 1
                                 y = _currentY + skipped * 3 + 0.5
                                 If (Not SharedState.YukamensekiKoryoChk) Or SharedState.TairyokuKeisan = 1 Then
@@ -1016,7 +1016,7 @@ L0:
                         End If
                     End If
                     _currentText = Space(10 - Len(_currentText)) & _currentText
-                    textSize = g.MeasureString(_currentText, printFont, 5000, format)
+                    textSize = g.MeasureString(_currentText, printFont, 5000, drawFormat)
                     x = SharedState.PLeft + 74 - textSize.Width
                     y = _currentY + skipped * 3
                     g.DrawString(_currentText, printFont, Brushes.Black, x, y)
@@ -1031,7 +1031,7 @@ L0:
                         _currentText = Format(SharedState.YukaSyuturyokuData3(i, 2) / 1000, Messages.ihk)
                     End If
                     _currentText = Space(10 - Len(_currentText)) & _currentText
-                    textSize = g.MeasureString(_currentText, printFont, 5000, format)
+                    textSize = g.MeasureString(_currentText, printFont, 5000, drawFormat)
                     x = SharedState.PLeft + 94 - textSize.Width
                     y = _currentY + skipped * 3
                     g.DrawString(_currentText, printFont, Brushes.Black, x, y)
@@ -1060,7 +1060,7 @@ L0:
 
 
                     _currentText = Space(10 - Len(_currentText)) & _currentText
-                    textSize = g.MeasureString(_currentText, printFont, 5000, format)
+                    textSize = g.MeasureString(_currentText, printFont, 5000, drawFormat)
                     x = SharedState.PLeft + 115 - textSize.Width
                     y = _currentY + skipped * 3
                     g.DrawString(_currentText, printFont, Brushes.Black, x, y)
@@ -1074,7 +1074,7 @@ L0:
                         _currentText = Format(SharedState.YukaSyuturyokuData3(i, 3) / 1000, Messages.ihk)
                     End If
                     _currentText = Space(10 - Len(_currentText)) & _currentText
-                    textSize = g.MeasureString(_currentText, printFont, 5000, format)
+                    textSize = g.MeasureString(_currentText, printFont, 5000, drawFormat)
                     x = SharedState.PLeft + 138 - textSize.Width
                     y = _currentY + skipped * 3
                     g.DrawString(_currentText, printFont, Brushes.Black, x, y)
@@ -1103,7 +1103,7 @@ L0:
 
 
                     _currentText = Space(10 - Len(_currentText)) & _currentText
-                    textSize = g.MeasureString(_currentText, printFont, 5000, format)
+                    textSize = g.MeasureString(_currentText, printFont, 5000, drawFormat)
                     x = SharedState.PLeft + 159 - textSize.Width
                     y = _currentY + skipped * 3
                     g.DrawString(_currentText, printFont, Brushes.Black, x, y)
@@ -1192,7 +1192,7 @@ L1:
                     _currentText = Messages.jsa
                 End If
 
-                textSize = g.MeasureString(_currentText, printFont, 5000, format)
+                textSize = g.MeasureString(_currentText, printFont, 5000, drawFormat)
                 x = SharedState.PLeft + 1
                 y = _currentY - textSize.Height / 2
                 g.DrawString(_currentText, printFont, Brushes.Black, x, y)
@@ -1215,7 +1215,7 @@ L1:
                     End If
                 End If
                 _currentText = Space(10 - Len(_currentText)) & _currentText
-                textSize = g.MeasureString(_currentText, printFont, 5000, format)
+                textSize = g.MeasureString(_currentText, printFont, 5000, drawFormat)
                 x = SharedState.PLeft + 74 - textSize.Width
                 y = _currentY - textSize.Height / 2
                 g.DrawString(_currentText, printFont, Brushes.Black, x, y)
@@ -1228,7 +1228,7 @@ L1:
                     _currentText = Format(SharedState.SumNX(_sectionIndex) + SharedState.SumNXDSub(_sectionIndex), Messages.ihk)
                 End If
                 _currentText = Space(10 - Len(_currentText)) & _currentText
-                textSize = g.MeasureString(_currentText, printFont, 5000, format)
+                textSize = g.MeasureString(_currentText, printFont, 5000, drawFormat)
                 x = SharedState.PLeft + 115 - textSize.Width
                 y = _currentY - textSize.Height / 2
                 g.DrawString(_currentText, printFont, Brushes.Black, x, y)
@@ -1238,7 +1238,7 @@ L1:
                     _currentText = Format(SharedState.SumNY(_sectionIndex) + SharedState.SumNYDSub(_sectionIndex), Messages.ihk)
                 End If
                 _currentText = Space(10 - Len(_currentText)) & _currentText
-                textSize = g.MeasureString(_currentText, printFont, 5000, format)
+                textSize = g.MeasureString(_currentText, printFont, 5000, drawFormat)
                 x = SharedState.PLeft + 159 - textSize.Width
                 y = _currentY - textSize.Height / 2
                 g.DrawString(_currentText, printFont, Brushes.Black, x, y)
@@ -1254,25 +1254,25 @@ L1:
 
 
                 _currentText = Messages.jsb
-                textSize = g.MeasureString(_currentText, printFont, 5000, format)
+                textSize = g.MeasureString(_currentText, printFont, 5000, drawFormat)
                 x = SharedState.PLeft + 1
                 y = _currentY - textSize.Height / 2
                 g.DrawString(_currentText, printFont, Brushes.Black, x, y)
                 _currentText = Format(SharedState.SumYukaMensekiSub(_sectionIndex), Messages.ieo)
                 _currentText = Space(10 - Len(_currentText)) & _currentText
-                textSize = g.MeasureString(_currentText, printFont, 5000, format)
+                textSize = g.MeasureString(_currentText, printFont, 5000, drawFormat)
                 x = SharedState.PLeft + 74 - textSize.Width
                 y = _currentY - textSize.Height / 2
                 g.DrawString(_currentText, printFont, Brushes.Black, x, y)
                 _currentText = Format(SharedState.SumNXSub(_sectionIndex), Messages.ihk)
                 _currentText = Space(10 - Len(_currentText)) & _currentText
-                textSize = g.MeasureString(_currentText, printFont, 5000, format)
+                textSize = g.MeasureString(_currentText, printFont, 5000, drawFormat)
                 x = SharedState.PLeft + 115 - textSize.Width
                 y = _currentY - textSize.Height / 2
                 g.DrawString(_currentText, printFont, Brushes.Black, x, y)
                 _currentText = Format(SharedState.SumNYSub(_sectionIndex), Messages.ihk)
                 _currentText = Space(10 - Len(_currentText)) & _currentText
-                textSize = g.MeasureString(_currentText, printFont, 5000, format)
+                textSize = g.MeasureString(_currentText, printFont, 5000, drawFormat)
                 x = SharedState.PLeft + 159 - textSize.Width
                 y = _currentY - textSize.Height / 2
                 g.DrawString(_currentText, printFont, Brushes.Black, x, y)
@@ -1305,7 +1305,7 @@ L1:
 
 
         _currentText = Messages.jsc
-        textSize = g.MeasureString(_currentText, printFont, 5000, format)
+        textSize = g.MeasureString(_currentText, printFont, 5000, drawFormat)
         x = SharedState.PLeft + 1
         y = _currentY - textSize.Height / 2
         g.DrawString(_currentText, printFont, Brushes.Black, x, y)
@@ -1346,7 +1346,7 @@ L1:
         ' Unlike the value columns, this string is not padded. The prefixed form with a deduction
         ' in it can therefore run past 10 characters without reaching Space. It is right-aligned
         ' at 45, and the load text drawn next starts at 45, so the two read as one phrase.
-        textSize = g.MeasureString(_currentText, printFont, 5000, format)
+        textSize = g.MeasureString(_currentText, printFont, 5000, drawFormat)
         x = SharedState.PLeft + 45 - textSize.Width
         y = _currentY - textSize.Height / 2
         g.DrawString(_currentText, printFont, Brushes.Black, x, y)
@@ -1355,7 +1355,7 @@ L1:
         ' is repeated after the NX and NY values.
         _currentText = Messages.jse & Format(SharedState.YaneJuryo, Messages.ieo) & Messages.jsf
 
-        textSize = g.MeasureString(_currentText, printFont, 5000, format)
+        textSize = g.MeasureString(_currentText, printFont, 5000, drawFormat)
         x = SharedState.PLeft + 45
         y = _currentY - textSize.Height / 2
         g.DrawString(_currentText, printFont, Brushes.Black, x, y)
@@ -1378,7 +1378,7 @@ L1:
             End If
         End If
         _currentText = Space(10 - Len(_currentText)) & _currentText
-        textSize = g.MeasureString(_currentText, printFont, 5000, format)
+        textSize = g.MeasureString(_currentText, printFont, 5000, drawFormat)
         x = SharedState.PLeft + 74 - textSize.Width
         y = _currentY - textSize.Height / 2
         g.DrawString(_currentText, printFont, Brushes.Black, x, y)
@@ -1388,41 +1388,41 @@ L1:
         ' Example: SumNX of 20 with YaneJuryo 1.3 prints 26 as the product.
         _currentText = Format(SharedState.SumNX(_sectionIndex), Messages.ihk)
         _currentText = Space(10 - Len(_currentText)) & _currentText
-        textSize = g.MeasureString(_currentText, printFont, 5000, format)
+        textSize = g.MeasureString(_currentText, printFont, 5000, drawFormat)
         x = SharedState.PLeft + 90 - textSize.Width
         y = _currentY - textSize.Height / 2
         g.DrawString(_currentText, printFont, Brushes.Black, x, y)
 
         _currentText = Messages.jse & Format(SharedState.YaneJuryo, Messages.ieo) & Messages.jsf
 
-        textSize = g.MeasureString(_currentText, printFont, 5000, format)
+        textSize = g.MeasureString(_currentText, printFont, 5000, drawFormat)
         x = SharedState.PLeft + 90
         y = _currentY - textSize.Height / 2
         g.DrawString(_currentText, printFont, Brushes.Black, x, y)
 
         _currentText = Format(SharedState.SumNX(_sectionIndex) * SharedState.YaneJuryo, Messages.ihk)
         _currentText = Space(10 - Len(_currentText)) & _currentText
-        textSize = g.MeasureString(_currentText, printFont, 5000, format)
+        textSize = g.MeasureString(_currentText, printFont, 5000, drawFormat)
         x = SharedState.PLeft + 121 - textSize.Width
         y = _currentY - textSize.Height / 2
         g.DrawString(_currentText, printFont, Brushes.Black, x, y)
 
         _currentText = Format(SharedState.SumNY(_sectionIndex), Messages.ihk)
         _currentText = Space(10 - Len(_currentText)) & _currentText
-        textSize = g.MeasureString(_currentText, printFont, 5000, format)
+        textSize = g.MeasureString(_currentText, printFont, 5000, drawFormat)
         x = SharedState.PLeft + 141 - textSize.Width
         y = _currentY - textSize.Height / 2
         g.DrawString(_currentText, printFont, Brushes.Black, x, y)
 
         _currentText = Messages.jse & Format(SharedState.YaneJuryo, Messages.ieo) & Messages.jsf
-        textSize = g.MeasureString(_currentText, printFont, 5000, format)
+        textSize = g.MeasureString(_currentText, printFont, 5000, drawFormat)
         x = SharedState.PLeft + 141
         y = _currentY - textSize.Height / 2
         g.DrawString(_currentText, printFont, Brushes.Black, x, y)
 
         _currentText = Format(SharedState.SumNY(_sectionIndex) * SharedState.YaneJuryo, Messages.ihk)
         _currentText = Space(10 - Len(_currentText)) & _currentText
-        textSize = g.MeasureString(_currentText, printFont, 5000, format)
+        textSize = g.MeasureString(_currentText, printFont, 5000, drawFormat)
         x = SharedState.PLeft + 172 - textSize.Width
         y = _currentY - textSize.Height / 2
         g.DrawString(_currentText, printFont, Brushes.Black, x, y)
@@ -1440,7 +1440,7 @@ L2:
         ' Section 3 never gets here, so one of these two lines always sets the label.
         If _sectionIndex = 1 Then _currentText = Messages.jsg
         If _sectionIndex = 2 Then _currentText = Messages.jsc
-        textSize = g.MeasureString(_currentText, printFont, 5000, format)
+        textSize = g.MeasureString(_currentText, printFont, 5000, drawFormat)
         x = SharedState.PLeft + 1
         y = _currentY - textSize.Height / 2
         g.DrawString(_currentText, printFont, Brushes.Black, x, y)
@@ -1503,7 +1503,7 @@ L2:
                 End If
             End If
         End If
-        textSize = g.MeasureString(_currentText, printFont, 5000, format)
+        textSize = g.MeasureString(_currentText, printFont, 5000, drawFormat)
         x = SharedState.PLeft + 45 - textSize.Width
         y = _currentY - textSize.Height / 2
         g.DrawString(_currentText, printFont, Brushes.Black, x, y)
@@ -1515,7 +1515,7 @@ L2:
         Else
             _currentText = Messages.jse & Format(SharedState.FloorLoad2, Messages.ieo) & Messages.jsf
         End If
-        textSize = g.MeasureString(_currentText, printFont, 5000, format)
+        textSize = g.MeasureString(_currentText, printFont, 5000, drawFormat)
         x = SharedState.PLeft + 45
         y = _currentY - textSize.Height / 2
         g.DrawString(_currentText, printFont, Brushes.Black, x, y)
@@ -1577,7 +1577,7 @@ L2:
 
         End If
         _currentText = Space(10 - Len(_currentText)) & _currentText
-        textSize = g.MeasureString(_currentText, printFont, 5000, format)
+        textSize = g.MeasureString(_currentText, printFont, 5000, drawFormat)
         x = SharedState.PLeft + 74 - textSize.Width
         y = _currentY - textSize.Height / 2
         g.DrawString(_currentText, printFont, Brushes.Black, x, y)
@@ -1595,7 +1595,7 @@ L2:
             _currentText = Format(SharedState.SumNXSub(_sectionIndex + 1), Messages.ihk)
         End If
         _currentText = Space(10 - Len(_currentText)) & _currentText
-        textSize = g.MeasureString(_currentText, printFont, 5000, format)
+        textSize = g.MeasureString(_currentText, printFont, 5000, drawFormat)
         x = SharedState.PLeft + 90 - textSize.Width
         y = _currentY - textSize.Height / 2
         g.DrawString(_currentText, printFont, Brushes.Black, x, y)
@@ -1606,7 +1606,7 @@ L2:
             _currentText = Messages.jse & Format(SharedState.FloorLoad2, Messages.ieo) & Messages.jsf
         End If
 
-        textSize = g.MeasureString(_currentText, printFont, 5000, format)
+        textSize = g.MeasureString(_currentText, printFont, 5000, drawFormat)
         x = SharedState.PLeft + 90
         y = _currentY - textSize.Height / 2
         g.DrawString(_currentText, printFont, Brushes.Black, x, y)
@@ -1622,7 +1622,7 @@ L2:
             _currentText = Format(SharedState.SumNXSub(_sectionIndex + 1) * SharedState.FloorLoad2, Messages.ihk)
         End If
         _currentText = Space(10 - Len(_currentText)) & _currentText
-        textSize = g.MeasureString(_currentText, printFont, 5000, format)
+        textSize = g.MeasureString(_currentText, printFont, 5000, drawFormat)
         x = SharedState.PLeft + 121 - textSize.Width
         y = _currentY - textSize.Height / 2
         g.DrawString(_currentText, printFont, Brushes.Black, x, y)
@@ -1639,7 +1639,7 @@ L2:
             _currentText = Format(SharedState.SumNYSub(_sectionIndex + 1), Messages.ihk)
         End If
         _currentText = Space(10 - Len(_currentText)) & _currentText
-        textSize = g.MeasureString(_currentText, printFont, 5000, format)
+        textSize = g.MeasureString(_currentText, printFont, 5000, drawFormat)
         x = SharedState.PLeft + 141 - textSize.Width
         y = _currentY - textSize.Height / 2
         g.DrawString(_currentText, printFont, Brushes.Black, x, y)
@@ -1649,7 +1649,7 @@ L2:
         Else
             _currentText = Messages.jse & Format(SharedState.FloorLoad2, Messages.ieo) & Messages.jsf
         End If
-        textSize = g.MeasureString(_currentText, printFont, 5000, format)
+        textSize = g.MeasureString(_currentText, printFont, 5000, drawFormat)
         x = SharedState.PLeft + 141
         y = _currentY - textSize.Height / 2
         g.DrawString(_currentText, printFont, Brushes.Black, x, y)
@@ -1665,7 +1665,7 @@ L2:
             _currentText = Format(SharedState.SumNYSub(_sectionIndex + 1) * SharedState.FloorLoad2, Messages.ihk)
         End If
         _currentText = Space(10 - Len(_currentText)) & _currentText
-        textSize = g.MeasureString(_currentText, printFont, 5000, format)
+        textSize = g.MeasureString(_currentText, printFont, 5000, drawFormat)
         x = SharedState.PLeft + 172 - textSize.Width
         y = _currentY - textSize.Height / 2
         g.DrawString(_currentText, printFont, Brushes.Black, x, y)
@@ -1682,7 +1682,7 @@ L2:
             g.DrawLine(linePen, SharedState.PLeft, _currentY, SharedState.PLeft + 180, _currentY)
             _currentY = _currentY + 3
             _currentText = Messages.jsh
-            textSize = g.MeasureString(_currentText, printFont, 5000, format)
+            textSize = g.MeasureString(_currentText, printFont, 5000, drawFormat)
             x = SharedState.PLeft + 1
             y = _currentY - textSize.Height / 2
             g.DrawString(_currentText, printFont, Brushes.Black, x, y)
@@ -1712,7 +1712,7 @@ L2:
             End If
 
             _currentText = Space(10 - Len(_currentText)) & _currentText
-            textSize = g.MeasureString(_currentText, printFont, 5000, format)
+            textSize = g.MeasureString(_currentText, printFont, 5000, drawFormat)
             x = SharedState.PLeft + 45 - textSize.Width
             y = _currentY - textSize.Height / 2
             g.DrawString(_currentText, printFont, Brushes.Black, x, y)
@@ -1721,7 +1721,7 @@ L2:
             Else
                 _currentText = Messages.jse & Format(SharedState.FloorLoad, Messages.ieo) & Messages.jsf
             End If
-            textSize = g.MeasureString(_currentText, printFont, 5000, format)
+            textSize = g.MeasureString(_currentText, printFont, 5000, drawFormat)
             x = SharedState.PLeft + 45
             y = _currentY - textSize.Height / 2
             g.DrawString(_currentText, printFont, Brushes.Black, x, y)
@@ -1747,7 +1747,7 @@ L2:
                 End If
             End If
             _currentText = Space(10 - Len(_currentText)) & _currentText
-            textSize = g.MeasureString(_currentText, printFont, 5000, format)
+            textSize = g.MeasureString(_currentText, printFont, 5000, drawFormat)
             x = SharedState.PLeft + 74 - textSize.Width
             y = _currentY - textSize.Height / 2
             g.DrawString(_currentText, printFont, Brushes.Black, x, y)
@@ -1760,7 +1760,7 @@ L2:
                 _currentText = Format(SharedState.SumNXSub(_sectionIndex + 2), Messages.ihk)
             End If
             _currentText = Space(10 - Len(_currentText)) & _currentText
-            textSize = g.MeasureString(_currentText, printFont, 5000, format)
+            textSize = g.MeasureString(_currentText, printFont, 5000, drawFormat)
             x = SharedState.PLeft + 90 - textSize.Width
             y = _currentY - textSize.Height / 2
             g.DrawString(_currentText, printFont, Brushes.Black, x, y)
@@ -1771,7 +1771,7 @@ L2:
                 _currentText = Messages.jse & Format(SharedState.FloorLoad, Messages.ieo) & Messages.jsf
             End If
 
-            textSize = g.MeasureString(_currentText, printFont, 5000, format)
+            textSize = g.MeasureString(_currentText, printFont, 5000, drawFormat)
             x = SharedState.PLeft + 90
             y = _currentY - textSize.Height / 2
             g.DrawString(_currentText, printFont, Brushes.Black, x, y)
@@ -1781,7 +1781,7 @@ L2:
                 _currentText = Format(SharedState.SumNXSub(_sectionIndex + 2) * SharedState.FloorLoad, Messages.ihk)
             End If
             _currentText = Space(10 - Len(_currentText)) & _currentText
-            textSize = g.MeasureString(_currentText, printFont, 5000, format)
+            textSize = g.MeasureString(_currentText, printFont, 5000, drawFormat)
             x = SharedState.PLeft + 121 - textSize.Width
             y = _currentY - textSize.Height / 2
             g.DrawString(_currentText, printFont, Brushes.Black, x, y)
@@ -1791,7 +1791,7 @@ L2:
                 _currentText = Format(SharedState.SumNYSub(_sectionIndex + 2), Messages.ihk)
             End If
             _currentText = Space(10 - Len(_currentText)) & _currentText
-            textSize = g.MeasureString(_currentText, printFont, 5000, format)
+            textSize = g.MeasureString(_currentText, printFont, 5000, drawFormat)
             x = SharedState.PLeft + 141 - textSize.Width
             y = _currentY - textSize.Height / 2
             g.DrawString(_currentText, printFont, Brushes.Black, x, y)
@@ -1802,7 +1802,7 @@ L2:
                 _currentText = Messages.jse & Format(SharedState.FloorLoad, Messages.ieo) & Messages.jsf
             End If
 
-            textSize = g.MeasureString(_currentText, printFont, 5000, format)
+            textSize = g.MeasureString(_currentText, printFont, 5000, drawFormat)
             x = SharedState.PLeft + 141
             y = _currentY - textSize.Height / 2
             g.DrawString(_currentText, printFont, Brushes.Black, x, y)
@@ -1813,7 +1813,7 @@ L2:
                 _currentText = Format(SharedState.SumNYSub(_sectionIndex + 2) * SharedState.FloorLoad, Messages.ihk)
             End If
             _currentText = Space(10 - Len(_currentText)) & _currentText
-            textSize = g.MeasureString(_currentText, printFont, 5000, format)
+            textSize = g.MeasureString(_currentText, printFont, 5000, drawFormat)
             x = SharedState.PLeft + 172 - textSize.Width
             y = _currentY - textSize.Height / 2
             g.DrawString(_currentText, printFont, Brushes.Black, x, y)
@@ -1829,13 +1829,13 @@ L2:
 
 
         _currentText = Messages.jsi
-        textSize = g.MeasureString(_currentText, printFont, 5000, format)
+        textSize = g.MeasureString(_currentText, printFont, 5000, drawFormat)
         x = SharedState.PLeft + 1
         y = _currentY - textSize.Height / 2
         g.DrawString(_currentText, printFont, Brushes.Black, x, y)
 
         _currentText = Messages.jsj
-        textSize = g.MeasureString(_currentText, printFont, 5000, format)
+        textSize = g.MeasureString(_currentText, printFont, 5000, drawFormat)
         x = SharedState.PLeft + 56 - textSize.Width
         y = _currentY - textSize.Height / 2
         g.DrawString(_currentText, printFont, Brushes.Black, x, y)
@@ -1922,13 +1922,13 @@ L2:
             End If
         End If
         _currentText = Space(10 - Len(_currentText)) & _currentText
-        textSize = g.MeasureString(_currentText, printFont, 5000, format)
+        textSize = g.MeasureString(_currentText, printFont, 5000, drawFormat)
         x = SharedState.PLeft + 74 - textSize.Width
         y = _currentY - textSize.Height / 2
         g.DrawString(_currentText, printFont, Brushes.Black, x, y)
 
         _currentText = Messages.jsk
-        textSize = g.MeasureString(_currentText, printFont, 5000, format)
+        textSize = g.MeasureString(_currentText, printFont, 5000, drawFormat)
         x = SharedState.PLeft + 101 - textSize.Width
         y = _currentY - textSize.Height / 2
         g.DrawString(_currentText, printFont, Brushes.Black, x, y)
@@ -1957,13 +1957,13 @@ L2:
             End If
         End If
         _currentText = Space(10 - Len(_currentText)) & _currentText
-        textSize = g.MeasureString(_currentText, printFont, 5000, format)
+        textSize = g.MeasureString(_currentText, printFont, 5000, drawFormat)
         x = SharedState.PLeft + 121 - textSize.Width
         y = _currentY - textSize.Height / 2
         g.DrawString(_currentText, printFont, Brushes.Black, x, y)
 
         _currentText = Messages.jsl
-        textSize = g.MeasureString(_currentText, printFont, 5000, format)
+        textSize = g.MeasureString(_currentText, printFont, 5000, drawFormat)
         x = SharedState.PLeft + 152 - textSize.Width
         y = _currentY - textSize.Height / 2
         g.DrawString(_currentText, printFont, Brushes.Black, x, y)
@@ -1991,7 +1991,7 @@ L2:
             End If
         End If
         _currentText = Space(10 - Len(_currentText)) & _currentText
-        textSize = g.MeasureString(_currentText, printFont, 5000, format)
+        textSize = g.MeasureString(_currentText, printFont, 5000, drawFormat)
         x = SharedState.PLeft + 172 - textSize.Width
         y = _currentY - textSize.Height / 2
         g.DrawString(_currentText, printFont, Brushes.Black, x, y)
@@ -2013,7 +2013,7 @@ L3:
             fontSize = 7.0!
             printFont = New Font(SharedState.InsatuFont, fontSize, FontStyle.Regular)
             _currentText = Messages.jsm
-            textSize = g.MeasureString(_currentText, printFont, 5000, format)
+            textSize = g.MeasureString(_currentText, printFont, 5000, drawFormat)
             x = SharedState.PLeft + 180 - textSize.Width
             y = _currentY + 2 - textSize.Height / 2
             g.DrawString(_currentText, printFont, Brushes.Black, x, y)
@@ -2029,7 +2029,7 @@ L4:
         fontSize = 72.0!
         printFont = New Font(Messages.ә(), fontSize, FontStyle.Bold)
         _currentText = Messages.iqx()
-        textSize = g.MeasureString(_currentText, printFont, 5000, format)
+        textSize = g.MeasureString(_currentText, printFont, 5000, drawFormat)
         x = 105.0! - (textSize.Width / 2.0!)
         y = SharedState.PTop + 140 - (textSize.Height / 2.0!)
         g.DrawString(_currentText, printFont, Brushes.Silver, x, y)

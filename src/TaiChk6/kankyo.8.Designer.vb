@@ -1,4 +1,4 @@
-﻿Namespace TaiChk6
+Namespace TaiChk6
 Partial Class kankyo
     Inherits System.Windows.Forms.Form
 
@@ -3492,14 +3492,14 @@ Partial Class kankyo
         '
         'Button設定
         '
-        Me.Button設定.Location = New System.Drawing.Point(559, 386)
+        Me.Button設定.Location = New System.Drawing.Point(444, 386)
         Me.Button設定.Name = "Button設定"
         Me.Button設定.Size = New System.Drawing.Size(38, 23)
         Me.Button設定.Text = "設定"
         '
         'Buttonキャンセル
         '
-        Me.Buttonキャンセル.Location = New System.Drawing.Point(603, 386)
+        Me.Buttonキャンセル.Location = New System.Drawing.Point(488, 386)
         Me.Buttonキャンセル.Name = "Buttonキャンセル"
         Me.Buttonキャンセル.Size = New System.Drawing.Size(74, 23)
         Me.Buttonキャンセル.Text = "キャンセル"

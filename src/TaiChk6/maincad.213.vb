@@ -411,24 +411,12 @@ Partial Public Class maincad
         Return "nyf"
     End Function
 
-    Private Function lzo() As String
-        Return "lzo"
-    End Function
-
     Private Function ºқ() As String
         Return "ºқ"
     End Function
 
-    Private Function ºҜ() As String
-        Return "ºҜ"
-    End Function
-
     Private Function ºҝ() As String
         Return "ºҝ"
-    End Function
-
-    Private Function ºҢ() As String
-        Return "ºҢ"
     End Function
 
     Private Function ºң() As String

@@ -36,7 +36,7 @@ Partial Public Class maincad
 
 
         ' Start point of the one-second minimum wait in the Do loop further down.
-        dTimer = Timer
+        dTimer = DateAndTime.Timer
         ReservedDrawStep()
         RecMax = 0
         _lastSaveDate = Now
@@ -191,7 +191,7 @@ Partial Public Class maincad
         ' the time spent loading settings counts toward it. The UI thread is blocked meanwhile.
         Do
             '何もしないが、1秒まつ
-        Loop Until Timer - dTimer > 1
+        Loop Until DateAndTime.Timer - dTimer > 1
 
         ' No messages are processed between Show and Close, so Refresh is what makes the Start
         ' form paint at all.

@@ -1,0 +1,6 @@
+Namespace TaiChk6
+Public Class Start
+    Inherits System.Windows.Forms.Form
+
+End Class
+End Namespace
