@@ -118,6 +118,7 @@ Partial Public Class maincad
         ' Tab indexes point to different pages depending on TaiShindan. For example, the
         ' foundation page is index 3 when TaiShindan is 1 and index 2 when it is 2. This runs on a
         ' click of the tab control, not on a change of selection.
+        Dim kai, m As Integer
         If TabControl1.SelectedIndex = 0 Then
 
             '----------木造建物概要書

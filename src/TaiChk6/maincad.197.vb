@@ -320,32 +320,31 @@ DataArari:
             ' Each outline's signed sum starts from zero so that outlines are measured separately.
             dblKei = 0
 
-            With SharedState
 
                 ' Segments must come in chain order, each starting where the previous one ended.
                 ' Only the first segment supplies its start point, and later ones add just their
                 ' end point.
-                For intLoop2 = 0 To .MensekiCount - 1
-                    If .MensekiData(intLoop2, 0) = 4 And _
-                        .MensekiData(intLoop2, 7) = 3 And .MensekiData(intLoop2, 8) = intLoop Then
+                For intLoop2 = 0 To SharedState.MensekiCount - 1
+                    If SharedState.MensekiData(intLoop2, 0) = 4 And _
+                        SharedState.MensekiData(intLoop2, 7) = 3 And SharedState.MensekiData(intLoop2, 8) = intLoop Then
 
                         '面積計算 1通目
-                        If .TakakuCount = 1 Then    '最初の呼び出しのとき
+                        If SharedState.TakakuCount = 1 Then    '最初の呼び出しのとき
 
-                            .TakakuX(1) = .MensekiData(intLoop2, 1)
-                            .TakakuY(1) = .MensekiData(intLoop2, 2)
-                            .TakakuX(2) = .MensekiData(intLoop2, 4)
-                            .TakakuY(2) = .MensekiData(intLoop2, 5)
+                            SharedState.TakakuX(1) = SharedState.MensekiData(intLoop2, 1)
+                            SharedState.TakakuY(1) = SharedState.MensekiData(intLoop2, 2)
+                            SharedState.TakakuX(2) = SharedState.MensekiData(intLoop2, 4)
+                            SharedState.TakakuY(2) = SharedState.MensekiData(intLoop2, 5)
 
                             ' Two vertices are now stored, so the next free slot is 3. TakakuCount
                             ' always stays one past the last stored vertex.
-                            .TakakuCount = 3
+                            SharedState.TakakuCount = 3
 
                         Else
-                            .TakakuX(.TakakuCount) = .MensekiData(intLoop2, 4)
-                            .TakakuY(.TakakuCount) = .MensekiData(intLoop2, 5)
+                            SharedState.TakakuX(SharedState.TakakuCount) = SharedState.MensekiData(intLoop2, 4)
+                            SharedState.TakakuY(SharedState.TakakuCount) = SharedState.MensekiData(intLoop2, 5)
 
-                            .TakakuCount = .TakakuCount + 1
+                            SharedState.TakakuCount = SharedState.TakakuCount + 1
 
                         End If
 
@@ -353,34 +352,34 @@ DataArari:
                 Next intLoop2
 
                 '   終了座標と開始座標が近い時は終了座標を外す。
-                If .TakakuCount > 1 Then
+                If SharedState.TakakuCount > 1 Then
                     ' Reached only when the outline had segments, since an outline with none
                     ' leaves TakakuCount at 1. An end point within SakuzuGosa of vertex 1 in both
                     ' X and Y repeats the start, so it is dropped rather than counted as a
                     ' zero-length edge.
-                    If (.TakakuX(.TakakuCount - 1) >= .TakakuX(1) - .SakuzuGosa And .TakakuX(.TakakuCount - 1) <= .TakakuX(1) + .SakuzuGosa) And _
-                        (.TakakuY(.TakakuCount - 1) >= .TakakuY(1) - .SakuzuGosa And .TakakuY(.TakakuCount - 1) <= .TakakuY(1) + .SakuzuGosa) Then
-                        .TakakuX(.TakakuCount - 1) = .TakakuX(1)
-                        .TakakuY(.TakakuCount - 1) = .TakakuY(1)
-                        .TakakuCount = .TakakuCount - 1
+                    If (SharedState.TakakuX(SharedState.TakakuCount - 1) >= SharedState.TakakuX(1) - SharedState.SakuzuGosa And SharedState.TakakuX(SharedState.TakakuCount - 1) <= SharedState.TakakuX(1) + SharedState.SakuzuGosa) And _
+                        (SharedState.TakakuY(SharedState.TakakuCount - 1) >= SharedState.TakakuY(1) - SharedState.SakuzuGosa And SharedState.TakakuY(SharedState.TakakuCount - 1) <= SharedState.TakakuY(1) + SharedState.SakuzuGosa) Then
+                        SharedState.TakakuX(SharedState.TakakuCount - 1) = SharedState.TakakuX(1)
+                        SharedState.TakakuY(SharedState.TakakuCount - 1) = SharedState.TakakuY(1)
+                        SharedState.TakakuCount = SharedState.TakakuCount - 1
                     Else
-                        .TakakuX(.TakakuCount) = .TakakuX(1)
-                        .TakakuY(.TakakuCount) = .TakakuY(1)
+                        SharedState.TakakuX(SharedState.TakakuCount) = SharedState.TakakuX(1)
+                        SharedState.TakakuY(SharedState.TakakuCount) = SharedState.TakakuY(1)
                     End If
 
 
                     '面積計算処理
-                    For intLoop2 = 1 To .TakakuCount - 1
+                    For intLoop2 = 1 To SharedState.TakakuCount - 1
 
                         If intLoop2 = 1 Then
                             ' Shoelace sum: each vertex's Y times the X of the next vertex minus
                             ' the X of the previous one, wrapping from the last vertex to the
                             ' first. The total is twice the signed area of the outline.
-                            dblKei = (.TakakuX(intLoop2 + 1) - .TakakuX(.TakakuCount - 1)) * .TakakuY(intLoop2)
-                        ElseIf intLoop2 = .TakakuCount - 1 Then
-                            dblKei = dblKei + (.TakakuX(1) - .TakakuX(intLoop2 - 1)) * .TakakuY(intLoop2)
+                            dblKei = (SharedState.TakakuX(intLoop2 + 1) - SharedState.TakakuX(SharedState.TakakuCount - 1)) * SharedState.TakakuY(intLoop2)
+                        ElseIf intLoop2 = SharedState.TakakuCount - 1 Then
+                            dblKei = dblKei + (SharedState.TakakuX(1) - SharedState.TakakuX(intLoop2 - 1)) * SharedState.TakakuY(intLoop2)
                         Else
-                            dblKei = dblKei + (.TakakuX(intLoop2 + 1) - .TakakuX(intLoop2 - 1)) * .TakakuY(intLoop2)
+                            dblKei = dblKei + (SharedState.TakakuX(intLoop2 + 1) - SharedState.TakakuX(intLoop2 - 1)) * SharedState.TakakuY(intLoop2)
 
                         End If
 
@@ -392,7 +391,6 @@ DataArari:
                 End If
 
 
-            End With
         Next intLoop
         ' Abs per outline lets clockwise and anticlockwise outlines both add positively. Dividing
         ' by 2 completes the shoelace halving, and dividing by 1,000,000 scales the squared
