@@ -7,20 +7,24 @@ Namespace StructuralCalc
 
     Public Module Messages
 
+        ' numeric format pattern for Format()
         Public Function ieo() As String
-            Return "ieo"
+            Return "0.0"
         End Function
 
+        ' Tag value / stored code compared as a number
         Public Function hnq() As String
-            Return "hnq"
+            Return "1"
         End Function
 
+        ' Tag value / stored code compared as a number
         Public Function П() As String
-            Return "П"
+            Return "0"
         End Function
 
+        ' numeric format pattern for Format()
         Public Function ihk() As String
-            Return "ihk"
+            Return "0.00"
         End Function
 
         Public Function imb() As String
@@ -31,20 +35,23 @@ Namespace StructuralCalc
             Return "jue"
         End Function
 
+        ' numeric format pattern for Format()
         Public Function idb() As String
-            Return "idb"
+            Return "0.00"
         End Function
 
         Public Function isr() As String
             Return "isr"
         End Function
 
+        ' field separator, split again with InStr/Mid
         Public Function ilj() As String
-            Return "ilj"
+            Return ","
         End Function
 
+        ' DXF group code 20 (Y)
         Public Function obw() As String
-            Return "obw"
+            Return " 20"
         End Function
 
         Public Function imu() As String
@@ -55,12 +62,14 @@ Namespace StructuralCalc
             Return "ila"
         End Function
 
+        ' DXF group code 10 (X)
         Public Function obv() As String
-            Return "obv"
+            Return " 10"
         End Function
 
+        ' Control property read by CallByName
         Public Function ilo() As String
-            Return "ilo"
+            Return "Tag"
         End Function
 
         Public Function ә() As String
@@ -87,8 +96,9 @@ Namespace StructuralCalc
             Return "jfo"
         End Function
 
+        ' field separator, split again with InStr/Mid
         Public Function FieldSeparator() As String
-            Return "FieldSeparator"
+            Return ","
         End Function
 
         Public Function imf() As String
@@ -99,56 +109,67 @@ Namespace StructuralCalc
             Return "imm"
         End Function
 
+        ' DXF group code 62 (colour number)
         Public Function ocf() As String
-            Return "ocf"
+            Return " 62"
         End Function
 
+        ' DXF group code 0 (entity start/end)
         Public Function ocj() As String
-            Return "ocj"
+            Return "  0"
         End Function
 
+        ' numeric format pattern for Format()
         Public Function ValueFormat() As String
-            Return "ValueFormat"
+            Return "0.00"
         End Function
 
+        ' numeric format pattern for Format()
         Public Function KmFMTcm() As String
-            Return "KmFMTcm"
+            Return "0.00"
         End Function
 
+        ' DXF group code 11 (end X)
         Public Function och() As String
-            Return "och"
+            Return " 11"
         End Function
 
+        ' DXF group code 21 (end Y)
         Public Function oci() As String
-            Return "oci"
+            Return " 21"
         End Function
 
+        ' DXF group code 8 (layer)
         Public Function occ() As String
-            Return "occ"
+            Return "  8"
         End Function
 
+        ' DXF group code 6 (linetype)
         Public Function ocd() As String
-            Return "ocd"
+            Return "  6"
         End Function
 
         Public Function oce() As String
             Return "oce"
         End Function
 
+        ' DXF entity name
         Public Function ocb() As String
-            Return "ocb"
+            Return "LINE"
         End Function
 
+        ' numeric format pattern for Format()
         Public Function 解析寸法の表示フォーマット() As String
-            Return "解析寸法の表示フォーマット"
+            Return "0.00"
         End Function
 
         Public Function nqg() As String
             Return "nqg"
         End Function
 
+        ' DXF group code 40 (height/radius)
         Public Function obx() As String
-            Return "obx"
+            Return " 40"
         End Function
 
         Public Function jzj() As String
@@ -163,44 +184,52 @@ Namespace StructuralCalc
             Return "hqg"
         End Function
 
+        ' DXF group code 1 (text value)
         Public Function obz() As String
-            Return "obz"
+            Return "  1"
         End Function
 
+        ' numeric format pattern for Format()
         Public Function jqt() As String
-            Return "jqt"
+            Return "0.00"
         End Function
 
+        ' System.Math member called late-bound
         Public Function idw() As String
-            Return "idw"
+            Return "Abs"
         End Function
 
         Public Function iky() As String
             Return "iky"
         End Function
 
+        ' numeric format pattern for Format()
         Public Function WeightFormat() As String
-            Return "WeightFormat"
+            Return "0.00"
         End Function
 
         Public Function qjp() As String
             Return "qjp"
         End Function
 
+        ' Tag value / stored code compared as a number
         Public Function hno() As String
-            Return "hno"
+            Return "2"
         End Function
 
+        ' Tag value / stored code compared as a number
         Public Function hnl() As String
-            Return "hnl"
+            Return "3"
         End Function
 
+        ' numeric format pattern for Format()
         Public Function CoefficientFormat() As String
-            Return "CoefficientFormat"
+            Return "0.00"
         End Function
 
+        ' numeric format pattern for Format()
         Public Function AmountFormat() As String
-            Return "AmountFormat"
+            Return "0.00"
         End Function
 
         Public Function isc() As String
@@ -235,8 +264,9 @@ Namespace StructuralCalc
             Return "ilu"
         End Function
 
+        ' numeric format pattern for Format()
         Public Function 数値の表示フォーマット() As String
-            Return "数値の表示フォーマット"
+            Return "0.00"
         End Function
 
         Public Function ihu() As String
@@ -255,8 +285,9 @@ Namespace StructuralCalc
             Return "jql"
         End Function
 
+        ' digit compared with a character of a number
         Public Function hrp() As String
-            Return "hrp"
+            Return "9"
         End Function
 
         Public Function ilb() As String
@@ -267,8 +298,9 @@ Namespace StructuralCalc
             Return "ikw"
         End Function
 
+        ' decimal point in Str() of a number
         Public Function iln() As String
-            Return "iln"
+            Return "."
         End Function
 
         Public Function ªΞ() As String
@@ -359,8 +391,9 @@ Namespace StructuralCalc
             Return "KomokuFont4"
         End Function
 
+        ' numeric format pattern for Format()
         Public Function NumberFormat() As String
-            Return "NumberFormat"
+            Return "0.00"
         End Function
 
         Public Function irb() As String
@@ -435,8 +468,9 @@ Namespace StructuralCalc
             Return "isb"
         End Function
 
+        ' numeric format pattern for Format()
         Public Function FormatKV1() As String
-            Return "FormatKV1"
+            Return "0.00"
         End Function
 
         Public Function OutMsg(ByVal value As String) As String
@@ -587,8 +621,9 @@ Namespace StructuralCalc
             Return "ocz"
         End Function
 
+        ' Control property read by CallByName
         Public Function SenderIndexProperty() As String
-            Return "SenderIndexProperty"
+            Return "Tag"
         End Function
 
         Public Function jdy() As String
@@ -615,8 +650,9 @@ Namespace StructuralCalc
             Return "SelectedMark"
         End Function
 
+        ' numeric format pattern for Format()
         Public Function 階高_書式() As String
-            Return "階高_書式"
+            Return "0.00"
         End Function
 
         Public Function ShortBraceTitle() As String
@@ -671,12 +707,14 @@ Namespace StructuralCalc
             Return "ohx"
         End Function
 
+        ' numeric format pattern for Format()
         Public Function LoadNumberFormat() As String
-            Return "LoadNumberFormat"
+            Return "0"
         End Function
 
+        ' Tag value / stored code compared as a number
         Public Function ª() As String
-            Return "ª"
+            Return "4"
         End Function
 
         Public Function iqj() As String
@@ -719,8 +757,9 @@ Namespace StructuralCalc
             Return "SetugoAri"
         End Function
 
+        ' Graphics method called by CallByName(g, ..., x1, y1, x2, y2)
         Public Function iek() As String
-            Return "iek"
+            Return "DrawLine"
         End Function
 
         Public Function oeg() As String
@@ -735,8 +774,9 @@ Namespace StructuralCalc
             Return "nuc"
         End Function
 
+        ' numeric format pattern for Format()
         Public Function 桁指定() As String
-            Return "桁指定"
+            Return "0.00"
         End Function
 
         Public Function jth() As String
@@ -803,12 +843,14 @@ Namespace StructuralCalc
             Return "kdi"
         End Function
 
+        ' DXF entity name
         Public Function ocv() As String
-            Return "ocv"
+            Return "TEXT"
         End Function
 
+        ' file name, same file as the literal in maincad.5
         Public Function RoomNameFile() As String
-            Return "RoomNameFile"
+            Return "室名一覧.csv"
         End Function
 
         Public Function MSGTitle() As String
@@ -819,8 +861,9 @@ Namespace StructuralCalc
             Return "lvo"
         End Function
 
+        ' numeric format pattern for Format()
         Public Function Wari() As String
-            Return "Wari"
+            Return "0.00"
         End Function
 
         Public Function jmw() As String
@@ -851,16 +894,18 @@ Namespace StructuralCalc
             Return "hzo"
         End Function
 
+        ' numeric format pattern for Format()
         Public Function 耐力壁の表示フォーマット() As String
-            Return "耐力壁の表示フォーマット"
+            Return "0.00"
         End Function
 
         Public Function InfoTitle() As String
             Return "InfoTitle"
         End Function
 
+        ' numeric format pattern for Format()
         Public Function FactorFormat() As String
-            Return "FactorFormat"
+            Return "0.00"
         End Function
 
         Public Function oct() As String
@@ -891,8 +936,9 @@ Namespace StructuralCalc
             Return "CoefficientText"
         End Function
 
+        ' numeric format pattern for Format()
         Public Function Ｈ15D() As String
-            Return "Ｈ15D"
+            Return "0.00"
         End Function
 
         Public Function lzu() As String
@@ -919,12 +965,14 @@ Namespace StructuralCalc
             Return "kxv"
         End Function
 
+        ' Tag value / stored code compared as a number
         Public Function hng() As String
-            Return "hng"
+            Return "5"
         End Function
 
+        ' numeric format pattern for Format()
         Public Function KazuF() As String
-            Return "KazuF"
+            Return "0"
         End Function
 
         Public Function jss() As String
@@ -1127,8 +1175,9 @@ Namespace StructuralCalc
             Return "npv"
         End Function
 
+        ' numeric format pattern for Format(): "0." and the given number of decimals
         Public Function OutPutKeta(ByVal value As Integer) As String
-            Return "OutPutKeta" & value
+            Return "0." & StrDup(value, "0"c)
         End Function
 
         Public Function Msg022() As String
@@ -1311,8 +1360,9 @@ Namespace StructuralCalc
             Return "nqv"
         End Function
 
+        ' numeric format pattern for Format()
         Public Function AreaFormat() As String
-            Return "AreaFormat"
+            Return "0.00"
         End Function
 
         Public Function nss() As String
@@ -1335,8 +1385,9 @@ Namespace StructuralCalc
             Return "メッセージ標題表示"
         End Function
 
+        ' numeric format pattern for Format()
         Public Function 数値表示書式() As String
-            Return "数値表示書式"
+            Return "0.00"
         End Function
 
         Public Function 情報() As String
@@ -1383,8 +1434,9 @@ Namespace StructuralCalc
             Return "kyi"
         End Function
 
+        ' numeric format pattern for Format(); also the text of a zero field
         Public Function ZeroFormat() As String
-            Return "ZeroFormat"
+            Return "0"
         End Function
 
         Public Function MSGLIT44() As String
@@ -1395,8 +1447,9 @@ Namespace StructuralCalc
             Return "MSGLIT43"
         End Function
 
+        ' numeric format pattern for Format()
         Public Function ReductionFormat() As String
-            Return "ReductionFormat"
+            Return "0.00"
         End Function
 
         Public Function ReinforcedLabel() As String
@@ -1475,12 +1528,14 @@ Namespace StructuralCalc
             Return "PagePrefix"
         End Function
 
+        ' PrintPreviewDialog's print button, ToolStrip Items(key)
         Public Function PrintButtonKey() As String
-            Return "PrintButtonKey"
+            Return "printToolStripButton"
         End Function
 
+        ' Control property read by CallByName
         Public Function TagMemberName() As String
-            Return "TagMemberName"
+            Return "Tag"
         End Function
 
         Public Function InputRequiredTitle() As String
@@ -1899,8 +1954,9 @@ Namespace StructuralCalc
             Return "片筋交い引き側"
         End Function
 
+        ' numeric format pattern for Format()
         Public Function 梁間隔計算法表示フォーマット() As String
-            Return "梁間隔計算法表示フォーマット"
+            Return "0.00"
         End Function
 
         Public Function ohq() As String
@@ -1947,8 +2003,9 @@ Namespace StructuralCalc
             Return "階高２_２階以上"
         End Function
 
+        ' numeric format pattern for Format()
         Public Function FormatNTi() As String
-            Return "FormatNTi"
+            Return "0.0"
         End Function
 
         Public Function noo() As String
@@ -1979,8 +2036,9 @@ Namespace StructuralCalc
             Return "nno"
         End Function
 
+        ' decimal point in Str() of a number
         Public Function RoundingMarker() As String
-            Return "RoundingMarker"
+            Return "."
         End Function
 
         Public Function ThreeLevelJudgementLow() As String
@@ -2023,8 +2081,9 @@ Namespace StructuralCalc
             Return "ixh"
         End Function
 
+        ' DXF entity name
         Public Function ocy() As String
-            Return "ocy"
+            Return "CIRCLE"
         End Function
 
         Public Function jqv() As String
@@ -2071,8 +2130,9 @@ Namespace StructuralCalc
             Return "njz"
         End Function
 
+        ' Tag value / stored code compared as a number
         Public Function Ϋ() As String
-            Return "Ϋ"
+            Return "6"
         End Function
 
         Public Function 平成() As String
@@ -2199,8 +2259,9 @@ Namespace StructuralCalc
             Return "LabelFontName"
         End Function
 
+        ' project file extension, same as the literal in maincad.5 (Right(x, 4))
         Public Function npw() As String
-            Return "npw"
+            Return ".ltc"
         End Function
 
         Public Function odm() As String
@@ -2251,8 +2312,9 @@ Namespace StructuralCalc
             Return "CaptionKaidanMsg3"
         End Function
 
+        ' numeric format pattern for Format()
         Public Function FormatLN() As String
-            Return "FormatLN"
+            Return "0.00"
         End Function
 
         Public Function ºЇ() As String
@@ -2263,8 +2325,9 @@ Namespace StructuralCalc
             Return "ºЈ"
         End Function
 
+        ' numeric format pattern for Format()
         Public Function LengthFormat() As String
-            Return "LengthFormat"
+            Return "0.00"
         End Function
 
         Public Function ipl() As String
@@ -2495,8 +2558,9 @@ Namespace StructuralCalc
             Return "ªЬ"
         End Function
 
+        ' PrintPreviewDialog's print button, ToolStrip Items(key)
         Public Function ils() As String
-            Return "ils"
+            Return "printToolStripButton"
         End Function
 
         Public Function jih() As String
@@ -2827,8 +2891,9 @@ Namespace StructuralCalc
             Return "ºА"
         End Function
 
+        ' numeric format pattern for Format()
         Public Function f_Keta() As String
-            Return "f_Keta"
+            Return "0.00"
         End Function
 
         Public Function nop() As String
@@ -2863,8 +2928,9 @@ Namespace StructuralCalc
             Return "UnsetWallKeyword"
         End Function
 
+        ' valid Base64 for Convert.FromBase64String (of the member name)
         Public Function nnd() As String
-            Return "nnd"
+            Return "bm5k"
         End Function
 
         Public Function nmu() As String
@@ -3459,8 +3525,9 @@ Namespace StructuralCalc
             Return "ism"
         End Function
 
+        ' numeric format pattern for Format()
         Public Function WallHeightFormat() As String
-            Return "WallHeightFormat"
+            Return "0.00"
         End Function
 
         Public Function ohr() As String
@@ -3531,8 +3598,9 @@ Namespace StructuralCalc
             Return "初期_N値"
         End Function
 
+        ' numeric format pattern for Format()
         Public Function N値_書式() As String
-            Return "N値_書式"
+            Return "0.0"
         End Function
 
         Public Function 横架材2_２階用() As String
@@ -3671,8 +3739,9 @@ Namespace StructuralCalc
             Return "StoryHeightMissingMessage"
         End Function
 
+        ' numeric format pattern for Format()
         Public Function ZoneFactorFormat() As String
-            Return "ZoneFactorFormat"
+            Return "0.0"
         End Function
 
         Public Function ijz() As String
@@ -3715,20 +3784,23 @@ Namespace StructuralCalc
             Return "Ｈ167"
         End Function
 
+        ' Control property read by CallByName
         Public Function Ｈ20C() As String
-            Return "Ｈ20C"
+            Return "Tag"
         End Function
 
+        ' control Name (designer convention: the field name)
         Public Function lay() As String
-            Return "lay"
+            Return "Panel1"
         End Function
 
         Public Function isx() As String
             Return "isx"
         End Function
 
+        ' control Name (designer convention: the field name)
         Public Function qht() As String
-            Return "qht"
+            Return "GroupBox1"
         End Function
 
         Public Function jai() As String
@@ -3759,8 +3831,9 @@ Namespace StructuralCalc
             Return "jao"
         End Function
 
+        ' PrintPreviewDialog's print button, ToolStrip Items(key)
         Public Function PrintItemKey() As String
-            Return "PrintItemKey"
+            Return "printToolStripButton"
         End Function
 
         Public Function iel() As String
@@ -4019,8 +4092,9 @@ Namespace StructuralCalc
             Return "kzc"
         End Function
 
+        ' System.Math member called late-bound
         Public Function RoundingMethodName() As String
-            Return "RoundingMethodName"
+            Return "Round"
         End Function
 
         Public Function kxw() As String
@@ -4087,20 +4161,24 @@ Namespace StructuralCalc
             Return "njy"
         End Function
 
+        ' Tag value / stored code compared as a number
         Public Function μ() As String
-            Return "μ"
+            Return "7"
         End Function
 
+        ' control Name (designer convention: the field name)
         Public Function nlj() As String
-            Return "nlj"
+            Return "OvalShape1"
         End Function
 
+        ' control Name (designer convention: the field name)
         Public Function mcu() As String
-            Return "mcu"
+            Return "LineShape2"
         End Function
 
+        ' control Name (designer convention: the field name)
         Public Function mcv() As String
-            Return "mcv"
+            Return "LineShape1"
         End Function
 
         Public Function njn() As String
@@ -4119,8 +4197,9 @@ Namespace StructuralCalc
             Return "昭和警告表示文１"
         End Function
 
+        ' Control property read by CallByName
         Public Function 判定プロパティ名() As String
-            Return "判定プロパティ名"
+            Return "Tag"
         End Function
 
         Public Function エラー() As String
@@ -4487,8 +4566,9 @@ Namespace StructuralCalc
             Return "Kmk214"
         End Function
 
+        ' numeric format pattern for Format()
         Public Function Kmk215() As String
-            Return "Kmk215"
+            Return "0.00"
         End Function
 
         Public Function Kmk227() As String
@@ -5775,8 +5855,9 @@ Namespace StructuralCalc
             Return "ofo"
         End Function
 
+        ' lock file extension, same as the literal in maincad.5
         Public Function npx() As String
-            Return "npx"
+            Return ".zaj"
         End Function
 
         Public Function npy() As String
@@ -6163,16 +6244,19 @@ Namespace StructuralCalc
             Return "ShortFileExtension"
         End Function
 
+        ' sample file name, same as the literal list in maincad.5
         Public Function SampleFileName1() As String
-            Return "SampleFileName1"
+            Return "九州テストA棟新"
         End Function
 
+        ' sample file name, same as the literal list in maincad.5
         Public Function SampleFileName2() As String
-            Return "SampleFileName2"
+            Return "サンプルデータ1"
         End Function
 
+        ' sample file name, same as the literal list in maincad.5
         Public Function SampleFileName3() As String
-            Return "SampleFileName3"
+            Return "サンプルデータ2"
         End Function
 
         Public Function nsu() As String
@@ -6503,12 +6587,14 @@ Namespace StructuralCalc
             Return "ozl"
         End Function
 
+        ' digit compared with a character of a number
         Public Function RoundUpDigit() As String
-            Return "RoundUpDigit"
+            Return "9"
         End Function
 
+        ' digit compared with a character of a number
         Public Function RoundDownDigit() As String
-            Return "RoundDownDigit"
+            Return "1"
         End Function
 
         Public Function ola() As String
@@ -6563,8 +6649,9 @@ Namespace StructuralCalc
             Return "okg"
         End Function
 
+        ' Control property read by CallByName
         Public Function ModePropertyName() As String
-            Return "ModePropertyName"
+            Return "Tag"
         End Function
 
         Public Function StatusAxisViewHint() As String
@@ -6659,80 +6746,99 @@ Namespace StructuralCalc
             Return "WallMismatchTitle"
         End Function
 
+        ' manifest base name of Resources.resx (LogicalName in App.vbproj)
         Public Function nmd() As String
-            Return "nmd"
+            Return "Resources"
         End Function
 
+        ' My.Resources image key in Resources.resx
         Public Function nmc() As String
-            Return "nmc"
+            Return "Group1Image1"
         End Function
 
+        ' My.Resources image key in Resources.resx
         Public Function nmb() As String
-            Return "nmb"
+            Return "Group1Image2"
         End Function
 
+        ' My.Resources image key in Resources.resx
         Public Function nma() As String
-            Return "nma"
+            Return "Group2Image1"
         End Function
 
+        ' My.Resources image key in Resources.resx
         Public Function nlz() As String
-            Return "nlz"
+            Return "Group2Image2"
         End Function
 
+        ' My.Resources image key in Resources.resx
         Public Function nly() As String
-            Return "nly"
+            Return "Group3Image1"
         End Function
 
+        ' My.Resources image key in Resources.resx
         Public Function nlx() As String
-            Return "nlx"
+            Return "Group3Image2"
         End Function
 
+        ' My.Resources image key in Resources.resx
         Public Function nlw() As String
-            Return "nlw"
+            Return "keisan01"
         End Function
 
+        ' My.Resources image key in Resources.resx
         Public Function nlv() As String
-            Return "nlv"
+            Return "keisan02"
         End Function
 
+        ' My.Resources image key in Resources.resx
         Public Function nlu() As String
-            Return "nlu"
+            Return "GroupRImage1"
         End Function
 
+        ' My.Resources image key in Resources.resx
         Public Function nlt() As String
-            Return "nlt"
+            Return "GroupRImage3"
         End Function
 
+        ' My.Resources image key in Resources.resx
         Public Function nls() As String
-            Return "nls"
+            Return "Njiku1"
         End Function
 
+        ' My.Resources image key in Resources.resx
         Public Function nlr() As String
-            Return "nlr"
+            Return "Njiku2"
         End Function
 
+        ' My.Resources image key in Resources.resx
         Public Function nlq() As String
-            Return "nlq"
+            Return "Settei1"
         End Function
 
+        ' My.Resources image key in Resources.resx
         Public Function nlp() As String
-            Return "nlp"
+            Return "Settei2"
         End Function
 
+        ' My.Resources image key in Resources.resx
         Public Function nlo() As String
-            Return "nlo"
+            Return "Xjiku1"
         End Function
 
+        ' My.Resources image key in Resources.resx
         Public Function nln() As String
-            Return "nln"
+            Return "Xjiku2"
         End Function
 
+        ' My.Resources image key in Resources.resx
         Public Function nlm() As String
-            Return "nlm"
+            Return "Yjiku1"
         End Function
 
+        ' My.Resources image key in Resources.resx
         Public Function nll() As String
-            Return "nll"
+            Return "Yjiku2"
         End Function
 
         Public Function nml() As String
@@ -6771,36 +6877,44 @@ Namespace StructuralCalc
             Return "EavesCoefficientText3"
         End Function
 
+        ' encoding name for Encoding.GetEncoding
         Public Function nme() As String
-            Return "nme"
+            Return "Shift_JIS"
         End Function
 
+        ' valid Base64 for Convert.FromBase64String (of the member name)
         Public Function nnb() As String
-            Return "nnb"
+            Return "bm5i"
         End Function
 
+        ' valid Base64 for Convert.FromBase64String (of the member name)
         Public Function nnc() As String
-            Return "nnc"
+            Return "bm5j"
         End Function
 
+        ' valid Base64 for Convert.FromBase64String (of the member name)
         Public Function nne() As String
-            Return "nne"
+            Return "bm5l"
         End Function
 
+        ' valid Base64 for Convert.FromBase64String (of the member name)
         Public Function nnf() As String
-            Return "nnf"
+            Return "bm5m"
         End Function
 
+        ' valid Base64 for Convert.FromBase64String (of the member name)
         Public Function nng() As String
-            Return "nng"
+            Return "bm5n"
         End Function
 
+        ' valid Base64 for Convert.FromBase64String (of the member name)
         Public Function nnh() As String
-            Return "nnh"
+            Return "bm5o"
         End Function
 
+        ' valid Base64 for Convert.FromBase64String (of the member name)
         Public Function nni() As String
-            Return "nni"
+            Return "bm5p"
         End Function
 
         Public Function nnj() As String
@@ -6931,84 +7045,101 @@ Namespace StructuralCalc
             Return "Ｈ261"
         End Function
 
+        ' control Name (designer convention: the field name)
         Public Function ltm() As String
-            Return "ltm"
+            Return "PictureBox1"
         End Function
 
+        ' control Name (designer convention: the field name)
         Public Function hom() As String
-            Return "hom"
+            Return "GroupBox16"
         End Function
 
+        ' form resource key (ComponentResourceManager.GetObject)
         Public Function lxe() As String
-            Return "lxe"
+            Return "Radio３階.Image"
         End Function
 
+        ' control Name (designer convention: the field name)
         Public Function lxf() As String
-            Return "lxf"
+            Return "Radio３階"
         End Function
 
+        ' form resource key (ComponentResourceManager.GetObject)
         Public Function lxg() As String
-            Return "lxg"
+            Return "Radio２階.Image"
         End Function
 
+        ' control Name (designer convention: the field name)
         Public Function lxh() As String
-            Return "lxh"
+            Return "Radio２階"
         End Function
 
+        ' form resource key (ComponentResourceManager.GetObject)
         Public Function lxi() As String
-            Return "lxi"
+            Return "Radio１階.Image"
         End Function
 
+        ' control Name (designer convention: the field name)
         Public Function lxj() As String
-            Return "lxj"
+            Return "Radio１階"
         End Function
 
+        ' control Name (designer convention: the field name)
         Public Function kty() As String
-            Return "kty"
+            Return "ListBox1"
         End Function
 
+        ' control Name (designer convention: the field name)
         Public Function ktz() As String
-            Return "ktz"
+            Return "ListBox2"
         End Function
 
+        ' control Name (designer convention: the field name)
         Public Function kua() As String
-            Return "kua"
+            Return "ListBox3"
         End Function
 
+        ' form resource key (ComponentResourceManager.GetObject)
         Public Function lxk() As String
-            Return "lxk"
+            Return "Button次頁.Image"
         End Function
 
+        ' control Name (designer convention: the field name)
         Public Function lxl() As String
-            Return "lxl"
+            Return "Button次頁"
         End Function
 
         Public Function lxm() As String
             Return "lxm"
         End Function
 
+        ' form resource key (ComponentResourceManager.GetObject)
         Public Function lxn() As String
-            Return "lxn"
+            Return "Button前頁.Image"
         End Function
 
+        ' control Name (designer convention: the field name)
         Public Function lxo() As String
-            Return "lxo"
+            Return "Button前頁"
         End Function
 
         Public Function lxp() As String
             Return "lxp"
         End Function
 
+        ' control Name (designer convention: the field name)
         Public Function kru() As String
-            Return "kru"
+            Return "Check接合"
         End Function
 
         Public Function krw() As String
             Return "krw"
         End Function
 
+        ' control Name (designer convention: the field name)
         Public Function lxq() As String
-            Return "lxq"
+            Return "Button２階からの補正"
         End Function
 
         Public Function lxr() As String
@@ -7019,24 +7150,28 @@ Namespace StructuralCalc
             Return "lxs"
         End Function
 
+        ' control Name (designer convention: the field name)
         Public Function kum() As String
-            Return "kum"
+            Return "ListBox4"
         End Function
 
+        ' form resource key (ComponentResourceManager.GetObject)
         Public Function kup() As String
-            Return "kup"
+            Return "$this.Icon"
         End Function
 
+        ' control Name (designer convention: the field name)
         Public Function lxt() As String
-            Return "lxt"
+            Return "SetugoKekka"
         End Function
 
         Public Function lxu() As String
             Return "lxu"
         End Function
 
+        ' PrintPreviewDialog's own ToolStrip, Controls(key)
         Public Function ToolStripKey() As String
-            Return "ToolStripKey"
+            Return "toolStrip1"
         End Function
 
         Public Function FinishedMessage() As String
@@ -7351,8 +7486,9 @@ Namespace StructuralCalc
             Return "ofd"
         End Function
 
+        ' Control property read by CallByName
         Public Function ButtonKeyMember() As String
-            Return "ButtonKeyMember"
+            Return "Tag"
         End Function
 
         Public Function FloorHeightConfirmMessage() As String
@@ -7839,236 +7975,288 @@ Namespace StructuralCalc
             Return "strSeiri"
         End Function
 
+        ' control Name (designer convention: the field name)
         Public Function njr() As String
-            Return "njr"
+            Return "Text平行距離"
         End Function
 
+        ' control Name (designer convention: the field name)
         Public Function Ж() As String
-            Return "Ж"
+            Return "Label1"
         End Function
 
         Public Function njs() As String
             Return "njs"
         End Function
 
+        ' control Name (designer convention: the field name)
         Public Function njt() As String
-            Return "njt"
+            Return "Button平行キャンセル"
         End Function
 
+        ' control Name (designer convention: the field name)
         Public Function nju() As String
-            Return "nju"
+            Return "ParallelOkButton"
         End Function
 
+        ' control Name (designer convention: the field name)
         Public Function И() As String
-            Return "И"
+            Return "GroupBox4"
         End Function
 
+        ' control Name (designer convention: the field name)
         Public Function njv() As String
-            Return "njv"
+            Return "Radio移動"
         End Function
 
+        ' control Name (designer convention: the field name)
         Public Function njx() As String
-            Return "njx"
+            Return "Radio複写"
         End Function
 
+        ' control Name (designer convention: the field name)
         Public Function Ф() As String
-            Return "Ф"
+            Return "GroupBox2"
         End Function
 
+        ' control Name (designer convention: the field name)
         Public Function nka() As String
-            Return "nka"
+            Return "Button火打キャンセル"
         End Function
 
+        ' control Name (designer convention: the field name)
         Public Function nkb() As String
-            Return "nkb"
+            Return "DiagonalOkButton"
         End Function
 
+        ' control Name (designer convention: the field name)
         Public Function mjg() As String
-            Return "mjg"
+            Return "Panel3"
         End Function
 
+        ' form resource key (ComponentResourceManager.GetObject)
         Public Function nkc() As String
-            Return "nkc"
+            Return "Radio火打左下.Image"
         End Function
 
+        ' control Name (designer convention: the field name)
         Public Function nkd() As String
-            Return "nkd"
+            Return "Radio火打左下"
         End Function
 
+        ' form resource key (ComponentResourceManager.GetObject)
         Public Function nke() As String
-            Return "nke"
+            Return "Radio火打右下.Image"
         End Function
 
+        ' control Name (designer convention: the field name)
         Public Function nkf() As String
-            Return "nkf"
+            Return "Radio火打右下"
         End Function
 
+        ' form resource key (ComponentResourceManager.GetObject)
         Public Function nkg() As String
-            Return "nkg"
+            Return "Radio火打右上.Image"
         End Function
 
+        ' control Name (designer convention: the field name)
         Public Function nkh() As String
-            Return "nkh"
+            Return "Radio火打右上"
         End Function
 
+        ' form resource key (ComponentResourceManager.GetObject)
         Public Function nki() As String
-            Return "nki"
+            Return "Radio火打左上.Image"
         End Function
 
+        ' control Name (designer convention: the field name)
         Public Function nkj() As String
-            Return "nkj"
+            Return "Radio火打左上"
         End Function
 
+        ' control Name (designer convention: the field name)
         Public Function mmy() As String
-            Return "mmy"
+            Return "ShapeContainer4"
         End Function
 
+        ' control Name (designer convention: the field name)
         Public Function nkk() As String
-            Return "nkk"
+            Return "OvalShape3"
         End Function
 
+        ' control Name (designer convention: the field name)
         Public Function mcp() As String
-            Return "mcp"
+            Return "LineShape7"
         End Function
 
+        ' control Name (designer convention: the field name)
         Public Function mcq() As String
-            Return "mcq"
+            Return "LineShape6"
         End Function
 
+        ' control Name (designer convention: the field name)
         Public Function Д() As String
-            Return "Д"
+            Return "GroupBox5"
         End Function
 
         Public Function nkl() As String
             Return "nkl"
         End Function
 
+        ' control Name (designer convention: the field name)
         Public Function Ρ() As String
-            Return "Ρ"
+            Return "Label5"
         End Function
 
         Public Function nkm() As String
             Return "nkm"
         End Function
 
+        ' control Name (designer convention: the field name)
         Public Function Ы() As String
-            Return "Ы"
+            Return "Label4"
         End Function
 
         Public Function nkn() As String
             Return "nkn"
         End Function
 
+        ' control Name (designer convention: the field name)
         Public Function nko() As String
-            Return "nko"
+            Return "DiagonalYBox"
         End Function
 
+        ' control Name (designer convention: the field name)
         Public Function nkp() As String
-            Return "nkp"
+            Return "DiagonalXBox"
         End Function
 
+        ' control Name (designer convention: the field name)
         Public Function Р() As String
-            Return "Р"
+            Return "GroupBox3"
         End Function
 
+        ' form resource key (ComponentResourceManager.GetObject)
         Public Function nkq() As String
-            Return "nkq"
+            Return "Damper1LeftRadio.Image"
         End Function
 
+        ' control Name (designer convention: the field name)
         Public Function nkr() As String
-            Return "nkr"
+            Return "Damper1LeftRadio"
         End Function
 
+        ' form resource key (ComponentResourceManager.GetObject)
         Public Function nks() As String
-            Return "nks"
+            Return "Damper1BottomRadio.Image"
         End Function
 
+        ' control Name (designer convention: the field name)
         Public Function nkt() As String
-            Return "nkt"
+            Return "Damper1BottomRadio"
         End Function
 
+        ' form resource key (ComponentResourceManager.GetObject)
         Public Function nku() As String
-            Return "nku"
+            Return "Damper1TopRadio.Image"
         End Function
 
+        ' control Name (designer convention: the field name)
         Public Function nkv() As String
-            Return "nkv"
+            Return "Damper1TopRadio"
         End Function
 
+        ' form resource key (ComponentResourceManager.GetObject)
         Public Function nkw() As String
-            Return "nkw"
+            Return "Damper1RightRadio.Image"
         End Function
 
+        ' control Name (designer convention: the field name)
         Public Function nkx() As String
-            Return "nkx"
+            Return "Damper1RightRadio"
         End Function
 
+        ' form resource key (ComponentResourceManager.GetObject)
         Public Function nky() As String
-            Return "nky"
+            Return "Damper2LeftRadio.Image"
         End Function
 
+        ' control Name (designer convention: the field name)
         Public Function nkz() As String
-            Return "nkz"
+            Return "Damper2LeftRadio"
         End Function
 
+        ' form resource key (ComponentResourceManager.GetObject)
         Public Function nla() As String
-            Return "nla"
+            Return "Damper2BottomRadio.Image"
         End Function
 
+        ' control Name (designer convention: the field name)
         Public Function nlb() As String
-            Return "nlb"
+            Return "Damper2BottomRadio"
         End Function
 
+        ' form resource key (ComponentResourceManager.GetObject)
         Public Function nlc() As String
-            Return "nlc"
+            Return "Damper2TopRadio.Image"
         End Function
 
+        ' control Name (designer convention: the field name)
         Public Function nld() As String
-            Return "nld"
+            Return "Damper2TopRadio"
         End Function
 
+        ' form resource key (ComponentResourceManager.GetObject)
         Public Function qjj() As String
-            Return "qjj"
+            Return "Damper2RightRadio.Image"
         End Function
 
+        ' control Name (designer convention: the field name)
         Public Function nle() As String
-            Return "nle"
+            Return "Damper2RightRadio"
         End Function
 
+        ' control Name (designer convention: the field name)
         Public Function nlf() As String
-            Return "nlf"
+            Return "Button制震キャンセル"
         End Function
 
+        ' control Name (designer convention: the field name)
         Public Function nlg() As String
-            Return "nlg"
+            Return "DamperOkButton"
         End Function
 
+        ' control Name (designer convention: the field name)
         Public Function Э() As String
-            Return "Э"
+            Return "Label3"
         End Function
 
         Public Function nlh() As String
             Return "nlh"
         End Function
 
+        ' control Name (designer convention: the field name)
         Public Function В() As String
-            Return "В"
+            Return "Label2"
         End Function
 
         Public Function nli() As String
             Return "nli"
         End Function
 
+        ' control Name (designer convention: the field name)
         Public Function mik() As String
-            Return "mik"
+            Return "ShapeContainer3"
         End Function
 
+        ' control Name (designer convention: the field name)
         Public Function mcr() As String
-            Return "mcr"
+            Return "LineShape5"
         End Function
 
+        ' control Name (designer convention: the field name)
         Public Function nlk() As String
-            Return "nlk"
+            Return "OffsetBord"
         End Function
 
         Public Function njo() As String
@@ -8435,8 +8623,9 @@ Namespace StructuralCalc
             Return "ReportTitle"
         End Function
 
+        ' numeric format pattern for Format()
         Public Function ScoreFormat() As String
-            Return "ScoreFormat"
+            Return "0.00"
         End Function
 
         Public Function ResultHeading() As String
@@ -8819,8 +9008,9 @@ Namespace StructuralCalc
             Return "ims"
         End Function
 
+        ' PrintPreviewDialog's own ToolStrip, Controls(key)
         Public Function PreviewToolStripName() As String
-            Return "PreviewToolStripName"
+            Return "toolStrip1"
         End Function
 
         Public Function XAxisNotFoundPrefix() As String
@@ -9851,8 +10041,9 @@ Namespace StructuralCalc
             Return "qil"
         End Function
 
+        ' PrintPreviewDialog's own ToolStrip, Controls(key)
         Public Function ilr() As String
-            Return "ilr"
+            Return "toolStrip1"
         End Function
 
         Public Function jzg() As String
@@ -12459,8 +12650,9 @@ Namespace StructuralCalc
             Return "msg_orj"
         End Function
 
+        ' Control property read by CallByName
         Public Function 階番号プロパティ名() As String
-            Return "階番号プロパティ名"
+            Return "Tag"
         End Function
 
         Public Function 非木造割増１テキスト() As String
@@ -13303,8 +13495,9 @@ Namespace StructuralCalc
             Return "IniWork"
         End Function
 
+        ' Control property read by CallByName
         Public Function SenderKeyPropertyName() As String
-            Return "SenderKeyPropertyName"
+            Return "Tag"
         End Function
 
         Public Function UnsavedChangesMessage() As String
@@ -13347,8 +13540,9 @@ Namespace StructuralCalc
             Return "DefaultFormTitle"
         End Function
 
+        ' sample file name, same as the literal list in maincad.5
         Public Function SampleFileName4() As String
-            Return "SampleFileName4"
+            Return "田中様b棟"
         End Function
 
         Public Function SampleFileName5() As String
@@ -14183,8 +14377,9 @@ Namespace StructuralCalc
             Return "FontFamilyName"
         End Function
 
+        ' numeric format pattern for Format()
         Public Function RoomNumberFormat() As String
-            Return "RoomNumberFormat"
+            Return "0"
         End Function
 
         Public Function RoomNumberPrefix() As String
@@ -15143,8 +15338,9 @@ Namespace StructuralCalc
             Return "NoMatchingFoundationMessage"
         End Function
 
+        ' file name, same file as the literal in maincad.5
         Public Function RoomNameFileName() As String
-            Return "RoomNameFileName"
+            Return "室名一覧.csv"
         End Function
 
         Public Function JointCalcConfirmMessage() As String
@@ -15155,8 +15351,9 @@ Namespace StructuralCalc
             Return "StatusAxisView"
         End Function
 
+        ' SendKeys code
         Public Function TabKey() As String
-            Return "TabKey"
+            Return "{TAB}"
         End Function
 
         Public Function Gentenheirtsm() As String

@@ -509,10 +509,10 @@ Partial Public Class insatu
         g.DrawLine(HaniPen, SharedState.PLeft + 140, _currentY - 10, SharedState.PLeft + 140, _currentY)
 
         _currentY = _currentY + 2.5
-        ' And evaluates both sides, so Val(EhimeSyosiki.Item(482)) is read for every report type.
+        ' And evaluates both sides, so Val(EhimeSyosiki(482)) is read for every report type.
         ' The alternate label needs report type 4 and a value that Val reads as non-zero. For
         ' example, "2.5" qualifies, but "" or "abc" reads as 0 and does not.
-        If SharedState.HokokusyoBango = 4 And (Val(SharedState.EhimeSyosiki.Item(482)) <> 0) Then
+        If SharedState.HokokusyoBango = 4 And (Val(SharedState.EhimeSyosiki(482)) <> 0) Then
             _currentText = Messages.kea
         Else
             _currentText = Messages.keb
@@ -542,8 +542,8 @@ Partial Public Class insatu
         End If
         ' This must stay the same test as at 446, so that the label and its value text always come
         ' from the same case.
-        If SharedState.HokokusyoBango = 4 And (Val(SharedState.EhimeSyosiki.Item(482)) <> 0) Then
-            _currentText = _currentText & SharedState.EhimeSyosiki(11) & Messages.kec & SharedState.EhimeSyosiki.Item(482) & Messages.ked
+        If SharedState.HokokusyoBango = 4 And (Val(SharedState.EhimeSyosiki(482)) <> 0) Then
+            _currentText = _currentText & SharedState.EhimeSyosiki(11) & Messages.kec & SharedState.EhimeSyosiki(482) & Messages.ked
             printPosisionX = SharedState.PLeft + 27
             printPosisionY = _currentY - sizeF1.Height / 2
             g.DrawString(_currentText, PrintFont, Brushes.Black, printPosisionX, printPosisionY)
@@ -775,7 +775,7 @@ Partial Public Class insatu
         ' The text from item 480 is printed only when item 107 equals Messages.hnq. Otherwise only
         ' the mark is drawn and the rest of the cell stays blank.
         If SharedState.EhimeSyosiki(107) = Messages.hnq Then
-            _currentText = SharedState.EhimeSyosiki.Item(480)
+            _currentText = SharedState.EhimeSyosiki(480)
             printPosisionX = SharedState.PLeft + 142
             printPosisionY = _currentY - sizeF1.Height / 2
             g.DrawString(_currentText, PrintFont, Brushes.Black, printPosisionX, printPosisionY)
@@ -1002,7 +1002,7 @@ Partial Public Class insatu
         g.DrawString(_currentText, PrintFont, Brushes.Black, printPosisionX, printPosisionY)
         ' Item 481 follows the same rule and is shown only when item 108 equals Messages.hnq.
         If SharedState.EhimeSyosiki(108) = Messages.hnq Then
-            _currentText = SharedState.EhimeSyosiki.Item(481)
+            _currentText = SharedState.EhimeSyosiki(481)
             printPosisionX = SharedState.PLeft + 142
             printPosisionY = _currentY - sizeF1.Height / 2
             g.DrawString(_currentText, PrintFont, Brushes.Black, printPosisionX, printPosisionY)

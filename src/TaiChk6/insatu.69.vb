@@ -12,7 +12,7 @@ Partial Public Class insatu
         brush = New SolidBrush(ColorTranslator.FromOle(RGB(0, 0, 0)))
 
         fontSize = 9
-        fnt = New Font(InsatuFont, fontSize, FontStyle.Regular)
+        fnt = New Font(SharedState.InsatuFont, fontSize, FontStyle.Regular)
 
         '書き込み開始位置
         Dim x As Single
@@ -57,7 +57,7 @@ Partial Public Class insatu
 
         fontSize = 8
 
-        If InsatuFont = フォント厚 Then
+        If SharedState.InsatuFont = フォント厚 Then
             fnt = New Font(フォント明朝体, fontSize, FontStyle.Regular)
         Else
             fnt = New Font(フォント教科書体, fontSize, FontStyle.Regular)
@@ -68,7 +68,7 @@ Partial Public Class insatu
 
         gr.DrawString(_currentText, fnt, Brushes.Black, x, y)
 
-        fnt = New Font(InsatuFont, fontSize, FontStyle.Regular)
+        fnt = New Font(SharedState.InsatuFont, fontSize, FontStyle.Regular)
 
         '診断書式のデータ表示選択に応じて文章追加
         If SindanNaiyoChk = 0 Then
@@ -149,7 +149,7 @@ Partial Public Class insatu
 
         '-------------ページコマンドPrint-----------
         fontSize = 10.5
-        fnt = New Font(InsatuFont, fontSize, FontStyle.Regular)
+        fnt = New Font(SharedState.InsatuFont, fontSize, FontStyle.Regular)
 
         If Checkページ印刷.Checked = True Then
 
@@ -226,7 +226,7 @@ Partial Public Class insatu
         brush = New SolidBrush(ColorTranslator.FromOle(RGB(0, 0, 0)))
 
         fontSize = 9
-        fnt = New Font(InsatuFont, fontSize, FontStyle.Regular)
+        fnt = New Font(SharedState.InsatuFont, fontSize, FontStyle.Regular)
 
         '書き込み開始位置
         Dim corners() As Point
@@ -261,7 +261,7 @@ Partial Public Class insatu
             '水平線To罫線1
             gr.DrawLine(pen, PLeft, _currentY, PLeft + 180, _currentY)
             fontSize = 12 'WA_文字サイズ設定
-            fnt = New Font(InsatuFont, fontSize, FontStyle.Regular) 'WA_フォント設定
+            fnt = New Font(SharedState.InsatuFont, fontSize, FontStyle.Regular) 'WA_フォント設定
 
             If _sectionIndex = 1 Then
                 _currentText = 節診_断住
@@ -296,7 +296,7 @@ Partial Public Class insatu
             gr.FillRectangle(brush, rect(1), rect(2), rect(3), rect(4))
             gr.DrawLine(pen, PLeft, _currentY, PLeft + 180, _currentY)
             fontSize = 16
-            fnt = New Font(InsatuFont, fontSize, FontStyle.Regular) 'WA_フォント設定
+            fnt = New Font(SharedState.InsatuFont, fontSize, FontStyle.Regular) 'WA_フォント設定
 
             If _sectionIndex = 1 Then
                 _currentText = 節診_断住屋
@@ -336,7 +336,7 @@ Partial Public Class insatu
         Next
 
         fontSize = 9
-        fnt = New Font(InsatuFont, fontSize, FontStyle.Regular)
+        fnt = New Font(SharedState.InsatuFont, fontSize, FontStyle.Regular)
         ' The method note sits 3 mm below the box, vertically centred there, and right-aligned to
         ' PLeft + 165.
         _currentY += 3
@@ -347,7 +347,7 @@ Partial Public Class insatu
         gr.DrawString(_currentText, fnt, Brushes.Black, x, y)
 
         fontSize = 9
-        fnt = New Font(InsatuFont, fontSize, FontStyle.Regular)
+        fnt = New Font(SharedState.InsatuFont, fontSize, FontStyle.Regular)
 
         pen.Width = 0.2 '細い線
         ' Follows the same left-offset rule: offset 3 gives 303, and anything above 5 gives 300.

@@ -70,7 +70,7 @@ Err1:
         End If
 Err2:
     End Sub
-    Private Sub RefreshFormData()
+    Private Sub 出力テキストセット()
         Dim muki As Integer
         Dim change_fat3 As Integer
 

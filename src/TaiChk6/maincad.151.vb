@@ -114,11 +114,11 @@ Partial Public Class maincad
 
         ' These steps run in this fixed order, with _isCalculating set to True for the whole
         ' chain.
-        Call CADデータの変更()
+        Call qdm()
         Call ProcessCadData()
         Call CheckAndReport()
-        Call 診断値代入処理()
-        Call 評点再計算()
+        Call pxd()
+        Call pxk()
 
         _isCalculating = False
         System.Windows.Forms.Cursor.Current = System.Windows.Forms.Cursors.Default

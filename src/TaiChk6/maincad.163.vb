@@ -407,10 +407,10 @@ Partial Public Class maincad
             ' line data, processes the CAD data, updates the wall summary and redraws, in that
             ' order.
             _isCalculating = True
-            RefreshLineData()
+            qdm()
             ProcessCadData()
-            UpdateWallSummary()
-            RedrawCad()
+            評点算定1()
+            GamenSaihyoji()
             _isCalculating = False
             Cursor.Current = Cursors.Default
         End If

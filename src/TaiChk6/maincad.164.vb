@@ -120,7 +120,7 @@ Partial Public Class maincad
 
 		' _isCalculating is True only while the four steps below run.
 		_isCalculating = True
-		Call 入力チェック用総面積()		'ADD 2020/02/19
+		Call 緒凝床面積()		'ADD 2020/02/19
 		Call ProcessCadData()		'ADD 2020/02/19
 		Call UpdateFloorExtents()
 		Call UpdateWallExtents()

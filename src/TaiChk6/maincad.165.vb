@@ -87,7 +87,7 @@ Partial Public Class maincad
         _isCalculating = True
         ' The label value is stored whether or not the box is checked.
         SharedState.WWWRekaTeigen = Val(Label劣化計算値.Text)
-        B_6___計算書作成()
+        pxk()
         _isCalculating = False
         System.Windows.Forms.Cursor.Current = Cursors.Default
     End Sub

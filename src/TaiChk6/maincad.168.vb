@@ -725,7 +725,7 @@ Namespace TaiChk6
                 ' the table after removal.
                 RemoveOverlappingLine()
                 Call GamenSaihyoji()
-                UpdateWallDisplay()
+                pxk()
 
                 ToolStrip戻る.Enabled = True
                 戻るToolStripMenuItem.Enabled = True

@@ -427,7 +427,7 @@ NO_KABESETTI:
         Call 評点算定1()
         Call UpdateAreaInputs()
         ProgressBar進捗.Value = 30
-        Call 基礎仕様全考慮式()
+        Call ComputeWallAmounts()
         ProgressBar進捗.Value = 40
         ProgressBar進捗.Value = 80
         Call ComputeWallRatios()

@@ -1045,11 +1045,11 @@ IkinaiPass3:
             ' _isCalculating is set for the duration of the five dependent reruns and cleared
             ' after them.
             _isCalculating = True
-            RecalculateRequiredWalls()
+            CalculateShearCapacity()
             ProcessCadData()
             CheckAndReport()
-            UpdateWallQuantityDisplay()
-            UpdateJudgementDisplay()
+            ComputeWallAmounts()
+            ComputeSeismicJudgements()
             _isCalculating = False
         End If
     End Sub

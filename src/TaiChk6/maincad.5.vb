@@ -882,6 +882,7 @@ Partial Public Class maincad
         '表示倍率・元画面
         scaleFactor = 0.033
         FileNew()
+        Text = Messages.lvb()
         AxisDisplay = 4 '軸組グリッドの表示フラグをONに
 
         TabControl1.Focus()

@@ -1,0 +1,236 @@
+Imports StructuralCalc
+
+Namespace TaiChk6
+Partial Public Class maincad
+    Inherits Form
+
+    ''' <summary>
+    ''' Floor side of the diagnosis: floor areas, extents, required strength and centres of mass.
+    ''' </summary>
+    Private Sub pxd()
+        Call 緒凝床面積()
+        If SharedState.TairyokuKeisan = 1 Or SharedState.TairyokuKeisan = 11 Then
+            Call ComputeCenterOfMass()
+        End If
+    End Sub
+
+    ''' <summary>
+    ''' Wall side of the diagnosis: wall tables and totals, then the judgement.
+    ''' </summary>
+    Private Sub pxk()
+        Call ComputeWallAmounts()
+        Call CheckRequiredWallLines()
+    End Sub
+
+    ''' <summary>
+    ''' The whole score calculation: floors first, then walls and judgement.
+    ''' </summary>
+    Private Sub 評点算定1()
+        Call pxd()
+        Call pxk()
+    End Sub
+
+    ''' <summary>
+    ''' Rebuilds the per-floor wall tables from CadData. The collectors add to the counters and
+    ''' running sums, so they are cleared here first.
+    ''' </summary>
+    Private Sub ComputeWallAmounts()
+        Dim i As Integer
+        For i = 0 To 3
+            SharedState.KabeMaisuDataX(i) = 0
+            SharedState.KabeMaisuDataY(i) = 0
+            SharedState.SumHasiraRyoX(i) = 0
+            SharedState.SumHasiraRyoY(i) = 0
+            SharedState.SumHasiraRyoXK(i) = 0
+            SharedState.SumHasiraRyoYK(i) = 0
+            SharedState.SumKabeRyoX(i) = 0
+            SharedState.SumKabeRyoY(i) = 0
+            SharedState.SumKabeRyoXK(i) = 0
+            SharedState.SumKabeRyoYK(i) = 0
+            SharedState.GosinX(i) = 0
+            SharedState.GosinY(i) = 0
+            SharedState.GosinXK(i) = 0
+            SharedState.GosinYK(i) = 0
+            _cornerItems(i) = 0
+            _edgeItems(i) = 0
+            _shadowItems(i) = 0
+            _highlightItems(i) = 0
+            _iconSlots(i) = 0
+            _badgeSlots(i) = 0
+            _markerSlots(i) = 0
+            _overlaySlots(i) = 0
+        Next i
+        If SharedState.LineCount = 0 Then Exit Sub
+        Call CollectWallLoads()
+        Call CalculateWallLoads()
+        Call CalculateWallResults()
+    End Sub
+
+    ''' <summary>
+    ''' Compares the wall amounts with the required strength: wall ratios for TaiShindan 1, the
+    ''' seismic judgements otherwise.
+    ''' </summary>
+    Private Sub CheckRequiredWallLines()
+        If SharedState.LineCount = 0 Then Exit Sub
+        If SharedState.TaiShindan = 1 Then
+            Call EvaluateWallRatios()
+        Else
+            Call ComputeSeismicJudgements()
+        End If
+    End Sub
+
+    ''' <summary>
+    ''' Sums the floor areas of each storey from the drawn floor shapes: four-line groups (type 2
+    ''' or 21) by their bounding box, three-line groups (type 5 or 51) as triangles. Types 21 and
+    ''' 51 are the attic storage shapes. Areas are kept in hundredths of a square metre, as
+    ''' CalculateShearCapacity expects, and moments in square metres times metres.
+    ''' </summary>
+    Private Sub 緒凝床面積()
+        Dim i, j, f, n As Integer
+        Dim x(3), y(3) As Double
+        Dim area, cx, cy As Double
+        Dim kind As Integer
+
+        For f = 0 To 3
+            SharedState.SumYukaMenseki(f) = 0
+            SharedState.SumKoyauraMenseki(f) = 0
+            SharedState.KoyauraMenseki(f) = 0
+            SharedState.SumNX(f) = 0
+            SharedState.SumNY(f) = 0
+            SharedState.YukaMaisu(f) = 0
+        Next f
+
+        For j = 1 To SharedState.Kaku4Count + SharedState.Kaku3Count
+            For kind = 0 To 3
+                n = 0
+                f = 0
+                For i = 1 To SharedState.LineCount
+                    If SharedState.CadData(i, 0) = Choose(kind + 1, 2, 21, 5, 51) And SharedState.CadData(i, 9) = j And n <= 3 Then
+                        x(n) = Val(SharedState.CadData(i, 1))
+                        y(n) = Val(SharedState.CadData(i, 2))
+                        f = Val(SharedState.CadData(i, 8))
+                        n = n + 1
+                    End If
+                Next i
+                If f < 1 Or f > 3 Then Continue For
+                area = 0
+                If kind < 2 And n = 4 Then
+                    Dim minX As Double = Math.Min(Math.Min(x(0), x(1)), Math.Min(x(2), x(3)))
+                    Dim maxX As Double = Math.Max(Math.Max(x(0), x(1)), Math.Max(x(2), x(3)))
+                    Dim minY As Double = Math.Min(Math.Min(y(0), y(1)), Math.Min(y(2), y(3)))
+                    Dim maxY As Double = Math.Max(Math.Max(y(0), y(1)), Math.Max(y(2), y(3)))
+                    area = (maxX - minX) * (maxY - minY) / 1000000
+                    cx = (minX + maxX) / 2000
+                    cy = (minY + maxY) / 2000
+                    If area > 0 Then Call AddFloorRow(f, maxX - minX, maxY - minY, area, 2)
+                ElseIf kind >= 2 And n = 3 Then
+                    area = Math.Abs((x(1) - x(0)) * (y(2) - y(0)) - (x(2) - x(0)) * (y(1) - y(0))) / 2000000
+                    cx = (x(0) + x(1) + x(2)) / 3000
+                    cy = (y(0) + y(1) + y(2)) / 3000
+                    If area > 0 Then Call AddFloorRow(f, Math.Max(Math.Max(x(0), x(1)), x(2)) - Math.Min(Math.Min(x(0), x(1)), x(2)), Math.Max(Math.Max(y(0), y(1)), y(2)) - Math.Min(Math.Min(y(0), y(1)), y(2)), area, 3)
+                End If
+                If area <= 0 Then Continue For
+                If kind = 1 Or kind = 3 Then
+                    SharedState.SumKoyauraMenseki(f) = SharedState.SumKoyauraMenseki(f) + area
+                    SharedState.KoyauraMenseki(f) = SharedState.KoyauraMenseki(f) + area
+                Else
+                    SharedState.SumYukaMenseki(f) = SharedState.SumYukaMenseki(f) + area * 100
+                    SharedState.SumNX(f) = SharedState.SumNX(f) + area * cx
+                    SharedState.SumNY(f) = SharedState.SumNY(f) + area * cy
+                End If
+            Next kind
+        Next j
+
+        Call UpdateFloorExtents()
+        Call UpdateWallExtents()
+        ' Converts the areas to square metres and sets the required strength of each storey.
+        Call ComputeFloorCenters()
+    End Sub
+
+    ''' <summary>
+    ''' Adds one row to the floor table of storey f: widths in mm, area in square metres, shape 2
+    ''' for a rectangle and 3 for a triangle. Columns not measured hold 99999999.
+    ''' </summary>
+    Private Sub AddFloorRow(ByVal f As Integer, ByVal wx As Double, ByVal wy As Double, ByVal area As Double, ByVal shape As Integer)
+        Dim r As Integer
+        If SharedState.YukaMaisu(f) >= 100 Then Exit Sub
+        SharedState.YukaMaisu(f) = SharedState.YukaMaisu(f) + 1
+        r = SharedState.YukaMaisu(f)
+        Select Case f
+            Case 1
+                SharedState.YukaSyuturyokuData1(r, 0) = wx : SharedState.YukaSyuturyokuData1(r, 1) = wy
+                SharedState.YukaSyuturyokuData1(r, 2) = 99999999 : SharedState.YukaSyuturyokuData1(r, 3) = 99999999
+                SharedState.YukaSyuturyokuData1(r, 4) = Fix(area * 100 + 0.9) / 100 : SharedState.YukaSyuturyokuData1(r, 5) = shape
+                SharedState.YukaSyuturyokuData1(r, 6) = 99999999 : SharedState.YukaSyuturyokuData1(r, 7) = 99999999
+                SharedState.YukaSyuturyokuData1(r, 8) = "" : SharedState.YukaSyuturyokuData1(r, 9) = 0
+            Case 2
+                SharedState.YukaSyuturyokuData2(r, 0) = wx : SharedState.YukaSyuturyokuData2(r, 1) = wy
+                SharedState.YukaSyuturyokuData2(r, 2) = 99999999 : SharedState.YukaSyuturyokuData2(r, 3) = 99999999
+                SharedState.YukaSyuturyokuData2(r, 4) = Fix(area * 100 + 0.9) / 100 : SharedState.YukaSyuturyokuData2(r, 5) = shape
+                SharedState.YukaSyuturyokuData2(r, 6) = 99999999 : SharedState.YukaSyuturyokuData2(r, 7) = 99999999
+                SharedState.YukaSyuturyokuData2(r, 8) = "" : SharedState.YukaSyuturyokuData2(r, 9) = 0
+            Case 3
+                SharedState.YukaSyuturyokuData3(r, 0) = wx : SharedState.YukaSyuturyokuData3(r, 1) = wy
+                SharedState.YukaSyuturyokuData3(r, 2) = 99999999 : SharedState.YukaSyuturyokuData3(r, 3) = 99999999
+                SharedState.YukaSyuturyokuData3(r, 4) = Fix(area * 100 + 0.9) / 100 : SharedState.YukaSyuturyokuData3(r, 5) = shape
+                SharedState.YukaSyuturyokuData3(r, 6) = 99999999 : SharedState.YukaSyuturyokuData3(r, 7) = 99999999
+                SharedState.YukaSyuturyokuData3(r, 8) = "" : SharedState.YukaSyuturyokuData3(r, 9) = 0
+        End Select
+    End Sub
+
+    ''' <summary>
+    ''' Sets MaxWidthX1/X2 and MaxWidthY1/Y2 of each storey to the smallest and largest
+    ''' coordinates of its floor shapes (types 2, 21, 5 and 51). A storey with none gets 0.
+    ''' </summary>
+    Private Sub UpdateFloorExtents()
+        Dim i, f As Integer
+        For f = 0 To 3
+            SharedState.MaxWidthX1(f) = 0
+            SharedState.MaxWidthX2(f) = 0
+            SharedState.MaxWidthY1(f) = 0
+            SharedState.MaxWidthY2(f) = 0
+        Next f
+        For i = 1 To SharedState.LineCount
+            Select Case SharedState.CadData(i, 0)
+                Case 2, 21, 5, 51
+                    Call WidenExtents(Val(SharedState.CadData(i, 8)), i)
+            End Select
+        Next i
+    End Sub
+
+    ''' <summary>
+    ''' Widens each storey's extents to take in its wall lines (type 4), so a storey drawn with
+    ''' walls but no floor shape still has extents.
+    ''' </summary>
+    Private Sub UpdateWallExtents()
+        Dim i As Integer
+        For i = 1 To SharedState.LineCount
+            If SharedState.CadData(i, 0) = 4 Then
+                Call WidenExtents(Val(SharedState.CadData(i, 8)), i)
+            End If
+        Next i
+    End Sub
+
+    Private Sub WidenExtents(ByVal f As Integer, ByVal row As Integer)
+        Dim k As Integer
+        Dim px, py As Double
+        If f < 1 Or f > 3 Then Exit Sub
+        For k = 0 To 1
+            px = Val(SharedState.CadData(row, 1 + k * 2))
+            py = Val(SharedState.CadData(row, 2 + k * 2))
+            If SharedState.MaxWidthX1(f) = 0 And SharedState.MaxWidthX2(f) = 0 And SharedState.MaxWidthY1(f) = 0 And SharedState.MaxWidthY2(f) = 0 Then
+                SharedState.MaxWidthX1(f) = px
+                SharedState.MaxWidthX2(f) = px
+                SharedState.MaxWidthY1(f) = py
+                SharedState.MaxWidthY2(f) = py
+            Else
+                If px < SharedState.MaxWidthX1(f) Then SharedState.MaxWidthX1(f) = px
+                If px > SharedState.MaxWidthX2(f) Then SharedState.MaxWidthX2(f) = px
+                If py < SharedState.MaxWidthY1(f) Then SharedState.MaxWidthY1(f) = py
+                If py > SharedState.MaxWidthY2(f) Then SharedState.MaxWidthY2(f) = py
+            End If
+        Next k
+    End Sub
+
+End Class
+End Namespace
