@@ -2167,6 +2167,10 @@ Namespace StructuralCalc
             Return "ªΣ"
         End Function
 
+        Public Function ªς() As String
+            Return "ªς"
+        End Function
+
         Public Function ªэ() As String
             Return "ªэ"
         End Function
@@ -10144,6 +10148,10 @@ Namespace StructuralCalc
 
         Public Function kbn() As String
             Return "kbn"
+        End Function
+
+        Public Function ªµ() As String
+            Return "ªµ"
         End Function
 
         Public Function kbo() As String

@@ -51,7 +51,7 @@ Partial Public Class SankozuSansyo
     ''' <summary>
     ''' Only tabs 0, 1, 2 and 4 have a panel to focus. Tabs 3 and 5 leave focus unchanged.
     ''' </summary>
-    Private Sub SelectPanelForTab(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub SelectPanelForTab(ByVal sender As Object, ByVal e As System.EventArgs) Handles TabControl1.SelectedIndexChanged
         If TabControl1.SelectedIndex = 0 Then
             Panel1.Select()
         ElseIf TabControl1.SelectedIndex = 1 Then

@@ -117,7 +117,7 @@ Partial Public Class SankozuSansyo
         End Select
     End Sub
 
-    Private Sub ApplicationNameBArrowNav(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs)
+    Private Sub ApplicationNameBArrowNav(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles Text調査申込名称.KeyDown
         Select Case e.KeyCode
             Case Keys.Up
                 Text調査申込電話.Focus()
@@ -154,7 +154,7 @@ Partial Public Class SankozuSansyo
         End Select
     End Sub
 
-    Private Sub ApplicationAddressArrowNav(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs)
+    Private Sub ApplicationAddressArrowNav(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles Text調査申込所在地.KeyDown
         Select Case e.KeyCode
             Case Keys.Up
                 Text調査申込名称.Focus()
@@ -219,7 +219,7 @@ Partial Public Class SankozuSansyo
         End If
     End Sub
 
-    Private Sub FocusAddressOnEnter(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs)
+    Private Sub FocusAddressOnEnter(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles Text調査申込名称.KeyPress
         If e.KeyChar = ChrW(Keys.Enter) Then
             Text調査申込住所.Focus()
             e.Handled = True
@@ -233,7 +233,7 @@ Partial Public Class SankozuSansyo
         End If
     End Sub
 
-    Private Sub FocusPostalCodeOnEnter(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs)
+    Private Sub FocusPostalCodeOnEnter(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles Text調査申込所在地.KeyPress
         If e.KeyChar = ChrW(Keys.Enter) Then
             Text調査申込郵番.Focus()
             e.Handled = True

@@ -2528,7 +2528,7 @@ Hituyo2_1:
                         Exit Sub
                     End If
                 Else
-                    DrawRequiredStrengthPage2(e.Graphics)
+                    DrawRequiredStrengthPage(e.Graphics)
                     SubStepIndex = 2
                     e.HasMorePages = True
                     Exit Sub

@@ -73,5 +73,16 @@ Partial Public Class AttributeEditForm
         Return "kome34"
     End Function
 
+    ' Owner-draw for the room-name list: each entry's text in the item's bounds.
+    Private Sub Combo部屋名_DrawItem(ByVal sender As Object, ByVal e As System.Windows.Forms.DrawItemEventArgs)
+        e.DrawBackground()
+        If e.Index > -1 Then
+            Using textBrush As New SolidBrush(e.ForeColor)
+                e.Graphics.DrawString(Combo部屋名.Items(e.Index).ToString(), e.Font, textBrush, e.Bounds.X, e.Bounds.Y)
+            End Using
+        End If
+        e.DrawFocusRectangle()
+    End Sub
+
 End Class
 End Namespace

@@ -108,6 +108,10 @@ Partial Public Class SankozuSansyo
         Return "max"
     End Function
 
+    Private Function may() As String
+        Return "may"
+    End Function
+
     Private Function maz() As String
         Return "maz"
     End Function

@@ -4,7 +4,7 @@ Namespace TaiChk6
 Partial Public Class SankozuSansyo
     Inherits System.Windows.Forms.Form
 
-    Private Sub RefreshResults(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub RefreshResults(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Radio１階.CheckedChanged, Radio２階.CheckedChanged, Radio３階.CheckedChanged
         ' Reset all three first so only the selected floor keeps the Popup style.
         Radio１階.FlatStyle = Windows.Forms.FlatStyle.Standard
         Radio２階.FlatStyle = Windows.Forms.FlatStyle.Standard

@@ -79,7 +79,7 @@ Partial Public Class SankozuSansyo
     ''' RadioFireBrace22 as the forced default. It has no Handles clause, so it runs only for
     ''' controls attached to it with AddHandler.
     ''' </summary>
-    Private Sub ApplyBraceRadioState(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub ApplyBraceRadioState(ByVal sender As Object, ByVal e As System.EventArgs) Handles RadioFireBrace13.CheckedChanged, RadioFireBrace12.CheckedChanged, RadioFireBrace11.CheckedChanged
         StructuralCalc.SharedState.HozonCHK = True
         If RadioFireBrace11.Checked = True Then
             GroupBox34.Enabled = True
@@ -95,7 +95,7 @@ Partial Public Class SankozuSansyo
     ''' There is no Handles clause, so this runs only where it is attached with AddHandler. If
     ''' neither RadioAtrium1 nor RadioAtrium2 is checked, only the unsaved flag changes.
     ''' </summary>
-    Private Sub ToggleAtriumInputs(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub ToggleAtriumInputs(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles RadioAtrium2.CheckedChanged, RadioAtrium1.CheckedChanged
         StructuralCalc.SharedState.HozonCHK = True
         ' Label89 to Label92 are switched together with the two boxes, so their captions show the
         ' same enabled state as the inputs.
@@ -125,7 +125,7 @@ Partial Public Class SankozuSansyo
     ''' RadioInterviewBrace2 and RadioInterviewBrace3 lead to the same result: Text聞取筋１ and Text聞取筋２
     ''' are emptied and disabled.
     ''' </summary>
-    Private Sub ToggleHearingReinforcementInputs(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub ToggleHearingReinforcementInputs(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles RadioInterviewBrace3.CheckedChanged, RadioInterviewBrace2.CheckedChanged, RadioInterviewBrace1.CheckedChanged
         StructuralCalc.SharedState.HozonCHK = True
         If RadioInterviewBrace1.Checked = True Then
             Text聞取筋１.Enabled = True
@@ -167,7 +167,7 @@ Partial Public Class SankozuSansyo
     ''' checkbox has only two states, so the Else branch covers every untick, unlike the radio
     ''' handlers that leave the state alone when nothing is selected.
     ''' </summary>
-    Private Sub ToggleHearingOtherInput(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub ToggleHearingOtherInput(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles CheckInterviewOther7.CheckedChanged
         StructuralCalc.SharedState.HozonCHK = True
         If CheckInterviewOther7.Checked = True Then
             Text聞取他.Enabled = True
@@ -584,7 +584,7 @@ Partial Public Class SankozuSansyo
     ''' Unlike its neighbors, this has no Handles clause, so it runs only where it is attached with
     ''' AddHandler. Without that, ticking Check老朽内存５０ leaves Check老朽内存５１ to ５３ as they are.
     ''' </summary>
-    Private Sub ToggleOldInteriorChecks50(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub ToggleOldInteriorChecks50(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Check老朽内存５０.CheckedChanged
         StructuralCalc.SharedState.HozonCHK = True
         If Check老朽内存５０.Checked = True Then
             Check老朽内存５１.Enabled = True

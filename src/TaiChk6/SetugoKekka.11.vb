@@ -349,7 +349,7 @@ Partial Public Class SetugoKekka
                 ElseIf My.Forms.maincad.デフォルトToolStripMenuItem.Checked = True Then
                     J1 = SetugoKekka1(cd + 1, 1)
                 Else
-                    Select Case XAxisLabel
+                    Select Case SharedState.XAxisLabel
                         Case 0
                             J1 = SetugoKekka1(cd + 1, 1)
                         Case 3
@@ -402,7 +402,7 @@ Partial Public Class SetugoKekka
             ElseIf My.Forms.maincad.デフォルトToolStripMenuItem.Checked = True Then
                 J1 = SetugoKekka1(1, kd + 1)
             Else
-                Select Case YAxisLabel
+                Select Case SharedState.YAxisLabel
                     Case 0
                         J1 = SetugoKekka1(1, kd + 1)
                     Case 3

@@ -43,11 +43,11 @@ Partial Public Class insatu
         'プレビューウィンドウ「印刷（Ｐ）」ボタンを使用禁止_2010.5.6　終わり
         ' ==============================================================================
 
-        If InsatuFont = "ＭＳ ゴシック" Or InsatuFont = "ＭＳ Ｐゴシック" Then
+        If SharedState.InsatuFont = "ＭＳ ゴシック" Or SharedState.InsatuFont = "ＭＳ Ｐゴシック" Then
         Else
             ' Any font other than the two Gothic faces is replaced, and the replacement is also
             ' written back into the saved settings at index 67.
-            InsatuFont = "ＭＳ Ｐゴシック"
+            SharedState.InsatuFont = "ＭＳ Ｐゴシック"
             KankyoSettei(67) = "ＭＳ Ｐゴシック"
         End If
 

@@ -10,7 +10,7 @@ Partial Public Class insatu
 	'印刷関連
 
 
-	Private Sub PrintPageDecorations(ByVal g As Graphics)
+	Private Sub DrawDamperPage(ByVal g As Graphics)
 		
 		'印刷１
 		

@@ -14,7 +14,7 @@ Partial Public Class insatu
     ''' every table the index-3 row comes first and the index-1 row last. _currentY, _startY and
     ''' _bottomOffset are fields, so their final values remain after return.
     ''' </summary>
-    Private Sub DrawSheet8(aa As Graphics)
+    Private Sub DrawRequiredStrengthPage(aa As Graphics)
 
         Dim g As Graphics = aa
 

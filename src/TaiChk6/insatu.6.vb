@@ -4,7 +4,7 @@ Namespace TaiChk6
 Partial Public Class insatu
     Inherits Form
 
-    Private Sub DrawPageHeaderFooter(ByVal g As Graphics)
+    Private Sub DrawJointPlanPage(ByVal g As Graphics)
         ' グラフオブジェクトを作成
         Dim printFont As Font
         Dim fontSize As Single

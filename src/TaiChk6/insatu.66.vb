@@ -11,7 +11,7 @@ Partial Public Class insatu
         Dim csize As Single = 9
         Dim vstr As String = ""
 
-        bFont = New Font(InsatuFont, csize, FontStyle.Regular)
+        bFont = New Font(SharedState.InsatuFont, csize, FontStyle.Regular)
 
         Dim sf As New StringFormat()
         Dim S101 As SizeF
@@ -52,7 +52,7 @@ Partial Public Class insatu
 
         csize = 8
 
-        If InsatuFont = Messages.kjqk_honbun() Then
+        If SharedState.InsatuFont = Messages.kjqk_honbun() Then
             bFont = New Font(Messages.kjtw_mincho(), csize, FontStyle.Regular)
         Else
             bFont = New Font(Messages.kjtw_gothic(), csize, FontStyle.Regular)
@@ -63,7 +63,7 @@ Partial Public Class insatu
         PYY = PTop - 10
         aaes.DrawString(_currentText, bFont, Brushes.Black, PXX, PYY)
 
-        bFont = New Font(InsatuFont, csize, FontStyle.Regular)
+        bFont = New Font(SharedState.InsatuFont, csize, FontStyle.Regular)
 
         ' Any other SindanNaiyoChk value leaves _currentText as the version line, which is then
         ' drawn a second time here.
@@ -142,7 +142,7 @@ Partial Public Class insatu
         End If
 
         csize = 10.5
-        bFont = New Font(InsatuFont, csize, FontStyle.Regular)
+        bFont = New Font(SharedState.InsatuFont, csize, FontStyle.Regular)
 
         If Checkページ印刷.Checked = True Then
             ' The jump to the plan-sheet number is taken only when it exceeds _pageNumber, so
@@ -217,7 +217,7 @@ Partial Public Class insatu
         Dim p1 As New Pen(ColorTranslator.FromOle(RGB(0, 0, 0)))
 
         csize = 9
-        bFont = New Font(InsatuFont, csize, FontStyle.Regular)
+        bFont = New Font(SharedState.InsatuFont, csize, FontStyle.Regular)
 
         Dim Line1 As Single
         Dim Line2 As Single
@@ -240,7 +240,7 @@ Partial Public Class insatu
             _startY = _currentY
             aaet.DrawLine(p1, PLeft, _currentY, PLeft + 180, _currentY)
             csize = 12
-            bFont = New Font(InsatuFont, csize, FontStyle.Regular)
+            bFont = New Font(SharedState.InsatuFont, csize, FontStyle.Regular)
 
             ' A _sectionIndex outside 1 to 3 keeps whatever _currentText held last.
             If _sectionIndex = 1 Then
@@ -283,7 +283,7 @@ Partial Public Class insatu
             aaet.DrawLine(p1, PLeft, _currentY, PLeft + 180, _currentY)
 
             csize = 16
-            bFont = New Font(InsatuFont, csize, FontStyle.Regular)
+            bFont = New Font(SharedState.InsatuFont, csize, FontStyle.Regular)
             If _sectionIndex = 1 Then
                 _currentText = Messages.kjtt_kentikutan_syakutan()
             End If
@@ -326,7 +326,7 @@ Partial Public Class insatu
 
         csize = 9
 
-        bFont = New Font(InsatuFont, csize, FontStyle.Regular)
+        bFont = New Font(SharedState.InsatuFont, csize, FontStyle.Regular)
         ' The added-criteria label is drawn for every section, with its right edge at PLeft+165
         ' and its centre 3 mm below the band.
         _currentY = _currentY + 3
@@ -338,7 +338,7 @@ Partial Public Class insatu
         aaet.DrawString(_currentText, bFont, Brushes.Black, Line1, Line2)
 
         csize = 9
-        bFont = New Font(InsatuFont, csize, FontStyle.Regular)
+        bFont = New Font(SharedState.InsatuFont, csize, FontStyle.Regular)
         p1.Width = 0.2
 
         If _layoutMode = 1 Then

@@ -11,7 +11,7 @@ Partial Public Class insatu
     ''' Draws one page's header lines, the grey sample watermark and, if enabled, the page or
     ''' drawing number. All coordinates are in millimetres.
     ''' </summary>
-    Private Sub All印刷(ByVal g As Graphics)
+    Private Sub DrawFoundationPlanPage(ByVal g As Graphics)
         Dim myPen As New Drawing.Pen(ColorTranslator.FromOle(RGB(0, 0, 0)))
         Dim mySolidBrush As SolidBrush = New SolidBrush(ColorTranslator.FromOle(RGB(0, 0, 0)))
         Dim ページ内容フォント As Font

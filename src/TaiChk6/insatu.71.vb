@@ -14,7 +14,7 @@ Partial Public Class insatu
     Private Sub DrawMainPage(ByVal g As Graphics)
         Dim mojiPen As New Pen(ColorTranslator.FromOle(RGB(0, 0, 0)))
         Dim mojiBrush As New SolidBrush(ColorTranslator.FromOle(RGB(0, 0, 0)))
-        Dim familyName As String = InsatuFont
+        Dim familyName As String = SharedState.InsatuFont
         Dim fontSize As Single = 9
         Dim mojiFont As New Font(familyName, fontSize, FontStyle.Regular)
 
@@ -52,7 +52,7 @@ Partial Public Class insatu
             _currentText = _versionPrefix & "　" & txt & VERSIONSUB & vbCrLf
         End If
         fontSize = 8
-        If InsatuFont = cAP.FontNameP Then
+        If SharedState.InsatuFont = cAP.FontNameP Then
             mojiFont = New Font(cAP.fMSM, fontSize, FontStyle.Regular)
         Else
             mojiFont = New Font(cAP.FontNameP2, fontSize, FontStyle.Regular)
@@ -63,7 +63,7 @@ Partial Public Class insatu
         py = CSng(PTop - 10)
 
         g.DrawString(_currentText, mojiFont, Brushes.Black, px, py)
-        mojiFont = New Font(InsatuFont, fontSize, FontStyle.Regular)
+        mojiFont = New Font(SharedState.InsatuFont, fontSize, FontStyle.Regular)
         ' Values 0 to 5 select ss(40) to ss(45) as the tail of the assessment-type line.
         If SindanNaiyoChk = 0 Then
             _currentText = ss(39) & EhimeSyosiki(3) & ss(40)
@@ -140,7 +140,7 @@ Partial Public Class insatu
 
 
         fontSize = 10.5
-        mojiFont = New Font(InsatuFont, fontSize, FontStyle.Regular)
+        mojiFont = New Font(SharedState.InsatuFont, fontSize, FontStyle.Regular)
         If Checkページ印刷.Checked = True Then
             ' The number jumps to the sheet count plus one, but only when that is ahead of the
             ' current number. With _sheetCounts(5) = 12 and _pageNumber 4, this page prints 13 and
@@ -204,7 +204,7 @@ Partial Public Class insatu
     Private Sub DrawReportBox(ByVal g As Graphics)
         Dim mojipen As New Pen(ColorTranslator.FromOle(RGB(0, 0, 0)))
         Dim mojiBrush As New SolidBrush(ColorTranslator.FromOle(RGB(0, 0, 0)))
-        Dim familyName As String = InsatuFont
+        Dim familyName As String = SharedState.InsatuFont
         Dim fontSize As Single = 9
         Dim mojiFont As New Font(familyName, fontSize, FontStyle.Regular)
         Dim pts As Point() = {New Point(-3000, -3000), _
@@ -226,7 +226,7 @@ Partial Public Class insatu
 
             g.DrawLine(mojipen, CSng(PLeft), _currentY, CSng(PLeft + 180), _currentY)
             fontSize = 12
-            mojiFont = New Font(InsatuFont, fontSize, FontStyle.Regular)
+            mojiFont = New Font(SharedState.InsatuFont, fontSize, FontStyle.Regular)
             _currentText = ss(50)
             Dim size As SizeF = g.MeasureString(_currentText, mojiFont, 5000, fmt)
             px = PLeft + 5
@@ -250,7 +250,7 @@ Partial Public Class insatu
             g.FillRectangle(mojiBrush, SingleArray(1), SingleArray(2), SingleArray(3), SingleArray(4))
             g.DrawLine(mojipen, CSng(PLeft), _currentY, CSng(PLeft + 180), _currentY)
             fontSize = 16
-            mojiFont = New Font(InsatuFont, fontSize, FontStyle.Regular)
+            mojiFont = New Font(SharedState.InsatuFont, fontSize, FontStyle.Regular)
             _currentText = ss(51)
             Dim size As SizeF = g.MeasureString(_currentText, mojiFont, 5000, fmt)
             px = PLeft + ((180 - size.Width) / 2)
@@ -267,7 +267,7 @@ Partial Public Class insatu
     
 
         fontSize = 8
-        mojiFont = New Font(InsatuFont, fontSize, FontStyle.Regular)
+        mojiFont = New Font(SharedState.InsatuFont, fontSize, FontStyle.Regular)
         If TaiShindan = 1 Then
             _currentText = ss(199)
         End If
@@ -297,7 +297,7 @@ Partial Public Class insatu
     Private Sub DrawReportBoxPlain(ByVal g As Graphics)
         Dim mojipen As New Pen(ColorTranslator.FromOle(RGB(0, 0, 0)))
         Dim mojiBrush As New SolidBrush(ColorTranslator.FromOle(RGB(0, 0, 0)))
-        Dim familyName As String = InsatuFont
+        Dim familyName As String = SharedState.InsatuFont
         Dim fontSize As Single = 9
         Dim mojiFont As New Font(familyName, fontSize, FontStyle.Regular)
         Dim pts As Point() = {New Point(-3000, -3000), _
@@ -314,7 +314,7 @@ Partial Public Class insatu
             _startY = _currentY
             g.DrawLine(mojipen, CSng(PLeft), _currentY, CSng(PLeft + 180), _currentY)
             fontSize = 12
-            mojiFont = New Font(InsatuFont, fontSize, FontStyle.Regular)
+            mojiFont = New Font(SharedState.InsatuFont, fontSize, FontStyle.Regular)
             _currentText = ss(52)
             Dim size As SizeF = g.MeasureString(_currentText, mojiFont, 5000, fmt)
             px = PLeft + 5
@@ -335,7 +335,7 @@ Partial Public Class insatu
             g.FillRectangle(mojiBrush, SingleArray(1), SingleArray(2), SingleArray(3), SingleArray(4))
             g.DrawLine(mojipen, CSng(PLeft), _currentY, CSng(PLeft + 180), _currentY)
             fontSize = 16
-            mojiFont = New Font(InsatuFont, fontSize, FontStyle.Regular)
+            mojiFont = New Font(SharedState.InsatuFont, fontSize, FontStyle.Regular)
             _currentText = ss(53)
             Dim size As SizeF = g.MeasureString(_currentText, mojiFont, 5000, fmt)
             px = PLeft + ((180 - size.Width) / 2)

@@ -9,7 +9,7 @@ Partial Class insatu
     ''' direction: codes 0 to 3 are white and codes 4 to 7 are the same four directions in black.
     ''' Any other code draws nothing.
     ''' </summary>
-    Private Sub DrawMarkers(ByVal g As System.Drawing.Graphics)
+    Private Sub DrawPlanMarks(ByVal g As System.Drawing.Graphics)
 
         Dim wXY() As Single
         Dim zXY() As Single

@@ -14,7 +14,7 @@ Partial Public Class insatu
     ''' runs after it reads the new position. It also leaves SharedState.PLeft at the margin chosen
     ''' here.
     ''' </summary>
-    Private Sub DrawDetailTable(ByVal g As System.Drawing.Graphics)
+    Private Sub DrawAxisFrameDetail(ByVal g As System.Drawing.Graphics)
         Dim pts() As Single
         Dim printFont As Font
         Dim i As Integer

@@ -378,7 +378,7 @@ Partial Public Class kankyo
 
             ' Exact string match on the saved font name. Any other name, including a differently
             ' spaced one, selects Mincho.
-            If InsatuFont = ("ＭＳ ゴシック") Then
+            If SharedState.InsatuFont = ("ＭＳ ゴシック") Then
                 RadioＭＳゴシック.Checked = True
             Else
                 MsMinchoRadio.Checked = True

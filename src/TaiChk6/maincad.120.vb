@@ -832,8 +832,8 @@ Partial Public Class maincad
                 NanameSinData(i, j) = extData(35100 + i * 10 + j)
             Next
         Next
-        XAxisLabel = Val(extData(35320))
-        YAxisLabel = Val(extData(35321))
+        SharedState.XAxisLabel = Val(extData(35320))
+        SharedState.YAxisLabel = Val(extData(35321))
         SinGenten = Val(extData(35322))
 
         If Val(extData(35324)) = 1 Then

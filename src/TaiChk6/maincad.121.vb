@@ -356,7 +356,7 @@ Partial Public Class maincad
                 Me.Text = Messages.lvb
                 SharedState.FileName = ""
                 If LCase(VB.Right(OpenFileDialog1.FileName, 4)) = Messages.npw Then
-                    qdv()
+                    LoadBuildingFile()
                 Else
                     If LCase(VB.Right(OpenFileDialog1.FileName, 4)) = Messages.nqc Then
                         LoadBuildingFile()

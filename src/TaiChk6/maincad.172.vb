@@ -35,7 +35,7 @@ Partial Public Class maincad
             ' 始動データセットA runs only when Face1Direct1Label is still zero, and it runs before the
             ' labels below are read.
             If Val(Face1Direct1Label.Text) = 0 Then
-                Call 始動データセットA()
+                Call ComputeCenterOfMass()
             End If
             FirstFloorFaceStraight1Box.Text = RequiredFloor1Floor.Text
             If Val(Layer1Direct1Label.Text) > 0 Then
@@ -337,7 +337,7 @@ Partial Public Class maincad
         FileNew()
         _isCreatingNewFile = False
 
-        FormInit()
+        LoadBuildingFile()
 
         FileName = Messages.IniWork()
         ファイルToolStripMenuItem.Enabled = True

@@ -288,7 +288,7 @@ Partial Public Class maincad
         fname = ListBox1.Items.Item(0).ToString
 
         If LCase(Microsoft.VisualBasic.Right(fname, 4)) = Messages.CadFileExtension() Then
-            LoadCadFile()
+            LoadBuildingFile()
         ElseIf LCase(Microsoft.VisualBasic.Right(fname, 4)) = Messages.DatabaseFileExtension() Then
             LoadBuildingFile()
         ElseIf LCase(Microsoft.VisualBasic.Right(fname, 3)) = Messages.ShortFileExtension() Then

@@ -250,7 +250,7 @@ Partial Public Class maincad
                 ' Load dispatch uses the same extension tests as above. Both non-locking types go
                 ' through LoadBuildingFile.
                 If LCase(Strings.Right(filePath, 4)) = Messages.npw() Then
-                    読込処理()
+                    LoadBuildingFile()
                 ElseIf LCase(Strings.Right(filePath, 4)) = Messages.nqc() Then
                     LoadBuildingFile()
                 ElseIf LCase(Strings.Right(filePath, 3)) = Messages.nqd() Then

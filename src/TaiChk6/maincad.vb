@@ -22,7 +22,7 @@ Partial Public Class maincad
     Private _retryCount As Integer = 0
     Private _selectedRow As Integer = 0
     Private _selectedColumn As Integer = 0
-    Private _isDragging As Boolean = False
+    Private PointSnapping As Boolean = False
     Private _dragStartX As Single = 0.0F
     Private _dragStartY As Single = 0.0F
     Private _clickCount As Integer = 0

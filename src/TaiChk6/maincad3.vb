@@ -975,7 +975,7 @@ cde:            ListBox7.Visible = False
                 End If
 
                 ProcessCadData()
-                DrawGrid() 'グリッド出力
+                GamenSaihyoji() 'グリッド出力
                 ' A one-bay size above 1000 sets DfGRID, and GRID is a quarter of it, so 2000
                 ' gives 500. Any smaller or blank value is reset to 1820 and 455, and the box is
                 ' rewritten.
