@@ -4270,8 +4270,9 @@ Namespace StructuralCalc
             Return "Su"
         End Function
 
+        ' field separator of the list entries, split again with InStr/Mid one character at a time
         Public Function Delimiter() As String
-            Return "Delimiter"
+            Return ","
         End Function
 
         Public Function jtl() As String

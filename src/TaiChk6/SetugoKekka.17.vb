@@ -34,5 +34,13 @@ Partial Public Class SetugoKekka
         Return "耐震設計支援一覧"
     End Function
 
+    Private Function Check接合説明() As String
+        Return "Check接合説明"
+    End Function
+
+    Private Function Check接合説明使用不可() As String
+        Return "Check接合説明使用不可"
+    End Function
+
 End Class
 End Namespace

@@ -14,7 +14,7 @@ Partial Public Class maincad
     ''' either it zooms out; wheel up does the opposite. Points being drawn are moved to match, then
     ''' the board is redrawn.
     ''' </summary>
-    Private Sub main_bord_MouseWheel(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles Text属性移動Ｙ.KeyDown, main_bord.MouseWheel, Text建物仕様外壁.KeyPress
+    Private Sub main_bord_MouseWheel(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles main_bord.MouseWheel
         Dim ww, hh As Single
         Dim ew As Integer
         Dim sFact As Double
