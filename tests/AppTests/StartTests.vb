@@ -1,0 +1,11 @@
+Public Class StartTests
+
+    <Fact>
+    Public Sub MainWindowOpensWithItsSettingsFolder()
+        Dim main = MainWindow()
+        Assert.True(main.Visible)
+        Assert.Same(main, App.Startup.MyServices.Forms.maincad)
+        Assert.True(IO.Directory.Exists(IO.Path.Combine(My.MyProject.Computer.FileSystem.SpecialDirectories.MyDocuments, "サポートツール")))
+    End Sub
+
+End Class
