@@ -10,9 +10,9 @@ Partial Public Class SankozuSansyo
         Radio２階.FlatStyle = Windows.Forms.FlatStyle.Standard
         Radio３階.FlatStyle = Windows.Forms.FlatStyle.Standard
 
-        ' sender is late-bound, so it must expose syubetu 0, 1 or 2 for floors 1 to 3. Any other
+        ' sender is late-bound, so it must carry Tag 0, 1 or 2 for floors 1 to 3. Any other
         ' value skips highlighting but still runs the rest.
-        Select Case sender.syubetu
+        Select Case sender.Tag
             Case 0
                 ' The handler also fires for the button being unchecked. Exiting there leaves only
                 ' the newly checked floor to refresh the display.
@@ -28,7 +28,7 @@ Partial Public Class SankozuSansyo
 
         If SetugoKekkaHyoji = 1 Then
             ' Floor 1 has no floor below it, so the ratios are replaced by SANSHO with no rating.
-            If sender.syubetu = 0 Then
+            If sender.Tag = 0 Then
                 LabelＸ直下率.Text = 定数.SANSHO
                 LabelＹ直下率.Text = 定数.SANSHO
                 LabelＸ直下率判定.Text = ""
@@ -38,25 +38,25 @@ Partial Public Class SankozuSansyo
                 Label柱直下率判定.Text = ""
             Else
 
-                LabelＸ直下率.Text = Format(TyokaKabeRituX(sender.syubetu), 定数.SANSYOU)
-                LabelＹ直下率.Text = Format(TyokaKabeRituY(sender.syubetu), 定数.SANSYOU)
+                LabelＸ直下率.Text = Format(TyokaKabeRituX(sender.Tag), 定数.SANSYOU)
+                LabelＹ直下率.Text = Format(TyokaKabeRituY(sender.Tag), 定数.SANSYOU)
                 ' 0.6 or more is OK, 0.5 is check, 0.4 is caution, and anything lower is NG. For
                 ' example, 0.55 rates as check.
-                If (TyokaKabeRituX(sender.syubetu) >= 0.6) Then
+                If (TyokaKabeRituX(sender.Tag) >= 0.6) Then
                     LabelＸ直下率判定.Text = 定数.OK
-                ElseIf (TyokaKabeRituX(sender.syubetu) >= 0.5) Then
+                ElseIf (TyokaKabeRituX(sender.Tag) >= 0.5) Then
                     LabelＸ直下率判定.Text = 定数.チェック
-                ElseIf (TyokaKabeRituX(sender.syubetu) >= 0.4) Then
+                ElseIf (TyokaKabeRituX(sender.Tag) >= 0.4) Then
                     LabelＸ直下率判定.Text = 定数.注意
                 Else
                     LabelＸ直下率判定.Text = 定数.NG
                 End If
 
-                If (TyokaKabeRituY(sender.syubetu) >= 0.6) Then
+                If (TyokaKabeRituY(sender.Tag) >= 0.6) Then
                     LabelＹ直下率判定.Text = 定数.OK
-                ElseIf (TyokaKabeRituY(sender.syubetu) >= 0.5) Then
+                ElseIf (TyokaKabeRituY(sender.Tag) >= 0.5) Then
                     LabelＹ直下率判定.Text = 定数.チェック
-                ElseIf (TyokaKabeRituY(sender.syubetu) >= 0.4) Then
+                ElseIf (TyokaKabeRituY(sender.Tag) >= 0.4) Then
                     LabelＹ直下率判定.Text = 定数.注意
                 Else
                     LabelＹ直下率判定.Text = 定数.NG
@@ -66,12 +66,12 @@ Partial Public Class SankozuSansyo
                     Label柱直下率.Text = 定数.SANSHO
                     Label柱直下率判定.Text = ""
                 Else
-                    Label柱直下率.Text = Format(TyokaHasiraRitu(sender.syubetu), 定数.SANSYOU)
-                    If (TyokaHasiraRitu(sender.syubetu) >= 0.6) Then
+                    Label柱直下率.Text = Format(TyokaHasiraRitu(sender.Tag), 定数.SANSYOU)
+                    If (TyokaHasiraRitu(sender.Tag) >= 0.6) Then
                         Label柱直下率判定.Text = 定数.OK
-                    ElseIf (TyokaHasiraRitu(sender.syubetu) >= 0.5) Then
+                    ElseIf (TyokaHasiraRitu(sender.Tag) >= 0.5) Then
                         Label柱直下率判定.Text = 定数.チェック
-                    ElseIf (TyokaHasiraRitu(sender.syubetu) >= 0.4) Then
+                    ElseIf (TyokaHasiraRitu(sender.Tag) >= 0.4) Then
                         Label柱直下率判定.Text = 定数.注意
                     Else
                         Label柱直下率判定.Text = 定数.NG
@@ -80,26 +80,26 @@ Partial Public Class SankozuSansyo
 
             End If
 
-            ' The corner-count arrays are indexed by floor number (syubetu + 1), not by syubetu.
-            Label隅両率.Text = SumiKadoKasyo0(sender.syubetu + 1)
-            Label隅片率.Text = SumiKadoKasyo1(sender.syubetu + 1)
+            ' The corner-count arrays are indexed by floor number (Tag + 1), not by Tag.
+            Label隅両率.Text = SumiKadoKasyo0(sender.Tag + 1)
+            Label隅片率.Text = SumiKadoKasyo1(sender.Tag + 1)
 
-            If (SumiKadoKasyo0(sender.syubetu + 1) = 0) Then
+            If (SumiKadoKasyo0(sender.Tag + 1) = 0) Then
                 Label隅両率判定.Text = 定数.OK
-            ElseIf (SumiKadoKasyo0(sender.syubetu + 1) = 1) Then
+            ElseIf (SumiKadoKasyo0(sender.Tag + 1) = 1) Then
                 Label隅両率判定.Text = 定数.チェック
-            ElseIf (SumiKadoKasyo0(sender.syubetu + 1) = 2) Then
+            ElseIf (SumiKadoKasyo0(sender.Tag + 1) = 2) Then
                 Label隅両率判定.Text = 定数.注意
             Else
                 Label隅両率判定.Text = 定数.NG
             End If
 
             ' 0 is OK, 1–2 is check, 3 is caution, and 4 or more is NG.
-            If (SumiKadoKasyo1(sender.syubetu + 1) = 0) Then
+            If (SumiKadoKasyo1(sender.Tag + 1) = 0) Then
                 Label隅片率判定.Text = 定数.OK
-            ElseIf (SumiKadoKasyo1(sender.syubetu + 1) <= 2) Then
+            ElseIf (SumiKadoKasyo1(sender.Tag + 1) <= 2) Then
                 Label隅片率判定.Text = 定数.チェック
-            ElseIf (SumiKadoKasyo1(sender.syubetu + 1) = 3) Then
+            ElseIf (SumiKadoKasyo1(sender.Tag + 1) = 3) Then
                 Label隅片率判定.Text = 定数.注意
             Else
                 Label隅片率判定.Text = 定数.NG
@@ -107,7 +107,7 @@ Partial Public Class SankozuSansyo
 
         Else
             ' Stores the 1-based floor number for PopulateListView.
-            _currentIndex = sender.syubetu + 1
+            _currentIndex = sender.Tag + 1
             PopulateListView()
         End If
 

@@ -93,12 +93,12 @@ Partial Public Class maincad
     End Sub
 
     ''' <summary>
-    ''' The branch comes from the sender's Stack and ignores Checked. A radio button being cleared
-    ''' therefore also runs its branch when it raises CheckedChanged. Stack values outside 1 to 4
+    ''' The branch comes from the sender's Tag and ignores Checked. A radio button being cleared
+    ''' therefore also runs its branch when it raises CheckedChanged. Tag values outside 1 to 4
     ''' only move the focus.
     ''' </summary>
     Private Sub HandleReportTypeChanged(sender As Object, e As EventArgs) Handles ReportRadio1.CheckedChanged, ReportFormRadio.CheckedChanged, ReportRadio2.CheckedChanged, ReportRadio4.CheckedChanged
-        Select Case sender.Stack
+        Select Case sender.Tag
             Case 1
                 SharedState.HokokusyoBango = 1
                 GroupBox50.Enabled = True
@@ -290,12 +290,12 @@ Partial Public Class maincad
     End Sub
 
     ''' <summary>
-    ''' Stack 1 to 4 map to SinGenten 0 to 3 (lower left, upper left, upper right, lower right). The
+    ''' Tag 1 to 4 map to SinGenten 0 to 3 (lower left, upper left, upper right, lower right). The
     ''' chosen button is highlighted and the other three are reset to the Control colour. Checked is
     ''' not tested, so a button being cleared also runs its branch and the redraw.
     ''' </summary>
     Private Sub HandleOriginSelectionChanged(sender As Object, e As EventArgs) Handles Radio原点右下.CheckedChanged, Radio原点左下.CheckedChanged, Radio原点右上.CheckedChanged, Radio原点左上.CheckedChanged
-        Select Case sender.Stack
+        Select Case sender.Tag
             Case 1
                 SharedState.SinGenten = 0
                 Radio原点左下.BackColor = Color.FromArgb(192, 255, 255)
@@ -329,7 +329,7 @@ Partial Public Class maincad
 
     Private Sub Button積雪割増1_Click(sender As Object, e As EventArgs) Handles Button積雪割増2.Click, Button積雪割増1.Click, Button積雪割増3.Click
         Dim SekisetuNokiKeisu As Object
-        Select Case sender.Stack
+        Select Case sender.Tag
             Case 1
                 ' Centres the panel over Panel精密荷重設定, truncated to whole pixels. Example: top 100,
                 ' height 400 and a panel height of 250 give 175.

@@ -140,7 +140,7 @@ Partial Public Class maincad
 
     End Sub
 
-    Private Sub UpdateBackupMenuState(sender As Object, e As EventArgs) Handles ファイルToolStripMenuItem.MouseEnter
+    Private Sub UpdateBackupMenuState(sender As Object, e As EventArgs) Handles ファイルToolStripMenuItem.MouseEnter, ファイルToolStripMenuItem.Click
         ' This handler only ever disables these items: when a storey view is checked and all three
         ' DXF counts are zero.
         If ToolStrip１階.Checked = True Or ToolStrip２階.Checked = True Or ToolStrip３階.Checked = True Then

@@ -30,9 +30,7 @@ Partial Public Class maincad
             If MessageBox.Show(umekoms.modori, umekoms.teikyou1, MessageBoxButtons.YesNo, MessageBoxIcon.Question, MessageBoxDefaultButton.Button1) = Windows.Forms.DialogResult.No Then Exit Sub
         End If
 
-        ' sender is typed Object, so this member is looked up late-bound at run time; a sender
-        ' without it throws instead of reaching either case.
-        Select Case sender.ja
+        Select Case sender.Tag
             Case 1
                 ' The range frame is switched on and redrawn first, so the user sees the area that
                 ' will be kept before confirming.

@@ -3275,6 +3275,7 @@ Partial Class maincad
         Me.ToolStripSeparator20.Name = "ToolStripSeparator20"
         Me.表示座標範囲外削除ToolStripMenuItem.Name = "表示座標範囲外削除ToolStripMenuItem"
         Me.表示座標範囲外削除ToolStripMenuItem.Text = "表示座標範囲外削除"
+        Me.表示座標範囲外削除ToolStripMenuItem.Tag = 1
         Me.表示座標範囲線削除ToolStripMenuItem.Name = "表示座標範囲線削除ToolStripMenuItem"
         Me.表示座標範囲線削除ToolStripMenuItem.Text = "表示座標範囲線削除"
         Me.室名リストの修正ToolStripMenuItem.Name = "室名リストの修正ToolStripMenuItem"
@@ -3471,18 +3472,22 @@ Partial Class maincad
         Me.Radio原点右下.AutoSize = True
         Me.Radio原点右下.Name = "Radio原点右下"
         Me.Radio原点右下.Text = "原点右下"
+        Me.Radio原点右下.Tag = 4
         Me.Radio原点左下.Location = New System.Drawing.Point(80, 18)
         Me.Radio原点左下.AutoSize = True
         Me.Radio原点左下.Name = "Radio原点左下"
         Me.Radio原点左下.Text = "原点左下"
+        Me.Radio原点左下.Tag = 1
         Me.Radio原点右上.Location = New System.Drawing.Point(154, 18)
         Me.Radio原点右上.AutoSize = True
         Me.Radio原点右上.Name = "Radio原点右上"
         Me.Radio原点右上.Text = "原点右上"
+        Me.Radio原点右上.Tag = 3
         Me.Radio原点左上.Location = New System.Drawing.Point(228, 18)
         Me.Radio原点左上.AutoSize = True
         Me.Radio原点左上.Name = "Radio原点左上"
         Me.Radio原点左上.Text = "原点左上"
+        Me.Radio原点左上.Tag = 2
         Me.Panel筋かい表.Controls.AddRange(New System.Windows.Forms.Control() {Me.GroupBox54})
         Me.Panel筋かい表.Location = New System.Drawing.Point(75, 80)
         Me.Panel筋かい表.Size = New System.Drawing.Size(426, 81)
@@ -8361,14 +8366,17 @@ Partial Class maincad
         Me.ReportRadio4.AutoSize = True
         Me.ReportRadio4.Name = "ReportRadio4"
         Me.ReportRadio4.Text = "Report Radio 4"
+        Me.ReportRadio4.Tag = 4
         Me.ReportRadio2.Location = New System.Drawing.Point(211, 18)
         Me.ReportRadio2.AutoSize = True
         Me.ReportRadio2.Name = "ReportRadio2"
         Me.ReportRadio2.Text = "Report Radio 2"
+        Me.ReportRadio2.Tag = 2
         Me.ReportRadio1.Location = New System.Drawing.Point(6, 47)
         Me.ReportRadio1.AutoSize = True
         Me.ReportRadio1.Name = "ReportRadio1"
         Me.ReportRadio1.Text = "Report Radio 1"
+        Me.ReportRadio1.Tag = 1
         Me.Panel9.Controls.AddRange(New System.Windows.Forms.Control() {Me.GroupBox33, Me.Group無開口壁率})
         Me.Panel9.Location = New System.Drawing.Point(240, 6)
         Me.Panel9.Size = New System.Drawing.Size(438, 469)
@@ -9386,38 +9394,57 @@ Partial Class maincad
         Me.JointPrecision1FloorRadio21.Text = "Joint Precision 1Floor Radio 21"
         Me.JointPrecision1FloorRadio21.Enabled = False
         Me.GroupBox59.Controls.AddRange(New System.Windows.Forms.Control() {Me.Label382})
+        Me.GroupBox59.Location = New System.Drawing.Point(366, 1398)
+        Me.GroupBox59.Size = New System.Drawing.Size(120, 40)
         Me.GroupBox59.Name = "GroupBox59"
+        Me.Label382.Location = New System.Drawing.Point(6, 18)
         Me.Label382.AutoSize = True
         Me.Label382.Name = "Label382"
         Me.GroupBox60.Controls.AddRange(New System.Windows.Forms.Control() {Me.Label384, Me.Label383, Me.JointRank4TextBox, Me.JointRank3TextBox, Me.JointRank2TextBox, Me.Label379, Me.Label380, Me.Label381, Me.JointRank21TextBox, Me.JointRank1TextBox, Me.Label385, Me.Radio精密接合21, Me.Label386, Me.Text式低減Ta})
+        Me.GroupBox60.Location = New System.Drawing.Point(6, 1642)
+        Me.GroupBox60.Size = New System.Drawing.Size(386, 70)
         Me.GroupBox60.Name = "GroupBox60"
+        Me.Label384.Location = New System.Drawing.Point(6, 18)
         Me.Label384.AutoSize = True
         Me.Label384.Name = "Label384"
+        Me.Label383.Location = New System.Drawing.Point(20, 18)
         Me.Label383.AutoSize = True
         Me.Label383.Name = "Label383"
+        Me.JointRank4TextBox.Location = New System.Drawing.Point(34, 18)
         Me.JointRank4TextBox.Size = New System.Drawing.Size(70, 19)
         Me.JointRank4TextBox.Name = "JointRank4TextBox"
+        Me.JointRank3TextBox.Location = New System.Drawing.Point(110, 18)
         Me.JointRank3TextBox.Size = New System.Drawing.Size(70, 19)
         Me.JointRank3TextBox.Name = "JointRank3TextBox"
+        Me.JointRank2TextBox.Location = New System.Drawing.Point(186, 18)
         Me.JointRank2TextBox.Size = New System.Drawing.Size(70, 19)
         Me.JointRank2TextBox.Name = "JointRank2TextBox"
+        Me.Label379.Location = New System.Drawing.Point(262, 18)
         Me.Label379.AutoSize = True
         Me.Label379.Name = "Label379"
+        Me.Label380.Location = New System.Drawing.Point(276, 18)
         Me.Label380.AutoSize = True
         Me.Label380.Name = "Label380"
+        Me.Label381.Location = New System.Drawing.Point(290, 18)
         Me.Label381.AutoSize = True
         Me.Label381.Name = "Label381"
+        Me.JointRank21TextBox.Location = New System.Drawing.Point(304, 18)
         Me.JointRank21TextBox.Size = New System.Drawing.Size(70, 19)
         Me.JointRank21TextBox.Name = "JointRank21TextBox"
+        Me.JointRank1TextBox.Location = New System.Drawing.Point(6, 43)
         Me.JointRank1TextBox.Size = New System.Drawing.Size(70, 19)
         Me.JointRank1TextBox.Name = "JointRank1TextBox"
+        Me.Label385.Location = New System.Drawing.Point(82, 43)
         Me.Label385.AutoSize = True
         Me.Label385.Name = "Label385"
+        Me.Radio精密接合21.Location = New System.Drawing.Point(96, 43)
         Me.Radio精密接合21.AutoSize = True
         Me.Radio精密接合21.Name = "Radio精密接合21"
         Me.Radio精密接合21.Text = "精密接合21"
+        Me.Label386.Location = New System.Drawing.Point(184, 43)
         Me.Label386.AutoSize = True
         Me.Label386.Name = "Label386"
+        Me.Text式低減Ta.Location = New System.Drawing.Point(198, 43)
         Me.Text式低減Ta.Size = New System.Drawing.Size(70, 19)
         Me.Text式低減Ta.Name = "Text式低減Ta"
         Me.RadioButton壁長ライン.Location = New System.Drawing.Point(6, 18)
@@ -12397,8 +12424,6 @@ Partial Class maincad
         Me.TabControl1.Controls.Add(Me.TabPage9)
         Me.TabControl1.Controls.Add(Me.TabPage10)
         Me.TabControl1.Controls.Add(Me.TabPage11)
-        Me.TabControl1.Controls.Add(Me.GroupBox59)
-        Me.TabControl1.Controls.Add(Me.GroupBox60)
         Me.TabControl1.SelectedIndex = 0
         Me.TabControl1.Location = New System.Drawing.Point(75, 80)
         Me.TabControl1.Size = New System.Drawing.Size(850, 600)
@@ -12419,7 +12444,7 @@ Partial Class maincad
         Me.Panel設計概要.Location = New System.Drawing.Point(6, 6)
         Me.Panel設計概要.Size = New System.Drawing.Size(120, 40)
         Me.Panel設計概要.Name = "Panel設計概要"
-        Me.TabPage3.Controls.AddRange(New System.Windows.Forms.Control() {Me.Group上部構造評点一般, Me.GroupBox22, Me.Group必要耐力一般, Me.Group切り上げ, Me.Group接合部仕様, Me.Group上部構造評点精密, Me.Group必要耐力精密, Me.Group支持重量計算, Me.GroupBox46, Me.Group精密開口})
+        Me.TabPage3.Controls.AddRange(New System.Windows.Forms.Control() {Me.Group上部構造評点一般, Me.GroupBox22, Me.Group必要耐力一般, Me.Group切り上げ, Me.Group接合部仕様, Me.Group上部構造評点精密, Me.Group必要耐力精密, Me.Group支持重量計算, Me.GroupBox46, Me.Group精密開口, Me.GroupBox59, Me.GroupBox60})
         Me.TabPage3.AutoScroll = True
         Me.TabPage3.Location = New System.Drawing.Point(4, 22)
         Me.TabPage3.Size = New System.Drawing.Size(842, 574)
@@ -12615,6 +12640,7 @@ Partial Class maincad
         Me.ReportFormRadio.AutoSize = True
         Me.ReportFormRadio.Name = "ReportFormRadio"
         Me.ReportFormRadio.Text = "Report Form Radio"
+        Me.ReportFormRadio.Tag = 3
         Me.RadioButton垂腰壁.Location = New System.Drawing.Point(60, 194)
         Me.RadioButton垂腰壁.AutoSize = True
         Me.RadioButton垂腰壁.Name = "RadioButton垂腰壁"
@@ -12627,6 +12653,7 @@ Partial Class maincad
         Me.Button積雪割増1.Size = New System.Drawing.Size(75, 23)
         Me.Button積雪割増1.Name = "Button積雪割増1"
         Me.Button積雪割増1.Text = "積雪割増1"
+        Me.Button積雪割増1.Tag = 1
         Me.Text積雪割増.Location = New System.Drawing.Point(87, 18)
         Me.Text積雪割増.Size = New System.Drawing.Size(70, 19)
         Me.Text積雪割増.Name = "Text積雪割増"
@@ -12674,10 +12701,12 @@ Partial Class maincad
         Me.Button積雪割増3.Size = New System.Drawing.Size(75, 23)
         Me.Button積雪割増3.Name = "Button積雪割増3"
         Me.Button積雪割増3.Text = "積雪割増3"
+        Me.Button積雪割増3.Tag = 3
         Me.Button積雪割増2.Location = New System.Drawing.Point(565, 6)
         Me.Button積雪割増2.Size = New System.Drawing.Size(75, 23)
         Me.Button積雪割増2.Name = "Button積雪割増2"
         Me.Button積雪割増2.Text = "積雪割増2"
+        Me.Button積雪割増2.Tag = 2
         Me.Text軟弱地盤割増.Location = New System.Drawing.Point(6, 35)
         Me.Text軟弱地盤割増.Size = New System.Drawing.Size(70, 19)
         Me.Text軟弱地盤割増.Name = "Text軟弱地盤割増"

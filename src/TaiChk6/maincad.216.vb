@@ -1,0 +1,177 @@
+Imports StructuralCalc
+
+Namespace TaiChk6
+Partial Public Class maincad
+    Inherits System.Windows.Forms.Form
+
+    Dim _selectAllOnMouseDown As Boolean = False
+
+    Private Sub HandleBoardMouseUp(ByVal eventSender As System.Object, ByVal eventArgs As System.Windows.Forms.MouseEventArgs) Handles main_bord.MouseUp
+        Dim boardWidth As Integer
+        Dim boardHeight As Integer
+        Dim offsetX As Integer
+        Dim offsetY As Integer
+
+        ' The release point is converted to plan coordinates as HandleBoardMouseDown does.
+        boardWidth = CInt(Int(main_bord.Width / SharedState.scaleFactor))
+        boardHeight = CInt(Int(main_bord.Height / SharedState.scaleFactor))
+        offsetX = CInt(Int(-boardWidth / 2 - (boardWidth * SharedState.GentenX)))
+        offsetY = CInt(Int(boardHeight / 2 + (boardHeight * SharedState.GentenY)))
+        ClickX = eventArgs.X / SharedState.scaleFactor + offsetX
+        BaseOffset = offsetY - eventArgs.Y / SharedState.scaleFactor
+
+        If SharedState.DxfMoveChk = True Then Exit Sub
+        If eventArgs.Button <> System.Windows.Forms.MouseButtons.Left Then Exit Sub
+        If _clickCount > 0 Then Exit Sub
+
+        If SharedState.bDown = True Then
+            ' A frame started by the press (WorkStyle 2, 4, 5, 110 and 112) ends here.
+            RefreshSelection()
+        ElseIf SharedState.WorkSentakuSyile = 7 And SharedState.WorkStyle = 0 Then
+            '部屋線消去
+            DeleteLineAtPoint()
+        ElseIf SharedState.WorkStyle = 1 Then
+            '単線削除
+            ProcessSelection()
+        ElseIf SharedState.WorkStyle = 6 Then
+            '選択
+            HandleSelection()
+        End If
+    End Sub
+
+    Private Sub StartSplitterDrag(sender As Object, e As System.Windows.Forms.MouseEventArgs) Handles Me.MouseDown
+        If SharedState.AxisDisplay = 0 Or SharedState.AxisDisplay = 4 Then
+            Exit Sub
+        End If
+        ' The same gap that OnSplitterMouseMove marks with the split cursor.
+        If e.Button = Windows.Forms.MouseButtons.Left And _
+        e.X > sub_bord.Left And e.X < sub_bord.Left + sub_bord.Width And _
+        e.Y > sub_bord.Top + sub_bord.Height And e.Y < ShigutiMainBord.Top Then
+            _isDragging2 = True
+            _dragOrigin = e.Location
+            _subBordStartHeight = sub_bord.Height
+            _mainBordStartTop = ShigutiMainBord.Top
+            _mainBordStartHeight = ShigutiMainBord.Height
+            Cursor.Current = Cursors.HSplit
+        End If
+    End Sub
+
+    Private Sub StartPanelDrag(sender As Object, e As MouseEventArgs) Handles Panel壁仕様複写.MouseDown, Panel壁仕様設定新.MouseDown, Panel壁仕様変更表.MouseDown
+        If e.Button = System.Windows.Forms.MouseButtons.Left Then
+            _isDragging2 = True
+            _dragOrigin = e.Location
+            sender.Cursor = Cursors.SizeAll
+        End If
+    End Sub
+
+    Private Sub StartShigutiDrag(sender As Object, e As MouseEventArgs) Handles ShigutiSubBord.MouseDown
+        If (ShigutiSubBord.Width > ShigutiMainBord.Width) Or (ShigutiSubBord.Height > ShigutiMainBord.Height) Then
+            If e.Button = System.Windows.Forms.MouseButtons.Left Then
+                _isDragging2 = True
+                _dragOrigin = e.Location
+                ShigutiSubBord.Cursor = Cursors.Hand
+            End If
+        End If
+    End Sub
+
+    Private Sub ShowJointHardwareList(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button接合金物一覧.Click
+        If SharedState.LineCount = 0 Then
+            Exit Sub
+        End If
+
+        ファイルToolStripMenuItem.Enabled = False
+        読込履歴ToolStripMenuItem.Enabled = False
+        編集ToolStripMenuItem.Enabled = False
+        表示ToolStripMenuItem.Enabled = False
+        表示２ToolStripMenuItem.Enabled = False
+        印刷ToolStripMenuItem.Enabled = False
+        環境設定ToolStripMenuItem.Enabled = False
+        ヘルプToolStripMenuItem.Enabled = False
+
+        System.Windows.Forms.Application.DoEvents()
+
+        Panel入力状態.Enabled = False
+        GroupBox1.Enabled = False
+        GroupBox2.Enabled = False
+        ToolStrip1.Enabled = False
+        main_bord.Enabled = False
+
+        ' The calculation in the window's Load reports its progress here and hides the panel.
+        If SharedState.SetugoKekkaKeisanCHK = False Then
+            ProgressBar進捗.Value = 0
+            Panel進捗.Visible = True
+        End If
+
+        ' The value 0 opens the joint results (hardware list).
+        SharedState.KekkaFormChk = 0
+        SetugoKekka.Show()
+    End Sub
+
+    Private Sub NewFileClick(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles 新規作成ToolStripMenuItem.Click, ToolStrip新規作成.Click
+        If SharedState.HozonCHK = True Then
+            ' The default button is No, as for AUTO開く.
+            If MessageBox.Show(Messages.MSGFORMG0001(), Messages.Get_GTITLE012(), MessageBoxButtons.YesNo, MessageBoxIcon.Question, MessageBoxDefaultButton.Button2) = Windows.Forms.DialogResult.No Then Exit Sub
+        End If
+        Timer2.Enabled = False
+        ResetToNewFile()
+        If SharedState.JidoHozonChk = True Then
+            Timer2.Enabled = True
+        End If
+        _autoSaveSuspended = False
+        SharedState.HozonTime = 0
+    End Sub
+
+    Private Sub OpenMenuClick(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles 開くToolStripMenuItem.Click
+        HandleDrawCommand(ToolStrip開く, e)
+    End Sub
+
+    Private Sub UndoMenuClick(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles 戻るToolStripMenuItem.Click
+        HandleDrawCommand(ToolStrip戻る, e)
+    End Sub
+
+    Private Sub AttributeEditMenuClick(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles 属性編集ToolStripMenuItem.Click
+        OpenAttributeEditorReadOnly()
+    End Sub
+
+    Private Sub ExitMenuClick(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles 終了ToolStripMenuItem.Click
+        Me.Close()
+    End Sub
+
+    Private Sub VersionMenuClick(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles バージョン情報ToolStripMenuItem.Click
+        ' Versionaa enables this window again when it closes.
+        Me.Enabled = False
+        Versionaa.Show()
+    End Sub
+
+    Private Sub SelectTextOnEnter(ByVal sender As Object, ByVal e As System.EventArgs) Handles _
+    Text制震仕口.Enter, Text制震仕口剛性.Enter, Text制震仕口耐力.Enter, Text制震壁付.Enter, Text制震壁付剛性.Enter, Text制震壁付耐力.Enter, Text地形注意事項.Enter, Text地盤注意事項.Enter, _
+    Text基礎注意事項.Enter, Text属性移動座標Ｘ.Enter, Text属性移動座標Ｙ.Enter, Text属性移動Ｘ.Enter, Text属性移動Ｙ.Enter, Text床倍率1.Enter, Text床倍率2.Enter, Text床倍率3.Enter, _
+    Text床倍率4.Enter, Text床倍率5.Enter, Text床倍率仕様1.Enter, Text床倍率仕様2.Enter, Text床倍率仕様3.Enter, Text床倍率仕様4.Enter, Text床倍率仕様5.Enter, Text建物仕様外壁.Enter, _
+    Text建物仕様屋根.Enter, Text形状割増１階.Enter, Text形状割増２階.Enter, Text形状割増３階.Enter, Text最深積雪量.Enter, Text無開壁長X1.Enter, Text無開壁長X2.Enter, Text無開壁長X3.Enter, _
+    Text無開壁長Y1.Enter, Text無開壁長Y2.Enter, Text無開壁長Y3.Enter, Text無開建長X1.Enter, Text無開建長X2.Enter, Text無開建長X3.Enter, Text無開建長Y1.Enter, Text無開建長Y2.Enter, _
+    Text無開建長Y3.Enter, Text精密地盤所見.Enter, Text精密構面所見.Enter, Text精密横架材所見.Enter, Text設計事登録.Enter, Text設計住所１.Enter, Text設計住所２.Enter, Text設計氏名.Enter, _
+    Text設計資格.Enter, Text設計郵便.Enter, Text設計電話.Enter, Text軟弱地盤割増.Enter, Text１間寸法.Enter
+        sender.SelectAll()
+        ' A click that gives focus would replace the selection with a caret, so the next MouseDown
+        ' selects all once more.
+        If Control.MouseButtons <> MouseButtons.None Then
+            _selectAllOnMouseDown = True
+        End If
+    End Sub
+
+    Private Sub SelectTextOnMouseDown(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles _
+    Text制震仕口.MouseDown, Text制震仕口剛性.MouseDown, Text制震仕口耐力.MouseDown, Text制震壁付.MouseDown, Text制震壁付剛性.MouseDown, Text制震壁付耐力.MouseDown, Text地形注意事項.MouseDown, Text地盤注意事項.MouseDown, _
+    Text基礎注意事項.MouseDown, Text属性移動座標Ｘ.MouseDown, Text属性移動座標Ｙ.MouseDown, Text属性移動Ｘ.MouseDown, Text属性移動Ｙ.MouseDown, Text床倍率1.MouseDown, Text床倍率2.MouseDown, Text床倍率3.MouseDown, _
+    Text床倍率4.MouseDown, Text床倍率5.MouseDown, Text床倍率仕様1.MouseDown, Text床倍率仕様2.MouseDown, Text床倍率仕様3.MouseDown, Text床倍率仕様4.MouseDown, Text床倍率仕様5.MouseDown, Text建物仕様外壁.MouseDown, _
+    Text建物仕様屋根.MouseDown, Text形状割増１階.MouseDown, Text形状割増２階.MouseDown, Text形状割増３階.MouseDown, Text最深積雪量.MouseDown, Text無開壁長X1.MouseDown, Text無開壁長X2.MouseDown, Text無開壁長X3.MouseDown, _
+    Text無開壁長Y1.MouseDown, Text無開壁長Y2.MouseDown, Text無開壁長Y3.MouseDown, Text無開建長X1.MouseDown, Text無開建長X2.MouseDown, Text無開建長X3.MouseDown, Text無開建長Y1.MouseDown, Text無開建長Y2.MouseDown, _
+    Text無開建長Y3.MouseDown, Text精密地盤所見.MouseDown, Text精密構面所見.MouseDown, Text精密横架材所見.MouseDown, Text設計事登録.MouseDown, Text設計住所１.MouseDown, Text設計住所２.MouseDown, Text設計氏名.MouseDown, _
+    Text設計資格.MouseDown, Text設計郵便.MouseDown, Text設計電話.MouseDown, Text軟弱地盤割増.MouseDown, Text１間寸法.MouseDown
+        If _selectAllOnMouseDown = True Then
+            sender.SelectAll()
+            _selectAllOnMouseDown = False
+        End If
+    End Sub
+
+End Class
+End Namespace
