@@ -31,8 +31,9 @@ Namespace StructuralCalc
             Return "imb"
         End Function
 
+        ' Boolean text: compared with and assigned to Booleans (CheckBox.Checked, file flags)
         Public Function jue() As String
-            Return "jue"
+            Return "True"
         End Function
 
         ' numeric format pattern for Format()
@@ -363,8 +364,9 @@ Namespace StructuralCalc
             Return "npj"
         End Function
 
+        ' Boolean text: compared with and assigned to Booleans (CheckBox.Checked, file flags)
         Public Function iss() As String
-            Return "iss"
+            Return "False"
         End Function
 
         Public Function ira() As String
@@ -6209,8 +6211,9 @@ Namespace StructuralCalc
             Return "LineAdded"
         End Function
 
+        ' the bundled ground-sample file: joined to Application.StartupPath, so it starts with a separator
         Public Function nmm() As String
-            Return "nmm"
+            Return "\nmm"
         End Function
 
         Public Function obc() As String
@@ -15427,6 +15430,22 @@ Namespace StructuralCalc
 
         Public Function GentenIDOPM() As String
             Return "GentenIDOPM"
+        End Function
+
+        Public Function EnvironmentDeleteConfirm() As String
+            Return "EnvironmentDeleteConfirm"
+        End Function
+
+        Public Function HelpMessage() As String
+            Return "HelpMessage"
+        End Function
+
+        Public Function KoyauraHoureiMessage() As String
+            Return "KoyauraHoureiMessage"
+        End Function
+
+        Public Function KaihiSochiMessage() As String
+            Return "KaihiSochiMessage"
         End Function
 
     End Module

@@ -236,6 +236,7 @@ Partial Public Class maincad
                     SharedState.YomikomiFileName = ""
                 End If
 
+                WriteBuildingFile(SaveFileDialog1.FileName)
                 ' History records the full chosen path, trimmed, not the cut name.
                 SharedState.RirekiName = Trim(SaveFileDialog1.FileName)
                 AddToHistory()
@@ -437,6 +438,7 @@ EnableMenus:
                 MessageBox.Show(mes23_3(), yobidasi_name(), MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
 
             Else
+                WriteBuildingFile(SaveFileDialog1.FileName)
                 SharedState.RirekiName = Trim(SaveFileDialog1.FileName)
                 AddToHistory()
                 RefreshHistoryMenu()
