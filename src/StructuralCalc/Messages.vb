@@ -2096,8 +2096,9 @@ Namespace StructuralCalc
             Return "jqw"
         End Function
 
+        ' the region settings file: Load tests for it under this literal name
         Public Function ºΜ() As String
-            Return "ºΜ"
+            Return "事前調査データ.xls"
         End Function
 
         Public Function nuh() As String
@@ -2749,8 +2750,9 @@ Namespace StructuralCalc
             Return "iwe"
         End Function
 
+        ' the settings file: Load tests for it under this literal name
         Public Function ºЎ() As String
-            Return "ºЎ"
+            Return "事前調査表.csv"
         End Function
 
         Public Function msg_imm() As String
@@ -3649,8 +3651,9 @@ Namespace StructuralCalc
             Return "NoInnerWallFirstFloor"
         End Function
 
+        ' the region settings file: Load tests for it under this literal name
         Public Function Msg016() As String
-            Return "Msg016"
+            Return "事前調査データ.xls"
         End Function
 
         Public Function UnitRtText() As String
@@ -6746,8 +6749,9 @@ Namespace StructuralCalc
             Return "NoAxisLineMessage"
         End Function
 
+        ' the same status text as oto, which the move/copy code compares
         Public Function StatusMovePending() As String
-            Return "StatusMovePending"
+            Return oto()
         End Function
 
         Public Function WallMismatchTitle() As String
@@ -13785,8 +13789,9 @@ Namespace StructuralCalc
             Return "CaptionKaidanMsg"
         End Function
 
+        ' the settings file: Load tests for it under this literal name
         Public Function EnvironmentSettingFN() As String
-            Return "EnvironmentSettingFN"
+            Return "事前調査表.csv"
         End Function
 
         Public Function KaidanMsg11() As String
@@ -14221,12 +14226,14 @@ Namespace StructuralCalc
             Return "ork"
         End Function
 
+        ' default main window width (Val), as Load sets it
         Public Function oqs() As String
-            Return "oqs"
+            Return "860"
         End Function
 
+        ' default main window height (Val), as Load sets it
         Public Function oqt() As String
-            Return "oqt"
+            Return "700"
         End Function
 
         Public Function oqu() As String

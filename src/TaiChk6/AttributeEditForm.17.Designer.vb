@@ -382,6 +382,7 @@ Partial Class AttributeEditForm
         Me.Button設定.Name = "Button設定"
         Me.Button設定.Size = New System.Drawing.Size(38, 23)
         Me.Button設定.Text = "設定"
+        Me.Button設定.Tag = 0
         '
         'Button終了
         '
@@ -389,6 +390,7 @@ Partial Class AttributeEditForm
         Me.Button終了.Name = "Button終了"
         Me.Button終了.Size = New System.Drawing.Size(38, 23)
         Me.Button終了.Text = "終了"
+        Me.Button終了.Tag = 1
         '
         'Group壁番号
         '
@@ -444,6 +446,7 @@ Partial Class AttributeEditForm
         Me.Radio壁複仕様20.Name = "Radio壁複仕様20"
         Me.Radio壁複仕様20.Size = New System.Drawing.Size(30, 16)
         Me.Radio壁複仕様20.Text = "20"
+        Me.Radio壁複仕様20.Tag = 20
         '
         'Radio壁複仕様19
         '
@@ -451,6 +454,7 @@ Partial Class AttributeEditForm
         Me.Radio壁複仕様19.Name = "Radio壁複仕様19"
         Me.Radio壁複仕様19.Size = New System.Drawing.Size(30, 16)
         Me.Radio壁複仕様19.Text = "19"
+        Me.Radio壁複仕様19.Tag = 19
         '
         'Radio壁複仕様18
         '
@@ -458,6 +462,7 @@ Partial Class AttributeEditForm
         Me.Radio壁複仕様18.Name = "Radio壁複仕様18"
         Me.Radio壁複仕様18.Size = New System.Drawing.Size(30, 16)
         Me.Radio壁複仕様18.Text = "18"
+        Me.Radio壁複仕様18.Tag = 18
         '
         'Radio壁複仕様17
         '
@@ -465,6 +470,7 @@ Partial Class AttributeEditForm
         Me.Radio壁複仕様17.Name = "Radio壁複仕様17"
         Me.Radio壁複仕様17.Size = New System.Drawing.Size(30, 16)
         Me.Radio壁複仕様17.Text = "17"
+        Me.Radio壁複仕様17.Tag = 17
         '
         'Radio壁複仕様16
         '
@@ -472,6 +478,7 @@ Partial Class AttributeEditForm
         Me.Radio壁複仕様16.Name = "Radio壁複仕様16"
         Me.Radio壁複仕様16.Size = New System.Drawing.Size(30, 16)
         Me.Radio壁複仕様16.Text = "16"
+        Me.Radio壁複仕様16.Tag = 16
         '
         'Radio壁複仕様15
         '
@@ -479,6 +486,7 @@ Partial Class AttributeEditForm
         Me.Radio壁複仕様15.Name = "Radio壁複仕様15"
         Me.Radio壁複仕様15.Size = New System.Drawing.Size(30, 16)
         Me.Radio壁複仕様15.Text = "15"
+        Me.Radio壁複仕様15.Tag = 15
         '
         'Radio壁複仕様14
         '
@@ -486,6 +494,7 @@ Partial Class AttributeEditForm
         Me.Radio壁複仕様14.Name = "Radio壁複仕様14"
         Me.Radio壁複仕様14.Size = New System.Drawing.Size(30, 16)
         Me.Radio壁複仕様14.Text = "14"
+        Me.Radio壁複仕様14.Tag = 14
         '
         'Radio壁複仕様13
         '
@@ -493,6 +502,7 @@ Partial Class AttributeEditForm
         Me.Radio壁複仕様13.Name = "Radio壁複仕様13"
         Me.Radio壁複仕様13.Size = New System.Drawing.Size(30, 16)
         Me.Radio壁複仕様13.Text = "13"
+        Me.Radio壁複仕様13.Tag = 13
         '
         'Radio壁複仕様12
         '
@@ -500,6 +510,7 @@ Partial Class AttributeEditForm
         Me.Radio壁複仕様12.Name = "Radio壁複仕様12"
         Me.Radio壁複仕様12.Size = New System.Drawing.Size(30, 16)
         Me.Radio壁複仕様12.Text = "12"
+        Me.Radio壁複仕様12.Tag = 12
         '
         'Radio壁複仕様11
         '
@@ -507,6 +518,7 @@ Partial Class AttributeEditForm
         Me.Radio壁複仕様11.Name = "Radio壁複仕様11"
         Me.Radio壁複仕様11.Size = New System.Drawing.Size(30, 16)
         Me.Radio壁複仕様11.Text = "11"
+        Me.Radio壁複仕様11.Tag = 11
         '
         'Radio壁複仕様10
         '
@@ -514,6 +526,7 @@ Partial Class AttributeEditForm
         Me.Radio壁複仕様10.Name = "Radio壁複仕様10"
         Me.Radio壁複仕様10.Size = New System.Drawing.Size(30, 16)
         Me.Radio壁複仕様10.Text = "10"
+        Me.Radio壁複仕様10.Tag = 10
         '
         'Radio壁複仕様09
         '
@@ -521,6 +534,7 @@ Partial Class AttributeEditForm
         Me.Radio壁複仕様09.Name = "Radio壁複仕様09"
         Me.Radio壁複仕様09.Size = New System.Drawing.Size(30, 16)
         Me.Radio壁複仕様09.Text = "09"
+        Me.Radio壁複仕様09.Tag = 9
         '
         'Radio壁複仕様08
         '
@@ -528,6 +542,7 @@ Partial Class AttributeEditForm
         Me.Radio壁複仕様08.Name = "Radio壁複仕様08"
         Me.Radio壁複仕様08.Size = New System.Drawing.Size(30, 16)
         Me.Radio壁複仕様08.Text = "08"
+        Me.Radio壁複仕様08.Tag = 8
         '
         'Radio壁複仕様07
         '
@@ -535,6 +550,7 @@ Partial Class AttributeEditForm
         Me.Radio壁複仕様07.Name = "Radio壁複仕様07"
         Me.Radio壁複仕様07.Size = New System.Drawing.Size(30, 16)
         Me.Radio壁複仕様07.Text = "07"
+        Me.Radio壁複仕様07.Tag = 7
         '
         'Radio壁複仕様06
         '
@@ -542,6 +558,7 @@ Partial Class AttributeEditForm
         Me.Radio壁複仕様06.Name = "Radio壁複仕様06"
         Me.Radio壁複仕様06.Size = New System.Drawing.Size(30, 16)
         Me.Radio壁複仕様06.Text = "06"
+        Me.Radio壁複仕様06.Tag = 6
         '
         'Radio壁複仕様05
         '
@@ -549,6 +566,7 @@ Partial Class AttributeEditForm
         Me.Radio壁複仕様05.Name = "Radio壁複仕様05"
         Me.Radio壁複仕様05.Size = New System.Drawing.Size(30, 16)
         Me.Radio壁複仕様05.Text = "05"
+        Me.Radio壁複仕様05.Tag = 5
         '
         'Radio壁複仕様04
         '
@@ -556,6 +574,7 @@ Partial Class AttributeEditForm
         Me.Radio壁複仕様04.Name = "Radio壁複仕様04"
         Me.Radio壁複仕様04.Size = New System.Drawing.Size(30, 16)
         Me.Radio壁複仕様04.Text = "04"
+        Me.Radio壁複仕様04.Tag = 4
         '
         'Radio壁複仕様03
         '
@@ -563,6 +582,7 @@ Partial Class AttributeEditForm
         Me.Radio壁複仕様03.Name = "Radio壁複仕様03"
         Me.Radio壁複仕様03.Size = New System.Drawing.Size(30, 16)
         Me.Radio壁複仕様03.Text = "03"
+        Me.Radio壁複仕様03.Tag = 3
         '
         'Radio壁複仕様02
         '
@@ -570,6 +590,7 @@ Partial Class AttributeEditForm
         Me.Radio壁複仕様02.Name = "Radio壁複仕様02"
         Me.Radio壁複仕様02.Size = New System.Drawing.Size(30, 16)
         Me.Radio壁複仕様02.Text = "02"
+        Me.Radio壁複仕様02.Tag = 2
         '
         'Radio壁複仕様01
         '
@@ -577,6 +598,7 @@ Partial Class AttributeEditForm
         Me.Radio壁複仕様01.Name = "Radio壁複仕様01"
         Me.Radio壁複仕様01.Size = New System.Drawing.Size(30, 16)
         Me.Radio壁複仕様01.Text = "01"
+        Me.Radio壁複仕様01.Tag = 1
         '
         'Radio壁複仕様T
         '
@@ -584,6 +606,7 @@ Partial Class AttributeEditForm
         Me.Radio壁複仕様T.Name = "Radio壁複仕様T"
         Me.Radio壁複仕様T.Size = New System.Drawing.Size(24, 16)
         Me.Radio壁複仕様T.Text = "T"
+        Me.Radio壁複仕様T.Tag = 40
         '
         'Radio壁複仕様S
         '
@@ -591,6 +614,7 @@ Partial Class AttributeEditForm
         Me.Radio壁複仕様S.Name = "Radio壁複仕様S"
         Me.Radio壁複仕様S.Size = New System.Drawing.Size(24, 16)
         Me.Radio壁複仕様S.Text = "S"
+        Me.Radio壁複仕様S.Tag = 39
         '
         'Radio壁複仕様R
         '
@@ -598,6 +622,7 @@ Partial Class AttributeEditForm
         Me.Radio壁複仕様R.Name = "Radio壁複仕様R"
         Me.Radio壁複仕様R.Size = New System.Drawing.Size(24, 16)
         Me.Radio壁複仕様R.Text = "R"
+        Me.Radio壁複仕様R.Tag = 38
         '
         'Radio壁複仕様Q
         '
@@ -605,6 +630,7 @@ Partial Class AttributeEditForm
         Me.Radio壁複仕様Q.Name = "Radio壁複仕様Q"
         Me.Radio壁複仕様Q.Size = New System.Drawing.Size(24, 16)
         Me.Radio壁複仕様Q.Text = "Q"
+        Me.Radio壁複仕様Q.Tag = 37
         '
         'Radio壁複仕様P
         '
@@ -612,6 +638,7 @@ Partial Class AttributeEditForm
         Me.Radio壁複仕様P.Name = "Radio壁複仕様P"
         Me.Radio壁複仕様P.Size = New System.Drawing.Size(24, 16)
         Me.Radio壁複仕様P.Text = "P"
+        Me.Radio壁複仕様P.Tag = 36
         '
         'Radio壁複仕様O
         '
@@ -619,6 +646,7 @@ Partial Class AttributeEditForm
         Me.Radio壁複仕様O.Name = "Radio壁複仕様O"
         Me.Radio壁複仕様O.Size = New System.Drawing.Size(24, 16)
         Me.Radio壁複仕様O.Text = "O"
+        Me.Radio壁複仕様O.Tag = 35
         '
         'Radio壁複仕様N
         '
@@ -626,6 +654,7 @@ Partial Class AttributeEditForm
         Me.Radio壁複仕様N.Name = "Radio壁複仕様N"
         Me.Radio壁複仕様N.Size = New System.Drawing.Size(24, 16)
         Me.Radio壁複仕様N.Text = "N"
+        Me.Radio壁複仕様N.Tag = 34
         '
         'Radio壁複仕様M
         '
@@ -633,6 +662,7 @@ Partial Class AttributeEditForm
         Me.Radio壁複仕様M.Name = "Radio壁複仕様M"
         Me.Radio壁複仕様M.Size = New System.Drawing.Size(24, 16)
         Me.Radio壁複仕様M.Text = "M"
+        Me.Radio壁複仕様M.Tag = 33
         '
         'Radio壁複仕様L
         '
@@ -640,6 +670,7 @@ Partial Class AttributeEditForm
         Me.Radio壁複仕様L.Name = "Radio壁複仕様L"
         Me.Radio壁複仕様L.Size = New System.Drawing.Size(24, 16)
         Me.Radio壁複仕様L.Text = "L"
+        Me.Radio壁複仕様L.Tag = 32
         '
         'Radio壁複仕様K
         '
@@ -647,6 +678,7 @@ Partial Class AttributeEditForm
         Me.Radio壁複仕様K.Name = "Radio壁複仕様K"
         Me.Radio壁複仕様K.Size = New System.Drawing.Size(24, 16)
         Me.Radio壁複仕様K.Text = "K"
+        Me.Radio壁複仕様K.Tag = 31
         '
         'Radio壁複仕様J
         '
@@ -654,6 +686,7 @@ Partial Class AttributeEditForm
         Me.Radio壁複仕様J.Name = "Radio壁複仕様J"
         Me.Radio壁複仕様J.Size = New System.Drawing.Size(24, 16)
         Me.Radio壁複仕様J.Text = "J"
+        Me.Radio壁複仕様J.Tag = 30
         '
         'Radio壁複仕様I
         '
@@ -661,6 +694,7 @@ Partial Class AttributeEditForm
         Me.Radio壁複仕様I.Name = "Radio壁複仕様I"
         Me.Radio壁複仕様I.Size = New System.Drawing.Size(24, 16)
         Me.Radio壁複仕様I.Text = "I"
+        Me.Radio壁複仕様I.Tag = 29
         '
         'Radio壁複仕様H
         '
@@ -668,6 +702,7 @@ Partial Class AttributeEditForm
         Me.Radio壁複仕様H.Name = "Radio壁複仕様H"
         Me.Radio壁複仕様H.Size = New System.Drawing.Size(24, 16)
         Me.Radio壁複仕様H.Text = "H"
+        Me.Radio壁複仕様H.Tag = 28
         '
         'Radio壁複仕様G
         '
@@ -675,6 +710,7 @@ Partial Class AttributeEditForm
         Me.Radio壁複仕様G.Name = "Radio壁複仕様G"
         Me.Radio壁複仕様G.Size = New System.Drawing.Size(24, 16)
         Me.Radio壁複仕様G.Text = "G"
+        Me.Radio壁複仕様G.Tag = 27
         '
         'Radio壁複仕様F
         '
@@ -682,6 +718,7 @@ Partial Class AttributeEditForm
         Me.Radio壁複仕様F.Name = "Radio壁複仕様F"
         Me.Radio壁複仕様F.Size = New System.Drawing.Size(24, 16)
         Me.Radio壁複仕様F.Text = "F"
+        Me.Radio壁複仕様F.Tag = 26
         '
         'Radio壁複仕様E
         '
@@ -689,6 +726,7 @@ Partial Class AttributeEditForm
         Me.Radio壁複仕様E.Name = "Radio壁複仕様E"
         Me.Radio壁複仕様E.Size = New System.Drawing.Size(24, 16)
         Me.Radio壁複仕様E.Text = "E"
+        Me.Radio壁複仕様E.Tag = 25
         '
         'Radio壁複仕様D
         '
@@ -696,6 +734,7 @@ Partial Class AttributeEditForm
         Me.Radio壁複仕様D.Name = "Radio壁複仕様D"
         Me.Radio壁複仕様D.Size = New System.Drawing.Size(24, 16)
         Me.Radio壁複仕様D.Text = "D"
+        Me.Radio壁複仕様D.Tag = 24
         '
         'Radio壁複仕様C
         '
@@ -703,6 +742,7 @@ Partial Class AttributeEditForm
         Me.Radio壁複仕様C.Name = "Radio壁複仕様C"
         Me.Radio壁複仕様C.Size = New System.Drawing.Size(24, 16)
         Me.Radio壁複仕様C.Text = "C"
+        Me.Radio壁複仕様C.Tag = 23
         '
         'Radio壁複仕様B
         '
@@ -710,6 +750,7 @@ Partial Class AttributeEditForm
         Me.Radio壁複仕様B.Name = "Radio壁複仕様B"
         Me.Radio壁複仕様B.Size = New System.Drawing.Size(24, 16)
         Me.Radio壁複仕様B.Text = "B"
+        Me.Radio壁複仕様B.Tag = 22
         '
         'Radio壁複仕様A
         '
@@ -717,6 +758,7 @@ Partial Class AttributeEditForm
         Me.Radio壁複仕様A.Name = "Radio壁複仕様A"
         Me.Radio壁複仕様A.Size = New System.Drawing.Size(24, 16)
         Me.Radio壁複仕様A.Text = "A"
+        Me.Radio壁複仕様A.Tag = 21
         '
         'Check壁番号
         '
@@ -1033,6 +1075,7 @@ Partial Class AttributeEditForm
         Me.Radio柱材質3.Name = "Radio柱材質3"
         Me.Radio柱材質3.Size = New System.Drawing.Size(24, 16)
         Me.Radio柱材質3.Text = "3"
+        Me.Radio柱材質3.Tag = 2
         '
         'Radio柱材質2
         '
@@ -1040,6 +1083,7 @@ Partial Class AttributeEditForm
         Me.Radio柱材質2.Name = "Radio柱材質2"
         Me.Radio柱材質2.Size = New System.Drawing.Size(24, 16)
         Me.Radio柱材質2.Text = "2"
+        Me.Radio柱材質2.Tag = 1
         '
         'Radio柱材質1
         '
@@ -1047,6 +1091,7 @@ Partial Class AttributeEditForm
         Me.Radio柱材質1.Name = "Radio柱材質1"
         Me.Radio柱材質1.Size = New System.Drawing.Size(24, 16)
         Me.Radio柱材質1.Text = "1"
+        Me.Radio柱材質1.Tag = 0
         '
         'GroupBox8
         '
@@ -1067,6 +1112,7 @@ Partial Class AttributeEditForm
         Me.Radio柱小径6.Name = "Radio柱小径6"
         Me.Radio柱小径6.Size = New System.Drawing.Size(24, 16)
         Me.Radio柱小径6.Text = "6"
+        Me.Radio柱小径6.Tag = 5
         '
         'Radio柱小径5
         '
@@ -1074,6 +1120,7 @@ Partial Class AttributeEditForm
         Me.Radio柱小径5.Name = "Radio柱小径5"
         Me.Radio柱小径5.Size = New System.Drawing.Size(24, 16)
         Me.Radio柱小径5.Text = "5"
+        Me.Radio柱小径5.Tag = 4
         '
         'Radio柱小径2
         '
@@ -1081,6 +1128,7 @@ Partial Class AttributeEditForm
         Me.Radio柱小径2.Name = "Radio柱小径2"
         Me.Radio柱小径2.Size = New System.Drawing.Size(24, 16)
         Me.Radio柱小径2.Text = "2"
+        Me.Radio柱小径2.Tag = 1
         '
         'Radio柱小径4
         '
@@ -1088,6 +1136,7 @@ Partial Class AttributeEditForm
         Me.Radio柱小径4.Name = "Radio柱小径4"
         Me.Radio柱小径4.Size = New System.Drawing.Size(24, 16)
         Me.Radio柱小径4.Text = "4"
+        Me.Radio柱小径4.Tag = 3
         '
         'Radio柱小径1
         '
@@ -1095,6 +1144,7 @@ Partial Class AttributeEditForm
         Me.Radio柱小径1.Name = "Radio柱小径1"
         Me.Radio柱小径1.Size = New System.Drawing.Size(24, 16)
         Me.Radio柱小径1.Text = "1"
+        Me.Radio柱小径1.Tag = 0
         '
         'Radio柱小径3
         '
@@ -1102,6 +1152,7 @@ Partial Class AttributeEditForm
         Me.Radio柱小径3.Name = "Radio柱小径3"
         Me.Radio柱小径3.Size = New System.Drawing.Size(24, 16)
         Me.Radio柱小径3.Text = "3"
+        Me.Radio柱小径3.Tag = 2
         '
         'Group制震金具
         '
@@ -1220,6 +1271,7 @@ Partial Class AttributeEditForm
         Me.Radio垂壁LY2.Name = "Radio垂壁LY2"
         Me.Radio垂壁LY2.Size = New System.Drawing.Size(60, 16)
         Me.Radio垂壁LY2.Text = "垂壁LY2"
+        Me.Radio垂壁LY2.Tag = 1
         '
         'Radio垂壁LY1
         '
@@ -1227,6 +1279,7 @@ Partial Class AttributeEditForm
         Me.Radio垂壁LY1.Name = "Radio垂壁LY1"
         Me.Radio垂壁LY1.Size = New System.Drawing.Size(60, 16)
         Me.Radio垂壁LY1.Text = "垂壁LY1"
+        Me.Radio垂壁LY1.Tag = 0
         '
         'DropWallYGroup
         '
@@ -1248,6 +1301,7 @@ Partial Class AttributeEditForm
         Me.Radio垂壁厚Y3.Name = "Radio垂壁厚Y3"
         Me.Radio垂壁厚Y3.Size = New System.Drawing.Size(30, 16)
         Me.Radio垂壁厚Y3.Text = "Y3"
+        Me.Radio垂壁厚Y3.Tag = 2
         '
         'Radio垂壁厚Y2
         '
@@ -1255,6 +1309,7 @@ Partial Class AttributeEditForm
         Me.Radio垂壁厚Y2.Name = "Radio垂壁厚Y2"
         Me.Radio垂壁厚Y2.Size = New System.Drawing.Size(30, 16)
         Me.Radio垂壁厚Y2.Text = "Y2"
+        Me.Radio垂壁厚Y2.Tag = 1
         '
         'Radio垂壁厚Y1
         '
@@ -1262,6 +1317,7 @@ Partial Class AttributeEditForm
         Me.Radio垂壁厚Y1.Name = "Radio垂壁厚Y1"
         Me.Radio垂壁厚Y1.Size = New System.Drawing.Size(30, 16)
         Me.Radio垂壁厚Y1.Text = "Y1"
+        Me.Radio垂壁厚Y1.Tag = 0
         '
         'Label18
         '
@@ -1276,6 +1332,7 @@ Partial Class AttributeEditForm
         Me.Radio垂壁厚Y6.Name = "Radio垂壁厚Y6"
         Me.Radio垂壁厚Y6.Size = New System.Drawing.Size(30, 16)
         Me.Radio垂壁厚Y6.Text = "Y6"
+        Me.Radio垂壁厚Y6.Tag = 5
         '
         'Radio垂壁厚Y5
         '
@@ -1283,6 +1340,7 @@ Partial Class AttributeEditForm
         Me.Radio垂壁厚Y5.Name = "Radio垂壁厚Y5"
         Me.Radio垂壁厚Y5.Size = New System.Drawing.Size(30, 16)
         Me.Radio垂壁厚Y5.Text = "Y5"
+        Me.Radio垂壁厚Y5.Tag = 4
         '
         'Radio垂壁厚Y4
         '
@@ -1290,6 +1348,7 @@ Partial Class AttributeEditForm
         Me.Radio垂壁厚Y4.Name = "Radio垂壁厚Y4"
         Me.Radio垂壁厚Y4.Size = New System.Drawing.Size(30, 16)
         Me.Radio垂壁厚Y4.Text = "Y4"
+        Me.Radio垂壁厚Y4.Tag = 3
         '
         'Group垂腰壁Y
         '
@@ -1308,6 +1367,7 @@ Partial Class AttributeEditForm
         Me.Radio垂腰壁Y3.Name = "Radio垂腰壁Y3"
         Me.Radio垂腰壁Y3.Size = New System.Drawing.Size(30, 16)
         Me.Radio垂腰壁Y3.Text = "Y3"
+        Me.Radio垂腰壁Y3.Tag = 2
         '
         'Radio垂腰壁Y2
         '
@@ -1315,6 +1375,7 @@ Partial Class AttributeEditForm
         Me.Radio垂腰壁Y2.Name = "Radio垂腰壁Y2"
         Me.Radio垂腰壁Y2.Size = New System.Drawing.Size(30, 16)
         Me.Radio垂腰壁Y2.Text = "Y2"
+        Me.Radio垂腰壁Y2.Tag = 1
         '
         'Radio垂腰壁Y1
         '
@@ -1322,6 +1383,7 @@ Partial Class AttributeEditForm
         Me.Radio垂腰壁Y1.Name = "Radio垂腰壁Y1"
         Me.Radio垂腰壁Y1.Size = New System.Drawing.Size(30, 16)
         Me.Radio垂腰壁Y1.Text = "Y1"
+        Me.Radio垂腰壁Y1.Tag = 0
         '
         'GroupBox10
         '
@@ -1348,6 +1410,7 @@ Partial Class AttributeEditForm
         Me.Radio垂壁LX2.Name = "Radio垂壁LX2"
         Me.Radio垂壁LX2.Size = New System.Drawing.Size(60, 16)
         Me.Radio垂壁LX2.Text = "垂壁LX2"
+        Me.Radio垂壁LX2.Tag = 1
         '
         'Radio垂壁LX1
         '
@@ -1355,6 +1418,7 @@ Partial Class AttributeEditForm
         Me.Radio垂壁LX1.Name = "Radio垂壁LX1"
         Me.Radio垂壁LX1.Size = New System.Drawing.Size(60, 16)
         Me.Radio垂壁LX1.Text = "垂壁LX1"
+        Me.Radio垂壁LX1.Tag = 0
         '
         'DropWallXGroup
         '
@@ -1376,6 +1440,7 @@ Partial Class AttributeEditForm
         Me.Radio垂壁厚X3.Name = "Radio垂壁厚X3"
         Me.Radio垂壁厚X3.Size = New System.Drawing.Size(30, 16)
         Me.Radio垂壁厚X3.Text = "X3"
+        Me.Radio垂壁厚X3.Tag = 2
         '
         'Radio垂壁厚X2
         '
@@ -1383,6 +1448,7 @@ Partial Class AttributeEditForm
         Me.Radio垂壁厚X2.Name = "Radio垂壁厚X2"
         Me.Radio垂壁厚X2.Size = New System.Drawing.Size(30, 16)
         Me.Radio垂壁厚X2.Text = "X2"
+        Me.Radio垂壁厚X2.Tag = 1
         '
         'Radio垂壁厚X1
         '
@@ -1390,6 +1456,7 @@ Partial Class AttributeEditForm
         Me.Radio垂壁厚X1.Name = "Radio垂壁厚X1"
         Me.Radio垂壁厚X1.Size = New System.Drawing.Size(30, 16)
         Me.Radio垂壁厚X1.Text = "X1"
+        Me.Radio垂壁厚X1.Tag = 0
         '
         'Label19
         '
@@ -1404,6 +1471,7 @@ Partial Class AttributeEditForm
         Me.Radio垂壁厚X6.Name = "Radio垂壁厚X6"
         Me.Radio垂壁厚X6.Size = New System.Drawing.Size(30, 16)
         Me.Radio垂壁厚X6.Text = "X6"
+        Me.Radio垂壁厚X6.Tag = 5
         '
         'Radio垂壁厚X5
         '
@@ -1411,6 +1479,7 @@ Partial Class AttributeEditForm
         Me.Radio垂壁厚X5.Name = "Radio垂壁厚X5"
         Me.Radio垂壁厚X5.Size = New System.Drawing.Size(30, 16)
         Me.Radio垂壁厚X5.Text = "X5"
+        Me.Radio垂壁厚X5.Tag = 4
         '
         'Radio垂壁厚X4
         '
@@ -1418,6 +1487,7 @@ Partial Class AttributeEditForm
         Me.Radio垂壁厚X4.Name = "Radio垂壁厚X4"
         Me.Radio垂壁厚X4.Size = New System.Drawing.Size(30, 16)
         Me.Radio垂壁厚X4.Text = "X4"
+        Me.Radio垂壁厚X4.Tag = 3
         '
         'Group垂腰壁X
         '
@@ -1436,6 +1506,7 @@ Partial Class AttributeEditForm
         Me.Radio垂腰壁X3.Name = "Radio垂腰壁X3"
         Me.Radio垂腰壁X3.Size = New System.Drawing.Size(30, 16)
         Me.Radio垂腰壁X3.Text = "X3"
+        Me.Radio垂腰壁X3.Tag = 2
         '
         'Radio垂腰壁X2
         '
@@ -1443,6 +1514,7 @@ Partial Class AttributeEditForm
         Me.Radio垂腰壁X2.Name = "Radio垂腰壁X2"
         Me.Radio垂腰壁X2.Size = New System.Drawing.Size(30, 16)
         Me.Radio垂腰壁X2.Text = "X2"
+        Me.Radio垂腰壁X2.Tag = 1
         '
         'Radio垂腰壁X1
         '
@@ -1450,6 +1522,7 @@ Partial Class AttributeEditForm
         Me.Radio垂腰壁X1.Name = "Radio垂腰壁X1"
         Me.Radio垂腰壁X1.Size = New System.Drawing.Size(30, 16)
         Me.Radio垂腰壁X1.Text = "X1"
+        Me.Radio垂腰壁X1.Tag = 0
         '
         'Group壁内法高
         '
@@ -1692,6 +1765,7 @@ Partial Class AttributeEditForm
         Me.Button6.Name = "Button6"
         Me.Button6.Size = New System.Drawing.Size(23, 23)
         Me.Button6.Text = "6"
+        Me.Button6.Tag = 6
         Me.Button6.Visible = False
         '
         'Button3
@@ -1700,6 +1774,7 @@ Partial Class AttributeEditForm
         Me.Button3.Name = "Button3"
         Me.Button3.Size = New System.Drawing.Size(23, 23)
         Me.Button3.Text = "3"
+        Me.Button3.Tag = 3
         Me.Button3.Visible = False
         '
         'Button5
@@ -1708,6 +1783,7 @@ Partial Class AttributeEditForm
         Me.Button5.Name = "Button5"
         Me.Button5.Size = New System.Drawing.Size(23, 23)
         Me.Button5.Text = "5"
+        Me.Button5.Tag = 5
         '
         'Button2
         '
@@ -1715,6 +1791,7 @@ Partial Class AttributeEditForm
         Me.Button2.Name = "Button2"
         Me.Button2.Size = New System.Drawing.Size(23, 23)
         Me.Button2.Text = "2"
+        Me.Button2.Tag = 2
         '
         'Button4
         '
@@ -1722,6 +1799,7 @@ Partial Class AttributeEditForm
         Me.Button4.Name = "Button4"
         Me.Button4.Size = New System.Drawing.Size(23, 23)
         Me.Button4.Text = "4"
+        Me.Button4.Tag = 4
         '
         'Button7
         '
@@ -1729,6 +1807,7 @@ Partial Class AttributeEditForm
         Me.Button7.Name = "Button7"
         Me.Button7.Size = New System.Drawing.Size(23, 23)
         Me.Button7.Text = "7"
+        Me.Button7.Tag = 7
         Me.Button7.Visible = False
         '
         'Label4
@@ -1758,6 +1837,7 @@ Partial Class AttributeEditForm
         Me.Button1.Name = "Button1"
         Me.Button1.Size = New System.Drawing.Size(23, 23)
         Me.Button1.Text = "1"
+        Me.Button1.Tag = 1
         '
         'Text斜め軸増減
         '
@@ -1990,6 +2070,7 @@ Partial Class AttributeEditForm
         Me.ButtonRadio部屋名Bal.Name = "ButtonRadio部屋名Bal"
         Me.ButtonRadio部屋名Bal.Size = New System.Drawing.Size(98, 23)
         Me.ButtonRadio部屋名Bal.Text = "Radio部屋名Bal"
+        Me.ButtonRadio部屋名Bal.Tag = 2
         '
         'Button部屋名削除
         '
@@ -1997,6 +2078,7 @@ Partial Class AttributeEditForm
         Me.Button部屋名削除.Name = "Button部屋名削除"
         Me.Button部屋名削除.Size = New System.Drawing.Size(74, 23)
         Me.Button部屋名削除.Text = "部屋名削除"
+        Me.Button部屋名削除.Tag = 1
         '
         'Button部屋名追加
         '
@@ -2004,6 +2086,7 @@ Partial Class AttributeEditForm
         Me.Button部屋名追加.Name = "Button部屋名追加"
         Me.Button部屋名追加.Size = New System.Drawing.Size(74, 23)
         Me.Button部屋名追加.Text = "部屋名追加"
+        Me.Button部屋名追加.Tag = 0
         '
         'Check部屋名非表示
         '
@@ -2071,6 +2154,7 @@ Partial Class AttributeEditForm
         Me.Radio帖数125.Name = "Radio帖数125"
         Me.Radio帖数125.Size = New System.Drawing.Size(36, 16)
         Me.Radio帖数125.Text = "125"
+        Me.Radio帖数125.Tag = 13
         '
         'Radio帖数10h
         '
@@ -2078,6 +2162,7 @@ Partial Class AttributeEditForm
         Me.Radio帖数10h.Name = "Radio帖数10h"
         Me.Radio帖数10h.Size = New System.Drawing.Size(36, 16)
         Me.Radio帖数10h.Text = "10h"
+        Me.Radio帖数10h.Tag = 12
         '
         'Radio帖数10v
         '
@@ -2085,6 +2170,7 @@ Partial Class AttributeEditForm
         Me.Radio帖数10v.Name = "Radio帖数10v"
         Me.Radio帖数10v.Size = New System.Drawing.Size(36, 16)
         Me.Radio帖数10v.Text = "10v"
+        Me.Radio帖数10v.Tag = 11
         '
         'Radio帖数8
         '
@@ -2092,6 +2178,7 @@ Partial Class AttributeEditForm
         Me.Radio帖数8.Name = "Radio帖数8"
         Me.Radio帖数8.Size = New System.Drawing.Size(24, 16)
         Me.Radio帖数8.Text = "8"
+        Me.Radio帖数8.Tag = 10
         '
         'Radio帖数6h
         '
@@ -2099,6 +2186,7 @@ Partial Class AttributeEditForm
         Me.Radio帖数6h.Name = "Radio帖数6h"
         Me.Radio帖数6h.Size = New System.Drawing.Size(30, 16)
         Me.Radio帖数6h.Text = "6h"
+        Me.Radio帖数6h.Tag = 9
         '
         'Radio帖数6v
         '
@@ -2106,6 +2194,7 @@ Partial Class AttributeEditForm
         Me.Radio帖数6v.Name = "Radio帖数6v"
         Me.Radio帖数6v.Size = New System.Drawing.Size(30, 16)
         Me.Radio帖数6v.Text = "6v"
+        Me.Radio帖数6v.Tag = 8
         '
         'Radio帖数45
         '
@@ -2113,6 +2202,7 @@ Partial Class AttributeEditForm
         Me.Radio帖数45.Name = "Radio帖数45"
         Me.Radio帖数45.Size = New System.Drawing.Size(30, 16)
         Me.Radio帖数45.Text = "45"
+        Me.Radio帖数45.Tag = 7
         '
         'Radio帖数3h
         '
@@ -2120,6 +2210,7 @@ Partial Class AttributeEditForm
         Me.Radio帖数3h.Name = "Radio帖数3h"
         Me.Radio帖数3h.Size = New System.Drawing.Size(30, 16)
         Me.Radio帖数3h.Text = "3h"
+        Me.Radio帖数3h.Tag = 6
         '
         'Radio帖数3v
         '
@@ -2127,6 +2218,7 @@ Partial Class AttributeEditForm
         Me.Radio帖数3v.Name = "Radio帖数3v"
         Me.Radio帖数3v.Size = New System.Drawing.Size(30, 16)
         Me.Radio帖数3v.Text = "3v"
+        Me.Radio帖数3v.Tag = 5
         '
         'Radio帖数2
         '
@@ -2134,6 +2226,7 @@ Partial Class AttributeEditForm
         Me.Radio帖数2.Name = "Radio帖数2"
         Me.Radio帖数2.Size = New System.Drawing.Size(24, 16)
         Me.Radio帖数2.Text = "2"
+        Me.Radio帖数2.Tag = 4
         '
         'Radio帖数1h
         '
@@ -2141,6 +2234,7 @@ Partial Class AttributeEditForm
         Me.Radio帖数1h.Name = "Radio帖数1h"
         Me.Radio帖数1h.Size = New System.Drawing.Size(30, 16)
         Me.Radio帖数1h.Text = "1h"
+        Me.Radio帖数1h.Tag = 3
         '
         'Radio帖数1v
         '
@@ -2148,6 +2242,7 @@ Partial Class AttributeEditForm
         Me.Radio帖数1v.Name = "Radio帖数1v"
         Me.Radio帖数1v.Size = New System.Drawing.Size(30, 16)
         Me.Radio帖数1v.Text = "1v"
+        Me.Radio帖数1v.Tag = 2
         '
         'Radio帖数05
         '
@@ -2155,6 +2250,7 @@ Partial Class AttributeEditForm
         Me.Radio帖数05.Name = "Radio帖数05"
         Me.Radio帖数05.Size = New System.Drawing.Size(30, 16)
         Me.Radio帖数05.Text = "05"
+        Me.Radio帖数05.Tag = 1
         '
         'Radio帖数直
         '
@@ -2162,6 +2258,7 @@ Partial Class AttributeEditForm
         Me.Radio帖数直.Name = "Radio帖数直"
         Me.Radio帖数直.Size = New System.Drawing.Size(54, 16)
         Me.Radio帖数直.Text = "帖数直"
+        Me.Radio帖数直.Tag = 0
         '
         'Group通芯名
         '
@@ -2590,6 +2687,7 @@ Partial Class AttributeEditForm
         Me.Radio火打無.Name = "Radio火打無"
         Me.Radio火打無.Size = New System.Drawing.Size(54, 16)
         Me.Radio火打無.Text = "火打無"
+        Me.Radio火打無.Tag = 9
         '
         'Radio火打25
         '
@@ -2597,6 +2695,7 @@ Partial Class AttributeEditForm
         Me.Radio火打25.Name = "Radio火打25"
         Me.Radio火打25.Size = New System.Drawing.Size(30, 16)
         Me.Radio火打25.Text = "25"
+        Me.Radio火打25.Tag = 6
         '
         'Radio火打22
         '
@@ -2604,6 +2703,7 @@ Partial Class AttributeEditForm
         Me.Radio火打22.Name = "Radio火打22"
         Me.Radio火打22.Size = New System.Drawing.Size(30, 16)
         Me.Radio火打22.Text = "22"
+        Me.Radio火打22.Tag = 3
         '
         'Radio火打21
         '
@@ -2611,6 +2711,7 @@ Partial Class AttributeEditForm
         Me.Radio火打21.Name = "Radio火打21"
         Me.Radio火打21.Size = New System.Drawing.Size(30, 16)
         Me.Radio火打21.Text = "21"
+        Me.Radio火打21.Tag = 2
         '
         'Radio火打20
         '
@@ -2618,6 +2719,7 @@ Partial Class AttributeEditForm
         Me.Radio火打20.Name = "Radio火打20"
         Me.Radio火打20.Size = New System.Drawing.Size(30, 16)
         Me.Radio火打20.Text = "20"
+        Me.Radio火打20.Tag = 1
         '
         'Radio火打19
         '
@@ -2625,6 +2727,7 @@ Partial Class AttributeEditForm
         Me.Radio火打19.Name = "Radio火打19"
         Me.Radio火打19.Size = New System.Drawing.Size(30, 16)
         Me.Radio火打19.Text = "19"
+        Me.Radio火打19.Tag = 0
         '
         'Radio火打24
         '
@@ -2632,6 +2735,7 @@ Partial Class AttributeEditForm
         Me.Radio火打24.Name = "Radio火打24"
         Me.Radio火打24.Size = New System.Drawing.Size(30, 16)
         Me.Radio火打24.Text = "24"
+        Me.Radio火打24.Tag = 5
         '
         'Radio火打23
         '
@@ -2639,6 +2743,7 @@ Partial Class AttributeEditForm
         Me.Radio火打23.Name = "Radio火打23"
         Me.Radio火打23.Size = New System.Drawing.Size(30, 16)
         Me.Radio火打23.Text = "23"
+        Me.Radio火打23.Tag = 4
         '
         'Radio火打27
         '
@@ -2646,6 +2751,7 @@ Partial Class AttributeEditForm
         Me.Radio火打27.Name = "Radio火打27"
         Me.Radio火打27.Size = New System.Drawing.Size(30, 16)
         Me.Radio火打27.Text = "27"
+        Me.Radio火打27.Tag = 8
         '
         'Radio火打26
         '
@@ -2653,6 +2759,7 @@ Partial Class AttributeEditForm
         Me.Radio火打26.Name = "Radio火打26"
         Me.Radio火打26.Size = New System.Drawing.Size(30, 16)
         Me.Radio火打26.Text = "26"
+        Me.Radio火打26.Tag = 7
         '
         'Label24
         '
@@ -2950,6 +3057,7 @@ Partial Class AttributeEditForm
         Me.Radio劣変3.Name = "Radio劣変3"
         Me.Radio劣変3.Size = New System.Drawing.Size(24, 16)
         Me.Radio劣変3.Text = "3"
+        Me.Radio劣変3.Tag = 2
         '
         'Radio劣変2
         '
@@ -2957,6 +3065,7 @@ Partial Class AttributeEditForm
         Me.Radio劣変2.Name = "Radio劣変2"
         Me.Radio劣変2.Size = New System.Drawing.Size(24, 16)
         Me.Radio劣変2.Text = "2"
+        Me.Radio劣変2.Tag = 1
         '
         'Radio劣変1
         '
@@ -2964,6 +3073,7 @@ Partial Class AttributeEditForm
         Me.Radio劣変1.Name = "Radio劣変1"
         Me.Radio劣変1.Size = New System.Drawing.Size(24, 16)
         Me.Radio劣変1.Text = "1"
+        Me.Radio劣変1.Tag = 0
         '
         'Button建告1460呼出
         '

@@ -526,7 +526,7 @@ Partial Class insatu
         Me.Radio原点右下.Size = New System.Drawing.Size(39, 18)
         Me.Radio原点右下.TabIndex = 12
         Me.Radio原点右下.TabStop = True
-        Me.Radio原点右下.Tag = "3"
+        Me.Radio原点右下.Tag = "4"
         Me.Radio原点右下.Text = "右下"
         Me.Radio原点右下.TextAlign = System.Drawing.ContentAlignment.MiddleCenter
         Me.Radio原点右下.UseVisualStyleBackColor = False
@@ -556,7 +556,7 @@ Partial Class insatu
         Me.Radio原点右上.Size = New System.Drawing.Size(39, 18)
         Me.Radio原点右上.TabIndex = 10
         Me.Radio原点右上.TabStop = True
-        Me.Radio原点右上.Tag = "2"
+        Me.Radio原点右上.Tag = "3"
         Me.Radio原点右上.Text = "右上"
         Me.Radio原点右上.TextAlign = System.Drawing.ContentAlignment.MiddleCenter
         Me.Radio原点右上.UseVisualStyleBackColor = False
@@ -571,7 +571,7 @@ Partial Class insatu
         Me.Radio原点左上.Size = New System.Drawing.Size(39, 18)
         Me.Radio原点左上.TabIndex = 9
         Me.Radio原点左上.TabStop = True
-        Me.Radio原点左上.Tag = "0"
+        Me.Radio原点左上.Tag = "2"
         Me.Radio原点左上.Text = "左上"
         Me.Radio原点左上.TextAlign = System.Drawing.ContentAlignment.MiddleCenter
         Me.Radio原点左上.UseVisualStyleBackColor = False
@@ -586,7 +586,7 @@ Partial Class insatu
         Me.Radio原点ＤＦ.Size = New System.Drawing.Size(39, 18)
         Me.Radio原点ＤＦ.TabIndex = 8
         Me.Radio原点ＤＦ.TabStop = True
-        Me.Radio原点ＤＦ.Tag = "1"
+        Me.Radio原点ＤＦ.Tag = "0"
         Me.Radio原点ＤＦ.Text = "既定"
         Me.Radio原点ＤＦ.TextAlign = System.Drawing.ContentAlignment.MiddleCenter
         Me.Radio原点ＤＦ.UseVisualStyleBackColor = False

@@ -1264,6 +1264,7 @@ Partial Class kankyo
         Me.Radio日付印刷.Name = "Radio日付印刷"
         Me.Radio日付印刷.Size = New System.Drawing.Size(66, 16)
         Me.Radio日付印刷.Text = "日付印刷"
+        Me.Radio日付印刷.Tag = 2
         '
         'Radio日時印刷
         '
@@ -1271,6 +1272,7 @@ Partial Class kankyo
         Me.Radio日時印刷.Name = "Radio日時印刷"
         Me.Radio日時印刷.Size = New System.Drawing.Size(66, 16)
         Me.Radio日時印刷.Text = "日時印刷"
+        Me.Radio日時印刷.Tag = 1
         '
         'GroupBox32
         '
@@ -1571,6 +1573,7 @@ Partial Class kankyo
         Me.Radio文字6.Name = "Radio文字6"
         Me.Radio文字6.Size = New System.Drawing.Size(24, 16)
         Me.Radio文字6.Text = "6"
+        Me.Radio文字6.Tag = 6
         '
         'Radio文字4
         '
@@ -1578,6 +1581,7 @@ Partial Class kankyo
         Me.Radio文字4.Name = "Radio文字4"
         Me.Radio文字4.Size = New System.Drawing.Size(24, 16)
         Me.Radio文字4.Text = "4"
+        Me.Radio文字4.Tag = 4
         '
         'Radio文字5
         '
@@ -1585,6 +1589,7 @@ Partial Class kankyo
         Me.Radio文字5.Name = "Radio文字5"
         Me.Radio文字5.Size = New System.Drawing.Size(24, 16)
         Me.Radio文字5.Text = "5"
+        Me.Radio文字5.Tag = 5
         '
         'Radio文字3
         '
@@ -1592,6 +1597,7 @@ Partial Class kankyo
         Me.Radio文字3.Name = "Radio文字3"
         Me.Radio文字3.Size = New System.Drawing.Size(24, 16)
         Me.Radio文字3.Text = "3"
+        Me.Radio文字3.Tag = 3
         '
         'GroupBox81
         '
@@ -1905,6 +1911,7 @@ Partial Class kankyo
         Me.RadioＮ値計算２.Name = "RadioＮ値計算２"
         Me.RadioＮ値計算２.Size = New System.Drawing.Size(78, 16)
         Me.RadioＮ値計算２.Text = "Ｎ値計算２"
+        Me.RadioＮ値計算２.Tag = 2
         '
         'RadioＮ値計算１
         '
@@ -1912,6 +1919,7 @@ Partial Class kankyo
         Me.RadioＮ値計算１.Name = "RadioＮ値計算１"
         Me.RadioＮ値計算１.Size = New System.Drawing.Size(78, 16)
         Me.RadioＮ値計算１.Text = "Ｎ値計算１"
+        Me.RadioＮ値計算１.Tag = 1
         '
         'GroupBox41
         '
@@ -2316,6 +2324,7 @@ Partial Class kankyo
         Me.RadioＨＡＳＰ確認３.Name = "RadioＨＡＳＰ確認３"
         Me.RadioＨＡＳＰ確認３.Size = New System.Drawing.Size(30, 16)
         Me.RadioＨＡＳＰ確認３.Text = "３"
+        Me.RadioＨＡＳＰ確認３.Tag = 3
         '
         'RadioＨＡＳＰ確認２
         '
@@ -2323,6 +2332,7 @@ Partial Class kankyo
         Me.RadioＨＡＳＰ確認２.Name = "RadioＨＡＳＰ確認２"
         Me.RadioＨＡＳＰ確認２.Size = New System.Drawing.Size(30, 16)
         Me.RadioＨＡＳＰ確認２.Text = "２"
+        Me.RadioＨＡＳＰ確認２.Tag = 2
         '
         'RadioＨＡＳＰ確認１
         '
@@ -2330,6 +2340,7 @@ Partial Class kankyo
         Me.RadioＨＡＳＰ確認１.Name = "RadioＨＡＳＰ確認１"
         Me.RadioＨＡＳＰ確認１.Size = New System.Drawing.Size(30, 16)
         Me.RadioＨＡＳＰ確認１.Text = "１"
+        Me.RadioＨＡＳＰ確認１.Tag = 1
         '
         'TabPage3
         '
@@ -2374,6 +2385,7 @@ Partial Class kankyo
         Me.GridLineXRadio7.Name = "GridLineXRadio7"
         Me.GridLineXRadio7.Size = New System.Drawing.Size(108, 16)
         Me.GridLineXRadio7.Text = "GridLineXRadio7"
+        Me.GridLineXRadio7.Tag = 7
         '
         'GridLineXRadio6
         '
@@ -2381,6 +2393,7 @@ Partial Class kankyo
         Me.GridLineXRadio6.Name = "GridLineXRadio6"
         Me.GridLineXRadio6.Size = New System.Drawing.Size(108, 16)
         Me.GridLineXRadio6.Text = "GridLineXRadio6"
+        Me.GridLineXRadio6.Tag = 6
         '
         'GridLineXRadio5
         '
@@ -2388,6 +2401,7 @@ Partial Class kankyo
         Me.GridLineXRadio5.Name = "GridLineXRadio5"
         Me.GridLineXRadio5.Size = New System.Drawing.Size(108, 16)
         Me.GridLineXRadio5.Text = "GridLineXRadio5"
+        Me.GridLineXRadio5.Tag = 5
         '
         'GridLineXRadio4
         '
@@ -2395,6 +2409,7 @@ Partial Class kankyo
         Me.GridLineXRadio4.Name = "GridLineXRadio4"
         Me.GridLineXRadio4.Size = New System.Drawing.Size(108, 16)
         Me.GridLineXRadio4.Text = "GridLineXRadio4"
+        Me.GridLineXRadio4.Tag = 4
         '
         'GridLineXRadio3
         '
@@ -2402,6 +2417,7 @@ Partial Class kankyo
         Me.GridLineXRadio3.Name = "GridLineXRadio3"
         Me.GridLineXRadio3.Size = New System.Drawing.Size(108, 16)
         Me.GridLineXRadio3.Text = "GridLineXRadio3"
+        Me.GridLineXRadio3.Tag = 3
         '
         'GridLineXRadio2
         '
@@ -2409,6 +2425,7 @@ Partial Class kankyo
         Me.GridLineXRadio2.Name = "GridLineXRadio2"
         Me.GridLineXRadio2.Size = New System.Drawing.Size(108, 16)
         Me.GridLineXRadio2.Text = "GridLineXRadio2"
+        Me.GridLineXRadio2.Tag = 2
         '
         'GridLineXRadio1
         '
@@ -2416,6 +2433,7 @@ Partial Class kankyo
         Me.GridLineXRadio1.Name = "GridLineXRadio1"
         Me.GridLineXRadio1.Size = New System.Drawing.Size(108, 16)
         Me.GridLineXRadio1.Text = "GridLineXRadio1"
+        Me.GridLineXRadio1.Tag = 1
         '
         'GroupBox13
         '
@@ -2445,6 +2463,7 @@ Partial Class kankyo
         Me.GridLineYRadio7.Name = "GridLineYRadio7"
         Me.GridLineYRadio7.Size = New System.Drawing.Size(108, 16)
         Me.GridLineYRadio7.Text = "GridLineYRadio7"
+        Me.GridLineYRadio7.Tag = 7
         '
         'GridLineYRadio6
         '
@@ -2452,6 +2471,7 @@ Partial Class kankyo
         Me.GridLineYRadio6.Name = "GridLineYRadio6"
         Me.GridLineYRadio6.Size = New System.Drawing.Size(108, 16)
         Me.GridLineYRadio6.Text = "GridLineYRadio6"
+        Me.GridLineYRadio6.Tag = 6
         '
         'GridLineYRadio5
         '
@@ -2459,6 +2479,7 @@ Partial Class kankyo
         Me.GridLineYRadio5.Name = "GridLineYRadio5"
         Me.GridLineYRadio5.Size = New System.Drawing.Size(108, 16)
         Me.GridLineYRadio5.Text = "GridLineYRadio5"
+        Me.GridLineYRadio5.Tag = 5
         '
         'GridLineYRadio4
         '
@@ -2466,6 +2487,7 @@ Partial Class kankyo
         Me.GridLineYRadio4.Name = "GridLineYRadio4"
         Me.GridLineYRadio4.Size = New System.Drawing.Size(108, 16)
         Me.GridLineYRadio4.Text = "GridLineYRadio4"
+        Me.GridLineYRadio4.Tag = 4
         '
         'GridLineYRadio3
         '
@@ -2473,6 +2495,7 @@ Partial Class kankyo
         Me.GridLineYRadio3.Name = "GridLineYRadio3"
         Me.GridLineYRadio3.Size = New System.Drawing.Size(108, 16)
         Me.GridLineYRadio3.Text = "GridLineYRadio3"
+        Me.GridLineYRadio3.Tag = 3
         '
         'GridLineYRadio2
         '
@@ -2480,6 +2503,7 @@ Partial Class kankyo
         Me.GridLineYRadio2.Name = "GridLineYRadio2"
         Me.GridLineYRadio2.Size = New System.Drawing.Size(108, 16)
         Me.GridLineYRadio2.Text = "GridLineYRadio2"
+        Me.GridLineYRadio2.Tag = 2
         '
         'GridLineYRadio1
         '
@@ -2487,6 +2511,7 @@ Partial Class kankyo
         Me.GridLineYRadio1.Name = "GridLineYRadio1"
         Me.GridLineYRadio1.Size = New System.Drawing.Size(108, 16)
         Me.GridLineYRadio1.Text = "GridLineYRadio1"
+        Me.GridLineYRadio1.Tag = 1
         '
         'GroupBox6
         '
@@ -2544,6 +2569,7 @@ Partial Class kankyo
         Me.Radioグリッド濃.Name = "Radioグリッド濃"
         Me.Radioグリッド濃.Size = New System.Drawing.Size(78, 16)
         Me.Radioグリッド濃.Text = "グリッド濃"
+        Me.Radioグリッド濃.Tag = 4
         '
         'Radioグリッドやや濃
         '
@@ -2551,6 +2577,7 @@ Partial Class kankyo
         Me.Radioグリッドやや濃.Name = "Radioグリッドやや濃"
         Me.Radioグリッドやや濃.Size = New System.Drawing.Size(102, 16)
         Me.Radioグリッドやや濃.Text = "グリッドやや濃"
+        Me.Radioグリッドやや濃.Tag = 3
         '
         'Radioグリッドやや淡
         '
@@ -2558,6 +2585,7 @@ Partial Class kankyo
         Me.Radioグリッドやや淡.Name = "Radioグリッドやや淡"
         Me.Radioグリッドやや淡.Size = New System.Drawing.Size(102, 16)
         Me.Radioグリッドやや淡.Text = "グリッドやや淡"
+        Me.Radioグリッドやや淡.Tag = 2
         '
         'Radioグリッド淡
         '
@@ -2565,6 +2593,7 @@ Partial Class kankyo
         Me.Radioグリッド淡.Name = "Radioグリッド淡"
         Me.Radioグリッド淡.Size = New System.Drawing.Size(78, 16)
         Me.Radioグリッド淡.Text = "グリッド淡"
+        Me.Radioグリッド淡.Tag = 1
         '
         'GroupBox5
         '
@@ -2607,6 +2636,7 @@ Partial Class kankyo
         Me.ScaleRadio4.Name = "ScaleRadio4"
         Me.ScaleRadio4.Size = New System.Drawing.Size(84, 16)
         Me.ScaleRadio4.Text = "ScaleRadio4"
+        Me.ScaleRadio4.Tag = 4
         '
         'ScaleRadio3
         '
@@ -2614,6 +2644,7 @@ Partial Class kankyo
         Me.ScaleRadio3.Name = "ScaleRadio3"
         Me.ScaleRadio3.Size = New System.Drawing.Size(84, 16)
         Me.ScaleRadio3.Text = "ScaleRadio3"
+        Me.ScaleRadio3.Tag = 3
         '
         'ScaleRadio2
         '
@@ -2621,6 +2652,7 @@ Partial Class kankyo
         Me.ScaleRadio2.Name = "ScaleRadio2"
         Me.ScaleRadio2.Size = New System.Drawing.Size(84, 16)
         Me.ScaleRadio2.Text = "ScaleRadio2"
+        Me.ScaleRadio2.Tag = 2
         '
         'ScaleRadio1
         '
@@ -2628,6 +2660,7 @@ Partial Class kankyo
         Me.ScaleRadio1.Name = "ScaleRadio1"
         Me.ScaleRadio1.Size = New System.Drawing.Size(84, 16)
         Me.ScaleRadio1.Text = "ScaleRadio1"
+        Me.ScaleRadio1.Tag = 1
         '
         'ScaleRadio0
         '
@@ -2635,6 +2668,7 @@ Partial Class kankyo
         Me.ScaleRadio0.Name = "ScaleRadio0"
         Me.ScaleRadio0.Size = New System.Drawing.Size(84, 16)
         Me.ScaleRadio0.Text = "ScaleRadio0"
+        Me.ScaleRadio0.Tag = 0
         '
         'GroupBox3
         '
@@ -2697,6 +2731,7 @@ Partial Class kankyo
         Me.Radio原点右下.Name = "Radio原点右下"
         Me.Radio原点右下.Size = New System.Drawing.Size(66, 16)
         Me.Radio原点右下.Text = "原点右下"
+        Me.Radio原点右下.Tag = 4
         '
         'Radio原点左下
         '
@@ -2704,6 +2739,7 @@ Partial Class kankyo
         Me.Radio原点左下.Name = "Radio原点左下"
         Me.Radio原点左下.Size = New System.Drawing.Size(66, 16)
         Me.Radio原点左下.Text = "原点左下"
+        Me.Radio原点左下.Tag = 1
         '
         'Radio原点右上
         '
@@ -2711,6 +2747,7 @@ Partial Class kankyo
         Me.Radio原点右上.Name = "Radio原点右上"
         Me.Radio原点右上.Size = New System.Drawing.Size(66, 16)
         Me.Radio原点右上.Text = "原点右上"
+        Me.Radio原点右上.Tag = 3
         '
         'Radio原点左上
         '
@@ -2718,6 +2755,7 @@ Partial Class kankyo
         Me.Radio原点左上.Name = "Radio原点左上"
         Me.Radio原点左上.Size = New System.Drawing.Size(66, 16)
         Me.Radio原点左上.Text = "原点左上"
+        Me.Radio原点左上.Tag = 2
         '
         'GroupBox8
         '
@@ -2737,6 +2775,7 @@ Partial Class kankyo
         Me.ZoomRadio6.Name = "ZoomRadio6"
         Me.ZoomRadio6.Size = New System.Drawing.Size(78, 16)
         Me.ZoomRadio6.Text = "ZoomRadio6"
+        Me.ZoomRadio6.Tag = 6
         '
         'ZoomRadio5
         '
@@ -2744,6 +2783,7 @@ Partial Class kankyo
         Me.ZoomRadio5.Name = "ZoomRadio5"
         Me.ZoomRadio5.Size = New System.Drawing.Size(78, 16)
         Me.ZoomRadio5.Text = "ZoomRadio5"
+        Me.ZoomRadio5.Tag = 5
         '
         'ZoomRadio4
         '
@@ -2751,6 +2791,7 @@ Partial Class kankyo
         Me.ZoomRadio4.Name = "ZoomRadio4"
         Me.ZoomRadio4.Size = New System.Drawing.Size(78, 16)
         Me.ZoomRadio4.Text = "ZoomRadio4"
+        Me.ZoomRadio4.Tag = 4
         '
         'ZoomRadio3
         '
@@ -2758,6 +2799,7 @@ Partial Class kankyo
         Me.ZoomRadio3.Name = "ZoomRadio3"
         Me.ZoomRadio3.Size = New System.Drawing.Size(78, 16)
         Me.ZoomRadio3.Text = "ZoomRadio3"
+        Me.ZoomRadio3.Tag = 3
         '
         'ZoomRadio2
         '
@@ -2765,6 +2807,7 @@ Partial Class kankyo
         Me.ZoomRadio2.Name = "ZoomRadio2"
         Me.ZoomRadio2.Size = New System.Drawing.Size(78, 16)
         Me.ZoomRadio2.Text = "ZoomRadio2"
+        Me.ZoomRadio2.Tag = 2
         '
         'TabPage4
         '
@@ -2799,6 +2842,7 @@ Partial Class kankyo
         Me.ScreenStandardRadio5.Name = "ScreenStandardRadio5"
         Me.ScreenStandardRadio5.Size = New System.Drawing.Size(138, 16)
         Me.ScreenStandardRadio5.Text = "ScreenStandardRadio5"
+        Me.ScreenStandardRadio5.Tag = 5
         '
         'ScreenStandardRadio4
         '
@@ -2806,6 +2850,7 @@ Partial Class kankyo
         Me.ScreenStandardRadio4.Name = "ScreenStandardRadio4"
         Me.ScreenStandardRadio4.Size = New System.Drawing.Size(138, 16)
         Me.ScreenStandardRadio4.Text = "ScreenStandardRadio4"
+        Me.ScreenStandardRadio4.Tag = 4
         '
         'ScreenStandardRadio3
         '
@@ -2813,6 +2858,7 @@ Partial Class kankyo
         Me.ScreenStandardRadio3.Name = "ScreenStandardRadio3"
         Me.ScreenStandardRadio3.Size = New System.Drawing.Size(138, 16)
         Me.ScreenStandardRadio3.Text = "ScreenStandardRadio3"
+        Me.ScreenStandardRadio3.Tag = 3
         '
         'ScreenStandardRadio2
         '
@@ -2820,6 +2866,7 @@ Partial Class kankyo
         Me.ScreenStandardRadio2.Name = "ScreenStandardRadio2"
         Me.ScreenStandardRadio2.Size = New System.Drawing.Size(138, 16)
         Me.ScreenStandardRadio2.Text = "ScreenStandardRadio2"
+        Me.ScreenStandardRadio2.Tag = 2
         '
         'ScreenStandardRadio1
         '
@@ -2827,6 +2874,7 @@ Partial Class kankyo
         Me.ScreenStandardRadio1.Name = "ScreenStandardRadio1"
         Me.ScreenStandardRadio1.Size = New System.Drawing.Size(138, 16)
         Me.ScreenStandardRadio1.Text = "ScreenStandardRadio1"
+        Me.ScreenStandardRadio1.Tag = 1
         '
         'GroupBox21
         '
@@ -2912,6 +2960,7 @@ Partial Class kankyo
         Me.RadioＭＳゴシック.Name = "RadioＭＳゴシック"
         Me.RadioＭＳゴシック.Size = New System.Drawing.Size(90, 16)
         Me.RadioＭＳゴシック.Text = "ＭＳゴシック"
+        Me.RadioＭＳゴシック.Tag = 1
         '
         'MsMinchoRadio
         '
@@ -2919,6 +2968,7 @@ Partial Class kankyo
         Me.MsMinchoRadio.Name = "MsMinchoRadio"
         Me.MsMinchoRadio.Size = New System.Drawing.Size(66, 16)
         Me.MsMinchoRadio.Text = "MsMincho"
+        Me.MsMinchoRadio.Tag = 2
         '
         'GroupBox36
         '
@@ -3431,6 +3481,7 @@ Partial Class kankyo
         Me.RadioDXFＤＲＡＣＡＤ.Name = "RadioDXFＤＲＡＣＡＤ"
         Me.RadioDXFＤＲＡＣＡＤ.Size = New System.Drawing.Size(108, 16)
         Me.RadioDXFＤＲＡＣＡＤ.Text = "DXFＤＲＡＣＡＤ"
+        Me.RadioDXFＤＲＡＣＡＤ.Tag = 2
         '
         'RadioDXFＣＡＤ一般
         '
@@ -3438,6 +3489,7 @@ Partial Class kankyo
         Me.RadioDXFＣＡＤ一般.Name = "RadioDXFＣＡＤ一般"
         Me.RadioDXFＣＡＤ一般.Size = New System.Drawing.Size(96, 16)
         Me.RadioDXFＣＡＤ一般.Text = "DXFＣＡＤ一般"
+        Me.RadioDXFＣＡＤ一般.Tag = 1
         '
         'GroupBox66
         '

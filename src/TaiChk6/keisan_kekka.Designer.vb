@@ -674,7 +674,7 @@ Partial Class keisan_kekka
         Me.Radio３階.Size = New System.Drawing.Size(24, 24)
         Me.Radio３階.TabIndex = 70
         Me.Radio３階.TabStop = True
-        Me.Radio３階.Tag = "35"
+        Me.Radio３階.Tag = "3"
         Me.Radio３階.UseVisualStyleBackColor = False
         '
         'Radio２階
@@ -687,7 +687,7 @@ Partial Class keisan_kekka
         Me.Radio２階.Size = New System.Drawing.Size(24, 24)
         Me.Radio２階.TabIndex = 69
         Me.Radio２階.TabStop = True
-        Me.Radio２階.Tag = "34"
+        Me.Radio２階.Tag = "2"
         Me.Radio２階.UseVisualStyleBackColor = False
         '
         'Radio１階
@@ -700,7 +700,7 @@ Partial Class keisan_kekka
         Me.Radio１階.Size = New System.Drawing.Size(24, 24)
         Me.Radio１階.TabIndex = 68
         Me.Radio１階.TabStop = True
-        Me.Radio１階.Tag = "33"
+        Me.Radio１階.Tag = "1"
         Me.Radio１階.UseVisualStyleBackColor = False
         '
         'ListBox1

@@ -59,7 +59,7 @@ Partial Public Class maincad
                 Or (SharedState.WorkStyle > 24 And SharedState.WorkStyle < 31) _
                 Or SharedState.WorkStyle = 78 _
                 Or SharedState.WorkStyle = 34 _
-                Or (SharedState.WorkStyle > 39 And SharedState.WorkStyle < 60) _
+                Or (SharedState.WorkStyle > 37 And SharedState.WorkStyle < 69) _
                 Or SharedState.WorkStyle = 37 _
                 Or SharedState.WorkStyle = 69 _
                 Or SharedState.WorkStyle = 111 _

@@ -107,7 +107,7 @@ Partial Public Class maincad
             SharedState.ptEnd.Y = eventArgs.Y
             ' This branch applies no Shift axis lock and leaves the distance labels unchanged.
             DrawScaledSelection(SharedState.ptStart, SharedState.ptEnd)
-        ElseIf SharedState.WorkStyle = 0 Or SharedState.WorkStyle = 6 Or SharedState.WorkStyle = 111 Or SharedState.WorkStyle = 124 Or SharedState.WorkStyle = 125 Or (SharedState.WorkStyle >= 8 And SharedState.WorkStyle <= 18) Or SharedState.WorkStyle = 20 Or (SharedState.WorkStyle > 24 And SharedState.WorkStyle < 31) Or SharedState.WorkStyle = 78 Or SharedState.WorkStyle = 34 Or (SharedState.WorkStyle > 39 And SharedState.WorkStyle < 60) Or SharedState.WorkStyle = 37 Or SharedState.WorkStyle = 69 Or SharedState.WorkStyle = 111 Then
+        ElseIf SharedState.WorkStyle = 0 Or SharedState.WorkStyle = 6 Or SharedState.WorkStyle = 111 Or SharedState.WorkStyle = 124 Or SharedState.WorkStyle = 125 Or (SharedState.WorkStyle >= 8 And SharedState.WorkStyle <= 18) Or SharedState.WorkStyle = 20 Or (SharedState.WorkStyle > 24 And SharedState.WorkStyle < 31) Or SharedState.WorkStyle = 78 Or SharedState.WorkStyle = 34 Or (SharedState.WorkStyle > 37 And SharedState.WorkStyle < 69) Or SharedState.WorkStyle = 37 Or SharedState.WorkStyle = 69 Or SharedState.WorkStyle = 111 Then
             If SharedState.drawFlag = False Then Exit Sub
             If Not SharedState.ptEnd.X = -500000 Then
                 DrawScaledSelection(SharedState.ptStart, SharedState.ptEnd)

@@ -27,6 +27,13 @@ Partial Public Class maincad
         If SharedState.bDown = True Then
             ' A frame started by the press (WorkStyle 2, 4, 5, 110 and 112) ends here.
             RefreshSelection()
+            SharedState.drawFlag = False
+            If (SharedState.WorkStyle = 4 Or SharedState.WorkStyle = 5) And _pendingLineCount > 0 Then
+                ' The lifted rows wait for the base point. Leaving the tool with this status puts
+                ' them back (CommitPendingLines).
+                SharedState.MoveCopyChk = True
+                ToolStripStatusLabel1.Text = Messages.oto()
+            End If
         ElseIf SharedState.WorkSentakuSyile = 7 And SharedState.WorkStyle = 0 Then
             '部屋線消去
             DeleteLineAtPoint()
@@ -36,7 +43,100 @@ Partial Public Class maincad
         ElseIf SharedState.WorkStyle = 6 Then
             '選択
             HandleSelection()
+        ElseIf (SharedState.WorkStyle = 4 Or SharedState.WorkStyle = 5) And SharedState.MoveCopyChk = True Then
+            '移動・複写: base point, then the point the held rows move to
+            DispatchPointStyle()
+            If SharedState.drawFlag = False Then
+                StartBoardPoint(offsetX, offsetY)
+                ' MouseMove draws up to 10 held rows at these offsets from the cursor.
+                If _pendingLineCount <= 10 Then
+                    Dim n As Integer
+                    For n = 1 To _pendingLineCount
+                        SharedState.ptSakuzu(n * 2 - 2).X = Int((Val(SavedCadData(n, 1)) - XStart) * SharedState.scaleFactor)
+                        SharedState.ptSakuzu(n * 2 - 2).Y = -Int((Val(SavedCadData(n, 2)) - YStart) * SharedState.scaleFactor)
+                        SharedState.ptSakuzu(n * 2 - 1).X = Int((Val(SavedCadData(n, 3)) - XStart) * SharedState.scaleFactor)
+                        SharedState.ptSakuzu(n * 2 - 1).Y = -Int((Val(SavedCadData(n, 4)) - YStart) * SharedState.scaleFactor)
+                    Next
+                    _gridY = 0
+                Else
+                    _gridY = 1
+                End If
+            Else
+                CommitClickOffset()
+            End If
+        ElseIf (SharedState.WorkStyle = 0 And (SharedState.WorkSentakuSyile = 0 Or SharedState.WorkSentakuSyile = 1)) Or _
+            (SharedState.WorkSentakuSyile = 1 And (SharedState.WorkStyle > 7 And SharedState.WorkStyle < 18 Or SharedState.WorkStyle > 37 And SharedState.WorkStyle < 48 Or SharedState.WorkStyle > 48 And SharedState.WorkStyle < 69)) Then
+            '補助線・壁: start point, then end point
+            DispatchPointStyle()
+            If SharedState.drawFlag = False Then
+                StartBoardPoint(offsetX, offsetY)
+            Else
+                CommitClickOffset()
+            End If
+        ElseIf SharedState.WorkStyle = 3 And (SharedState.WorkSentakuSyile = 0 Or SharedState.WorkSentakuSyile = 6) Then
+            '四角床: first corner, then the opposite corner
+            DispatchPointStyle()
+            If SharedState.drawFlag = False Then
+                StartBoardPoint(offsetX, offsetY)
+            Else
+                XEnd = ClickX
+                YEnd = BaseOffset
+                ' BuildWallCadLines adds the rectangle WWCoord X1..X2, Y1..Y2 around the click.
+                SharedState.WWCoordX1 = Math.Min(XStart, XEnd) - ClickX
+                SharedState.WWCoordX2 = Math.Max(XStart, XEnd) - ClickX
+                SharedState.WWCoordY1 = Math.Min(YStart, YEnd) - BaseOffset
+                SharedState.WWCoordY2 = Math.Max(YStart, YEnd) - BaseOffset
+                SharedState.SutiNyurokuData(16) = 0
+                SharedState.SutiNyurokuData(17) = 0
+                BuildWallCadLines()
+                SharedState.drawFlag = False
+            End If
+        ElseIf SharedState.WorkSentakuSyile = 2 And (SharedState.WorkStyle = 21 Or SharedState.WorkStyle = 22) Then
+            '通り芯 Ｘ・Ｙ: one click
+            AddSinEntry()
+        ElseIf SharedState.WorkStyle = 35 And SharedState.drawFlag = True Then
+            '数値入力: the shape set in the attribute editor is placed at the click
+            BuildWallCadLines()
+        ElseIf SharedState.WorkStyle = 111 Then
+            '計測
+            DispatchPointStyle()
+            If SharedState.drawFlag = False Then
+                StartBoardPoint(offsetX, offsetY)
+            Else
+                Label計測表示.Text = Format(Math.Sqrt((ClickX - XStart) ^ 2 + (BaseOffset - YStart) ^ 2), Messages.ieo())
+                SharedState.drawFlag = False
+            End If
         End If
+    End Sub
+
+    ''' <summary>
+    ''' Takes the click (ClickX, BaseOffset) as the start point that MouseMove draws from.
+    ''' </summary>
+    Private Sub StartBoardPoint(ByVal offsetX As Integer, ByVal offsetY As Integer)
+        XStart = ClickX
+        YStart = BaseOffset
+        SharedState.ptStart.X = CType((ClickX - offsetX) * SharedState.scaleFactor, Integer)
+        SharedState.ptStart.Y = CType((offsetY - BaseOffset) * SharedState.scaleFactor, Integer)
+        SharedState.drawFlag = True
+        SharedState.ptEnd.X = -500000
+        SharedState.ptEnd.Y = -500000
+    End Sub
+
+    ''' <summary>
+    ''' Commits the click as the typed offset from XStart, YStart would be (ApplyMoveOffset). With
+    ''' Shift held, the end keeps the start's X or Y as MouseMove shows it.
+    ''' </summary>
+    Private Sub CommitClickOffset()
+        If SharedState.ShiftDownChk Then
+            If Math.Abs(ClickX - XStart) <= Math.Abs(BaseOffset - YStart) Then
+                ClickX = XStart
+            Else
+                BaseOffset = YStart
+            End If
+        End If
+        Text属性移動Ｘ.Text = Str(Math.Round(ClickX - XStart, 1))
+        Text属性移動Ｙ.Text = Str(Math.Round(BaseOffset - YStart, 1))
+        ApplyMoveOffset()
     End Sub
 
     Private Sub StartSplitterDrag(sender As Object, e As System.Windows.Forms.MouseEventArgs) Handles Me.MouseDown

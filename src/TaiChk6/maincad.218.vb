@@ -16,6 +16,7 @@ Partial Public Class maincad
         ' ApplyCadColors turns every selection mark (column 7 = 5) back into its colour and redraws.
         _rowIndex = 0
         ApplyCadColors()
+        属性編集ToolStripMenuItem.Enabled = False
         SharedState.SentakuZumiChk = False
     End Sub
 
