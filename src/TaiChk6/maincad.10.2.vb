@@ -138,7 +138,7 @@ Partial Public Class maincad
 
     ''' <summary>
     ''' This removes slanted type-4 lines on floor Kaisu whose X or Y span is under the tolerance.
-    ''' The sender's TabIndex 1 uses 50 and TabIndex 2 uses 100. Any other TabIndex does nothing but
+    ''' The sender's Tag 1 uses 50 and Tag 2 uses 100 (menu items have no TabIndex). Any other Tag does nothing but
     ''' disable undo.
     ''' </summary>
     Private Sub ConfirmRemoveShortLines(ByVal sender As Object, ByVal e As System.EventArgs) Handles 誤差100mm未満ToolStripMenuItem.Click, 誤差50mm未満ToolStripMenuItem.Click
@@ -146,7 +146,7 @@ Partial Public Class maincad
 
         If LineCount = 0 Then Exit Sub
 
-        Select Case sender.TabIndex
+        Select Case sender.Tag
             Case 1
                 ' The diagonal view is drawn before the question so the lines can be seen. The
                 ' default answer is No.

@@ -111,9 +111,9 @@ Partial Public Class maincad
         Dim Line, Col, idx As Integer
         Dim tempSinData(1000, 29) As Object
 
-        ' Each handled menu item's Name must convert to 1, 2 or 3. Any other name matches no case,
+        ' Each handled menu item's Tag must be 1, 2 or 3. Any other value matches no case,
         ' so nothing is deleted and only the undo items are disabled below.
-        Select Case sender.name
+        Select Case sender.Tag
             Case 1
                 If MessageBox.Show(My.Resources.MSG215, My.Resources.MSG2, MessageBoxButtons.YesNo, MessageBoxIcon.Question, MessageBoxDefaultButton.Button2) = Windows.Forms.DialogResult.No Then
                     Exit Sub

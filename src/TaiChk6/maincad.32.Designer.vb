@@ -3268,8 +3268,10 @@ Partial Class maincad
         Me.斜め壁削除ToolStripMenuItem.Text = "斜め壁削除"
         Me.誤差50mm未満ToolStripMenuItem.Name = "誤差50mm未満ToolStripMenuItem"
         Me.誤差50mm未満ToolStripMenuItem.Text = "誤差50mm未満"
+        Me.誤差50mm未満ToolStripMenuItem.Tag = 1
         Me.誤差100mm未満ToolStripMenuItem.Name = "誤差100mm未満ToolStripMenuItem"
         Me.誤差100mm未満ToolStripMenuItem.Text = "誤差100mm未満"
+        Me.誤差100mm未満ToolStripMenuItem.Tag = 2
         Me.単柱全削除ToolStripMenuItem.Name = "単柱全削除ToolStripMenuItem"
         Me.単柱全削除ToolStripMenuItem.Text = "単柱全削除"
         Me.単柱全削除ToolStripMenuItem.Tag = 1
@@ -3286,10 +3288,13 @@ Partial Class maincad
         Me.通り芯全削除ToolStripMenuItem.Text = "通り芯全削除"
         Me.Ｘ方向Ｙ軸通り芯全削除ToolStripMenuItem.Name = "Ｘ方向Ｙ軸通り芯全削除ToolStripMenuItem"
         Me.Ｘ方向Ｙ軸通り芯全削除ToolStripMenuItem.Text = "Ｘ方向Ｙ軸通り芯全削除"
+        Me.Ｘ方向Ｙ軸通り芯全削除ToolStripMenuItem.Tag = 1
         Me.Ｙ方向Ｘ軸通り芯全削除ToolStripMenuItem.Name = "Ｙ方向Ｘ軸通り芯全削除ToolStripMenuItem"
         Me.Ｙ方向Ｘ軸通り芯全削除ToolStripMenuItem.Text = "Ｙ方向Ｘ軸通り芯全削除"
+        Me.Ｙ方向Ｘ軸通り芯全削除ToolStripMenuItem.Tag = 2
         Me.両方向通り芯全削除ToolStripMenuItem.Name = "両方向通り芯全削除ToolStripMenuItem"
         Me.両方向通り芯全削除ToolStripMenuItem.Text = "両方向通り芯全削除"
+        Me.両方向通り芯全削除ToolStripMenuItem.Tag = 3
         Me.火打全削除ToolStripMenuItem.Name = "火打全削除ToolStripMenuItem"
         Me.火打全削除ToolStripMenuItem.Text = "火打全削除"
         Me.ToolStripSeparator20.Name = "ToolStripSeparator20"
@@ -8045,10 +8050,12 @@ Partial Class maincad
         Me.Radio精密開口掃出.AutoSize = True
         Me.Radio精密開口掃出.Name = "Radio精密開口掃出"
         Me.Radio精密開口掃出.Text = "精密開口掃出"
+        Me.Radio精密開口掃出.TabIndex = 2
         Me.Radio精密開口窓.Location = New System.Drawing.Point(104, 18)
         Me.Radio精密開口窓.AutoSize = True
         Me.Radio精密開口窓.Name = "Radio精密開口窓"
         Me.Radio精密開口窓.Text = "精密開口窓"
+        Me.Radio精密開口窓.TabIndex = 1
         Me.Group精密接合.Controls.AddRange(New System.Windows.Forms.Control() {Me.Radio精密接合4, Me.Radio精密接合3, Me.Radio精密接合2, Me.Radio精密接合1})
         Me.Group精密接合.Location = New System.Drawing.Point(6, 66)
         Me.Group精密接合.Size = New System.Drawing.Size(336, 42)
@@ -8079,14 +8086,17 @@ Partial Class maincad
         Me.Radio精密基礎3.AutoSize = True
         Me.Radio精密基礎3.Name = "Radio精密基礎3"
         Me.Radio精密基礎3.Text = "精密基礎3"
+        Me.Radio精密基礎3.TabIndex = 3
         Me.Radio精密基礎2.Location = New System.Drawing.Point(87, 18)
         Me.Radio精密基礎2.AutoSize = True
         Me.Radio精密基礎2.Name = "Radio精密基礎2"
         Me.Radio精密基礎2.Text = "精密基礎2"
+        Me.Radio精密基礎2.TabIndex = 2
         Me.Radio精密基礎1.Location = New System.Drawing.Point(168, 18)
         Me.Radio精密基礎1.AutoSize = True
         Me.Radio精密基礎1.Name = "Radio精密基礎1"
         Me.Radio精密基礎1.Text = "精密基礎1"
+        Me.Radio精密基礎1.TabIndex = 1
         Me.Group精密劣化.Controls.AddRange(New System.Windows.Forms.Control() {Me.Group劣化低減係数})
         Me.Group精密劣化.Location = New System.Drawing.Point(6, 162)
         Me.Group精密劣化.Size = New System.Drawing.Size(273, 68)
