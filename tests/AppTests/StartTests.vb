@@ -5,7 +5,7 @@ Public Class StartTests
         Dim main = MainWindow()
         Assert.True(main.Visible)
         Assert.Same(main, App.Startup.MyServices.Forms.maincad)
-        Assert.True(IO.Directory.Exists(IO.Path.Combine(My.MyProject.Computer.FileSystem.SpecialDirectories.MyDocuments, "サポートツール")))
+        Assert.True(IO.Directory.Exists(IO.Path.Combine(Global.My.MyProject.Computer.FileSystem.SpecialDirectories.MyDocuments, "サポートツール")))
     End Sub
 
 End Class
