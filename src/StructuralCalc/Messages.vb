@@ -253,8 +253,9 @@ Namespace StructuralCalc
             Return "DLGT" & value
         End Function
 
+        ' The factor 1 that factor labels start from and read back with Val (deterioration, ground, 割増).
         Public Function ioz() As String
-            Return "ioz"
+            Return "1.00"
         End Function
 
         Public Function ifj() As String
@@ -681,8 +682,9 @@ Namespace StructuralCalc
             Return "jnu"
         End Function
 
+        ' the system's path separator, split off the folder of an opened file
         Public Function nqf() As String
-            Return "nqf"
+            Return IO.Path.DirectorySeparatorChar
         End Function
 
         Public Function oda() As String
@@ -1518,8 +1520,9 @@ Namespace StructuralCalc
             Return "UncheckedMark"
         End Function
 
+        ' The deterioration factor floor 0.7 that maincad.162 shows below 0.7 and reads back with Val.
         Public Function ipc() As String
-            Return "ipc"
+            Return "0.70"
         End Function
 
         Public Function FormPrefix() As String
@@ -3590,8 +3593,9 @@ Namespace StructuralCalc
             Return "FoundationSpecClass3Text"
         End Function
 
+        ' the system's path separator, split off the folder of a dropped file
         Public Function PathSeparator() As String
-            Return "PathSeparator"
+            Return IO.Path.DirectorySeparatorChar
         End Function
 
         Public Function nsi() As String
@@ -3676,8 +3680,9 @@ Namespace StructuralCalc
             Return "nof"
         End Function
 
+        ' default click trap distance (settings 31; the settings dialog keeps it at 50 or more)
         Public Function oqw() As String
-            Return "oqw"
+            Return "50"
         End Function
 
         Public Function opa() As String
@@ -6243,8 +6248,9 @@ Namespace StructuralCalc
             Return "MSGFORMG0040"
         End Function
 
+        ' project file extension, as npw
         Public Function CadFileExtension() As String
-            Return "CadFileExtension"
+            Return ".ltc"
         End Function
 
         Public Function DatabaseFileExtension() As String
@@ -12915,8 +12921,9 @@ Namespace StructuralCalc
             Return "oga"
         End Function
 
+        ' open dialog filter, text|pattern as FileDialog.Filter needs; building files are *.ltc (npw)
         Public Function oft() As String
-            Return "oft"
+            Return "oft|*.ltc"
         End Function
 
         Public Function ofu() As String
@@ -12943,8 +12950,9 @@ Namespace StructuralCalc
             Return "ofs"
         End Function
 
+        ' the DXF file dialogs' Filter, which needs text|pattern
         Public Function ofn() As String
-            Return "ofn"
+            Return "ofn|*.dxf"
         End Function
 
         Public Function odg() As String
@@ -13528,8 +13536,9 @@ Namespace StructuralCalc
             Return "MultipleFilesMessage"
         End Function
 
+        ' lock file extension, as npx
         Public Function LockFileExtension() As String
-            Return "LockFileExtension"
+            Return ".zaj"
         End Function
 
         Public Function OwnLockMessage() As String

@@ -1,4 +1,5 @@
 Namespace TaiChk6
+<Global.Microsoft.VisualBasic.CompilerServices.DesignerGenerated()> _
 Partial Class keisan_kekka
     Inherits System.Windows.Forms.Form
 

@@ -14,7 +14,7 @@ Partial Public Class maincad
 #Region "表示"
 
     Private Sub HandleDrawCommand(ByVal sender As System.Object, ByVal e As System.EventArgs) _
-    Handles ToolStrip開く.Click, ToolStrip再表示.Click, ToolStrip戻る.Click, ToolStrip標準.Click, ZoomInButton1.Click, ToolStrip縮小.Click, ZoomInButton2.Click, ToolStrip上移動.Click, ToolStrip下移動.Click, ToolStrip左移動.Click, ToolStrip右移動.Click
+    Handles ToolStrip開く.Click, ToolStrip保存.Click, ToolStrip再表示.Click, ToolStrip戻る.Click, ToolStrip標準.Click, ZoomInButton1.Click, ToolStrip縮小.Click, ZoomInButton2.Click, ToolStrip上移動.Click, ToolStrip下移動.Click, ToolStrip左移動.Click, ToolStrip右移動.Click
         'ｽｹｰﾙ表調整用
         Dim sx, sy As Single
         Dim ssx As Integer
@@ -80,6 +80,10 @@ Partial Public Class maincad
                 ' HozonTime starts counting again from 0 for the newly opened project.
                 HozonTime = 0
                 ' Opening a project returns here and skips the shared redraw at the end.
+                Exit Sub
+            Case 3
+                FileChk = 2
+                SaveFileAsChecked()
                 Exit Sub
             Case 5
                 Cursor.Current = Cursors.WaitCursor

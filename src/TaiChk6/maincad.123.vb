@@ -5,6 +5,26 @@ Partial Public Class maincad
 
     Inherits System.Windows.Forms.Form
 
+    ' ExportDxf: the current floor to the chosen file, or each floor to that name with its floor number added.
+    Private Sub ExportDxfClick(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles dxfExportCurrentFloorToolStripMenuItem.Click, dxfExportAllFloorsToolStripMenuItem.Click
+        Dim floor As Integer = SharedState.Kaisu
+        Dim path As String
+        SaveFileDialog1.Filter = Messages.ofn()
+        If SaveFileDialog1.ShowDialog() <> System.Windows.Forms.DialogResult.OK Then Exit Sub
+        If sender Is dxfExportCurrentFloorToolStripMenuItem Then
+            WriteDxfFile()
+            Exit Sub
+        End If
+        path = SaveFileDialog1.FileName
+        For k As Integer = 1 To SharedState.Kaidate + 1
+            SharedState.Kaisu = k
+            SaveFileDialog1.FileName = System.IO.Path.ChangeExtension(path, Nothing) & k & System.IO.Path.GetExtension(path)
+            WriteDxfFile()
+        Next
+        SharedState.Kaisu = floor
+        SaveFileDialog1.FileName = path
+    End Sub
+
     ''' <summary>
     ''' Writes the current floor (fCd) to SaveFileDialog1.FileName as a drawing file. Rows 1 to
     ''' LineCount of CadData are read, using column 0 as the type, column 8 as the floor, and

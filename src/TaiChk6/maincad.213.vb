@@ -135,8 +135,9 @@ Partial Public Class maincad
         Return "KihonWord63"
     End Function
 
+    ' The room list file, as KankyoFile1.
     Private Function RoomlistWord296() As String
-        Return "RoomlistWord296"
+        Return KankyoFile1()
     End Function
 
     Private Function TitleKyoyoryoku() As String
@@ -243,8 +244,9 @@ Partial Public Class maincad
         Return "OwnerBordFileName"
     End Function
 
+    ' The room list file, as KankyoFile1.
     Private Function MokujiF() As String
-        Return "MokujiF"
+        Return KankyoFile1()
     End Function
 
     Private Function ogf() As String

@@ -20,8 +20,17 @@ Partial Public Class maincad
         ClickX = eventArgs.X / SharedState.scaleFactor + offsetX
         BaseOffset = offsetY - eventArgs.Y / SharedState.scaleFactor
 
-        If SharedState.DxfMoveChk = True Then Exit Sub
         If eventArgs.Button <> System.Windows.Forms.MouseButtons.Left Then Exit Sub
+        If SharedState.DxfMoveChk = True Then
+            '2点移動: base point, then the point it moves to
+            DispatchPointStyle()
+            If SharedState.drawFlag = False Then
+                StartBoardPoint(offsetX, offsetY)
+            Else
+                CommitTwoPointMove()
+            End If
+            Exit Sub
+        End If
         If _clickCount > 0 Then Exit Sub
 
         If SharedState.bDown = True Then
@@ -91,6 +100,22 @@ Partial Public Class maincad
                 BuildWallCadLines()
                 SharedState.drawFlag = False
             End If
+        ElseIf SharedState.WorkSentakuSyile = 3 And SharedState.WorkStyle = 19 Then
+            '単柱: one click
+            DispatchPointStyle()
+            XStart = ClickX : YStart = BaseOffset
+            XEnd = ClickX : YEnd = BaseOffset
+            AddBoardRow(6)
+        ElseIf SharedState.WorkSentakuSyile = 4 And SharedState.WorkStyle = 20 Then
+            '梁: start point, then end point
+            DispatchPointStyle()
+            If SharedState.drawFlag = False Then
+                StartBoardPoint(offsetX, offsetY)
+            Else
+                XEnd = ClickX
+                YEnd = BaseOffset
+                AddBoardRow(7)
+            End If
         ElseIf SharedState.WorkSentakuSyile = 2 And (SharedState.WorkStyle = 21 Or SharedState.WorkStyle = 22) Then
             '通り芯 Ｘ・Ｙ: one click
             AddSinEntry()
@@ -137,6 +162,62 @@ Partial Public Class maincad
         Text属性移動Ｘ.Text = Str(Math.Round(ClickX - XStart, 1))
         Text属性移動Ｙ.Text = Str(Math.Round(BaseOffset - YStart, 1))
         ApplyMoveOffset()
+    End Sub
+
+    ''' <summary>
+    ''' Adds a column (type 6, one point) or beam (type 7) row from XStart, YStart to XEnd, YEnd, as
+    ''' ApplyMoveOffset adds a guide line. Undo (WorkStyle 19, 20) clears the last row again.
+    ''' </summary>
+    Private Sub AddBoardRow(ByVal kind As Integer)
+        SharedState.drawFlag = False
+        If SharedState.LineCount = 1000 Then
+            MessageBox.Show(Messages.LineLimitReached(), Messages.WarningTitle(), MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
+            Exit Sub
+        End If
+        SharedState.LineCount = SharedState.LineCount + 1
+        SharedState.CadData(SharedState.LineCount, 0) = kind
+        Call NormalizeLineCoordinates()
+        ' Loading a file sets 26 in column 7 of every type 6 row; selection marks it 5.
+        If kind = 6 Then SharedState.CadData(SharedState.LineCount, 7) = 26
+        SharedState.CadData(SharedState.LineCount, 8) = SharedState.Kaisu
+        SharedState.HozonCHK = True
+        ToolStrip戻る.Enabled = True
+        戻るToolStripMenuItem.Enabled = True
+        Call ProcessCadData()
+        Call GamenSaihyoji()
+    End Sub
+
+    ''' <summary>
+    ''' Ends the 2点移動 that StartDxfMove began: the plan moves by the offset between the two
+    ''' clicks (truncated to 0.1 as zokuseihensyu1 does), UndoTwoMenu takes it back, and the menus,
+    ''' buttons and status texts StartDxfMove changed are restored.
+    ''' </summary>
+    Private Sub CommitTwoPointMove()
+        SharedState.drawFlag = False
+        SharedState.DxfMoveChk = False
+        SharedState.GentenIDOX = Fix((ClickX - XStart) * 10) / 10
+        SharedState.GentenIDOY = Fix((BaseOffset - YStart) * 10) / 10
+        If Not (SharedState.GentenIDOX = 0 And SharedState.GentenIDOY = 0) Then EnableUndoAndResetOrigins()
+        ファイルToolStripMenuItem.Enabled = True
+        読込履歴ToolStripMenuItem.Enabled = True
+        編集ToolStripMenuItem.Enabled = True
+        表示ToolStripMenuItem.Enabled = True
+        印刷ToolStripMenuItem.Enabled = True
+        環境設定ToolStripMenuItem.Enabled = True
+        GroupBox1.Enabled = True
+        GroupBox2.Enabled = True
+        ToolStrip新規作成.Enabled = True
+        ToolStrip開く.Enabled = True
+        ToolStrip保存.Enabled = True
+        ToolStrip印刷.Enabled = True
+        ToolStrip概要.Enabled = True
+        ToolStrip計算結果.Enabled = True
+        ToolStripＸ方向軸組.Enabled = True
+        YAxisFrameButton.Enabled = True
+        ToolStrip斜め軸組.Enabled = True
+        ToolStripStatusLabel1.Text = _previousStatusText
+        ToolStripStatusLabel2.Text = _savedStatusText2
+        Call GamenSaihyoji()
     End Sub
 
     Private Sub StartSplitterDrag(sender As Object, e As System.Windows.Forms.MouseEventArgs) Handles Me.MouseDown
@@ -214,6 +295,8 @@ Partial Public Class maincad
         End If
         Timer2.Enabled = False
         ResetToNewFile()
+        ' The new building has no file yet, as after FileNew in OpenProjectFile.
+        SharedState.FileName = ""
         If SharedState.JidoHozonChk = True Then
             Timer2.Enabled = True
         End If
@@ -223,6 +306,14 @@ Partial Public Class maincad
 
     Private Sub OpenMenuClick(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles 開くToolStripMenuItem.Click
         HandleDrawCommand(ToolStrip開く, e)
+    End Sub
+
+    Private Sub SaveMenuClick(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles 上書き保存ToolStripMenuItem.Click
+        HandleDrawCommand(ToolStrip保存, e)
+    End Sub
+
+    Private Sub SaveAsMenuClick(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles 名前を付けて保存ToolStripMenuItem.Click
+        SaveFileAsSimple()
     End Sub
 
     Private Sub UndoMenuClick(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles 戻るToolStripMenuItem.Click

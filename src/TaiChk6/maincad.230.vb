@@ -61,9 +61,119 @@ Partial Public Class maincad
             _overlaySlots(i) = 0
         Next i
         If SharedState.LineCount = 0 Then Exit Sub
+        Call CollectBearingWalls()
         Call CollectWallLoads()
         Call CalculateWallLoads()
         Call CalculateWallResults()
+    End Sub
+
+    ''' <summary>
+    ''' Enters each bearing wall (type 4) in the table of its storey and direction (column 12: 1 or 3
+    ''' along X, 2 or 4 along Y) as CalculateWallLoads enters type 201: strength times length in
+    ''' column 20, reduced by the smaller of the joint and deterioration factors, added to the running
+    ''' sums and centres that the later collectors carry on. Then sums the torsional terms about the
+    ''' centres, in square metres, for the eccentricity.
+    ''' </summary>
+    Private Sub CollectBearingWalls()
+        Dim i, f, r As Integer
+        Dim isX As Boolean
+        Dim L, pos, d As Double
+        Dim t(,) As Object
+        For f = 0 To 3
+            SharedState.SumZatuKabeRyoX(f) = 0 : SharedState.SumZatuKabeRyoY(f) = 0
+            SharedState.SumZatuKabeRyoXK(f) = 0 : SharedState.SumZatuKabeRyoYK(f) = 0
+            SharedState.SumKabeNejiriX(f) = 0 : SharedState.SumKabeNejiriY(f) = 0
+            SharedState.SumKabeNejiriXK(f) = 0 : SharedState.SumKabeNejiriYK(f) = 0
+        Next f
+        For i = 1 To SharedState.LineCount
+            If SharedState.CadData(i, 0) <> 4 Then Continue For
+            f = Val(SharedState.CadData(i, 8))
+            If f < 1 Or f > 3 Then Continue For
+            isX = (Val(SharedState.CadData(i, 12)) = 1 Or Val(SharedState.CadData(i, 12)) = 3)
+            If isX Then
+                L = Math.Abs(Val(SharedState.CadData(i, 3)) - Val(SharedState.CadData(i, 1)))
+                pos = (Val(SharedState.CadData(i, 2)) + Val(SharedState.CadData(i, 4))) / 2
+                If SharedState.KabeMaisuDataX(f) = 200 Then Continue For
+                SharedState.KabeMaisuDataX(f) = SharedState.KabeMaisuDataX(f) + 1
+                r = SharedState.KabeMaisuDataX(f)
+                t = Choose(f, SharedState.KabeSyuturyokuData1X, SharedState.KabeSyuturyokuData2X, SharedState.KabeSyuturyokuData3X)
+            Else
+                L = Math.Abs(Val(SharedState.CadData(i, 4)) - Val(SharedState.CadData(i, 2)))
+                pos = (Val(SharedState.CadData(i, 1)) + Val(SharedState.CadData(i, 3))) / 2
+                If SharedState.KabeMaisuDataY(f) = 200 Then Continue For
+                SharedState.KabeMaisuDataY(f) = SharedState.KabeMaisuDataY(f) + 1
+                r = SharedState.KabeMaisuDataY(f)
+                t = Choose(f, SharedState.KabeSyuturyokuData1Y, SharedState.KabeSyuturyokuData2Y, SharedState.KabeSyuturyokuData3Y)
+            End If
+            SharedState.WWCount = f
+            SharedState.WSetugoNo = SharedState.CadData(i, 16)
+            SharedState.WKaikoHaba = 0
+            SharedState.WKaikoBetu = 0
+            SharedState.WKabeTiryoku = SharedState.CadData(i, 14)
+            SharedState.WKabeNagasa = L / 1000
+            If Val(SharedState.CadData(i, 23)) = 0 Then
+                SharedState.WKisoBunRui = SharedState.KisoBunRui
+            Else
+                SharedState.WKisoBunRui = SharedState.CadData(i, 23)
+            End If
+            SharedState.KabeTairyokuTeigen()
+            If SharedState.TaiShindan = 1 Then SharedState.WRekaTeigen = 1
+            t(r, 0) = SharedState.CadData(i, 1) : t(r, 8) = SharedState.CadData(i, 2)
+            t(r, 1) = 4 : t(r, 2) = L : t(r, 7) = 1 : t(r, 15) = L / 1000
+            t(r, 10) = SharedState.CadData(i, 14) : t(r, 11) = SharedState.CadData(i, 15)
+            t(r, 16) = SharedState.WSetugoNo : t(r, 17) = SharedState.WSetugoTeigen
+            t(r, 19) = SharedState.WRekaTeigen : t(r, 22) = SharedState.WKisoBunRui
+            t(r, 20) = Fix(Val(t(r, 10)) * t(r, 15) * 100) / 100
+            t(r, 21) = Fix(Val(t(r, 11)) * t(r, 15))
+            If SharedState.WSetugoTeigen < SharedState.WRekaTeigen Then
+                t(r, 20) = Fix(t(r, 20) * SharedState.WSetugoTeigen * 100) / 100
+                t(r, 21) = Fix(t(r, 21) * SharedState.WSetugoTeigen)
+            Else
+                t(r, 20) = Fix(t(r, 20) * SharedState.WRekaTeigen * 100) / 100
+                t(r, 21) = Fix(t(r, 21) * SharedState.WRekaTeigen)
+            End If
+            t(r, 23) = Fix(t(r, 20) * pos) / 1000
+            t(r, 26) = Fix(t(r, 21) * pos) / 1000
+            If isX Then
+                If SharedState.TaiShindan = 2 Then
+                    _iconSlots(f) += Fix(t(r, 21) * pos) : _cornerItems(f) += t(r, 21)
+                    If Val(SharedState.CadData(i, 20)) > 0 Then SharedState.SumZatuKabeRyoX(f) += t(r, 21)
+                    If _cornerItems(f) > 0 Then SharedState.GosinY(f) = Fix(_iconSlots(f) / _cornerItems(f))
+                    SharedState.SumKabeRyoX(f) = _cornerItems(f)
+                End If
+                _markerSlots(f) += Fix(t(r, 20) * pos) : _shadowItems(f) += t(r, 20)
+                If Val(SharedState.CadData(i, 20)) > 0 Then SharedState.SumZatuKabeRyoXK(f) += t(r, 20)
+                If _shadowItems(f) > 0 Then SharedState.GosinYK(f) = Fix(_markerSlots(f) / _shadowItems(f))
+                SharedState.SumKabeRyoXK(f) = _shadowItems(f)
+            Else
+                If SharedState.TaiShindan = 2 Then
+                    _badgeSlots(f) += Fix(t(r, 21) * pos) : _edgeItems(f) += t(r, 21)
+                    If Val(SharedState.CadData(i, 20)) > 0 Then SharedState.SumZatuKabeRyoY(f) += t(r, 21)
+                    If _edgeItems(f) > 0 Then SharedState.GosinX(f) = Fix(_badgeSlots(f) / _edgeItems(f))
+                    SharedState.SumKabeRyoY(f) = _edgeItems(f)
+                End If
+                _overlaySlots(f) += Fix(t(r, 20) * pos) : _highlightItems(f) += t(r, 20)
+                If Val(SharedState.CadData(i, 20)) > 0 Then SharedState.SumZatuKabeRyoYK(f) += t(r, 20)
+                If _highlightItems(f) > 0 Then SharedState.GosinXK(f) = Fix(_overlaySlots(f) / _highlightItems(f))
+                SharedState.SumKabeRyoYK(f) = _highlightItems(f)
+            End If
+        Next i
+        For f = 1 To 3
+            For r = 1 To SharedState.KabeMaisuDataX(f)
+                t = Choose(f, SharedState.KabeSyuturyokuData1X, SharedState.KabeSyuturyokuData2X, SharedState.KabeSyuturyokuData3X)
+                d = (Val(t(r, 8)) - SharedState.GosinYK(f)) / 1000
+                SharedState.SumKabeNejiriXK(f) += Val(t(r, 20)) * d * d
+                d = (Val(t(r, 8)) - Val(SharedState.GosinY(f))) / 1000
+                SharedState.SumKabeNejiriX(f) += Val(t(r, 21)) * d * d
+            Next r
+            For r = 1 To SharedState.KabeMaisuDataY(f)
+                t = Choose(f, SharedState.KabeSyuturyokuData1Y, SharedState.KabeSyuturyokuData2Y, SharedState.KabeSyuturyokuData3Y)
+                d = (Val(t(r, 0)) - SharedState.GosinXK(f)) / 1000
+                SharedState.SumKabeNejiriYK(f) += Val(t(r, 20)) * d * d
+                d = (Val(t(r, 0)) - Val(SharedState.GosinX(f))) / 1000
+                SharedState.SumKabeNejiriY(f) += Val(t(r, 21)) * d * d
+            Next r
+        Next f
     End Sub
 
     ''' <summary>

@@ -990,13 +990,13 @@ Partial Public Class maincad
             ' on to set DATADRIVE, FileName, the title and the history entry.
             If LCase(Strings.Right(CMDname, 4)) = ".ltc" Then
                 Str1 = CMDname
-                ' Each pass strips one "¥"-separated segment. A path with up to 10 separators
+                ' Each pass strips one "\"-separated segment. A path with up to 10 separators
                 ' reaches 通しナンバー有, while 11 or more exhausts the loop and the path is rejected.
-                ' For example, "C:¥a¥b.ltc" has 2 separators and passes on the third pass.
+                ' For example, "C:\a\b.ltc" has 2 separators and passes on the third pass.
                 For P_No = 1 To 11
-                    If InStr(Str1, "¥") > 0 Then
+                    If InStr(Str1, "\") > 0 Then
                         'Str1をさらに分解
-                        Rec_noChk = InStr(Str1, "¥")
+                        Rec_noChk = InStr(Str1, "\")
                         Str1 = Mid(Str1, Rec_noChk + 1)
                     Else
                         GoTo 通しナンバー有
@@ -1007,7 +1007,7 @@ Partial Public Class maincad
                 GoTo 画面調整
 通しナンバー有:
                 ' The lock file sits beside the project and differs only in extension, so
-                ' "D:¥work¥house.ltc" is guarded by "D:¥work¥house.zaj". Dir is given vbHidden
+                ' "D:\work\house.ltc" is guarded by "D:\work\house.zaj". Dir is given vbHidden
                 ' because the lock is written hidden and would not be found otherwise.
                 YomikomiFileName = Strings.Left(CMDname, Len(CMDname) - 4)
                 YomikomiFileName = YomikomiFileName & ".zaj"
@@ -1074,7 +1074,7 @@ Partial Public Class maincad
             End If
 
             ' Rebuilds DATADRIVE as the folder part of the argument, replacing the fallback set
-            ' earlier. "D:¥work¥house.ltc" gives DATADRIVE "D:¥work" with the trailing separator
+            ' earlier. "D:\work\house.ltc" gives DATADRIVE "D:\work" with the trailing separator
             ' dropped, and FileName "house.ltc" with its extension kept. This step is skipped when
             ' a prompt jumps to 画面調整.
             DATADRIVE = ""
@@ -1082,9 +1082,9 @@ Partial Public Class maincad
             Str1 = CMDname
             RirekiName = CMDname
             For P_No = 0 To 10
-                If InStr(Str1, "¥") > 0 Then
-                    DATADRIVE = DATADRIVE + Strings.Left(Str1, InStr(Str1, "¥"))
-                    Str1 = Mid(Str1, InStr(Str1, "¥") + 1)
+                If InStr(Str1, "\") > 0 Then
+                    DATADRIVE = DATADRIVE + Strings.Left(Str1, InStr(Str1, "\"))
+                    Str1 = Mid(Str1, InStr(Str1, "\") + 1)
                 Else
                     Exit For
                 End If

@@ -1,0 +1,104 @@
+Imports StructuralCalc
+
+Public Class DiagnosisTests
+
+    ' Presses and releases the left button on main_bord at plan point (x, y) in mm.
+    Private Shared Sub ClickAt(main As TaiChk6.maincad, x As Double, y As Double)
+        Dim bw = CInt(Int(main.main_bord.Width / SharedState.scaleFactor))
+        Dim bh = CInt(Int(main.main_bord.Height / SharedState.scaleFactor))
+        Dim ox = CInt(Int(-bw / 2 - (bw * SharedState.GentenX)))
+        Dim oy = CInt(Int(bh / 2 + (bh * SharedState.GentenY)))
+        Dim e As New MouseEventArgs(MouseButtons.Left, 1, CInt((x - ox) * SharedState.scaleFactor), CInt((oy - y) * SharedState.scaleFactor), 0)
+        For Each h In {"HandleBoardMouseDown", "HandleBoardMouseUp"}
+            main.GetType().GetMethod(h, Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).Invoke(main, {main.main_bord, e})
+        Next
+        Application.DoEvents()
+    End Sub
+
+    ' A new two-storey building: wall spec A = 1.0 + 0.5, a 7280 x 5460 floor on storey 1 and four
+    ' walls of spec A (two along X of 3640, two along Y of 2730), drawn with the mouse.
+    Private Shared Function BuildHouse() As TaiChk6.maincad
+        Dim main = MainWindow()
+        Answer = DialogResult.Yes
+        Raise(main, "NewFileClick", main.ToolStrip新規作成)
+        Answer = DialogResult.OK
+        main.Radio２階建.Checked = True
+        Raise(main, "UpdateFormForMode", main.ToolStrip１階)
+        Raise(main, "LoadWallSpecPanel", main.Button壁仕様Ａ)
+        main.WallSpecCombo1.Text = "W1,1.0"
+        main.WallSpecCombo2.Text = ""
+        main.WallSpecCombo3.Text = "W3,0.5"
+        Raise(main, "ApplyWallSpecChanges", main.Button壁仕設新設定)
+        main.RadioButtonグリッド.Checked = True
+        main.RadioButton床入力.Checked = True
+        main.RadioButton四角床.Checked = True
+        ClickAt(main, 0, 0) : ClickAt(main, 7280, 5460)
+        main.RadioButton壁入力.Checked = True
+        main.RadioButton壁01.Checked = True
+        ClickAt(main, 0, 0) : ClickAt(main, 3640, 0)
+        ClickAt(main, 0, 0) : ClickAt(main, 0, 2730)
+        ClickAt(main, 7280, 5460) : ClickAt(main, 3640, 5460)
+        ClickAt(main, 7280, 5460) : ClickAt(main, 7280, 2730)
+        Return main
+    End Function
+
+    Private Shared Function Rows(lv As ListView) As List(Of String)
+        Return lv.Items.Cast(Of ListViewItem).Select(Function(it) String.Join("|", it.SubItems.Cast(Of ListViewItem.ListViewSubItem).Select(Function(s) s.Text))).ToList()
+    End Function
+
+    ' Job 9: the spec sheet sums its parts, and walls drawn with the spec carry that strength.
+    <Fact>
+    Public Sub WallSpecGivesDrawnWallsItsStrength()
+        Dim main = BuildHouse()
+        Assert.Equal(1.5, CDbl(SharedState.KabeYoso(0, 6)))
+        Assert.False(main.Panel壁仕様設定新.Visible)
+        Dim walls = Enumerable.Range(1, SharedState.LineCount).Where(Function(i) SharedState.CadData(i, 0) = 4).ToList()
+        Assert.Equal(4, walls.Count)
+        Assert.All(walls, Sub(i) Assert.Equal(1.5, Val(SharedState.CadData(i, 14))))
+    End Sub
+
+    ' Job 11: the drawn floor gives the storey its area and required strength (area x 0.34).
+    <Fact>
+    Public Sub FloorGivesRequiredStrength()
+        BuildHouse()
+        Assert.Equal(39.75, CDbl(SharedState.SumYukaMenseki(1)))
+        Assert.Equal(13.52, CDbl(SharedState.HituyoTairyoku(1)), 2)
+    End Sub
+
+    ' Job 12: 計算結果 shows area, required strength, wall amounts and the score per direction.
+    <Fact>
+    Public Sub ResultsShowScoresOfTheDrawnHouse()
+        Dim main = BuildHouse()
+        Raise(main, "UpdateFormForMode", main.ToolStrip計算結果)
+        Dim kk = Global.My.MyProject.Forms.keisan_kekka
+        Try
+            Assert.True(kk.Visible)
+            Assert.Contains(Rows(kk.ListView3), Function(r) r.Contains("|39.75|") And r.EndsWith("|13.52"))
+            ' 2 walls x 3.64 m x 1.5 x joint factor 0.7 = 7.64 along X; 2 x 2.73 x 1.5 x 0.7 = 5.72 along Y.
+            Assert.Contains(Rows(kk.ListView8), Function(r) r.StartsWith("|7.64|"))
+            Assert.Contains(Rows(kk.ListView9), Function(r) r.StartsWith("|5.72|"))
+            Assert.Equal("0.56", main.Label評点表X.Text)
+            Assert.Equal(Drawing.Color.Red, main.Label評点表X.ForeColor)
+        Finally
+            kk.Close()
+            Application.DoEvents()
+        End Try
+    End Sub
+
+    ' Job 14: deterioration points lower the factor that the score uses.
+    <Fact>
+    Public Sub DeteriorationPointsLowerTheFactor()
+        Dim main = BuildHouse()
+        Assert.Equal(1.0, Val(main.Label劣化計算値.Text))
+        main.DeteriorationUnder10YearsRadio.Checked = True
+        main.CheckDegradation10Under1.Checked = True
+        main.CheckDegradationPoints1.Checked = True
+        Application.DoEvents()
+        Dim total = Val(main.LabelDegradationUnderTotal.Text), points = Val(main.Label劣化点数.Text)
+        Assert.True(points > 0 And total > 0)
+        ' 1 - points / total, floored at 0.7.
+        Assert.Equal(Math.Max(0.7, Fix((1 - points / total) * 100) / 100), Val(main.Label劣化計算値.Text), 2)
+        Assert.Equal(Val(main.Label劣化計算値.Text), CDbl(SharedState.WWWRekaTeigen), 2)
+    End Sub
+
+End Class

@@ -1,0 +1,121 @@
+Imports System.Reflection
+
+' Jobs 5-8: drawing on the plan board with the mouse, bulk edits, the 2-point move and the
+' attribute editor, driven through the board's own mouse handlers.
+Public Class DrawPlanTests
+
+    ' A fresh plan on the first floor, as after 新規作成 and the 1階 button.
+    Private Shared Function NewPlan() As TaiChk6.maincad
+        Dim main = MainWindow()
+        Raise(main, "NewFileClick")
+        Raise(main, "UpdateFormForMode", main.ToolStrip１階)
+        Return main
+    End Function
+
+    ' Presses and releases the left button on main_bord at the pixel of plan point (x, y).
+    Private Shared Sub Click(main As TaiChk6.maincad, x As Double, y As Double)
+        Dim s = SharedState.scaleFactor
+        Dim w = Int(main.main_bord.Width / s), h = Int(main.main_bord.Height / s)
+        Dim e As New MouseEventArgs(MouseButtons.Left, 1, CInt((x - Int(-w / 2 - w * SharedState.GentenX)) * s), CInt((Int(h / 2 + h * SharedState.GentenY) - y) * s), 0)
+        For Each handler In {"HandleBoardMouseDown", "HandleBoardMouseUp"}
+            main.GetType().GetMethod(handler, BindingFlags.Instance Or BindingFlags.NonPublic).Invoke(main, {main.main_bord, e})
+        Next
+        Application.DoEvents()
+    End Sub
+
+    Private Shared Function Row(i As Integer) As Double()
+        Return {SharedState.CadData(i, 0), SharedState.CadData(i, 1), SharedState.CadData(i, 2), SharedState.CadData(i, 3), SharedState.CadData(i, 4)}
+    End Function
+
+    <Fact>
+    Public Sub WallIsDrawnWithTwoClicks()
+        Dim main = NewPlan()
+        main.RadioButton壁入力.Checked = True
+        main.RadioButton壁01.Checked = True
+        Click(main, -4550, 2730)
+        Click(main, -910, 2730)
+        Assert.Equal(1, SharedState.LineCount)
+        Assert.Equal({4.0, -4550, 2730, -910, 2730}, Row(1))
+        Assert.Equal(1, SharedState.CadData(1, 12))
+    End Sub
+
+    <Fact>
+    Public Sub ColumnTakesOneClickAndBeamTwo()
+        Dim main = NewPlan()
+        main.RadioButton柱入力.Checked = True
+        main.RadioButton単柱.Checked = True
+        Click(main, 1820, 910)
+        main.RadioButton梁入力.Checked = True
+        main.RadioButton梁配置.Checked = True
+        Click(main, -2730, -910)
+        Assert.Equal(1, SharedState.LineCount)
+        Click(main, 2730, -910)
+        Assert.Equal({6.0, 1820, 910, 1820, 910}, Row(1))
+        Assert.Equal({7.0, -2730, -910, 2730, -910}, Row(2))
+        Raise(main, "UndoMenuClick")
+        Assert.Equal(0.0, SharedState.CadData(2, 0))
+    End Sub
+
+    <Fact>
+    Public Sub DeleteToolRemovesTheClickedLine()
+        Dim main = NewPlan()
+        main.RadioButton床入力.Checked = True
+        main.RadioButton補助線.Checked = True
+        Click(main, -1820, 0) : Click(main, 1820, 0)
+        Click(main, -1820, 1820) : Click(main, 1820, 1820)
+        Assert.Equal(2, SharedState.LineCount)
+        main.RadioButton単線削除.Checked = True
+        Click(main, 0, 1820)
+        Assert.Equal(1, SharedState.LineCount)
+        Assert.Equal({1.0, -1820, 0, 1820, 0}, Row(1))
+    End Sub
+
+    <Fact>
+    Public Sub GuideLinesAreDeletedAllAtOnce()
+        Dim main = NewPlan()
+        main.RadioButton壁入力.Checked = True
+        main.RadioButton補助線.Checked = True
+        Click(main, -1820, 0) : Click(main, 1820, 0)
+        main.RadioButton壁01.Checked = True
+        Click(main, -1820, 1820) : Click(main, 1820, 1820)
+        Program.Answer = DialogResult.Yes
+        Raise(main, "DeleteAllCadEntities", main.補助線全削除ToolStripMenuItem)
+        Program.Answer = DialogResult.Cancel
+        Assert.Equal(1, SharedState.LineCount)
+        Assert.Equal(4.0, SharedState.CadData(1, 0))
+    End Sub
+
+    <Fact>
+    Public Sub TwoPointMoveShiftsThePlanAndUndoTakesItBack()
+        Dim main = NewPlan()
+        main.RadioButton壁入力.Checked = True
+        main.RadioButton壁01.Checked = True
+        Click(main, -1820, 0) : Click(main, 1820, 0)
+        Raise(main, "StartDxfMove", main.全ＤＡＴＡ２ToolStripMenuItem)
+        Click(main, 0, 0) : Click(main, 910, -455)
+        Assert.False(SharedState.DxfMoveChk)
+        Assert.True(main.ファイルToolStripMenuItem.Enabled)
+        Assert.Equal({4.0, -910, -455, 2730, -455}, Row(1))
+        Raise(main, "UndoOffsetMove", main.UndoTwoMenu)
+        Assert.Equal({4.0, -1820, 0, 1820, 0}, Row(1))
+    End Sub
+
+    <Fact>
+    Public Sub SelectedWallIsLengthenedInTheAttributeEditor()
+        Dim main = NewPlan()
+        main.RadioButton壁入力.Checked = True
+        main.RadioButton壁01.Checked = True
+        Click(main, -1820, 0) : Click(main, 1820, 0)
+        main.RadioButton選択.Checked = True
+        Click(main, 0, 0)
+        Assert.Equal(1, SharedState.WWorkLine)
+        Raise(main, "AttributeEditMenuClick")
+        Dim f = Global.My.MyProject.Forms.AttributeEditForm
+        Assert.True(f.Visible)
+        f.TextXDirectionChange.Text = "0.91"
+        Raise(f, "OnApplyClicked", f.Button設定)
+        Raise(f, "OnApplyClicked", f.Button終了)
+        Assert.Equal({4.0, -1820, 0, 2730, 0}, Row(1))
+    End Sub
+
+End Class

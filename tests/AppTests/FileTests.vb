@@ -1,0 +1,250 @@
+Imports System.Reflection
+
+' Jobs 2, 3, 4 and 25: new building, open, save and undo, through the main window's own handlers.
+Public Class FileTests
+
+    Private Shared ReadOnly Hidden As BindingFlags = BindingFlags.Instance Or BindingFlags.NonPublic
+
+    ' Runs a private handler of the main window with the given event arguments.
+    Private Shared Sub Run(handler As String, sender As Object, e As EventArgs)
+        Dim m = MainWindow()
+        m.GetType().GetMethod(handler, Hidden Or BindingFlags.Public).Invoke(m, {sender, e})
+        Application.DoEvents()
+    End Sub
+
+    ' Clicks a menu item or toolbar button as the user does.
+    Private Shared Sub Click(item As ToolStripItem)
+        item.PerformClick()
+        Application.DoEvents()
+    End Sub
+
+    ' Answers the next showing of a file dialog with a path, as a user typing it and pressing OK.
+    Private Shared Sub AnswerFileDialog(dialog As FileDialog, path As String)
+        Dim t As New Timer With {.Interval = 100}
+        AddHandler t.Tick, Sub()
+                               Dim f = CType(GetType(FileDialog).GetField("form", Hidden).GetValue(dialog), Form)
+                               If f Is Nothing OrElse Not f.Visible Then Return
+                               t.Stop()
+                               CType(GetType(FileDialog).GetField("fileNameComboBox", Hidden).GetValue(dialog), ComboBox).Text = path
+                               CType(GetType(FileDialog).GetField("openSaveButton", Hidden).GetValue(dialog), Button).PerformClick()
+                           End Sub
+        t.Start()
+    End Sub
+
+    Private Shared Function TempFile(name As String) As String
+        Dim dir = IO.Path.Combine(IO.Path.GetTempPath(), "filetests-" & Guid.NewGuid().ToString("N"))
+        IO.Directory.CreateDirectory(dir)
+        Return IO.Path.Combine(dir, name)
+    End Function
+
+    ' Puts one line of the given type on the plan and a ground note on the 概要 tab, as drawing would.
+    Private Shared Sub DrawSomething(m As TaiChk6.maincad, type As Integer, x As Integer, note As String)
+        SharedState.LineCount += 1
+        Dim n = SharedState.LineCount
+        For j = 0 To 79
+            SharedState.CadData(n, j) = 0
+        Next
+        SharedState.CadData(n, 0) = type
+        SharedState.CadData(n, 1) = x
+        SharedState.CadData(n, 2) = 0
+        SharedState.CadData(n, 3) = x + 910
+        SharedState.CadData(n, 4) = 1820
+        SharedState.CadData(n, 6) = 1
+        SharedState.CadData(n, 7) = 7
+        SharedState.CadData(n, 8) = 1
+        SharedState.CadData(n, 10) = 8
+        m.Text地盤注意事項.Text = note
+        SharedState.HozonCHK = True
+    End Sub
+
+    ' A new building with one floor line, saved with the 保存 toolbar button to a new file.
+    Private Shared Function SaveDrawing(m As TaiChk6.maincad) As String
+        Run("NewFileClick", m.ToolStrip新規作成, EventArgs.Empty)
+        DrawSomething(m, 5, 1365, "soil note " & Environment.TickCount)
+        Dim path = TempFile("house.ltc")
+        AnswerFileDialog(m.SaveFileDialog1, path)
+        Click(m.ToolStrip保存)
+        Return path
+    End Function
+
+    Private Shared Function Lines() As String
+        Dim s As New Text.StringBuilder
+        For i = 1 To SharedState.LineCount
+            For j = 0 To 15
+                s.Append(CStr(SharedState.CadData(i, j))).Append(","c)
+            Next
+            s.AppendLine()
+        Next
+        Return s.ToString()
+    End Function
+
+    ' The drawn elements: type and end points of every line still on the plan.
+    Private Shared Function Plan() As String
+        Dim s As New Text.StringBuilder
+        For i = 1 To SharedState.LineCount
+            If Val(SharedState.CadData(i, 0)) <> 0 Then
+                Dim row = i
+                s.AppendLine(String.Join(",", Enumerable.Range(0, 5).Select(Function(j) CStr(SharedState.CadData(row, j)))))
+            End If
+        Next
+        Return s.ToString()
+    End Function
+
+    ' 新規作成 clears the plan and the 概要 tab of the building drawn before.
+    <Fact>
+    Public Sub NewBuildingEmptiesThePlan()
+        Dim m = MainWindow()
+        DrawSomething(m, 5, 455, "before new")
+        Click(m.新規作成ToolStripMenuItem)
+        Assert.Equal(0, SharedState.LineCount)
+        Assert.Equal("", m.Text地盤注意事項.Text)
+        Assert.Equal("", SharedState.FileName)
+        Assert.False(SharedState.HozonCHK)
+    End Sub
+
+    ' Answering No to the unsaved-changes question keeps the drawing.
+    <Fact>
+    Public Sub NewBuildingRefusedKeepsUnsavedDrawing()
+        Dim m = MainWindow()
+        DrawSomething(m, 5, 455, "kept")
+        Dim before = Lines()
+        Answer = DialogResult.No
+        Try
+            Run("NewFileClick", m.ToolStrip新規作成, EventArgs.Empty)
+        Finally
+            Answer = DialogResult.Cancel
+        End Try
+        Assert.Equal(before, Lines())
+        Assert.Equal("kept", m.Text地盤注意事項.Text)
+    End Sub
+
+    ' Saves with the 保存 toolbar button, opens a new building, then opens the file with the 開く
+    ' toolbar button: the plan and the 概要 tab come back as they were saved.
+    <Fact>
+    Public Sub SavedBuildingOpensAsSaved()
+        Dim m = MainWindow()
+        Dim path = SaveDrawing(m)
+        Assert.True(IO.File.Exists(path))
+        Assert.True(IO.File.Exists(IO.Path.ChangeExtension(path, ".zaj")))
+        Dim savedLines = Lines()
+        Dim savedNote = m.Text地盤注意事項.Text
+
+        Run("NewFileClick", m.ToolStrip新規作成, EventArgs.Empty)
+        Assert.NotEqual(savedLines, Lines())
+        AnswerFileDialog(m.OpenFileDialog1, path)
+        Click(m.ToolStrip開く)
+
+        Assert.Equal(savedLines, Lines())
+        Assert.Equal(savedNote, m.Text地盤注意事項.Text)
+        Assert.Equal("house.ltc", SharedState.FileName)
+        Assert.Equal(path, SharedState.KOJIFOLDA(0))
+    End Sub
+
+    ' 名前を付けて保存 writes the building under the new name and puts it on top of the history.
+    <Fact>
+    Public Sub SaveAsWritesTheChosenFile()
+        Dim m = MainWindow()
+        Dim first = SaveDrawing(m)
+        Dim copy = TempFile("copy.ltc")
+        AnswerFileDialog(m.SaveFileDialog1, copy)
+        Click(m.名前を付けて保存ToolStripMenuItem)
+        Assert.Equal(IO.File.ReadAllBytes(first), IO.File.ReadAllBytes(copy))
+        Assert.Equal(copy, SharedState.KOJIFOLDA(0))
+        Assert.Equal(first, SharedState.KOJIFOLDA(1))
+    End Sub
+
+    ' The first entry of the 読込履歴 list opens the last saved building.
+    <Fact>
+    Public Sub HistoryEntryOpensTheBuilding()
+        Dim m = MainWindow()
+        Dim path = SaveDrawing(m)
+        Dim saved = Lines()
+        Run("NewFileClick", m.ToolStrip新規作成, EventArgs.Empty)
+        Run("HandleRecentFileClick", m.readHistory01ToolStripMenuItem, New MouseEventArgs(MouseButtons.Left, 1, 0, 0, 0))
+        Assert.Equal(saved, Lines())
+        Assert.Equal("house.ltc", SharedState.FileName)
+        Assert.Equal(IO.Path.GetDirectoryName(path), SharedState.DATADRIVE)
+    End Sub
+
+    ' A history entry whose file is gone is dropped from the list instead of opened.
+    <Fact>
+    Public Sub MissingHistoryEntryIsDropped()
+        Dim m = MainWindow()
+        Dim path = SaveDrawing(m)
+        IO.File.Delete(path)
+        Run("HandleRecentFileClick", m.readHistory01ToolStripMenuItem, New MouseEventArgs(MouseButtons.Left, 1, 0, 0, 0))
+        Assert.DoesNotContain(path, SharedState.KOJIFOLDA)
+    End Sub
+
+    ' A building file dropped on the drag-and-drop panel is opened and the panel closes.
+    <Fact>
+    Public Sub DroppedFileOpensTheBuilding()
+        Dim m = MainWindow()
+        Dim path = SaveDrawing(m)
+        Dim saved = Lines()
+        Run("NewFileClick", m.ToolStrip新規作成, EventArgs.Empty)
+        Run("OnOpenRequested", m.ToolStripヘルプ, EventArgs.Empty)
+        Assert.True(m.Panelドラッグドロップ.Visible)
+        Run("OnFileDropped", m.Panelドラッグドロップ, Dropped(path))
+        Assert.Equal(saved, Lines())
+        Assert.False(m.Panelドラッグドロップ.Visible)
+        Assert.Equal(path, SharedState.KOJIFOLDA(0))
+    End Sub
+
+    ' A dropped file of another kind is refused and nothing is loaded.
+    <Fact>
+    Public Sub DroppedFileOfOtherKindIsRefused()
+        Dim m = MainWindow()
+        Run("NewFileClick", m.ToolStrip新規作成, EventArgs.Empty)
+        DrawSomething(m, 5, 455, "kept")
+        Dim before = Lines()
+        Dim other = TempFile("notes.txt")
+        IO.File.WriteAllText(other, "x")
+        Dim count = Messages.Count
+        Run("OnFileDropped", m.Panelドラッグドロップ, Dropped(other))
+        Assert.Equal(before, Lines())
+        Assert.Equal(StructuralCalc.Messages.UnsupportedFileMessage(), Messages(count))
+    End Sub
+
+    Private Shared Function Dropped(path As String) As DragEventArgs
+        Return New DragEventArgs(New DataObject(DataFormats.FileDrop, {path}), 0, 0, 0, DragDropEffects.Copy, DragDropEffects.Copy)
+    End Function
+
+    ' 戻る (menu) and Esc each take back the last line drawn, and switch undo off when nothing is left.
+    <Fact>
+    Public Sub UndoTakesBackTheLastLines()
+        Dim m = MainWindow()
+        Run("NewFileClick", m.ToolStrip新規作成, EventArgs.Empty)
+        Run("UpdateFormForMode", m.ToolStrip１階, EventArgs.Empty)
+        Dim empty = Plan()
+        SharedState.WorkStyle = 0
+        SharedState.WorkLineCount = SharedState.LineCount
+        DrawSomething(m, 1, 0, "")
+        Dim one = Plan()
+        DrawSomething(m, 1, 910, "")
+        m.ToolStrip戻る.Enabled = True
+        m.戻るToolStripMenuItem.Enabled = True
+
+        Click(m.戻るToolStripMenuItem)
+        Assert.Equal(one, Plan())
+        Assert.True(m.ToolStrip戻る.Enabled)
+
+        Run("HandleKeyDown", m.main_bord, New KeyEventArgs(Keys.Escape))
+        Assert.Equal(empty, Plan())
+        Assert.False(m.ToolStrip戻る.Enabled)
+        Assert.False(m.戻るToolStripMenuItem.Enabled)
+    End Sub
+
+    ' Esc does nothing while undo is off.
+    <Fact>
+    Public Sub EscWithUndoOffKeepsTheDrawing()
+        Dim m = MainWindow()
+        SharedState.WorkStyle = 0
+        DrawSomething(m, 1, 0, "")
+        m.ToolStrip戻る.Enabled = False
+        Dim before = Plan()
+        Run("HandleKeyDown", m.main_bord, New KeyEventArgs(Keys.Escape))
+        Assert.Equal(before, Plan())
+    End Sub
+
+End Class

@@ -1,0 +1,226 @@
+Imports System.Reflection
+
+' Jobs 20-23, 26, 27: print gate and preview, settings, DXF import/export, room names, About.
+Public Class SettingsDxfPrintTests
+
+    Private Shared ReadOnly Folder As String = IO.Path.Combine(Global.My.MyProject.Computer.FileSystem.SpecialDirectories.MyDocuments, "サポートツール")
+
+    ' Answers the next file dialog of the main window with the given path.
+    Private Shared WithEvents _dialogTimer As Timer
+    Private Shared _dialog As FileDialog
+    Private Shared _dialogPath As String
+
+    Private Shared Sub AnswerFileDialog(dialog As FileDialog, path As String)
+        _dialog = dialog
+        _dialogPath = path
+        If _dialogTimer Is Nothing Then _dialogTimer = New Timer With {.Interval = 100}
+        _dialogTimer.Enabled = True
+    End Sub
+
+    Private Shared Sub OnDialogTimer(sender As Object, e As EventArgs) Handles _dialogTimer.Tick
+        If _dialog Is Nothing Then Return
+        Dim form = TryCast(GetType(CommonDialog).GetField("form", BindingFlags.Instance Or BindingFlags.NonPublic).GetValue(_dialog), Form)
+        If form Is Nothing OrElse Not form.Visible Then Return
+        Dim flags = BindingFlags.Instance Or BindingFlags.NonPublic
+        CType(GetType(FileDialog).GetField("fileNameComboBox", flags).GetValue(_dialog), Control).Text = _dialogPath
+        CType(GetType(FileDialog).GetField("openSaveButton", flags).GetValue(_dialog), Button).PerformClick()
+        _dialog = Nothing
+        _dialogTimer.Enabled = False
+    End Sub
+
+    Private Shared Sub Invoke(target As Object, name As String, ParamArray args As Object())
+        Dim types = args.Select(Function(a) If(TypeOf a Is EventArgs, GetType(EventArgs), GetType(Object))).ToArray()
+        target.GetType().GetMethod(name, BindingFlags.Instance Or BindingFlags.NonPublic Or BindingFlags.Public, Nothing, types, Nothing).Invoke(target, args)
+        Application.DoEvents()
+    End Sub
+
+    <Fact>
+    Public Sub PrintIsRefusedOutsideTheTrialSamples()
+        Dim main = MainWindow()
+        Messages.Clear()
+        SharedState.FileName = "house"
+        Raise(main, "RunInspectionClick", main.印刷ToolStripMenuItem)
+        Assert.Contains(CStr(main.GetType().GetMethod("試用_印刷", BindingFlags.Instance Or BindingFlags.NonPublic).Invoke(main, Nothing)), Messages)
+        Assert.False(Global.My.MyProject.Forms.insatu.Visible)
+    End Sub
+
+    <Fact>
+    Public Sub VersionDialogShowsTheVersion()
+        Dim main = MainWindow()
+        Raise(main, "VersionMenuClick", main.バージョン情報ToolStripMenuItem)
+        Dim v = Global.My.MyProject.Forms.Versionaa
+        Assert.True(v.Visible)
+        Assert.Equal(SharedState.VERSION & SharedState.VERSIONSUB, v.Labelバージョン.Text)
+        Assert.False(main.Enabled)
+        v.Close()
+        Application.DoEvents()
+        Assert.True(main.Enabled)
+    End Sub
+
+    <Fact>
+    Public Sub SettingsAreSavedAndReadAtTheNextStart()
+        Dim main = MainWindow()
+        Raise(main, "OpenEnvironmentSettings", main.環境設定ToolStripMenuItem)
+        Dim k = Global.My.MyProject.Forms.kankyo
+        Assert.True(k.Visible)
+        Dim grid = If(SharedState.DfGRIDReg = 1000, 910, 1000)
+        k.Textグリッド寸法.Text = CStr(grid)
+        Answer = DialogResult.Yes
+        Try
+            Raise(k, "SaveEnvironmentSettings", k.Button設定)
+        Finally
+            Answer = DialogResult.Cancel
+        End Try
+        Assert.False(k.Visible)
+        ' What maincad's Load does at the next start.
+        SharedState.KankyoSettei(20) = ""
+        SharedState.DfGRIDReg = 0
+        Invoke(main, "LoadEnvironmentSettings")
+        Invoke(main, "ApplyEnvironmentSettings")
+        Assert.Equal(grid, SharedState.DfGRIDReg)
+    End Sub
+
+    <Fact>
+    Public Sub StoreyHeightsAreRegisteredAndRecalled()
+        Dim main = MainWindow()
+        main.Radio平家建.Checked = True
+        main.StoryHeightFirstFloorTextBox.Text = "2.85"
+        main.BeamStoryHeightFirstFloorTextBox.Text = "2.7"
+        main.NCorrectionFirstFloorTextBox.Text = "1"
+        main.BeamSpanFirstFloorTextBox.Text = "2.5"
+        Answer = DialogResult.Yes
+        Try
+            Raise(main, "SaveEnvironmentSettings", main.Button階高登録)
+        Finally
+            Answer = DialogResult.Cancel
+        End Try
+        SharedState.KankyoSettei(325) = ""
+        Invoke(main, "LoadEnvironmentSettings")
+        main.StoryHeightFirstFloorTextBox.Text = ""
+        Invoke(main, "LoadEnvironmentSettings", main.Button階高登録呼出, EventArgs.Empty)
+        Assert.Equal("2.85", main.StoryHeightFirstFloorTextBox.Text)
+    End Sub
+
+    <Fact>
+    Public Sub DeletingTheSettingsRemovesTheFile()
+        Dim main = MainWindow()
+        Dim file = IO.Path.Combine(Folder, StructuralCalc.Messages.EnvironmentSettingFN())
+        Raise(main, "OpenEnvironmentSettings", main.環境設定ToolStripMenuItem)
+        Answer = DialogResult.Yes
+        Try
+            Raise(Global.My.MyProject.Forms.kankyo, "SaveEnvironmentSettings", Global.My.MyProject.Forms.kankyo.Button設定)
+            Assert.True(IO.File.Exists(file))
+            Answer = DialogResult.No
+            Raise(main, "DeleteEnvironmentSettingsClick", main.環境設定削除ToolStripMenuItem)
+            Assert.True(IO.File.Exists(file))
+            Answer = DialogResult.Yes
+            Raise(main, "DeleteEnvironmentSettingsClick", main.環境設定削除ToolStripMenuItem)
+            Assert.False(IO.File.Exists(file))
+        Finally
+            Answer = DialogResult.Cancel
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub RoomNamesEditedAreSavedAndListed()
+        Dim main = MainWindow()
+        Raise(main, "BeginRoomNameEdit", main.室名リストの修正ToolStripMenuItem)
+        Assert.True(main.Panel部屋名編集.Visible)
+        Dim name = "試験室" & Now.Ticks Mod 1000
+        main.Text部屋名編集.Text &= vbCrLf & name
+        Answer = DialogResult.Yes
+        Try
+            Raise(main, "OnRoomNameOkClick", main.Button部屋名編集設定)
+        Finally
+            Answer = DialogResult.Cancel
+        End Try
+        Assert.False(main.Panel部屋名編集.Visible)
+        ' The list is read back from the room list file.
+        Assert.Contains(name, main.List室名一覧.Items.Cast(Of Object).Select(Function(o) CStr(o)))
+    End Sub
+
+    <Fact>
+    Public Sub DxfFileIsReadUnderThePlan()
+        Dim main = MainWindow()
+        Dim file = IO.Path.Combine(IO.Path.GetTempPath(), "h22-in.dxf")
+        IO.File.WriteAllLines(file, {"  0", "SECTION", "  2", "ENTITIES", "  0", "LINE", "  8", "0", " 10", "100.0", " 20", "200.0", " 11", "3740.5", " 21", "200.0",
+                                     "  0", "LINE", "  8", "0", " 10", "100.0", " 20", "200.0", " 11", "100.0", " 21", "2930.0", "  0", "ENDSEC", "  0", "EOF"})
+        SharedState.AxisDisplay = 0
+        SharedState.Kaisu = 1
+        AnswerFileDialog(main.OpenFileDialog1, file)
+        Raise(main, "OnOriginTimerTick", main.原点左下ToolStripMenuItem)
+        Assert.Equal(2, SharedState.DxfData1count)
+        Assert.Equal(3640.5, Math.Abs(SharedState.DxfData1(1, 3) - SharedState.DxfData1(1, 1)))
+        Assert.Equal(2730.0, Math.Abs(SharedState.DxfData1(2, 4) - SharedState.DxfData1(2, 2)))
+        Assert.True(main.バックデータ表示ToolStripMenuItem.Checked)
+    End Sub
+
+    <Fact>
+    Public Sub DxfExportOfTheFloorIsReadBack()
+        Dim main = MainWindow()
+        Dim file = IO.Path.Combine(IO.Path.GetTempPath(), "h22-out.dxf")
+        Dim saved = SharedState.LineCount
+        Dim row(79) As Object
+        For c = 0 To 79 : row(c) = SharedState.CadData(1, c) : Next
+        Try
+            SharedState.AxisDisplay = 0
+            SharedState.Kaisu = 1
+            SharedState.LineCount = 1
+            SharedState.CadData(1, 0) = 2
+            SharedState.CadData(1, 1) = 0 : SharedState.CadData(1, 2) = 0
+            SharedState.CadData(1, 3) = 5460 : SharedState.CadData(1, 4) = 3640
+            SharedState.CadData(1, 8) = 1
+            If IO.File.Exists(file) Then IO.File.Delete(file)
+            AnswerFileDialog(main.SaveFileDialog1, file)
+            Raise(main, "ExportDxfClick", main.dxfExportCurrentFloorToolStripMenuItem)
+            Assert.True(IO.File.Exists(file))
+            AnswerFileDialog(main.OpenFileDialog1, file)
+            Raise(main, "OnOriginTimerTick", main.原点左下ToolStripMenuItem)
+            Assert.Equal(1, SharedState.DxfData1count)
+            Assert.Equal(5460.0, Math.Abs(SharedState.DxfData1(1, 3) - SharedState.DxfData1(1, 1)))
+            Assert.Equal(3640.0, Math.Abs(SharedState.DxfData1(1, 4) - SharedState.DxfData1(1, 2)))
+        Finally
+            SharedState.LineCount = saved
+            For c = 0 To 79 : SharedState.CadData(1, c) = row(c) : Next
+        End Try
+    End Sub
+
+    ' The trial gate is set by the test itself (nothing in the program does) to reach insatu.
+    <Fact>
+    Public Sub TrialPrintOpensInsatuWhosePreviewDrawsAPage()
+        Dim main = MainWindow()
+        Dim saved = SharedState.LineCount
+        Dim row(79) As Object
+        For c = 0 To 79 : row(c) = SharedState.CadData(1, c) : Next
+        Dim pages = 0
+        Try
+            SharedState.体験版Chk = True
+            SharedState.FileName = "wsicad"
+            SharedState.Kaidate = 0
+            main.Radio平家建.Checked = True
+            SharedState.LineCount = 1
+            SharedState.CadData(1, 0) = 2
+            SharedState.CadData(1, 1) = 0 : SharedState.CadData(1, 2) = 0
+            SharedState.CadData(1, 3) = 5460 : SharedState.CadData(1, 4) = 0
+            SharedState.CadData(1, 8) = 1
+            SharedState.HozonCHK = False
+            Messages.Clear()
+            Raise(main, "RunInspectionClick", main.印刷ToolStripMenuItem)
+            Console.WriteLine("DBG " & String.Join(" | ", Messages) & " FORMS " & String.Join(",", Application.OpenForms.Cast(Of Form).Select(Function(f) f.Name & f.Visible)) & main.ファイルToolStripMenuItem.Enabled)
+            Dim p = Global.My.MyProject.Forms.insatu
+            Assert.True(p.Visible)
+            AddHandler p.PrintDocument1.PrintPage, Sub(o, e) pages += 1
+            AddHandler p.PrintPreviewDialog1.Shown, Sub(o, e) p.PrintPreviewDialog1.BeginInvoke(New Action(AddressOf p.PrintPreviewDialog1.Close))
+            Raise(p, "HandlePrintRequest", p.Buttonプレビュー床)
+            p.Close()
+            Application.DoEvents()
+        Finally
+            SharedState.体験版Chk = False
+            SharedState.FileName = ""
+            SharedState.LineCount = saved
+            For c = 0 To 79 : SharedState.CadData(1, c) = row(c) : Next
+        End Try
+        Assert.True(pages > 0)
+    End Sub
+
+End Class
