@@ -112,7 +112,7 @@ Public Class DrawPlanTests
         Raise(main, "AttributeEditMenuClick")
         Dim f = Global.My.MyProject.Forms.AttributeEditForm
         Assert.True(f.Visible)
-        f.TextXDirectionChange.Text = "0.91"
+        f.TextXDirectionChange.Text = "910"
         Raise(f, "OnApplyClicked", f.Button設定)
         Raise(f, "OnApplyClicked", f.Button終了)
         Assert.Equal({4.0, -1820, 0, 2730, 0}, Row(1))

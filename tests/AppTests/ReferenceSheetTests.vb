@@ -83,7 +83,7 @@ Public Class ReferenceSheetTests
     <Fact>
     Public Sub JointHardwareListOpensTheJointResults()
         Dim main = DrawnHouse()
-        main.Button接合金物一覧.PerformClick()
+        Raise(main, "ShowJointHardwareList")
         Application.DoEvents()
         Assert.Contains(Application.OpenForms.Cast(Of Form), Function(f) f.Name = "SetugoKekka" AndAlso f.Visible)
         CloseSheets()
@@ -94,7 +94,7 @@ Public Class ReferenceSheetTests
     <Fact>
     Public Sub FloorRigidityTableOpensOnce()
         Dim main = DrawnHouse()
-        main.床剛性一覧表ToolStripMenuItem.PerformClick()
+        Raise(main, "ShowSankozuReference2")
         Application.DoEvents()
         Dim f = Sheet()
         Assert.True(f.Controls.Find("Group水平構面仕様", True)(0).Visible)
@@ -102,7 +102,7 @@ Public Class ReferenceSheetTests
         Dim rows = list.Items.Count
         Assert.True(rows > 0)
         Assert.True(SharedState.SankoFormChk)
-        main.床剛性一覧表ToolStripMenuItem.PerformClick()
+        Raise(main, "ShowSankozuReference2")
         Application.DoEvents()
         Assert.Equal(rows, list.Items.Count)
         CloseSheets()

@@ -206,12 +206,18 @@ Public Class SettingsDxfPrintTests
             SharedState.HozonCHK = False
             Messages.Clear()
             Raise(main, "RunInspectionClick", main.印刷ToolStripMenuItem)
-            Console.WriteLine("DBG " & String.Join(" | ", Messages) & " FORMS " & String.Join(",", Application.OpenForms.Cast(Of Form).Select(Function(f) f.Name & f.Visible)) & main.ファイルToolStripMenuItem.Enabled)
             Dim p = Global.My.MyProject.Forms.insatu
             Assert.True(p.Visible)
+            Assert.False(main.印刷ToolStripMenuItem.Enabled)
             AddHandler p.PrintDocument1.PrintPage, Sub(o, e) pages += 1
-            AddHandler p.PrintPreviewDialog1.Shown, Sub(o, e) p.PrintPreviewDialog1.BeginInvoke(New Action(AddressOf p.PrintPreviewDialog1.Close))
+            ' The preview is closed once its pages are made, or after 3 s.
+            Dim closer As New Timer With {.Interval = 3000}
+            AddHandler closer.Tick, Sub(o, e) p.PrintPreviewDialog1.Close()
+            AddHandler p.PrintPreviewDialog1.Shown, Sub(o, e) closer.Start()
+            AddHandler p.PrintDocument1.EndPrint, Sub(o, e) p.PrintPreviewDialog1.BeginInvoke(New Action(AddressOf p.PrintPreviewDialog1.Close))
+            Messages.Clear()
             Raise(p, "HandlePrintRequest", p.Buttonプレビュー床)
+            closer.Dispose()
             p.Close()
             Application.DoEvents()
         Finally
@@ -220,7 +226,12 @@ Public Class SettingsDxfPrintTests
             SharedState.LineCount = saved
             For c = 0 To 79 : SharedState.CadData(1, c) = row(c) : Next
         End Try
-        Assert.True(pages > 0)
+        ' With no printer installed the preview stops at its no-printer message.
+        If Drawing.Printing.PrinterSettings.InstalledPrinters.Count = 0 Then
+            Assert.Contains(StructuralCalc.Messages.NoPrinterMessage(), Messages)
+        Else
+            Assert.True(pages > 0)
+        End If
     End Sub
 
 End Class

@@ -1,0 +1,72 @@
+Imports System.Reflection
+
+Public Class ViewTests
+
+    ' The plan as drawn on main_bord, for comparing before and after a view command.
+    Private Shared Function Plan(main As TaiChk6.maincad) As Byte()
+        Using ms As New IO.MemoryStream()
+            main.main_bord.Image.Save(ms, Drawing.Imaging.ImageFormat.Png)
+            Return ms.ToArray()
+        End Using
+    End Function
+
+    Private Shared Function PlanView() As TaiChk6.maincad
+        Dim main = MainWindow()
+        Raise(main, "UpdateFormForMode", main.ToolStrip１階)
+        Return main
+    End Function
+
+    <Fact>
+    Public Sub ZoomButtonsRescaleAndRedrawThePlan()
+        Dim main = PlanView()
+        SharedState.IdoKakuninCHK = True
+        SharedState.scaleFactor = 0.033
+        Dim before = Plan(main)
+        Raise(main, "HandleDrawCommand", main.ZoomInButton1)
+        Assert.Equal(0.038, SharedState.scaleFactor, 3)
+        Assert.NotEqual(before, Plan(main))
+        Raise(main, "HandleDrawCommand", main.ToolStrip縮小)
+        Assert.Equal(0.033, SharedState.scaleFactor, 3)
+    End Sub
+
+    <Fact>
+    Public Sub ZoomStopsAtTheLargestScale()
+        Dim main = PlanView()
+        SharedState.IdoKakuninCHK = True
+        SharedState.scaleFactor = 0.08
+        Raise(main, "HandleDrawCommand", main.ZoomInButton1)
+        Assert.Equal(0.08, SharedState.scaleFactor, 3)
+    End Sub
+
+    <Fact>
+    Public Sub PanAndStandardMoveTheOrigin()
+        Dim main = PlanView()
+        SharedState.IdoKakuninCHK = True
+        SharedState.GentenY = 0
+        Raise(main, "HandleDrawCommand", main.ToolStrip上移動)
+        Assert.NotEqual(0.0, SharedState.GentenY)
+        Raise(main, "HandleDrawCommand", main.ToolStrip標準)
+        Assert.Equal(0.0, SharedState.GentenY)
+        Assert.Equal(CDbl(SharedState.HyojunBairitu) * 0.005 + 0.023, SharedState.scaleFactor, 3)
+    End Sub
+
+    <Fact>
+    Public Sub MouseWheelZoomsThePlan()
+        Dim main = PlanView()
+        SharedState.scaleFactor = 0.033
+        main.GetType().GetMethod("main_bord_MouseWheel", BindingFlags.Instance Or BindingFlags.NonPublic).Invoke(main, {main.main_bord, New MouseEventArgs(MouseButtons.None, 0, 100, 100, -120)})
+        Assert.NotEqual(0.033, SharedState.scaleFactor, 3)
+    End Sub
+
+    <Fact>
+    Public Sub GridToggleRedrawsThePlan()
+        Dim main = PlanView()
+        Dim was = main.グリッド表示ToolStripMenuItem.Checked
+        Dim before = Plan(main)
+        Raise(main, "OnGridToggled", main.グリッド表示ToolStripMenuItem)
+        Assert.NotEqual(was, main.グリッド表示ToolStripMenuItem.Checked)
+        Assert.NotEqual(before, Plan(main))
+        Raise(main, "OnGridToggled", main.グリッド表示ToolStripMenuItem)
+    End Sub
+
+End Class
