@@ -253,7 +253,16 @@ Partial Public Class maincad
 
         Call UpdateFloorExtents()
         Call UpdateWallExtents()
-        ' Converts the areas to square metres and sets the required strength of each storey.
+        ' Centre of mass of each storey as the centroid of its floor, in mm (areas in hundredths
+        ' here). ComputeFloorCenters keeps it for a storey it does not weight: the top one.
+        For f = 1 To 3
+            If SharedState.SumYukaMenseki(f) > 0 Then
+                SharedState.JusinX(f) = Fix(SharedState.SumNX(f) * 100000 / SharedState.SumYukaMenseki(f))
+                SharedState.JusinY(f) = Fix(SharedState.SumNY(f) * 100000 / SharedState.SumYukaMenseki(f))
+            End If
+        Next f
+        ' Converts the areas to square metres and sets the required strength of each storey, and
+        ' the load-weighted centres of the storeys below the top.
         Call ComputeFloorCenters()
     End Sub
 

@@ -8864,6 +8864,7 @@ Partial Class maincad
         Me.Panelドラッグドロップ.Size = New System.Drawing.Size(696, 249)
         Me.Panelドラッグドロップ.Name = "Panelドラッグドロップ"
         Me.Panelドラッグドロップ.Visible = False
+        Me.Panelドラッグドロップ.AllowDrop = True
         Me.Label334.Location = New System.Drawing.Point(6, 6)
         Me.Label334.AutoSize = True
         Me.Label334.Name = "Label334"
