@@ -122,6 +122,57 @@ Partial Public Class maincad
         ElseIf SharedState.WorkStyle = 35 And SharedState.drawFlag = True Then
             '数値入力: the shape set in the attribute editor is placed at the click
             BuildWallCadLines()
+        ElseIf SharedState.WorkStyle = 7 And SharedState.WorkSentakuSyile = 0 Then
+            '三角床: three corners; the third click adds the triangle as BuildWallCadLines does
+            DispatchPointStyle()
+            PointXs(_inputStep) = ClickX
+            PointYs(_inputStep) = BaseOffset
+            StartBoardPoint(offsetX, offsetY)
+            _inputStep = _inputStep + 1
+            If _inputStep = 3 Then
+                _inputStep = 0
+                SharedState.drawFlag = False
+                SharedState.Kaku3Count = SharedState.Kaku3Count + 1
+                For k As Integer = 0 To 2
+                    SharedState.LineCount = SharedState.LineCount + 1
+                    SharedState.CadData(SharedState.LineCount, 0) = 5
+                    SharedState.CadData(SharedState.LineCount, 1) = Int((PointXs(k) * 10 + 0.1)) / 10
+                    SharedState.CadData(SharedState.LineCount, 2) = Int((PointYs(k) * 10 + 0.1)) / 10
+                    SharedState.CadData(SharedState.LineCount, 3) = Int((PointXs((k + 1) Mod 3) * 10 + 0.1)) / 10
+                    SharedState.CadData(SharedState.LineCount, 4) = Int((PointYs((k + 1) Mod 3) * 10 + 0.1)) / 10
+                    SharedState.CadData(SharedState.LineCount, 5) = SharedState.Situmei
+                    SharedState.CadData(SharedState.LineCount, 6) = 1
+                    SharedState.CadData(SharedState.LineCount, 7) = 7
+                    SharedState.CadData(SharedState.LineCount, 8) = SharedState.Kaisu
+                    SharedState.CadData(SharedState.LineCount, 9) = SharedState.Kaku3Count
+                    SharedState.CadData(SharedState.LineCount, 10) = 8
+                    SharedState.CadData(SharedState.LineCount, 14) = SharedState.SitumeiHyoji1
+                    SharedState.CadData(SharedState.LineCount, 15) = SharedState.FloorAttribute
+                Next
+                SharedState.HozonCHK = True
+                Call ProcessCadData()
+                Call GamenSaihyoji()
+            End If
+        ElseIf SharedState.WorkStyle = 18 And SharedState.ParallelCopyChk = True Then
+            '平行複写: the clicked line is copied (OffsetBord 複写) or moved Oset towards the click
+            FindNearestIntersection()
+            If _hitIndex > 0 Then
+                CalcOffsetWall()
+                If SharedState.CopyMoveChk = 0 Then
+                    SharedState.LineCount = SharedState.LineCount + 1
+                    For j As Integer = 0 To 79
+                        SharedState.CadData(SharedState.LineCount, j) = SharedState.CadData(_hitIndex, j)
+                    Next
+                    _hitIndex = SharedState.LineCount
+                End If
+                SharedState.CadData(_hitIndex, 1) = Int((SharedState.WCoordX1 * 10 + 0.1)) / 10
+                SharedState.CadData(_hitIndex, 2) = Int((SharedState.WCoordY1 * 10 + 0.1)) / 10
+                SharedState.CadData(_hitIndex, 3) = Int((SharedState.WCoordX2 * 10 + 0.1)) / 10
+                SharedState.CadData(_hitIndex, 4) = Int((SharedState.WCoordY2 * 10 + 0.1)) / 10
+                SharedState.HozonCHK = True
+                Call ProcessCadData()
+                Call GamenSaihyoji()
+            End If
         ElseIf SharedState.WorkStyle = 111 Then
             '計測
             DispatchPointStyle()

@@ -19,6 +19,13 @@ Partial Public Class maincad
         For i = 0 To 19
             baseData(i + 20) = Komoku(i)
         Next
+        ' The slots the reader puts into the 概要 boxes are taken from the boxes: Komoku follows
+        ' them only once a calculation has run since they were typed or chosen in sekeisya.
+        baseData(21) = Text設計郵便.Text : baseData(22) = Text設計住所１.Text : baseData(23) = ProjectNameTextBox1.Text
+        baseData(24) = Text設計氏名.Text : baseData(25) = Text設計電話.Text : baseData(26) = Text設計事登録.Text
+        baseData(27) = Text設計資格.Text : baseData(30) = Text設計住所２.Text : baseData(31) = ProjectNameTextBox2.Text
+        baseData(34) = Text建物仕様屋根.Text : baseData(35) = Text建物仕様外壁.Text : baseData(36) = TextCylatixConsultant1.Text
+        baseData(37) = TextCylatixConsultant2.Text : baseData(38) = TextCylatixConsultant3.Text : baseData(39) = TextCylatixConsultant4.Text
         baseData(100) = YaneSyurui
         baseData(101) = Kaidate
         baseData(102) = JibanSyurui

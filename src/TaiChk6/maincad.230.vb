@@ -200,6 +200,7 @@ Partial Public Class maincad
         Dim x(3), y(3) As Double
         Dim area, cx, cy As Double
         Dim kind As Integer
+        Dim shapes As New List(Of Double())
 
         For f = 0 To 3
             SharedState.SumYukaMenseki(f) = 0
@@ -233,6 +234,7 @@ Partial Public Class maincad
                     cx = (minX + maxX) / 2000
                     cy = (minY + maxY) / 2000
                     If area > 0 Then Call AddFloorRow(f, maxX - minX, maxY - minY, area, 2)
+                    x(0) = minX : y(0) = minY : x(1) = maxX : y(1) = minY : x(2) = maxX : y(2) = maxY : x(3) = minX : y(3) = maxY
                 ElseIf kind >= 2 And n = 3 Then
                     area = Math.Abs((x(1) - x(0)) * (y(2) - y(0)) - (x(2) - x(0)) * (y(1) - y(0))) / 2000000
                     cx = (x(0) + x(1) + x(2)) / 3000
@@ -247,12 +249,37 @@ Partial Public Class maincad
                     SharedState.SumYukaMenseki(f) = SharedState.SumYukaMenseki(f) + area * 100
                     SharedState.SumNX(f) = SharedState.SumNX(f) + area * cx
                     SharedState.SumNY(f) = SharedState.SumNY(f) + area * cy
+                    shapes.Add(New Double() {f, n, x(0), y(0), x(1), y(1), x(2), y(2), x(3), y(3)})
                 End If
             Next kind
         Next j
 
         Call UpdateFloorExtents()
         Call UpdateWallExtents()
+        ' Floor area of each storey in its four side quarters (0 left, 1 right, 2 lower, 3 upper
+        ' quarter of its extent), which CalculateWallRatioAreas shows for the 4-split check.
+        For f = 0 To 3
+            For j = 0 To 3
+                SharedState.TakakuMenseki(f, j) = 0
+            Next j
+        Next f
+        For Each s As Double() In shapes
+            f = s(0) : n = s(1)
+            For i = 0 To n - 1 : x(i) = s(2 + 2 * i) : y(i) = s(3 + 2 * i) : Next i
+            cx = (SharedState.MaxWidthX2(f) - SharedState.MaxWidthX1(f)) / 4
+            cy = (SharedState.MaxWidthY2(f) - SharedState.MaxWidthY1(f)) / 4
+            area = AreaUpTo(x, y, n, Double.MaxValue, True)
+            SharedState.TakakuMenseki(f, 0) += AreaUpTo(x, y, n, SharedState.MaxWidthX1(f) + cx, True)
+            SharedState.TakakuMenseki(f, 1) += area - AreaUpTo(x, y, n, SharedState.MaxWidthX2(f) - cx, True)
+            SharedState.TakakuMenseki(f, 2) += AreaUpTo(x, y, n, SharedState.MaxWidthY1(f) + cy, False)
+            SharedState.TakakuMenseki(f, 3) += area - AreaUpTo(x, y, n, SharedState.MaxWidthY2(f) - cy, False)
+        Next s
+        For f = 0 To 3
+            For j = 0 To 3
+                SharedState.TakakuMenseki(f, j) = Fix(SharedState.TakakuMenseki(f, j) * 100 + 0.9) / 100
+                SharedState.JusokuTakakuMenseki(f, j) = SharedState.TakakuMenseki(f, j)
+            Next j
+        Next f
         ' Centre of mass of each storey as the centroid of its floor, in mm (areas in hundredths
         ' here). ComputeFloorCenters keeps it for a storey it does not weight: the top one.
         For f = 1 To 3
@@ -265,6 +292,30 @@ Partial Public Class maincad
         ' the load-weighted centres of the storeys below the top.
         Call ComputeFloorCenters()
     End Sub
+
+    ''' <summary>
+    ''' Area in square metres of the part of polygon (x, y) of n vertices in mm whose X (or Y, when
+    ''' alongX is False) is at most c: the polygon clipped at c, then the shoelace sum.
+    ''' </summary>
+    Private Function AreaUpTo(ByVal x() As Double, ByVal y() As Double, ByVal n As Integer, ByVal c As Double, ByVal alongX As Boolean) As Double
+        Dim px As New List(Of Double), py As New List(Of Double)
+        Dim i, k As Integer
+        Dim a, b, t As Double
+        For i = 0 To n - 1
+            k = (i + 1) Mod n
+            a = If(alongX, x(i), y(i)) : b = If(alongX, x(k), y(k))
+            If a <= c Then px.Add(x(i)) : py.Add(y(i))
+            If (a < c And b > c) Or (a > c And b < c) Then
+                t = (c - a) / (b - a)
+                px.Add(x(i) + t * (x(k) - x(i))) : py.Add(y(i) + t * (y(k) - y(i)))
+            End If
+        Next i
+        For i = 0 To px.Count - 1
+            k = (i + 1) Mod px.Count
+            AreaUpTo += px(i) * py(k) - px(k) * py(i)
+        Next i
+        Return Math.Abs(AreaUpTo) / 2000000
+    End Function
 
     ''' <summary>
     ''' Adds one row to the floor table of storey f: widths in mm, area in square metres, shape 2

@@ -37,19 +37,35 @@ Public Class ReferenceSheetTests
         Return Application.OpenForms.Cast(Of Form).FirstOrDefault(Function(f) f.Name = "SankozuSansyo" AndAlso f.Visible)
     End Function
 
-    ' Job 13: after 偏心充足計算, 重心剛心の基点距離 shows the centres measured from the four frame
-    ' corners of the drawn floor.
+    ' Job 13: with walls of spec A along the top, the left and half the bottom of the floor,
+    ' 偏心充足計算 puts the centre of mass in the middle of the floor and the centre of rigidity on
+    ' the left wall; 重心剛心の基点距離 measures both from the frame corners, and the eccentricity
+    ' across Y takes the placement factor down to its floor.
     <Fact>
-    Public Sub EccentricitySheetMeasuresTheCentresFromTheFloorCorners()
+    Public Sub EccentricitySheetShowsTheCentresOfTheDrawnHouse()
         Dim main = DrawnHouse()
+        Answer = DialogResult.OK
+        Raise(main, "LoadWallSpecPanel", main.Button壁仕様Ａ)
+        main.WallSpecCombo1.Text = "W1,1.0" : main.WallSpecCombo2.Text = "" : main.WallSpecCombo3.Text = "W3,0.5"
+        Raise(main, "ApplyWallSpecChanges", main.Button壁仕設新設定)
+        Raise(main, "UpdateFormForMode", main.ToolStrip１階)
         main.Check偏心充足計算.Checked = Not main.Check偏心充足計算.Checked
         Raise(main, "ShowReferenceDiagram")
-        Dim list As ListView = Sheet().Controls.Find("ListView1", True)(0)
+        Dim f = Sheet()
+        Dim list As ListView = f.Controls.Find("ListView1", True)(0)
         Assert.Equal(4, list.Items.Count)
-        Assert.Equal(-8645.0, CDbl(SharedState.MaxWidthX1(1)))
-        Assert.Equal(-2275.0, CDbl(SharedState.MaxWidthX2(1)))
-        Assert.Equal(8645 + Val(SharedState.JusinX(1)), Val(list.Items(0).SubItems(2).Text))
-        Assert.Equal(2275 + Val(SharedState.JusinX(1)), Val(list.Items(2).SubItems(2).Text))
+        ' Centre of mass: the middle of the 6370 x 4550 floor at x -8645..-2275, y 910..5460.
+        Assert.Equal(-5460.0, CDbl(SharedState.JusinX(1)))
+        Assert.Equal(3185.0, CDbl(SharedState.JusinY(1)))
+        Assert.Equal("3185|2275", list.Items(0).SubItems(2).Text & "|" & list.Items(0).SubItems(3).Text)
+        Assert.Equal("-3185", list.Items(2).SubItems(2).Text)
+        ' Centre of rigidity: the only Y wall is the left one, on the frame (the sums truncate to
+        ' 1 mm); along Y the 6370 top wall and the 3185 bottom one put it about 2/3 of the way up.
+        Assert.InRange(Val(list.Items(0).SubItems(4).Text), 0, 1)
+        Assert.InRange(CDbl(SharedState.GosinYK(1)), 3940, 3950)
+        Assert.InRange(Val(f.Controls.Find("Label重剛心差Ｘ方向", True)(0).Text), 3184, 3185)
+        Assert.True(CDbl(SharedState.HensinRituYK(1)) > 0.6)
+        Assert.Equal("0.45", main.Label評1階YD.Text)
         CloseSheets()
     End Sub
 

@@ -1,0 +1,92 @@
+Imports System.Reflection
+Imports StructuralCalc
+
+' Jobs 10 and 16: the designer chosen in the designer form (sekeisya) is kept with the building,
+' and the 4-split wall ratio areas show the floor area of each side quarter of the drawn plan.
+Public Class ConditionsTests
+
+    Private Shared ReadOnly Hidden As BindingFlags = BindingFlags.Instance Or BindingFlags.NonPublic
+
+    Private Shared Sub ClickBoard(main As TaiChk6.maincad, x As Integer, y As Integer)
+        main.GetType().GetMethod("HandleBoardMouseUp", Hidden).Invoke(main, {main.main_bord, New MouseEventArgs(MouseButtons.Left, 1, x, y, 0)})
+        Application.DoEvents()
+    End Sub
+
+    ' Answers the next showing of a file dialog with a path, as a user typing it and pressing OK.
+    Private Shared Sub AnswerFileDialog(dialog As FileDialog, path As String)
+        Dim t As New Timer With {.Interval = 100}
+        AddHandler t.Tick, Sub()
+                               Dim f = CType(GetType(FileDialog).GetField("form", Hidden).GetValue(dialog), Form)
+                               If f Is Nothing OrElse Not f.Visible Then Return
+                               t.Stop()
+                               CType(GetType(FileDialog).GetField("fileNameComboBox", Hidden).GetValue(dialog), ComboBox).Text = path
+                               CType(GetType(FileDialog).GetField("openSaveButton", Hidden).GetValue(dialog), Button).PerformClick()
+                           End Sub
+        t.Start()
+    End Sub
+
+    ' Job 10: 設計者選択 opens the designer form; a designer registered there and chosen fills the
+    ' 概要 tab, is written with the building by 保存 and comes back when the file is opened.
+    <Fact>
+    Public Sub ChosenDesignerIsSavedWithTheBuilding()
+        Dim main = MainWindow()
+        Dim officeFile = SharedState.KihonFolder & "Sekeijimusyo.Dat"
+        Dim kept = If(IO.File.Exists(officeFile), IO.File.ReadAllBytes(officeFile), Nothing)
+        Try
+            Answer = DialogResult.Yes
+            Raise(main, "NewFileClick", main.ToolStrip新規作成)
+            Raise(main, "OnDesignerSelectClick", main.Button設計者選択)
+            Dim sk = Global.My.MyProject.Forms.sekeisya
+            Assert.False(main.TabControl1.Enabled)
+            Dim name = "designer " & Environment.TickCount
+            sk.Text氏名.Text = name
+            sk.Text資格.Text = "qualification"
+            Raise(sk, "Button登録_Click", sk.Button登録)
+            Assert.True(IO.File.Exists(officeFile))
+            Raise(sk, "Button選択_Click", sk.Button選択)
+            Assert.Equal(name, main.Text設計氏名.Text)
+            Assert.True(main.TabControl1.Enabled)
+
+            Dim path = IO.Path.Combine(IO.Path.GetTempPath(), "conditions-" & Guid.NewGuid().ToString("N"))
+            IO.Directory.CreateDirectory(path)
+            path = IO.Path.Combine(path, "house.ltc")
+            AnswerFileDialog(main.SaveFileDialog1, path)
+            main.ToolStrip保存.PerformClick()
+            Application.DoEvents()
+            Raise(main, "NewFileClick", main.ToolStrip新規作成)
+            Assert.Equal("", main.Text設計氏名.Text)
+            AnswerFileDialog(main.OpenFileDialog1, path)
+            main.ToolStrip開く.PerformClick()
+            Application.DoEvents()
+            Assert.Equal(name, main.Text設計氏名.Text)
+            Assert.Equal("qualification", main.Text設計資格.Text)
+        Finally
+            If kept Is Nothing Then IO.File.Delete(officeFile) Else IO.File.WriteAllBytes(officeFile, kept)
+        End Try
+    End Sub
+
+    ' Job 16: unticking ＤＦ壁率比面積 fills the 壁率面積 boxes of storey 1 with the floor area in each
+    ' side quarter. Floors: A 6370 x 4550 at x -8645..-2275, y 910..5460, and B 2730 x 2275 at
+    ' x -2275..455, y 3185..5460; quarters are 2275 wide in X and 1137.5 high in Y.
+    <Fact>
+    Public Sub WallRatioAreasAreTheQuarterFloorAreas()
+        Dim main = MainWindow()
+        Answer = DialogResult.Yes
+        main.新規作成ToolStripMenuItem.PerformClick()
+        Raise(main, "UpdateFormForMode", main.ToolStrip１階)
+        main.RadioButton床入力.Checked = True
+        main.RadioButton四角床.Checked = True
+        ClickBoard(main, 100, 100) : ClickBoard(main, 300, 250)
+        ClickBoard(main, 300, 100) : ClickBoard(main, 400, 175)
+        main.CheckＤＦ壁率比面積.Checked = True
+        main.CheckＤＦ壁率比面積.Checked = False
+        ' Left: A only, 2.275 x 4.55 = 10.35125; right: B only, 2.275 x 2.275 = 5.175625; lower:
+        ' A only, 6.37 x 1.1375 = 7.245; each rounded up to hundredths.
+        Assert.Equal(10.36D, main.Numeric１階壁率面積左.Value)
+        Assert.Equal(5.18D, main.Numeric１階壁率面積右.Value)
+        Assert.Equal(7.25D, main.Numeric１階壁率面積下.Value)
+        Assert.True(main.Numeric１階壁率面積上.Value > main.Numeric１階壁率面積下.Value)
+        Assert.Equal(CSng(main.Numeric１階壁率面積左.Value), CSng(SharedState.MaxKaberituMenseki(1, 0)))
+    End Sub
+
+End Class
