@@ -1,0 +1,126 @@
+Imports System.Reflection
+
+' Jobs 5-7: moving, copying, parallel copy, triangles and measuring on the plan board; bulk
+' edits and grid axes; the origin move and its undo.
+Public Class EditPlanTests
+
+    ' A fresh plan on the first floor with two walls, y = 0 and y = 1820, from x -1820 to 1820.
+    Private Shared Function TwoWalls() As TaiChk6.maincad
+        Dim main = MainWindow()
+        Raise(main, "NewFileClick")
+        Raise(main, "UpdateFormForMode", main.ToolStrip１階)
+        main.RadioButton壁入力.Checked = True
+        main.RadioButton壁01.Checked = True
+        Click(main, -1820, 0) : Click(main, 1820, 0)
+        Click(main, -1820, 1820) : Click(main, 1820, 1820)
+        Return main
+    End Function
+
+    ' Presses the left button on main_bord at plan point (x1, y1) and releases it at (x2, y2).
+    Private Shared Sub Drag(main As TaiChk6.maincad, x1 As Double, y1 As Double, x2 As Double, y2 As Double)
+        Dim s = SharedState.scaleFactor
+        Dim w = Int(main.main_bord.Width / s), h = Int(main.main_bord.Height / s)
+        Dim ox = Int(-w / 2 - w * SharedState.GentenX), oy = Int(h / 2 + h * SharedState.GentenY)
+        For Each p In {({"HandleBoardMouseDown", x1, y1}), ({"HandleBoardMouseUp", x2, y2})}
+            Dim e As New MouseEventArgs(MouseButtons.Left, 1, CInt((p(1) - ox) * s), CInt((oy - p(2)) * s), 0)
+            main.GetType().GetMethod(p(0), BindingFlags.Instance Or BindingFlags.NonPublic).Invoke(main, {main.main_bord, e})
+        Next
+        Application.DoEvents()
+    End Sub
+
+    Private Shared Sub Click(main As TaiChk6.maincad, x As Double, y As Double)
+        Drag(main, x, y, x, y)
+    End Sub
+
+    Private Shared Function Rows() As List(Of Double())
+        Dim r As New List(Of Double())
+        For i = 1 To SharedState.LineCount
+            r.Add({SharedState.CadData(i, 0), SharedState.CadData(i, 1), SharedState.CadData(i, 2), SharedState.CadData(i, 3), SharedState.CadData(i, 4)})
+        Next
+        Return r
+    End Function
+
+    <Fact>
+    Public Sub MoveAndCopyTakeAFrameThenABasePointThenATarget()
+        Dim main = TwoWalls()
+        main.RadioButton移動.Checked = True
+        Drag(main, -2000, 1700, 2000, 1900)
+        Click(main, 0, 1820) : Click(main, 0, 2730)
+        Assert.Equal({({4.0, -1820, 0, 1820, 0}), ({4.0, -1820, 2730, 1820, 2730})}, Rows())
+        main.RadioButton複写.Checked = True
+        Drag(main, -2000, -100, 2000, 100)
+        Click(main, 0, 0) : Click(main, 910, -910)
+        Assert.Equal({({4.0, -1820, 2730, 1820, 2730}), ({4.0, -1820, 0, 1820, 0}), ({4.0, -910, -910, 2730, -910})}, Rows())
+    End Sub
+
+    <Fact>
+    Public Sub ParallelCopyPutsTheLineTheTypedDistanceTowardsTheClick()
+        Dim main = TwoWalls()
+        main.RadioButton平行複写.Checked = True
+        Dim f = Global.My.MyProject.Forms.OffsetBord
+        Assert.True(f.Visible And main.main_bord.Enabled)
+        f.Text平行距離.Text = "455"
+        Raise(f, "Button平行ＯＫ_Click", f.ParallelOkButton)
+        Click(main, 0, 1820 - 20)
+        Raise(f, "Button平行ＯＫ_Click", f.Button平行キャンセル)
+        Assert.False(f.Visible)
+        Assert.Equal({4.0, -1820, 1365, 1820, 1365}, Rows()(2))
+        Assert.Equal(3, SharedState.LineCount)
+    End Sub
+
+    <Fact>
+    Public Sub TriangleFloorTakesThreeCornersAndIsDeletedWithAllTriangles()
+        Dim main = TwoWalls()
+        main.RadioButton床入力.Checked = True
+        main.RadioButton三角床.Checked = True
+        Click(main, 0, 0) : Click(main, 1820, 0)
+        Assert.Equal(2, SharedState.LineCount)
+        Click(main, 0, 1365)
+        Assert.Equal({({5.0, 0, 0, 1820, 0}), ({5.0, 1820, 0, 0, 1365}), ({5.0, 0, 1365, 0, 0})}, Rows().Skip(2))
+        Program.Answer = DialogResult.Yes
+        Raise(main, "DeleteType5Entities", main.三角床全削除ToolStripMenuItem)
+        Program.Answer = DialogResult.Cancel
+        Assert.Equal(2, SharedState.LineCount)
+    End Sub
+
+    <Fact>
+    Public Sub MeasureShowsTheDistanceBetweenTwoClicks()
+        Dim main = TwoWalls()
+        main.RadioButton計測.Checked = True
+        Click(main, 0, 0) : Click(main, 1365, 1820)
+        Assert.Equal(2275.0, Val(main.Label計測表示.Text))
+    End Sub
+
+    <Fact>
+    Public Sub GridAxesAreBuiltFromTheWallsClickedAndDeleted()
+        Dim main = TwoWalls()
+        Click(main, 910, -910) : Click(main, 910, 2730)
+        Program.Answer = DialogResult.Yes
+        Raise(main, "RebuildSinDataClick", main.通り芯一括作成ToolStripMenuItem)
+        Assert.Equal({2, 1}, {SharedState.YSinCount, SharedState.XSinCount})
+        Assert.Equal({0.0, 1820, 910}, {CDbl(SharedState.SinData(1, 2)), CDbl(SharedState.SinData(2, 2)), CDbl(SharedState.SinData(3, 1))})
+        main.RadioButton通り芯入力.Checked = True
+        main.YDirection.Checked = True
+        Click(main, 0, 2730)
+        Assert.Equal(4, SharedState.SinCount)
+        Raise(main, "ClearSinDataByMode", main.両方向通り芯全削除ToolStripMenuItem)
+        Program.Answer = DialogResult.Cancel
+        Assert.Equal(0, SharedState.SinCount)
+    End Sub
+
+    <Fact>
+    Public Sub OriginMoveShiftsThePlanAndUndoTakesItBack()
+        Dim main = TwoWalls()
+        Raise(main, "OpenAttributeEditor", main.全ＤＡＴＡToolStripMenuItem)
+        Dim z = Global.My.MyProject.Forms.zokuseihensyu1
+        z.Text移動Ｘ.Text = "910" : z.Text移動Ｙ.Text = "-455"
+        Program.Answer = DialogResult.Yes
+        Raise(z, "基準点情報変更_Closed", z.ButtonＯＫ)
+        Program.Answer = DialogResult.Cancel
+        Assert.False(z.Visible)
+        Assert.Equal({({4.0, -910, -455, 2730, -455}), ({4.0, -910, 1365, 2730, 1365})}, Rows())
+        Raise(main, "UndoOffsetMove", main.前に戻すToolStripMenuItem)
+        Assert.Equal({({4.0, -1820, 0, 1820, 0}), ({4.0, -1820, 1820, 1820, 1820})}, Rows())
+    End Sub
+
+End Class
