@@ -649,6 +649,7 @@ Partial Public Class maincad
             End If
 
         End If
+        If 分割ライン表示ToolStripMenuItem.Checked = True Then DrawQuarterLines()
 
         '補助線描画
         If 補助線表示ToolStripMenuItem.Checked = True And SharedState.LineCount <> 0 Then

@@ -65,6 +65,7 @@ Partial Public Class maincad
         Call CollectWallLoads()
         Call CalculateWallLoads()
         Call CalculateWallResults()
+        Call ComputeQuarterWallRatios()
     End Sub
 
     ''' <summary>
@@ -118,7 +119,8 @@ Partial Public Class maincad
             End If
             SharedState.KabeTairyokuTeigen()
             If SharedState.TaiShindan = 1 Then SharedState.WRekaTeigen = 1
-            t(r, 0) = SharedState.CadData(i, 1) : t(r, 8) = SharedState.CadData(i, 2)
+            ' Column 0 is the position across the wall, column 8 the start along it (X tables swap).
+            t(r, 0) = SharedState.CadData(i, If(isX, 2, 1)) : t(r, 8) = SharedState.CadData(i, If(isX, 1, 2))
             t(r, 1) = 4 : t(r, 2) = L : t(r, 7) = 1 : t(r, 15) = L / 1000
             t(r, 10) = SharedState.CadData(i, 14) : t(r, 11) = SharedState.CadData(i, 15)
             t(r, 16) = SharedState.WSetugoNo : t(r, 17) = SharedState.WSetugoTeigen
@@ -161,9 +163,9 @@ Partial Public Class maincad
         For f = 1 To 3
             For r = 1 To SharedState.KabeMaisuDataX(f)
                 t = Choose(f, SharedState.KabeSyuturyokuData1X, SharedState.KabeSyuturyokuData2X, SharedState.KabeSyuturyokuData3X)
-                d = (Val(t(r, 8)) - SharedState.GosinYK(f)) / 1000
+                d = (Val(t(r, 0)) - SharedState.GosinYK(f)) / 1000
                 SharedState.SumKabeNejiriXK(f) += Val(t(r, 20)) * d * d
-                d = (Val(t(r, 8)) - Val(SharedState.GosinY(f))) / 1000
+                d = (Val(t(r, 0)) - Val(SharedState.GosinY(f))) / 1000
                 SharedState.SumKabeNejiriX(f) += Val(t(r, 21)) * d * d
             Next r
             For r = 1 To SharedState.KabeMaisuDataY(f)
@@ -316,6 +318,66 @@ Partial Public Class maincad
         Next i
         Return Math.Abs(AreaUpTo) / 2000000
     End Function
+
+    ''' <summary>
+    ''' 4-split check of each storey, per side quarter s (0 left, 1 right, 2 lower, 3 upper, as
+    ''' TakakuMenseki): Y walls are checked in the left and right quarters (sides 0 and 1 of the Y
+    ''' arrays), X walls in the lower and upper ones (sides 0 and 1 of the X arrays). The existing
+    ''' amount sums column 20 of the walls whose position (column 0) lies in the quarter band; the
+    ''' required amount is the quarter area (the entered one with TyokuKaberituMensekiChk) times the
+    ''' storey's required strength per square metre; the sufficiency ratio is their quotient cut to
+    ''' hundredths, 0 when nothing is required.
+    ''' </summary>
+    Private Sub ComputeQuarterWallRatios()
+        Dim f, s, r, n As Integer
+        Dim a, lo, hi, e, q, p As Double
+        Dim t(,) As Object
+        For f = 1 To 3
+            a = If(SharedState.TyokuYukaMensekiChk, SharedState.TyokuYukaMenseki(f), SharedState.SumYukaMenseki(f))
+            For s = 0 To 3
+                SharedState.MaxTakakuMenseki(f, s) = If(SharedState.TyokuKaberituMensekiChk, SharedState.MaxKaberituMenseki(f, s), SharedState.TakakuMenseki(f, s))
+                q = If(a > 0, Fix(SharedState.MaxTakakuMenseki(f, s) * SharedState.HituyoTairyoku(f) / a * 100 + 0.9) / 100, 0)
+                If s < 2 Then
+                    t = Choose(f, SharedState.KabeSyuturyokuData1Y, SharedState.KabeSyuturyokuData2Y, SharedState.KabeSyuturyokuData3Y)
+                    n = SharedState.KabeMaisuDataY(f) : lo = SharedState.MaxWidthX1(f) : hi = SharedState.MaxWidthX2(f)
+                Else
+                    t = Choose(f, SharedState.KabeSyuturyokuData1X, SharedState.KabeSyuturyokuData2X, SharedState.KabeSyuturyokuData3X)
+                    n = SharedState.KabeMaisuDataX(f) : lo = SharedState.MaxWidthY1(f) : hi = SharedState.MaxWidthY2(f)
+                End If
+                e = 0
+                For r = 1 To n
+                    p = Val(t(r, 0))
+                    If (s Mod 2 = 0 And p <= lo + (hi - lo) / 4) Or (s Mod 2 = 1 And p >= hi - (hi - lo) / 4) Then e += Val(t(r, 20))
+                Next r
+                e = Math.Round(e, 2)
+                If s < 2 Then
+                    SharedState.SumKabe1P4Y(f, s) = e : SharedState.HituyoKabe1P4Y(f, s) = q
+                    SharedState.JusokuRituY(f, s) = If(q > 0, Fix(e / q * 100) / 100, 0)
+                Else
+                    SharedState.SumKabe1P4X(f, s - 2) = e : SharedState.HituyoKabe1P4X(f, s - 2) = q
+                    SharedState.JusokuRituX(f, s - 2) = If(q > 0, Fix(e / q * 100) / 100, 0)
+                End If
+            Next s
+        Next f
+    End Sub
+
+    ''' <summary>
+    ''' 分割ライン表示: the quarter lines of the current storey's extent that the 4-split check
+    ''' uses, dotted like the 3 m outline.
+    ''' </summary>
+    Private Sub DrawQuarterLines()
+        Dim f As Integer = SharedState.Kaisu
+        If f < 1 Or f > 3 Then Exit Sub
+        Dim x1 As Double = SharedState.MaxWidthX1(f), x2 As Double = SharedState.MaxWidthX2(f)
+        Dim y1 As Double = SharedState.MaxWidthY1(f), y2 As Double = SharedState.MaxWidthY2(f)
+        Dim pen As New Pen(Color.Green, 50) With {.DashStyle = Drawing2D.DashStyle.Dot}
+        For Each x As Double In {x1 + (x2 - x1) / 4, x2 - (x2 - x1) / 4}
+            _graphics.DrawLine(pen, CInt(x), CInt(y1), CInt(x), CInt(y2))
+        Next
+        For Each y As Double In {y1 + (y2 - y1) / 4, y2 - (y2 - y1) / 4}
+            _graphics.DrawLine(pen, CInt(x1), CInt(y), CInt(x2), CInt(y))
+        Next
+    End Sub
 
     ''' <summary>
     ''' Adds one row to the floor table of storey f: widths in mm, area in square metres, shape 2

@@ -66,8 +66,9 @@ Public Class ConditionsTests
     End Sub
 
     ' Job 16: unticking ＤＦ壁率比面積 fills the 壁率面積 boxes of storey 1 with the floor area in each
-    ' side quarter. Floors: A 6370 x 4550 at x -8645..-2275, y 910..5460, and B 2730 x 2275 at
-    ' x -2275..455, y 3185..5460; quarters are 2275 wide in X and 1137.5 high in Y.
+    ' side quarter, and walls drawn in the quarters give each its sufficiency ratio. Floors: A 6370
+    ' x 4550 at x -8645..-2275, y 910..5460, and B 2730 x 2275 at x -2275..455, y 3185..5460;
+    ' quarters are 2275 wide in X and 1137.5 high in Y.
     <Fact>
     Public Sub WallRatioAreasAreTheQuarterFloorAreas()
         Dim main = MainWindow()
@@ -87,6 +88,51 @@ Public Class ConditionsTests
         Assert.Equal(7.25D, main.Numeric１階壁率面積下.Value)
         Assert.True(main.Numeric１階壁率面積上.Value > main.Numeric１階壁率面積下.Value)
         Assert.Equal(CSng(main.Numeric１階壁率面積左.Value), CSng(SharedState.MaxKaberituMenseki(1, 0)))
+
+        ' 分割ライン表示 draws the quarter lines over the plan, and a second click takes them off.
+        Dim greenDots = Function() As Integer
+                            Dim bmp = CType(main.main_bord.Image, Drawing.Bitmap), n = 0
+                            For px = 90 To 410 : For py = 90 To 260
+                                    Dim c = bmp.GetPixel(px, py)
+                                    If c.G > 100 And c.R < 60 And c.B < 60 Then n += 1
+                                Next : Next
+                            Return n
+                        End Function
+        Raise(main, "OnSplitLineMenuClick", main.分割ライン表示ToolStripMenuItem)
+        Assert.True(greenDots() > 100)
+        Raise(main, "OnSplitLineMenuClick", main.分割ライン表示ToolStripMenuItem)
+        Assert.Equal(0, greenDots())
+
+        ' Walls of 1.5 (joint factor 0.7): X 6.37 m at y 910 (lower quarter) and 2.73 m at y 5460
+        ' (upper), Y 4.55 m at x -8645 (left) and 2.275 m at x 455 (right). 計算結果 shows per
+        ' quarter the required amount (area x 9.86 / 35.2, rounded up), the existing one and
+        ' their ratio, cut to hundredths.
+        Raise(main, "LoadWallSpecPanel", main.Button壁仕様Ａ)
+        main.WallSpecCombo1.Text = "W1,1.0"
+        main.WallSpecCombo2.Text = ""
+        main.WallSpecCombo3.Text = "W3,0.5"
+        Raise(main, "ApplyWallSpecChanges", main.Button壁仕設新設定)
+        main.RadioButton壁入力.Checked = True
+        main.RadioButton壁01.Checked = True
+        ClickBoard(main, 100, 250) : ClickBoard(main, 300, 250)
+        ClickBoard(main, 300, 100) : ClickBoard(main, 400, 100)
+        ClickBoard(main, 100, 100) : ClickBoard(main, 100, 250)
+        ClickBoard(main, 400, 100) : ClickBoard(main, 400, 175)
+        Raise(main, "UpdateFormForMode", main.ToolStrip計算結果)
+        Dim kk = Global.My.MyProject.Forms.keisan_kekka
+        Try
+            Dim cells = Function(lv As ListView) lv.Items.Cast(Of ListViewItem).Select(Function(it) it.SubItems(2).Text).ToList()
+            Assert.Equal({"10.36", "2.91", "2.86", "0.98"}, cells(kk.ListView10))
+            Assert.Equal({"7.25", "2.03", "6.68", "3.29"}, cells(kk.ListView11))
+            Assert.Equal("1.63", cells(kk.ListView12)(3))
+            Assert.Equal("1.64", cells(kk.ListView13)(3))
+            ' Side ratio: smaller over larger ratio, cut to hundredths (Y in column 0, X in 1).
+            Assert.Equal(0.99, CDbl(SharedState.JusokuKabeRitu(1, 0)), 2)
+            Assert.Equal(0.29, CDbl(SharedState.JusokuKabeRitu(1, 1)), 2)
+        Finally
+            kk.Close()
+            Application.DoEvents()
+        End Try
     End Sub
 
 End Class
