@@ -244,7 +244,7 @@ Partial Public Class kankyo
         SharedState.KankyoSettei(90) = SharedState.FozonHenkoChk
         '--
         SharedState.FozonHenkoChk2 = Check保存方式変更.Checked
-        SharedState.KankyoSettei(91) = SharedState.FozonHenkoChk
+        SharedState.KankyoSettei(91) = SharedState.FozonHenkoChk2
         '00.10.12  保存方式を標準に設定した場合書き込み保護を行うか否か
         If CheckFile保存方法.Checked Then
             SharedState.FileHozonChk = True

@@ -11,20 +11,16 @@ Partial Public Class kankyo
         Dim className As String = progId
         Dim cmd As Object = Nothing
 
-        Try
-            key = Microsoft.Win32.Registry.ClassesRoot.OpenSubKey("." & ext)
-            If key IsNot Nothing Then
-                If CStr(key.GetValue("")) <> "" Then className = CStr(key.GetValue(""))
-                key.Close()
-            End If
-            key = Microsoft.Win32.Registry.ClassesRoot.OpenSubKey(className & "\shell\open\command")
-            If key IsNot Nothing Then
-                cmd = key.GetValue("")
-                key.Close()
-            End If
-        Catch ex As Exception
-            cmd = Nothing
-        End Try
+        key = Microsoft.Win32.Registry.ClassesRoot.OpenSubKey("." & ext)
+        If key IsNot Nothing Then
+            If CStr(key.GetValue("")) <> "" Then className = CStr(key.GetValue(""))
+            key.Close()
+        End If
+        key = Microsoft.Win32.Registry.ClassesRoot.OpenSubKey(className & "\shell\open\command")
+        If key IsNot Nothing Then
+            cmd = key.GetValue("")
+            key.Close()
+        End If
 
         If cmd Is Nothing Then Return ""
         Return CStr(cmd)

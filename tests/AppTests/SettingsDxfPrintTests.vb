@@ -65,6 +65,8 @@ Public Class SettingsDxfPrintTests
         Assert.True(k.Visible)
         Dim grid = If(SharedState.DfGRIDReg = 1000, 910, 1000)
         k.Textグリッド寸法.Text = CStr(grid)
+        Dim saveMethod = Not SharedState.FozonHenkoChk2
+        k.Check保存方式変更.Checked = saveMethod
         Answer = DialogResult.Yes
         Try
             Raise(k, "SaveEnvironmentSettings", k.Button設定)
@@ -75,9 +77,11 @@ Public Class SettingsDxfPrintTests
         ' What maincad's Load does at the next start.
         SharedState.KankyoSettei(20) = ""
         SharedState.DfGRIDReg = 0
+        SharedState.FozonHenkoChk2 = Not saveMethod
         Invoke(main, "LoadEnvironmentSettings")
         Invoke(main, "ApplyEnvironmentSettings")
         Assert.Equal(grid, SharedState.DfGRIDReg)
+        Assert.Equal(saveMethod, SharedState.FozonHenkoChk2)
     End Sub
 
     <Fact>
