@@ -241,12 +241,14 @@ Namespace StructuralCalc
             Return "idx"
         End Function
 
+        ' one-character prefix of an axis name, cut off again with Mid(name, 2) to read the axis number
         Public Function ist() As String
-            Return "ist"
+            Return "t"
         End Function
 
+        ' one-character prefix of an axis name, cut off again with Mid(name, 2) to read the axis number
         Public Function isu() As String
-            Return "isu"
+            Return "u"
         End Function
 
         Public Function DLGT(ByVal value As Integer) As String
@@ -596,8 +598,9 @@ Namespace StructuralCalc
             Return "ocg"
         End Function
 
+        ' separator of the x and y of a point list entry, split again with InStr/Mid one character on
         Public Function CoordinateSeparator() As String
-            Return "CoordinateSeparator"
+            Return ","
         End Function
 
         Public Function hqc() As String

@@ -144,7 +144,8 @@ Partial Public Class SankozuSansyo
         Public Const NG As String = "NG"
         Public Const OK As String = "OK"
         Public Const SANSHO As String = "SANSHO"
-        Public Const SANSYOU As String = "SANSYOU"
+        ' numeric format pattern for Format() of the direct-below ratios
+        Public Const SANSYOU As String = "0.00"
         Public Const チェック As String = "チェック"
         Public Const 注意 As String = "注意"
     End Class

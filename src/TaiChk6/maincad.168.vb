@@ -467,7 +467,7 @@ Namespace TaiChk6
                 SharedState.drawFlag = False
                 SharedState.MoveCopyChk = False
                 ToolStripStatusLabel1.Text = Messages.MoveDone()
-            ElseIf (SharedState.WorkSentakuSyile = 0 Or SharedState.WorkSentakuSyile = 1) And SharedState.WorkStyle = 0 Then
+            ElseIf SharedState.WorkSentakuSyile <> 7 And SharedState.WorkStyle = 0 Then
                 '補助線選択
                 If SharedState.ptEnd.X <> -500000 Then '補助線描画
 

@@ -721,16 +721,17 @@ Partial Public Class maincad
         Return "耐力壁_40"
     End Function
 
+    ' The wall-kind codes of the storey-height reduction rows, which ReorderWallRows sorts by.
     Private Function 耐力壁_中() As String
-        Return "耐力壁_中"
+        Return StructuralCalc.Messages.KindCodeA
     End Function
 
     Private Function 耐力壁_右() As String
-        Return "耐力壁_右"
+        Return StructuralCalc.Messages.KindCodeB
     End Function
 
     Private Function 耐力壁_無し() As String
-        Return "耐力壁_無し"
+        Return StructuralCalc.Messages.KindCodeC
     End Function
 
     Private Function KABE_TEIGEN_KAIDAN_SOROE() As String

@@ -44,8 +44,15 @@ Partial Public Class maincad
                 ToolStripStatusLabel1.Text = Messages.oto()
             End If
         ElseIf SharedState.WorkSentakuSyile = 7 And SharedState.WorkStyle = 0 Then
-            '部屋線消去
-            DeleteLineAtPoint()
+            '部屋線消去: the 補助線 tool draws a type 11 line (エリア削除 and 部屋線消去全削除 remove them)
+            DispatchPointStyle()
+            If SharedState.drawFlag = False Then
+                StartBoardPoint(offsetX, offsetY)
+            Else
+                XEnd = ClickX
+                YEnd = BaseOffset
+                AddBoardRow(11)
+            End If
         ElseIf SharedState.WorkStyle = 1 Then
             '単線削除
             ProcessSelection()
@@ -73,7 +80,7 @@ Partial Public Class maincad
             Else
                 CommitClickOffset()
             End If
-        ElseIf (SharedState.WorkStyle = 0 And (SharedState.WorkSentakuSyile = 0 Or SharedState.WorkSentakuSyile = 1)) Or _
+        ElseIf (SharedState.WorkStyle = 0 And SharedState.WorkSentakuSyile <> 7) Or _
             (SharedState.WorkSentakuSyile = 1 And (SharedState.WorkStyle > 7 And SharedState.WorkStyle < 18 Or SharedState.WorkStyle > 37 And SharedState.WorkStyle < 48 Or SharedState.WorkStyle > 48 And SharedState.WorkStyle < 69)) Then
             '補助線・壁: start point, then end point
             DispatchPointStyle()
@@ -182,7 +189,132 @@ Partial Public Class maincad
                 Label計測表示.Text = Format(Math.Sqrt((ClickX - XStart) ^ 2 + (BaseOffset - YStart) ^ 2), Messages.ieo())
                 SharedState.drawFlag = False
             End If
+        ElseIf SharedState.WorkSentakuSyile = 4 And (SharedState.WorkStyle = 37 Or SharedState.WorkStyle = 69) Then
+            '垂れ壁 (type 74)・垂腰壁 (type 75): start point, then end point
+            DispatchPointStyle()
+            If SharedState.drawFlag = False Then
+                StartBoardPoint(offsetX, offsetY)
+            Else
+                XEnd = ClickX
+                YEnd = BaseOffset
+                AddBoardRow(IIf(SharedState.WorkStyle = 37, 74, 75))
+            End If
+        ElseIf SharedState.WorkStyle = 32 Then
+            '火打: the brace OffsetBord shows (corner HiutiNO, offset OsetHiuti) is added at the click
+            DispatchPointStyle()
+            Dim sx As Integer = IIf(SharedState.HiutiNO < 2, 1, -1)
+            Dim sy As Integer = IIf(SharedState.HiutiNO = 0 Or SharedState.HiutiNO = 3, 1, -1)
+            XStart = ClickX + SharedState.OsetHiuti(0) + sx * 747
+            YStart = BaseOffset + SharedState.OsetHiuti(1) + sy * 153
+            XEnd = ClickX + SharedState.OsetHiuti(0) + sx * 153
+            YEnd = BaseOffset + SharedState.OsetHiuti(1) + sy * 747
+            AddBoardRow(12)
+        ElseIf (SharedState.WorkSentakuSyile = 11 And SharedState.WorkStyle = 31) Or _
+            (SharedState.WorkSentakuSyile = 12 And SharedState.WorkStyle >= 120 And SharedState.WorkStyle <= 123) Then
+            '多角入力 (床剛性) and the 面積 lines: vertices in TakakuX/Y from 1; a click on vertex 1 closes
+            DispatchPointStyle()
+            If SharedState.drawFlag = False Or Not _isRecording Then
+                SharedState.TakakuCount = 1
+                _isRecording = True
+                SharedState.Sankaku = 1
+            End If
+            SharedState.TakakuX(SharedState.TakakuCount) = ClickX
+            SharedState.TakakuY(SharedState.TakakuCount) = BaseOffset
+            SharedState.TakakuCount = SharedState.TakakuCount + 1
+            StartBoardPoint(offsetX, offsetY)
+            If SharedState.TakakuCount > 4 And Math.Abs(ClickX - SharedState.TakakuX(1)) <= SharedState.SakuzuGosa And Math.Abs(BaseOffset - SharedState.TakakuY(1)) <= SharedState.SakuzuGosa Then
+                CommitPolygon()
+            Else
+                Call GamenSaihyoji()
+                DrawTakakuLines()
+                main_bord.Refresh()
+            End If
+        ElseIf SharedState.WorkSentakuSyile = 13 And (SharedState.WorkStyle = 124 Or SharedState.WorkStyle = 125) Then
+            '外壁 (kind 1)・内壁 (kind 2) lines: start point, then end point, as KabetyoData rows
+            DispatchPointStyle()
+            If SharedState.drawFlag = False Then
+                StartBoardPoint(offsetX, offsetY)
+            Else
+                SharedState.drawFlag = False
+                SharedState.KabetyoData(SharedState.KabetyoCount, 0) = SharedState.Kaisu
+                SharedState.KabetyoData(SharedState.KabetyoCount, 1) = Int(XStart * 10 + 0.1) / 10
+                SharedState.KabetyoData(SharedState.KabetyoCount, 2) = Int(YStart * 10 + 0.1) / 10
+                SharedState.KabetyoData(SharedState.KabetyoCount, 4) = Int(ClickX * 10 + 0.1) / 10
+                SharedState.KabetyoData(SharedState.KabetyoCount, 5) = Int(BaseOffset * 10 + 0.1) / 10
+                SharedState.KabetyoData(SharedState.KabetyoCount, 7) = SharedState.WorkStyle - 123
+                SharedState.KabetyoData(SharedState.KabetyoCount, 9) = 1
+                SharedState.KabetyoCount = SharedState.KabetyoCount + 1
+                SharedState.HozonCHK = True
+                Call GamenSaihyoji()
+            End If
+        ElseIf SharedState.WorkStyle = 300 Then
+            '境界線: two corners give the four edges of the range frame (KyokaiData rows 1-4)
+            DispatchPointStyle()
+            If SharedState.drawFlag = False Then
+                StartBoardPoint(offsetX, offsetY)
+            Else
+                SharedState.drawFlag = False
+                Dim cx() As Object = {XStart, ClickX, ClickX, XStart, XStart}
+                Dim cy() As Object = {YStart, YStart, BaseOffset, BaseOffset, YStart}
+                For k As Integer = 1 To 4
+                    SharedState.KyokaiData(k, 1) = Int(cx(k - 1) * 10 + 0.1) / 10
+                    SharedState.KyokaiData(k, 2) = Int(cy(k - 1) * 10 + 0.1) / 10
+                    SharedState.KyokaiData(k, 3) = Int(cx(k) * 10 + 0.1) / 10
+                    SharedState.KyokaiData(k, 4) = Int(cy(k) * 10 + 0.1) / 10
+                Next
+                SharedState.KyokaiData(1, 0) = 1000
+                表示座標範囲線削除ToolStripMenuItem.Enabled = True
+                SharedState.HozonCHK = True
+                Call GamenSaihyoji()
+            End If
         End If
+    End Sub
+
+    ''' <summary>
+    ''' Ends the polygon in TakakuX/Y 1 to TakakuCount - 1 (the last one lies on vertex 1): in
+    ''' 床剛性 each edge becomes a type 13 row of the new group YukaGoseiCount; in 面積ライン it
+    ''' becomes a MensekiData row of the new group KobetuMensekiCount, of kind 1 床面積, 4 屋根,
+    ''' 2 バルコニー or 3 小屋裏物置 (WorkStyle 120 to 123). Undo takes back the last group.
+    ''' </summary>
+    Private Sub CommitPolygon()
+        SharedState.drawFlag = False
+        SharedState.Sankaku = 0 : _isRecording = False
+        SharedState.TakakuX(SharedState.TakakuCount - 1) = SharedState.TakakuX(1)
+        SharedState.TakakuY(SharedState.TakakuCount - 1) = SharedState.TakakuY(1)
+        If SharedState.WorkSentakuSyile = 11 Then
+            SharedState.YukaGoseiCount = SharedState.YukaGoseiCount + 1
+        Else
+            SharedState.KobetuMensekiCount = SharedState.KobetuMensekiCount + 1
+        End If
+        For i As Integer = 1 To SharedState.TakakuCount - 2
+            If SharedState.WorkSentakuSyile = 11 Then
+                ' Kept in drawing order: DrawFloorPolygons2 takes columns 1, 2 of each row as a vertex.
+                SharedState.LineCount = SharedState.LineCount + 1
+                SharedState.CadData(SharedState.LineCount, 0) = 13
+                SharedState.CadData(SharedState.LineCount, 1) = Int(SharedState.TakakuX(i) * 10 + 0.1) / 10
+                SharedState.CadData(SharedState.LineCount, 2) = Int(SharedState.TakakuY(i) * 10 + 0.1) / 10
+                SharedState.CadData(SharedState.LineCount, 3) = Int(SharedState.TakakuX(i + 1) * 10 + 0.1) / 10
+                SharedState.CadData(SharedState.LineCount, 4) = Int(SharedState.TakakuY(i + 1) * 10 + 0.1) / 10
+                SharedState.CadData(SharedState.LineCount, 8) = SharedState.Kaisu
+                SharedState.CadData(SharedState.LineCount, 9) = SharedState.YukaGoseiCount
+            Else
+                SharedState.MensekiData(SharedState.MensekiCount, 0) = SharedState.Kaisu
+                SharedState.MensekiData(SharedState.MensekiCount, 1) = Int(SharedState.TakakuX(i) * 10 + 0.1) / 10
+                SharedState.MensekiData(SharedState.MensekiCount, 2) = Int(SharedState.TakakuY(i) * 10 + 0.1) / 10
+                SharedState.MensekiData(SharedState.MensekiCount, 4) = Int(SharedState.TakakuX(i + 1) * 10 + 0.1) / 10
+                SharedState.MensekiData(SharedState.MensekiCount, 5) = Int(SharedState.TakakuY(i + 1) * 10 + 0.1) / 10
+                SharedState.MensekiData(SharedState.MensekiCount, 7) = Choose(SharedState.WorkStyle - 119, 1, 4, 2, 3)
+                SharedState.MensekiData(SharedState.MensekiCount, 8) = SharedState.KobetuMensekiCount
+                SharedState.MensekiData(SharedState.MensekiCount, 9) = 1
+                SharedState.MensekiCount = SharedState.MensekiCount + 1
+            End If
+        Next
+        SharedState.TakakuCount = 0
+        SharedState.HozonCHK = True
+        ToolStrip戻る.Enabled = True
+        戻るToolStripMenuItem.Enabled = True
+        Call ProcessCadData()
+        Call GamenSaihyoji()
     End Sub
 
     ''' <summary>
@@ -216,8 +348,9 @@ Partial Public Class maincad
     End Sub
 
     ''' <summary>
-    ''' Adds a column (type 6, one point) or beam (type 7) row from XStart, YStart to XEnd, YEnd, as
-    ''' ApplyMoveOffset adds a guide line. Undo (WorkStyle 19, 20) clears the last row again.
+    ''' Adds a row of type kind (6 column, one point; 7 beam; 11 room-line erase; 12 brace; 74, 75
+    ''' hanging walls) from XStart, YStart to XEnd, YEnd, as ApplyMoveOffset adds a guide line.
+    ''' Undo (WorkStyle 0, 19, 20, 37, 69) clears the last row again.
     ''' </summary>
     Private Sub AddBoardRow(ByVal kind As Integer)
         SharedState.drawFlag = False

@@ -127,6 +127,9 @@ Partial Public Class maincad
             t(r, 19) = SharedState.WRekaTeigen : t(r, 22) = SharedState.WKisoBunRui
             t(r, 20) = Fix(Val(t(r, 10)) * t(r, 15) * 100) / 100
             t(r, 21) = Fix(Val(t(r, 11)) * t(r, 15))
+            ' The wall rating that the joint tables read from CadData 65, taken as for type 201.
+            t(r, 49) = Fix((Math.Max(Val(SharedState.CadData(i, 14)), Val(SharedState.CadData(i, 49))) * SharedState.WSetugoTeigen / 1.96) * 10 + 0.5) / 10
+            SharedState.CadData(i, 65) = t(r, 49)
             If SharedState.WSetugoTeigen < SharedState.WRekaTeigen Then
                 t(r, 20) = Fix(t(r, 20) * SharedState.WSetugoTeigen * 100) / 100
                 t(r, 21) = Fix(t(r, 21) * SharedState.WSetugoTeigen)

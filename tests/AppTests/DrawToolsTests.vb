@@ -1,0 +1,123 @@
+Imports System.Reflection
+
+' Job 5: the drawing tools of the other input modes (部屋線消去, 床剛性, 面積/壁長ライン,
+' 小屋裏物置, 梁 of 伝統構法, 境界線), driven through the board's own mouse handlers.
+Public Class DrawToolsTests
+
+    Private Shared Function NewPlan() As TaiChk6.maincad
+        Dim main = MainWindow()
+        Raise(main, "NewFileClick")
+        Raise(main, "UpdateFormForMode", main.ToolStrip１階)
+        Return main
+    End Function
+
+    ' Presses and releases the left button on main_bord at the pixel of plan point (x, y).
+    Private Shared Sub Click(main As TaiChk6.maincad, x As Double, y As Double)
+        Dim s = SharedState.scaleFactor
+        Dim w = Int(main.main_bord.Width / s), h = Int(main.main_bord.Height / s)
+        Dim e As New MouseEventArgs(MouseButtons.Left, 1, CInt((x - Int(-w / 2 - w * SharedState.GentenX)) * s), CInt((Int(h / 2 + h * SharedState.GentenY) - y) * s), 0)
+        For Each handler In {"HandleBoardMouseDown", "HandleBoardMouseUp"}
+            main.GetType().GetMethod(handler, BindingFlags.Instance Or BindingFlags.NonPublic).Invoke(main, {main.main_bord, e})
+        Next
+        Application.DoEvents()
+    End Sub
+
+    Private Shared Function Row(i As Integer) As Double()
+        Return {SharedState.CadData(i, 0), SharedState.CadData(i, 1), SharedState.CadData(i, 2), SharedState.CadData(i, 3), SharedState.CadData(i, 4)}
+    End Function
+
+    Private Shared Function Vals(ParamArray v() As Object) As Double()
+        Return v.Select(Function(o) CDbl(o)).ToArray()
+    End Function
+
+    <Fact>
+    Public Sub RoomLineEraseDrawsARoomLineThatUndoTakesBack()
+        Dim main = NewPlan()
+        main.RadioButton部屋線消去.Checked = True
+        Assert.True(main.RadioButton補助線.Checked)
+        Click(main, -1820, 910) : Click(main, 1820, 910)
+        Assert.Equal(1, SharedState.LineCount)
+        Assert.Equal({11.0, -1820, 910, 1820, 910}, Row(1))
+        Raise(main, "UndoMenuClick")
+        Assert.Equal(0, SharedState.LineCount)
+    End Sub
+
+    <Fact>
+    Public Sub FloorRigidityPolygonClosesOnItsFirstVertexAndBraceIsPlaced()
+        Dim main = NewPlan()
+        main.RadioButton床剛性.Checked = True
+        main.RadioButton多角入力.Checked = True
+        Click(main, 0, 0) : Click(main, 3640, 0) : Click(main, 3640, 2730) : Click(main, 0, 2730)
+        Assert.Equal(0, SharedState.LineCount)
+        Click(main, 0, 0)
+        Assert.Equal(4, SharedState.LineCount)
+        Assert.Equal(1, SharedState.YukaGoseiCount)
+        Assert.Equal({13.0, 3640, 2730, 0, 2730}, Row(3))
+        Assert.Equal(1, SharedState.CadData(4, 9))
+        ' 火打 opens OffsetBord with the corner and offset; each click adds the brace it shows.
+        main.RadioButton火打.Checked = True
+        Dim f = Global.My.MyProject.Forms.OffsetBord
+        f.DiagonalXBox.Text = "0" : f.DiagonalYBox.Text = "0"
+        SharedState.HiutiNO = 0
+        Click(main, 0, 0)
+        f.Close()
+        Application.DoEvents()
+        Assert.Equal({12.0, 153, 747, 747, 153}, Row(5))
+    End Sub
+
+    <Fact>
+    Public Sub AreaLinePolygonBecomesAnAreaGroupOfItsKind()
+        Dim main = NewPlan()
+        main.RadioButton面積ライン.Checked = True
+        main.RadioButtonバルライン.Checked = True
+        Dim before = SharedState.MensekiCount
+        Click(main, 0, 0) : Click(main, 2730, 0) : Click(main, 0, 1820) : Click(main, 0, 0)
+        Assert.Equal(before + 3, SharedState.MensekiCount)
+        Dim r = before + 1
+        Assert.Equal({1.0, 2730, 0, 0, 1820, 2, SharedState.KobetuMensekiCount},
+                     Vals(SharedState.MensekiData(r, 0), SharedState.MensekiData(r, 1), SharedState.MensekiData(r, 2), SharedState.MensekiData(r, 4), SharedState.MensekiData(r, 5), SharedState.MensekiData(r, 7), SharedState.MensekiData(r, 8)))
+    End Sub
+
+    <Fact>
+    Public Sub WallLengthLineIsAddedAsOuterWall()
+        Dim main = NewPlan()
+        main.RadioButton壁長ライン.Checked = True
+        main.RadioButton外壁ライン.Checked = True
+        Dim before = SharedState.KabetyoCount
+        Click(main, 0, 0) : Click(main, 4550, 0)
+        Assert.Equal(before + 1, SharedState.KabetyoCount)
+        Assert.Equal({1.0, 0, 0, 4550, 0, 1},
+                     Vals(SharedState.KabetyoData(before, 0), SharedState.KabetyoData(before, 1), SharedState.KabetyoData(before, 2), SharedState.KabetyoData(before, 4), SharedState.KabetyoData(before, 5), SharedState.KabetyoData(before, 7)))
+    End Sub
+
+    <Fact>
+    Public Sub AtticRectangleAndBoundaryFrameTakeTwoCorners()
+        Dim main = NewPlan()
+        main.RadioButton小屋裏物置.Checked = True
+        main.RadioButton四角床.Checked = True
+        Click(main, 0, 0) : Click(main, 1820, 910)
+        Assert.Equal(4, SharedState.LineCount)
+        Assert.All(Enumerable.Range(1, 4), Sub(i) Assert.Equal(10.0, SharedState.CadData(i, 0)))
+        main.RadioButton床入力.Checked = True
+        main.RadioButton境界線.Checked = True
+        Click(main, -9100, -9100) : Click(main, 9100, 9100)
+        Assert.Equal(1000.0, SharedState.KyokaiData(1, 0))
+        Assert.Equal({9100.0, -9100, 9100, 9100}, Vals(SharedState.KyokaiData(2, 1), SharedState.KyokaiData(2, 2), SharedState.KyokaiData(2, 3), SharedState.KyokaiData(2, 4)))
+        Assert.True(main.表示座標範囲線削除ToolStripMenuItem.Enabled)
+    End Sub
+
+    <Fact>
+    Public Sub HangingWallIsDrawnInBeamModeOfTraditionalFrames()
+        Dim main = NewPlan()
+        main.Radio伝統構法.Checked = True
+        main.RadioButton梁入力.Checked = True
+        Assert.True(main.RadioButton垂れ壁.Checked)
+        Click(main, 0, 0) : Click(main, 2730, 0)
+        Assert.Equal({74.0, 0, 0, 2730, 0}, Row(1))
+        Program.Answer = DialogResult.Yes
+        main.Radio在来軸組.Checked = True
+        Program.Answer = DialogResult.Cancel
+        Assert.Equal(0, SharedState.LineCount)
+    End Sub
+
+End Class
