@@ -11,7 +11,7 @@ Partial Module SharedState
     ''' the wall ratings on the two sides (columns 2 and 4), column 7 the brace correction, column
     ''' 8 the factor B, column 9 the value L, column 10 (A + correction) x B, column 11 the sum of
     ''' both floors, column 22 the same for snow, column 12 the N value and column 13 the
-    ''' hardware symbol from Kanamono.
+    ''' hardware symbol from KanaITIRAN row 0.
     ''' </summary>
     Public Sub SetugoKeisanAll()
         Dim i As Integer
@@ -53,16 +53,17 @@ Partial Module SharedState
     End Sub
 
     ''' <summary>
-    ''' Hardware symbol for an N value: Kanamono(0) up to 0, then the limits 0.65, 1.0, 1.4, 1.6,
-    ''' 1.8, 2.8, 3.7, 4.7 and 5.6, and Kanamono(10) above.
+    ''' Hardware symbol for an N value: KanaITIRAN(0, 0) up to 0, then the limits 0.65, 1.0, 1.4,
+    ''' 1.6, 1.8, 2.8, 3.7, 4.7 and 5.6, and KanaITIRAN(0, 10) above. The joint summaries count the
+    ''' results against these symbols; Kanamono(k) is the hardware named for symbol k.
     ''' </summary>
     Private Function KanamonoFugo(ByVal n As Single) As String
         Dim limits() As Single = {0, 0.65, 1.0, 1.4, 1.6, 1.8, 2.8, 3.7, 4.7, 5.6}
         Dim k As Integer
         For k = 0 To 9
-            If n <= limits(k) Then Return Kanamono(k)
+            If n <= limits(k) Then Return KanaITIRAN(0, k)
         Next k
-        Return Kanamono(10)
+        Return KanaITIRAN(0, 10)
     End Function
 
 End Module

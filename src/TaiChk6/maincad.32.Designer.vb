@@ -9280,7 +9280,7 @@ Partial Class maincad
         Me.ReportRadio1.Text = "Report Radio 1"
         Me.ReportRadio1.Tag = 1
         Me.Panel9.Controls.AddRange(New System.Windows.Forms.Control() {Me.GroupBox33, Me.Group無開口壁率})
-        Me.Panel9.Location = New System.Drawing.Point(240, 6)
+        Me.Panel9.Location = New System.Drawing.Point(6, 66)
         Me.Panel9.Size = New System.Drawing.Size(438, 469)
         Me.Panel9.Name = "Panel9"
         Me.Group無開口壁率.Controls.AddRange(New System.Windows.Forms.Control() {Me.Group無開口壁率X, Me.GroupBox9, Me.Group無開口壁率Y, Me.GroupBox35})

@@ -1,8 +1,8 @@
 Imports System.Reflection
 
-' The reference sheets the main window opens (SankozuSansyo modes 1 and 100), the 4-split wall
-' ratio areas, the storey-height reduction and the joint hardware list, on a plan drawn with the
-' mouse: a 6370 x 4550 floor on storey 1 with walls along its top, left and half its bottom side.
+' The reference sheets the main window opens (SankozuSansyo modes 1 and 100), the storey-height
+' reduction and the joint views and hardware list, on plans drawn with the mouse (DrawnHouse: a
+' 6370 x 4550 floor on storey 1 with walls along its top, left and half its bottom side).
 Public Class ReferenceSheetTests
 
     Private Shared Sub ClickBoard(main As TaiChk6.maincad, x As Integer, y As Integer)
@@ -69,39 +69,128 @@ Public Class ReferenceSheetTests
         CloseSheets()
     End Sub
 
-    ' Job 15: 耐力壁配置確認 counts the corners of the storey: the bottom-right one has no wall,
-    ' the top-right one a wall in one direction only. Storey 1 has no ratio of walls below.
+    ' Presses and releases the left button on main_bord at plan point (x, y) in mm.
+    Private Shared Sub ClickAt(main As TaiChk6.maincad, x As Double, y As Double)
+        Dim s = SharedState.scaleFactor
+        Dim w = Int(main.main_bord.Width / s), h = Int(main.main_bord.Height / s)
+        Dim e As New MouseEventArgs(MouseButtons.Left, 1, CInt((x - Int(-w / 2 - w * SharedState.GentenX)) * s), CInt((Int(h / 2 + h * SharedState.GentenY) - y) * s), 0)
+        For Each handler In {"HandleBoardMouseDown", "HandleBoardMouseUp"}
+            main.GetType().GetMethod(handler, BindingFlags.Instance Or BindingFlags.NonPublic).Invoke(main, {main.main_bord, e})
+        Next
+        Application.DoEvents()
+    End Sub
+
+    ' A new building on storey 1 with wall spec A set from the three parts given.
+    Private Shared Function NewHouse(spec1 As String, spec2 As String, spec3 As String) As TaiChk6.maincad
+        Dim main = MainWindow()
+        CloseSheets()
+        Answer = DialogResult.Yes
+        Raise(main, "NewFileClick", main.ToolStrip新規作成)
+        Answer = DialogResult.OK
+        Raise(main, "UpdateFormForMode", main.ToolStrip１階)
+        Raise(main, "LoadWallSpecPanel", main.Button壁仕様Ａ)
+        main.WallSpecCombo1.Text = spec1 : main.WallSpecCombo2.Text = spec2 : main.WallSpecCombo3.Text = spec3
+        Raise(main, "ApplyWallSpecChanges", main.Button壁仕設新設定)
+        main.RadioButtonグリッド.Checked = True
+        Return main
+    End Function
+
+    ' Job 15: 直下壁柱 on storey 2 of a two-storey house. Storey 1: a 7280 x 5460 floor, walls along
+    ' y 0 from x 0 to 3640 and along x 0, columns at (7280, 0) and (7280, 5460). Storey 2: walls
+    ' along y 0 from x 0 to 7280 and along x 0 up to 2730, columns at (7280, 5460) and (3640, 5460).
+    ' Half the X wall and all the Y wall stand on walls below, and 3 of the 5 points of storey 2 on
+    ' a wall end or column. Storey 1 has two corners without walls and one with a wall one way.
     <Fact>
-    Public Sub WallLayoutSheetCountsTheOpenCorners()
-        Dim main = DrawnHouse()
-        main.耐力壁配置確認ToolStripMenuItem.PerformClick()
+    Public Sub DirectBelowSheetShowsTheRatiosOfStorey2()
+        Dim main = NewHouse("W1,1.0", "", "")
+        main.Radio２階建.Checked = True
+        main.RadioButton床入力.Checked = True
+        main.RadioButton四角床.Checked = True
+        ClickAt(main, 0, 0) : ClickAt(main, 7280, 5460)
+        main.RadioButton壁入力.Checked = True
+        main.RadioButton壁01.Checked = True
+        ClickAt(main, 0, 0) : ClickAt(main, 3640, 0)
+        ClickAt(main, 0, 0) : ClickAt(main, 0, 5460)
+        main.RadioButton柱入力.Checked = True
+        main.RadioButton単柱.Checked = True
+        ClickAt(main, 7280, 0) : ClickAt(main, 7280, 5460)
+        Raise(main, "UpdateFormForMode", main.ToolStrip２階)
+        main.RadioButton柱入力.Checked = True
+        ClickAt(main, 7280, 5460) : ClickAt(main, 3640, 5460)
+        main.RadioButton壁入力.Checked = True
+        ClickAt(main, 0, 0) : ClickAt(main, 7280, 0)
+        ClickAt(main, 0, 0) : ClickAt(main, 0, 2730)
+        main.直下壁柱ToolStripMenuItem.PerformClick()
         Application.DoEvents()
         Dim f = Sheet()
-        Assert.Equal("1", f.Controls.Find("Label隅両率", True)(0).Text)
-        Assert.Equal("1", f.Controls.Find("Label隅片率", True)(0).Text)
-        Assert.Equal("SANSHO", f.Controls.Find("LabelＸ直下率", True)(0).Text)
+        Dim text = Function(name As String) f.Controls.Find(name, True)(0).Text
+        Assert.Equal({"0.50", "1.00", "0.60"}, {text("LabelＸ直下率"), text("LabelＹ直下率"), text("Label柱直下率")})
         Assert.False(main.ToolStrip1.Enabled)
+        CType(f.Controls.Find("Radio１階", True)(0), RadioButton).Checked = True
+        Assert.Equal({"2", "1"}, {text("Label隅両率"), text("Label隅片率")})
         CloseSheets()
         Assert.True(main.ToolStrip1.Enabled)
     End Sub
 
-    ' Job 17: with every wall at the standard storey height there is nothing to reduce.
+    ' Job 17: 階高変更低減 with storey 1 at 3.6 m. Spec A is 1.0 plus a brace part of 4.4 whose name
+    ' carries the markers (maincad's MSG2680 and MSG2687) of a 2.4 base, so 2.0 of it can be reduced.
+    ' The 910 wall is short for the height (3.5 x 0.91 / 3.6 = 0.88): its 2.0 becomes 1.8 and its
+    ' strength 5.4 becomes 5.2. The 3640 wall keeps its strength and gets no row.
     <Fact>
-    Public Sub StoreyHeightListReportsNoReducedWalls()
-        Dim main = DrawnHouse()
-        Messages.Clear()
-        main.階高変更低減一覧ToolStripMenuItem.PerformClick()
+    Public Sub StoreyHeightListShowsTheReducedWall()
+        Dim main = NewHouse("W1,1.0", "MSG2680 MSG2687,4.4", "")
+        main.RadioButton壁入力.Checked = True
+        main.RadioButton壁01.Checked = True
+        ClickAt(main, 0, 0) : ClickAt(main, 910, 0)
+        ClickAt(main, 0, 0) : ClickAt(main, 0, 3640)
+        main.BeamStoryHeightFirstFloorTextBox.Text = "3.6"
+        Answer = DialogResult.Yes
+        main.階高変更低減ToolStripMenuItem.PerformClick()
         Application.DoEvents()
-        Assert.Contains("KABE_TEIGEN_KEKKA_NONE", Messages)
+        Answer = DialogResult.OK
+        Dim f = Application.OpenForms.Cast(Of Form).First(Function(g) g.Name = "SetugoKekka" AndAlso g.Visible)
+        Dim rows = CType(f.Controls.Find("ListBox4", True)(0), ListBox).Items
+        Assert.Equal(1, rows.Count)
+        Dim cols = rows(0).ToString().Split(","c)
+        ' Columns 7 to 10 and 21 of the row: height, ratio, base before and after, total strength.
+        Assert.Equal({"3.6", "0.88", "2", "1.8", "5.2"}, {cols(6), cols(7), cols(8), cols(9), cols(20)})
+        Assert.Equal(5.2, CDbl(SharedState.CadData(1, 40)))
+        CloseSheets()
     End Sub
 
-    ' Job 18: 接合金物一覧 opens the joint result window over the drawn plan.
+    ' Job 18: a 3640 x 2730 floor, walls of spec A (10.0) along y 0 from x 0 to 1820 and along x 0,
+    ' a column at (3640, 0), and the grid axes built from the walls. The X frame of axis 1 (y 0)
+    ' has joints at x 0, 1820 and 3640: the wall rates 10 x joint factor 0.36 / 1.96 = 1.8 on one
+    ' side of the first two, so N = 1.8 x 0.5 - 1 = -0.1 there and -1 at the column, all of
+    ' symbol 0. 接合金物一覧 puts the symbols in the whole-building table and counts them.
     <Fact>
-    Public Sub JointHardwareListOpensTheJointResults()
-        Dim main = DrawnHouse()
+    Public Sub JointViewsShowNValuesAndHardware()
+        Dim main = NewHouse("W1,6.0", "", "W3,4.0")
+        main.RadioButton床入力.Checked = True
+        main.RadioButton四角床.Checked = True
+        ClickAt(main, 0, 0) : ClickAt(main, 3640, 2730)
+        main.RadioButton壁入力.Checked = True
+        main.RadioButton壁01.Checked = True
+        ClickAt(main, 0, 0) : ClickAt(main, 1820, 0)
+        ClickAt(main, 0, 0) : ClickAt(main, 0, 2730)
+        main.RadioButton柱入力.Checked = True
+        main.RadioButton単柱.Checked = True
+        ClickAt(main, 3640, 0)
+        Answer = DialogResult.Yes
+        Raise(main, "RebuildSinDataClick", main.通り芯一括作成ToolStripMenuItem)
+        Answer = DialogResult.OK
+        Raise(main, "UpdateFormForMode", main.ToolStripＸ方向軸組)
+        Dim k = SharedState.KenkokuSetugo1
+        Assert.Equal(3, SharedState.KenkokuSetugoCount)
+        Assert.Equal({1.8, -0.1, -0.1, -1}, {CDbl(k(1, 2)), Math.Round(CDbl(k(1, 12)), 2), Math.Round(CDbl(k(2, 12)), 2), CDbl(k(3, 12))})
+        Dim symbol0 = SharedState.KanaITIRAN(0, 0)
+        Assert.Equal(symbol0, k(1, 13))
+        Raise(main, "UpdateFormForMode", main.ToolStrip１階)
         Raise(main, "ShowJointHardwareList")
-        Application.DoEvents()
-        Assert.Contains(Application.OpenForms.Cast(Of Form), Function(f) f.Name = "SetugoKekka" AndAlso f.Visible)
+        ' Row x 0 (axis t1), column y 0 (axis u1) of the table; four joints carry a symbol.
+        Assert.Equal({"t1", "u1"}, {SharedState.Table3Result1(2, 1), SharedState.Table3Result1(1, 3)})
+        Assert.Equal(symbol0, SharedState.Table3Result1(2, 3))
+        Assert.Equal(4, CInt(SharedState.KanaITIRAN(1, 0)))
         CloseSheets()
     End Sub
 
