@@ -9249,12 +9249,11 @@ Partial Class maincad
         Me.Label200.AutoSize = True
         Me.Label200.Size = New System.Drawing.Size(8, 12)
         Me.Label200.Name = "Label200"
-        Me.Panel8.Controls.AddRange(New System.Windows.Forms.Control() {Me.GroupBox32})
-        Me.Panel8.Location = New System.Drawing.Point(6, 6)
-        Me.Panel8.Size = New System.Drawing.Size(228, 54)
+        Me.Panel8.Location = New System.Drawing.Point(6, 52)
+        Me.Panel8.Size = New System.Drawing.Size(120, 40)
         Me.Panel8.Name = "Panel8"
         Me.GroupBox33.Controls.AddRange(New System.Windows.Forms.Control() {Me.Button報告書記入, Me.ReportRadio4, Me.ReportRadio2, Me.ReportRadio1})
-        Me.GroupBox33.Location = New System.Drawing.Point(6, 6)
+        Me.GroupBox33.Location = New System.Drawing.Point(6, 98)
         Me.GroupBox33.Size = New System.Drawing.Size(341, 71)
         Me.GroupBox33.Name = "GroupBox33"
         Me.Button報告書記入.Location = New System.Drawing.Point(6, 18)
@@ -9279,12 +9278,12 @@ Partial Class maincad
         Me.ReportRadio1.Name = "ReportRadio1"
         Me.ReportRadio1.Text = "Report Radio 1"
         Me.ReportRadio1.Tag = 1
-        Me.Panel9.Controls.AddRange(New System.Windows.Forms.Control() {Me.GroupBox33, Me.Group無開口壁率})
-        Me.Panel9.Location = New System.Drawing.Point(6, 66)
-        Me.Panel9.Size = New System.Drawing.Size(438, 469)
+        Me.Panel9.Controls.AddRange(New System.Windows.Forms.Control() {Me.Group無開口壁率})
+        Me.Panel9.Location = New System.Drawing.Point(6, 175)
+        Me.Panel9.Size = New System.Drawing.Size(438, 392)
         Me.Panel9.Name = "Panel9"
         Me.Group無開口壁率.Controls.AddRange(New System.Windows.Forms.Control() {Me.Group無開口壁率X, Me.GroupBox9, Me.Group無開口壁率Y, Me.GroupBox35})
-        Me.Group無開口壁率.Location = New System.Drawing.Point(6, 83)
+        Me.Group無開口壁率.Location = New System.Drawing.Point(6, 6)
         Me.Group無開口壁率.Size = New System.Drawing.Size(420, 378)
         Me.Group無開口壁率.Name = "Group無開口壁率"
         Me.Group無開口壁率.Text = "無開口壁率"
@@ -10424,7 +10423,7 @@ Partial Class maincad
         Me.Button基準施行床荷重.Size = New System.Drawing.Size(96, 23)
         Me.Button基準施行床荷重.Name = "Button基準施行床荷重"
         Me.Button基準施行床荷重.Text = "基準施行床荷重"
-        Me.TabPage10.Controls.AddRange(New System.Windows.Forms.Control() {Me.Panel8, Me.Panel9})
+        Me.TabPage10.Controls.AddRange(New System.Windows.Forms.Control() {Me.GroupBox32, Me.Panel8, Me.GroupBox33, Me.Panel9})
         Me.TabPage10.AutoScroll = True
         Me.TabPage10.Location = New System.Drawing.Point(4, 22)
         Me.TabPage10.Size = New System.Drawing.Size(842, 574)
