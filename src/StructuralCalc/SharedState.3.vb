@@ -179,6 +179,8 @@ Partial Module SharedState
         Kaku3Count = 0
         SentakuKaku3Count = 0
         Sankaku = 0
+        ' The area and wall-length lines of the previous building go too.
+        MensekiCount = 0 : KobetuMensekiCount = 0 : KabetyoCount = 0
 
         SinCount = 0
         XSinCount = 0

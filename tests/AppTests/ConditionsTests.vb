@@ -4,6 +4,12 @@ Imports StructuralCalc
 ' Jobs 10 and 16: the designer chosen in the designer form (sekeisya) is kept with the building,
 ' and the 4-split wall ratio areas show the floor area of each side quarter of the drawn plan.
 Public Class ConditionsTests
+    Implements IDisposable
+
+    ' Each test ends with the message boxes answered by default (Cancel) again.
+    Public Sub Dispose() Implements IDisposable.Dispose
+        Answer = DialogResult.Cancel
+    End Sub
 
     Private Shared ReadOnly Hidden As BindingFlags = BindingFlags.Instance Or BindingFlags.NonPublic
 

@@ -1,6 +1,12 @@
 Imports StructuralCalc
 
 Public Class DiagnosisTests
+    Implements IDisposable
+
+    ' Each test ends with the message boxes answered by default (Cancel) again.
+    Public Sub Dispose() Implements IDisposable.Dispose
+        Answer = DialogResult.Cancel
+    End Sub
 
     ' Presses and releases the left button on main_bord at plan point (x, y) in mm.
     Private Shared Sub ClickAt(main As TaiChk6.maincad, x As Double, y As Double)

@@ -4,6 +4,13 @@ Imports System.Reflection
 ' reduction and the joint views and hardware list, on plans drawn with the mouse (DrawnHouse: a
 ' 6370 x 4550 floor on storey 1 with walls along its top, left and half its bottom side).
 Public Class ReferenceSheetTests
+    Implements IDisposable
+
+    ' Each test ends with the message boxes answered by default (Cancel) again and no sheet open.
+    Public Sub Dispose() Implements IDisposable.Dispose
+        Answer = DialogResult.Cancel
+        CloseSheets()
+    End Sub
 
     Private Shared Sub ClickBoard(main As TaiChk6.maincad, x As Integer, y As Integer)
         main.GetType().GetMethod("HandleBoardMouseUp", BindingFlags.Instance Or BindingFlags.NonPublic).Invoke(main, {main.main_bord, New MouseEventArgs(MouseButtons.Left, 1, x, y, 0)})

@@ -163,6 +163,10 @@ Public Class SettingsDxfPrintTests
     Public Sub DxfExportOfTheFloorIsReadBack()
         Dim main = MainWindow()
         Dim file = IO.Path.Combine(IO.Path.GetTempPath(), "h22-out.dxf")
+        ' A new building: the wall specs of an earlier one would add their sheet to the export.
+        Answer = DialogResult.Yes
+        Raise(main, "NewFileClick", main.ToolStrip新規作成)
+        Answer = DialogResult.Cancel
         Dim saved = SharedState.LineCount
         Dim row(79) As Object
         For c = 0 To 79 : row(c) = SharedState.CadData(1, c) : Next
