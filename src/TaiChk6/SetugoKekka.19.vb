@@ -1,5 +1,3 @@
-Imports StructuralCalc
-
 Namespace TaiChk6
 Partial Public Class SetugoKekka
     Inherits System.Windows.Forms.Form

@@ -1,5 +1,3 @@
-Imports StructuralCalc
-
 Namespace TaiChk6
 Partial Public Class maincad
     Inherits Form

@@ -1,6 +1,3 @@
-Imports System.Reflection
-Imports StructuralCalc
-
 ' Jobs 10 and 16: the designer chosen in the designer form (sekeisya) is kept with the building,
 ' and the 4-split wall ratio areas show the floor area of each side quarter of the drawn plan.
 Public Class ConditionsTests

@@ -1,5 +1,3 @@
-Imports StructuralCalc
-
 Public Class DiagnosisTests
     Implements IDisposable
 

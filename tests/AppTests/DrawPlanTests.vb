@@ -1,5 +1,3 @@
-Imports System.Reflection
-
 ' Jobs 5-8: drawing on the plan board with the mouse, bulk edits, the 2-point move and the
 ' attribute editor, driven through the board's own mouse handlers.
 Public Class DrawPlanTests

@@ -1,5 +1,3 @@
-Imports System.Reflection
-
 ' Job 5: the drawing tools of the other input modes (部屋線消去, 床剛性, 面積/壁長ライン,
 ' 小屋裏物置, 梁 of 伝統構法, 境界線), driven through the board's own mouse handlers.
 Public Class DrawToolsTests

@@ -1,5 +1,3 @@
-Imports System.Reflection
-
 ' Jobs 5-7: moving, copying, parallel copy, triangles and measuring on the plan board; bulk
 ' edits and grid axes; the origin move and its undo.
 Public Class EditPlanTests

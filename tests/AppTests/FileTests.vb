@@ -1,5 +1,3 @@
-Imports System.Reflection
-
 ' Jobs 2, 3, 4 and 25: new building, open, save and undo, through the main window's own handlers.
 Public Class FileTests
 

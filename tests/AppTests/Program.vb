@@ -1,5 +1,3 @@
-Imports System.Reflection
-
 ' Starts the program's main window once for all tests, as App.exe does (the default instance
 ' My.Forms.maincad, shown so that its Load runs), and answers the message boxes it raises.
 <Assembly: CollectionBehavior(DisableTestParallelization:=True)>

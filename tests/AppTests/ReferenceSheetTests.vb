@@ -1,5 +1,3 @@
-Imports System.Reflection
-
 ' The reference sheets the main window opens (SankozuSansyo modes 1 and 100), the storey-height
 ' reduction and the joint views and hardware list, on plans drawn with the mouse (DrawnHouse: a
 ' 6370 x 4550 floor on storey 1 with walls along its top, left and half its bottom side).

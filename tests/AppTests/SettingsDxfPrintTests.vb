@@ -1,5 +1,3 @@
-Imports System.Reflection
-
 ' Jobs 20-23, 26, 27: print gate and preview, settings, DXF import/export, room names, About.
 Public Class SettingsDxfPrintTests
 

@@ -1,5 +1,3 @@
-Imports System.Reflection
-
 Public Class ViewTests
 
     ' The plan as drawn on main_bord, for comparing before and after a view command.
