@@ -14248,8 +14248,9 @@ Namespace StructuralCalc
             Return "700"
         End Function
 
+        ' default one-bay grid size (Val), the value the code itself falls back to (1820)
         Public Function oqu() As String
-            Return "oqu"
+            Return "1820"
         End Function
 
         Public Function hqx() As String
