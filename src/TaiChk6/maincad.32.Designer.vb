@@ -3375,12 +3375,9 @@ Partial Class maincad
         Me.ToolStripSeparator33.Visible = False
         Me.許容偏心距離表示ToolStripMenuItem.Name = "許容偏心距離表示ToolStripMenuItem"
         Me.許容偏心距離表示ToolStripMenuItem.Text = "許容偏心距離表示"
-        Me.許容偏心距離表示ToolStripMenuItem.Visible = False
         Me.重心剛心の基点距離ToolStripMenuItem.Name = "重心剛心の基点距離ToolStripMenuItem"
         Me.重心剛心の基点距離ToolStripMenuItem.Text = "重心剛心の基点距離"
-        Me.重心剛心の基点距離ToolStripMenuItem.Visible = False
         Me.ToolStripSeparator34.Name = "ToolStripSeparator34"
-        Me.ToolStripSeparator34.Visible = False
         Me.表示座標範囲線表示ToolStripMenuItem.Name = "表示座標範囲線表示ToolStripMenuItem"
         Me.表示座標範囲線表示ToolStripMenuItem.Text = "表示座標範囲線表示"
         Me.建物外周３ｍ線表示ToolStripMenuItem.Name = "建物外周３ｍ線表示ToolStripMenuItem"
@@ -3711,23 +3708,25 @@ Partial Class maincad
         Me.Text属性移動Ｘ.Name = "Text属性移動Ｘ"
         Me.Panel部屋名編集.Controls.AddRange(New System.Windows.Forms.Control() {Me.Button部屋名編集戻る, Me.Button部屋名編集設定, Me.Text部屋名編集, Me.Label99})
         Me.Panel部屋名編集.Location = New System.Drawing.Point(75, 80)
-        Me.Panel部屋名編集.Size = New System.Drawing.Size(306, 40)
+        Me.Panel部屋名編集.Size = New System.Drawing.Size(400, 491)
         Me.Panel部屋名編集.Name = "Panel部屋名編集"
         Me.Panel部屋名編集.Visible = False
-        Me.Button部屋名編集戻る.Location = New System.Drawing.Point(6, 6)
+        Me.Button部屋名編集戻る.Location = New System.Drawing.Point(6, 462)
         Me.Button部屋名編集戻る.Size = New System.Drawing.Size(96, 23)
         Me.Button部屋名編集戻る.Name = "Button部屋名編集戻る"
         Me.Button部屋名編集戻る.Text = "部屋名編集戻る"
         Me.Button部屋名編集戻る.Tag = 101
-        Me.Button部屋名編集設定.Location = New System.Drawing.Point(108, 6)
+        Me.Button部屋名編集設定.Location = New System.Drawing.Point(108, 462)
         Me.Button部屋名編集設定.Size = New System.Drawing.Size(96, 23)
         Me.Button部屋名編集設定.Name = "Button部屋名編集設定"
         Me.Button部屋名編集設定.Text = "部屋名編集設定"
         Me.Button部屋名編集設定.Tag = 100
-        Me.Text部屋名編集.Location = New System.Drawing.Point(210, 6)
-        Me.Text部屋名編集.Size = New System.Drawing.Size(70, 19)
+        Me.Text部屋名編集.Location = New System.Drawing.Point(6, 26)
+        Me.Text部屋名編集.Size = New System.Drawing.Size(388, 430)
+        Me.Text部屋名編集.Multiline = True
+        Me.Text部屋名編集.ScrollBars = System.Windows.Forms.ScrollBars.Vertical
         Me.Text部屋名編集.Name = "Text部屋名編集"
-        Me.Label99.Location = New System.Drawing.Point(286, 6)
+        Me.Label99.Location = New System.Drawing.Point(6, 6)
         Me.Label99.AutoSize = True
         Me.Label99.Size = New System.Drawing.Size(8, 12)
         Me.Label99.Name = "Label99"
@@ -4390,8 +4389,8 @@ Partial Class maincad
         Me.FirstFloorAreaUpDown.Name = "FirstFloorAreaUpDown"
         Me.FirstFloorAreaUpDown.Tag = 0
         Me.GroupBox50.Controls.AddRange(New System.Windows.Forms.Control() {Me.Button設計者選択, Me.Text設計氏名, Me.Label134, Me.Label133, Me.Label132, Me.Label131, Me.Label130, Me.Label129, Me.Label128, Me.Label127, Me.Label126, Me.Text設計電話, Me.Text設計資格, Me.ProjectNameTextBox2, Me.ProjectNameTextBox1, Me.Text設計事登録, Me.Text設計住所２, Me.Text設計郵便, Me.Text設計住所１, Me.Text建物仕様外壁, Me.Text建物仕様屋根, Me.Label2, Me.Label1})
-        Me.GroupBox50.Location = New System.Drawing.Point(356, 428)
-        Me.GroupBox50.Size = New System.Drawing.Size(392, 99)
+        Me.GroupBox50.Location = New System.Drawing.Point(6, 498)
+        Me.GroupBox50.Size = New System.Drawing.Size(461, 124)
         Me.GroupBox50.Name = "GroupBox50"
         Me.GroupBox50.Text = "設計者"
         Me.Button設計者選択.Location = New System.Drawing.Point(6, 18)
@@ -4440,38 +4439,38 @@ Partial Class maincad
         Me.Text設計電話.Location = New System.Drawing.Point(289, 18)
         Me.Text設計電話.Size = New System.Drawing.Size(70, 19)
         Me.Text設計電話.Name = "Text設計電話"
-        Me.Text設計資格.Location = New System.Drawing.Point(6, 47)
-        Me.Text設計資格.Size = New System.Drawing.Size(70, 19)
+        Me.Text設計資格.Location = New System.Drawing.Point(87, 47)
+        Me.Text設計資格.Size = New System.Drawing.Size(345, 19)
         Me.Text設計資格.Name = "Text設計資格"
-        Me.ProjectNameTextBox2.Location = New System.Drawing.Point(82, 47)
+        Me.ProjectNameTextBox2.Location = New System.Drawing.Point(87, 72)
         Me.ProjectNameTextBox2.Size = New System.Drawing.Size(70, 19)
         Me.ProjectNameTextBox2.Name = "ProjectNameTextBox2"
-        Me.ProjectNameTextBox1.Location = New System.Drawing.Point(158, 47)
+        Me.ProjectNameTextBox1.Location = New System.Drawing.Point(163, 72)
         Me.ProjectNameTextBox1.Size = New System.Drawing.Size(70, 19)
         Me.ProjectNameTextBox1.Name = "ProjectNameTextBox1"
-        Me.Text設計事登録.Location = New System.Drawing.Point(234, 47)
+        Me.Text設計事登録.Location = New System.Drawing.Point(239, 72)
         Me.Text設計事登録.Size = New System.Drawing.Size(70, 19)
         Me.Text設計事登録.Name = "Text設計事登録"
-        Me.Text設計住所２.Location = New System.Drawing.Point(310, 47)
+        Me.Text設計住所２.Location = New System.Drawing.Point(315, 72)
         Me.Text設計住所２.Size = New System.Drawing.Size(70, 19)
         Me.Text設計住所２.Name = "Text設計住所２"
-        Me.Text設計郵便.Location = New System.Drawing.Point(6, 72)
+        Me.Text設計郵便.Location = New System.Drawing.Point(6, 97)
         Me.Text設計郵便.Size = New System.Drawing.Size(70, 19)
         Me.Text設計郵便.Name = "Text設計郵便"
-        Me.Text設計住所１.Location = New System.Drawing.Point(82, 72)
+        Me.Text設計住所１.Location = New System.Drawing.Point(82, 97)
         Me.Text設計住所１.Size = New System.Drawing.Size(70, 19)
         Me.Text設計住所１.Name = "Text設計住所１"
-        Me.Text建物仕様外壁.Location = New System.Drawing.Point(158, 72)
+        Me.Text建物仕様外壁.Location = New System.Drawing.Point(158, 97)
         Me.Text建物仕様外壁.Size = New System.Drawing.Size(70, 19)
         Me.Text建物仕様外壁.Name = "Text建物仕様外壁"
-        Me.Text建物仕様屋根.Location = New System.Drawing.Point(234, 72)
+        Me.Text建物仕様屋根.Location = New System.Drawing.Point(234, 97)
         Me.Text建物仕様屋根.Size = New System.Drawing.Size(70, 19)
         Me.Text建物仕様屋根.Name = "Text建物仕様屋根"
-        Me.Label2.Location = New System.Drawing.Point(310, 72)
+        Me.Label2.Location = New System.Drawing.Point(310, 97)
         Me.Label2.AutoSize = True
         Me.Label2.Size = New System.Drawing.Size(8, 12)
         Me.Label2.Name = "Label2"
-        Me.Label1.Location = New System.Drawing.Point(324, 72)
+        Me.Label1.Location = New System.Drawing.Point(324, 97)
         Me.Label1.AutoSize = True
         Me.Label1.Size = New System.Drawing.Size(8, 12)
         Me.Label1.Name = "Label1"
@@ -4736,22 +4735,22 @@ Partial Class maincad
         Me.Radio必要耐力切上.Size = New System.Drawing.Size(92, 16)
         Me.Radio必要耐力切上.Name = "Radio必要耐力切上"
         Me.Radio必要耐力切上.Text = "必要耐力切上"
-        Me.Radio積雪多雪.Location = New System.Drawing.Point(80, 18)
+        Me.Radio積雪多雪.Location = New System.Drawing.Point(456, 241)
         Me.Radio積雪多雪.AutoSize = True
         Me.Radio積雪多雪.Size = New System.Drawing.Size(68, 16)
         Me.Radio積雪多雪.Name = "Radio積雪多雪"
         Me.Radio積雪多雪.Text = "積雪多雪"
-        Me.Radio積雪一般.Location = New System.Drawing.Point(6, 18)
+        Me.Radio積雪一般.Location = New System.Drawing.Point(382, 241)
         Me.Radio積雪一般.AutoSize = True
         Me.Radio積雪一般.Size = New System.Drawing.Size(68, 16)
         Me.Radio積雪一般.Name = "Radio積雪一般"
         Me.Radio積雪一般.Text = "積雪一般"
-        Me.Group最深積雪量.Controls.AddRange(New System.Windows.Forms.Control() {Me.Radio積雪一般, Me.Radio積雪多雪, Me.Text最深積雪量})
-        Me.Group最深積雪量.Location = New System.Drawing.Point(376, 223)
-        Me.Group最深積雪量.Size = New System.Drawing.Size(236, 45)
+        Me.Group最深積雪量.Controls.AddRange(New System.Windows.Forms.Control() {Me.Text最深積雪量})
+        Me.Group最深積雪量.Location = New System.Drawing.Point(530, 223)
+        Me.Group最深積雪量.Size = New System.Drawing.Size(82, 45)
         Me.Group最深積雪量.Name = "Group最深積雪量"
         Me.Group最深積雪量.Text = "積雪"
-        Me.Text最深積雪量.Location = New System.Drawing.Point(154, 18)
+        Me.Text最深積雪量.Location = New System.Drawing.Point(6, 18)
         Me.Text最深積雪量.Size = New System.Drawing.Size(70, 19)
         Me.Text最深積雪量.Name = "Text最深積雪量"
         Me.Radio地域係数07.Location = New System.Drawing.Point(270, 18)
@@ -5995,7 +5994,7 @@ Partial Class maincad
         Me.Label21.AutoSize = True
         Me.Label21.Size = New System.Drawing.Size(8, 12)
         Me.Label21.Name = "Label21"
-        Me.Panel2.Controls.AddRange(New System.Windows.Forms.Control() {Me.DeteriorationOver10YearsRadio, Me.DeteriorationUnder10YearsRadio, Me.Label27, Me.Label26, Me.Label25, Me.Label24, Me.Label23, Me.Label20, Me.Label19, Me.Label18, Me.Label38, Me.Label37, Me.Label36, Me.Label35, Me.Label34, Me.Label33, Me.Label32, Me.Label31, Me.Label30, Me.Label29, Me.Label28})
+        Me.Panel2.Controls.AddRange(New System.Windows.Forms.Control() {Me.DeteriorationOver10YearsRadio, Me.DeteriorationUnder10YearsRadio, Me.Check劣化切捨, Me.Button劣化度差違, Me.Label27, Me.Label26, Me.Label25, Me.Label24, Me.Label23, Me.Label20, Me.Label19, Me.Label18, Me.Label38, Me.Label37, Me.Label36, Me.Label35, Me.Label34, Me.Label33, Me.Label32, Me.Label31, Me.Label30, Me.Label29, Me.Label28})
         Me.Panel2.Location = New System.Drawing.Point(6, 6)
         Me.Panel2.Size = New System.Drawing.Size(701, 48)
         Me.Panel2.Name = "Panel2"
@@ -8872,7 +8871,7 @@ Partial Class maincad
         Me.Radio精密劣化1.Text = "精密劣化1"
         Me.Group精密Box.Controls.AddRange(New System.Windows.Forms.Control() {Me.Panel接合３階, Me.Panel接合２階, Me.Panel接合１階, Me.Panel7})
         Me.Group精密Box.Location = New System.Drawing.Point(75, 80)
-        Me.Group精密Box.Size = New System.Drawing.Size(719, 305)
+        Me.Group精密Box.Size = New System.Drawing.Size(68, 305)
         Me.Group精密Box.Name = "Group精密Box"
         Me.Group精密Box.Text = "精密Box"
         Me.Group精密Box.Visible = False
@@ -9765,7 +9764,8 @@ Partial Class maincad
         Me.フォルダ確認１ToolStripMenuItem.Text = "フォルダ確認１"
         Me.フォルダ確認２ToolStripMenuItem.Name = "フォルダ確認２ToolStripMenuItem"
         Me.フォルダ確認２ToolStripMenuItem.Text = "フォルダ確認２"
-        Me.Check偏心充足計算.Location = New System.Drawing.Point(36, 218)
+        Me.GroupBox57.Controls.Add(Me.Check偏心充足計算)
+        Me.Check偏心充足計算.Location = New System.Drawing.Point(210, 67)
         Me.Check偏心充足計算.AutoSize = True
         Me.Check偏心充足計算.Size = New System.Drawing.Size(92, 16)
         Me.Check偏心充足計算.Name = "Check偏心充足計算"
@@ -9798,11 +9798,13 @@ Partial Class maincad
         Me.直下壁柱ToolStripMenuItem.Name = "直下壁柱ToolStripMenuItem"
         Me.直下壁柱ToolStripMenuItem.Text = "直下壁柱"
         Me.ToolStripSeparator36.Name = "ToolStripSeparator36"
-        Me.Button特殊床倍率保存.Location = New System.Drawing.Point(446, 218)
+        Me.Group特殊床倍率.Controls.Add(Me.Button特殊床倍率保存)
+        Me.Button特殊床倍率保存.Location = New System.Drawing.Point(158, 66)
         Me.Button特殊床倍率保存.Size = New System.Drawing.Size(96, 23)
         Me.Button特殊床倍率保存.Name = "Button特殊床倍率保存"
         Me.Button特殊床倍率保存.Text = "特殊床倍率保存"
-        Me.Button特殊床倍率読込.Location = New System.Drawing.Point(548, 218)
+        Me.Group特殊床倍率.Controls.Add(Me.Button特殊床倍率読込)
+        Me.Button特殊床倍率読込.Location = New System.Drawing.Point(260, 66)
         Me.Button特殊床倍率読込.Size = New System.Drawing.Size(96, 23)
         Me.Button特殊床倍率読込.Name = "Button特殊床倍率読込"
         Me.Button特殊床倍率読込.Text = "特殊床倍率読込"
@@ -9938,7 +9940,7 @@ Partial Class maincad
         Me.Numeric２階壁率面積上.Size = New System.Drawing.Size(70, 19)
         Me.Numeric２階壁率面積上.Name = "Numeric２階壁率面積上"
         Me.Numeric２階壁率面積上.Tag = 5
-        Me.Group壁率比面積１階.Controls.AddRange(New System.Windows.Forms.Control() {Me.Label１階壁率面積右, Me.Label１階壁率面積左, Me.Label362, Me.label363, Me.Numeric１階壁率面積右, Me.Numeric１階壁率面積左, Me.Label１階壁率面積下, Me.Label１階壁率面積上, Me.label364, Me.label365, Me.Numeric１階壁率面積下, Me.Numeric１階壁率面積上, Me.Check劣化切捨, Me.Button劣化度差違})
+        Me.Group壁率比面積１階.Controls.AddRange(New System.Windows.Forms.Control() {Me.Label１階壁率面積右, Me.Label１階壁率面積左, Me.Label362, Me.label363, Me.Numeric１階壁率面積右, Me.Numeric１階壁率面積左, Me.Label１階壁率面積下, Me.Label１階壁率面積上, Me.label364, Me.label365, Me.Numeric１階壁率面積下, Me.Numeric１階壁率面積上})
         Me.Group壁率比面積１階.Location = New System.Drawing.Point(6, 618)
         Me.Group壁率比面積１階.Size = New System.Drawing.Size(406, 99)
         Me.Group壁率比面積１階.Name = "Group壁率比面積１階"
@@ -9998,7 +10000,7 @@ Partial Class maincad
         Me.Numeric１階壁率面積上.Size = New System.Drawing.Size(70, 19)
         Me.Numeric１階壁率面積上.Name = "Numeric１階壁率面積上"
         Me.Numeric１階壁率面積上.Tag = 1
-        Me.Check劣化切捨.Location = New System.Drawing.Point(158, 68)
+        Me.Check劣化切捨.Location = New System.Drawing.Point(100, 28)
         Me.Check劣化切捨.AutoSize = True
         Me.Check劣化切捨.Size = New System.Drawing.Size(68, 16)
         Me.Check劣化切捨.Name = "Check劣化切捨"
@@ -10012,7 +10014,7 @@ Partial Class maincad
         Me.テキスト全選択ToolStripMenuItem.Text = "テキスト全選択"
         Me.床剛性範囲下地塗ToolStripMenuItem.Name = "床剛性範囲下地塗ToolStripMenuItem"
         Me.床剛性範囲下地塗ToolStripMenuItem.Text = "床剛性範囲下地塗"
-        Me.Button劣化度差違.Location = New System.Drawing.Point(232, 68)
+        Me.Button劣化度差違.Location = New System.Drawing.Point(174, 24)
         Me.Button劣化度差違.Size = New System.Drawing.Size(75, 23)
         Me.Button劣化度差違.Name = "Button劣化度差違"
         Me.Button劣化度差違.Text = "劣化度差違"
@@ -13719,7 +13721,7 @@ Partial Class maincad
         Me.XDirection.Appearance = System.Windows.Forms.Appearance.Button
         Me.XDirection.TextAlign = System.Drawing.ContentAlignment.MiddleCenter
         Me.XDirection.Tag = 21
-        Me.RadioButton梁配置.Location = New System.Drawing.Point(4, 240)
+        Me.RadioButton梁配置.Location = New System.Drawing.Point(27, 33)
         Me.RadioButton梁配置.Size = New System.Drawing.Size(23, 23)
         Me.RadioButton梁配置.Name = "RadioButton梁配置"
         Me.RadioButton梁配置.Text = "梁配"
@@ -13824,7 +13826,7 @@ Partial Class maincad
         Me.RadioButton複写.Appearance = System.Windows.Forms.Appearance.Button
         Me.RadioButton複写.TextAlign = System.Drawing.ContentAlignment.MiddleCenter
         Me.RadioButton複写.Tag = 5
-        Me.RadioButton選択.Location = New System.Drawing.Point(4, 79)
+        Me.RadioButton選択.Location = New System.Drawing.Point(27, 10)
         Me.RadioButton選択.Size = New System.Drawing.Size(23, 23)
         Me.RadioButton選択.Name = "RadioButton選択"
         Me.RadioButton選択.Text = "選択"
@@ -13838,14 +13840,14 @@ Partial Class maincad
         Me.RadioButton移動.Appearance = System.Windows.Forms.Appearance.Button
         Me.RadioButton移動.TextAlign = System.Drawing.ContentAlignment.MiddleCenter
         Me.RadioButton移動.Tag = 4
-        Me.RadioButton四角床.Location = New System.Drawing.Point(27, 33)
+        Me.RadioButton四角床.Location = New System.Drawing.Point(4, 125)
         Me.RadioButton四角床.Size = New System.Drawing.Size(23, 23)
         Me.RadioButton四角床.Name = "RadioButton四角床"
         Me.RadioButton四角床.Text = "四角"
         Me.RadioButton四角床.Appearance = System.Windows.Forms.Appearance.Button
         Me.RadioButton四角床.TextAlign = System.Drawing.ContentAlignment.MiddleCenter
         Me.RadioButton四角床.Tag = 3
-        Me.RadioButtonエリア削除.Location = New System.Drawing.Point(4, 33)
+        Me.RadioButtonエリア削除.Location = New System.Drawing.Point(27, 33)
         Me.RadioButtonエリア削除.Size = New System.Drawing.Size(23, 23)
         Me.RadioButtonエリア削除.Name = "RadioButtonエリア削除"
         Me.RadioButtonエリア削除.Text = "エリ"
@@ -14060,16 +14062,16 @@ Partial Class maincad
         Me.RadioButton下階.Tag = 95
         Me.GroupBox3.Controls.AddRange(New System.Windows.Forms.Control() {Me.Button軸組次, Me.Button軸組前})
         Me.GroupBox3.Location = New System.Drawing.Point(75, 80)
-        Me.GroupBox3.Size = New System.Drawing.Size(174, 49)
+        Me.GroupBox3.Size = New System.Drawing.Size(67, 76)
         Me.GroupBox3.Name = "GroupBox3"
         Me.GroupBox3.Visible = False
         Me.Button軸組次.Location = New System.Drawing.Point(6, 18)
-        Me.Button軸組次.Size = New System.Drawing.Size(75, 23)
+        Me.Button軸組次.Size = New System.Drawing.Size(55, 23)
         Me.Button軸組次.Name = "Button軸組次"
         Me.Button軸組次.Text = "軸組次"
         Me.Button軸組次.Tag = 1
-        Me.Button軸組前.Location = New System.Drawing.Point(87, 18)
-        Me.Button軸組前.Size = New System.Drawing.Size(75, 23)
+        Me.Button軸組前.Location = New System.Drawing.Point(6, 45)
+        Me.Button軸組前.Size = New System.Drawing.Size(55, 23)
         Me.Button軸組前.Name = "Button軸組前"
         Me.Button軸組前.Text = "軸組前"
         Me.Button軸組前.Tag = 0
@@ -14101,7 +14103,7 @@ Partial Class maincad
         Me.TabPage2.Size = New System.Drawing.Size(842, 574)
         Me.TabPage2.Name = "TabPage2"
         Me.TabPage2.Text = "壁仕様"
-        Me.Panel設計概要.Controls.AddRange(New System.Windows.Forms.Control() {Me.GroupBox4, Me.GroupBox5, Me.GroupBox39, Me.GroupBox8, Me.GroupBox13, Me.GroupBox14, Me.GroupBox15, Me.GroupBox16, Me.Group切り上げ, Me.GroupBox17, Me.Group最深積雪量, Me.GroupBox20, Me.GroupBox11, Me.Group床仕様, Me.GroupBox12, Me.GroupBox19, Me.GroupBox18, Me.GroupBox6, Me.GroupBox50})
+        Me.Panel設計概要.Controls.AddRange(New System.Windows.Forms.Control() {Me.GroupBox4, Me.GroupBox5, Me.GroupBox39, Me.GroupBox8, Me.GroupBox13, Me.GroupBox14, Me.GroupBox15, Me.GroupBox16, Me.Group切り上げ, Me.GroupBox17, Me.Radio積雪一般, Me.Radio積雪多雪, Me.Group最深積雪量, Me.GroupBox20, Me.GroupBox11, Me.Group床仕様, Me.GroupBox12, Me.GroupBox19, Me.GroupBox18, Me.GroupBox6, Me.GroupBox50})
         Me.Panel設計概要.Location = New System.Drawing.Point(6, 6)
         Me.Panel設計概要.Size = New System.Drawing.Size(799, 535)
         Me.Panel設計概要.Name = "Panel設計概要"

@@ -225,9 +225,11 @@ Label_viewNO:
 
         ToolStrip1.Enabled = True
 
-        ' Area-line and wall-length-line modes move 単線削除 and 平行複写. Their default positions are
-        ' restored here on every switch, before any case places them again.
+        ' Area-line and wall-length-line modes move 単線削除, 平行複写 and 選択. Their default positions
+        ' are restored here on every switch, before any case places them again.
         RadioButtonエリア削除.Top = 33
+        RadioButton選択.Left = 27
+        RadioButton選択.Top = 10
 
         RadioButton平行複写.Left = 4
         RadioButton平行複写.Top = 79

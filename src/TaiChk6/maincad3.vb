@@ -1003,7 +1003,7 @@ cde:            ListBox7.Visible = False
                     SharedState.SaisyoChk = True
                 Else '２回目
                     ' On later visits the saved PointStyle and WorkSentakuSyile are mapped back
-                    ' onto the buttons. Free, floor input and auxiliary line are cleared first so
+                    ' onto the buttons. Free, every input mode and auxiliary line are cleared first so
                     ' that reselecting them still raises a change.
                     RadioButtonフリー.Checked = False
                     If SharedState.PointStyle = 0 Then '初期状態
@@ -1028,7 +1028,9 @@ cde:            ListBox7.Visible = False
                         RadioButton直角点.Checked = True
                     End If
 
-                    RadioButton床入力.Checked = False
+                    For Each ModeButton As Control In GroupBox1.Controls
+                        If TypeOf ModeButton Is RadioButton Then CType(ModeButton, RadioButton).Checked = False
+                    Next
                     If SharedState.WorkSentakuSyile = 0 Then
                         RadioButton床入力.Checked = True
                     End If
