@@ -28,6 +28,16 @@ Public Class ConditionsTests
         t.Start()
     End Sub
 
+    ' Job 10: a new building starts with 積雪一般, and 積雪多雪 can still be chosen to type the depth.
+    <Fact>
+    Public Sub HeavySnowCanBeChosenOnANewBuilding()
+        Dim main = MainWindow()
+        Raise(main, "NewFileClick")
+        Assert.True(main.Radio積雪多雪.Enabled)
+        main.Radio積雪多雪.Checked = True
+        Assert.True(main.Text最深積雪量.Enabled)
+    End Sub
+
     ' Job 10: 設計者選択 opens the designer form; a designer registered there and chosen fills the
     ' 概要 tab, is written with the building by 保存 and comes back when the file is opened.
     <Fact>

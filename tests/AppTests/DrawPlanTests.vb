@@ -37,6 +37,29 @@ Public Class DrawPlanTests
         Assert.Equal(1, SharedState.CadData(1, 12))
     End Sub
 
+    ' Each input mode gives every tool it shows a place of its own in the palette, also after
+    ' the wall-length-line mode has moved some of them.
+    <Fact>
+    Public Sub EveryModeGivesEachToolItsOwnPlace()
+        Dim main = NewPlan()
+        For Each mode In {main.RadioButton床入力, main.RadioButton壁入力, main.RadioButton柱入力, main.RadioButton梁入力, main.RadioButton小屋裏物置,
+                          main.RadioButton面積ライン, main.RadioButton壁長ライン, main.RadioButton床入力}
+            mode.Checked = True
+            Dim places = main.GroupBox2.Controls.Cast(Of Control).Where(Function(c) c.Visible).Select(Function(c) c.Location).ToList()
+            Assert.Equal(places.Count, places.Distinct().Count)
+        Next
+    End Sub
+
+    ' A storey left in wall mode for the 概要 tab comes back with its input palette.
+    <Fact>
+    Public Sub PaletteComesBackAfterTheOverview()
+        Dim main = NewPlan()
+        main.RadioButton壁入力.Checked = True
+        Raise(main, "UpdateFormForMode", main.ToolStrip概要)
+        Raise(main, "UpdateFormForMode", main.ToolStrip１階)
+        Assert.True(main.GroupBox1.Visible AndAlso main.GroupBox2.Visible)
+    End Sub
+
     <Fact>
     Public Sub ColumnTakesOneClickAndBeamTwo()
         Dim main = NewPlan()
