@@ -1003,8 +1003,8 @@ cde:            ListBox7.Visible = False
                     SharedState.SaisyoChk = True
                 Else '２回目
                     ' On later visits the saved PointStyle and WorkSentakuSyile are mapped back
-                    ' onto the buttons. Free, every input mode and auxiliary line are cleared first so
-                    ' that reselecting them still raises a change.
+                    ' onto the buttons. Free, every input mode and auxiliary line are cleared first
+                    ' so that reselecting them still raises a change.
                     RadioButtonフリー.Checked = False
                     If SharedState.PointStyle = 0 Then '初期状態
                         RadioButtonフリー.Checked = True
