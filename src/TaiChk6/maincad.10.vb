@@ -403,8 +403,8 @@ Partial Public Class maincad
                 End If
                 _isExporting = True     '作図中か？
 
-            ' Case 10 only locks the side panels and the toolbar and checks ZoomInButton2. Nothing
-            ' is redrawn.
+            ' Case 10 locks the side panels and the toolbar and checks ZoomInButton2; the frame then
+            ' dragged on main_bord is zoomed to and the controls given back (ZoomToFrame).
             Case 10
                 ZoomInButton2.Checked = True
                 GroupBox1.Enabled = False

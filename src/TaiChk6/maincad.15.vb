@@ -48,6 +48,7 @@ Partial Public Class maincad
         ' line is also drawn whenever _clickCount is above 0, because the If block below ends
         ' straight at L1.
         If SharedState.DxfMoveChk = True Then GoTo L1
+        If ZoomInButton2.Checked Then GoTo L2
 
         If _clickCount <= 0 Then
 

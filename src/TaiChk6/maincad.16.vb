@@ -97,7 +97,8 @@ Partial Public Class maincad
             LabelＸ座標D.Text = CType(Fix(CType((SharedState.ptEnd.X - SharedState.ptStart.X) * 10, Double) / SharedState.scaleFactor) / 10.0#, String)
             LabelＹ座標D.ForeColor = System.Drawing.Color.Black
             LabelＹ座標D.Text = CType(Fix(CType((SharedState.ptStart.Y - SharedState.ptEnd.Y) * 10, Double) / SharedState.scaleFactor) / 10.0#, String)
-        ElseIf _clickCount > 0 Then
+        ElseIf _clickCount > 0 Or ZoomInButton2.Checked Then
+            ' 拡大２ shows a frame here, the guide-line tools a line (DrawScaledSelection).
             If SharedState.drawFlag = False Then Exit Sub
             If Not SharedState.ptEnd.X = -500000 Then
                 DrawScaledSelection(SharedState.ptStart, SharedState.ptEnd)
@@ -409,6 +410,11 @@ Partial Public Class maincad
 
         ' DXF move presses update only ClickX and BaseOffset; no start point is taken here.
         If SharedState.DxfMoveChk = True Then Exit Sub
+        ' 拡大２ takes the press as the first corner of the frame to zoom to.
+        If ZoomInButton2.Checked And eventArgs.Button = System.Windows.Forms.MouseButtons.Left Then
+            StartBoardPoint(offsetX, offsetY)
+            Exit Sub
+        End If
 
         ' The origin pick for the attribute editor does not return, so the same left press can
         ' still start a frame below.

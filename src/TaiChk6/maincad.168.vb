@@ -815,6 +815,9 @@ Namespace TaiChk6
                     Next j
                 Next i
                 SharedState.LineCount = SharedState.LineCount + _pendingLineCount
+                ' Undo of a move (WorkStyle 4) shifts the last _pendingLineCount rows back by these.
+                _dragStartX = ClickX
+                _dragStartY = BaseOffset
 
                 戻るToolStripMenuItem.Enabled = True
                 ToolStrip戻る.Enabled = True

@@ -6,7 +6,8 @@ Partial Public Class maincad
 
     ''' <summary>
     ''' Disables the same controls as the connect handler. Only the guidance message and the value
-    ''' of _clickCount differ, so both lists have to be edited together.
+    ''' of _clickCount differ, so both lists have to be edited together, and with the list
+    ''' PickGuideLine gives back.
     ''' </summary>
     Private Sub LockMenusAndSetStage1(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles 補助線延長ToolStripMenuItem.Click
         ' This must run before the guidance message is written below, or the earlier text is lost.

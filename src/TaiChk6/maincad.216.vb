@@ -29,7 +29,16 @@ Partial Public Class maincad
             End If
             Exit Sub
         End If
-        If _clickCount > 0 Then Exit Sub
+        If ZoomInButton2.Checked Then
+            '拡大２: the frame dragged from the press fills the board
+            If SharedState.drawFlag = True Then ZoomToFrame()
+            Exit Sub
+        End If
+        If _clickCount > 0 Then
+            '補助線延長・補助線連結: the guide line to change, then the one it reaches to
+            PickGuideLine(offsetX, offsetY)
+            Exit Sub
+        End If
 
         If SharedState.bDown = True Then
             ' A frame started by the press (WorkStyle 2, 4, 5, 110 and 112) ends here.
@@ -52,11 +61,18 @@ Partial Public Class maincad
                 AddBoardRow(11)
             End If
         ElseIf SharedState.WorkStyle = 1 Then
-            '単線削除
+            '単線削除: the board and the floor area (or wall amounts) follow at once
             ProcessSelection()
+            If SharedState.TansenSakujoChk = True Then
+                SharedState.HozonCHK = True
+                評点算定1()
+                Call GamenSaihyoji()
+            End If
         ElseIf SharedState.WorkStyle = 6 Then
-            '選択
+            '選択: a line; in 床 and 小屋裏 mode a floor where no line is hit
+            If SharedState.WorkSentakuSyile = 0 Or SharedState.WorkSentakuSyile = 6 Then SharedState.SentakuZumiChk = False
             HandleSelection()
+            If (SharedState.WorkSentakuSyile = 0 Or SharedState.WorkSentakuSyile = 6) And SharedState.SentakuZumiChk = False Then HandleSelectionClick()
         ElseIf (SharedState.WorkStyle = 4 Or SharedState.WorkStyle = 5) And SharedState.MoveCopyChk = True Then
             '移動・複写: base point, then the point the held rows move to
             DispatchPointStyle()
@@ -104,13 +120,15 @@ Partial Public Class maincad
                 SharedState.SutiNyurokuData(17) = 0
                 BuildWallCadLines()
                 SharedState.drawFlag = False
+                ToolStrip戻る.Enabled = True
+                戻るToolStripMenuItem.Enabled = True
             End If
-        ElseIf SharedState.WorkSentakuSyile = 3 And SharedState.WorkStyle = 19 Then
-            '単柱: one click
+        ElseIf SharedState.WorkSentakuSyile = 3 And (SharedState.WorkStyle = 19 Or SharedState.WorkStyle = 23 Or SharedState.WorkStyle = 24) Then
+            '単柱 (type 6)・通し柱 (8)・出隅柱 (9): one click
             DispatchPointStyle()
             XStart = ClickX : YStart = BaseOffset
             XEnd = ClickX : YEnd = BaseOffset
-            AddBoardRow(6)
+            AddBoardRow(IIf(SharedState.WorkStyle = 19, 6, SharedState.WorkStyle - 15))
         ElseIf SharedState.WorkSentakuSyile = 4 And SharedState.WorkStyle = 20 Then
             '梁: start point, then end point
             DispatchPointStyle()
@@ -155,6 +173,8 @@ Partial Public Class maincad
                     SharedState.CadData(SharedState.LineCount, 15) = SharedState.FloorAttribute
                 Next
                 SharedState.HozonCHK = True
+                ToolStrip戻る.Enabled = True
+                戻るToolStripMenuItem.Enabled = True
                 Call ProcessCadData()
                 Call GamenSaihyoji()
             End If
@@ -279,8 +299,12 @@ Partial Public Class maincad
         SharedState.Sankaku = 0 : _isRecording = False
         SharedState.TakakuX(SharedState.TakakuCount - 1) = SharedState.TakakuX(1)
         SharedState.TakakuY(SharedState.TakakuCount - 1) = SharedState.TakakuY(1)
+        Dim area As Double = 0
         If SharedState.WorkSentakuSyile = 11 Then
             SharedState.YukaGoseiCount = SharedState.YukaGoseiCount + 1
+            For i As Integer = 1 To SharedState.TakakuCount - 2
+                area = area + (SharedState.TakakuX(i) * SharedState.TakakuY(i + 1) - SharedState.TakakuX(i + 1) * SharedState.TakakuY(i)) / 2000000
+            Next
         Else
             SharedState.KobetuMensekiCount = SharedState.KobetuMensekiCount + 1
         End If
@@ -295,6 +319,14 @@ Partial Public Class maincad
                 SharedState.CadData(SharedState.LineCount, 4) = Int(SharedState.TakakuY(i + 1) * 10 + 0.1) / 10
                 SharedState.CadData(SharedState.LineCount, 8) = SharedState.Kaisu
                 SharedState.CadData(SharedState.LineCount, 9) = SharedState.YukaGoseiCount
+                ' The floor spec picked in the list Button壁表示切替 opens (HorizontalFloorNo; 1 and
+                ' below read as spec 1) with the ratio the attribute editor gives it, no brace (26),
+                ' and the area in m2 that ResetAndCalculateRatios multiplies by the ratio.
+                SharedState.CadData(SharedState.LineCount, 10) = Math.Max(SharedState.HorizontalFloorNo, 1)
+                SharedState.CadData(SharedState.LineCount, 6) = Val(Choose(SharedState.CadData(SharedState.LineCount, 10), 2, 1.6, 1, 1.4, 1.12, 0.7, 3, 1.2, 0.5, 0.39, 0.3, 0.26, 0.24, 0.7, 0.5, 0.28, 0.2, 0.1, 0, _
+                    SharedState.TokuYukaSiyo(0, 1), SharedState.TokuYukaSiyo(1, 1), SharedState.TokuYukaSiyo(2, 1), SharedState.TokuYukaSiyo(3, 1), SharedState.TokuYukaSiyo(4, 1)))
+                SharedState.CadData(SharedState.LineCount, 11) = Math.Round(Math.Abs(area), 2)
+                SharedState.CadData(SharedState.LineCount, 12) = 26
             Else
                 SharedState.MensekiData(SharedState.MensekiCount, 0) = SharedState.Kaisu
                 SharedState.MensekiData(SharedState.MensekiCount, 1) = Int(SharedState.TakakuX(i) * 10 + 0.1) / 10
@@ -346,9 +378,9 @@ Partial Public Class maincad
     End Sub
 
     ''' <summary>
-    ''' Adds a row of type kind (6 column, one point; 7 beam; 11 room-line erase; 12 brace; 74, 75
+    ''' Adds a row of type kind (6, 8, 9 column, one point; 7 beam; 11 room-line erase; 12 brace; 74, 75
     ''' hanging walls) from XStart, YStart to XEnd, YEnd, as ApplyMoveOffset adds a guide line.
-    ''' Undo (WorkStyle 0, 19, 20, 37, 69) clears the last row again.
+    ''' Undo (WorkStyle 0, 19, 20, 23, 24, 37, 69) clears the last row again.
     ''' </summary>
     Private Sub AddBoardRow(ByVal kind As Integer)
         SharedState.drawFlag = False
@@ -399,6 +431,80 @@ Partial Public Class maincad
         ToolStrip斜め軸組.Enabled = True
         ToolStripStatusLabel1.Text = _previousStatusText
         ToolStripStatusLabel2.Text = _savedStatusText2
+        Call GamenSaihyoji()
+    End Sub
+
+    ''' <summary>
+    ''' Ends 拡大２ (HandleDrawCommand Case 10): the frame from XStart, YStart to the release fills
+    ''' the board within the scales the zoom buttons allow (0.01 to 0.08), centred on the frame,
+    ''' and the controls Case 10 locked are given back.
+    ''' </summary>
+    Private Sub ZoomToFrame()
+        SharedState.drawFlag = False
+        SharedState.bDown = False
+        If ClickX <> XStart And BaseOffset <> YStart Then
+            SharedState.scaleFactor = Math.Max(0.01, Math.Min(0.08, Math.Min(main_bord.Width / Math.Abs(ClickX - XStart), main_bord.Height / Math.Abs(BaseOffset - YStart))))
+            SharedState.GentenX = -(XStart + ClickX) / 2 / (main_bord.Width / SharedState.scaleFactor)
+            SharedState.GentenY = (YStart + BaseOffset) / 2 / (main_bord.Height / SharedState.scaleFactor)
+        End If
+        ZoomInButton2.Checked = False
+        GroupBox1.Enabled = True
+        GroupBox2.Enabled = True
+        List室名一覧.Enabled = True
+        ToolStrip1.Enabled = True
+        Call GamenSaihyoji()
+    End Sub
+
+    ''' <summary>
+    ''' 補助線延長 (_clickCount 1) and 補助線連結 (2): the first click picks the guide line to change
+    ''' (FindNearestIntersection finds only guide lines then), the second the line it reaches to.
+    ''' 延長 moves the first line's end nearer the crossing of the two lines onto it; 連結 does so
+    ''' for both lines. Then the controls LockMenusAndSetStage1/2 locked are given back.
+    ''' </summary>
+    Private Sub PickGuideLine(ByVal offsetX As Integer, ByVal offsetY As Integer)
+        FindNearestIntersection()
+        If _hitIndex = 0 Or (SharedState.drawFlag = True And _hitIndex = _selectedRow) Then
+            Console.Beep()
+            Exit Sub
+        ElseIf SharedState.drawFlag = False Then
+            _selectedRow = _hitIndex
+            StartBoardPoint(offsetX, offsetY)
+            Exit Sub
+        End If
+        SharedState.drawFlag = False
+        Dim a() As Double = {SharedState.CadData(_selectedRow, 1), SharedState.CadData(_selectedRow, 2), SharedState.CadData(_selectedRow, 3), SharedState.CadData(_selectedRow, 4)}
+        Dim b() As Double = {SharedState.CadData(_hitIndex, 1), SharedState.CadData(_hitIndex, 2), SharedState.CadData(_hitIndex, 3), SharedState.CadData(_hitIndex, 4)}
+        Dim d As Double = (a(2) - a(0)) * (b(3) - b(1)) - (a(3) - a(1)) * (b(2) - b(0))
+        If Math.Abs(d) < 0.000001 Then
+            ' Parallel lines never cross.
+            Console.Beep()
+        Else
+            Dim t As Double = ((b(0) - a(0)) * (b(3) - b(1)) - (b(1) - a(1)) * (b(2) - b(0))) / d
+            Dim px As Double = Int((a(0) + t * (a(2) - a(0))) * 10 + 0.1) / 10
+            Dim py As Double = Int((a(1) + t * (a(3) - a(1))) * 10 + 0.1) / 10
+            For Each row As Integer In IIf(_clickCount = 2, New Integer() {_selectedRow, _hitIndex}, New Integer() {_selectedRow})
+                Dim k As Integer = IIf((SharedState.CadData(row, 1) - px) ^ 2 + (SharedState.CadData(row, 2) - py) ^ 2 < (SharedState.CadData(row, 3) - px) ^ 2 + (SharedState.CadData(row, 4) - py) ^ 2, 1, 3)
+                SharedState.CadData(row, k) = px
+                SharedState.CadData(row, k + 1) = py
+            Next
+            SharedState.HozonCHK = True
+        End If
+        _clickCount = 0
+        ToolStripStatusLabel1.Text = _previousStatusText
+        ファイルToolStripMenuItem.Enabled = True
+        読込履歴ToolStripMenuItem.Enabled = True
+        編集ToolStripMenuItem.Enabled = True
+        表示ToolStripMenuItem.Enabled = True
+        環境設定ToolStripMenuItem.Enabled = True
+        ヘルプToolStripMenuItem.Enabled = True
+        GroupBox1.Enabled = True
+        GroupBox2.Enabled = True
+        Panel属性移動.Enabled = True
+        ListBox7.Enabled = True
+        Group精密Box.Enabled = True
+        List室名一覧.Enabled = True
+        Button接合金物一覧.Enabled = True
+        Panel筋かい表.Enabled = True
         Call GamenSaihyoji()
     End Sub
 

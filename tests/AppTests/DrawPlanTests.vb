@@ -43,6 +43,13 @@ Public Class DrawPlanTests
         main.RadioButton柱入力.Checked = True
         main.RadioButton単柱.Checked = True
         Click(main, 1820, 910)
+        main.RadioButton通し柱.Checked = True
+        Click(main, 0, 910)
+        main.RadioButton出隅柱.Checked = True
+        Click(main, 0, 0)
+        Assert.Equal({8.0, 0, 910, 0, 910}, Row(2))
+        Assert.Equal({9.0, 0, 0, 0, 0}, Row(3))
+        Raise(main, "UndoMenuClick") : Raise(main, "UndoMenuClick")
         main.RadioButton梁入力.Checked = True
         main.RadioButton梁配置.Checked = True
         Click(main, -2730, -910)
@@ -66,6 +73,21 @@ Public Class DrawPlanTests
         Click(main, 0, 1820)
         Assert.Equal(1, SharedState.LineCount)
         Assert.Equal({1.0, -1820, 0, 1820, 0}, Row(1))
+    End Sub
+
+    <Fact>
+    Public Sub FloorIsDeletedFromTheAreaAndSelectedAtOnce()
+        Dim main = NewPlan()
+        main.RadioButton床入力.Checked = True
+        main.RadioButton四角床.Checked = True
+        Click(main, 0, 0) : Click(main, 3640, 2730)
+        Assert.Equal(9.9, Val(main.Label壁量Ｘ.Text), 1)
+        main.RadioButton選択.Checked = True
+        Click(main, 1820, 1365)
+        Assert.True(SharedState.SentakuZumiChk And main.属性編集ToolStripMenuItem.Enabled)
+        main.RadioButton単線削除.Checked = True
+        Click(main, 1820, 1365)
+        Assert.Equal(0.0, Val(main.Label壁量Ｘ.Text))
     End Sub
 
     <Fact>

@@ -52,6 +52,10 @@ Public Class DrawToolsTests
         Assert.Equal(1, SharedState.YukaGoseiCount)
         Assert.Equal({13.0, 3640, 2730, 0, 2730}, Row(3))
         Assert.Equal(1, SharedState.CadData(4, 9))
+        ' The floor spec 1 (ratio 2) and the area in m2, which the ratio check reads.
+        Assert.Equal(Vals(1, 2, 9.94), Vals(SharedState.CadData(4, 10), SharedState.CadData(4, 6), SharedState.CadData(4, 11)))
+        main.GetType().GetMethod("ResetAndCalculateRatios", BindingFlags.Instance Or BindingFlags.NonPublic).Invoke(main, Nothing)
+        Assert.Equal(2 * 9.94, SharedState.Yukabairitu(1, 0), 2)
         ' 火打 opens OffsetBord with the corner and offset; each click adds the brace it shows.
         main.RadioButton火打.Checked = True
         Dim f = Global.My.MyProject.Forms.OffsetBord

@@ -45,10 +45,12 @@ Public Class EditPlanTests
         Drag(main, -2000, 1700, 2000, 1900)
         Click(main, 0, 1820) : Click(main, 0, 2730)
         Assert.Equal({({4.0, -1820, 0, 1820, 0}), ({4.0, -1820, 2730, 1820, 2730})}, Rows())
+        Raise(main, "UndoMenuClick")
+        Assert.Equal({({4.0, -1820, 0, 1820, 0}), ({4.0, -1820, 1820, 1820, 1820})}, Rows())
         main.RadioButton複写.Checked = True
         Drag(main, -2000, -100, 2000, 100)
         Click(main, 0, 0) : Click(main, 910, -910)
-        Assert.Equal({({4.0, -1820, 2730, 1820, 2730}), ({4.0, -1820, 0, 1820, 0}), ({4.0, -910, -910, 2730, -910})}, Rows())
+        Assert.Equal({({4.0, -1820, 1820, 1820, 1820}), ({4.0, -1820, 0, 1820, 0}), ({4.0, -910, -910, 2730, -910})}, Rows())
     End Sub
 
     <Fact>
@@ -75,10 +77,26 @@ Public Class EditPlanTests
         Assert.Equal(2, SharedState.LineCount)
         Click(main, 0, 1365)
         Assert.Equal({({5.0, 0, 0, 1820, 0}), ({5.0, 1820, 0, 0, 1365}), ({5.0, 0, 1365, 0, 0})}, Rows().Skip(2))
+        Assert.True(main.ToolStrip戻る.Enabled)
         Program.Answer = DialogResult.Yes
         Raise(main, "DeleteType5Entities", main.三角床全削除ToolStripMenuItem)
         Program.Answer = DialogResult.Cancel
         Assert.Equal(2, SharedState.LineCount)
+    End Sub
+
+    <Fact>
+    Public Sub GuideLineIsExtendedToAnotherAndTwoAreJoined()
+        Dim main = TwoWalls()
+        main.RadioButton補助線.Checked = True
+        Click(main, -910, 455) : Click(main, -910, 910)
+        Click(main, 0, 1365) : Click(main, 1365, 1365)
+        Raise(main, "LockMenusAndSetStage1", main.補助線延長ToolStripMenuItem)
+        Click(main, -910, 700) : Click(main, 700, 1365)
+        Assert.True(main.GroupBox1.Enabled And main.編集ToolStripMenuItem.Enabled)
+        Raise(main, "LockMenusAndSetStage2", main.補助線連結ToolStripMenuItem)
+        Click(main, -910, 700) : Click(main, 700, 1365)
+        Assert.Equal({({1.0, -910, 455, -910, 1365}), ({1.0, -910, 1365, 1365, 1365})}, Rows().Skip(2))
+        Assert.True(main.GroupBox2.Enabled)
     End Sub
 
     <Fact>

@@ -37,6 +37,20 @@ Public Class ViewTests
     End Sub
 
     <Fact>
+    Public Sub ZoomWindowShowsTheDraggedFrameAndGivesTheControlsBack()
+        Dim main = PlanView()
+        SharedState.scaleFactor = 0.02 : SharedState.GentenX = 0 : SharedState.GentenY = 0
+        Raise(main, "HandleDrawCommand", main.ZoomInButton2)
+        Assert.False(main.ToolStrip1.Enabled)
+        Dim s = SharedState.scaleFactor, w = main.main_bord.Width, h = main.main_bord.Height
+        For Each p In {({"HandleBoardMouseDown", w / 2, h / 2}), ({"HandleBoardMouseUp", w / 2 + 0.02 * 5000, h / 2 - 0.02 * 5000})}
+            main.GetType().GetMethod(p(0), BindingFlags.Instance Or BindingFlags.NonPublic).Invoke(main, {main.main_bord, New MouseEventArgs(MouseButtons.Left, 1, p(1), p(2), 0)})
+        Next
+        Assert.Equal(Math.Min(0.08, Math.Min(w, h) / 5000), SharedState.scaleFactor, 3)
+        Assert.True(main.ToolStrip1.Enabled And main.GroupBox1.Enabled And Not main.ZoomInButton2.Checked)
+    End Sub
+
+    <Fact>
     Public Sub PanAndStandardMoveTheOrigin()
         Dim main = PlanView()
         SharedState.IdoKakuninCHK = True
