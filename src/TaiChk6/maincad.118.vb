@@ -126,6 +126,8 @@ Partial Public Class maincad
                     End If
                 End If
                 Call ProcessCadData()
+                ' The floor area and its centre follow a floor taken back, as after drawing it.
+                Call pxd()
             ElseIf (StructuralCalc.SharedState.WorkStyle >= 8 And StructuralCalc.SharedState.WorkStyle <= 17) Or (StructuralCalc.SharedState.WorkStyle >= 38 And StructuralCalc.SharedState.WorkStyle <= 47) Or (StructuralCalc.SharedState.WorkStyle >= 49 And StructuralCalc.SharedState.WorkStyle <= 68) Then        '開口・階段・穴・アール・カスタム名称付き開口
                 ' Here only a last row of type 4 or 41 is cleared. Otherwise nothing changes and
                 ' ProcessCadData is skipped, though the final redraw still runs.
