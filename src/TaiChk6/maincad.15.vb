@@ -76,8 +76,8 @@ Partial Public Class maincad
                 ' multiplying them again, so resetting it to 0 without reloading the points would
                 ' scale them twice.
                 If _gridY = 0 Then
-                    _slopeStartPoint.X = _slopeStartPoint.X * kakudai
-                    _slopeStartPoint.Y = _slopeStartPoint.Y * kakudai
+                    Sptk.X = Sptk.X * kakudai
+                    Sptk.Y = Sptk.Y * kakudai
                 End If
                 _gridY = 1
                 GoTo L3
@@ -165,8 +165,8 @@ Partial Public Class maincad
                     And SharedState.WorkSentakuSyile <> 20 _
                     Then Exit Sub
                 If _gridY = 0 Then
-                    _slopeStartPoint.X = _slopeStartPoint.X * kakudai
-                    _slopeStartPoint.Y = _slopeStartPoint.Y * kakudai
+                    Sptk.X = Sptk.X * kakudai
+                    Sptk.Y = Sptk.Y * kakudai
                 End If
                 _gridY = 1
                 GoTo L3
@@ -245,7 +245,7 @@ L3:     '斜辺＆投影ありの場合
         ControlPaint.DrawReversibleLine(sPos, ePos, Color.Aqua)
         ' When Sankaku is 1, a second line from the stored slope start to the cursor adds the
         ' sloped side.
-        If SharedState.Sankaku = 1 Then ControlPaint.DrawReversibleLine(_slopeStartPoint, ePos, Color.Aqua)
+        If SharedState.Sankaku = 1 Then ControlPaint.DrawReversibleLine(Sptk, ePos, Color.Aqua)
         Exit Sub
 
 L4:       '仮設材設計（ロープ）斜辺長さ指定

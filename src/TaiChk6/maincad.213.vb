@@ -19,7 +19,7 @@ Partial Public Class maincad
     Private Kello As Integer
     Private _axisFrameMode As Integer
     Private Sptk, Sptk1, Sptk2 As Point
-    Private _axisPoint1, _axisPoint2, _slopeStartPoint, _startMarkerPoint, _lineStartPoint, _lineEndPoint, _markerStart, _markerEnd As Point
+    Private _axisPoint1, _axisPoint2, _startMarkerPoint, _lineStartPoint, _lineEndPoint, _markerStart, _markerEnd As Point
     Private _cornerX As Double
     Private _openingKey, _invertedPiX, _lowerRightX, _upperRightX, _verticalWidth, _horizontalWidth As Object
     Private _diagonalWallRow As Integer

@@ -240,6 +240,8 @@ Partial Public Class maincad
             SharedState.TakakuY(SharedState.TakakuCount) = BaseOffset
             SharedState.TakakuCount = SharedState.TakakuCount + 1
             StartBoardPoint(offsetX, offsetY)
+            ' MouseMove also draws from vertex 1 (Sptk, on screen) to the cursor.
+            If SharedState.TakakuCount = 2 Then Sptk = main_bord.PointToScreen(SharedState.ptStart) : _gridY = 0
             If SharedState.TakakuCount > 4 And Math.Abs(ClickX - SharedState.TakakuX(1)) <= SharedState.SakuzuGosa And Math.Abs(BaseOffset - SharedState.TakakuY(1)) <= SharedState.SakuzuGosa Then
                 CommitPolygon()
             Else
