@@ -439,6 +439,7 @@ Partial Class AttributeEditForm
         Me.Group壁番号.Name = "Group壁番号"
         Me.Group壁番号.Size = New System.Drawing.Size(117, 266)
         Me.Group壁番号.Text = "壁番号"
+        Me.Group壁番号.Visible = False
         '
         'Radio壁複仕様20
         '
