@@ -644,8 +644,9 @@ Namespace StructuralCalc
             Return "hpy"
         End Function
 
+        ' the one-character separator of the wall-spec list lines in the bundled files (as MSG62)
         Public Function jta() As String
-            Return "jta"
+            Return ","
         End Function
 
         Public Function Kmk128() As String
@@ -1082,12 +1083,14 @@ Namespace StructuralCalc
             Return "ocw"
         End Function
 
+        ' a file bundled with the program (Load copies it from Application.StartupPath): a leading separator, as nmm
         Public Function nso() As String
-            Return "nso"
+            Return "\nso"
         End Function
 
+        ' a file bundled with the program (Load copies it from Application.StartupPath): a leading separator, as nmm
         Public Function nsp() As String
-            Return "nsp"
+            Return "\nsp"
         End Function
 
         Public Function jtb() As String
@@ -2301,20 +2304,24 @@ Namespace StructuralCalc
             Return "oed"
         End Function
 
+        ' a file bundled with the program (Load copies it from Application.StartupPath): a leading separator, as nmm
         Public Function nsx() As String
-            Return "nsx"
+            Return "\nsx"
         End Function
 
+        ' a file bundled with the program (Load copies it from Application.StartupPath): a leading separator, as nmm
         Public Function nsy() As String
-            Return "nsy"
+            Return "\nsy"
         End Function
 
+        ' a file bundled with the program (Load copies it from Application.StartupPath): a leading separator, as nmm
         Public Function nsq() As String
-            Return "nsq"
+            Return "\nsq"
         End Function
 
+        ' a file bundled with the program (Load copies it from Application.StartupPath): a leading separator, as nmm
         Public Function nsr() As String
-            Return "nsr"
+            Return "\nsr"
         End Function
 
         Public Function 壁名３_木() As String
@@ -3580,16 +3587,19 @@ Namespace StructuralCalc
             Return "oaq"
         End Function
 
+        ' a file bundled with the program (Load copies it from Application.StartupPath): a leading separator, as nmm
         Public Function nwa() As String
-            Return "nwa"
+            Return "\nwa"
         End Function
 
+        ' a file bundled with the program (Load copies it from Application.StartupPath): a leading separator, as nmm
         Public Function nwb() As String
-            Return "nwb"
+            Return "\nwb"
         End Function
 
+        ' a file bundled with the program (Load copies it from Application.StartupPath): a leading separator, as nmm
         Public Function nwc() As String
-            Return "nwc"
+            Return "\nwc"
         End Function
 
         Public Function FoundationSpecClass3Text() As String
@@ -4071,10 +4081,6 @@ Namespace StructuralCalc
 
         Public Function Under900OffTitle() As String
             Return "Under900OffTitle"
-        End Function
-
-        Public Function WallSwapCaption() As String
-            Return "WallSwapCaption"
         End Function
 
         Public Function omr() As String
@@ -6030,8 +6036,9 @@ Namespace StructuralCalc
             Return "GetDefaultShearCoefficient"
         End Function
 
+        ' a file bundled with the program (Load copies it from Application.StartupPath): a leading separator, as nmm
         Public Function nzq() As String
-            Return "nzq"
+            Return "\nzq"
         End Function
 
         Public Function nym() As String
@@ -14446,28 +14453,34 @@ Namespace StructuralCalc
             Return "pbz"
         End Function
 
+        ' a file bundled with the program (Load copies it from Application.StartupPath): a leading separator, as nmm
         Public Function pce() As String
-            Return "pce"
+            Return "\pce"
         End Function
 
+        ' a file bundled with the program (Load copies it from Application.StartupPath): a leading separator, as nmm
         Public Function pcf() As String
-            Return "pcf"
+            Return "\pcf"
         End Function
 
+        ' a file bundled with the program (Load copies it from Application.StartupPath): a leading separator, as nmm
         Public Function pcg() As String
-            Return "pcg"
+            Return "\pcg"
         End Function
 
+        ' a file bundled with the program (Load copies it from Application.StartupPath): a leading separator, as nmm
         Public Function pch() As String
-            Return "pch"
+            Return "\pch"
         End Function
 
+        ' a file bundled with the program (Load copies it from Application.StartupPath): a leading separator, as nmm
         Public Function pci() As String
-            Return "pci"
+            Return "\pci"
         End Function
 
+        ' a file bundled with the program (Load copies it from Application.StartupPath): a leading separator, as nmm
         Public Function pcj() As String
-            Return "pcj"
+            Return "\pcj"
         End Function
 
         Public Function pct() As String

@@ -4,7 +4,7 @@ Partial Public Class maincad
 
     Private Sub CollapseWallPanel()
         Button壁表示切替.Visible = True
-        ToolTip1.SetToolTip(Button壁表示切替, StructuralCalc.Messages.WallSwapCaption())
+        ToolTip1.SetToolTip(Button壁表示切替, 特殊壁.Tmsg_02421)
 
         ' The 55-pixel width fits only the two 23-pixel columns at x 4 and 27. Group精密Box is then
         ' butted against the narrowed box's right edge, so it must be placed after the width
@@ -16,7 +16,7 @@ Partial Public Class maincad
         ' The separator and the swap menu entry are shown and hidden together, in both layouts.
         ToolStripSeparator42.Visible = True
         壁入替ToolStripMenuItem.Visible = True
-        壁入替ToolStripMenuItem.Text = StructuralCalc.Messages.WallSwapCaption()
+        壁入替ToolStripMenuItem.Text = 特殊壁.Tmsg_02421
 
         ' These five rows run from 125 to 217 in steps of 23, and every other choice below is
         ' moved onto them.

@@ -424,6 +424,8 @@ PASS34:
                         End If
                     Next i
                 End If
+                ' Walls already drawn with this spec take its new strength (CadData columns 14, 15, ...).
+                _isCalculating = True : qdm() : _isCalculating = False
 
             ' Back discards the dialog input and only unlocks the screen.
             Case Is = 2 '戻る

@@ -69,6 +69,8 @@ Partial Public Class maincad
                 End If
 
                 DrawDiagnosisSheet()
+                ' Walls already drawn with a copied-over spec take its new strength.
+                _isCalculating = True : qdm() : _isCalculating = False
 
             ' Back does no copying and only falls through to the UI restore below.
             Case 2

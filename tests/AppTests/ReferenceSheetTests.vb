@@ -138,12 +138,13 @@ Public Class ReferenceSheetTests
     End Sub
 
     ' Job 17: 階高変更低減 with storey 1 at 3.6 m. Spec A is 1.0 plus a brace part of 4.4 whose name
-    ' carries the markers (maincad's MSG2680 and MSG2687) of a 2.4 base, so 2.0 of it can be reduced.
+    ' carries the markers (maincad's MSG2680 and MSG2687) of a 2.4 base, so 2.0 of it can be reduced,
+    ' and the brace marker (Messages.ixm) that qdm keeps that part by when the spec is applied.
     ' The 910 wall is short for the height (3.5 x 0.91 / 3.6 = 0.88): its 2.0 becomes 1.8 and its
     ' strength 5.4 becomes 5.2. The 3640 wall keeps its strength and gets no row.
     <Fact>
     Public Sub StoreyHeightListShowsTheReducedWall()
-        Dim main = NewHouse("W1,1.0", "MSG2680 MSG2687,4.4", "")
+        Dim main = NewHouse("W1,1.0", "MSG2680 MSG2687 ixm,4.4", "")
         main.RadioButton壁入力.Checked = True
         main.RadioButton壁01.Checked = True
         ClickAt(main, 0, 0) : ClickAt(main, 910, 0)
