@@ -7293,7 +7293,8 @@ Partial Class maincad
         Me.RadioButton壁11.Appearance = System.Windows.Forms.Appearance.Button
         Me.RadioButton壁11.TextAlign = System.Drawing.ContentAlignment.MiddleCenter
         Me.RadioButton壁11.Tag = 38
-        Me.GroupBox38.Controls.AddRange(New System.Windows.Forms.Control() {Me.Label壁複先初, Me.Label壁複元後, Me.Label壁複元初, Me.Radio壁複先初, Me.Radio壁複元後, Me.Radio壁複元初, Me.Label231, Me.Button壁表示切替})
+        Me.GroupBox38.Controls.AddRange(New System.Windows.Forms.Control() {Me.Label壁複先初, Me.Label壁複元後, Me.Label壁複元初, Me.Radio壁複先初, Me.Radio壁複元後, Me.Radio壁複元初, Me.Label231})
+        Me.GroupBox2.Controls.Add(Me.Button壁表示切替)
         Me.GroupBox38.Location = New System.Drawing.Point(6, 116)
         Me.GroupBox38.Size = New System.Drawing.Size(396, 60)
         Me.GroupBox38.Name = "GroupBox38"

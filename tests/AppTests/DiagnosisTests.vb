@@ -46,6 +46,17 @@ Public Class DiagnosisTests
         Return main
     End Function
 
+    ' Shows the tabs (概要) with the lists shipped beside App.exe where Load puts them: Load copies
+    ' them from Application.StartupPath, which under the test host is the host's folder.
+    Private Shared Sub ShowTabs(main As TaiChk6.maincad, index As Integer)
+        For Each n In {"nso", "nsp", "nsq", "nsr", "nsx", "nsy", "nwa", "nwb", "nwc", "nzq"}
+            IO.File.Copy(IO.Path.Combine(IO.Path.GetDirectoryName(GetType(TaiChk6.maincad).Assembly.Location), n), SharedState.KihonFolder & "\" & n, True)
+        Next
+        Raise(main, "UpdateFormForMode", main.ToolStrip概要)
+        main.TabControl1.SelectedIndex = index
+        Raise(main, "OnTabSelectedIndexChanged", main.TabControl1)
+    End Sub
+
     Private Shared Function Rows(lv As ListView) As List(Of String)
         Return lv.Items.Cast(Of ListViewItem).Select(Function(it) String.Join("|", it.SubItems.Cast(Of ListViewItem.ListViewSubItem).Select(Function(s) s.Text))).ToList()
     End Function
@@ -59,6 +70,55 @@ Public Class DiagnosisTests
         Dim walls = Enumerable.Range(1, SharedState.LineCount).Where(Function(i) SharedState.CadData(i, 0) = 4).ToList()
         Assert.Equal(4, walls.Count)
         Assert.All(walls, Sub(i) Assert.Equal(1.5, Val(SharedState.CadData(i, 14))))
+        ' A later change of spec A reaches the walls already drawn with it.
+        Raise(main, "LoadWallSpecPanel", main.Button壁仕様Ａ)
+        main.WallSpecCombo1.Text = "W1,2.0"
+        Raise(main, "ApplyWallSpecChanges", main.Button壁仕設新設定)
+        Assert.All(walls, Sub(i) Assert.Equal(2.5, Val(SharedState.CadData(i, 14))))
+    End Sub
+
+    ' Job 9: the 壁仕様 tab fills the drop-downs from the lists shipped with the program (no
+    ' message, the window stays open) and shows the spec sheet; 壁仕変 shows the spec-name boxes.
+    <Fact>
+    Public Sub WallSpecTabShowsTheSheetAndTheShippedLists()
+        Dim main = BuildHouse()
+        Dim count = Messages.Count
+        ShowTabs(main, 1)
+        Assert.Equal(count, Messages.Count)
+        Assert.True(main.Visible)
+        Assert.True(main.WallSpecCombo1.Items.Count > 0 And main.WallSpecCombo2.Items.Count > 0 And main.WallSpecCombo3.Items.Count > 0)
+        Assert.True(main.Button壁仕様Ａ.Visible)
+        Assert.True(main.Picture特殊壁.Visible And main.Picture特殊壁.Height > 14 + 20 * 114)
+        Raise(main, "ShowWallSpec", main.WallCorrectionAButton)
+        Assert.True(main.WallSpecInput20.Visible)
+        Raise(main, "SaveWallSpec", main.Button壁仕変戻る)
+        main.TabControl1.SelectedIndex = 0
+    End Sub
+
+    ' Job 9: 壁複写 shows the defined specs (01 = A) as sources and copies the chosen one with 複写.
+    <Fact>
+    Public Sub WallCopyPanelCopiesTheChosenSpec()
+        Dim main = BuildHouse()
+        ShowTabs(main, 1)
+        Raise(main, "OnMainFormLoad", main.Button壁複写Ｂ)
+        Assert.True(main.Radio壁複仕様01.Visible And main.Radio壁複仕様01.Enabled)
+        main.Radio壁複仕様01.Checked = True
+        Answer = DialogResult.Yes
+        main.Button壁番号複写.PerformClick()
+        Application.DoEvents()
+        Assert.Equal(1.5, CDbl(SharedState.KabeYoso(1, 6)))
+        Assert.True(main.TabControl1.Enabled)
+        main.TabControl1.SelectedIndex = 0
+    End Sub
+
+    ' Job 9: 壁入替 steps from walls 01-10 to walls 11-20.
+    <Fact>
+    Public Sub WallSwapShowsTheNextWallSet()
+        Dim main = BuildHouse()
+        main.GetType().GetMethod("CollapseWallPanel", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).Invoke(main, Nothing)
+        main.壁入替ToolStripMenuItem.PerformClick()
+        Assert.False(main.RadioButton壁01.Visible)
+        Assert.True(main.RadioButton壁11.Visible)
     End Sub
 
     ' Job 11: the drawn floor gives the storey its area and required strength (area x 0.34).
@@ -67,6 +127,22 @@ Public Class DiagnosisTests
         BuildHouse()
         Assert.Equal(39.75, CDbl(SharedState.SumYukaMenseki(1)))
         Assert.Equal(13.52, CDbl(SharedState.HituyoTairyoku(1)), 2)
+    End Sub
+
+    ' Job 11: 基準施行床荷重 opens the precise load panel with the load defaults shipped with the program.
+    <Fact>
+    Public Sub PreciseLoadPanelOpensWithTheShippedDefaults()
+        Dim main = BuildHouse()
+        ShowTabs(main, main.TabControl1.TabPages.IndexOf(main.TabPage5))
+        Dim count = Messages.Count
+        main.Button基準施行床荷重.PerformClick()
+        Application.DoEvents()
+        Assert.Equal(count, Messages.Count)
+        Assert.True(main.Panel精密荷重設定.Visible)
+        main.Button精密荷軽い.PerformClick()
+        Assert.True(Val(main.CargoSetting1Floor1Box.Text) > 0)
+        Raise(main, "ApplyPreciseLoadSettings", main.Button精密荷キャンセル)
+        main.TabControl1.SelectedIndex = 0
     End Sub
 
     ' Job 12: 計算結果 shows area, required strength, wall amounts and the score per direction.
