@@ -7542,9 +7542,9 @@ Partial Class maincad
         Me.Label246.AutoSize = True
         Me.Label246.Size = New System.Drawing.Size(8, 12)
         Me.Label246.Name = "Label246"
-        Me.Panel壁仕様設定新.Controls.AddRange(New System.Windows.Forms.Control() {Me.Button壁仕設新３０, Me.Button壁仕設新１０, Me.Button壁仕設新１１, Me.WallSpecButton21, Me.Button壁仕設新３１, Me.Button壁仕設新設定, Me.Button壁仕設新戻る, Me.Label256, Me.Label255, Me.Label254, Me.Label壁仕設新, Me.WallSpecCombo3, Me.WallSpecCombo2, Me.WallSpecCombo1, Me.WallSpecNewClearButton})
+        Me.Panel壁仕様設定新.Controls.AddRange(New System.Windows.Forms.Control() {Me.Button壁仕設新３０, Me.Button壁仕設新１０, Me.Button壁仕設新１１, Me.WallSpecButton21, Me.Button壁仕設新３１, Me.Button壁仕設新設定, Me.Button壁仕設新戻る, Me.Label256, Me.Label255, Me.Label254, Me.Label壁仕設新, Me.WallSpecCombo3, Me.WallSpecCombo2, Me.WallSpecCombo1, Me.WallSpecNewClearButton, Me.Group接合仕様低減})
         Me.Panel壁仕様設定新.Location = New System.Drawing.Point(75, 80)
-        Me.Panel壁仕様設定新.Size = New System.Drawing.Size(703, 63)
+        Me.Panel壁仕様設定新.Size = New System.Drawing.Size(703, 221)
         Me.Panel壁仕様設定新.Name = "Panel壁仕様設定新"
         Me.Panel壁仕様設定新.Visible = False
         Me.Panel壁仕様設定新.Tag = 1
@@ -7608,11 +7608,10 @@ Partial Class maincad
         Me.WallSpecCombo1.Size = New System.Drawing.Size(120, 20)
         Me.WallSpecCombo1.Name = "WallSpecCombo1"
         Me.Group接合仕様低減.Controls.AddRange(New System.Windows.Forms.Control() {Me.WallSpecRadio3, Me.WallSpecRadio2, Me.WallSpecRadio1})
-        Me.Group接合仕様低減.Location = New System.Drawing.Point(75, 80)
-        Me.Group接合仕様低減.Size = New System.Drawing.Size(447, 42)
+        Me.Group接合仕様低減.Location = New System.Drawing.Point(102, 93)
+        Me.Group接合仕様低減.Size = New System.Drawing.Size(592, 42)
         Me.Group接合仕様低減.Name = "Group接合仕様低減"
         Me.Group接合仕様低減.Text = "接合仕様低減"
-        Me.Group接合仕様低減.Visible = False
         Me.WallSpecRadio3.Location = New System.Drawing.Point(6, 18)
         Me.WallSpecRadio3.AutoSize = True
         Me.WallSpecRadio3.Size = New System.Drawing.Size(139, 16)
@@ -9675,11 +9674,12 @@ Partial Class maincad
         Me.ListBox1.Location = New System.Drawing.Point(101, 6)
         Me.ListBox1.Size = New System.Drawing.Size(120, 88)
         Me.ListBox1.Name = "ListBox1"
-        Me.WallSettingRadio.Location = New System.Drawing.Point(227, 6)
+        Me.WallSettingRadio.Location = New System.Drawing.Point(441, 18)
         Me.WallSettingRadio.AutoSize = True
         Me.WallSettingRadio.Size = New System.Drawing.Size(146, 16)
         Me.WallSettingRadio.Name = "WallSettingRadio"
         Me.WallSettingRadio.Text = "Wall Setting Radio"
+        Me.Group接合仕様低減.Controls.Add(Me.WallSettingRadio)
         Me.Label350.Location = New System.Drawing.Point(379, 6)
         Me.Label350.AutoSize = True
         Me.Label350.Size = New System.Drawing.Size(8, 12)
@@ -9710,14 +9710,15 @@ Partial Class maincad
         Me.Label304.AutoSize = True
         Me.Label304.Size = New System.Drawing.Size(8, 12)
         Me.Label304.Name = "Label304"
-        Me.Button壁仕設新32.Location = New System.Drawing.Point(226, 112)
+        Me.Button壁仕設新32.Location = New System.Drawing.Point(102, 64)
         Me.Button壁仕設新32.Size = New System.Drawing.Size(75, 23)
         Me.Button壁仕設新32.Name = "Button壁仕設新32"
         Me.Button壁仕設新32.Text = "壁仕設新32"
-        Me.Button壁仕設新12.Location = New System.Drawing.Point(307, 112)
+        Me.Button壁仕設新12.Location = New System.Drawing.Point(354, 64)
         Me.Button壁仕設新12.Size = New System.Drawing.Size(75, 23)
         Me.Button壁仕設新12.Name = "Button壁仕設新12"
         Me.Button壁仕設新12.Text = "壁仕設新12"
+        Me.Panel壁仕様設定新.Controls.AddRange(New System.Windows.Forms.Control() {Me.Button壁仕設新32, Me.Button壁仕設新12})
         Me.LabelＹ方向.Location = New System.Drawing.Point(388, 112)
         Me.LabelＹ方向.AutoSize = True
         Me.LabelＹ方向.Size = New System.Drawing.Size(36, 12)
@@ -15104,7 +15105,6 @@ Partial Class maincad
         Me.Controls.Add(Me.Panel計算内容変更)
         Me.Controls.Add(Me.Panel形状割係)
         Me.Controls.Add(Me.Panel壁仕様設定新)
-        Me.Controls.Add(Me.Group接合仕様低減)
         Me.Controls.Add(Me.Panel壁仕様変更表)
         Me.Controls.Add(Me.Panel耐震Converter)
         Me.Controls.Add(Me.Panel精密荷重設定)
