@@ -9574,16 +9574,19 @@ Partial Class maincad
         Me.AUTO開くToolStripMenuItem.Text = "AUTO開く"
         Me.通芯任意一括ToolStripMenuItem.Name = "通芯任意一括ToolStripMenuItem"
         Me.通芯任意一括ToolStripMenuItem.Text = "通芯任意一括"
-        Me.Label壁仕設変更.Location = New System.Drawing.Point(88, 6)
+        Me.Label壁仕設変更.Location = New System.Drawing.Point(240, 38)
         Me.Label壁仕設変更.AutoSize = True
         Me.Label壁仕設変更.Size = New System.Drawing.Size(60, 12)
         Me.Label壁仕設変更.Name = "Label壁仕設変更"
         Me.Label壁仕設変更.Text = "壁仕設変更"
-        Me.Label壁仕設複写.Location = New System.Drawing.Point(154, 6)
+        Me.Label壁仕設複写.Location = New System.Drawing.Point(411, 116)
         Me.Label壁仕設複写.AutoSize = True
         Me.Label壁仕設複写.Size = New System.Drawing.Size(60, 12)
         Me.Label壁仕設複写.Name = "Label壁仕設複写"
         Me.Label壁仕設複写.Text = "壁仕設複写"
+        ' the titles of the 壁仕変 and copy panels, which name the row they work on
+        Me.Panel壁仕様変更表.Controls.Add(Me.Label壁仕設変更)
+        Me.Panel壁仕様複写.Controls.Add(Me.Label壁仕設複写)
         Me.TabPage9.Controls.AddRange(New System.Windows.Forms.Control() {Me.Group特殊床倍率})
         Me.TabPage9.AutoScroll = True
         Me.TabPage9.Location = New System.Drawing.Point(4, 22)
