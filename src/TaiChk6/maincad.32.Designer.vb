@@ -7293,7 +7293,7 @@ Partial Class maincad
         Me.RadioButton壁11.Appearance = System.Windows.Forms.Appearance.Button
         Me.RadioButton壁11.TextAlign = System.Drawing.ContentAlignment.MiddleCenter
         Me.RadioButton壁11.Tag = 38
-        Me.GroupBox38.Controls.AddRange(New System.Windows.Forms.Control() {Me.Label壁複先初, Me.Label壁複元後, Me.Label壁複元初, Me.Radio壁複先初, Me.Radio壁複元後, Me.Radio壁複元初, Me.Label231})
+        Me.GroupBox38.Controls.AddRange(New System.Windows.Forms.Control() {Me.Label壁複先初, Me.Label壁複元後, Me.Label壁複元初, Me.Radio壁複先初, Me.Radio壁複元後, Me.Radio壁複元初})
         Me.GroupBox2.Controls.Add(Me.Button壁表示切替)
         Me.GroupBox38.Location = New System.Drawing.Point(6, 116)
         Me.GroupBox38.Size = New System.Drawing.Size(396, 60)
@@ -7542,7 +7542,7 @@ Partial Class maincad
         Me.Label246.AutoSize = True
         Me.Label246.Size = New System.Drawing.Size(8, 12)
         Me.Label246.Name = "Label246"
-        Me.Panel壁仕様設定新.Controls.AddRange(New System.Windows.Forms.Control() {Me.Button壁仕設新３０, Me.Button壁仕設新１０, Me.Button壁仕設新１１, Me.WallSpecButton21, Me.Button壁仕設新３１, Me.Button壁仕設新設定, Me.Button壁仕設新戻る, Me.Label256, Me.Label255, Me.Label254, Me.Label壁仕設新, Me.WallSpecCombo3, Me.WallSpecCombo2, Me.WallSpecCombo1, Me.WallSpecNewClearButton, Me.Group接合仕様低減})
+        Me.Panel壁仕様設定新.Controls.AddRange(New System.Windows.Forms.Control() {Me.Button壁仕設新３０, Me.Button壁仕設新１０, Me.Button壁仕設新１１, Me.WallSpecButton21, Me.Button壁仕設新３１, Me.Button壁仕設新設定, Me.Button壁仕設新戻る, Me.Label256, Me.Label255, Me.Label254, Me.Label壁仕設新, Me.WallSpecCombo3, Me.WallSpecCombo2, Me.WallSpecCombo1, Me.Group接合仕様低減})
         Me.Panel壁仕様設定新.Location = New System.Drawing.Point(75, 80)
         Me.Panel壁仕様設定新.Size = New System.Drawing.Size(703, 221)
         Me.Panel壁仕様設定新.Name = "Panel壁仕様設定新"
@@ -8874,7 +8874,7 @@ Partial Class maincad
         Me.Panel接合２階.Location = New System.Drawing.Point(132, 18)
         Me.Panel接合２階.Size = New System.Drawing.Size(120, 40)
         Me.Panel接合２階.Name = "Panel接合２階"
-        Me.Panel接合１階.Controls.AddRange(New System.Windows.Forms.Control() {Me.Radio接合精密３階4, Me.Radio接合精密３階3, Me.Radio接合精密３階2, Me.Radio接合精密３階1, Me.JointPrecision3FLabel, Me.JointPrecision2FRadio4, Me.JointPrecision2FRadio3, Me.JointPrecision2FRadio2, Me.JointPrecision2FRadio1, Me.JointPrecision2FLabel, Me.JointPrecision1FRadio4, Me.JointPrecision1FRadio3, Me.JointPrecision1FRadio2, Me.JointPrecision1FRadio1, Me.JointPrecision1FLabel, Me.Button床面積内訳転写, Me.Label230, Me.Label43, Me.Label42, Me.DeteriorationPointsCheck3, Me.CheckDegradationPoints1, Me.CheckDegradationPoints2, Me.CheckDegradationPoints4, Me.CheckDegradationPoints5, Me.CheckDegradationPoints6, Me.CheckDegradationPoints7, Me.CheckDegradationPoints8, Me.CheckDegradationPoints9, Me.CheckDegradationPoints10, Me.CheckDegradationPoints11, Me.CheckDegradationPoints12, Me.CheckDegradationPoints13, Me.Label劣化点数, Me.Label劣化計算, Me.Label劣化計算値, Me.DeteriorationAtLeast10Check3, Me.CheckDegradation10OrAbove1, Me.CheckDegradation10OrAbove2, Me.CheckDegradation10OrAbove4, Me.CheckDegradation10OrAbove5, Me.CheckDegradation10OrAbove6, Me.CheckDegradation10OrAbove7, Me.CheckDegradation10OrAbove8, Me.CheckDegradation10OrAbove9, Me.CheckDegradation10OrAbove10, Me.CheckDegradation10OrAbove11, Me.CheckDegradation10OrAbove12, Me.CheckDegradation10OrAbove13, Me.LabelDegradationOrAboveTotal, Me.DeteriorationUnder10Check3, Me.CheckDegradation10Under1, Me.CheckDegradation10Under2, Me.CheckDegradation10Under4, Me.CheckDegradation10Under5, Me.CheckDegradation10Under6, Me.CheckDegradation10Under7, Me.CheckDegradation10Under8, Me.CheckDegradation10Under9, Me.LabelDegradationUnderTotal, Me.Label評点X, Me.Label評点Y, Me.Label評点表Y, Me.Label評点表X, Me.Label精密調整係数, Me.Label232})
+        Me.Panel接合１階.Controls.AddRange(New System.Windows.Forms.Control() {Me.Radio接合精密３階4, Me.Radio接合精密３階3, Me.Radio接合精密３階2, Me.Radio接合精密３階1, Me.JointPrecision3FLabel, Me.JointPrecision2FRadio4, Me.JointPrecision2FRadio3, Me.JointPrecision2FRadio2, Me.JointPrecision2FRadio1, Me.JointPrecision2FLabel, Me.JointPrecision1FRadio4, Me.JointPrecision1FRadio3, Me.JointPrecision1FRadio2, Me.JointPrecision1FRadio1, Me.JointPrecision1FLabel, Me.Button床面積内訳転写, Me.Label230, Me.Label43, Me.Label42, Me.Label231, Me.DeteriorationPointsCheck3, Me.CheckDegradationPoints1, Me.CheckDegradationPoints2, Me.CheckDegradationPoints4, Me.CheckDegradationPoints5, Me.CheckDegradationPoints6, Me.CheckDegradationPoints7, Me.CheckDegradationPoints8, Me.CheckDegradationPoints9, Me.CheckDegradationPoints10, Me.CheckDegradationPoints11, Me.CheckDegradationPoints12, Me.CheckDegradationPoints13, Me.Label劣化点数, Me.Label劣化計算, Me.Label劣化計算値, Me.DeteriorationAtLeast10Check3, Me.CheckDegradation10OrAbove1, Me.CheckDegradation10OrAbove2, Me.CheckDegradation10OrAbove4, Me.CheckDegradation10OrAbove5, Me.CheckDegradation10OrAbove6, Me.CheckDegradation10OrAbove7, Me.CheckDegradation10OrAbove8, Me.CheckDegradation10OrAbove9, Me.CheckDegradation10OrAbove10, Me.CheckDegradation10OrAbove11, Me.CheckDegradation10OrAbove12, Me.CheckDegradation10OrAbove13, Me.LabelDegradationOrAboveTotal, Me.DeteriorationUnder10Check3, Me.CheckDegradation10Under1, Me.CheckDegradation10Under2, Me.CheckDegradation10Under4, Me.CheckDegradation10Under5, Me.CheckDegradation10Under6, Me.CheckDegradation10Under7, Me.CheckDegradation10Under8, Me.CheckDegradation10Under9, Me.LabelDegradationUnderTotal, Me.Label評点X, Me.Label評点Y, Me.Label評点表Y, Me.Label評点表X, Me.Label精密調整係数, Me.Label232})
         Me.Panel接合１階.Location = New System.Drawing.Point(6, 64)
         Me.Panel接合１階.Size = New System.Drawing.Size(701, 187)
         Me.Panel接合１階.Name = "Panel接合１階"
@@ -8978,6 +8978,7 @@ Partial Class maincad
         Me.Label231.AutoSize = True
         Me.Label231.Size = New System.Drawing.Size(8, 12)
         Me.Label231.Name = "Label231"
+        Me.GroupBox38.Controls.Add(Me.Label231)
         Me.DeteriorationPointsCheck3.Location = New System.Drawing.Point(331, 94)
         Me.DeteriorationPointsCheck3.AutoSize = True
         Me.DeteriorationPointsCheck3.Size = New System.Drawing.Size(27, 16)
@@ -14355,7 +14356,7 @@ Partial Class maincad
         Me.Text積雪割増.Location = New System.Drawing.Point(87, 18)
         Me.Text積雪割増.Size = New System.Drawing.Size(70, 19)
         Me.Text積雪割増.Name = "Text積雪割増"
-        Me.Panel積雪割増.Controls.AddRange(New System.Windows.Forms.Control() {Me.Label300, Me.Text積割増計5, Me.Text積割増計4, Me.Text積割増計3, Me.Text積割増計2, Me.Text積割増計1, Me.Label299, Me.Label298, Me.Label297, Me.Label296, Me.Label295, Me.Label294, Me.Button積雪割増3, Me.Button積雪割増2, Me.Label301, Me.DeteriorationBelow10Check13, Me.DeteriorationBelow10Check12, Me.DeteriorationBelow10Check11, Me.DeteriorationBelow10Check10, Me.サブパネルButton})
+        Me.Panel積雪割増.Controls.AddRange(New System.Windows.Forms.Control() {Me.Label300, Me.Text積割増計5, Me.Text積割増計4, Me.Text積割増計3, Me.Text積割増計2, Me.Text積割増計1, Me.Label299, Me.Label298, Me.Label297, Me.Label296, Me.Label295, Me.Label294, Me.Button積雪割増3, Me.Button積雪割増2, Me.Label301, Me.DeteriorationBelow10Check13, Me.DeteriorationBelow10Check12, Me.DeteriorationBelow10Check11, Me.DeteriorationBelow10Check10, Me.サブパネルButton, Me.WallSpecNewClearButton})
         Me.Panel積雪割増.Location = New System.Drawing.Point(75, 80)
         Me.Panel積雪割増.Size = New System.Drawing.Size(699, 66)
         Me.Panel積雪割増.Name = "Panel積雪割増"
@@ -14453,6 +14454,7 @@ Partial Class maincad
         Me.WallSpecNewClearButton.Size = New System.Drawing.Size(194, 23)
         Me.WallSpecNewClearButton.Name = "WallSpecNewClearButton"
         Me.WallSpecNewClearButton.Text = "Wall Spec New Clear Button"
+        Me.Panel壁仕様設定新.Controls.Add(Me.WallSpecNewClearButton)
         Me.GroupBox37.Controls.AddRange(New System.Windows.Forms.Control() {Me.Button他転記1, Me.Button75転記1, Me.Button胴縁計算, Me.Label317, Me.Label修剛4, Me.Label修剛3, Me.Label修耐4, Me.Label修耐3, Me.Label修剛2, Me.Label修剛1, Me.Label修耐2, Me.Label修耐1, Me.Label308, Me.Label307, Me.WallSpecChangeTextBox43, Me.WallSpecChangeTextBox41, Me.Button胴縁仕様, Me.Button他転記2, Me.Button75転記2})
         Me.GroupBox37.Location = New System.Drawing.Point(75, 80)
         Me.GroupBox37.Size = New System.Drawing.Size(669, 78)
