@@ -150,8 +150,9 @@ Namespace StructuralCalc
             Return "  6"
         End Function
 
+        ' DXF standard linetype name
         Public Function oce() As String
-            Return "oce"
+            Return "CONTINUOUS"
         End Function
 
         ' DXF entity name
@@ -209,8 +210,9 @@ Namespace StructuralCalc
             Return "0.00"
         End Function
 
+        ' DXF colour number (62), one of the 1 to 6 the DXF reader maps
         Public Function qjp() As String
-            Return "qjp"
+            Return "1"
         End Function
 
         ' Tag value / stored code compared as a number
@@ -315,8 +317,9 @@ Namespace StructuralCalc
             Return "ªΟ"
         End Function
 
+        ' Backspace: the key the numeric boxes let through besides digits and the point (e.KeyChar)
         Public Function ilm() As String
-            Return "ilm"
+            Return ChrW(8)
         End Function
 
         Public Function ikx() As String
@@ -570,8 +573,9 @@ Namespace StructuralCalc
             Return "ivk"
         End Function
 
+        ' minus key let through by the move-offset and brace boxes (e.KeyChar); also the minus put before a number
         Public Function isd() As String
-            Return "isd"
+            Return "-"
         End Function
 
         Public Function WarningTitle() As String
@@ -594,8 +598,9 @@ Namespace StructuralCalc
             Return "ªΪ"
         End Function
 
+        ' DXF integer: element count (73) of a four-element linetype, colour 4
         Public Function ocg() As String
-            Return "ocg"
+            Return "4"
         End Function
 
         ' separator of the x and y of a point list entry, split again with InStr/Mid one character on
@@ -690,8 +695,9 @@ Namespace StructuralCalc
             Return IO.Path.DirectorySeparatorChar
         End Function
 
+        ' DXF integer: LTYPE entry count (70), element count (73) of a two-element linetype, colour 2
         Public Function oda() As String
-            Return "oda"
+            Return "2"
         End Function
 
         Public Function ijr() As String
@@ -702,8 +708,9 @@ Namespace StructuralCalc
             Return "ijn"
         End Function
 
+        ' the region factor 0.8 (JisinTiikiKeisu = 0.8, maincad.145); also the DXF text width factor (_labelText = 0.8)
         Public Function jvu() As String
-            Return "jvu"
+            Return "0.8"
         End Function
 
         Public Function ixn() As String
@@ -769,12 +776,14 @@ Namespace StructuralCalc
             Return "DrawLine"
         End Function
 
+        ' DXF group code 49 (linetype element length)
         Public Function oeg() As String
-            Return "oeg"
+            Return " 49"
         End Function
 
+        ' DXF colour number (62), one of the 1 to 6 the DXF reader maps
         Public Function ock() As String
-            Return "ock"
+            Return "5"
         End Function
 
         Public Function nuc() As String
@@ -915,12 +924,14 @@ Namespace StructuralCalc
             Return "0.00"
         End Function
 
+        ' DXF group code 41 (text width factor: 0 or jvu, as _labelText = 0.8 'Fac)
         Public Function oct() As String
-            Return "oct"
+            Return " 41"
         End Function
 
+        ' DXF group code 50 (text rotation)
         Public Function ocu() As String
-            Return "ocu"
+            Return " 50"
         End Function
 
         Public Function AppTitle() As String
@@ -956,8 +967,9 @@ Namespace StructuralCalc
             Return "knv"
         End Function
 
+        ' DXF text height: the code centres these labels at 200 per character
         Public Function ocx() As String
-            Return "ocx"
+            Return "200"
         End Function
 
         Public Function kxt() As String
@@ -1026,8 +1038,9 @@ Namespace StructuralCalc
             Return "ivw"
         End Function
 
+        ' DXF group code 2 (section, table and entry name)
         Public Function odf() As String
-            Return "odf"
+            Return "  2"
         End Function
 
         Public Function nrv() As String
@@ -1074,12 +1087,14 @@ Namespace StructuralCalc
             Return "ivo"
         End Function
 
+        ' DXF group code 20 after $INSBASE; also the settings default 20 that kankyo sets (KankyoSettei 41)
         Public Function lgs() As String
-            Return "lgs"
+            Return "20"
         End Function
 
+        ' DXF colour number (62), one of the 1 to 6 the DXF reader maps
         Public Function ocw() As String
-            Return "ocw"
+            Return "3"
         End Function
 
         Public Function nso() As String
@@ -1971,24 +1986,29 @@ Namespace StructuralCalc
             Return "ohq"
         End Function
 
+        ' DXF group code 9 (header variable)
         Public Function odh() As String
-            Return "odh"
+            Return "  9"
         End Function
 
+        ' DXF group code 10 after $INSBASE; also the settings default 10 that kankyo clamps to (KankyoSettei 51)
         Public Function hrm() As String
-            Return "hrm"
+            Return "10"
         End Function
 
+        ' DXF linetype table and entry name
         Public Function odw() As String
-            Return "odw"
+            Return "LTYPE"
         End Function
 
+        ' DXF group code 70 (flags / entry count)
         Public Function odx() As String
-            Return "odx"
+            Return " 70"
         End Function
 
+        ' DXF gap length (negative): a valid number, the code gives no figure
         Public Function oen() As String
-            Return "oen"
+            Return "-0.25"
         End Function
 
         Public Function nsl() As String
@@ -2127,8 +2147,9 @@ Namespace StructuralCalc
             Return "jml"
         End Function
 
+        ' the room list file: Load writes it under this literal name (maincad.5)
         Public Function kxz() As String
-            Return "kxz"
+            Return "室名一覧.csv"
         End Function
 
         Public Function law() As String
@@ -2277,28 +2298,34 @@ Namespace StructuralCalc
             Return ".ltc"
         End Function
 
+        ' DXF number 0: $EXTMIN/$LIMMIN coordinate and the element count (73) of CONTINUOUS
         Public Function odm() As String
-            Return "odm"
+            Return "0"
         End Function
 
+        ' DXF LTYPE flags (70)
         Public Function ody() As String
-            Return "ody"
+            Return "0"
         End Function
 
+        ' DXF group code 3 (linetype description)
         Public Function odz() As String
-            Return "odz"
+            Return "  3"
         End Function
 
+        ' DXF group code 72 (linetype alignment)
         Public Function oeb() As String
-            Return "oeb"
+            Return " 72"
         End Function
 
+        ' DXF linetype alignment code 65 ("A")
         Public Function oec() As String
-            Return "oec"
+            Return "65"
         End Function
 
+        ' DXF group code 73 (number of linetype elements)
         Public Function oed() As String
-            Return "oed"
+            Return " 73"
         End Function
 
         Public Function nsx() As String
@@ -2463,8 +2490,9 @@ Namespace StructuralCalc
             Return "maa"
         End Function
 
+        ' DXF total pattern length (40) shared by the oeo and oer linetypes (oeq + oem + 2 * -oen = oeu + 2 * oem + 3 * -oen)
         Public Function hwk() As String
-            Return "hwk"
+            Return "4.0"
         End Function
 
         Public Function SetugoAri2() As String
@@ -2789,8 +2817,9 @@ Namespace StructuralCalc
             Return "nvz"
         End Function
 
+        ' DXF dash length; also the upper clamp of the snow depth (SekisetuHukasa = 2.5, maincad.114/115)
         Public Function oeh() As String
-            Return "oeh"
+            Return "2.5"
         End Function
 
         Public Function nqc() As String
@@ -2813,16 +2842,19 @@ Namespace StructuralCalc
             Return "nqy"
         End Function
 
+        ' DXF section start (0/SECTION)
         Public Function ode() As String
-            Return "ode"
+            Return "SECTION"
         End Function
 
+        ' DXF section end
         Public Function odt() As String
-            Return "odt"
+            Return "ENDSEC"
         End Function
 
+        ' DXF dash length: a valid number, the code gives no figure
         Public Function oem() As String
-            Return "oem"
+            Return "0.5"
         End Function
 
         Public Function hqu() As String
@@ -3115,8 +3147,9 @@ Namespace StructuralCalc
             Return "kvy"
         End Function
 
+        ' lowest digit key let through (e.KeyChar)
         Public Function 数字下限() As String
-            Return "数字下限"
+            Return "0"
         End Function
 
         Public Function hws() As String
@@ -4049,8 +4082,9 @@ Namespace StructuralCalc
             Return "iqg"
         End Function
 
+        ' DXF text rotation of the labels of vertical lines (written up along Y)
         Public Function odc() As String
-            Return "odc"
+            Return "90"
         End Function
 
         Public Function RoofChangeConfirmMessage() As String
@@ -5906,32 +5940,38 @@ Namespace StructuralCalc
             Return "nrc"
         End Function
 
+        ' DXF $EXTMAX/$LIMMAX X: the X where the writer starts its sheets (_baseValue)
         Public Function odo() As String
-            Return "odo"
+            Return "40000"
         End Function
 
+        ' DXF $EXTMAX/$LIMMAX Y: the Y where the writer starts its sheets (_baseX)
         Public Function qjq() As String
-            Return "qjq"
+            Return "30000"
         End Function
 
+        ' DXF integer: element count (73) of a six-element linetype, colour 6
         Public Function oet() As String
-            Return "oet"
+            Return "6"
         End Function
 
+        ' DXF circle radius, also the settings default of KankyoSettei(35): a valid number, the code gives no figure
         Public Function oey() As String
-            Return "oey"
+            Return "50"
         End Function
 
         Public Function hrg() As String
             Return "hrg"
         End Function
 
+        ' DXF circle radius: a valid number, the code gives no figure
         Public Function odb() As String
-            Return "odb"
+            Return "150"
         End Function
 
+        ' DXF text height of the sheet title: a valid number, the code gives no figure
         Public Function oby() As String
-            Return "oby"
+            Return "400"
         End Function
 
         Public Function ocl() As String
@@ -7772,24 +7812,29 @@ Namespace StructuralCalc
             Return "DiagonalLengthError"
         End Function
 
+        ' lowest digit key let through (e.KeyChar)
         Public Function KeyMin() As String
-            Return "KeyMin"
+            Return "0"
         End Function
 
+        ' highest digit key let through (e.KeyChar)
         Public Function KeyMax() As String
-            Return "KeyMax"
+            Return "9"
         End Function
 
+        ' Backspace key let through (e.KeyChar)
         Public Function AllowedKey1() As String
-            Return "AllowedKey1"
+            Return ChrW(8)
         End Function
 
+        ' decimal point key let through (e.KeyChar)
         Public Function AllowedKey2() As String
-            Return "AllowedKey2"
+            Return "."
         End Function
 
+        ' minus key let through (e.KeyChar)
         Public Function AllowedKey3() As String
-            Return "AllowedKey3"
+            Return "-"
         End Function
 
         Public Function kxb() As String
@@ -8328,16 +8373,19 @@ Namespace StructuralCalc
             Return "終了確認"
         End Function
 
+        ' highest digit key let through (e.KeyChar)
         Public Function 数字上限() As String
-            Return "数字上限"
+            Return "9"
         End Function
 
+        ' decimal point key let through (e.KeyChar)
         Public Function ピリオド() As String
-            Return "ピリオド"
+            Return "."
         End Function
 
+        ' Backspace key let through (e.KeyChar)
         Public Function EL() As String
-            Return "EL"
+            Return ChrW(8)
         End Function
 
         Public Function 令和() As String
@@ -12958,56 +13006,69 @@ Namespace StructuralCalc
             Return "ofn|*.dxf"
         End Function
 
+        ' DXF section name
         Public Function odg() As String
-            Return "odg"
+            Return "HEADER"
         End Function
 
+        ' DXF header variable
         Public Function odi() As String
-            Return "odi"
+            Return "$ACADVER"
         End Function
 
+        ' DXF version of the R12 file written
         Public Function odj() As String
-            Return "odj"
+            Return "AC1009"
         End Function
 
+        ' DXF header variable
         Public Function odk() As String
-            Return "odk"
+            Return "$INSBASE"
         End Function
 
+        ' DXF group code 30 after $INSBASE
         Public Function lnc() As String
-            Return "lnc"
+            Return "30"
         End Function
 
+        ' DXF header variable
         Public Function odl() As String
-            Return "odl"
+            Return "$EXTMIN"
         End Function
 
+        ' DXF header variable
         Public Function odn() As String
-            Return "odn"
+            Return "$EXTMAX"
         End Function
 
+        ' DXF header variable
         Public Function odp() As String
-            Return "odp"
+            Return "$LIMMIN"
         End Function
 
+        ' DXF header variable
         Public Function odq() As String
-            Return "odq"
+            Return "$LIMMAX"
         End Function
 
+        ' DXF header variable written with group code 40
         Public Function odr() As String
-            Return "odr"
+            Return "$TEXTSIZE"
         End Function
 
+        ' DXF $TEXTSIZE value: the sheet text height euw
         Public Function ods() As String
-            Return "ods"
+            Return "250"
         End Function
 
+        ' DXF section name
         Public Function odu() As String
-            Return "odu"
+            Return "TABLES"
         End Function
 
+        ' DXF table start
         Public Function odv() As String
-            Return "odv"
+            Return "TABLE"
         End Function
 
         Public Function oea() As String
@@ -13018,60 +13079,70 @@ Namespace StructuralCalc
             Return "oee"
         End Function
 
+        ' DXF total pattern length (40) of oeh and oei
         Public Function oef() As String
-            Return "oef"
+            Return "3.75"
         End Function
 
+        ' DXF gap length (negative): a valid number, the code gives no figure
         Public Function oei() As String
-            Return "oei"
+            Return "-1.25"
         End Function
 
         Public Function oek() As String
             Return "oek"
         End Function
 
+        ' DXF total pattern length (40) of oem and oen
         Public Function oel() As String
-            Return "oel"
+            Return "0.75"
         End Function
 
         Public Function oep() As String
             Return "oep"
         End Function
 
+        ' DXF dash length: a valid number that makes the pattern of oeo total hwk
         Public Function oeq() As String
-            Return "oeq"
+            Return "3.0"
         End Function
 
         Public Function oes() As String
             Return "oes"
         End Function
 
+        ' DXF dash length: a valid number that makes the pattern of oer total hwk
         Public Function oeu() As String
-            Return "oeu"
+            Return "2.25"
         End Function
 
+        ' DXF table end
         Public Function oev() As String
-            Return "oev"
+            Return "ENDTAB"
         End Function
 
+        ' DXF section name
         Public Function oew() As String
-            Return "oew"
+            Return "BLOCKS"
         End Function
 
+        ' DXF section name
         Public Function oex() As String
-            Return "oex"
+            Return "ENTITIES"
         End Function
 
         Public Function hrd() As String
             Return "hrd"
         End Function
 
+        ' DXF end of file
         Public Function oez() As String
-            Return "oez"
+            Return "EOF"
         End Function
 
+        ' DXF circle radius: the cross beside it reaches 100 from the centre
         Public Function odd() As String
-            Return "odd"
+            Return "100"
         End Function
 
         Public Function hrs() As String
@@ -15400,24 +15471,29 @@ Namespace StructuralCalc
             Return "Zokuseihensyu3"
         End Function
 
+        ' lowest digit key let through (e.KeyChar)
         Public Function ZeroKey() As String
-            Return "ZeroKey"
+            Return "0"
         End Function
 
+        ' highest digit key let through (e.KeyChar)
         Public Function EmKey() As String
-            Return "EmKey"
+            Return "9"
         End Function
 
+        ' minus key let through (e.KeyChar)
         Public Function MinusKey() As String
-            Return "MinusKey"
+            Return "-"
         End Function
 
+        ' Backspace key let through (e.KeyChar), as in the other numeric boxes
         Public Function PlusKey() As String
-            Return "PlusKey"
+            Return ChrW(8)
         End Function
 
+        ' decimal point key let through (e.KeyChar)
         Public Function Piriod() As String
-            Return "Piriod"
+            Return "."
         End Function
 
         Public Function GenTenstslhj() As String

@@ -1942,7 +1942,7 @@ NextWall:
                 StoryHeightFirstFloorTextBox.Text = ºқ()
                 BeamStoryHeightFirstFloorTextBox.Text = ºқ()
                 NCorrectionFirstFloorTextBox.Text = ioz()
-                BeamSpanFirstFloorTextBox.Text = ºҜ()
+                BeamSpanFirstFloorTextBox.Text = ºҜ2()
                 構造階高(1) = 3.0
                 構造横階高(1) = 3.0
                 構造Ｎ値(1) = 1.0
@@ -1953,8 +1953,8 @@ NextWall:
                 BeamStoryHeightFirstFloorTextBox.Text = ºқ()
                 NCorrectionFirstFloorTextBox.Text = ioz()
                 BeamSpanFirstFloorTextBox.Text = ºҝ()
-                StoryHeightSecondFloorTextBox.Text = ºҢ()
-                BeamStoryHeightSecondFloorTextBox.Text = ºҢ()
+                StoryHeightSecondFloorTextBox.Text = ºҢ2()
+                BeamStoryHeightSecondFloorTextBox.Text = ºҢ2()
                 NCorrectionSecondFloorTextBox.Text = ioz()
                 BeamSpanSecondFloorTextBox.Text = ºң()
                 構造階高(1) = 3.0
@@ -1970,11 +1970,11 @@ NextWall:
                 StoryHeightFirstFloorTextBox.Text = ºқ()
                 BeamStoryHeightFirstFloorTextBox.Text = ºқ()
                 BeamSpanFirstFloorTextBox.Text = ºҝ()
-                StoryHeightSecondFloorTextBox.Text = ºҢ()
-                BeamStoryHeightSecondFloorTextBox.Text = ºҢ()
+                StoryHeightSecondFloorTextBox.Text = ºҢ2()
+                BeamStoryHeightSecondFloorTextBox.Text = ºҢ2()
                 BeamSpanSecondFloorTextBox.Text = ºң()
-                StoryHeightThirdFloorTextBox.Text = ºҢ()
-                BeamStoryHeightThirdFloorTextBox.Text = ºҢ()
+                StoryHeightThirdFloorTextBox.Text = ºҢ2()
+                BeamStoryHeightThirdFloorTextBox.Text = ºҢ2()
                 Text横架３階.Text = ºң()
                 構造階高(1) = 3.0
                 構造横階高(1) = 3.0

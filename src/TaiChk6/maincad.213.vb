@@ -413,16 +413,28 @@ Partial Public Class maincad
         Return "nyf"
     End Function
 
+    ' The default storey heights that maincad.120 writes into the boxes beside the same numbers
+    ' in 構造階高, 構造横階高 and 構造横架 (3.0, 2.88, 2.795).
     Private Function ºқ() As String
-        Return "ºқ"
+        Return "3.0"
     End Function
 
     Private Function ºҝ() As String
-        Return "ºҝ"
+        Return "2.88"
     End Function
 
     Private Function ºң() As String
-        Return "ºң"
+        Return "2.795"
+    End Function
+
+    ' The code's ºҢ and ºҜ differ from ºң and ºҝ only in case, which Visual Basic does not tell
+    ' apart, so maincad.120 calls them under these names (2.9 and 2.895 beside the same numbers).
+    Private Function ºҢ2() As String
+        Return "2.9"
+    End Function
+
+    Private Function ºҜ2() As String
+        Return "2.895"
     End Function
 
     Private Function CadInfo() As String

@@ -180,6 +180,13 @@ Public Class SettingsDxfPrintTests
             AnswerFileDialog(main.SaveFileDialog1, file)
             Raise(main, "ExportDxfClick", main.dxfExportCurrentFloorToolStripMenuItem)
             Assert.True(IO.File.Exists(file))
+            ' Other DXF readers take the file: each pair starts with an integer group code, and the
+            ' sections and the end are named as the format fixes.
+            Dim dxf = IO.File.ReadAllLines(file)
+            For i = 0 To dxf.Length - 1 Step 2
+                Assert.True(Integer.TryParse(dxf(i), Nothing), dxf(i))
+            Next
+            Assert.Equal({"SECTION", "HEADER", "TABLES", "ENTITIES", "EOF"}, dxf.Where(Function(l, i) i Mod 2 = 1 AndAlso {"SECTION", "HEADER", "TABLES", "ENTITIES", "EOF"}.Contains(l)).Distinct())
             AnswerFileDialog(main.OpenFileDialog1, file)
             Raise(main, "OnOriginTimerTick", main.原点左下ToolStripMenuItem)
             Assert.Equal(1, SharedState.DxfData1count)
