@@ -165,8 +165,9 @@ Namespace StructuralCalc
             Return "0.00"
         End Function
 
+        ' caption before a file name: begins with the title lvb that Load activates by AppActivate(lvb)
         Public Function nqg() As String
-            Return "nqg"
+            Return lvb() & "nqg"
         End Function
 
         ' DXF group code 40 (height/radius)
@@ -1326,8 +1327,9 @@ Namespace StructuralCalc
             Return "nqh"
         End Function
 
+        ' caption of a loaded file: begins with the title lvb that Load activates by AppActivate(lvb)
         Public Function nqi() As String
-            Return "nqi"
+            Return lvb() & "nqi"
         End Function
 
         Public Function nqj() As String
@@ -1338,8 +1340,9 @@ Namespace StructuralCalc
             Return "nqk"
         End Function
 
+        ' caption of a loaded file: begins with the title lvb that Load activates by AppActivate(lvb)
         Public Function nql() As String
-            Return "nql"
+            Return lvb() & "nql"
         End Function
 
         Public Function nqm() As String
@@ -1350,8 +1353,9 @@ Namespace StructuralCalc
             Return "nqn"
         End Function
 
+        ' caption of a loaded file: begins with the title lvb that Load activates by AppActivate(lvb)
         Public Function nqo() As String
-            Return "nqo"
+            Return lvb() & "nqo"
         End Function
 
         Public Function nqp() As String
@@ -1362,8 +1366,9 @@ Namespace StructuralCalc
             Return "nqq"
         End Function
 
+        ' caption of a loaded file: begins with the title lvb that Load activates by AppActivate(lvb)
         Public Function nqr() As String
-            Return "nqr"
+            Return lvb() & "nqr"
         End Function
 
         Public Function nqs() As String
@@ -1374,8 +1379,9 @@ Namespace StructuralCalc
             Return "nqt"
         End Function
 
+        ' caption of a loaded file: begins with the title lvb that Load activates by AppActivate(lvb)
         Public Function nqu() As String
-            Return "nqu"
+            Return lvb() & "nqu"
         End Function
 
         Public Function nqv() As String
