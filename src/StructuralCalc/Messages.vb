@@ -671,8 +671,9 @@ Namespace StructuralCalc
             Return "ShortBraceTitle"
         End Function
 
+        ' the number 1 written beside SekisetuHukasa = 1 (snow-depth clamp) and JisinTiikiKeisu = 1
         Public Function jvs() As String
-            Return "jvs"
+            Return "1.0"
         End Function
 
         Public Function iyv() As String
@@ -787,8 +788,9 @@ Namespace StructuralCalc
             Return "5"
         End Function
 
+        ' soft-ground factor written into the box beside JibanBairitu = 1.5 (maincad.145)
         Public Function nuc() As String
-            Return "nuc"
+            Return "1.5"
         End Function
 
         ' numeric format pattern for Format()
@@ -1227,8 +1229,9 @@ Namespace StructuralCalc
             Return "hwy"
         End Function
 
+        ' adjustment factor written into Text調整係数 beside Kouzoutai = 1.5 (maincad.145)
         Public Function iph() As String
-            Return "iph"
+            Return "1.50"
         End Function
 
         Public Function 明治警告表示文２() As String
@@ -1251,8 +1254,9 @@ Namespace StructuralCalc
             Return "ins"
         End Function
 
+        ' base weight written beside YaneJuryo = 2 (maincad.210)
         Public Function iox() As String
-            Return "iox"
+            Return "2.00"
         End Function
 
         Public Function ipk() As String
@@ -2029,12 +2033,14 @@ Namespace StructuralCalc
             Return "INF1"
         End Function
 
+        ' default storey height written into the boxes beside 構造階高(1) = 3.0 (maincad.120, maincad.186)
         Public Function 階高1_平屋用() As String
-            Return "階高1_平屋用"
+            Return "3.0"
         End Function
 
+        ' default storey height written into the boxes beside 構造階高(2) = 2.9 (maincad.120, maincad.186)
         Public Function 階高２_２階以上() As String
-            Return "階高２_２階以上"
+            Return "2.9"
         End Function
 
         ' numeric format pattern for Format()
@@ -2046,24 +2052,29 @@ Namespace StructuralCalc
             Return "noo"
         End Function
 
+        ' base weight written beside YaneJuryo = 1.43 (maincad.210)
         Public Function nog() As String
-            Return "nog"
+            Return "1.43"
         End Function
 
+        ' base weight written beside YaneJuryo = 3.23 (maincad.210)
         Public Function noh() As String
-            Return "noh"
+            Return "3.23"
         End Function
 
+        ' base weight written beside FloorLoad = 2.16 (maincad.210)
         Public Function noi() As String
-            Return "noi"
+            Return "2.16"
         End Function
 
+        ' base weight written beside FloorLoad = 2.61 (maincad.210)
         Public Function noj() As String
-            Return "noj"
+            Return "2.61"
         End Function
 
+        ' base weight written beside FloorLoad = 2.86 (maincad.210)
         Public Function nok() As String
-            Return "nok"
+            Return "2.86"
         End Function
 
         Public Function nno() As String
@@ -2169,10 +2180,6 @@ Namespace StructuralCalc
         ' Tag value / stored code compared as a number
         Public Function Ϋ() As String
             Return "6"
-        End Function
-
-        Public Function 平成() As String
-            Return "平成"
         End Function
 
         Public Function Sokuji() As String
@@ -2376,8 +2383,9 @@ Namespace StructuralCalc
             Return "0.00"
         End Function
 
+        ' adjustment factor written into Text調整係数 beside Kouzoutai = 1 (maincad.145)
         Public Function ipl() As String
-            Return "ipl"
+            Return "1.00"
         End Function
 
         Public Function ldl() As String
@@ -2646,16 +2654,19 @@ Namespace StructuralCalc
             Return "jjx"
         End Function
 
+        ' the region factor 1.2 written beside JisinTiikiKeisu = 1.2 (maincad.145)
         Public Function jvr() As String
-            Return "jvr"
+            Return "1.2"
         End Function
 
+        ' the region factor 0.9 written beside JisinTiikiKeisu = 0.9 (maincad.145)
         Public Function jvt() As String
-            Return "jvt"
+            Return "0.9"
         End Function
 
+        ' the region factor 0.7 written beside JisinTiikiKeisu = 0.7 (maincad.145)
         Public Function jvv() As String
-            Return "jvv"
+            Return "0.7"
         End Function
 
         Public Function iii() As String
@@ -3648,8 +3659,9 @@ Namespace StructuralCalc
             Return "平屋_未設定"
         End Function
 
+        ' default N value written into the boxes beside 構造Ｎ値 = 1.0 (maincad.186)
         Public Function 初期_N値() As String
-            Return "初期_N値"
+            Return "1.0"
         End Function
 
         ' numeric format pattern for Format()
@@ -3657,8 +3669,9 @@ Namespace StructuralCalc
             Return "0.0"
         End Function
 
+        ' default beam span written into the boxes beside 構造横架(2) = 2.795 (maincad.120, maincad.186)
         Public Function 横架材2_２階用() As String
-            Return "横架材2_２階用"
+            Return "2.795"
         End Function
 
         Public Function KaidanMsg2() As String
@@ -3702,8 +3715,9 @@ Namespace StructuralCalc
             Return "事前調査データ.xls"
         End Function
 
+        ' Rt written beside 振動特性係数Ｒｔ = 1 (maincad.206), read back with Val (maincad.70)
         Public Function UnitRtText() As String
-            Return "UnitRtText"
+            Return "1.00"
         End Function
 
         Public Function noc() As String
@@ -6056,8 +6070,9 @@ Namespace StructuralCalc
             Return "oaj"
         End Function
 
+        ' adjustment factor written into Text調整係数 beside Kouzoutai = 1.25 (maincad.145)
         Public Function mdm() As String
-            Return "mdm"
+            Return "1.25"
         End Function
 
         Public Function oal() As String
@@ -6429,8 +6444,9 @@ Namespace StructuralCalc
             Return "階高_平屋入力時"
         End Function
 
+        ' default beam span written into the box beside 構造横架(1) = 2.88 (maincad.120, maincad.186)
         Public Function 横架材1_２階用() As String
-            Return "横架材1_２階用"
+            Return "2.88"
         End Function
 
         Public Function ºδ() As String
@@ -8392,10 +8408,6 @@ Namespace StructuralCalc
         ' Backspace key let through (e.KeyChar)
         Public Function EL() As String
             Return ChrW(8)
-        End Function
-
-        Public Function 令和() As String
-            Return "令和"
         End Function
 
         Public Function 平成警告表示文１() As String
@@ -13862,8 +13874,9 @@ Namespace StructuralCalc
             Return "補助線連結_案内"
         End Function
 
+        ' default beam span written into the box beside 構造横架(1) = 2.895 (maincad.120, maincad.186)
         Public Function 横架材1_平屋用() As String
-            Return "横架材1_平屋用"
+            Return "2.895"
         End Function
 
         Public Function 階高_３階仮設定() As String

@@ -29,7 +29,7 @@ Partial Public Class SankozuSansyo
     Private Sub OnSurveyYearChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Text調査年.TextChanged
         StructuralCalc.SharedState.HozonCHK = True
 
-        If Combo調査年.Text = StructuralCalc.Messages.平成() Then
+        If Combo調査年.Text = StructuralCalc.Messages.lzu() Then
             If Text調査年.Text = "" Then
                 Label調査西暦年.Text = ""
             Else
@@ -38,7 +38,7 @@ Partial Public Class SankozuSansyo
                 ' old text.
                 Label調査西暦年.Text = Str(Val(Text調査年.Text) + 1988) + StructuralCalc.Messages.年()
             End If
-        ElseIf Combo調査年.Text = StructuralCalc.Messages.令和() Then
+        ElseIf Combo調査年.Text = StructuralCalc.SharedState.lzo() Then
             If Text調査年.Text = "" Then
                 Label調査西暦年.Text = ""
             Else
@@ -183,19 +183,19 @@ Partial Public Class SankozuSansyo
         If StructuralCalc.SharedState.KankyoSettei(494) = 2 Then Radio建築士２.Checked = True
         If StructuralCalc.SharedState.KankyoSettei(494) = 3 Then Radio建築士３.Checked = True
 
-        ' Empty combo slots default to 平成, and that default is written back into KankyoSettei
+        ' Empty combo slots default to lzu, and that default is written back into KankyoSettei
         ' before display.
         If StructuralCalc.SharedState.KankyoSettei(495) = "" Then
-            StructuralCalc.SharedState.KankyoSettei(495) = StructuralCalc.Messages.平成()
+            StructuralCalc.SharedState.KankyoSettei(495) = StructuralCalc.Messages.lzu()
         End If
         If StructuralCalc.SharedState.KankyoSettei(496) = "" Then
-            StructuralCalc.SharedState.KankyoSettei(496) = StructuralCalc.Messages.平成()
+            StructuralCalc.SharedState.KankyoSettei(496) = StructuralCalc.Messages.lzu()
         End If
         If StructuralCalc.SharedState.KankyoSettei(497) = "" Then
-            StructuralCalc.SharedState.KankyoSettei(497) = StructuralCalc.Messages.平成()
+            StructuralCalc.SharedState.KankyoSettei(497) = StructuralCalc.Messages.lzu()
         End If
         If StructuralCalc.SharedState.KankyoSettei(498) = "" Then
-            StructuralCalc.SharedState.KankyoSettei(498) = StructuralCalc.Messages.平成()
+            StructuralCalc.SharedState.KankyoSettei(498) = StructuralCalc.Messages.lzu()
         End If
 
         Combo事務所登録.Text = StructuralCalc.SharedState.KankyoSettei(495)

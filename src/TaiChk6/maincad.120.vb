@@ -1939,24 +1939,24 @@ NextWall:
             ' The default storey heights match the house's storey count. Three-storey houses use N
             ' value 0 on every floor, while one- and two-storey houses use 1.0.
             If Kaidate = 0 Then
-                StoryHeightFirstFloorTextBox.Text = ºқ()
-                BeamStoryHeightFirstFloorTextBox.Text = ºқ()
+                StoryHeightFirstFloorTextBox.Text = 階高1_平屋用()
+                BeamStoryHeightFirstFloorTextBox.Text = 階高1_平屋用()
                 NCorrectionFirstFloorTextBox.Text = ioz()
-                BeamSpanFirstFloorTextBox.Text = ºҜ2()
+                BeamSpanFirstFloorTextBox.Text = 横架材1_平屋用()
                 構造階高(1) = 3.0
                 構造横階高(1) = 3.0
                 構造Ｎ値(1) = 1.0
                 構造横架(1) = 2.895
 
             ElseIf Kaidate = 1 Then
-                StoryHeightFirstFloorTextBox.Text = ºқ()
-                BeamStoryHeightFirstFloorTextBox.Text = ºқ()
+                StoryHeightFirstFloorTextBox.Text = 階高1_平屋用()
+                BeamStoryHeightFirstFloorTextBox.Text = 階高1_平屋用()
                 NCorrectionFirstFloorTextBox.Text = ioz()
-                BeamSpanFirstFloorTextBox.Text = ºҝ()
-                StoryHeightSecondFloorTextBox.Text = ºҢ2()
-                BeamStoryHeightSecondFloorTextBox.Text = ºҢ2()
+                BeamSpanFirstFloorTextBox.Text = 横架材1_２階用()
+                StoryHeightSecondFloorTextBox.Text = 階高２_２階以上()
+                BeamStoryHeightSecondFloorTextBox.Text = 階高２_２階以上()
                 NCorrectionSecondFloorTextBox.Text = ioz()
-                BeamSpanSecondFloorTextBox.Text = ºң()
+                BeamSpanSecondFloorTextBox.Text = 横架材2_２階用()
                 構造階高(1) = 3.0
                 構造横階高(1) = 3.0
                 構造Ｎ値(1) = 1.0
@@ -1967,15 +1967,15 @@ NextWall:
                 構造横架(2) = 2.795
 
             ElseIf Kaidate = 2 Then
-                StoryHeightFirstFloorTextBox.Text = ºқ()
-                BeamStoryHeightFirstFloorTextBox.Text = ºқ()
-                BeamSpanFirstFloorTextBox.Text = ºҝ()
-                StoryHeightSecondFloorTextBox.Text = ºҢ2()
-                BeamStoryHeightSecondFloorTextBox.Text = ºҢ2()
-                BeamSpanSecondFloorTextBox.Text = ºң()
-                StoryHeightThirdFloorTextBox.Text = ºҢ2()
-                BeamStoryHeightThirdFloorTextBox.Text = ºҢ2()
-                Text横架３階.Text = ºң()
+                StoryHeightFirstFloorTextBox.Text = 階高1_平屋用()
+                BeamStoryHeightFirstFloorTextBox.Text = 階高1_平屋用()
+                BeamSpanFirstFloorTextBox.Text = 横架材1_２階用()
+                StoryHeightSecondFloorTextBox.Text = 階高２_２階以上()
+                BeamStoryHeightSecondFloorTextBox.Text = 階高２_２階以上()
+                BeamSpanSecondFloorTextBox.Text = 横架材2_２階用()
+                StoryHeightThirdFloorTextBox.Text = 階高２_２階以上()
+                BeamStoryHeightThirdFloorTextBox.Text = 階高２_２階以上()
+                Text横架３階.Text = 横架材2_２階用()
                 構造階高(1) = 3.0
                 構造横階高(1) = 3.0
                 構造Ｎ値(1) = 0.0

@@ -413,30 +413,6 @@ Partial Public Class maincad
         Return "nyf"
     End Function
 
-    ' The default storey heights that maincad.120 writes into the boxes beside the same numbers
-    ' in 構造階高, 構造横階高 and 構造横架 (3.0, 2.88, 2.795).
-    Private Function ºқ() As String
-        Return "3.0"
-    End Function
-
-    Private Function ºҝ() As String
-        Return "2.88"
-    End Function
-
-    Private Function ºң() As String
-        Return "2.795"
-    End Function
-
-    ' The code's ºҢ and ºҜ differ from ºң and ºҝ only in case, which Visual Basic does not tell
-    ' apart, so maincad.120 calls them under these names (2.9 and 2.895 beside the same numbers).
-    Private Function ºҢ2() As String
-        Return "2.9"
-    End Function
-
-    Private Function ºҜ2() As String
-        Return "2.895"
-    End Function
-
     Private Function CadInfo() As String
         Return "CadInfo"
     End Function
@@ -1277,11 +1253,14 @@ Partial Public Class maincad
         Public Const Tmsg_02423 As String = "Tmsg_02423"
     End Class
 
+    ' maincad.165: the format of the snow addition cut to two decimals, and the numbers written
+    ' into the boxes beside SekisetuYane = 1.73, SekisetuTaniJ's default 3 (maincad.204) and
+    ' SekisetuJisin = 0.35.
     Private Class 積雪
-        Public Const Tmsg_01358 As String = "Tmsg_01358"
-        Public Const Tmsg_01359 As String = "Tmsg_01359"
-        Public Const Tmsg_01361 As String = "Tmsg_01361"
-        Public Const Tmsg_01364 As String = "Tmsg_01364"
+        Public Const Tmsg_01358 As String = "0.00"
+        Public Const Tmsg_01359 As String = "1.73"
+        Public Const Tmsg_01361 As String = "3"
+        Public Const Tmsg_01364 As String = "0.35"
     End Class
 
 End Class
