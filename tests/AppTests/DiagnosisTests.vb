@@ -105,4 +105,22 @@ Public Class DiagnosisTests
         Assert.Equal(Val(main.Label劣化計算値.Text), CDbl(SharedState.WWWRekaTeigen), 2)
     End Sub
 
+    ' Job 11, heavy-snow area: a depth above 2.5 is clamped and the box shows the clamp, which the
+    ' next check reads back; 積雪割増 computes the snow addition and passes it on as a number.
+    <Fact>
+    Public Sub SnowDepthIsClampedAndTheSnowAdditionPassedOn()
+        Dim main = BuildHouse()
+        Answer = DialogResult.OK
+        main.Radio積雪多雪.Checked = True
+        main.Text最深積雪量.Text = "3"
+        main.GetType().GetMethod("RefreshAll", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).Invoke(main, Nothing)
+        Assert.Equal(2.5, Val(main.Text最深積雪量.Text))
+        Assert.Equal(2.5, CDbl(SharedState.SekisetuHukasa))
+        For Each b In {main.Button積雪割増1, main.Button積雪割増2, main.Button積雪割増3}
+            Raise(main, "Button積雪割増1_Click", b)
+        Next
+        Assert.True(SharedState.SekisetuTuika > 0)
+        Assert.Equal(CDbl(SharedState.SekisetuTuika), Val(main.Text積雪割増.Text))
+    End Sub
+
 End Class

@@ -134,6 +134,8 @@ Public Class FileTests
 
         Assert.Equal(savedLines, Lines())
         Assert.Equal(savedNote, m.Text地盤注意事項.Text)
+        ' The storey-height boxes show the default heights the opened file is given.
+        Assert.Equal(3.0, Val(m.StoryHeightFirstFloorTextBox.Text))
         Assert.Equal("house.ltc", SharedState.FileName)
         Assert.Equal(path, SharedState.KOJIFOLDA(0))
     End Sub

@@ -219,4 +219,23 @@ Public Class ReferenceSheetTests
         Assert.False(SharedState.SankoFormChk)
     End Sub
 
+    ' Job 10 (報告書記入): the survey year chosen with the era list gives its western year, and
+    ' 築年数 takes the completion year from it.
+    <Fact>
+    Public Sub SurveySheetComputesTheBuildingAge()
+        Dim main = MainWindow()
+        Raise(main, "HandleReferenceDrawingOpen", main.Button報告書記入)
+        Dim f = Global.My.MyProject.Forms.SankozuSansyo
+        Try
+            f.Combo調査年.SelectedIndex = 1
+            f.Text調査年.Text = "5"
+            f.Radio調査竣工昭和.Checked = True
+            f.Text調査竣工年.Text = "60"
+            Raise(f, "ComputeBuildingAge", f.Button築年数)
+            Assert.Equal(2023 - 1985, Val(f.Text調査竣工築年.Text))
+        Finally
+            CloseSheets()
+        End Try
+    End Sub
+
 End Class
