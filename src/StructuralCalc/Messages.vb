@@ -2164,11 +2164,6 @@ Namespace StructuralCalc
             Return "jml"
         End Function
 
-        ' the room list file: Load writes it under this literal name (maincad.5)
-        Public Function kxz() As String
-            Return "室名一覧.csv"
-        End Function
-
         Public Function law() As String
             Return "law"
         End Function
@@ -15458,11 +15453,6 @@ Namespace StructuralCalc
 
         Public Function NoMatchingFoundationMessage() As String
             Return "NoMatchingFoundationMessage"
-        End Function
-
-        ' file name, same file as the literal in maincad.5
-        Public Function RoomNameFileName() As String
-            Return "室名一覧.csv"
         End Function
 
         Public Function JointCalcConfirmMessage() As String

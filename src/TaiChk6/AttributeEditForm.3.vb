@@ -823,12 +823,12 @@ Partial Public Class AttributeEditForm
             Me.Combo部屋名.ItemHeight = 15
             AddHandler Me.Combo部屋名.DrawItem, AddressOf Me.Combo部屋名_DrawItem
             Me.Combo部屋名.Items.Clear()
-            ' The room-name list comes from the file Messages.kxz in KihonFolder, one item per
+            ' The room-name list comes from the file Messages.RoomNameFile in KihonFolder, one item per
             ' line. If Dir finds no file, the list stays empty. FreeFile supplies an unused file
             ' number, kept in _countFour.
-            If Dir(SharedState.KihonFolder & Messages.kxz) <> "" Then
+            If Dir(SharedState.KihonFolder & Messages.RoomNameFile) <> "" Then
                 _countFour = FreeFile()
-                FileOpen(_countFour, SharedState.KihonFolder & Messages.kxz, OpenMode.Input)
+                FileOpen(_countFour, SharedState.KihonFolder & Messages.RoomNameFile, OpenMode.Input)
                 Do Until EOF(_countFour)
                     Me.Combo部屋名.Items.Add(LineInput(_countFour))
                 Loop

@@ -493,11 +493,11 @@ Label_viewNO:
 
 
                 ' When 四角床 is already checked, the room list appears only if Saisyo1Chk is False
-                ' and Dir finds a file in KihonFolder matching Messages.kxz. Dir returns "" when
+                ' and Dir finds a file in KihonFolder matching Messages.RoomNameFile. Dir returns "" when
                 ' nothing matches. Otherwise 四角床 is checked here, which raises its own
                 ' CheckedChanged, and this branch does not show the list.
                 If RadioButton四角床.Checked = True Then
-                    wPas2 = Dir(StructuralCalc.SharedState.KihonFolder & StructuralCalc.Messages.kxz, FileAttribute.Normal)
+                    wPas2 = Dir(StructuralCalc.SharedState.KihonFolder & StructuralCalc.Messages.RoomNameFile, FileAttribute.Normal)
                     If StructuralCalc.SharedState.Saisyo1Chk = False And wPas2 <> "" Then
                         List室名一覧.Visible = True
                     End If

@@ -307,7 +307,7 @@ ts2:
                     ' Dir returns an empty string when the file is missing, so the room-name list
                     ' shows only when that file exists under KihonFolder. It stays hidden while
                     ' Saisyo1Chk is True.
-                    If Dir(KihonFolder & Messages.kxz()) = "" Then    '###60314   
+                    If Dir(KihonFolder & Messages.RoomNameFile()) = "" Then    '###60314   
                         List室名一覧.Visible = False
                     Else
                         If Saisyo1Chk = False Then
@@ -461,7 +461,7 @@ ts2:
                 ToolStripStatusLabel1.Text = Messages.oth()
                 If WorkSentakuSyile = 0 Then
                     ' Same room-name list rule as the rectangular floor tool.
-                    If Dir(KihonFolder & Messages.kxz()) = "" Then    '###60314   
+                    If Dir(KihonFolder & Messages.RoomNameFile()) = "" Then    '###60314   
                         List室名一覧.Visible = False
                     Else
                         If Saisyo1Chk = False Then

@@ -1474,7 +1474,7 @@ afd:            前に戻すToolStripMenuItem.Enabled = False '処理中は待�
                 If SharedState.WorkSentakuSyile = 0 And (SharedState.WorkStyle = 3 Or SharedState.WorkStyle = 7) Then
                     ' Dir returns an empty string when the room-name file is missing, and then the
                     ' list stays hidden.
-                    FName = Dir(SharedState.KihonFolder & Messages.RoomNameFileName, FileAttribute.Normal)
+                    FName = Dir(SharedState.KihonFolder & Messages.RoomNameFile, FileAttribute.Normal)
                     If SharedState.Saisyo1Chk = False And FName <> "" Then
                         ' The room list reaches the bottom of main_bord, or stops 3 pixels above
                         ' the hardware-list button when that button is visible.

@@ -137,8 +137,12 @@ Public Class SettingsDxfPrintTests
             Answer = DialogResult.Cancel
         End Try
         Assert.False(main.Panel部屋名編集.Visible)
-        ' The list is read back from the room list file.
+        ' The list is read back from the room list file, and shows while floors are drawn.
         Assert.Contains(name, main.List室名一覧.Items.Cast(Of Object).Select(Function(o) CStr(o)))
+        Raise(main, "UpdateFormForMode", main.ToolStrip１階)
+        main.RadioButton床入力.Checked = True
+        Application.DoEvents()
+        Assert.True(main.List室名一覧.Visible)
     End Sub
 
     <Fact>
