@@ -413,18 +413,6 @@ Partial Public Class maincad
         Return "nyf"
     End Function
 
-    Private Function ºқ() As String
-        Return "ºқ"
-    End Function
-
-    Private Function ºҝ() As String
-        Return "ºҝ"
-    End Function
-
-    Private Function ºң() As String
-        Return "ºң"
-    End Function
-
     Private Function CadInfo() As String
         Return "CadInfo"
     End Function
@@ -1265,11 +1253,14 @@ Partial Public Class maincad
         Public Const Tmsg_02423 As String = "Tmsg_02423"
     End Class
 
+    ' maincad.165: the format of the snow addition cut to two decimals, and the numbers written
+    ' into the boxes beside SekisetuYane = 1.73, SekisetuTaniJ's default 3 (maincad.204) and
+    ' SekisetuJisin = 0.35.
     Private Class 積雪
-        Public Const Tmsg_01358 As String = "Tmsg_01358"
-        Public Const Tmsg_01359 As String = "Tmsg_01359"
-        Public Const Tmsg_01361 As String = "Tmsg_01361"
-        Public Const Tmsg_01364 As String = "Tmsg_01364"
+        Public Const Tmsg_01358 As String = "0.00"
+        Public Const Tmsg_01359 As String = "1.73"
+        Public Const Tmsg_01361 As String = "3"
+        Public Const Tmsg_01364 As String = "0.35"
     End Class
 
 End Class

@@ -137,8 +137,12 @@ Public Class SettingsDxfPrintTests
             Answer = DialogResult.Cancel
         End Try
         Assert.False(main.Panel部屋名編集.Visible)
-        ' The list is read back from the room list file.
+        ' The list is read back from the room list file, and shows while floors are drawn.
         Assert.Contains(name, main.List室名一覧.Items.Cast(Of Object).Select(Function(o) CStr(o)))
+        Raise(main, "UpdateFormForMode", main.ToolStrip１階)
+        main.RadioButton床入力.Checked = True
+        Application.DoEvents()
+        Assert.True(main.List室名一覧.Visible)
     End Sub
 
     <Fact>
@@ -180,6 +184,13 @@ Public Class SettingsDxfPrintTests
             AnswerFileDialog(main.SaveFileDialog1, file)
             Raise(main, "ExportDxfClick", main.dxfExportCurrentFloorToolStripMenuItem)
             Assert.True(IO.File.Exists(file))
+            ' Other DXF readers take the file: each pair starts with an integer group code, and the
+            ' sections and the end are named as the format fixes.
+            Dim dxf = IO.File.ReadAllLines(file)
+            For i = 0 To dxf.Length - 1 Step 2
+                Assert.True(Integer.TryParse(dxf(i), Nothing), dxf(i))
+            Next
+            Assert.Equal({"SECTION", "HEADER", "TABLES", "ENTITIES", "EOF"}, dxf.Where(Function(l, i) i Mod 2 = 1 AndAlso {"SECTION", "HEADER", "TABLES", "ENTITIES", "EOF"}.Contains(l)).Distinct())
             AnswerFileDialog(main.OpenFileDialog1, file)
             Raise(main, "OnOriginTimerTick", main.原点左下ToolStripMenuItem)
             Assert.Equal(1, SharedState.DxfData1count)
