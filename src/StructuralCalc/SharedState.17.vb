@@ -41,6 +41,9 @@ Namespace StructuralCalc
             Public Sub ChangeTabPageVisible(ByVal index As Integer, ByVal v As Boolean)
                 If _pageStates(index).Visible = v Then Return
                 _pageStates(index).Visible = v
+                ' Mono throws when Clear takes the page that holds the focus, so the tab control
+                ' takes the focus first.
+                If _tabControl.ContainsFocus Then _tabControl.Focus()
                 _tabControl.SuspendLayout()
                 ' Rebuilding from the stored array, rather than inserting or removing one page,
                 ' keeps pages in their original order, so a re-shown page returns to its old

@@ -68,6 +68,24 @@ Public Class ConditionsTests
         End Try
     End Sub
 
+    ' Job 10: 精密診断 clicked on the 概要 tab, with the focus on it, shows the detailed method's
+    ' pages (精密所見 among them); Mono threw when the page holding the focus was taken off.
+    <Fact>
+    Public Sub DetailedMethodChosenWithTheFocusShowsItsPages()
+        Dim main = MainWindow()
+        main.TabControl1.SelectedTab = main.TabPage1
+        main.Radio精密診断.Focus()
+        Try
+            main.Radio精密診断.Checked = True
+            Application.DoEvents()
+            Assert.True(main.TabControl1.TabPages.Contains(main.TabPage6))
+        Finally
+            main.Radio一般診断.Checked = True
+            Application.DoEvents()
+        End Try
+        Assert.False(main.TabControl1.TabPages.Contains(main.TabPage6))
+    End Sub
+
     ' Job 16: unticking ＤＦ壁率比面積 fills the 壁率面積 boxes of storey 1 with the floor area in each
     ' side quarter, and walls drawn in the quarters give each its sufficiency ratio. Floors: A 6370
     ' x 4550 at x -8645..-2275, y 910..5460, and B 2730 x 2275 at x -2275..455, y 3185..5460;
