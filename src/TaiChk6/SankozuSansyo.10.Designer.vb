@@ -8537,7 +8537,8 @@ Partial Class SankozuSansyo
         Me.MinimizeBox = False
         Me.Name = "SankozuSansyo"
         Me.ShowIcon = False
-        Me.ShowInTaskbar = False
+        ' ShowInTaskbar keeps its default: Load turns it on in modes 100, 230, 240 and 241, and
+        ' Mono, changing it on the loading form, leaves a second window behind that outlives Close.
         Me.StartPosition = System.Windows.Forms.FormStartPosition.Manual
         Me.Text = "SankozuSansyo"
         CType(Me.DataGridViewFreeY, System.ComponentModel.ISupportInitialize).EndInit()
