@@ -15452,14 +15452,6 @@ Namespace StructuralCalc
             Return "GentenIDOPM"
         End Function
 
-        Public Function EnvironmentDeleteConfirm() As String
-            Return "EnvironmentDeleteConfirm"
-        End Function
-
-        Public Function HelpMessage() As String
-            Return "HelpMessage"
-        End Function
-
         Public Function KoyauraHoureiMessage() As String
             Return "KoyauraHoureiMessage"
         End Function

@@ -54,8 +54,6 @@ Partial Public Class maincad
 
     Private Sub DeleteEnvironmentSettingsClick(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles 環境設定削除ToolStripMenuItem.Click
         Dim FName As String
-        ' The default button is No.
-        If MessageBox.Show(Messages.EnvironmentDeleteConfirm(), Messages.INF1(), MessageBoxButtons.YesNo, MessageBoxIcon.Question, MessageBoxDefaultButton.Button2) = Windows.Forms.DialogResult.No Then Exit Sub
         ' The file written on closing, and the one the settings dialog writes.
         FName = SharedState.KihonFolder & TekuWinFileName()
         If Dir(FName) <> "" Then System.IO.File.Delete(FName)
@@ -66,7 +64,7 @@ Partial Public Class maincad
     End Sub
 
     Private Sub HelpClick(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ヘルプToolStripMenuItem1.Click
-        MessageBox.Show(Messages.HelpMessage(), Messages.INF1(), MessageBoxButtons.OK, MessageBoxIcon.Information)
+        HelpForm.Show()
     End Sub
 
     Private Sub AtticStorageLawClick(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles 小屋裏物置の関係法令ToolStripMenuItem.Click
