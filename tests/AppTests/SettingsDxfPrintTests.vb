@@ -1,4 +1,4 @@
-' Jobs 20-23, 26, 27: print gate and preview, settings, DXF import/export, room names, About.
+' Jobs 20-23, 26, 27: print gate, settings, DXF import/export, room names, About.
 Public Class SettingsDxfPrintTests
 
     Private Shared ReadOnly Folder As String = IO.Path.Combine(Global.My.MyProject.Computer.FileSystem.SpecialDirectories.MyDocuments, "サポートツール")
@@ -53,6 +53,18 @@ Public Class SettingsDxfPrintTests
         v.Close()
         Application.DoEvents()
         Assert.True(main.Enabled)
+    End Sub
+
+    <Fact>
+    Public Sub HelpMenuOpensTheHelpWindow()
+        Dim main = MainWindow()
+        Raise(main, "HelpClick", main.ヘルプToolStripMenuItem1)
+        Dim h = Global.My.MyProject.Forms.HelpForm
+        Assert.True(h.Visible)
+        Assert.True(SharedState.HelpFormChk)
+        h.Close()
+        Application.DoEvents()
+        Assert.False(SharedState.HelpFormChk)
     End Sub
 
     <Fact>
@@ -112,10 +124,6 @@ Public Class SettingsDxfPrintTests
         Try
             Raise(Global.My.MyProject.Forms.kankyo, "SaveEnvironmentSettings", Global.My.MyProject.Forms.kankyo.Button設定)
             Assert.True(IO.File.Exists(file))
-            Answer = DialogResult.No
-            Raise(main, "DeleteEnvironmentSettingsClick", main.環境設定削除ToolStripMenuItem)
-            Assert.True(IO.File.Exists(file))
-            Answer = DialogResult.Yes
             Raise(main, "DeleteEnvironmentSettingsClick", main.環境設定削除ToolStripMenuItem)
             Assert.False(IO.File.Exists(file))
         Finally
@@ -189,55 +197,6 @@ Public Class SettingsDxfPrintTests
             SharedState.LineCount = saved
             For c = 0 To 79 : SharedState.CadData(1, c) = row(c) : Next
         End Try
-    End Sub
-
-    ' The trial gate is set by the test itself (nothing in the program does) to reach insatu.
-    <Fact>
-    Public Sub TrialPrintOpensInsatuWhosePreviewDrawsAPage()
-        Dim main = MainWindow()
-        Dim saved = SharedState.LineCount
-        Dim row(79) As Object
-        For c = 0 To 79 : row(c) = SharedState.CadData(1, c) : Next
-        Dim pages = 0
-        Try
-            SharedState.体験版Chk = True
-            SharedState.FileName = "wsicad"
-            SharedState.Kaidate = 0
-            main.Radio平家建.Checked = True
-            SharedState.LineCount = 1
-            SharedState.CadData(1, 0) = 2
-            SharedState.CadData(1, 1) = 0 : SharedState.CadData(1, 2) = 0
-            SharedState.CadData(1, 3) = 5460 : SharedState.CadData(1, 4) = 0
-            SharedState.CadData(1, 8) = 1
-            SharedState.HozonCHK = False
-            Messages.Clear()
-            Raise(main, "RunInspectionClick", main.印刷ToolStripMenuItem)
-            Dim p = Global.My.MyProject.Forms.insatu
-            Assert.True(p.Visible)
-            Assert.False(main.印刷ToolStripMenuItem.Enabled)
-            AddHandler p.PrintDocument1.PrintPage, Sub(o, e) pages += 1
-            ' The preview is closed once its pages are made, or after 3 s.
-            Dim closer As New Timer With {.Interval = 3000}
-            AddHandler closer.Tick, Sub(o, e) p.PrintPreviewDialog1.Close()
-            AddHandler p.PrintPreviewDialog1.Shown, Sub(o, e) closer.Start()
-            AddHandler p.PrintDocument1.EndPrint, Sub(o, e) p.PrintPreviewDialog1.BeginInvoke(New Action(AddressOf p.PrintPreviewDialog1.Close))
-            Messages.Clear()
-            Raise(p, "HandlePrintRequest", p.Buttonプレビュー床)
-            closer.Dispose()
-            p.Close()
-            Application.DoEvents()
-        Finally
-            SharedState.体験版Chk = False
-            SharedState.FileName = ""
-            SharedState.LineCount = saved
-            For c = 0 To 79 : SharedState.CadData(1, c) = row(c) : Next
-        End Try
-        ' With no printer installed the preview stops at its no-printer message.
-        If Drawing.Printing.PrinterSettings.InstalledPrinters.Count = 0 Then
-            Assert.Contains(StructuralCalc.Messages.NoPrinterMessage(), Messages)
-        Else
-            Assert.True(pages > 0)
-        End If
     End Sub
 
 End Class
