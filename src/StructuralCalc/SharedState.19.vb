@@ -1,8 +1,3 @@
-Option Strict Off
-Option Explicit On
-
-Imports VB = Microsoft.VisualBasic
-
 Namespace StructuralCalc
 Partial Module SharedState
     ''' <summary>
