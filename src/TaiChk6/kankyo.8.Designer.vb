@@ -533,511 +533,511 @@ Partial Class kankyo
         Me.GroupBox75.Controls.Add(Me.Label125)
         Me.GroupBox75.Location = New System.Drawing.Point(6, 386)
         Me.GroupBox75.Name = "GroupBox75"
-        Me.GroupBox75.Size = New System.Drawing.Size(547, 99)
+        Me.GroupBox75.Size = New System.Drawing.Size(547, 130)
         Me.GroupBox75.Text = "75"
         '
         'Label２階11
         '
-        Me.Label２階11.Location = New System.Drawing.Point(6, 16)
+        Me.Label２階11.Location = New System.Drawing.Point(496, 68)
         Me.Label２階11.Name = "Label２階11"
-        Me.Label２階11.Size = New System.Drawing.Size(38, 13)
+        Me.Label２階11.Size = New System.Drawing.Size(47, 17)
         Me.Label２階11.Text = "２階11"
         '
         'Label２階10
         '
-        Me.Label２階10.Location = New System.Drawing.Point(47, 16)
+        Me.Label２階10.Location = New System.Drawing.Point(447, 68)
         Me.Label２階10.Name = "Label２階10"
-        Me.Label２階10.Size = New System.Drawing.Size(38, 13)
+        Me.Label２階10.Size = New System.Drawing.Size(47, 17)
         Me.Label２階10.Text = "２階10"
         '
         'Label２階9
         '
-        Me.Label２階9.Location = New System.Drawing.Point(88, 16)
+        Me.Label２階9.Location = New System.Drawing.Point(398, 68)
         Me.Label２階9.Name = "Label２階9"
-        Me.Label２階9.Size = New System.Drawing.Size(32, 13)
+        Me.Label２階9.Size = New System.Drawing.Size(47, 17)
         Me.Label２階9.Text = "２階9"
         '
         'Label２階8
         '
-        Me.Label２階8.Location = New System.Drawing.Point(123, 16)
+        Me.Label２階8.Location = New System.Drawing.Point(349, 68)
         Me.Label２階8.Name = "Label２階8"
-        Me.Label２階8.Size = New System.Drawing.Size(32, 13)
+        Me.Label２階8.Size = New System.Drawing.Size(47, 17)
         Me.Label２階8.Text = "２階8"
         '
         'Label２階7
         '
-        Me.Label２階7.Location = New System.Drawing.Point(158, 16)
+        Me.Label２階7.Location = New System.Drawing.Point(300, 68)
         Me.Label２階7.Name = "Label２階7"
-        Me.Label２階7.Size = New System.Drawing.Size(32, 13)
+        Me.Label２階7.Size = New System.Drawing.Size(47, 17)
         Me.Label２階7.Text = "２階7"
         '
         'Label２階6
         '
-        Me.Label２階6.Location = New System.Drawing.Point(193, 16)
+        Me.Label２階6.Location = New System.Drawing.Point(251, 68)
         Me.Label２階6.Name = "Label２階6"
-        Me.Label２階6.Size = New System.Drawing.Size(32, 13)
+        Me.Label２階6.Size = New System.Drawing.Size(47, 17)
         Me.Label２階6.Text = "２階6"
         '
         'Label２階5
         '
-        Me.Label２階5.Location = New System.Drawing.Point(228, 16)
+        Me.Label２階5.Location = New System.Drawing.Point(202, 68)
         Me.Label２階5.Name = "Label２階5"
-        Me.Label２階5.Size = New System.Drawing.Size(32, 13)
+        Me.Label２階5.Size = New System.Drawing.Size(47, 17)
         Me.Label２階5.Text = "２階5"
         '
         'Label２階4
         '
-        Me.Label２階4.Location = New System.Drawing.Point(263, 16)
+        Me.Label２階4.Location = New System.Drawing.Point(153, 68)
         Me.Label２階4.Name = "Label２階4"
-        Me.Label２階4.Size = New System.Drawing.Size(32, 13)
+        Me.Label２階4.Size = New System.Drawing.Size(47, 17)
         Me.Label２階4.Text = "２階4"
         '
         'Label２階3
         '
-        Me.Label２階3.Location = New System.Drawing.Point(298, 16)
+        Me.Label２階3.Location = New System.Drawing.Point(104, 68)
         Me.Label２階3.Name = "Label２階3"
-        Me.Label２階3.Size = New System.Drawing.Size(32, 13)
+        Me.Label２階3.Size = New System.Drawing.Size(47, 17)
         Me.Label２階3.Text = "２階3"
         '
         'Label２階2
         '
-        Me.Label２階2.Location = New System.Drawing.Point(333, 16)
+        Me.Label２階2.Location = New System.Drawing.Point(55, 68)
         Me.Label２階2.Name = "Label２階2"
-        Me.Label２階2.Size = New System.Drawing.Size(32, 13)
+        Me.Label２階2.Size = New System.Drawing.Size(47, 17)
         Me.Label２階2.Text = "２階2"
         '
         'Label１階11
         '
-        Me.Label１階11.Location = New System.Drawing.Point(368, 16)
+        Me.Label１階11.Location = New System.Drawing.Point(496, 50)
         Me.Label１階11.Name = "Label１階11"
-        Me.Label１階11.Size = New System.Drawing.Size(38, 13)
+        Me.Label１階11.Size = New System.Drawing.Size(47, 17)
         Me.Label１階11.Text = "１階11"
         '
         'Label１階10
         '
-        Me.Label１階10.Location = New System.Drawing.Point(409, 16)
+        Me.Label１階10.Location = New System.Drawing.Point(447, 50)
         Me.Label１階10.Name = "Label１階10"
-        Me.Label１階10.Size = New System.Drawing.Size(38, 13)
+        Me.Label１階10.Size = New System.Drawing.Size(47, 17)
         Me.Label１階10.Text = "１階10"
         '
         'Label１階9
         '
-        Me.Label１階9.Location = New System.Drawing.Point(450, 16)
+        Me.Label１階9.Location = New System.Drawing.Point(398, 50)
         Me.Label１階9.Name = "Label１階9"
-        Me.Label１階9.Size = New System.Drawing.Size(32, 13)
+        Me.Label１階9.Size = New System.Drawing.Size(47, 17)
         Me.Label１階9.Text = "１階9"
         '
         'Label１階8
         '
-        Me.Label１階8.Location = New System.Drawing.Point(485, 16)
+        Me.Label１階8.Location = New System.Drawing.Point(349, 50)
         Me.Label１階8.Name = "Label１階8"
-        Me.Label１階8.Size = New System.Drawing.Size(32, 13)
+        Me.Label１階8.Size = New System.Drawing.Size(47, 17)
         Me.Label１階8.Text = "１階8"
         '
         'Label１階7
         '
-        Me.Label１階7.Location = New System.Drawing.Point(6, 32)
+        Me.Label１階7.Location = New System.Drawing.Point(300, 50)
         Me.Label１階7.Name = "Label１階7"
-        Me.Label１階7.Size = New System.Drawing.Size(32, 13)
+        Me.Label１階7.Size = New System.Drawing.Size(47, 17)
         Me.Label１階7.Text = "１階7"
         '
         'Label１階6
         '
-        Me.Label１階6.Location = New System.Drawing.Point(41, 32)
+        Me.Label１階6.Location = New System.Drawing.Point(251, 50)
         Me.Label１階6.Name = "Label１階6"
-        Me.Label１階6.Size = New System.Drawing.Size(32, 13)
+        Me.Label１階6.Size = New System.Drawing.Size(47, 17)
         Me.Label１階6.Text = "１階6"
         '
         'Label１階5
         '
-        Me.Label１階5.Location = New System.Drawing.Point(76, 32)
+        Me.Label１階5.Location = New System.Drawing.Point(202, 50)
         Me.Label１階5.Name = "Label１階5"
-        Me.Label１階5.Size = New System.Drawing.Size(32, 13)
+        Me.Label１階5.Size = New System.Drawing.Size(47, 17)
         Me.Label１階5.Text = "１階5"
         '
         'Label１階4
         '
-        Me.Label１階4.Location = New System.Drawing.Point(111, 32)
+        Me.Label１階4.Location = New System.Drawing.Point(153, 50)
         Me.Label１階4.Name = "Label１階4"
-        Me.Label１階4.Size = New System.Drawing.Size(32, 13)
+        Me.Label１階4.Size = New System.Drawing.Size(47, 17)
         Me.Label１階4.Text = "１階4"
         '
         'Label１階3
         '
-        Me.Label１階3.Location = New System.Drawing.Point(146, 32)
+        Me.Label１階3.Location = New System.Drawing.Point(104, 50)
         Me.Label１階3.Name = "Label１階3"
-        Me.Label１階3.Size = New System.Drawing.Size(32, 13)
+        Me.Label１階3.Size = New System.Drawing.Size(47, 17)
         Me.Label１階3.Text = "１階3"
         '
         'Label１階2
         '
-        Me.Label１階2.Location = New System.Drawing.Point(181, 32)
+        Me.Label１階2.Location = New System.Drawing.Point(55, 50)
         Me.Label１階2.Name = "Label１階2"
-        Me.Label１階2.Size = New System.Drawing.Size(32, 13)
+        Me.Label１階2.Size = New System.Drawing.Size(47, 17)
         Me.Label１階2.Text = "１階2"
         '
         'Label金物11
         '
-        Me.Label金物11.Location = New System.Drawing.Point(216, 32)
+        Me.Label金物11.Location = New System.Drawing.Point(496, 32)
         Me.Label金物11.Name = "Label金物11"
-        Me.Label金物11.Size = New System.Drawing.Size(38, 13)
+        Me.Label金物11.Size = New System.Drawing.Size(47, 17)
         Me.Label金物11.Text = "金物11"
         '
         'Label金物10
         '
-        Me.Label金物10.Location = New System.Drawing.Point(257, 32)
+        Me.Label金物10.Location = New System.Drawing.Point(447, 32)
         Me.Label金物10.Name = "Label金物10"
-        Me.Label金物10.Size = New System.Drawing.Size(38, 13)
+        Me.Label金物10.Size = New System.Drawing.Size(47, 17)
         Me.Label金物10.Text = "金物10"
         '
         'Label金物9
         '
-        Me.Label金物9.Location = New System.Drawing.Point(298, 32)
+        Me.Label金物9.Location = New System.Drawing.Point(398, 32)
         Me.Label金物9.Name = "Label金物9"
-        Me.Label金物9.Size = New System.Drawing.Size(32, 13)
+        Me.Label金物9.Size = New System.Drawing.Size(47, 17)
         Me.Label金物9.Text = "金物9"
         '
         'Label金物8
         '
-        Me.Label金物8.Location = New System.Drawing.Point(333, 32)
+        Me.Label金物8.Location = New System.Drawing.Point(349, 32)
         Me.Label金物8.Name = "Label金物8"
-        Me.Label金物8.Size = New System.Drawing.Size(32, 13)
+        Me.Label金物8.Size = New System.Drawing.Size(47, 17)
         Me.Label金物8.Text = "金物8"
         '
         'Label金物7
         '
-        Me.Label金物7.Location = New System.Drawing.Point(368, 32)
+        Me.Label金物7.Location = New System.Drawing.Point(300, 32)
         Me.Label金物7.Name = "Label金物7"
-        Me.Label金物7.Size = New System.Drawing.Size(32, 13)
+        Me.Label金物7.Size = New System.Drawing.Size(47, 17)
         Me.Label金物7.Text = "金物7"
         '
         'Label金物6
         '
-        Me.Label金物6.Location = New System.Drawing.Point(403, 32)
+        Me.Label金物6.Location = New System.Drawing.Point(251, 32)
         Me.Label金物6.Name = "Label金物6"
-        Me.Label金物6.Size = New System.Drawing.Size(32, 13)
+        Me.Label金物6.Size = New System.Drawing.Size(47, 17)
         Me.Label金物6.Text = "金物6"
         '
         'Label金物5
         '
-        Me.Label金物5.Location = New System.Drawing.Point(438, 32)
+        Me.Label金物5.Location = New System.Drawing.Point(202, 32)
         Me.Label金物5.Name = "Label金物5"
-        Me.Label金物5.Size = New System.Drawing.Size(32, 13)
+        Me.Label金物5.Size = New System.Drawing.Size(47, 17)
         Me.Label金物5.Text = "金物5"
         '
         'Label金物4
         '
-        Me.Label金物4.Location = New System.Drawing.Point(473, 32)
+        Me.Label金物4.Location = New System.Drawing.Point(153, 32)
         Me.Label金物4.Name = "Label金物4"
-        Me.Label金物4.Size = New System.Drawing.Size(32, 13)
+        Me.Label金物4.Size = New System.Drawing.Size(47, 17)
         Me.Label金物4.Text = "金物4"
         '
         'Label金物3
         '
-        Me.Label金物3.Location = New System.Drawing.Point(508, 32)
+        Me.Label金物3.Location = New System.Drawing.Point(104, 32)
         Me.Label金物3.Name = "Label金物3"
-        Me.Label金物3.Size = New System.Drawing.Size(32, 13)
+        Me.Label金物3.Size = New System.Drawing.Size(47, 17)
         Me.Label金物3.Text = "金物3"
         '
         'Label金物2
         '
-        Me.Label金物2.Location = New System.Drawing.Point(6, 48)
+        Me.Label金物2.Location = New System.Drawing.Point(55, 32)
         Me.Label金物2.Name = "Label金物2"
-        Me.Label金物2.Size = New System.Drawing.Size(32, 13)
+        Me.Label金物2.Size = New System.Drawing.Size(47, 17)
         Me.Label金物2.Text = "金物2"
         '
         'Label符号11
         '
-        Me.Label符号11.Location = New System.Drawing.Point(41, 48)
+        Me.Label符号11.Location = New System.Drawing.Point(496, 14)
         Me.Label符号11.Name = "Label符号11"
-        Me.Label符号11.Size = New System.Drawing.Size(38, 13)
+        Me.Label符号11.Size = New System.Drawing.Size(47, 17)
         Me.Label符号11.Text = "符号11"
         '
         'Label符号10
         '
-        Me.Label符号10.Location = New System.Drawing.Point(82, 48)
+        Me.Label符号10.Location = New System.Drawing.Point(447, 14)
         Me.Label符号10.Name = "Label符号10"
-        Me.Label符号10.Size = New System.Drawing.Size(38, 13)
+        Me.Label符号10.Size = New System.Drawing.Size(47, 17)
         Me.Label符号10.Text = "符号10"
         '
         'Label符号9
         '
-        Me.Label符号9.Location = New System.Drawing.Point(123, 48)
+        Me.Label符号9.Location = New System.Drawing.Point(398, 14)
         Me.Label符号9.Name = "Label符号9"
-        Me.Label符号9.Size = New System.Drawing.Size(32, 13)
+        Me.Label符号9.Size = New System.Drawing.Size(47, 17)
         Me.Label符号9.Text = "符号9"
         '
         'Label符号8
         '
-        Me.Label符号8.Location = New System.Drawing.Point(158, 48)
+        Me.Label符号8.Location = New System.Drawing.Point(349, 14)
         Me.Label符号8.Name = "Label符号8"
-        Me.Label符号8.Size = New System.Drawing.Size(32, 13)
+        Me.Label符号8.Size = New System.Drawing.Size(47, 17)
         Me.Label符号8.Text = "符号8"
         '
         'Label符号7
         '
-        Me.Label符号7.Location = New System.Drawing.Point(193, 48)
+        Me.Label符号7.Location = New System.Drawing.Point(300, 14)
         Me.Label符号7.Name = "Label符号7"
-        Me.Label符号7.Size = New System.Drawing.Size(32, 13)
+        Me.Label符号7.Size = New System.Drawing.Size(47, 17)
         Me.Label符号7.Text = "符号7"
         '
         'Label符号6
         '
-        Me.Label符号6.Location = New System.Drawing.Point(228, 48)
+        Me.Label符号6.Location = New System.Drawing.Point(251, 14)
         Me.Label符号6.Name = "Label符号6"
-        Me.Label符号6.Size = New System.Drawing.Size(32, 13)
+        Me.Label符号6.Size = New System.Drawing.Size(47, 17)
         Me.Label符号6.Text = "符号6"
         '
         'Label符号5
         '
-        Me.Label符号5.Location = New System.Drawing.Point(263, 48)
+        Me.Label符号5.Location = New System.Drawing.Point(202, 14)
         Me.Label符号5.Name = "Label符号5"
-        Me.Label符号5.Size = New System.Drawing.Size(32, 13)
+        Me.Label符号5.Size = New System.Drawing.Size(47, 17)
         Me.Label符号5.Text = "符号5"
         '
         'Label符号4
         '
-        Me.Label符号4.Location = New System.Drawing.Point(298, 48)
+        Me.Label符号4.Location = New System.Drawing.Point(153, 14)
         Me.Label符号4.Name = "Label符号4"
-        Me.Label符号4.Size = New System.Drawing.Size(32, 13)
+        Me.Label符号4.Size = New System.Drawing.Size(47, 17)
         Me.Label符号4.Text = "符号4"
         '
         'Label符号3
         '
-        Me.Label符号3.Location = New System.Drawing.Point(333, 48)
+        Me.Label符号3.Location = New System.Drawing.Point(104, 14)
         Me.Label符号3.Name = "Label符号3"
-        Me.Label符号3.Size = New System.Drawing.Size(32, 13)
+        Me.Label符号3.Size = New System.Drawing.Size(47, 17)
         Me.Label符号3.Text = "符号3"
         '
         'Label符号2
         '
-        Me.Label符号2.Location = New System.Drawing.Point(368, 48)
+        Me.Label符号2.Location = New System.Drawing.Point(55, 14)
         Me.Label符号2.Name = "Label符号2"
-        Me.Label符号2.Size = New System.Drawing.Size(32, 13)
+        Me.Label符号2.Size = New System.Drawing.Size(47, 17)
         Me.Label符号2.Text = "符号2"
         '
         'Floor2Label1
         '
-        Me.Floor2Label1.Location = New System.Drawing.Point(403, 48)
+        Me.Floor2Label1.Location = New System.Drawing.Point(6, 68)
         Me.Floor2Label1.Name = "Floor2Label1"
-        Me.Floor2Label1.Size = New System.Drawing.Size(74, 13)
+        Me.Floor2Label1.Size = New System.Drawing.Size(47, 17)
         Me.Floor2Label1.Text = "Floor2Label1"
         '
         'Floor1Label1
         '
-        Me.Floor1Label1.Location = New System.Drawing.Point(6, 64)
+        Me.Floor1Label1.Location = New System.Drawing.Point(6, 50)
         Me.Floor1Label1.Name = "Floor1Label1"
-        Me.Floor1Label1.Size = New System.Drawing.Size(74, 13)
+        Me.Floor1Label1.Size = New System.Drawing.Size(47, 17)
         Me.Floor1Label1.Text = "Floor1Label1"
         '
         'Label金物1
         '
-        Me.Label金物1.Location = New System.Drawing.Point(83, 64)
+        Me.Label金物1.Location = New System.Drawing.Point(6, 32)
         Me.Label金物1.Name = "Label金物1"
-        Me.Label金物1.Size = New System.Drawing.Size(32, 13)
+        Me.Label金物1.Size = New System.Drawing.Size(47, 17)
         Me.Label金物1.Text = "金物1"
         '
         'Label符号1
         '
-        Me.Label符号1.Location = New System.Drawing.Point(118, 64)
+        Me.Label符号1.Location = New System.Drawing.Point(6, 14)
         Me.Label符号1.Name = "Label符号1"
-        Me.Label符号1.Size = New System.Drawing.Size(32, 13)
+        Me.Label符号1.Size = New System.Drawing.Size(47, 17)
         Me.Label符号1.Text = "符号1"
         '
         'Label152
         '
-        Me.Label152.Location = New System.Drawing.Point(153, 64)
+        Me.Label152.Location = New System.Drawing.Point(153, 90)
         Me.Label152.Name = "Label152"
-        Me.Label152.Size = New System.Drawing.Size(20, 13)
+        Me.Label152.Size = New System.Drawing.Size(20, 17)
         Me.Label152.Text = "152"
         '
         'Label151
         '
-        Me.Label151.Location = New System.Drawing.Point(176, 64)
+        Me.Label151.Location = New System.Drawing.Point(176, 90)
         Me.Label151.Name = "Label151"
-        Me.Label151.Size = New System.Drawing.Size(20, 13)
+        Me.Label151.Size = New System.Drawing.Size(20, 17)
         Me.Label151.Text = "151"
         '
         'Label150
         '
-        Me.Label150.Location = New System.Drawing.Point(199, 64)
+        Me.Label150.Location = New System.Drawing.Point(199, 90)
         Me.Label150.Name = "Label150"
-        Me.Label150.Size = New System.Drawing.Size(20, 13)
+        Me.Label150.Size = New System.Drawing.Size(20, 17)
         Me.Label150.Text = "150"
         '
         'Label149
         '
-        Me.Label149.Location = New System.Drawing.Point(222, 64)
+        Me.Label149.Location = New System.Drawing.Point(222, 90)
         Me.Label149.Name = "Label149"
-        Me.Label149.Size = New System.Drawing.Size(20, 13)
+        Me.Label149.Size = New System.Drawing.Size(20, 17)
         Me.Label149.Text = "149"
         '
         'Label148
         '
-        Me.Label148.Location = New System.Drawing.Point(245, 64)
+        Me.Label148.Location = New System.Drawing.Point(245, 90)
         Me.Label148.Name = "Label148"
-        Me.Label148.Size = New System.Drawing.Size(20, 13)
+        Me.Label148.Size = New System.Drawing.Size(20, 17)
         Me.Label148.Text = "148"
         '
         'Label147
         '
-        Me.Label147.Location = New System.Drawing.Point(268, 64)
+        Me.Label147.Location = New System.Drawing.Point(268, 90)
         Me.Label147.Name = "Label147"
-        Me.Label147.Size = New System.Drawing.Size(20, 13)
+        Me.Label147.Size = New System.Drawing.Size(20, 17)
         Me.Label147.Text = "147"
         '
         'Label146
         '
-        Me.Label146.Location = New System.Drawing.Point(291, 64)
+        Me.Label146.Location = New System.Drawing.Point(291, 90)
         Me.Label146.Name = "Label146"
-        Me.Label146.Size = New System.Drawing.Size(20, 13)
+        Me.Label146.Size = New System.Drawing.Size(20, 17)
         Me.Label146.Text = "146"
         '
         'Label145
         '
-        Me.Label145.Location = New System.Drawing.Point(314, 64)
+        Me.Label145.Location = New System.Drawing.Point(314, 90)
         Me.Label145.Name = "Label145"
-        Me.Label145.Size = New System.Drawing.Size(20, 13)
+        Me.Label145.Size = New System.Drawing.Size(20, 17)
         Me.Label145.Text = "145"
         '
         'Label144
         '
-        Me.Label144.Location = New System.Drawing.Point(337, 64)
+        Me.Label144.Location = New System.Drawing.Point(337, 90)
         Me.Label144.Name = "Label144"
-        Me.Label144.Size = New System.Drawing.Size(20, 13)
+        Me.Label144.Size = New System.Drawing.Size(20, 17)
         Me.Label144.Text = "144"
         '
         'Label143
         '
-        Me.Label143.Location = New System.Drawing.Point(360, 64)
+        Me.Label143.Location = New System.Drawing.Point(360, 90)
         Me.Label143.Name = "Label143"
-        Me.Label143.Size = New System.Drawing.Size(20, 13)
+        Me.Label143.Size = New System.Drawing.Size(20, 17)
         Me.Label143.Text = "143"
         '
         'Label142
         '
-        Me.Label142.Location = New System.Drawing.Point(383, 64)
+        Me.Label142.Location = New System.Drawing.Point(383, 90)
         Me.Label142.Name = "Label142"
-        Me.Label142.Size = New System.Drawing.Size(20, 13)
+        Me.Label142.Size = New System.Drawing.Size(20, 17)
         Me.Label142.Text = "142"
         '
         'Label141
         '
-        Me.Label141.Location = New System.Drawing.Point(406, 64)
+        Me.Label141.Location = New System.Drawing.Point(406, 90)
         Me.Label141.Name = "Label141"
-        Me.Label141.Size = New System.Drawing.Size(20, 13)
+        Me.Label141.Size = New System.Drawing.Size(20, 17)
         Me.Label141.Text = "141"
         '
         'Label140
         '
-        Me.Label140.Location = New System.Drawing.Point(429, 64)
+        Me.Label140.Location = New System.Drawing.Point(429, 90)
         Me.Label140.Name = "Label140"
-        Me.Label140.Size = New System.Drawing.Size(20, 13)
+        Me.Label140.Size = New System.Drawing.Size(20, 17)
         Me.Label140.Text = "140"
         '
         'Label139
         '
-        Me.Label139.Location = New System.Drawing.Point(452, 64)
+        Me.Label139.Location = New System.Drawing.Point(452, 90)
         Me.Label139.Name = "Label139"
-        Me.Label139.Size = New System.Drawing.Size(20, 13)
+        Me.Label139.Size = New System.Drawing.Size(20, 17)
         Me.Label139.Text = "139"
         '
         'Label138
         '
-        Me.Label138.Location = New System.Drawing.Point(475, 64)
+        Me.Label138.Location = New System.Drawing.Point(475, 90)
         Me.Label138.Name = "Label138"
-        Me.Label138.Size = New System.Drawing.Size(20, 13)
+        Me.Label138.Size = New System.Drawing.Size(20, 17)
         Me.Label138.Text = "138"
         '
         'Label137
         '
-        Me.Label137.Location = New System.Drawing.Point(498, 64)
+        Me.Label137.Location = New System.Drawing.Point(498, 90)
         Me.Label137.Name = "Label137"
-        Me.Label137.Size = New System.Drawing.Size(20, 13)
+        Me.Label137.Size = New System.Drawing.Size(20, 17)
         Me.Label137.Text = "137"
         '
         'Label136
         '
-        Me.Label136.Location = New System.Drawing.Point(521, 64)
+        Me.Label136.Location = New System.Drawing.Point(521, 90)
         Me.Label136.Name = "Label136"
-        Me.Label136.Size = New System.Drawing.Size(20, 13)
+        Me.Label136.Size = New System.Drawing.Size(20, 17)
         Me.Label136.Text = "136"
         '
         'Label135
         '
-        Me.Label135.Location = New System.Drawing.Point(6, 80)
+        Me.Label135.Location = New System.Drawing.Point(6, 106)
         Me.Label135.Name = "Label135"
-        Me.Label135.Size = New System.Drawing.Size(20, 13)
+        Me.Label135.Size = New System.Drawing.Size(20, 17)
         Me.Label135.Text = "135"
         '
         'Label134
         '
-        Me.Label134.Location = New System.Drawing.Point(29, 80)
+        Me.Label134.Location = New System.Drawing.Point(29, 106)
         Me.Label134.Name = "Label134"
-        Me.Label134.Size = New System.Drawing.Size(20, 13)
+        Me.Label134.Size = New System.Drawing.Size(20, 17)
         Me.Label134.Text = "134"
         '
         'Label133
         '
-        Me.Label133.Location = New System.Drawing.Point(52, 80)
+        Me.Label133.Location = New System.Drawing.Point(52, 106)
         Me.Label133.Name = "Label133"
-        Me.Label133.Size = New System.Drawing.Size(20, 13)
+        Me.Label133.Size = New System.Drawing.Size(20, 17)
         Me.Label133.Text = "133"
         '
         'Label132
         '
-        Me.Label132.Location = New System.Drawing.Point(75, 80)
+        Me.Label132.Location = New System.Drawing.Point(75, 106)
         Me.Label132.Name = "Label132"
-        Me.Label132.Size = New System.Drawing.Size(20, 13)
+        Me.Label132.Size = New System.Drawing.Size(20, 17)
         Me.Label132.Text = "132"
         '
         'Label131
         '
-        Me.Label131.Location = New System.Drawing.Point(98, 80)
+        Me.Label131.Location = New System.Drawing.Point(98, 106)
         Me.Label131.Name = "Label131"
-        Me.Label131.Size = New System.Drawing.Size(20, 13)
+        Me.Label131.Size = New System.Drawing.Size(20, 17)
         Me.Label131.Text = "131"
         '
         'Label130
         '
-        Me.Label130.Location = New System.Drawing.Point(121, 80)
+        Me.Label130.Location = New System.Drawing.Point(121, 106)
         Me.Label130.Name = "Label130"
-        Me.Label130.Size = New System.Drawing.Size(20, 13)
+        Me.Label130.Size = New System.Drawing.Size(20, 17)
         Me.Label130.Text = "130"
         '
         'Label129
         '
-        Me.Label129.Location = New System.Drawing.Point(144, 80)
+        Me.Label129.Location = New System.Drawing.Point(144, 106)
         Me.Label129.Name = "Label129"
-        Me.Label129.Size = New System.Drawing.Size(20, 13)
+        Me.Label129.Size = New System.Drawing.Size(20, 17)
         Me.Label129.Text = "129"
         '
         'Label128
         '
-        Me.Label128.Location = New System.Drawing.Point(167, 80)
+        Me.Label128.Location = New System.Drawing.Point(167, 106)
         Me.Label128.Name = "Label128"
-        Me.Label128.Size = New System.Drawing.Size(20, 13)
+        Me.Label128.Size = New System.Drawing.Size(20, 17)
         Me.Label128.Text = "128"
         '
         'Label127
         '
-        Me.Label127.Location = New System.Drawing.Point(190, 80)
+        Me.Label127.Location = New System.Drawing.Point(190, 106)
         Me.Label127.Name = "Label127"
-        Me.Label127.Size = New System.Drawing.Size(20, 13)
+        Me.Label127.Size = New System.Drawing.Size(20, 17)
         Me.Label127.Text = "127"
         '
         'Label126
         '
-        Me.Label126.Location = New System.Drawing.Point(213, 80)
+        Me.Label126.Location = New System.Drawing.Point(213, 106)
         Me.Label126.Name = "Label126"
-        Me.Label126.Size = New System.Drawing.Size(20, 13)
+        Me.Label126.Size = New System.Drawing.Size(20, 17)
         Me.Label126.Text = "126"
         '
         'Label125
         '
-        Me.Label125.Location = New System.Drawing.Point(236, 80)
+        Me.Label125.Location = New System.Drawing.Point(236, 106)
         Me.Label125.Name = "Label125"
-        Me.Label125.Size = New System.Drawing.Size(20, 13)
+        Me.Label125.Size = New System.Drawing.Size(20, 17)
         Me.Label125.Text = "125"
         '
         'TabControl1
