@@ -7404,7 +7404,7 @@ Partial Class SankozuSansyo
         'LabelＸ直下率
         '
         Me.LabelＸ直下率.AutoSize = True
-        Me.LabelＸ直下率.Location = New System.Drawing.Point(6, 18)
+        Me.LabelＸ直下率.Location = New System.Drawing.Point(4, 16)
         Me.LabelＸ直下率.Name = "LabelＸ直下率"
         Me.LabelＸ直下率.Size = New System.Drawing.Size(52, 12)
         Me.LabelＸ直下率.TabIndex = 0
@@ -7413,7 +7413,7 @@ Partial Class SankozuSansyo
         'LabelＹ直下率
         '
         Me.LabelＹ直下率.AutoSize = True
-        Me.LabelＹ直下率.Location = New System.Drawing.Point(6, 36)
+        Me.LabelＹ直下率.Location = New System.Drawing.Point(4, 34)
         Me.LabelＹ直下率.Name = "LabelＹ直下率"
         Me.LabelＹ直下率.Size = New System.Drawing.Size(52, 12)
         Me.LabelＹ直下率.TabIndex = 1
@@ -7422,7 +7422,7 @@ Partial Class SankozuSansyo
         'LabelＸ直下率判定
         '
         Me.LabelＸ直下率判定.AutoSize = True
-        Me.LabelＸ直下率判定.Location = New System.Drawing.Point(6, 54)
+        Me.LabelＸ直下率判定.Location = New System.Drawing.Point(44, 16)
         Me.LabelＸ直下率判定.Name = "LabelＸ直下率判定"
         Me.LabelＸ直下率判定.Size = New System.Drawing.Size(76, 12)
         Me.LabelＸ直下率判定.TabIndex = 2
@@ -7431,7 +7431,7 @@ Partial Class SankozuSansyo
         'LabelＹ直下率判定
         '
         Me.LabelＹ直下率判定.AutoSize = True
-        Me.LabelＹ直下率判定.Location = New System.Drawing.Point(6, 72)
+        Me.LabelＹ直下率判定.Location = New System.Drawing.Point(44, 34)
         Me.LabelＹ直下率判定.Name = "LabelＹ直下率判定"
         Me.LabelＹ直下率判定.Size = New System.Drawing.Size(76, 12)
         Me.LabelＹ直下率判定.TabIndex = 3
@@ -7440,7 +7440,7 @@ Partial Class SankozuSansyo
         'Label柱直下率判定
         '
         Me.Label柱直下率判定.AutoSize = True
-        Me.Label柱直下率判定.Location = New System.Drawing.Point(6, 90)
+        Me.Label柱直下率判定.Location = New System.Drawing.Point(44, 52)
         Me.Label柱直下率判定.Name = "Label柱直下率判定"
         Me.Label柱直下率判定.Size = New System.Drawing.Size(76, 12)
         Me.Label柱直下率判定.TabIndex = 4
@@ -7449,7 +7449,7 @@ Partial Class SankozuSansyo
         'Label柱直下率
         '
         Me.Label柱直下率.AutoSize = True
-        Me.Label柱直下率.Location = New System.Drawing.Point(6, 108)
+        Me.Label柱直下率.Location = New System.Drawing.Point(4, 52)
         Me.Label柱直下率.Name = "Label柱直下率"
         Me.Label柱直下率.Size = New System.Drawing.Size(52, 12)
         Me.Label柱直下率.TabIndex = 5
