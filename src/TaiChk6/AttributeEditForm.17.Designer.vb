@@ -910,6 +910,7 @@ Partial Class AttributeEditForm
         Me.Group接合部仕様.Controls.Add(Me.Button柱頭柱脚接合部説明)
         Me.Group接合部仕様.Controls.Add(Me.Label28)
         Me.Group接合部仕様.Controls.Add(Me.TextBox1)
+        Me.Group接合部仕様.Controls.Add(Me.Button建告1460呼出)
         Me.Group接合部仕様.Location = New System.Drawing.Point(6, 401)
         Me.Group接合部仕様.Name = "Group接合部仕様"
         Me.Group接合部仕様.Size = New System.Drawing.Size(134, 146)
@@ -987,16 +988,16 @@ Partial Class AttributeEditForm
         '
         'Label28
         '
-        Me.Label28.Location = New System.Drawing.Point(6, 121)
+        Me.Label28.Location = New System.Drawing.Point(76, 76)
         Me.Label28.Name = "Label28"
         Me.Label28.Size = New System.Drawing.Size(14, 13)
         Me.Label28.Text = "28"
         '
         'TextBox1
         '
-        Me.TextBox1.Location = New System.Drawing.Point(23, 121)
+        Me.TextBox1.Location = New System.Drawing.Point(92, 73)
         Me.TextBox1.Name = "TextBox1"
-        Me.TextBox1.Size = New System.Drawing.Size(50, 19)
+        Me.TextBox1.Size = New System.Drawing.Size(38, 19)
         '
         'Group基礎仕様
         '
@@ -3077,7 +3078,7 @@ Partial Class AttributeEditForm
         '
         'Button建告1460呼出
         '
-        Me.Button建告1460呼出.Location = New System.Drawing.Point(210, 2357)
+        Me.Button建告1460呼出.Location = New System.Drawing.Point(6, 121)
         Me.Button建告1460呼出.Name = "Button建告1460呼出"
         Me.Button建告1460呼出.Size = New System.Drawing.Size(86, 23)
         Me.Button建告1460呼出.Text = "建告1460呼出"
@@ -3121,7 +3122,6 @@ Partial Class AttributeEditForm
         Me.Controls.Add(Me.Group劣化程度4)
         Me.Controls.Add(Me.Group劣化程度1)
         Me.Controls.Add(Me.Group劣化程度)
-        Me.Controls.Add(Me.Button建告1460呼出)
         Me.Name = "AttributeEditForm"
         Me.Text = "AttributeEditForm"
         Me.Group劣化程度.ResumeLayout(False)
