@@ -7695,7 +7695,7 @@ Partial Class SankozuSansyo
         '
         'Button軒上外壁説明戻る
         '
-        Me.Button軒上外壁説明戻る.Location = New System.Drawing.Point(490, 340)
+        Me.Button軒上外壁説明戻る.Location = New System.Drawing.Point(478, 340)
         Me.Button軒上外壁説明戻る.Name = "Button軒上外壁説明戻る"
         Me.Button軒上外壁説明戻る.Size = New System.Drawing.Size(108, 23)
         Me.Button軒上外壁説明戻る.TabIndex = 2
@@ -7704,7 +7704,7 @@ Partial Class SankozuSansyo
         '
         'Button軒上外壁説明設定
         '
-        Me.Button軒上外壁説明設定.Location = New System.Drawing.Point(400, 340)
+        Me.Button軒上外壁説明設定.Location = New System.Drawing.Point(366, 340)
         Me.Button軒上外壁説明設定.Name = "Button軒上外壁説明設定"
         Me.Button軒上外壁説明設定.Size = New System.Drawing.Size(108, 23)
         Me.Button軒上外壁説明設定.TabIndex = 3
