@@ -130,6 +130,9 @@ Public Class ReferenceSheetTests
         Dim f = Sheet()
         Dim text = Function(name As String) f.Controls.Find(name, True)(0).Text
         Assert.Equal({"0.50", "1.00", "0.60"}, {text("LabelＸ直下率"), text("LabelＹ直下率"), text("Label柱直下率")})
+        ' Every ratio and judgement lies inside its group, where it can be read.
+        Dim group = f.Controls.Find("Group直下率", True)(0)
+        Assert.All({"LabelＹ直下率判定", "Label柱直下率判定", "Label柱直下率"}, Sub(n) Assert.True(group.ClientRectangle.Contains(f.Controls.Find(n, True)(0).Bounds), n))
         Assert.False(main.ToolStrip1.Enabled)
         CType(f.Controls.Find("Radio１階", True)(0), RadioButton).Checked = True
         Assert.Equal({"2", "1"}, {text("Label隅両率"), text("Label隅片率")})
