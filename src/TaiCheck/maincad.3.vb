@@ -128,9 +128,9 @@ Partial Public Class maincad
     End Sub
 
     Private Sub OnRoomListSelectionChanged(sender As Object, e As EventArgs) Handles List室名一覧.Click
-        ' A click on no item leaves Situmei1 unchanged.
+        ' A click on no item leaves Situmei unchanged.
         If List室名一覧.SelectedItem Is Nothing Then Exit Sub
-        SharedState.Situmei1 = List室名一覧.SelectedItem.ToString
+        SharedState.Situmei = List室名一覧.SelectedItem.ToString
     End Sub
 
 

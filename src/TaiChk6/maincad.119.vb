@@ -26,11 +26,13 @@ Partial Public Class maincad
                 HozonCHK = True
                 GamenSaihyoji()    '画面再表示（背景画面部のみ）
                 ' Lets the redraw paint before Timer1 is stopped. Once stopped, no change tracking
-                ' runs until Timer1 is enabled again.
+                ' runs until Timer1 is enabled again; nor does it on this tick, whose cached
+                ' selection values predate the move (in 床 mode a stale hit would lift the room).
                 Application.DoEvents()
 
                 GentenIDOChk = False
                 Timer1.Enabled = False
+                Exit Sub
             End If
         End If
 

@@ -1,4 +1,4 @@
-Imports StructuralCalc
+﻿Imports StructuralCalc
 
 Namespace TaiChk6
 Partial Public Class maincad
@@ -297,18 +297,16 @@ Partial Public Class maincad
         Call RefreshAll()
     End Sub
 
-    ''' <summary>
-    ''' Only the highlight changes for this choice. No SharedState value is written before
-    ''' RefreshAll.
-    ''' </summary>
     Private Sub EccentricityChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Radio偏心１５.CheckedChanged, Radio偏心３０.CheckedChanged
         SharedState.HozonCHK = True
         If Radio偏心３０.Checked = True Then
             Radio偏心３０.BackColor = Color.FromArgb(192, 255, 255)  '淡い水色
             Radio偏心１５.BackColor = Color.FromKnownColor(System.Drawing.KnownColor.Control)
+            SharedState.KyoyoHensinRitu = 0.3
         ElseIf Radio偏心１５.Checked = True Then
             Radio偏心３０.BackColor = Color.FromKnownColor(System.Drawing.KnownColor.Control)
             Radio偏心１５.BackColor = Color.FromArgb(192, 255, 255)  '淡い水色
+            SharedState.KyoyoHensinRitu = 0.15
         End If
 
         Call RefreshAll()

@@ -83,6 +83,19 @@ Public Class DrawPlanTests
         Assert.Equal(4.0, SharedState.CadData(1, 0))
     End Sub
 
+    ' Job 26: a name clicked in the room list is given to the next floor drawn.
+    <Fact>
+    Public Sub RoomNamePickedFromTheListNamesTheNextFloor()
+        Dim main = NewPlan()
+        main.RadioButton床入力.Checked = True
+        main.RadioButton四角床.Checked = True
+        main.List室名一覧.SelectedIndex = main.List室名一覧.Items.Add("room " & Environment.TickCount)
+        Raise(main, "OnRoomListSelectionChanged", main.List室名一覧)
+        Click(main, 0, 0) : Click(main, 1820, 910)
+        Assert.Equal(main.List室名一覧.SelectedItem, SharedState.CadData(1, 5))
+        main.List室名一覧.Items.Remove(main.List室名一覧.SelectedItem)
+    End Sub
+
     <Fact>
     Public Sub TwoPointMoveShiftsThePlanAndUndoTakesItBack()
         Dim main = NewPlan()

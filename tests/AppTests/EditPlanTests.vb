@@ -121,4 +121,22 @@ Public Class EditPlanTests
         Assert.Equal({({4.0, -1820, 0, 1820, 0}), ({4.0, -1820, 1820, 1820, 1820})}, Rows())
     End Sub
 
+    <Fact>
+    Public Sub OriginMoveKeepsAFloorDrawnInFloorMode()
+        Dim main = MainWindow()
+        Raise(main, "NewFileClick")
+        Raise(main, "UpdateFormForMode", main.ToolStrip１階)
+        main.RadioButton床入力.Checked = True
+        main.RadioButton四角床.Checked = True
+        Click(main, 0, 910) : Click(main, 1820, 0)
+        Raise(main, "OpenAttributeEditor", main.全ＤＡＴＡToolStripMenuItem)
+        Dim z = Global.My.MyProject.Forms.zokuseihensyu1
+        z.Text移動Ｘ.Text = "910" : z.Text移動Ｙ.Text = "-455"
+        Program.Answer = DialogResult.Yes
+        Raise(z, "基準点情報変更_Closed", z.ButtonＯＫ)
+        Program.Answer = DialogResult.Cancel
+        Raise(main, "CheckAndSaveChanges")
+        Assert.Equal({2.0, 910, -455, 910, 455}, Rows()(0))
+    End Sub
+
 End Class

@@ -55,10 +55,11 @@ Public Class FileTests
         SharedState.HozonCHK = True
     End Sub
 
-    ' A new building with one floor line, saved with the 保存 toolbar button to a new file.
+    ' A new building with one floor line and 偏心１５, saved with the 保存 toolbar button to a new file.
     Private Shared Function SaveDrawing(m As TaiChk6.maincad) As String
         Run("NewFileClick", m.ToolStrip新規作成, EventArgs.Empty)
         DrawSomething(m, 5, 1365, "soil note " & Environment.TickCount)
+        m.Radio偏心１５.Checked = True
         Dim path = TempFile("house.ltc")
         AnswerFileDialog(m.SaveFileDialog1, path)
         Click(m.ToolStrip保存)
@@ -134,6 +135,7 @@ Public Class FileTests
 
         Assert.Equal(savedLines, Lines())
         Assert.Equal(savedNote, m.Text地盤注意事項.Text)
+        Assert.True(m.Radio偏心１５.Checked)
         Assert.Equal("house.ltc", SharedState.FileName)
         Assert.Equal(path, SharedState.KOJIFOLDA(0))
     End Sub
