@@ -115,12 +115,23 @@ Partial Public Class maincad
             Else
                 SharedState.WKisoBunRui = SharedState.CadData(i, 23)
             End If
+            ' The deterioration level as the wall painter reads it (blank counts as sound), and its
+            ' factor as the type-6 collector maps it: 1 gives 1, 2 gives 0.5, any other 0.
+            SharedState.WRekaNo = Val(SharedState.CadData(i, 18))
+            If SharedState.WRekaNo = 0 Then SharedState.WRekaNo = 1
             SharedState.KabeTairyokuTeigen()
-            If SharedState.TaiShindan = 1 Then SharedState.WRekaTeigen = 1
+            If SharedState.TaiShindan = 1 Or SharedState.WRekaNo = 1 Then
+                SharedState.WRekaTeigen = 1
+            ElseIf SharedState.WRekaNo = 2 Then
+                SharedState.WRekaTeigen = 0.5
+            Else
+                SharedState.WRekaTeigen = 0
+            End If
             ' Column 0 is the position across the wall, column 8 the start along it (X tables swap).
             t(r, 0) = SharedState.CadData(i, If(isX, 2, 1)) : t(r, 8) = SharedState.CadData(i, If(isX, 1, 2))
             t(r, 1) = 4 : t(r, 2) = L : t(r, 7) = 1 : t(r, 15) = L / 1000
             t(r, 10) = SharedState.CadData(i, 14) : t(r, 11) = SharedState.CadData(i, 15)
+            t(r, 12) = 0 : t(r, 13) = 0 : t(r, 18) = SharedState.WRekaNo
             t(r, 16) = SharedState.WSetugoNo : t(r, 17) = SharedState.WSetugoTeigen
             t(r, 19) = SharedState.WRekaTeigen : t(r, 22) = SharedState.WKisoBunRui
             t(r, 20) = Fix(Val(t(r, 10)) * t(r, 15) * 100) / 100

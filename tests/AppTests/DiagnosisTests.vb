@@ -89,6 +89,23 @@ Public Class DiagnosisTests
         End Try
     End Sub
 
+    ' Job 12 under 精密診断: each storey lists its walls with their amounts (3.64 x 1.5 x 0.7 = 3.82).
+    <Fact>
+    Public Sub PreciseResultsListTheWallsOfEachStorey()
+        Dim main = BuildHouse()
+        main.Radio精密診断.Checked = True
+        Raise(main, "UpdateFormForMode", main.ToolStrip計算結果)
+        Dim kk = Global.My.MyProject.Forms.keisan_kekka
+        Try
+            kk.Radio１階.Checked = True
+            Assert.Equal(2, kk.ListView1.Items.Count)
+            Assert.Contains(Rows(kk.ListView1), Function(r) r.EndsWith("|3.64|3.82|"))
+        Finally
+            kk.Close()
+            Application.DoEvents()
+        End Try
+    End Sub
+
     ' Job 14: deterioration points lower the factor that the score uses.
     <Fact>
     Public Sub DeteriorationPointsLowerTheFactor()
