@@ -385,6 +385,32 @@ Partial Public Class maincad
         ToolStrip戻る.Enabled = False
     End Sub
 
+    Private Sub DeleteSlantedWalls(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles 斜め壁削除ToolStripMenuItem.Click
+        Dim Result As DialogResult
+        Dim K As Integer
+        Dim m As Integer
+
+        ' The question is the item's own caption; no message of its own is known.
+        Result = MessageBox.Show(斜め壁削除ToolStripMenuItem.Text, Messages.ilu(), MessageBoxButtons.YesNo, MessageBoxIcon.Question, MessageBoxDefaultButton.Button2)
+        If Result = System.Windows.Forms.DialogResult.No Then
+            Return
+        End If
+        If LineCount = 0 Then Exit Sub
+        For K = 0 To LineCount
+            ' Slanted walls are the bearing walls whose direction (column 12) is 3 or 4.
+            If (CadData(K, 0) = 4 And CadData(K, 8) = Kaisu And (CadData(K, 12) = 3 Or CadData(K, 12) = 4)) Then
+                For m = 0 To 79
+                    CadData(K, m) = 0
+                Next m
+            End If
+        Next K
+        HozonCHK = True
+        ProcessCadData()
+        GamenSaihyoji() '再表示
+        戻るToolStripMenuItem.Enabled = False
+        ToolStrip戻る.Enabled = False
+    End Sub
+
     Private Sub DeleteType200And201Entities(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles 制震金全削除ToolStripMenuItem.Click
         Dim Result As DialogResult
         Dim K As Integer

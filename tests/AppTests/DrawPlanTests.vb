@@ -97,6 +97,22 @@ Public Class DrawPlanTests
     End Sub
 
     <Fact>
+    Public Sub SlantedWallsAreDeletedAndTheOthersKept()
+        Dim main = NewPlan()
+        main.RadioButton壁入力.Checked = True
+        main.RadioButton壁01.Checked = True
+        Click(main, -1820, 0) : Click(main, 1820, 0)
+        Click(main, -1820, 0) : Click(main, 0, 1820)
+        Click(main, 1820, 0) : Click(main, 0, 910)
+        Program.Answer = DialogResult.Yes
+        main.斜め壁削除ToolStripMenuItem.PerformClick()
+        Application.DoEvents()
+        Program.Answer = DialogResult.Cancel
+        Assert.Equal(1, SharedState.LineCount)
+        Assert.Equal({4.0, -1820, 0, 1820, 0}, Row(1))
+    End Sub
+
+    <Fact>
     Public Sub TwoPointMoveShiftsThePlanAndUndoTakesItBack()
         Dim main = NewPlan()
         main.RadioButton壁入力.Checked = True
