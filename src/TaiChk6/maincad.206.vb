@@ -1043,9 +1043,10 @@ IkinaiPass3:
         If 検討階 = 1 Then
 
             ' _isCalculating is set for the duration of the five dependent reruns and cleared
-            ' after them.
+            ' after them. pxd takes the floor areas anew and, in 精算 mode, the required strength
+            ' from CalculateFloorLoads.
             _isCalculating = True
-            CalculateShearCapacity()
+            pxd()
             ProcessCadData()
             CheckAndReport()
             ComputeWallAmounts()

@@ -106,6 +106,26 @@ Public Class DiagnosisTests
         End Try
     End Sub
 
+    ' Job 11 in 精算 mode: 必要壁量計算 run again keeps the required strength and the floor areas,
+    ' and a heavier roof raises the top storey's strength.
+    <Fact>
+    Public Sub WeightMethodRerunKeepsTheRequiredStrength()
+        Dim main = BuildHouse()
+        main.Radio精密診断.Checked = True
+        main.Radio必耐精算重量.Checked = True
+        main.Text標準せん断力係数.Text = "0.2" : main.Text調整係数.Text = "1" : main.Text建物地震地域係数.Text = "1"
+        main.Text建物最高高.Text = "7" : main.Text建物軒高.Text = "6"
+        main.Text屋根地震時重量1.Text = "50" : main.Text外壁重量2.Text = "20" : main.Text外壁重量3.Text = "30"
+        Raise(main, "CalculateSeismicLoads", main.Button必要壁量計算)
+        Dim first = CDbl(SharedState.HituyoTairyoku(2))
+        Raise(main, "CalculateSeismicLoads", main.Button必要壁量計算)
+        Assert.Equal(first, CDbl(SharedState.HituyoTairyoku(2)))
+        Assert.Equal(39.75, CDbl(SharedState.SumYukaMenseki(1)))
+        main.Text屋根地震時重量1.Text = "80"
+        Raise(main, "CalculateSeismicLoads", main.Button必要壁量計算)
+        Assert.True(SharedState.HituyoTairyoku(2) > first)
+    End Sub
+
     ' Job 14: deterioration points lower the factor that the score uses.
     <Fact>
     Public Sub DeteriorationPointsLowerTheFactor()
