@@ -267,6 +267,11 @@ Partial Public Class maincad
                 End If
             Next kind
         Next j
+        ' Registers each storey's floor area in square metres, the area that the roof and floor
+        ' weight buttons take when no area outline is drawn.
+        For f = 1 To 3
+            SharedState.重床面積(f) = SharedState.SumYukaMenseki(f) / 100
+        Next f
 
         Call UpdateFloorExtents()
         Call UpdateWallExtents()

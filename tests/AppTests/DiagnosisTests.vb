@@ -126,6 +126,15 @@ Public Class DiagnosisTests
         Assert.True(SharedState.HituyoTairyoku(2) > first)
     End Sub
 
+    ' Job 11: with no area outline drawn, the lower roof's area is storey 1's drawn floor less
+    ' storey 2's (39.75 - 0).
+    <Fact>
+    Public Sub RoofAreaButtonTakesTheDrawnFloors()
+        Dim main = BuildHouse()
+        Raise(main, "RecalculateRoofArea", main.Button屋根面積計算3)
+        Assert.Equal("39.8", main.Text屋根面積03.Text)
+    End Sub
+
     ' Job 14: deterioration points lower the factor that the score uses.
     <Fact>
     Public Sub DeteriorationPointsLowerTheFactor()
