@@ -9,7 +9,7 @@ Partial Public Class maincad
     ''' loads the defaults file and shows the panel. If the defaults file cannot be found, the form
     ''' closes.
     ''' </summary>
-    Private Sub Button基準施行床荷重_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub Button基準施行床荷重_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button基準施行床荷重.Click
         ファイルToolStripMenuItem.Enabled = False
         読込履歴ToolStripMenuItem.Enabled = False
         編集ToolStripMenuItem.Enabled = False

@@ -93,7 +93,7 @@ Public Class DiagnosisTests
     <Fact>
     Public Sub PreciseResultsListTheWallsOfEachStorey()
         Dim main = BuildHouse()
-        main.Radio精密診断.Checked = True
+        SharedState.TaiShindan = 2
         Raise(main, "UpdateFormForMode", main.ToolStrip計算結果)
         Dim kk = Global.My.MyProject.Forms.keisan_kekka
         Try
@@ -111,8 +111,7 @@ Public Class DiagnosisTests
     <Fact>
     Public Sub WeightMethodRerunKeepsTheRequiredStrength()
         Dim main = BuildHouse()
-        main.Radio精密診断.Checked = True
-        main.Radio必耐精算重量.Checked = True
+        SharedState.TaiShindan = 2 : SharedState.TairyokuKeisan = 11
         main.Text標準せん断力係数.Text = "0.2" : main.Text調整係数.Text = "1" : main.Text建物地震地域係数.Text = "1"
         main.Text建物最高高.Text = "7" : main.Text建物軒高.Text = "6"
         main.Text屋根地震時重量1.Text = "50" : main.Text外壁重量2.Text = "20" : main.Text外壁重量3.Text = "30"
@@ -133,6 +132,26 @@ Public Class DiagnosisTests
         Dim main = BuildHouse()
         Raise(main, "RecalculateRoofArea", main.Button屋根面積計算3)
         Assert.Equal("39.8", main.Text屋根面積03.Text)
+    End Sub
+
+    ' Job 11: 基準施行床荷重 opens the precise load panel (its defaults file given, empty) and
+    ' キャンセル closes it.
+    <Fact>
+    Public Sub StandardFloorLoadButtonOpensThePreciseLoadPanel()
+        Dim main = BuildHouse()
+        Dim file = SharedState.KihonFolder & StructuralCalc.Messages.nzq()
+        Dim made = Not IO.File.Exists(file)
+        If made Then IO.File.WriteAllText(file, "")
+        Try
+            ' Its tab is not shown, so the click is raised as the button would raise it.
+            GetType(Control).GetMethod("OnClick", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).Invoke(main.Button基準施行床荷重, {EventArgs.Empty})
+            Application.DoEvents()
+            Assert.True(main.Panel精密荷重設定.Visible)
+            Raise(main, "ApplyPreciseLoadSettings", main.Button精密荷キャンセル)
+            Assert.True(main.TabControl1.Enabled)
+        Finally
+            If made Then IO.File.Delete(file)
+        End Try
     End Sub
 
     ' Job 14: deterioration points lower the factor that the score uses.
