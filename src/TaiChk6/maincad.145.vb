@@ -1,4 +1,4 @@
-﻿Imports StructuralCalc
+Imports StructuralCalc
 
 Namespace TaiChk6
 Partial Public Class maincad
