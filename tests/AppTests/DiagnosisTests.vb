@@ -165,6 +165,51 @@ Public Class DiagnosisTests
         End Try
     End Sub
 
+    ' Job 12 under 精密診断: each storey lists its walls with their amounts (3.64 x 1.5 x 0.7 = 3.82).
+    <Fact>
+    Public Sub PreciseResultsListTheWallsOfEachStorey()
+        Dim main = BuildHouse()
+        SharedState.TaiShindan = 2
+        Raise(main, "UpdateFormForMode", main.ToolStrip計算結果)
+        Dim kk = Global.My.MyProject.Forms.keisan_kekka
+        Try
+            kk.Radio１階.Checked = True
+            Assert.Equal(2, kk.ListView1.Items.Count)
+            Assert.Contains(Rows(kk.ListView1), Function(r) r.EndsWith("|3.64|3.82|"))
+        Finally
+            kk.Close()
+            Application.DoEvents()
+        End Try
+    End Sub
+
+    ' Job 11 in 精算 mode: 必要壁量計算 run again keeps the required strength and the floor areas,
+    ' and a heavier roof raises the top storey's strength.
+    <Fact>
+    Public Sub WeightMethodRerunKeepsTheRequiredStrength()
+        Dim main = BuildHouse()
+        SharedState.TaiShindan = 2 : SharedState.TairyokuKeisan = 11
+        main.Text標準せん断力係数.Text = "0.2" : main.Text調整係数.Text = "1" : main.Text建物地震地域係数.Text = "1"
+        main.Text建物最高高.Text = "7" : main.Text建物軒高.Text = "6"
+        main.Text屋根地震時重量1.Text = "50" : main.Text外壁重量2.Text = "20" : main.Text外壁重量3.Text = "30"
+        Raise(main, "CalculateSeismicLoads", main.Button必要壁量計算)
+        Dim first = CDbl(SharedState.HituyoTairyoku(2))
+        Raise(main, "CalculateSeismicLoads", main.Button必要壁量計算)
+        Assert.Equal(first, CDbl(SharedState.HituyoTairyoku(2)))
+        Assert.Equal(39.75, CDbl(SharedState.SumYukaMenseki(1)))
+        main.Text屋根地震時重量1.Text = "80"
+        Raise(main, "CalculateSeismicLoads", main.Button必要壁量計算)
+        Assert.True(SharedState.HituyoTairyoku(2) > first)
+    End Sub
+
+    ' Job 11: with no area outline drawn, the lower roof's area is storey 1's drawn floor less
+    ' storey 2's (39.75 - 0).
+    <Fact>
+    Public Sub RoofAreaButtonTakesTheDrawnFloors()
+        Dim main = BuildHouse()
+        Raise(main, "RecalculateRoofArea", main.Button屋根面積計算3)
+        Assert.Equal("39.8", main.Text屋根面積03.Text)
+    End Sub
+
     ' Job 14: deterioration points lower the factor that the score uses.
     <Fact>
     Public Sub DeteriorationPointsLowerTheFactor()
