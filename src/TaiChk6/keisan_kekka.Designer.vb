@@ -84,7 +84,7 @@ Partial Class keisan_kekka
         Me.GroupBox1.ForeColor = System.Drawing.Color.Black
         Me.GroupBox1.Location = New System.Drawing.Point(6, 6)
         Me.GroupBox1.Name = "GroupBox1"
-        Me.GroupBox1.Size = New System.Drawing.Size(686, 86)
+        Me.GroupBox1.Size = New System.Drawing.Size(686, 91)
         Me.GroupBox1.TabIndex = 0
         Me.GroupBox1.TabStop = False
         Me.GroupBox1.Text = "状態"
@@ -100,7 +100,7 @@ Partial Class keisan_kekka
         Me.ListView3.MultiSelect = False
         Me.ListView3.Name = "ListView3"
         Me.ListView3.Scrollable = False
-        Me.ListView3.Size = New System.Drawing.Size(680, 67)
+        Me.ListView3.Size = New System.Drawing.Size(680, 72)
         Me.ListView3.TabIndex = 1
         Me.ListView3.UseCompatibleStateImageBehavior = False
         Me.ListView3.View = System.Windows.Forms.View.Details
@@ -124,7 +124,7 @@ Partial Class keisan_kekka
         Me.GroupBox4.ForeColor = System.Drawing.Color.Black
         Me.GroupBox4.Location = New System.Drawing.Point(6, 98)
         Me.GroupBox4.Name = "GroupBox4"
-        Me.GroupBox4.Size = New System.Drawing.Size(340, 302)
+        Me.GroupBox4.Size = New System.Drawing.Size(340, 308)
         Me.GroupBox4.TabIndex = 3
         Me.GroupBox4.TabStop = False
         Me.GroupBox4.Text = "入力条件"
@@ -145,7 +145,7 @@ Partial Class keisan_kekka
         Me.Label17.Font = New System.Drawing.Font("MS UI Gothic", 9.0!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(128, Byte))
         Me.Label17.Location = New System.Drawing.Point(251, 200)
         Me.Label17.Name = "Label17"
-        Me.Label17.Size = New System.Drawing.Size(63, 12)
+        Me.Label17.Size = New System.Drawing.Size(63, 16)
         Me.Label17.TabIndex = 13
         Me.Label17.Text = "Θ上り"
         Me.Label17.TextAlign = System.Drawing.ContentAlignment.MiddleRight
@@ -156,7 +156,7 @@ Partial Class keisan_kekka
         Me.Label16.Font = New System.Drawing.Font("MS UI Gothic", 9.0!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(128, Byte))
         Me.Label16.Location = New System.Drawing.Point(202, 200)
         Me.Label16.Name = "Label16"
-        Me.Label16.Size = New System.Drawing.Size(48, 12)
+        Me.Label16.Size = New System.Drawing.Size(48, 16)
         Me.Label16.TabIndex = 12
         Me.Label16.Text = "Θ上り"
         Me.Label16.TextAlign = System.Drawing.ContentAlignment.MiddleRight
@@ -181,7 +181,7 @@ Partial Class keisan_kekka
         Me.ListView4.Location = New System.Drawing.Point(3, 216)
         Me.ListView4.Name = "ListView4"
         Me.ListView4.Scrollable = False
-        Me.ListView4.Size = New System.Drawing.Size(334, 83)
+        Me.ListView4.Size = New System.Drawing.Size(334, 89)
         Me.ListView4.TabIndex = 10
         Me.ListView4.UseCompatibleStateImageBehavior = False
         Me.ListView4.View = System.Windows.Forms.View.Details
@@ -299,7 +299,7 @@ Partial Class keisan_kekka
         Me.GroupBox5.ForeColor = System.Drawing.Color.Black
         Me.GroupBox5.Location = New System.Drawing.Point(352, 98)
         Me.GroupBox5.Name = "GroupBox5"
-        Me.GroupBox5.Size = New System.Drawing.Size(340, 302)
+        Me.GroupBox5.Size = New System.Drawing.Size(340, 308)
         Me.GroupBox5.TabIndex = 4
         Me.GroupBox5.TabStop = False
         Me.GroupBox5.Text = "出力結果"
@@ -324,7 +324,7 @@ Partial Class keisan_kekka
         Me.ListView5.Location = New System.Drawing.Point(3, 216)
         Me.ListView5.Name = "ListView5"
         Me.ListView5.Scrollable = False
-        Me.ListView5.Size = New System.Drawing.Size(334, 83)
+        Me.ListView5.Size = New System.Drawing.Size(334, 89)
         Me.ListView5.TabIndex = 15
         Me.ListView5.UseCompatibleStateImageBehavior = False
         Me.ListView5.View = System.Windows.Forms.View.Details
@@ -335,7 +335,7 @@ Partial Class keisan_kekka
         Me.Label20.Font = New System.Drawing.Font("MS UI Gothic", 9.0!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(128, Byte))
         Me.Label20.Location = New System.Drawing.Point(251, 200)
         Me.Label20.Name = "Label20"
-        Me.Label20.Size = New System.Drawing.Size(63, 12)
+        Me.Label20.Size = New System.Drawing.Size(63, 16)
         Me.Label20.TabIndex = 14
         Me.Label20.Text = "Θ上り"
         Me.Label20.TextAlign = System.Drawing.ContentAlignment.MiddleRight
@@ -346,7 +346,7 @@ Partial Class keisan_kekka
         Me.Label19.Font = New System.Drawing.Font("MS UI Gothic", 9.0!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(128, Byte))
         Me.Label19.Location = New System.Drawing.Point(202, 200)
         Me.Label19.Name = "Label19"
-        Me.Label19.Size = New System.Drawing.Size(48, 12)
+        Me.Label19.Size = New System.Drawing.Size(48, 16)
         Me.Label19.TabIndex = 13
         Me.Label19.Text = "Θ上り"
         Me.Label19.TextAlign = System.Drawing.ContentAlignment.MiddleRight
@@ -462,7 +462,7 @@ Partial Class keisan_kekka
         Me.GroupBox6.ForeColor = System.Drawing.Color.Black
         Me.GroupBox6.Location = New System.Drawing.Point(6, 407)
         Me.GroupBox6.Name = "GroupBox6"
-        Me.GroupBox6.Size = New System.Drawing.Size(340, 69)
+        Me.GroupBox6.Size = New System.Drawing.Size(340, 76)
         Me.GroupBox6.TabIndex = 5
         Me.GroupBox6.TabStop = False
         Me.GroupBox6.Text = "構面１"
@@ -477,7 +477,7 @@ Partial Class keisan_kekka
         Me.ListView8.Location = New System.Drawing.Point(3, 15)
         Me.ListView8.Name = "ListView8"
         Me.ListView8.Scrollable = False
-        Me.ListView8.Size = New System.Drawing.Size(334, 51)
+        Me.ListView8.Size = New System.Drawing.Size(334, 58)
         Me.ListView8.TabIndex = 11
         Me.ListView8.UseCompatibleStateImageBehavior = False
         Me.ListView8.View = System.Windows.Forms.View.Details
@@ -489,7 +489,7 @@ Partial Class keisan_kekka
         Me.GroupBox7.ForeColor = System.Drawing.Color.Black
         Me.GroupBox7.Location = New System.Drawing.Point(352, 407)
         Me.GroupBox7.Name = "GroupBox7"
-        Me.GroupBox7.Size = New System.Drawing.Size(340, 69)
+        Me.GroupBox7.Size = New System.Drawing.Size(340, 76)
         Me.GroupBox7.TabIndex = 6
         Me.GroupBox7.TabStop = False
         Me.GroupBox7.Text = "構面２"
@@ -504,7 +504,7 @@ Partial Class keisan_kekka
         Me.ListView9.Location = New System.Drawing.Point(3, 15)
         Me.ListView9.Name = "ListView9"
         Me.ListView9.Scrollable = False
-        Me.ListView9.Size = New System.Drawing.Size(334, 51)
+        Me.ListView9.Size = New System.Drawing.Size(334, 58)
         Me.ListView9.TabIndex = 12
         Me.ListView9.UseCompatibleStateImageBehavior = False
         Me.ListView9.View = System.Windows.Forms.View.Details

@@ -153,6 +153,9 @@ Public Class DiagnosisTests
         Dim kk = Global.My.MyProject.Forms.keisan_kekka
         Try
             Assert.True(kk.Visible)
+            ' The wall-amount label holds its line and the score row shows whole in its list.
+            Assert.True(kk.Label16.Font.Height <= kk.Label16.Height)
+            Assert.True(kk.ListView8.Items(2).Bounds.Bottom <= kk.ListView8.ClientSize.Height)
             Assert.Contains(Rows(kk.ListView3), Function(r) r.Contains("|39.75|") And r.EndsWith("|13.52"))
             ' 2 walls x 3.64 m x 1.5 x joint factor 0.7 = 7.64 along X; 2 x 2.73 x 1.5 x 0.7 = 5.72 along Y.
             Assert.Contains(Rows(kk.ListView8), Function(r) r.StartsWith("|7.64|"))
