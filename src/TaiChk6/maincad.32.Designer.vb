@@ -5993,9 +5993,9 @@ Partial Class maincad
         Me.Label21.AutoSize = True
         Me.Label21.Size = New System.Drawing.Size(8, 12)
         Me.Label21.Name = "Label21"
-        Me.Panel2.Controls.AddRange(New System.Windows.Forms.Control() {Me.DeteriorationOver10YearsRadio, Me.DeteriorationUnder10YearsRadio, Me.Check劣化切捨, Me.Button劣化度差違, Me.Label27, Me.Label26, Me.Label25, Me.Label24, Me.Label23, Me.Label20, Me.Label19, Me.Label18, Me.Label38, Me.Label37, Me.Label36, Me.Label35, Me.Label34, Me.Label33, Me.Label32, Me.Label31, Me.Label30, Me.Label29, Me.Label28})
-        Me.Panel2.Location = New System.Drawing.Point(6, 6)
-        Me.Panel2.Size = New System.Drawing.Size(701, 48)
+        Me.Panel2.Controls.AddRange(New System.Windows.Forms.Control() {Me.DeteriorationOver10YearsRadio, Me.DeteriorationUnder10YearsRadio, Me.Check劣化切捨, Me.Button劣化度差違, Me.Label27, Me.Label26, Me.Label25, Me.Label24, Me.Label23, Me.Label20, Me.Label19, Me.Label18, Me.Label38, Me.Label37, Me.Label36, Me.Label35, Me.Label34, Me.Label33, Me.Label32, Me.Label31, Me.Label30, Me.Label29, Me.Label28, Me.DeteriorationPointsCheck3, Me.CheckDegradationPoints1, Me.CheckDegradationPoints2, Me.CheckDegradationPoints4, Me.CheckDegradationPoints5, Me.CheckDegradationPoints6, Me.CheckDegradationPoints7, Me.CheckDegradationPoints8, Me.CheckDegradationPoints9, Me.CheckDegradationPoints10, Me.CheckDegradationPoints11, Me.CheckDegradationPoints12, Me.CheckDegradationPoints13, Me.Label劣化点数, Me.Label劣化計算, Me.Label劣化計算値, Me.DeteriorationAtLeast10Check3, Me.CheckDegradation10OrAbove1, Me.CheckDegradation10OrAbove2, Me.CheckDegradation10OrAbove4, Me.CheckDegradation10OrAbove5, Me.CheckDegradation10OrAbove6, Me.CheckDegradation10OrAbove7, Me.CheckDegradation10OrAbove8, Me.CheckDegradation10OrAbove9, Me.CheckDegradation10OrAbove10, Me.CheckDegradation10OrAbove11, Me.CheckDegradation10OrAbove12, Me.CheckDegradation10OrAbove13, Me.LabelDegradationOrAboveTotal, Me.DeteriorationUnder10Check3, Me.CheckDegradation10Under1, Me.CheckDegradation10Under2, Me.CheckDegradation10Under4, Me.CheckDegradation10Under5, Me.CheckDegradation10Under6, Me.CheckDegradation10Under7, Me.CheckDegradation10Under8, Me.CheckDegradation10Under9, Me.LabelDegradationUnderTotal, Me.DeteriorationBelow10Check13, Me.DeteriorationBelow10Check12, Me.DeteriorationBelow10Check11, Me.DeteriorationBelow10Check10})
+        Me.Panel2.Location = New System.Drawing.Point(6, 417)
+        Me.Panel2.Size = New System.Drawing.Size(701, 190)
         Me.Panel2.Name = "Panel2"
         Me.DeteriorationOver10YearsRadio.Location = New System.Drawing.Point(6, 6)
         Me.DeteriorationOver10YearsRadio.AutoSize = True
@@ -8873,7 +8873,7 @@ Partial Class maincad
         Me.Panel接合２階.Location = New System.Drawing.Point(132, 18)
         Me.Panel接合２階.Size = New System.Drawing.Size(120, 40)
         Me.Panel接合２階.Name = "Panel接合２階"
-        Me.Panel接合１階.Controls.AddRange(New System.Windows.Forms.Control() {Me.Radio接合精密３階4, Me.Radio接合精密３階3, Me.Radio接合精密３階2, Me.Radio接合精密３階1, Me.JointPrecision3FLabel, Me.JointPrecision2FRadio4, Me.JointPrecision2FRadio3, Me.JointPrecision2FRadio2, Me.JointPrecision2FRadio1, Me.JointPrecision2FLabel, Me.JointPrecision1FRadio4, Me.JointPrecision1FRadio3, Me.JointPrecision1FRadio2, Me.JointPrecision1FRadio1, Me.JointPrecision1FLabel, Me.Button床面積内訳転写, Me.Label230, Me.Label43, Me.Label42, Me.Label231, Me.DeteriorationPointsCheck3, Me.CheckDegradationPoints1, Me.CheckDegradationPoints2, Me.CheckDegradationPoints4, Me.CheckDegradationPoints5, Me.CheckDegradationPoints6, Me.CheckDegradationPoints7, Me.CheckDegradationPoints8, Me.CheckDegradationPoints9, Me.CheckDegradationPoints10, Me.CheckDegradationPoints11, Me.CheckDegradationPoints12, Me.CheckDegradationPoints13, Me.Label劣化点数, Me.Label劣化計算, Me.Label劣化計算値, Me.DeteriorationAtLeast10Check3, Me.CheckDegradation10OrAbove1, Me.CheckDegradation10OrAbove2, Me.CheckDegradation10OrAbove4, Me.CheckDegradation10OrAbove5, Me.CheckDegradation10OrAbove6, Me.CheckDegradation10OrAbove7, Me.CheckDegradation10OrAbove8, Me.CheckDegradation10OrAbove9, Me.CheckDegradation10OrAbove10, Me.CheckDegradation10OrAbove11, Me.CheckDegradation10OrAbove12, Me.CheckDegradation10OrAbove13, Me.LabelDegradationOrAboveTotal, Me.DeteriorationUnder10Check3, Me.CheckDegradation10Under1, Me.CheckDegradation10Under2, Me.CheckDegradation10Under4, Me.CheckDegradation10Under5, Me.CheckDegradation10Under6, Me.CheckDegradation10Under7, Me.CheckDegradation10Under8, Me.CheckDegradation10Under9, Me.LabelDegradationUnderTotal, Me.Label評点X, Me.Label評点Y, Me.Label評点表Y, Me.Label評点表X, Me.Label精密調整係数, Me.Label232})
+        Me.Panel接合１階.Controls.AddRange(New System.Windows.Forms.Control() {Me.Radio接合精密３階4, Me.Radio接合精密３階3, Me.Radio接合精密３階2, Me.Radio接合精密３階1, Me.JointPrecision3FLabel, Me.JointPrecision2FRadio4, Me.JointPrecision2FRadio3, Me.JointPrecision2FRadio2, Me.JointPrecision2FRadio1, Me.JointPrecision2FLabel, Me.JointPrecision1FRadio4, Me.JointPrecision1FRadio3, Me.JointPrecision1FRadio2, Me.JointPrecision1FRadio1, Me.JointPrecision1FLabel, Me.Button床面積内訳転写, Me.Label230, Me.Label43, Me.Label42, Me.Label231, Me.Label評点X, Me.Label評点Y, Me.Label評点表Y, Me.Label評点表X, Me.Label精密調整係数, Me.Label232})
         Me.Panel接合１階.Location = New System.Drawing.Point(6, 64)
         Me.Panel接合１階.Size = New System.Drawing.Size(701, 187)
         Me.Panel接合１階.Name = "Panel接合１階"
@@ -14358,7 +14358,7 @@ Partial Class maincad
         Me.Text積雪割増.Location = New System.Drawing.Point(87, 18)
         Me.Text積雪割増.Size = New System.Drawing.Size(70, 19)
         Me.Text積雪割増.Name = "Text積雪割増"
-        Me.Panel積雪割増.Controls.AddRange(New System.Windows.Forms.Control() {Me.Label300, Me.Text積割増計5, Me.Text積割増計4, Me.Text積割増計3, Me.Text積割増計2, Me.Text積割増計1, Me.Label299, Me.Label298, Me.Label297, Me.Label296, Me.Label295, Me.Label294, Me.Button積雪割増3, Me.Button積雪割増2, Me.Label301, Me.DeteriorationBelow10Check13, Me.DeteriorationBelow10Check12, Me.DeteriorationBelow10Check11, Me.DeteriorationBelow10Check10, Me.サブパネルButton, Me.WallSpecNewClearButton})
+        Me.Panel積雪割増.Controls.AddRange(New System.Windows.Forms.Control() {Me.Label300, Me.Text積割増計5, Me.Text積割増計4, Me.Text積割増計3, Me.Text積割増計2, Me.Text積割増計1, Me.Label299, Me.Label298, Me.Label297, Me.Label296, Me.Label295, Me.Label294, Me.Button積雪割増3, Me.Button積雪割増2, Me.Label301, Me.サブパネルButton, Me.WallSpecNewClearButton})
         Me.Panel積雪割増.Location = New System.Drawing.Point(75, 80)
         Me.Panel積雪割増.Size = New System.Drawing.Size(699, 66)
         Me.Panel積雪割増.Name = "Panel積雪割増"
@@ -14426,22 +14426,22 @@ Partial Class maincad
         Me.ToolStripSeparator25.Name = "ToolStripSeparator25"
         Me.環境設定削除ToolStripMenuItem.Name = "環境設定削除ToolStripMenuItem"
         Me.環境設定削除ToolStripMenuItem.Text = "環境設定削除"
-        Me.DeteriorationBelow10Check13.Location = New System.Drawing.Point(660, 6)
+        Me.DeteriorationBelow10Check13.Location = New System.Drawing.Point(293, 167)
         Me.DeteriorationBelow10Check13.AutoSize = True
         Me.DeteriorationBelow10Check13.Size = New System.Drawing.Size(27, 16)
         Me.DeteriorationBelow10Check13.Name = "DeteriorationBelow10Check13"
         Me.DeteriorationBelow10Check13.Text = "2"
-        Me.DeteriorationBelow10Check12.Location = New System.Drawing.Point(6, 35)
+        Me.DeteriorationBelow10Check12.Location = New System.Drawing.Point(260, 167)
         Me.DeteriorationBelow10Check12.AutoSize = True
         Me.DeteriorationBelow10Check12.Size = New System.Drawing.Size(27, 16)
         Me.DeteriorationBelow10Check12.Name = "DeteriorationBelow10Check12"
         Me.DeteriorationBelow10Check12.Text = "2"
-        Me.DeteriorationBelow10Check11.Location = New System.Drawing.Point(39, 35)
+        Me.DeteriorationBelow10Check11.Location = New System.Drawing.Point(227, 167)
         Me.DeteriorationBelow10Check11.AutoSize = True
         Me.DeteriorationBelow10Check11.Size = New System.Drawing.Size(27, 16)
         Me.DeteriorationBelow10Check11.Name = "DeteriorationBelow10Check11"
         Me.DeteriorationBelow10Check11.Text = "1"
-        Me.DeteriorationBelow10Check10.Location = New System.Drawing.Point(72, 35)
+        Me.DeteriorationBelow10Check10.Location = New System.Drawing.Point(194, 167)
         Me.DeteriorationBelow10Check10.AutoSize = True
         Me.DeteriorationBelow10Check10.Size = New System.Drawing.Size(27, 16)
         Me.DeteriorationBelow10Check10.Name = "DeteriorationBelow10Check10"

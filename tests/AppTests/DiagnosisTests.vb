@@ -224,6 +224,9 @@ Public Class DiagnosisTests
         ' 1 - points / total, floored at 0.7.
         Assert.Equal(Math.Max(0.7, Fix((1 - points / total) * 100) / 100), Val(main.Label劣化計算値.Text), 2)
         Assert.Equal(Val(main.Label劣化計算値.Text), CDbl(SharedState.WWWRekaTeigen), 2)
+        ' The check lists sit with the age choice, inside its panel, where they can be clicked.
+        Assert.All({main.CheckDegradation10Under1, main.DeteriorationBelow10Check13, main.CheckDegradationPoints1, main.CheckDegradation10OrAbove13},
+                   Sub(c) Assert.True(c.Parent Is main.DeteriorationUnder10YearsRadio.Parent AndAlso c.Parent.ClientRectangle.Contains(c.Bounds), c.Name))
     End Sub
 
     ' Job 11, heavy-snow area: a depth above 2.5 is clamped and the box shows the clamp, which the
