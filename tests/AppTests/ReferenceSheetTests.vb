@@ -204,10 +204,12 @@ Public Class ReferenceSheetTests
     End Sub
 
     ' Job 19: 床剛性一覧表 shows the floor specification table once; a second click while it is
-    ' open does not open it again.
+    ' open does not open it again. It sits in the 表示 menu with the other floor-rigidity items
+    ' (表示２ shows only with joint hardware).
     <Fact>
     Public Sub FloorRigidityTableOpensOnce()
         Dim main = DrawnHouse()
+        Assert.Same(main.表示ToolStripMenuItem, main.床剛性一覧表ToolStripMenuItem.OwnerItem)
         Raise(main, "ShowSankozuReference2")
         Application.DoEvents()
         Dim f = Sheet()
