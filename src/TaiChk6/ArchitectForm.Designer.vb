@@ -284,9 +284,9 @@ Partial Class sekeisya
         '
         'Button登録
         '
-        Me.Button登録.Location = New System.Drawing.Point(268, 233)
+        Me.Button登録.Location = New System.Drawing.Point(268, 229)
         Me.Button登録.Name = "Button登録"
-        Me.Button登録.Size = New System.Drawing.Size(70, 22)
+        Me.Button登録.Size = New System.Drawing.Size(70, 26)
         Me.Button登録.TabIndex = 23
         Me.Button登録.Text = "追加登録"
         Me.ToolTip1.SetToolTip(Me.Button登録, "事務所追加登録")
@@ -294,9 +294,9 @@ Partial Class sekeisya
         '
         'Button削除
         '
-        Me.Button削除.Location = New System.Drawing.Point(337, 233)
+        Me.Button削除.Location = New System.Drawing.Point(337, 229)
         Me.Button削除.Name = "Button削除"
-        Me.Button削除.Size = New System.Drawing.Size(70, 22)
+        Me.Button削除.Size = New System.Drawing.Size(70, 26)
         Me.Button削除.TabIndex = 24
         Me.Button削除.Text = "削　除"
         Me.ToolTip1.SetToolTip(Me.Button削除, "登録済みの事務所を削除")
@@ -307,7 +307,7 @@ Partial Class sekeisya
         Me.Buttonキャンセル.Font = New System.Drawing.Font("MS UI Gothic", 9.0!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(128, Byte))
         Me.Buttonキャンセル.Location = New System.Drawing.Point(337, 257)
         Me.Buttonキャンセル.Name = "Buttonキャンセル"
-        Me.Buttonキャンセル.Size = New System.Drawing.Size(70, 22)
+        Me.Buttonキャンセル.Size = New System.Drawing.Size(70, 26)
         Me.Buttonキャンセル.TabIndex = 25
         Me.Buttonキャンセル.Text = "キャンセル"
         Me.Buttonキャンセル.UseVisualStyleBackColor = True
@@ -316,7 +316,7 @@ Partial Class sekeisya
         '
         Me.Button修正.Location = New System.Drawing.Point(268, 257)
         Me.Button修正.Name = "Button修正"
-        Me.Button修正.Size = New System.Drawing.Size(70, 22)
+        Me.Button修正.Size = New System.Drawing.Size(70, 26)
         Me.Button修正.TabIndex = 28
         Me.Button修正.Text = "登録事項修正"
         Me.ToolTip1.SetToolTip(Me.Button修正, "登録事項修正")
