@@ -3191,7 +3191,7 @@ Partial Class maincad
         Me.編集ToolStripMenuItem.DropDownItems.AddRange(New System.Windows.Forms.ToolStripItem() {Me.戻るToolStripMenuItem, Me.選択解除ToolStripMenuItem, Me.属性編集ToolStripMenuItem, Me.ToolStripSeparator12, Me.原点移動ToolStripMenuItem, Me.ToolStripSeparator13, Me.補助線全削除ToolStripMenuItem, Me.ToolStripSeparator14, Me.四角床全削除ToolStripMenuItem, Me.三角床全削除ToolStripMenuItem, Me.小屋裏物置全削除ToolStripMenuItem, Me.部屋線消去全削除ToolStripMenuItem, Me.耐力壁全削除ToolStripMenuItem, Me.斜め壁削除ToolStripMenuItem, Me.単柱全削除ToolStripMenuItem, Me.通し柱全削除ToolStripMenuItem, Me.出隅柱全削除ToolStripMenuItem, Me.梁全削除ToolStripMenuItem, Me.通り芯全削除ToolStripMenuItem, Me.火打全削除ToolStripMenuItem, Me.制震金全削除ToolStripMenuItem, Me.垂壁全削除ToolStripMenuItem, Me.床剛性全削除ToolStripMenuItem, Me.ToolStripSeparator24, Me.面積ライン削除ToolStripMenuItem, Me.壁長ライン削除ToolStripMenuItem, Me.ToolStripSeparator20, Me.表示座標範囲外削除ToolStripMenuItem, Me.表示座標範囲線削除ToolStripMenuItem, Me.誤差50mm未満ToolStripMenuItem, Me.誤差100mm未満ToolStripMenuItem, Me.ToolStripSeparator29, Me.室名リストの修正ToolStripMenuItem, Me.通り芯一括作成ToolStripMenuItem, Me.通芯任意一括ToolStripMenuItem, Me.通芯座標一括ToolStripMenuItem, Me.補助線延長ToolStripMenuItem, Me.補助線連結ToolStripMenuItem})
         Me.編集ToolStripMenuItem.Name = "編集ToolStripMenuItem"
         Me.編集ToolStripMenuItem.Text = "編集"
-        Me.表示ToolStripMenuItem.DropDownItems.AddRange(New System.Windows.Forms.ToolStripItem() {Me.補助線表示ToolStripMenuItem, Me.部屋名表示ToolStripMenuItem, Me.グリッド表示ToolStripMenuItem, Me.ToolStripSeparator26, Me.通芯表示ToolStripMenuItem, Me.ToolStripSeparator27, Me.標準壁表示ToolStripMenuItem, Me.改修壁表示ToolStripMenuItem, Me.接合部表示ToolStripMenuItem, Me.基礎表示ToolStripMenuItem, Me.劣化表示ToolStripMenuItem, Me.斜め壁表示ToolStripMenuItem, Me.横架材上端高ToolStripMenuItem, Me.筋かい方向表示ToolStripMenuItem, Me.耐力壁配置確認ToolStripMenuItem, Me.直下壁柱ToolStripMenuItem, Me.ToolStripSeparator30, Me.一般表示ToolStripMenuItem, Me.一般バックデータ表示ToolStripMenuItem, Me.バックデータ表示ToolStripMenuItem, Me.ToolStripSeparator31, Me.床小屋裏床剛性入力時柱壁表示ToolStripMenuItem, Me.床入力時塗床表示ToolStripMenuItem, Me.ToolStripSeparator33, Me.許容偏心距離表示ToolStripMenuItem, Me.重心剛心の基点距離ToolStripMenuItem, Me.ToolStripSeparator34, Me.表示座標範囲線表示ToolStripMenuItem, Me.建物外周３ｍ線表示ToolStripMenuItem, Me.分割ライン表示ToolStripMenuItem, Me.ToolStripSeparator42, Me.サブパネルToolStripMenuItem, Me.壁入替ToolStripMenuItem})
+        Me.表示ToolStripMenuItem.DropDownItems.AddRange(New System.Windows.Forms.ToolStripItem() {Me.補助線表示ToolStripMenuItem, Me.部屋名表示ToolStripMenuItem, Me.グリッド表示ToolStripMenuItem, Me.ToolStripSeparator26, Me.通芯表示ToolStripMenuItem, Me.ToolStripSeparator27, Me.標準壁表示ToolStripMenuItem, Me.改修壁表示ToolStripMenuItem, Me.接合部表示ToolStripMenuItem, Me.基礎表示ToolStripMenuItem, Me.劣化表示ToolStripMenuItem, Me.斜め壁表示ToolStripMenuItem, Me.横架材上端高ToolStripMenuItem, Me.筋かい方向表示ToolStripMenuItem, Me.耐力壁配置確認ToolStripMenuItem, Me.直下壁柱ToolStripMenuItem, Me.ToolStripSeparator30, Me.一般表示ToolStripMenuItem, Me.一般バックデータ表示ToolStripMenuItem, Me.バックデータ表示ToolStripMenuItem, Me.ToolStripSeparator31, Me.床小屋裏床剛性入力時柱壁表示ToolStripMenuItem, Me.床入力時塗床表示ToolStripMenuItem, Me.床剛性範囲下地塗ToolStripMenuItem, Me.床剛性一覧表ToolStripMenuItem, Me.ToolStripSeparator33, Me.許容偏心距離表示ToolStripMenuItem, Me.重心剛心の基点距離ToolStripMenuItem, Me.ToolStripSeparator34, Me.表示座標範囲線表示ToolStripMenuItem, Me.建物外周３ｍ線表示ToolStripMenuItem, Me.分割ライン表示ToolStripMenuItem, Me.ToolStripSeparator42, Me.サブパネルToolStripMenuItem, Me.壁入替ToolStripMenuItem})
         Me.表示ToolStripMenuItem.Name = "表示ToolStripMenuItem"
         Me.表示ToolStripMenuItem.Text = "表示"
         Me.印刷ToolStripMenuItem.Name = "印刷ToolStripMenuItem"
@@ -5993,9 +5993,9 @@ Partial Class maincad
         Me.Label21.AutoSize = True
         Me.Label21.Size = New System.Drawing.Size(8, 12)
         Me.Label21.Name = "Label21"
-        Me.Panel2.Controls.AddRange(New System.Windows.Forms.Control() {Me.DeteriorationOver10YearsRadio, Me.DeteriorationUnder10YearsRadio, Me.Check劣化切捨, Me.Button劣化度差違, Me.Label27, Me.Label26, Me.Label25, Me.Label24, Me.Label23, Me.Label20, Me.Label19, Me.Label18, Me.Label38, Me.Label37, Me.Label36, Me.Label35, Me.Label34, Me.Label33, Me.Label32, Me.Label31, Me.Label30, Me.Label29, Me.Label28})
-        Me.Panel2.Location = New System.Drawing.Point(6, 6)
-        Me.Panel2.Size = New System.Drawing.Size(701, 48)
+        Me.Panel2.Controls.AddRange(New System.Windows.Forms.Control() {Me.DeteriorationOver10YearsRadio, Me.DeteriorationUnder10YearsRadio, Me.Check劣化切捨, Me.Button劣化度差違, Me.Label27, Me.Label26, Me.Label25, Me.Label24, Me.Label23, Me.Label20, Me.Label19, Me.Label18, Me.Label38, Me.Label37, Me.Label36, Me.Label35, Me.Label34, Me.Label33, Me.Label32, Me.Label31, Me.Label30, Me.Label29, Me.Label28, Me.DeteriorationPointsCheck3, Me.CheckDegradationPoints1, Me.CheckDegradationPoints2, Me.CheckDegradationPoints4, Me.CheckDegradationPoints5, Me.CheckDegradationPoints6, Me.CheckDegradationPoints7, Me.CheckDegradationPoints8, Me.CheckDegradationPoints9, Me.CheckDegradationPoints10, Me.CheckDegradationPoints11, Me.CheckDegradationPoints12, Me.CheckDegradationPoints13, Me.Label劣化点数, Me.Label劣化計算, Me.Label劣化計算値, Me.DeteriorationAtLeast10Check3, Me.CheckDegradation10OrAbove1, Me.CheckDegradation10OrAbove2, Me.CheckDegradation10OrAbove4, Me.CheckDegradation10OrAbove5, Me.CheckDegradation10OrAbove6, Me.CheckDegradation10OrAbove7, Me.CheckDegradation10OrAbove8, Me.CheckDegradation10OrAbove9, Me.CheckDegradation10OrAbove10, Me.CheckDegradation10OrAbove11, Me.CheckDegradation10OrAbove12, Me.CheckDegradation10OrAbove13, Me.LabelDegradationOrAboveTotal, Me.DeteriorationUnder10Check3, Me.CheckDegradation10Under1, Me.CheckDegradation10Under2, Me.CheckDegradation10Under4, Me.CheckDegradation10Under5, Me.CheckDegradation10Under6, Me.CheckDegradation10Under7, Me.CheckDegradation10Under8, Me.CheckDegradation10Under9, Me.LabelDegradationUnderTotal, Me.DeteriorationBelow10Check13, Me.DeteriorationBelow10Check12, Me.DeteriorationBelow10Check11, Me.DeteriorationBelow10Check10})
+        Me.Panel2.Location = New System.Drawing.Point(6, 417)
+        Me.Panel2.Size = New System.Drawing.Size(701, 190)
         Me.Panel2.Name = "Panel2"
         Me.DeteriorationOver10YearsRadio.Location = New System.Drawing.Point(6, 6)
         Me.DeteriorationOver10YearsRadio.AutoSize = True
@@ -8573,7 +8573,7 @@ Partial Class maincad
         Me.ToolStripSeparator42.Name = "ToolStripSeparator42"
         Me.壁入替ToolStripMenuItem.Name = "壁入替ToolStripMenuItem"
         Me.壁入替ToolStripMenuItem.Text = "壁入替"
-        Me.表示２ToolStripMenuItem.DropDownItems.AddRange(New System.Windows.Forms.ToolStripItem() {Me.入力内容一覧ToolStripMenuItem, Me.ToolStripSeparator41, Me.金物平面表示ToolStripMenuItem, Me.金物Ｎ値平面表示ToolStripMenuItem, Me.金物い平面表示無ToolStripMenuItem, Me.金物数量一覧ToolStripMenuItem, Me.ToolStripSeparator32, Me.壁仕様接合ToolStripMenuItem, Me.壁仕様ToolStripMenuItem, Me.壁基準ToolStripMenuItem, Me.壁算定ToolStripMenuItem, Me.壁倍率ToolStripMenuItem, Me.接合部仕様ToolStripMenuItem, Me.ToolStripSeparator36, Me.Ｌ１１階中柱２階出隅柱ToolStripMenuItem, Me.Ta壁端柱ToolStripMenuItem, Me.columnMetalFittingCorrection1FloorToolStripMenuItem, Me.frameAndListToolStripMenuItem, Me.redFrameErrorToolStripMenuItem, Me.ToolStripSeparator28, Me.階高変更低減ToolStripMenuItem, Me.階高低減内容クリアToolStripMenuItem, Me.階高変更低減一覧ToolStripMenuItem, Me.ToolStripSeparator15, Me.筋かい内法補正ToolStripMenuItem, Me.面材高補正ToolStripMenuItem, Me.ToolStripSeparator39, Me.床剛性一覧表ToolStripMenuItem, Me.床剛性範囲下地塗ToolStripMenuItem, Me.壁仕様精密窓掃出ToolStripMenuItem, Me.ToolStripSeparator40, Me.ChangeStories30MenuItem, Me.ChangeStories31MenuItem, Me.ChangeStories32MenuItem, Me.回避措置ToolStripMenuItem, Me.ToolStripSeparator1, Me.ToolStripSeparator2, Me.ToolStripSeparator3, Me.ToolStripSeparator4, Me.ToolStripSeparator5})
+        Me.表示２ToolStripMenuItem.DropDownItems.AddRange(New System.Windows.Forms.ToolStripItem() {Me.入力内容一覧ToolStripMenuItem, Me.ToolStripSeparator41, Me.金物平面表示ToolStripMenuItem, Me.金物Ｎ値平面表示ToolStripMenuItem, Me.金物い平面表示無ToolStripMenuItem, Me.金物数量一覧ToolStripMenuItem, Me.ToolStripSeparator32, Me.壁仕様接合ToolStripMenuItem, Me.壁仕様ToolStripMenuItem, Me.壁基準ToolStripMenuItem, Me.壁算定ToolStripMenuItem, Me.壁倍率ToolStripMenuItem, Me.接合部仕様ToolStripMenuItem, Me.ToolStripSeparator36, Me.Ｌ１１階中柱２階出隅柱ToolStripMenuItem, Me.Ta壁端柱ToolStripMenuItem, Me.columnMetalFittingCorrection1FloorToolStripMenuItem, Me.frameAndListToolStripMenuItem, Me.redFrameErrorToolStripMenuItem, Me.ToolStripSeparator28, Me.階高変更低減ToolStripMenuItem, Me.階高低減内容クリアToolStripMenuItem, Me.階高変更低減一覧ToolStripMenuItem, Me.ToolStripSeparator15, Me.筋かい内法補正ToolStripMenuItem, Me.面材高補正ToolStripMenuItem, Me.ToolStripSeparator39, Me.壁仕様精密窓掃出ToolStripMenuItem, Me.ToolStripSeparator40, Me.ChangeStories30MenuItem, Me.ChangeStories31MenuItem, Me.ChangeStories32MenuItem, Me.回避措置ToolStripMenuItem, Me.ToolStripSeparator1, Me.ToolStripSeparator2, Me.ToolStripSeparator3, Me.ToolStripSeparator4, Me.ToolStripSeparator5})
         Me.表示２ToolStripMenuItem.Name = "表示２ToolStripMenuItem"
         Me.表示２ToolStripMenuItem.Text = "表示２"
         Me.通芯表示ToolStripMenuItem.DropDownItems.AddRange(New System.Windows.Forms.ToolStripItem() {Me.環境設定内容ToolStripMenuItem, Me.任意軸名ToolStripMenuItem, Me.デフォルトToolStripMenuItem})
@@ -8873,7 +8873,7 @@ Partial Class maincad
         Me.Panel接合２階.Location = New System.Drawing.Point(132, 18)
         Me.Panel接合２階.Size = New System.Drawing.Size(120, 40)
         Me.Panel接合２階.Name = "Panel接合２階"
-        Me.Panel接合１階.Controls.AddRange(New System.Windows.Forms.Control() {Me.Radio接合精密３階4, Me.Radio接合精密３階3, Me.Radio接合精密３階2, Me.Radio接合精密３階1, Me.JointPrecision3FLabel, Me.JointPrecision2FRadio4, Me.JointPrecision2FRadio3, Me.JointPrecision2FRadio2, Me.JointPrecision2FRadio1, Me.JointPrecision2FLabel, Me.JointPrecision1FRadio4, Me.JointPrecision1FRadio3, Me.JointPrecision1FRadio2, Me.JointPrecision1FRadio1, Me.JointPrecision1FLabel, Me.Button床面積内訳転写, Me.Label230, Me.Label43, Me.Label42, Me.Label231, Me.DeteriorationPointsCheck3, Me.CheckDegradationPoints1, Me.CheckDegradationPoints2, Me.CheckDegradationPoints4, Me.CheckDegradationPoints5, Me.CheckDegradationPoints6, Me.CheckDegradationPoints7, Me.CheckDegradationPoints8, Me.CheckDegradationPoints9, Me.CheckDegradationPoints10, Me.CheckDegradationPoints11, Me.CheckDegradationPoints12, Me.CheckDegradationPoints13, Me.Label劣化点数, Me.Label劣化計算, Me.Label劣化計算値, Me.DeteriorationAtLeast10Check3, Me.CheckDegradation10OrAbove1, Me.CheckDegradation10OrAbove2, Me.CheckDegradation10OrAbove4, Me.CheckDegradation10OrAbove5, Me.CheckDegradation10OrAbove6, Me.CheckDegradation10OrAbove7, Me.CheckDegradation10OrAbove8, Me.CheckDegradation10OrAbove9, Me.CheckDegradation10OrAbove10, Me.CheckDegradation10OrAbove11, Me.CheckDegradation10OrAbove12, Me.CheckDegradation10OrAbove13, Me.LabelDegradationOrAboveTotal, Me.DeteriorationUnder10Check3, Me.CheckDegradation10Under1, Me.CheckDegradation10Under2, Me.CheckDegradation10Under4, Me.CheckDegradation10Under5, Me.CheckDegradation10Under6, Me.CheckDegradation10Under7, Me.CheckDegradation10Under8, Me.CheckDegradation10Under9, Me.LabelDegradationUnderTotal, Me.Label評点X, Me.Label評点Y, Me.Label評点表Y, Me.Label評点表X, Me.Label精密調整係数, Me.Label232})
+        Me.Panel接合１階.Controls.AddRange(New System.Windows.Forms.Control() {Me.Radio接合精密３階4, Me.Radio接合精密３階3, Me.Radio接合精密３階2, Me.Radio接合精密３階1, Me.JointPrecision3FLabel, Me.JointPrecision2FRadio4, Me.JointPrecision2FRadio3, Me.JointPrecision2FRadio2, Me.JointPrecision2FRadio1, Me.JointPrecision2FLabel, Me.JointPrecision1FRadio4, Me.JointPrecision1FRadio3, Me.JointPrecision1FRadio2, Me.JointPrecision1FRadio1, Me.JointPrecision1FLabel, Me.Button床面積内訳転写, Me.Label230, Me.Label43, Me.Label42, Me.Label231, Me.Label評点X, Me.Label評点Y, Me.Label評点表Y, Me.Label評点表X, Me.Label精密調整係数, Me.Label232})
         Me.Panel接合１階.Location = New System.Drawing.Point(6, 64)
         Me.Panel接合１階.Size = New System.Drawing.Size(701, 187)
         Me.Panel接合１階.Name = "Panel接合１階"
@@ -14358,7 +14358,7 @@ Partial Class maincad
         Me.Text積雪割増.Location = New System.Drawing.Point(87, 18)
         Me.Text積雪割増.Size = New System.Drawing.Size(70, 19)
         Me.Text積雪割増.Name = "Text積雪割増"
-        Me.Panel積雪割増.Controls.AddRange(New System.Windows.Forms.Control() {Me.Label300, Me.Text積割増計5, Me.Text積割増計4, Me.Text積割増計3, Me.Text積割増計2, Me.Text積割増計1, Me.Label299, Me.Label298, Me.Label297, Me.Label296, Me.Label295, Me.Label294, Me.Button積雪割増3, Me.Button積雪割増2, Me.Label301, Me.DeteriorationBelow10Check13, Me.DeteriorationBelow10Check12, Me.DeteriorationBelow10Check11, Me.DeteriorationBelow10Check10, Me.サブパネルButton, Me.WallSpecNewClearButton})
+        Me.Panel積雪割増.Controls.AddRange(New System.Windows.Forms.Control() {Me.Label300, Me.Text積割増計5, Me.Text積割増計4, Me.Text積割増計3, Me.Text積割増計2, Me.Text積割増計1, Me.Label299, Me.Label298, Me.Label297, Me.Label296, Me.Label295, Me.Label294, Me.Button積雪割増3, Me.Button積雪割増2, Me.Label301, Me.サブパネルButton, Me.WallSpecNewClearButton})
         Me.Panel積雪割増.Location = New System.Drawing.Point(75, 80)
         Me.Panel積雪割増.Size = New System.Drawing.Size(699, 66)
         Me.Panel積雪割増.Name = "Panel積雪割増"
@@ -14426,22 +14426,22 @@ Partial Class maincad
         Me.ToolStripSeparator25.Name = "ToolStripSeparator25"
         Me.環境設定削除ToolStripMenuItem.Name = "環境設定削除ToolStripMenuItem"
         Me.環境設定削除ToolStripMenuItem.Text = "環境設定削除"
-        Me.DeteriorationBelow10Check13.Location = New System.Drawing.Point(660, 6)
+        Me.DeteriorationBelow10Check13.Location = New System.Drawing.Point(293, 167)
         Me.DeteriorationBelow10Check13.AutoSize = True
         Me.DeteriorationBelow10Check13.Size = New System.Drawing.Size(27, 16)
         Me.DeteriorationBelow10Check13.Name = "DeteriorationBelow10Check13"
         Me.DeteriorationBelow10Check13.Text = "2"
-        Me.DeteriorationBelow10Check12.Location = New System.Drawing.Point(6, 35)
+        Me.DeteriorationBelow10Check12.Location = New System.Drawing.Point(260, 167)
         Me.DeteriorationBelow10Check12.AutoSize = True
         Me.DeteriorationBelow10Check12.Size = New System.Drawing.Size(27, 16)
         Me.DeteriorationBelow10Check12.Name = "DeteriorationBelow10Check12"
         Me.DeteriorationBelow10Check12.Text = "2"
-        Me.DeteriorationBelow10Check11.Location = New System.Drawing.Point(39, 35)
+        Me.DeteriorationBelow10Check11.Location = New System.Drawing.Point(227, 167)
         Me.DeteriorationBelow10Check11.AutoSize = True
         Me.DeteriorationBelow10Check11.Size = New System.Drawing.Size(27, 16)
         Me.DeteriorationBelow10Check11.Name = "DeteriorationBelow10Check11"
         Me.DeteriorationBelow10Check11.Text = "1"
-        Me.DeteriorationBelow10Check10.Location = New System.Drawing.Point(72, 35)
+        Me.DeteriorationBelow10Check10.Location = New System.Drawing.Point(194, 167)
         Me.DeteriorationBelow10Check10.AutoSize = True
         Me.DeteriorationBelow10Check10.Size = New System.Drawing.Size(27, 16)
         Me.DeteriorationBelow10Check10.Name = "DeteriorationBelow10Check10"
