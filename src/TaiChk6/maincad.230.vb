@@ -71,7 +71,8 @@ Partial Public Class maincad
     ''' along X, 2 or 4 along Y) as CalculateWallLoads enters type 201: strength times length in
     ''' column 20, reduced by the smaller of the joint and deterioration factors, added to the running
     ''' sums and centres that the later collectors carry on. Then sums the torsional terms about the
-    ''' centres, in square metres, for the eccentricity.
+    ''' centres, in square metres, for the eccentricity, keeping each wall's term in column 25
+    ''' (column 28 for the precise strength) for the results lists.
     ''' </summary>
     Private Sub CollectBearingWalls()
         Dim i, f, r As Integer
@@ -176,16 +177,16 @@ Partial Public Class maincad
             For r = 1 To SharedState.KabeMaisuDataX(f)
                 t = Choose(f, SharedState.KabeSyuturyokuData1X, SharedState.KabeSyuturyokuData2X, SharedState.KabeSyuturyokuData3X)
                 d = (Val(t(r, 0)) - SharedState.GosinYK(f)) / 1000
-                SharedState.SumKabeNejiriXK(f) += Val(t(r, 20)) * d * d
+                t(r, 25) = Val(t(r, 20)) * d * d : SharedState.SumKabeNejiriXK(f) += t(r, 25)
                 d = (Val(t(r, 0)) - Val(SharedState.GosinY(f))) / 1000
-                SharedState.SumKabeNejiriX(f) += Val(t(r, 21)) * d * d
+                t(r, 28) = Val(t(r, 21)) * d * d : SharedState.SumKabeNejiriX(f) += t(r, 28)
             Next r
             For r = 1 To SharedState.KabeMaisuDataY(f)
                 t = Choose(f, SharedState.KabeSyuturyokuData1Y, SharedState.KabeSyuturyokuData2Y, SharedState.KabeSyuturyokuData3Y)
                 d = (Val(t(r, 0)) - SharedState.GosinXK(f)) / 1000
-                SharedState.SumKabeNejiriYK(f) += Val(t(r, 20)) * d * d
+                t(r, 25) = Val(t(r, 20)) * d * d : SharedState.SumKabeNejiriYK(f) += t(r, 25)
                 d = (Val(t(r, 0)) - Val(SharedState.GosinX(f))) / 1000
-                SharedState.SumKabeNejiriY(f) += Val(t(r, 21)) * d * d
+                t(r, 28) = Val(t(r, 21)) * d * d : SharedState.SumKabeNejiriY(f) += t(r, 28)
             Next r
         Next f
     End Sub

@@ -160,6 +160,8 @@ Public Class DiagnosisTests
             ' 2 walls x 3.64 m x 1.5 x joint factor 0.7 = 7.64 along X; 2 x 2.73 x 1.5 x 0.7 = 5.72 along Y.
             Assert.Contains(Rows(kk.ListView8), Function(r) r.StartsWith("|7.64|"))
             Assert.Contains(Rows(kk.ListView9), Function(r) r.StartsWith("|5.72|"))
+            ' Each X wall's torsion term, 3.82 x 2.729 m squared about the centre 2729 (the sum 56.94 is taTGX).
+            Assert.Contains(Rows(kk.ListView1), Function(r) r.EndsWith("|3.82|28.45"))
             Assert.Equal("0.56", main.Label評点表X.Text)
             Assert.Equal(Drawing.Color.Red, main.Label評点表X.ForeColor)
         Finally
@@ -178,7 +180,7 @@ Public Class DiagnosisTests
         Try
             kk.Radio１階.Checked = True
             Assert.Equal(2, kk.ListView1.Items.Count)
-            Assert.Contains(Rows(kk.ListView1), Function(r) r.EndsWith("|3.64|3.82|"))
+            Assert.Contains(Rows(kk.ListView1), Function(r) r.EndsWith("|3.64|3.82|0.00"))
         Finally
             kk.Close()
             Application.DoEvents()
