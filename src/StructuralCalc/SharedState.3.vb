@@ -95,7 +95,7 @@ Partial Module SharedState
         For i = 0 To 3
             HituyoTairyoku(i) = 0
             HituyoTAK(i) = 0
-            JusinX(i) = 0 : JusinY(i) = 0 : KyoyoHensinKyoriXK(i) = 0 : KyoyoHensinKyoriYK(i) = 0
+            JusinX(i) = 0 : JusinY(i) = 0 : KyoyoHensinKyoriXK(i) = 0 : KyoyoHensinKyoriYK(i) = 0 : KyoyoHensinKyoriX(i) = 0 : KyoyoHensinKyoriY(i) = 0
         Next i
 
         TaikenbanChk = False
