@@ -417,8 +417,8 @@ EnableMenus:
             SaveFileDialog1.FileName = ""
         Else
             ' Unlike the checked version, this trims SharedState.FileName itself, so the cut name
-            ' persists after the dialog.
-            SharedState.FileName = Strings.Left(SharedState.FileName, InStr(SharedState.FileName, mojiretu_kugiri()) - 1)
+            ' persists after the dialog, and a second Save As finds nothing left to cut.
+            If InStr(SharedState.FileName, mojiretu_kugiri()) > 0 Then SharedState.FileName = Strings.Left(SharedState.FileName, InStr(SharedState.FileName, mojiretu_kugiri()) - 1)
             SaveFileDialog1.FileName = SharedState.FileName
         End If
         myResponse = SaveFileDialog1.ShowDialog

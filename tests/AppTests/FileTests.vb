@@ -155,6 +155,23 @@ Public Class FileTests
         Assert.Equal(first, SharedState.KOJIFOLDA(1))
     End Sub
 
+    ' After opening a building, 名前を付けて保存 twice in a row writes both files (the first one
+    ' cuts the file name at its extension, so the second finds none to cut).
+    <Fact>
+    Public Sub SaveAsTwiceAfterOpeningWritesBothFiles()
+        Dim m = MainWindow()
+        Dim path = SaveDrawing(m)
+        Run("NewFileClick", m.ToolStrip新規作成, EventArgs.Empty)
+        AnswerFileDialog(m.OpenFileDialog1, path)
+        Click(m.ToolStrip開く)
+        For Each copyName As String In {"one.ltc", "two.ltc"}
+            Dim copy = TempFile(copyName)
+            AnswerFileDialog(m.SaveFileDialog1, copy)
+            Click(m.名前を付けて保存ToolStripMenuItem)
+            Assert.True(IO.File.Exists(copy))
+        Next
+    End Sub
+
     ' The first entry of the 読込履歴 list opens the last saved building.
     <Fact>
     Public Sub HistoryEntryOpensTheBuilding()
