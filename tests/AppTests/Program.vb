@@ -20,6 +20,8 @@ Public Module Program
             _main.Show()
             Application.DoEvents()
         End If
+        ' No editor is left open between tests, so the timer that tracks its edits is off.
+        _main.Timer1.Enabled = False
         Return _main
     End Function
 

@@ -148,6 +148,7 @@ Public Class SettingsDxfPrintTests
         ' The list is read back from the room list file, and shows while floors are drawn.
         Assert.Contains(name, main.List室名一覧.Items.Cast(Of Object).Select(Function(o) CStr(o)))
         Raise(main, "UpdateFormForMode", main.ToolStrip１階)
+        main.RadioButton壁入力.Checked = True
         main.RadioButton床入力.Checked = True
         Application.DoEvents()
         Assert.True(main.List室名一覧.Visible)
