@@ -437,7 +437,7 @@ Partial Class AttributeEditForm
         Me.Group壁番号.Controls.Add(Me.Check壁番号)
         Me.Group壁番号.Location = New System.Drawing.Point(88, 6)
         Me.Group壁番号.Name = "Group壁番号"
-        Me.Group壁番号.Size = New System.Drawing.Size(117, 266)
+        Me.Group壁番号.Size = New System.Drawing.Size(124, 206)
         Me.Group壁番号.Text = "壁番号"
         Me.Group壁番号.Visible = False
         '
@@ -445,325 +445,325 @@ Partial Class AttributeEditForm
         '
         Me.Radio壁複仕様20.Location = New System.Drawing.Point(6, 16)
         Me.Radio壁複仕様20.Name = "Radio壁複仕様20"
-        Me.Radio壁複仕様20.Size = New System.Drawing.Size(30, 16)
+        Me.Radio壁複仕様20.Size = New System.Drawing.Size(28, 16)
         Me.Radio壁複仕様20.Text = "20"
         Me.Radio壁複仕様20.Tag = 20
         '
         'Radio壁複仕様19
         '
-        Me.Radio壁複仕様19.Location = New System.Drawing.Point(39, 16)
+        Me.Radio壁複仕様19.Location = New System.Drawing.Point(34, 16)
         Me.Radio壁複仕様19.Name = "Radio壁複仕様19"
-        Me.Radio壁複仕様19.Size = New System.Drawing.Size(30, 16)
+        Me.Radio壁複仕様19.Size = New System.Drawing.Size(28, 16)
         Me.Radio壁複仕様19.Text = "19"
         Me.Radio壁複仕様19.Tag = 19
         '
         'Radio壁複仕様18
         '
-        Me.Radio壁複仕様18.Location = New System.Drawing.Point(72, 16)
+        Me.Radio壁複仕様18.Location = New System.Drawing.Point(62, 16)
         Me.Radio壁複仕様18.Name = "Radio壁複仕様18"
-        Me.Radio壁複仕様18.Size = New System.Drawing.Size(30, 16)
+        Me.Radio壁複仕様18.Size = New System.Drawing.Size(28, 16)
         Me.Radio壁複仕様18.Text = "18"
         Me.Radio壁複仕様18.Tag = 18
         '
         'Radio壁複仕様17
         '
-        Me.Radio壁複仕様17.Location = New System.Drawing.Point(6, 35)
+        Me.Radio壁複仕様17.Location = New System.Drawing.Point(90, 16)
         Me.Radio壁複仕様17.Name = "Radio壁複仕様17"
-        Me.Radio壁複仕様17.Size = New System.Drawing.Size(30, 16)
+        Me.Radio壁複仕様17.Size = New System.Drawing.Size(28, 16)
         Me.Radio壁複仕様17.Text = "17"
         Me.Radio壁複仕様17.Tag = 17
         '
         'Radio壁複仕様16
         '
-        Me.Radio壁複仕様16.Location = New System.Drawing.Point(39, 35)
+        Me.Radio壁複仕様16.Location = New System.Drawing.Point(6, 33)
         Me.Radio壁複仕様16.Name = "Radio壁複仕様16"
-        Me.Radio壁複仕様16.Size = New System.Drawing.Size(30, 16)
+        Me.Radio壁複仕様16.Size = New System.Drawing.Size(28, 16)
         Me.Radio壁複仕様16.Text = "16"
         Me.Radio壁複仕様16.Tag = 16
         '
         'Radio壁複仕様15
         '
-        Me.Radio壁複仕様15.Location = New System.Drawing.Point(72, 35)
+        Me.Radio壁複仕様15.Location = New System.Drawing.Point(34, 33)
         Me.Radio壁複仕様15.Name = "Radio壁複仕様15"
-        Me.Radio壁複仕様15.Size = New System.Drawing.Size(30, 16)
+        Me.Radio壁複仕様15.Size = New System.Drawing.Size(28, 16)
         Me.Radio壁複仕様15.Text = "15"
         Me.Radio壁複仕様15.Tag = 15
         '
         'Radio壁複仕様14
         '
-        Me.Radio壁複仕様14.Location = New System.Drawing.Point(6, 54)
+        Me.Radio壁複仕様14.Location = New System.Drawing.Point(62, 33)
         Me.Radio壁複仕様14.Name = "Radio壁複仕様14"
-        Me.Radio壁複仕様14.Size = New System.Drawing.Size(30, 16)
+        Me.Radio壁複仕様14.Size = New System.Drawing.Size(28, 16)
         Me.Radio壁複仕様14.Text = "14"
         Me.Radio壁複仕様14.Tag = 14
         '
         'Radio壁複仕様13
         '
-        Me.Radio壁複仕様13.Location = New System.Drawing.Point(39, 54)
+        Me.Radio壁複仕様13.Location = New System.Drawing.Point(90, 33)
         Me.Radio壁複仕様13.Name = "Radio壁複仕様13"
-        Me.Radio壁複仕様13.Size = New System.Drawing.Size(30, 16)
+        Me.Radio壁複仕様13.Size = New System.Drawing.Size(28, 16)
         Me.Radio壁複仕様13.Text = "13"
         Me.Radio壁複仕様13.Tag = 13
         '
         'Radio壁複仕様12
         '
-        Me.Radio壁複仕様12.Location = New System.Drawing.Point(72, 54)
+        Me.Radio壁複仕様12.Location = New System.Drawing.Point(6, 50)
         Me.Radio壁複仕様12.Name = "Radio壁複仕様12"
-        Me.Radio壁複仕様12.Size = New System.Drawing.Size(30, 16)
+        Me.Radio壁複仕様12.Size = New System.Drawing.Size(28, 16)
         Me.Radio壁複仕様12.Text = "12"
         Me.Radio壁複仕様12.Tag = 12
         '
         'Radio壁複仕様11
         '
-        Me.Radio壁複仕様11.Location = New System.Drawing.Point(6, 73)
+        Me.Radio壁複仕様11.Location = New System.Drawing.Point(34, 50)
         Me.Radio壁複仕様11.Name = "Radio壁複仕様11"
-        Me.Radio壁複仕様11.Size = New System.Drawing.Size(30, 16)
+        Me.Radio壁複仕様11.Size = New System.Drawing.Size(28, 16)
         Me.Radio壁複仕様11.Text = "11"
         Me.Radio壁複仕様11.Tag = 11
         '
         'Radio壁複仕様10
         '
-        Me.Radio壁複仕様10.Location = New System.Drawing.Point(39, 73)
+        Me.Radio壁複仕様10.Location = New System.Drawing.Point(62, 50)
         Me.Radio壁複仕様10.Name = "Radio壁複仕様10"
-        Me.Radio壁複仕様10.Size = New System.Drawing.Size(30, 16)
+        Me.Radio壁複仕様10.Size = New System.Drawing.Size(28, 16)
         Me.Radio壁複仕様10.Text = "10"
         Me.Radio壁複仕様10.Tag = 10
         '
         'Radio壁複仕様09
         '
-        Me.Radio壁複仕様09.Location = New System.Drawing.Point(72, 73)
+        Me.Radio壁複仕様09.Location = New System.Drawing.Point(90, 50)
         Me.Radio壁複仕様09.Name = "Radio壁複仕様09"
-        Me.Radio壁複仕様09.Size = New System.Drawing.Size(30, 16)
+        Me.Radio壁複仕様09.Size = New System.Drawing.Size(28, 16)
         Me.Radio壁複仕様09.Text = "09"
         Me.Radio壁複仕様09.Tag = 9
         '
         'Radio壁複仕様08
         '
-        Me.Radio壁複仕様08.Location = New System.Drawing.Point(6, 92)
+        Me.Radio壁複仕様08.Location = New System.Drawing.Point(6, 67)
         Me.Radio壁複仕様08.Name = "Radio壁複仕様08"
-        Me.Radio壁複仕様08.Size = New System.Drawing.Size(30, 16)
+        Me.Radio壁複仕様08.Size = New System.Drawing.Size(28, 16)
         Me.Radio壁複仕様08.Text = "08"
         Me.Radio壁複仕様08.Tag = 8
         '
         'Radio壁複仕様07
         '
-        Me.Radio壁複仕様07.Location = New System.Drawing.Point(39, 92)
+        Me.Radio壁複仕様07.Location = New System.Drawing.Point(34, 67)
         Me.Radio壁複仕様07.Name = "Radio壁複仕様07"
-        Me.Radio壁複仕様07.Size = New System.Drawing.Size(30, 16)
+        Me.Radio壁複仕様07.Size = New System.Drawing.Size(28, 16)
         Me.Radio壁複仕様07.Text = "07"
         Me.Radio壁複仕様07.Tag = 7
         '
         'Radio壁複仕様06
         '
-        Me.Radio壁複仕様06.Location = New System.Drawing.Point(72, 92)
+        Me.Radio壁複仕様06.Location = New System.Drawing.Point(62, 67)
         Me.Radio壁複仕様06.Name = "Radio壁複仕様06"
-        Me.Radio壁複仕様06.Size = New System.Drawing.Size(30, 16)
+        Me.Radio壁複仕様06.Size = New System.Drawing.Size(28, 16)
         Me.Radio壁複仕様06.Text = "06"
         Me.Radio壁複仕様06.Tag = 6
         '
         'Radio壁複仕様05
         '
-        Me.Radio壁複仕様05.Location = New System.Drawing.Point(6, 111)
+        Me.Radio壁複仕様05.Location = New System.Drawing.Point(90, 67)
         Me.Radio壁複仕様05.Name = "Radio壁複仕様05"
-        Me.Radio壁複仕様05.Size = New System.Drawing.Size(30, 16)
+        Me.Radio壁複仕様05.Size = New System.Drawing.Size(28, 16)
         Me.Radio壁複仕様05.Text = "05"
         Me.Radio壁複仕様05.Tag = 5
         '
         'Radio壁複仕様04
         '
-        Me.Radio壁複仕様04.Location = New System.Drawing.Point(39, 111)
+        Me.Radio壁複仕様04.Location = New System.Drawing.Point(6, 84)
         Me.Radio壁複仕様04.Name = "Radio壁複仕様04"
-        Me.Radio壁複仕様04.Size = New System.Drawing.Size(30, 16)
+        Me.Radio壁複仕様04.Size = New System.Drawing.Size(28, 16)
         Me.Radio壁複仕様04.Text = "04"
         Me.Radio壁複仕様04.Tag = 4
         '
         'Radio壁複仕様03
         '
-        Me.Radio壁複仕様03.Location = New System.Drawing.Point(72, 111)
+        Me.Radio壁複仕様03.Location = New System.Drawing.Point(34, 84)
         Me.Radio壁複仕様03.Name = "Radio壁複仕様03"
-        Me.Radio壁複仕様03.Size = New System.Drawing.Size(30, 16)
+        Me.Radio壁複仕様03.Size = New System.Drawing.Size(28, 16)
         Me.Radio壁複仕様03.Text = "03"
         Me.Radio壁複仕様03.Tag = 3
         '
         'Radio壁複仕様02
         '
-        Me.Radio壁複仕様02.Location = New System.Drawing.Point(6, 130)
+        Me.Radio壁複仕様02.Location = New System.Drawing.Point(62, 84)
         Me.Radio壁複仕様02.Name = "Radio壁複仕様02"
-        Me.Radio壁複仕様02.Size = New System.Drawing.Size(30, 16)
+        Me.Radio壁複仕様02.Size = New System.Drawing.Size(28, 16)
         Me.Radio壁複仕様02.Text = "02"
         Me.Radio壁複仕様02.Tag = 2
         '
         'Radio壁複仕様01
         '
-        Me.Radio壁複仕様01.Location = New System.Drawing.Point(39, 130)
+        Me.Radio壁複仕様01.Location = New System.Drawing.Point(90, 84)
         Me.Radio壁複仕様01.Name = "Radio壁複仕様01"
-        Me.Radio壁複仕様01.Size = New System.Drawing.Size(30, 16)
+        Me.Radio壁複仕様01.Size = New System.Drawing.Size(28, 16)
         Me.Radio壁複仕様01.Text = "01"
         Me.Radio壁複仕様01.Tag = 1
         '
         'Radio壁複仕様T
         '
-        Me.Radio壁複仕様T.Location = New System.Drawing.Point(72, 130)
+        Me.Radio壁複仕様T.Location = New System.Drawing.Point(6, 101)
         Me.Radio壁複仕様T.Name = "Radio壁複仕様T"
-        Me.Radio壁複仕様T.Size = New System.Drawing.Size(24, 16)
+        Me.Radio壁複仕様T.Size = New System.Drawing.Size(28, 16)
         Me.Radio壁複仕様T.Text = "T"
         Me.Radio壁複仕様T.Tag = 40
         '
         'Radio壁複仕様S
         '
-        Me.Radio壁複仕様S.Location = New System.Drawing.Point(6, 149)
+        Me.Radio壁複仕様S.Location = New System.Drawing.Point(34, 101)
         Me.Radio壁複仕様S.Name = "Radio壁複仕様S"
-        Me.Radio壁複仕様S.Size = New System.Drawing.Size(24, 16)
+        Me.Radio壁複仕様S.Size = New System.Drawing.Size(28, 16)
         Me.Radio壁複仕様S.Text = "S"
         Me.Radio壁複仕様S.Tag = 39
         '
         'Radio壁複仕様R
         '
-        Me.Radio壁複仕様R.Location = New System.Drawing.Point(33, 149)
+        Me.Radio壁複仕様R.Location = New System.Drawing.Point(62, 101)
         Me.Radio壁複仕様R.Name = "Radio壁複仕様R"
-        Me.Radio壁複仕様R.Size = New System.Drawing.Size(24, 16)
+        Me.Radio壁複仕様R.Size = New System.Drawing.Size(28, 16)
         Me.Radio壁複仕様R.Text = "R"
         Me.Radio壁複仕様R.Tag = 38
         '
         'Radio壁複仕様Q
         '
-        Me.Radio壁複仕様Q.Location = New System.Drawing.Point(60, 149)
+        Me.Radio壁複仕様Q.Location = New System.Drawing.Point(90, 101)
         Me.Radio壁複仕様Q.Name = "Radio壁複仕様Q"
-        Me.Radio壁複仕様Q.Size = New System.Drawing.Size(24, 16)
+        Me.Radio壁複仕様Q.Size = New System.Drawing.Size(28, 16)
         Me.Radio壁複仕様Q.Text = "Q"
         Me.Radio壁複仕様Q.Tag = 37
         '
         'Radio壁複仕様P
         '
-        Me.Radio壁複仕様P.Location = New System.Drawing.Point(87, 149)
+        Me.Radio壁複仕様P.Location = New System.Drawing.Point(6, 118)
         Me.Radio壁複仕様P.Name = "Radio壁複仕様P"
-        Me.Radio壁複仕様P.Size = New System.Drawing.Size(24, 16)
+        Me.Radio壁複仕様P.Size = New System.Drawing.Size(28, 16)
         Me.Radio壁複仕様P.Text = "P"
         Me.Radio壁複仕様P.Tag = 36
         '
         'Radio壁複仕様O
         '
-        Me.Radio壁複仕様O.Location = New System.Drawing.Point(6, 168)
+        Me.Radio壁複仕様O.Location = New System.Drawing.Point(34, 118)
         Me.Radio壁複仕様O.Name = "Radio壁複仕様O"
-        Me.Radio壁複仕様O.Size = New System.Drawing.Size(24, 16)
+        Me.Radio壁複仕様O.Size = New System.Drawing.Size(28, 16)
         Me.Radio壁複仕様O.Text = "O"
         Me.Radio壁複仕様O.Tag = 35
         '
         'Radio壁複仕様N
         '
-        Me.Radio壁複仕様N.Location = New System.Drawing.Point(33, 168)
+        Me.Radio壁複仕様N.Location = New System.Drawing.Point(62, 118)
         Me.Radio壁複仕様N.Name = "Radio壁複仕様N"
-        Me.Radio壁複仕様N.Size = New System.Drawing.Size(24, 16)
+        Me.Radio壁複仕様N.Size = New System.Drawing.Size(28, 16)
         Me.Radio壁複仕様N.Text = "N"
         Me.Radio壁複仕様N.Tag = 34
         '
         'Radio壁複仕様M
         '
-        Me.Radio壁複仕様M.Location = New System.Drawing.Point(60, 168)
+        Me.Radio壁複仕様M.Location = New System.Drawing.Point(90, 118)
         Me.Radio壁複仕様M.Name = "Radio壁複仕様M"
-        Me.Radio壁複仕様M.Size = New System.Drawing.Size(24, 16)
+        Me.Radio壁複仕様M.Size = New System.Drawing.Size(28, 16)
         Me.Radio壁複仕様M.Text = "M"
         Me.Radio壁複仕様M.Tag = 33
         '
         'Radio壁複仕様L
         '
-        Me.Radio壁複仕様L.Location = New System.Drawing.Point(87, 168)
+        Me.Radio壁複仕様L.Location = New System.Drawing.Point(6, 135)
         Me.Radio壁複仕様L.Name = "Radio壁複仕様L"
-        Me.Radio壁複仕様L.Size = New System.Drawing.Size(24, 16)
+        Me.Radio壁複仕様L.Size = New System.Drawing.Size(28, 16)
         Me.Radio壁複仕様L.Text = "L"
         Me.Radio壁複仕様L.Tag = 32
         '
         'Radio壁複仕様K
         '
-        Me.Radio壁複仕様K.Location = New System.Drawing.Point(6, 187)
+        Me.Radio壁複仕様K.Location = New System.Drawing.Point(34, 135)
         Me.Radio壁複仕様K.Name = "Radio壁複仕様K"
-        Me.Radio壁複仕様K.Size = New System.Drawing.Size(24, 16)
+        Me.Radio壁複仕様K.Size = New System.Drawing.Size(28, 16)
         Me.Radio壁複仕様K.Text = "K"
         Me.Radio壁複仕様K.Tag = 31
         '
         'Radio壁複仕様J
         '
-        Me.Radio壁複仕様J.Location = New System.Drawing.Point(33, 187)
+        Me.Radio壁複仕様J.Location = New System.Drawing.Point(62, 135)
         Me.Radio壁複仕様J.Name = "Radio壁複仕様J"
-        Me.Radio壁複仕様J.Size = New System.Drawing.Size(24, 16)
+        Me.Radio壁複仕様J.Size = New System.Drawing.Size(28, 16)
         Me.Radio壁複仕様J.Text = "J"
         Me.Radio壁複仕様J.Tag = 30
         '
         'Radio壁複仕様I
         '
-        Me.Radio壁複仕様I.Location = New System.Drawing.Point(60, 187)
+        Me.Radio壁複仕様I.Location = New System.Drawing.Point(90, 135)
         Me.Radio壁複仕様I.Name = "Radio壁複仕様I"
-        Me.Radio壁複仕様I.Size = New System.Drawing.Size(24, 16)
+        Me.Radio壁複仕様I.Size = New System.Drawing.Size(28, 16)
         Me.Radio壁複仕様I.Text = "I"
         Me.Radio壁複仕様I.Tag = 29
         '
         'Radio壁複仕様H
         '
-        Me.Radio壁複仕様H.Location = New System.Drawing.Point(87, 187)
+        Me.Radio壁複仕様H.Location = New System.Drawing.Point(6, 152)
         Me.Radio壁複仕様H.Name = "Radio壁複仕様H"
-        Me.Radio壁複仕様H.Size = New System.Drawing.Size(24, 16)
+        Me.Radio壁複仕様H.Size = New System.Drawing.Size(28, 16)
         Me.Radio壁複仕様H.Text = "H"
         Me.Radio壁複仕様H.Tag = 28
         '
         'Radio壁複仕様G
         '
-        Me.Radio壁複仕様G.Location = New System.Drawing.Point(6, 206)
+        Me.Radio壁複仕様G.Location = New System.Drawing.Point(34, 152)
         Me.Radio壁複仕様G.Name = "Radio壁複仕様G"
-        Me.Radio壁複仕様G.Size = New System.Drawing.Size(24, 16)
+        Me.Radio壁複仕様G.Size = New System.Drawing.Size(28, 16)
         Me.Radio壁複仕様G.Text = "G"
         Me.Radio壁複仕様G.Tag = 27
         '
         'Radio壁複仕様F
         '
-        Me.Radio壁複仕様F.Location = New System.Drawing.Point(33, 206)
+        Me.Radio壁複仕様F.Location = New System.Drawing.Point(62, 152)
         Me.Radio壁複仕様F.Name = "Radio壁複仕様F"
-        Me.Radio壁複仕様F.Size = New System.Drawing.Size(24, 16)
+        Me.Radio壁複仕様F.Size = New System.Drawing.Size(28, 16)
         Me.Radio壁複仕様F.Text = "F"
         Me.Radio壁複仕様F.Tag = 26
         '
         'Radio壁複仕様E
         '
-        Me.Radio壁複仕様E.Location = New System.Drawing.Point(60, 206)
+        Me.Radio壁複仕様E.Location = New System.Drawing.Point(90, 152)
         Me.Radio壁複仕様E.Name = "Radio壁複仕様E"
-        Me.Radio壁複仕様E.Size = New System.Drawing.Size(24, 16)
+        Me.Radio壁複仕様E.Size = New System.Drawing.Size(28, 16)
         Me.Radio壁複仕様E.Text = "E"
         Me.Radio壁複仕様E.Tag = 25
         '
         'Radio壁複仕様D
         '
-        Me.Radio壁複仕様D.Location = New System.Drawing.Point(87, 206)
+        Me.Radio壁複仕様D.Location = New System.Drawing.Point(6, 169)
         Me.Radio壁複仕様D.Name = "Radio壁複仕様D"
-        Me.Radio壁複仕様D.Size = New System.Drawing.Size(24, 16)
+        Me.Radio壁複仕様D.Size = New System.Drawing.Size(28, 16)
         Me.Radio壁複仕様D.Text = "D"
         Me.Radio壁複仕様D.Tag = 24
         '
         'Radio壁複仕様C
         '
-        Me.Radio壁複仕様C.Location = New System.Drawing.Point(6, 225)
+        Me.Radio壁複仕様C.Location = New System.Drawing.Point(34, 169)
         Me.Radio壁複仕様C.Name = "Radio壁複仕様C"
-        Me.Radio壁複仕様C.Size = New System.Drawing.Size(24, 16)
+        Me.Radio壁複仕様C.Size = New System.Drawing.Size(28, 16)
         Me.Radio壁複仕様C.Text = "C"
         Me.Radio壁複仕様C.Tag = 23
         '
         'Radio壁複仕様B
         '
-        Me.Radio壁複仕様B.Location = New System.Drawing.Point(33, 225)
+        Me.Radio壁複仕様B.Location = New System.Drawing.Point(62, 169)
         Me.Radio壁複仕様B.Name = "Radio壁複仕様B"
-        Me.Radio壁複仕様B.Size = New System.Drawing.Size(24, 16)
+        Me.Radio壁複仕様B.Size = New System.Drawing.Size(28, 16)
         Me.Radio壁複仕様B.Text = "B"
         Me.Radio壁複仕様B.Tag = 22
         '
         'Radio壁複仕様A
         '
-        Me.Radio壁複仕様A.Location = New System.Drawing.Point(60, 225)
+        Me.Radio壁複仕様A.Location = New System.Drawing.Point(90, 169)
         Me.Radio壁複仕様A.Name = "Radio壁複仕様A"
-        Me.Radio壁複仕様A.Size = New System.Drawing.Size(24, 16)
+        Me.Radio壁複仕様A.Size = New System.Drawing.Size(28, 16)
         Me.Radio壁複仕様A.Text = "A"
         Me.Radio壁複仕様A.Tag = 21
         '
         'Check壁番号
         '
-        Me.Check壁番号.Location = New System.Drawing.Point(6, 244)
+        Me.Check壁番号.Location = New System.Drawing.Point(6, 186)
         Me.Check壁番号.Name = "Check壁番号"
         Me.Check壁番号.Size = New System.Drawing.Size(54, 16)
         Me.Check壁番号.Text = "壁番号"
@@ -914,91 +914,91 @@ Partial Class AttributeEditForm
         Me.Group接合部仕様.Controls.Add(Me.Button建告1460呼出)
         Me.Group接合部仕様.Location = New System.Drawing.Point(6, 401)
         Me.Group接合部仕様.Name = "Group接合部仕様"
-        Me.Group接合部仕様.Size = New System.Drawing.Size(134, 146)
+        Me.Group接合部仕様.Size = New System.Drawing.Size(134, 95)
         Me.Group接合部仕様.Text = "接合部仕様"
         '
         'Check接仕変改修
         '
-        Me.Check接仕変改修.Location = New System.Drawing.Point(6, 16)
+        Me.Check接仕変改修.Location = New System.Drawing.Point(6, 14)
         Me.Check接仕変改修.Name = "Check接仕変改修"
         Me.Check接仕変改修.Size = New System.Drawing.Size(78, 16)
         Me.Check接仕変改修.Text = "接仕変改修"
         '
         'Radio接仕変4
         '
-        Me.Radio接仕変4.Location = New System.Drawing.Point(87, 16)
+        Me.Radio接仕変4.Location = New System.Drawing.Point(87, 14)
         Me.Radio接仕変4.Name = "Radio接仕変4"
         Me.Radio接仕変4.Size = New System.Drawing.Size(24, 16)
         Me.Radio接仕変4.Text = "4"
         '
         'Radio接仕変3
         '
-        Me.Radio接仕変3.Location = New System.Drawing.Point(6, 35)
+        Me.Radio接仕変3.Location = New System.Drawing.Point(6, 31)
         Me.Radio接仕変3.Name = "Radio接仕変3"
         Me.Radio接仕変3.Size = New System.Drawing.Size(24, 16)
         Me.Radio接仕変3.Text = "3"
         '
         'Radio接仕変2
         '
-        Me.Radio接仕変2.Location = New System.Drawing.Point(33, 35)
+        Me.Radio接仕変2.Location = New System.Drawing.Point(33, 31)
         Me.Radio接仕変2.Name = "Radio接仕変2"
         Me.Radio接仕変2.Size = New System.Drawing.Size(24, 16)
         Me.Radio接仕変2.Text = "2"
         '
         'Radio接仕変1
         '
-        Me.Radio接仕変1.Location = New System.Drawing.Point(60, 35)
+        Me.Radio接仕変1.Location = New System.Drawing.Point(60, 31)
         Me.Radio接仕変1.Name = "Radio接仕変1"
         Me.Radio接仕変1.Size = New System.Drawing.Size(24, 16)
         Me.Radio接仕変1.Text = "1"
         '
         'Check接合部仕様
         '
-        Me.Check接合部仕様.Location = New System.Drawing.Point(6, 54)
+        Me.Check接合部仕様.Location = New System.Drawing.Point(6, 48)
         Me.Check接合部仕様.Name = "Check接合部仕様"
-        Me.Check接合部仕様.Size = New System.Drawing.Size(78, 16)
+        Me.Check接合部仕様.Size = New System.Drawing.Size(16, 16)
         Me.Check接合部仕様.Text = "接合部仕様"
         Me.Check接合部仕様.Visible = False
         '
         'Radio接仕変21
         '
-        Me.Radio接仕変21.Location = New System.Drawing.Point(87, 54)
+        Me.Radio接仕変21.Location = New System.Drawing.Point(87, 31)
         Me.Radio接仕変21.Name = "Radio接仕変21"
         Me.Radio接仕変21.Size = New System.Drawing.Size(30, 16)
         Me.Radio接仕変21.Text = "21"
         '
         'Label27
         '
-        Me.Label27.Location = New System.Drawing.Point(6, 73)
+        Me.Label27.Location = New System.Drawing.Point(23, 51)
         Me.Label27.Name = "Label27"
         Me.Label27.Size = New System.Drawing.Size(14, 13)
         Me.Label27.Text = "27"
         '
         'Text接合部短期引張
         '
-        Me.Text接合部短期引張.Location = New System.Drawing.Point(23, 73)
+        Me.Text接合部短期引張.Location = New System.Drawing.Point(38, 48)
         Me.Text接合部短期引張.Name = "Text接合部短期引張"
-        Me.Text接合部短期引張.Size = New System.Drawing.Size(50, 19)
+        Me.Text接合部短期引張.Size = New System.Drawing.Size(38, 19)
         '
         'Button柱頭柱脚接合部説明
         '
-        Me.Button柱頭柱脚接合部説明.Location = New System.Drawing.Point(6, 95)
+        Me.Button柱頭柱脚接合部説明.Location = New System.Drawing.Point(6, 70)
         Me.Button柱頭柱脚接合部説明.Name = "Button柱頭柱脚接合部説明"
-        Me.Button柱頭柱脚接合部説明.Size = New System.Drawing.Size(122, 23)
+        Me.Button柱頭柱脚接合部説明.Size = New System.Drawing.Size(60, 21)
         Me.Button柱頭柱脚接合部説明.Text = "柱頭柱脚接合部説明"
         '
         'Label28
         '
-        Me.Label28.Location = New System.Drawing.Point(76, 76)
+        Me.Label28.Location = New System.Drawing.Point(78, 51)
         Me.Label28.Name = "Label28"
         Me.Label28.Size = New System.Drawing.Size(14, 13)
         Me.Label28.Text = "28"
         '
         'TextBox1
         '
-        Me.TextBox1.Location = New System.Drawing.Point(92, 73)
+        Me.TextBox1.Location = New System.Drawing.Point(94, 48)
         Me.TextBox1.Name = "TextBox1"
-        Me.TextBox1.Size = New System.Drawing.Size(38, 19)
+        Me.TextBox1.Size = New System.Drawing.Size(36, 19)
         '
         'Group基礎仕様
         '
@@ -1009,14 +1009,14 @@ Partial Class AttributeEditForm
         Me.Group基礎仕様.Controls.Add(Me.Check基礎仕様)
         Me.Group基礎仕様.Location = New System.Drawing.Point(143, 401)
         Me.Group基礎仕様.Name = "Group基礎仕様"
-        Me.Group基礎仕様.Size = New System.Drawing.Size(90, 95)
+        Me.Group基礎仕様.Size = New System.Drawing.Size(66, 95)
         Me.Group基礎仕様.Text = "基礎仕様"
         '
         'Check基仕変改修
         '
         Me.Check基仕変改修.Location = New System.Drawing.Point(6, 16)
         Me.Check基仕変改修.Name = "Check基仕変改修"
-        Me.Check基仕変改修.Size = New System.Drawing.Size(78, 16)
+        Me.Check基仕変改修.Size = New System.Drawing.Size(54, 16)
         Me.Check基仕変改修.Text = "基仕変改修"
         '
         'Radio基仕変3
@@ -1047,7 +1047,7 @@ Partial Class AttributeEditForm
         '
         Me.Check基礎仕様.Location = New System.Drawing.Point(6, 73)
         Me.Check基礎仕様.Name = "Check基礎仕様"
-        Me.Check基礎仕様.Size = New System.Drawing.Size(66, 16)
+        Me.Check基礎仕様.Size = New System.Drawing.Size(54, 16)
         Me.Check基礎仕様.Text = "基礎仕様"
         Me.Check基礎仕様.Visible = False
         '
@@ -1534,35 +1534,35 @@ Partial Class AttributeEditForm
         Me.Group壁内法高.Controls.Add(Me.Buttonデフォルト横架材間複写)
         Me.Group壁内法高.Location = New System.Drawing.Point(6, 1097)
         Me.Group壁内法高.Name = "Group壁内法高"
-        Me.Group壁内法高.Size = New System.Drawing.Size(158, 102)
+        Me.Group壁内法高.Size = New System.Drawing.Size(67, 76)
         Me.Group壁内法高.Text = "壁内法高"
         '
         'Label22
         '
-        Me.Label22.Location = New System.Drawing.Point(6, 16)
+        Me.Label22.Location = New System.Drawing.Point(49, 38)
         Me.Label22.Name = "Label22"
         Me.Label22.Size = New System.Drawing.Size(14, 13)
         Me.Label22.Text = "22"
         '
         'Text壁内法高
         '
-        Me.Text壁内法高.Location = New System.Drawing.Point(6, 32)
+        Me.Text壁内法高.Location = New System.Drawing.Point(6, 35)
         Me.Text壁内法高.Name = "Text壁内法高"
-        Me.Text壁内法高.Size = New System.Drawing.Size(50, 19)
+        Me.Text壁内法高.Size = New System.Drawing.Size(40, 19)
         '
         'Check壁内法高
         '
-        Me.Check壁内法高.Location = New System.Drawing.Point(6, 54)
+        Me.Check壁内法高.Location = New System.Drawing.Point(6, 16)
         Me.Check壁内法高.Name = "Check壁内法高"
-        Me.Check壁内法高.Size = New System.Drawing.Size(66, 16)
+        Me.Check壁内法高.Size = New System.Drawing.Size(58, 16)
         Me.Check壁内法高.Text = "壁内法高"
         Me.Check壁内法高.Visible = False
         '
         'Buttonデフォルト横架材間複写
         '
-        Me.Buttonデフォルト横架材間複写.Location = New System.Drawing.Point(6, 73)
+        Me.Buttonデフォルト横架材間複写.Location = New System.Drawing.Point(6, 56)
         Me.Buttonデフォルト横架材間複写.Name = "Buttonデフォルト横架材間複写"
-        Me.Buttonデフォルト横架材間複写.Size = New System.Drawing.Size(146, 23)
+        Me.Buttonデフォルト横架材間複写.Size = New System.Drawing.Size(55, 18)
         Me.Buttonデフォルト横架材間複写.Text = "デフォルト横架材間複写"
         '
         'Group外面材要素高
@@ -1572,14 +1572,14 @@ Partial Class AttributeEditForm
         Me.Group外面材要素高.Controls.Add(Me.Text外面材要素高)
         Me.Group外面材要素高.Location = New System.Drawing.Point(167, 1097)
         Me.Group外面材要素高.Name = "Group外面材要素高"
-        Me.Group外面材要素高.Size = New System.Drawing.Size(102, 76)
+        Me.Group外面材要素高.Size = New System.Drawing.Size(66, 76)
         Me.Group外面材要素高.Text = "外面材要素高"
         '
         'Check外面材要素高
         '
         Me.Check外面材要素高.Location = New System.Drawing.Point(6, 16)
         Me.Check外面材要素高.Name = "Check外面材要素高"
-        Me.Check外面材要素高.Size = New System.Drawing.Size(90, 16)
+        Me.Check外面材要素高.Size = New System.Drawing.Size(54, 16)
         Me.Check外面材要素高.Text = "外面材要素高"
         Me.Check外面材要素高.Visible = False
         '
@@ -1603,14 +1603,14 @@ Partial Class AttributeEditForm
         Me.Group内面材要素高.Controls.Add(Me.Text内面材要素高)
         Me.Group内面材要素高.Location = New System.Drawing.Point(6, 1202)
         Me.Group内面材要素高.Name = "Group内面材要素高"
-        Me.Group内面材要素高.Size = New System.Drawing.Size(102, 76)
+        Me.Group内面材要素高.Size = New System.Drawing.Size(66, 76)
         Me.Group内面材要素高.Text = "内面材要素高"
         '
         'Check内面材要素高
         '
         Me.Check内面材要素高.Location = New System.Drawing.Point(6, 16)
         Me.Check内面材要素高.Name = "Check内面材要素高"
-        Me.Check内面材要素高.Size = New System.Drawing.Size(90, 16)
+        Me.Check内面材要素高.Size = New System.Drawing.Size(54, 16)
         Me.Check内面材要素高.Text = "内面材要素高"
         Me.Check内面材要素高.Visible = False
         '
@@ -1757,13 +1757,13 @@ Partial Class AttributeEditForm
         Me.Group大きさ.Controls.Add(Me.TextXDirectionLength)
         Me.Group大きさ.Location = New System.Drawing.Point(6, 1393)
         Me.Group大きさ.Name = "Group大きさ"
-        Me.Group大きさ.Size = New System.Drawing.Size(210, 93)
+        Me.Group大きさ.Size = New System.Drawing.Size(210, 85)
         Me.Group大きさ.Text = "大きさ"
         Me.Group大きさ.Visible = False
         '
         'Button6
         '
-        Me.Button6.Location = New System.Drawing.Point(6, 16)
+        Me.Button6.Location = New System.Drawing.Point(151, 58)
         Me.Button6.Name = "Button6"
         Me.Button6.Size = New System.Drawing.Size(23, 23)
         Me.Button6.Text = "6"
@@ -1772,7 +1772,7 @@ Partial Class AttributeEditForm
         '
         'Button3
         '
-        Me.Button3.Location = New System.Drawing.Point(32, 16)
+        Me.Button3.Location = New System.Drawing.Point(126, 58)
         Me.Button3.Name = "Button3"
         Me.Button3.Size = New System.Drawing.Size(23, 23)
         Me.Button3.Text = "3"
@@ -1781,7 +1781,7 @@ Partial Class AttributeEditForm
         '
         'Button5
         '
-        Me.Button5.Location = New System.Drawing.Point(58, 16)
+        Me.Button5.Location = New System.Drawing.Point(151, 36)
         Me.Button5.Name = "Button5"
         Me.Button5.Size = New System.Drawing.Size(23, 23)
         Me.Button5.Text = "5"
@@ -1789,7 +1789,7 @@ Partial Class AttributeEditForm
         '
         'Button2
         '
-        Me.Button2.Location = New System.Drawing.Point(84, 16)
+        Me.Button2.Location = New System.Drawing.Point(126, 36)
         Me.Button2.Name = "Button2"
         Me.Button2.Size = New System.Drawing.Size(23, 23)
         Me.Button2.Text = "2"
@@ -1797,7 +1797,7 @@ Partial Class AttributeEditForm
         '
         'Button4
         '
-        Me.Button4.Location = New System.Drawing.Point(110, 16)
+        Me.Button4.Location = New System.Drawing.Point(151, 14)
         Me.Button4.Name = "Button4"
         Me.Button4.Size = New System.Drawing.Size(23, 23)
         Me.Button4.Text = "4"
@@ -1805,7 +1805,7 @@ Partial Class AttributeEditForm
         '
         'Button7
         '
-        Me.Button7.Location = New System.Drawing.Point(136, 16)
+        Me.Button7.Location = New System.Drawing.Point(176, 58)
         Me.Button7.Name = "Button7"
         Me.Button7.Size = New System.Drawing.Size(23, 23)
         Me.Button7.Text = "7"
@@ -1814,28 +1814,28 @@ Partial Class AttributeEditForm
         '
         'Label4
         '
-        Me.Label4.Location = New System.Drawing.Point(162, 16)
+        Me.Label4.Location = New System.Drawing.Point(58, 63)
         Me.Label4.Name = "Label4"
         Me.Label4.Size = New System.Drawing.Size(12, 13)
         Me.Label4.Text = "4"
         '
         'Label3
         '
-        Me.Label3.Location = New System.Drawing.Point(177, 16)
+        Me.Label3.Location = New System.Drawing.Point(58, 41)
         Me.Label3.Name = "Label3"
         Me.Label3.Size = New System.Drawing.Size(12, 13)
         Me.Label3.Text = "3"
         '
         'Label2
         '
-        Me.Label2.Location = New System.Drawing.Point(192, 16)
+        Me.Label2.Location = New System.Drawing.Point(58, 19)
         Me.Label2.Name = "Label2"
         Me.Label2.Size = New System.Drawing.Size(12, 13)
         Me.Label2.Text = "2"
         '
         'Button1
         '
-        Me.Button1.Location = New System.Drawing.Point(6, 42)
+        Me.Button1.Location = New System.Drawing.Point(126, 14)
         Me.Button1.Name = "Button1"
         Me.Button1.Size = New System.Drawing.Size(23, 23)
         Me.Button1.Text = "1"
@@ -1843,39 +1843,39 @@ Partial Class AttributeEditForm
         '
         'Text斜め軸増減
         '
-        Me.Text斜め軸増減.Location = New System.Drawing.Point(32, 42)
+        Me.Text斜め軸増減.Location = New System.Drawing.Point(74, 60)
         Me.Text斜め軸増減.Name = "Text斜め軸増減"
         Me.Text斜め軸増減.Size = New System.Drawing.Size(50, 19)
         Me.Text斜め軸増減.Visible = False
         '
         'TextYDirectionChange
         '
-        Me.TextYDirectionChange.Location = New System.Drawing.Point(85, 42)
+        Me.TextYDirectionChange.Location = New System.Drawing.Point(74, 38)
         Me.TextYDirectionChange.Name = "TextYDirectionChange"
         Me.TextYDirectionChange.Size = New System.Drawing.Size(50, 19)
         '
         'TextXDirectionChange
         '
-        Me.TextXDirectionChange.Location = New System.Drawing.Point(138, 42)
+        Me.TextXDirectionChange.Location = New System.Drawing.Point(74, 16)
         Me.TextXDirectionChange.Name = "TextXDirectionChange"
         Me.TextXDirectionChange.Size = New System.Drawing.Size(50, 19)
         '
         'Text斜め軸長
         '
-        Me.Text斜め軸長.Location = New System.Drawing.Point(6, 68)
+        Me.Text斜め軸長.Location = New System.Drawing.Point(6, 60)
         Me.Text斜め軸長.Name = "Text斜め軸長"
         Me.Text斜め軸長.Size = New System.Drawing.Size(50, 19)
         Me.Text斜め軸長.Visible = False
         '
         'TextYDirectionLength
         '
-        Me.TextYDirectionLength.Location = New System.Drawing.Point(59, 68)
+        Me.TextYDirectionLength.Location = New System.Drawing.Point(6, 38)
         Me.TextYDirectionLength.Name = "TextYDirectionLength"
         Me.TextYDirectionLength.Size = New System.Drawing.Size(50, 19)
         '
         'TextXDirectionLength
         '
-        Me.TextXDirectionLength.Location = New System.Drawing.Point(112, 68)
+        Me.TextXDirectionLength.Location = New System.Drawing.Point(6, 16)
         Me.TextXDirectionLength.Name = "TextXDirectionLength"
         Me.TextXDirectionLength.Size = New System.Drawing.Size(50, 19)
         '
@@ -2806,35 +2806,35 @@ Partial Class AttributeEditForm
         Me.Group階高変更.Controls.Add(Me.Buttonデフォルト横架上上複写)
         Me.Group階高変更.Location = New System.Drawing.Point(6, 2155)
         Me.Group階高変更.Name = "Group階高変更"
-        Me.Group階高変更.Size = New System.Drawing.Size(167, 93)
+        Me.Group階高変更.Size = New System.Drawing.Size(218, 40)
         Me.Group階高変更.Text = "階高変更"
         '
         'Text階高変更
         '
-        Me.Text階高変更.Location = New System.Drawing.Point(6, 16)
+        Me.Text階高変更.Location = New System.Drawing.Point(24, 14)
         Me.Text階高変更.Name = "Text階高変更"
-        Me.Text階高変更.Size = New System.Drawing.Size(50, 19)
+        Me.Text階高変更.Size = New System.Drawing.Size(46, 19)
         '
         'Check横架材上端上端
         '
-        Me.Check横架材上端上端.Location = New System.Drawing.Point(59, 16)
+        Me.Check横架材上端上端.Location = New System.Drawing.Point(6, 17)
         Me.Check横架材上端上端.Name = "Check横架材上端上端"
-        Me.Check横架材上端上端.Size = New System.Drawing.Size(102, 16)
+        Me.Check横架材上端上端.Size = New System.Drawing.Size(16, 16)
         Me.Check横架材上端上端.Text = "横架材上端上端"
         Me.Check横架材上端上端.Visible = False
         '
         'Button横架材上端上端
         '
-        Me.Button横架材上端上端.Location = New System.Drawing.Point(6, 38)
+        Me.Button横架材上端上端.Location = New System.Drawing.Point(73, 12)
         Me.Button横架材上端上端.Name = "Button横架材上端上端"
-        Me.Button横架材上端上端.Size = New System.Drawing.Size(98, 23)
+        Me.Button横架材上端上端.Size = New System.Drawing.Size(70, 23)
         Me.Button横架材上端上端.Text = "横架材上端上端"
         '
         'Buttonデフォルト横架上上複写
         '
-        Me.Buttonデフォルト横架上上複写.Location = New System.Drawing.Point(6, 64)
+        Me.Buttonデフォルト横架上上複写.Location = New System.Drawing.Point(146, 12)
         Me.Buttonデフォルト横架上上複写.Name = "Buttonデフォルト横架上上複写"
-        Me.Buttonデフォルト横架上上複写.Size = New System.Drawing.Size(146, 23)
+        Me.Buttonデフォルト横架上上複写.Size = New System.Drawing.Size(66, 23)
         Me.Buttonデフォルト横架上上複写.Text = "デフォルト横架上上複写"
         '
         'Group劣化程度2
@@ -3079,9 +3079,9 @@ Partial Class AttributeEditForm
         '
         'Button建告1460呼出
         '
-        Me.Button建告1460呼出.Location = New System.Drawing.Point(6, 121)
+        Me.Button建告1460呼出.Location = New System.Drawing.Point(68, 70)
         Me.Button建告1460呼出.Name = "Button建告1460呼出"
-        Me.Button建告1460呼出.Size = New System.Drawing.Size(86, 23)
+        Me.Button建告1460呼出.Size = New System.Drawing.Size(60, 21)
         Me.Button建告1460呼出.Text = "建告1460呼出"
         '
         'AttributeEditForm
