@@ -779,6 +779,7 @@ Partial Class AttributeEditForm
         Me.Group開口低減.Name = "Group開口低減"
         Me.Group開口低減.Size = New System.Drawing.Size(300, 123)
         Me.Group開口低減.Text = "開口低減"
+        Me.Group開口低減.Visible = False
         '
         'GroupBox4
         '
@@ -2063,45 +2064,45 @@ Partial Class AttributeEditForm
         Me.Group部屋名.Controls.Add(Me.Combo部屋名)
         Me.Group部屋名.Location = New System.Drawing.Point(6, 1615)
         Me.Group部屋名.Name = "Group部屋名"
-        Me.Group部屋名.Size = New System.Drawing.Size(187, 94)
+        Me.Group部屋名.Size = New System.Drawing.Size(124, 81)
         Me.Group部屋名.Text = "部屋名"
         '
         'ButtonRadio部屋名Bal
         '
-        Me.ButtonRadio部屋名Bal.Location = New System.Drawing.Point(6, 16)
+        Me.ButtonRadio部屋名Bal.Location = New System.Drawing.Point(6, 38)
         Me.ButtonRadio部屋名Bal.Name = "ButtonRadio部屋名Bal"
-        Me.ButtonRadio部屋名Bal.Size = New System.Drawing.Size(98, 23)
+        Me.ButtonRadio部屋名Bal.Size = New System.Drawing.Size(54, 20)
         Me.ButtonRadio部屋名Bal.Text = "Radio部屋名Bal"
         Me.ButtonRadio部屋名Bal.Tag = 2
         '
         'Button部屋名削除
         '
-        Me.Button部屋名削除.Location = New System.Drawing.Point(107, 16)
+        Me.Button部屋名削除.Location = New System.Drawing.Point(63, 38)
         Me.Button部屋名削除.Name = "Button部屋名削除"
-        Me.Button部屋名削除.Size = New System.Drawing.Size(74, 23)
+        Me.Button部屋名削除.Size = New System.Drawing.Size(55, 20)
         Me.Button部屋名削除.Text = "部屋名削除"
         Me.Button部屋名削除.Tag = 1
         '
         'Button部屋名追加
         '
-        Me.Button部屋名追加.Location = New System.Drawing.Point(6, 42)
+        Me.Button部屋名追加.Location = New System.Drawing.Point(6, 59)
         Me.Button部屋名追加.Name = "Button部屋名追加"
-        Me.Button部屋名追加.Size = New System.Drawing.Size(74, 23)
+        Me.Button部屋名追加.Size = New System.Drawing.Size(54, 19)
         Me.Button部屋名追加.Text = "部屋名追加"
         Me.Button部屋名追加.Tag = 0
         '
         'Check部屋名非表示
         '
-        Me.Check部屋名非表示.Location = New System.Drawing.Point(83, 42)
+        Me.Check部屋名非表示.Location = New System.Drawing.Point(63, 60)
         Me.Check部屋名非表示.Name = "Check部屋名非表示"
-        Me.Check部屋名非表示.Size = New System.Drawing.Size(90, 16)
+        Me.Check部屋名非表示.Size = New System.Drawing.Size(55, 16)
         Me.Check部屋名非表示.Text = "部屋名非表示"
         '
         'Combo部屋名
         '
-        Me.Combo部屋名.Location = New System.Drawing.Point(6, 68)
+        Me.Combo部屋名.Location = New System.Drawing.Point(6, 16)
         Me.Combo部屋名.Name = "Combo部屋名"
-        Me.Combo部屋名.Size = New System.Drawing.Size(120, 20)
+        Me.Combo部屋名.Size = New System.Drawing.Size(112, 20)
         '
         'Group筋かい方向
         '
