@@ -143,8 +143,10 @@ Partial Public Class maincad
             '通り芯 Ｘ・Ｙ: one click
             AddSinEntry()
         ElseIf SharedState.WorkStyle = 35 And SharedState.drawFlag = True Then
-            '数値入力: the shape set in the attribute editor is placed at the click
+            '数値入力: the shape set in the attribute editor is placed at the click; the editor
+            'comes back for the next one, and its 終了 gives the menus and tools back
             BuildWallCadLines()
+            OpenAttributeEditorWithSelection()
         ElseIf SharedState.WorkStyle = 7 And SharedState.WorkSentakuSyile = 0 Then
             '三角床: three corners; the third click adds the triangle as BuildWallCadLines does
             DispatchPointStyle()

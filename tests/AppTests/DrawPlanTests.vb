@@ -190,4 +190,22 @@ Public Class DrawPlanTests
         Assert.Equal({4.0, -1820, 0, 2730, 0}, Row(1))
     End Sub
 
+    ' 数値: the shape set in the editor is placed at the click, the editor comes back, and its
+    ' 終了 gives the locked tools back.
+    <Fact>
+    Public Sub NumericInputPlacesTheShapeAndItsExitFreesTheTools()
+        Dim main = NewPlan()
+        main.RadioButton壁入力.Checked = True
+        main.RadioButton数値入力.Checked = True
+        Dim f = Global.My.MyProject.Forms.AttributeEditForm
+        Raise(f, "OnApplyClicked", f.Button設定)
+        Assert.False(main.ToolStrip1.Enabled)
+        Click(main, 0, 0)
+        Assert.Equal(1, SharedState.LineCount)
+        f = Global.My.MyProject.Forms.AttributeEditForm
+        Assert.True(f.Visible)
+        Raise(f, "OnApplyClicked", f.Button終了)
+        Assert.True(main.ToolStrip1.Enabled)
+    End Sub
+
 End Class
