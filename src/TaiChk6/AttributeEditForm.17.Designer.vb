@@ -2847,7 +2847,7 @@ Partial Class AttributeEditForm
         Me.Group劣化程度2.Controls.Add(Me.Text外面劣化)
         Me.Group劣化程度2.Location = New System.Drawing.Point(176, 2155)
         Me.Group劣化程度2.Name = "Group劣化程度2"
-        Me.Group劣化程度2.Size = New System.Drawing.Size(90, 98)
+        Me.Group劣化程度2.Size = New System.Drawing.Size(84, 98)
         Me.Group劣化程度2.Text = "劣化程度2"
         '
         'Check外劣変改修
@@ -2896,7 +2896,7 @@ Partial Class AttributeEditForm
         Me.Group劣化程度3.Controls.Add(Me.Text中面劣化)
         Me.Group劣化程度3.Location = New System.Drawing.Point(6, 2256)
         Me.Group劣化程度3.Name = "Group劣化程度3"
-        Me.Group劣化程度3.Size = New System.Drawing.Size(90, 98)
+        Me.Group劣化程度3.Size = New System.Drawing.Size(84, 98)
         Me.Group劣化程度3.Text = "劣化程度3"
         '
         'Check中劣変改修
@@ -2945,7 +2945,7 @@ Partial Class AttributeEditForm
         Me.Group劣化程度4.Controls.Add(Me.Text内面劣化)
         Me.Group劣化程度4.Location = New System.Drawing.Point(99, 2256)
         Me.Group劣化程度4.Name = "Group劣化程度4"
-        Me.Group劣化程度4.Size = New System.Drawing.Size(90, 98)
+        Me.Group劣化程度4.Size = New System.Drawing.Size(84, 98)
         Me.Group劣化程度4.Text = "劣化程度4"
         '
         'Check内劣変改修
@@ -2993,7 +2993,7 @@ Partial Class AttributeEditForm
         Me.Group劣化程度1.Controls.Add(Me.Radio軸劣変1)
         Me.Group劣化程度1.Location = New System.Drawing.Point(192, 2256)
         Me.Group劣化程度1.Name = "Group劣化程度1"
-        Me.Group劣化程度1.Size = New System.Drawing.Size(90, 76)
+        Me.Group劣化程度1.Size = New System.Drawing.Size(84, 76)
         Me.Group劣化程度1.Text = "劣化程度1"
         '
         'Check軸劣変改修
