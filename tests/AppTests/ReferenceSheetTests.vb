@@ -140,14 +140,15 @@ Public Class ReferenceSheetTests
         Assert.True(main.ToolStrip1.Enabled)
     End Sub
 
-    ' Job 17: 階高変更低減 with storey 1 at 3.6 m. Spec A is 1.0 plus a brace part of 4.4 whose name
-    ' carries the markers (maincad's MSG2680 and MSG2687) of a 2.4 base, so 2.0 of it can be reduced,
-    ' and the brace marker (Messages.ixm) that qdm keeps that part by when the spec is applied.
-    ' The 910 wall is short for the height (3.5 x 0.91 / 3.6 = 0.88): its 2.0 becomes 1.8 and its
-    ' strength 5.4 becomes 5.2. The 3640 wall keeps its strength and gets no row.
+    ' Job 17: 階高変更低減 with storey 1 at 3.6 m. Spec A is 1.0 plus the third brace of the shipped
+    ' list (3.0), whose name carries the marker (maincad's MSG72) that makes the whole brace part
+    ' reducible and the brace-size marker (Messages.ivn) that qdm keeps that part by.
+    ' The 910 wall is short for the height (3.5 x 0.91 / 3.6 = 0.88): its 3.0 becomes 2.6 and its
+    ' strength 4.0 becomes 3.6. The 3640 wall keeps its strength and gets no row.
     <Fact>
     Public Sub StoreyHeightListShowsTheReducedWall()
-        Dim main = NewHouse("W1,1.0", "MSG2680 MSG2687 ixm,4.4", "")
+        Dim braces = IO.File.ReadAllLines(IO.Path.Combine(IO.Path.GetDirectoryName(GetType(TaiChk6.maincad).Assembly.Location), "nwb"))
+        Dim main = NewHouse("W1,1.0", braces(2), "")
         main.RadioButton壁入力.Checked = True
         main.RadioButton壁01.Checked = True
         ClickAt(main, 0, 0) : ClickAt(main, 910, 0)
@@ -162,8 +163,8 @@ Public Class ReferenceSheetTests
         Assert.Equal(1, rows.Count)
         Dim cols = rows(0).ToString().Split(","c)
         ' Columns 7 to 10 and 21 of the row: height, ratio, base before and after, total strength.
-        Assert.Equal({"3.6", "0.88", "2", "1.8", "5.2"}, {cols(6), cols(7), cols(8), cols(9), cols(20)})
-        Assert.Equal(5.2, CDbl(SharedState.CadData(1, 40)))
+        Assert.Equal({"3.6", "0.88", "3", "2.6", "3.6"}, {cols(6), cols(7), cols(8), cols(9), cols(20)})
+        Assert.Equal(3.6, CDbl(SharedState.CadData(1, 40)))
         CloseSheets()
     End Sub
 
