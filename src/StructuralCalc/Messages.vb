@@ -1059,8 +1059,9 @@ Namespace StructuralCalc
             Return "ixj"
         End Function
 
+        ' The copy panel's first target, spec A: Label231 holds 21 to 40 beside nvh, the label text of Tag 21
         Public Function ixk() As String
-            Return "ixk"
+            Return "21"
         End Function
 
         Public Function 確認() As String

@@ -111,6 +111,20 @@ Public Class DiagnosisTests
         main.TabControl1.SelectedIndex = 0
     End Sub
 
+    ' Job 9: 仕様複写 copies the defined specs (01 = A) onto the second set from its first spec
+    ' (21), the target the panel opens with.
+    <Fact>
+    Public Sub SpecCopyPanelCopiesTheFirstSetOntoTheSecond()
+        Dim main = BuildHouse()
+        ShowTabs(main, 1)
+        Raise(main, "InitWallCopyView", main.Button仕様複写)
+        Answer = DialogResult.Yes
+        main.Button壁番号複写.PerformClick()
+        Application.DoEvents()
+        Assert.Equal(1.5, CDbl(SharedState.KabeYoso(20, 6)))
+        main.TabControl1.SelectedIndex = 0
+    End Sub
+
     ' Job 9: 壁入替 steps from walls 01-10 to walls 11-20.
     <Fact>
     Public Sub WallSwapShowsTheNextWallSet()
