@@ -47,7 +47,7 @@ Partial Public Class maincad
                 KabeYoso(SelectedRow, 8) = Val(WallSpecInput13.Text)
                 KabeYoso(SelectedRow, 9) = Val(WallSpecInput23.Text)
                 KabeYoso(SelectedRow, 10) = Val(WallSpecInput33.Text)
-                If InStr(KabeYoso(SelectedRow, 1), jthKana) > 0 Then
+                If InStr(KabeYoso(SelectedRow, 1), jth) > 0 Then
                     ' Fix truncates toward zero, so this rounds half up to one decimal only when
                     ' the result is non-negative. For example, with a height of 3.0 and a factor
                     ' of 0.5, (3.0 - 2.4) * 0.5 = 0.3. A negative value such as -0.26 becomes
@@ -56,16 +56,16 @@ Partial Public Class maincad
                     ' This keeps only the whole number, and the 0.01 absorbs float error. For
                     ' example, (600 - 480) * 0.5 = 60.00999 gives 60.
                     KabeSujiHosei2 = Fix((Val(KabeYoso(SelectedRow, 9)) - 480) * Val(KabeYoso(SelectedRow, 7)) + 0.01)
-                ElseIf InStr(KabeYoso(SelectedRow, 1), jtiKana) > 0 Then
+                ElseIf InStr(KabeYoso(SelectedRow, 1), jti) > 0 Then
                     KabeSujiHosei1 = Fix((Val(KabeYoso(SelectedRow, 4)) - 2.8) * Val(KabeYoso(SelectedRow, 7)) * 10 + 0.5) / 10
                     KabeSujiHosei2 = Fix((Val(KabeYoso(SelectedRow, 9)) - 560) * Val(KabeYoso(SelectedRow, 7)) + 0.01)
-                ElseIf InStr(KabeYoso(SelectedRow, 1), jtjKana) > 0 Then
+                ElseIf InStr(KabeYoso(SelectedRow, 1), jtj) > 0 Then
                     KabeSujiHosei1 = Fix((Val(KabeYoso(SelectedRow, 4)) - 3.5) * Val(KabeYoso(SelectedRow, 7)) * 10 + 0.5) / 10
                     KabeSujiHosei2 = Fix((Val(KabeYoso(SelectedRow, 9)) - 680) * Val(KabeYoso(SelectedRow, 7)) + 0.01)
-                ElseIf InStr(KabeYoso(SelectedRow, 1), jtkKana) > 0 Then
+                ElseIf InStr(KabeYoso(SelectedRow, 1), jtk) > 0 Then
                     KabeSujiHosei1 = Fix((Val(KabeYoso(SelectedRow, 4)) - 3.9) * Val(KabeYoso(SelectedRow, 7)) * 10 + 0.5) / 10
                     KabeSujiHosei2 = Fix((Val(KabeYoso(SelectedRow, 9)) - 750) * Val(KabeYoso(SelectedRow, 7)) + 0.01)
-                ElseIf InStr(KabeYoso(SelectedRow, 1), jnpKana) > 0 Then
+                ElseIf InStr(KabeYoso(SelectedRow, 1), jnp) > 0 Then
                     KabeSujiHosei1 = Fix(Val(KabeYoso(SelectedRow, 4)) * Val(KabeYoso(SelectedRow, 7)) * 10 + 0.5) / 10
                     KabeSujiHosei2 = Fix(Val(KabeYoso(SelectedRow, 9)) * Val(KabeYoso(SelectedRow, 7)) + 0.01)
                 Else
@@ -79,15 +79,15 @@ Partial Public Class maincad
                 ' For example, 0.5 + 2.4 + 0.3 + 0.3 = 3.5.
                 If KabeYoso(SelectedRow, 7) = 0 Or TaiShindan = 1 Then
                     KabeYoso(SelectedRow, 6) = Val(KabeYoso(SelectedRow, 3)) + Val(KabeYoso(SelectedRow, 4)) + Val(KabeYoso(SelectedRow, 5))
-                ElseIf InStr(KabeYoso(SelectedRow, 1), jthKana) > 0 Then
+                ElseIf InStr(KabeYoso(SelectedRow, 1), jth) > 0 Then
                     KabeYoso(SelectedRow, 6) = Val(KabeYoso(SelectedRow, 3)) + 2.4 + Val(KabeYoso(SelectedRow, 13)) + Val(KabeYoso(SelectedRow, 5))
-                ElseIf InStr(KabeYoso(SelectedRow, 1), jtiKana) > 0 Then
+                ElseIf InStr(KabeYoso(SelectedRow, 1), jti) > 0 Then
                     KabeYoso(SelectedRow, 6) = Val(KabeYoso(SelectedRow, 3)) + 2.8 + Val(KabeYoso(SelectedRow, 13)) + Val(KabeYoso(SelectedRow, 5))
-                ElseIf InStr(KabeYoso(SelectedRow, 1), jtjKana) > 0 Then
+                ElseIf InStr(KabeYoso(SelectedRow, 1), jtj) > 0 Then
                     KabeYoso(SelectedRow, 6) = Val(KabeYoso(SelectedRow, 3)) + 3.5 + Val(KabeYoso(SelectedRow, 13)) + Val(KabeYoso(SelectedRow, 5))
-                ElseIf InStr(KabeYoso(SelectedRow, 1), jtkKana) > 0 Then
+                ElseIf InStr(KabeYoso(SelectedRow, 1), jtk) > 0 Then
                     KabeYoso(SelectedRow, 6) = Val(KabeYoso(SelectedRow, 3)) + 3.9 + Val(KabeYoso(SelectedRow, 13)) + Val(KabeYoso(SelectedRow, 5))
-                ElseIf InStr(KabeYoso(SelectedRow, 1), jnpKana) > 0 Then
+                ElseIf InStr(KabeYoso(SelectedRow, 1), jnp) > 0 Then
                     KabeYoso(SelectedRow, 6) = Val(KabeYoso(SelectedRow, 3)) + Val(KabeYoso(SelectedRow, 13)) + Val(KabeYoso(SelectedRow, 5))
                 Else
                     KabeYoso(SelectedRow, 6) = Val(KabeYoso(SelectedRow, 3)) + Val(KabeYoso(SelectedRow, 4)) + Val(KabeYoso(SelectedRow, 5))
@@ -104,15 +104,15 @@ Partial Public Class maincad
                 ' place of the heights.
                 If Val(KabeYoso(SelectedRow, 7)) = 0 Or TaiShindan = 1 Then
                     KabeYoso(SelectedRow, 11) = Val(KabeYoso(SelectedRow, 8)) + Val(KabeYoso(SelectedRow, 9)) + Val(KabeYoso(SelectedRow, 10))
-                ElseIf InStr(KabeYoso(SelectedRow, 1), jthKana) > 0 Then
+                ElseIf InStr(KabeYoso(SelectedRow, 1), jth) > 0 Then
                     KabeYoso(SelectedRow, 11) = Val(KabeYoso(SelectedRow, 8)) + 480 + Val(KabeYoso(SelectedRow, 15)) + Val(KabeYoso(SelectedRow, 10))
-                ElseIf InStr(KabeYoso(SelectedRow, 1), jtiKana) > 0 Then
+                ElseIf InStr(KabeYoso(SelectedRow, 1), jti) > 0 Then
                     KabeYoso(SelectedRow, 11) = Val(KabeYoso(SelectedRow, 8)) + 560 + Val(KabeYoso(SelectedRow, 15)) + Val(KabeYoso(SelectedRow, 10))
-                ElseIf InStr(KabeYoso(SelectedRow, 1), jtjKana) > 0 Then
+                ElseIf InStr(KabeYoso(SelectedRow, 1), jtj) > 0 Then
                     KabeYoso(SelectedRow, 11) = Val(KabeYoso(SelectedRow, 8)) + 680 + Val(KabeYoso(SelectedRow, 15)) + Val(KabeYoso(SelectedRow, 10))
-                ElseIf InStr(KabeYoso(SelectedRow, 1), jtkKana) > 0 Then
+                ElseIf InStr(KabeYoso(SelectedRow, 1), jtk) > 0 Then
                     KabeYoso(SelectedRow, 11) = Val(KabeYoso(SelectedRow, 8)) + 750 + Val(KabeYoso(SelectedRow, 15)) + Val(KabeYoso(SelectedRow, 10))
-                ElseIf InStr(KabeYoso(SelectedRow, 1), jnpKana) > 0 Then
+                ElseIf InStr(KabeYoso(SelectedRow, 1), jnp) > 0 Then
                     KabeYoso(SelectedRow, 11) = Val(KabeYoso(SelectedRow, 8)) + Val(KabeYoso(SelectedRow, 15)) + Val(KabeYoso(SelectedRow, 10))
                 Else
                     KabeYoso(SelectedRow, 11) = Val(KabeYoso(SelectedRow, 8)) + Val(KabeYoso(SelectedRow, 9)) + Val(KabeYoso(SelectedRow, 10))

@@ -437,26 +437,6 @@ Partial Public Class maincad
         Return "imsg2"
     End Function
 
-    Private Function jnpKana() As String
-        Return "jnpKana"
-    End Function
-
-    Private Function jthKana() As String
-        Return "jthKana"
-    End Function
-
-    Private Function jtiKana() As String
-        Return "jtiKana"
-    End Function
-
-    Private Function jtjKana() As String
-        Return "jtjKana"
-    End Function
-
-    Private Function jtkKana() As String
-        Return "jtkKana"
-    End Function
-
     Private Function nwhKana() As String
         Return "nwhKana"
     End Function

@@ -142,13 +142,16 @@ Public Class ReferenceSheetTests
 
     ' Job 17: 階高変更低減 with storey 1 at 3.6 m. Spec A is 1.0 plus the third brace of the shipped
     ' list (3.0), whose name carries the marker (maincad's MSG72) that makes the whole brace part
-    ' reducible and the brace-size marker (Messages.ivn) that qdm keeps that part by.
+    ' reducible and the brace-size marker (Messages.ivn) that qdm keeps that part by; 壁仕変 keeps it.
     ' The 910 wall is short for the height (3.5 x 0.91 / 3.6 = 0.88): its 3.0 becomes 2.6 and its
     ' strength 4.0 becomes 3.6. The 3640 wall keeps its strength and gets no row.
     <Fact>
     Public Sub StoreyHeightListShowsTheReducedWall()
         Dim braces = IO.File.ReadAllLines(IO.Path.Combine(IO.Path.GetDirectoryName(GetType(TaiChk6.maincad).Assembly.Location), "nwb"))
         Dim main = NewHouse("W1,1.0", braces(2), "")
+        ' 壁仕変 keeps the brace part by the same marker (Messages.jnp).
+        Raise(main, "ShowWallSpec", main.WallCorrectionAButton)
+        Raise(main, "SaveWallSpec", main.Button壁仕変設定)
         main.RadioButton壁入力.Checked = True
         main.RadioButton壁01.Checked = True
         ClickAt(main, 0, 0) : ClickAt(main, 910, 0)
