@@ -41,9 +41,11 @@ Namespace StructuralCalc
             Public Sub ChangeTabPageVisible(ByVal index As Integer, ByVal v As Boolean)
                 If _pageStates(index).Visible = v Then Return
                 _pageStates(index).Visible = v
-                ' Mono throws when Clear takes the page that holds the focus, so the tab control
-                ' takes the focus first.
-                If _tabControl.ContainsFocus Then _tabControl.Focus()
+                ' Mono throws when Clear takes the page that holds the form's active control (focused
+                ' or not, as when the window itself lacks the focus), so the tab control becomes the
+                ' active control first.
+                Dim form As Form = _tabControl.FindForm()
+                If form IsNot Nothing AndAlso _tabControl.Contains(form.ActiveControl) Then form.ActiveControl = _tabControl
                 _tabControl.SuspendLayout()
                 ' Rebuilding from the stored array, rather than inserting or removing one page,
                 ' keeps pages in their original order, so a re-shown page returns to its old
