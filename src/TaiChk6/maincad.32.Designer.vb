@@ -4829,7 +4829,7 @@ Partial Class maincad
         Me.Button接合係数一括変換.Size = New System.Drawing.Size(108, 23)
         Me.Button接合係数一括変換.Name = "Button接合係数一括変換"
         Me.Button接合係数一括変換.Text = "接合係数一括変換"
-        Me.Panel精密接合部仕様.Controls.AddRange(New System.Windows.Forms.Control() {Me.Label評1階X, Me.Label評2階Y, Me.Label評2階X, Me.Label評3階Y, Me.Label評3階X, Me.Label45, Me.Label評1階, Me.Label評2階, Me.Label評3階, Me.Label41, Me.Label評1階Y判定, Me.Label評1階X判定, Me.Label評2階Y判定, Me.Label評2階X判定, Me.Label評3階Y判定, Me.Label評3階X判定, Me.Label評1階Y点, Me.Label評1階X点, Me.Label評2階Y点, Me.Label評2階X点, Me.Label評3階Y点, Me.Label評3階X点, Me.Label評1階YQr, Me.Label評1階XQr, Me.Label評2階YQr, Me.Label評2階XQr, Me.Label評3階YQr, Me.Label評3階XQr, Me.Label評1階YPd, Me.Label評1階XPd, Me.Label評2階YPd, Me.Label評2階XPd, Me.Label評3階YPd, Me.Label評3階XPd, Me.Label評1階YD, Me.Label評1階XD, Me.Label評2階YD, Me.Label評2階XD, Me.Label評3階YD, Me.Label評3階XD, Me.Label評1階YE, Me.Label評1階XE, Me.Label評2階YE, Me.Label評2階XE, Me.Label評3階YE, Me.Label評3階XE, Me.Label評1階YP, Me.Label評1階XP, Me.Label評2階YP, Me.Label評2階XP, Me.Label評3階YP, Me.Label評3階XP, Me.ShapeContainer2})
+        Me.Panel精密接合部仕様.Controls.AddRange(New System.Windows.Forms.Control() {Me.Label評1階X, Me.Label評2階Y, Me.Label評2階X, Me.Label評3階Y, Me.Label評3階X, Me.Label45, Me.Label評1階, Me.Label評2階, Me.Label評3階, Me.Label41, Me.Label評1階Y判定, Me.Label評1階X判定, Me.Label評2階Y判定, Me.Label評2階X判定, Me.Label評3階Y判定, Me.Label評3階X判定, Me.Label評1階Y点, Me.Label評1階X点, Me.Label評2階Y点, Me.Label評2階X点, Me.Label評3階Y点, Me.Label評3階X点, Me.Label評1階YQr, Me.Label評1階XQr, Me.Label評2階YQr, Me.Label評2階XQr, Me.Label評3階YQr, Me.Label評3階XQr, Me.Label評1階YPd, Me.Label評1階XPd, Me.Label評2階YPd, Me.Label評2階XPd, Me.Label評3階YPd, Me.Label評3階XPd, Me.Label評1階YD, Me.Label評1階XD, Me.Label評2階YD, Me.Label評2階XD, Me.Label評3階YD, Me.Label評3階XD, Me.Label評1階YE, Me.Label評1階XE, Me.Label評2階YE, Me.Label評2階XE, Me.Label評3階YE, Me.Label評3階XE, Me.Label評1階YP, Me.Label評1階XP, Me.Label評2階YP, Me.Label評2階XP, Me.Label評3階YP, Me.Label評3階XP, Me.Panel接合３階, Me.Panel接合２階, Me.Panel接合１階, Me.ShapeContainer2})
         Me.Panel精密接合部仕様.Location = New System.Drawing.Point(6, 64)
         Me.Panel精密接合部仕様.Size = New System.Drawing.Size(711, 80)
         Me.Panel精密接合部仕様.Name = "Panel精密接合部仕様"
@@ -8750,118 +8750,118 @@ Partial Class maincad
         Me.Label3.Size = New System.Drawing.Size(8, 12)
         Me.Label3.Name = "Label3"
         Me.GroupBox46.Controls.AddRange(New System.Windows.Forms.Control() {Me.Radio精密開口有, Me.Radio精密開口無})
-        Me.GroupBox46.Location = New System.Drawing.Point(417, 836)
-        Me.GroupBox46.Size = New System.Drawing.Size(184, 42)
+        Me.GroupBox46.Location = New System.Drawing.Point(2, 11)
+        Me.GroupBox46.Size = New System.Drawing.Size(64, 44)
         Me.GroupBox46.Name = "GroupBox46"
-        Me.Radio精密開口有.Location = New System.Drawing.Point(6, 18)
+        Me.Radio精密開口有.Location = New System.Drawing.Point(3, 11)
         Me.Radio精密開口有.AutoSize = True
         Me.Radio精密開口有.Size = New System.Drawing.Size(80, 16)
         Me.Radio精密開口有.Name = "Radio精密開口有"
         Me.Radio精密開口有.Text = "精密開口有"
         Me.Radio精密開口有.Enabled = False
-        Me.Radio精密開口無.Location = New System.Drawing.Point(92, 18)
+        Me.Radio精密開口無.Location = New System.Drawing.Point(3, 26)
         Me.Radio精密開口無.AutoSize = True
         Me.Radio精密開口無.Size = New System.Drawing.Size(80, 16)
         Me.Radio精密開口無.Name = "Radio精密開口無"
         Me.Radio精密開口無.Text = "精密開口無"
         Me.Radio精密開口無.Enabled = False
         Me.Group精密開口.Controls.AddRange(New System.Windows.Forms.Control() {Me.GroupBox48, Me.Group精密接合, Me.Group精密基礎, Me.Group精密劣化})
-        Me.Group精密開口.Location = New System.Drawing.Point(6, 934)
-        Me.Group精密開口.Size = New System.Drawing.Size(354, 238)
+        Me.Group精密開口.Location = New System.Drawing.Point(2, 55)
+        Me.Group精密開口.Size = New System.Drawing.Size(64, 266)
         Me.Group精密開口.Name = "Group精密開口"
         Me.Group精密開口.Text = "精密開口"
         Me.Group精密開口.Enabled = False
         Me.GroupBox48.Controls.AddRange(New System.Windows.Forms.Control() {Me.Radio精密開口掃出, Me.Radio精密開口窓})
-        Me.GroupBox48.Location = New System.Drawing.Point(6, 18)
-        Me.GroupBox48.Size = New System.Drawing.Size(196, 42)
+        Me.GroupBox48.Location = New System.Drawing.Point(2, 11)
+        Me.GroupBox48.Size = New System.Drawing.Size(60, 44)
         Me.GroupBox48.Name = "GroupBox48"
-        Me.Radio精密開口掃出.Location = New System.Drawing.Point(6, 18)
+        Me.Radio精密開口掃出.Location = New System.Drawing.Point(3, 11)
         Me.Radio精密開口掃出.AutoSize = True
         Me.Radio精密開口掃出.Size = New System.Drawing.Size(92, 16)
         Me.Radio精密開口掃出.Name = "Radio精密開口掃出"
         Me.Radio精密開口掃出.Text = "精密開口掃出"
         Me.Radio精密開口掃出.TabIndex = 2
-        Me.Radio精密開口窓.Location = New System.Drawing.Point(104, 18)
+        Me.Radio精密開口窓.Location = New System.Drawing.Point(3, 26)
         Me.Radio精密開口窓.AutoSize = True
         Me.Radio精密開口窓.Size = New System.Drawing.Size(80, 16)
         Me.Radio精密開口窓.Name = "Radio精密開口窓"
         Me.Radio精密開口窓.Text = "精密開口窓"
         Me.Radio精密開口窓.TabIndex = 1
         Me.Group精密接合.Controls.AddRange(New System.Windows.Forms.Control() {Me.Radio精密接合4, Me.Radio精密接合3, Me.Radio精密接合2, Me.Radio精密接合1})
-        Me.Group精密接合.Location = New System.Drawing.Point(6, 66)
-        Me.Group精密接合.Size = New System.Drawing.Size(336, 42)
+        Me.Group精密接合.Location = New System.Drawing.Point(2, 55)
+        Me.Group精密接合.Size = New System.Drawing.Size(60, 74)
         Me.Group精密接合.Name = "Group精密接合"
         Me.Group精密接合.Text = "精密接合"
-        Me.Radio精密接合4.Location = New System.Drawing.Point(6, 18)
+        Me.Radio精密接合4.Location = New System.Drawing.Point(3, 11)
         Me.Radio精密接合4.AutoSize = True
         Me.Radio精密接合4.Size = New System.Drawing.Size(75, 16)
         Me.Radio精密接合4.Name = "Radio精密接合4"
         Me.Radio精密接合4.Text = "精密接合4"
-        Me.Radio精密接合3.Location = New System.Drawing.Point(87, 18)
+        Me.Radio精密接合3.Location = New System.Drawing.Point(3, 26)
         Me.Radio精密接合3.AutoSize = True
         Me.Radio精密接合3.Size = New System.Drawing.Size(75, 16)
         Me.Radio精密接合3.Name = "Radio精密接合3"
         Me.Radio精密接合3.Text = "精密接合3"
-        Me.Radio精密接合2.Location = New System.Drawing.Point(168, 18)
+        Me.Radio精密接合2.Location = New System.Drawing.Point(3, 41)
         Me.Radio精密接合2.AutoSize = True
         Me.Radio精密接合2.Size = New System.Drawing.Size(75, 16)
         Me.Radio精密接合2.Name = "Radio精密接合2"
         Me.Radio精密接合2.Text = "精密接合2"
-        Me.Radio精密接合1.Location = New System.Drawing.Point(249, 18)
+        Me.Radio精密接合1.Location = New System.Drawing.Point(3, 56)
         Me.Radio精密接合1.AutoSize = True
         Me.Radio精密接合1.Size = New System.Drawing.Size(75, 16)
         Me.Radio精密接合1.Name = "Radio精密接合1"
         Me.Radio精密接合1.Text = "精密接合1"
         Me.Group精密基礎.Controls.AddRange(New System.Windows.Forms.Control() {Me.Radio精密基礎3, Me.Radio精密基礎2, Me.Radio精密基礎1})
-        Me.Group精密基礎.Location = New System.Drawing.Point(6, 114)
-        Me.Group精密基礎.Size = New System.Drawing.Size(255, 42)
+        Me.Group精密基礎.Location = New System.Drawing.Point(2, 129)
+        Me.Group精密基礎.Size = New System.Drawing.Size(60, 59)
         Me.Group精密基礎.Name = "Group精密基礎"
         Me.Group精密基礎.Text = "精密基礎"
-        Me.Radio精密基礎3.Location = New System.Drawing.Point(6, 18)
+        Me.Radio精密基礎3.Location = New System.Drawing.Point(3, 11)
         Me.Radio精密基礎3.AutoSize = True
         Me.Radio精密基礎3.Size = New System.Drawing.Size(75, 16)
         Me.Radio精密基礎3.Name = "Radio精密基礎3"
         Me.Radio精密基礎3.Text = "精密基礎3"
         Me.Radio精密基礎3.TabIndex = 3
-        Me.Radio精密基礎2.Location = New System.Drawing.Point(87, 18)
+        Me.Radio精密基礎2.Location = New System.Drawing.Point(3, 26)
         Me.Radio精密基礎2.AutoSize = True
         Me.Radio精密基礎2.Size = New System.Drawing.Size(75, 16)
         Me.Radio精密基礎2.Name = "Radio精密基礎2"
         Me.Radio精密基礎2.Text = "精密基礎2"
         Me.Radio精密基礎2.TabIndex = 2
-        Me.Radio精密基礎1.Location = New System.Drawing.Point(168, 18)
+        Me.Radio精密基礎1.Location = New System.Drawing.Point(3, 41)
         Me.Radio精密基礎1.AutoSize = True
         Me.Radio精密基礎1.Size = New System.Drawing.Size(75, 16)
         Me.Radio精密基礎1.Name = "Radio精密基礎1"
         Me.Radio精密基礎1.Text = "精密基礎1"
         Me.Radio精密基礎1.TabIndex = 1
         Me.Group精密劣化.Controls.AddRange(New System.Windows.Forms.Control() {Me.Group劣化低減係数})
-        Me.Group精密劣化.Location = New System.Drawing.Point(6, 162)
-        Me.Group精密劣化.Size = New System.Drawing.Size(273, 68)
+        Me.Group精密劣化.Location = New System.Drawing.Point(2, 188)
+        Me.Group精密劣化.Size = New System.Drawing.Size(60, 76)
         Me.Group精密劣化.Name = "Group精密劣化"
         Me.Group精密劣化.Text = "精密劣化"
         Me.Group劣化低減係数.Controls.AddRange(New System.Windows.Forms.Control() {Me.Radio精密劣化3, Me.Radio精密劣化2, Me.Radio精密劣化1})
-        Me.Group劣化低減係数.Location = New System.Drawing.Point(6, 18)
-        Me.Group劣化低減係数.Size = New System.Drawing.Size(255, 42)
+        Me.Group劣化低減係数.Location = New System.Drawing.Point(2, 11)
+        Me.Group劣化低減係数.Size = New System.Drawing.Size(56, 61)
         Me.Group劣化低減係数.Name = "Group劣化低減係数"
         Me.Group劣化低減係数.Text = "劣化低減係数"
         Me.Group劣化低減係数.Visible = False
-        Me.Radio精密劣化3.Location = New System.Drawing.Point(6, 18)
+        Me.Radio精密劣化3.Location = New System.Drawing.Point(3, 11)
         Me.Radio精密劣化3.AutoSize = True
         Me.Radio精密劣化3.Size = New System.Drawing.Size(75, 16)
         Me.Radio精密劣化3.Name = "Radio精密劣化3"
         Me.Radio精密劣化3.Text = "精密劣化3"
-        Me.Radio精密劣化2.Location = New System.Drawing.Point(87, 18)
+        Me.Radio精密劣化2.Location = New System.Drawing.Point(3, 26)
         Me.Radio精密劣化2.AutoSize = True
         Me.Radio精密劣化2.Size = New System.Drawing.Size(75, 16)
         Me.Radio精密劣化2.Name = "Radio精密劣化2"
         Me.Radio精密劣化2.Text = "精密劣化2"
-        Me.Radio精密劣化1.Location = New System.Drawing.Point(168, 18)
+        Me.Radio精密劣化1.Location = New System.Drawing.Point(3, 41)
         Me.Radio精密劣化1.AutoSize = True
         Me.Radio精密劣化1.Size = New System.Drawing.Size(75, 16)
         Me.Radio精密劣化1.Name = "Radio精密劣化1"
         Me.Radio精密劣化1.Text = "精密劣化1"
-        Me.Group精密Box.Controls.AddRange(New System.Windows.Forms.Control() {Me.Panel接合３階, Me.Panel接合２階, Me.Panel接合１階, Me.Panel7})
+        Me.Group精密Box.Controls.AddRange(New System.Windows.Forms.Control() {Me.GroupBox46, Me.Group精密開口})
         Me.Group精密Box.Location = New System.Drawing.Point(75, 80)
         Me.Group精密Box.Size = New System.Drawing.Size(68, 305)
         Me.Group精密Box.Name = "Group精密Box"
@@ -10423,7 +10423,7 @@ Partial Class maincad
         Me.Button基準施行床荷重.Size = New System.Drawing.Size(96, 23)
         Me.Button基準施行床荷重.Name = "Button基準施行床荷重"
         Me.Button基準施行床荷重.Text = "基準施行床荷重"
-        Me.TabPage10.Controls.AddRange(New System.Windows.Forms.Control() {Me.GroupBox32, Me.Panel8, Me.GroupBox33, Me.Panel9})
+        Me.TabPage10.Controls.AddRange(New System.Windows.Forms.Control() {Me.GroupBox32, Me.Panel8, Me.GroupBox33, Me.Panel9, Me.Panel7})
         Me.TabPage10.AutoScroll = True
         Me.TabPage10.Location = New System.Drawing.Point(4, 22)
         Me.TabPage10.Size = New System.Drawing.Size(842, 574)
@@ -14105,7 +14105,7 @@ Partial Class maincad
         Me.Panel設計概要.Location = New System.Drawing.Point(6, 6)
         Me.Panel設計概要.Size = New System.Drawing.Size(799, 535)
         Me.Panel設計概要.Name = "Panel設計概要"
-        Me.TabPage3.Controls.AddRange(New System.Windows.Forms.Control() {Me.Group上部構造評点一般, Me.GroupBox22, Me.Group必要耐力一般, Me.Group接合部仕様, Me.Group上部構造評点精密, Me.Group必要耐力精密, Me.Group支持重量計算, Me.GroupBox46, Me.Group精密開口, Me.GroupBox59, Me.GroupBox60})
+        Me.TabPage3.Controls.AddRange(New System.Windows.Forms.Control() {Me.Group上部構造評点一般, Me.GroupBox22, Me.Group必要耐力一般, Me.Group接合部仕様, Me.Group上部構造評点精密, Me.Group必要耐力精密, Me.Group支持重量計算, Me.GroupBox59, Me.GroupBox60})
         Me.TabPage3.AutoScroll = True
         Me.TabPage3.Location = New System.Drawing.Point(4, 22)
         Me.TabPage3.Size = New System.Drawing.Size(842, 574)
