@@ -96,6 +96,25 @@ Public Class ConditionsTests
         Assert.False(main.TabControl1.TabPages.Contains(main.TabPage6))
     End Sub
 
+    ' Job 10: on a two-storey building 精密診断 gives each floor its first joint choice; the floors'
+    ' choices sat in one panel, so checking the 2F one unchecked the 1F one.
+    <Fact>
+    Public Sub DetailedMethodKeepsAJointChoicePerFloor()
+        Dim main = MainWindow()
+        main.Radio一般診断.Checked = True
+        main.Radio２階建.Checked = True
+        Try
+            main.Radio精密診断.Checked = True
+            Application.DoEvents()
+            Assert.True(main.JointPrecision1FRadio1.Checked)
+            Assert.True(main.JointPrecision2FRadio1.Checked)
+        Finally
+            main.Radio一般診断.Checked = True
+            main.Radio平家建.Checked = True
+            Application.DoEvents()
+        End Try
+    End Sub
+
     ' Job 16: unticking ＤＦ壁率比面積 fills the 壁率面積 boxes of storey 1 with the floor area in each
     ' side quarter, and walls drawn in the quarters give each its sufficiency ratio. Floors: A 6370
     ' x 4550 at x -8645..-2275, y 910..5460, and B 2730 x 2275 at x -2275..455, y 3185..5460;
