@@ -3829,7 +3829,7 @@ Partial Class maincad
         Me.原点右下ToolStripMenuItem.Name = "原点右下ToolStripMenuItem"
         Me.原点右下ToolStripMenuItem.Text = "原点右下"
         Me.原点右下ToolStripMenuItem.Tag = 3
-        Me.TabPage8.Controls.AddRange(New System.Windows.Forms.Control() {Me.Panel詳細建物重量, Me.Panel必要壁量})
+        Me.TabPage8.Controls.AddRange(New System.Windows.Forms.Control() {Me.Panel必要壁量, Me.Panel詳細建物重量})
         Me.TabPage8.AutoScroll = True
         Me.TabPage8.Location = New System.Drawing.Point(4, 22)
         Me.TabPage8.Size = New System.Drawing.Size(842, 574)
@@ -10572,6 +10572,8 @@ Partial Class maincad
         Me.RadioButton床面積ライン.Tag = 120
         Me.Panel詳細建物重量.Controls.AddRange(New System.Windows.Forms.Control() {Me.Group屋根重量3, Me.GroupBox72, Me.GroupBox61, Me.GroupBox62, Me.GroupBox63, Me.GroupBox64, Me.Group屋根重量2, Me.Group詳細建物辺長2, Me.GroupBox71, Me.groupBox65, Me.groupBox66, Me.groupBox67, Me.groupBox68, Me.Group屋根重量1, Me.Group詳細建物辺長1, Me.GroupBox70, Me.GroupBox69, Me.GroupBox73, Me.GroupBox74, Me.GroupBox75, Me.Group内壁重量3, Me.GroupBox80, Me.Group外壁重量3, Me.GroupBox81, Me.Groupバルコニー重量2, Me.Group床重量2, Me.GroupBox82, Me.Group内壁重量2, Me.GroupBox83, Me.Group外壁重量2, Me.GroupBox84, Me.Groupバルコニー重量1, Me.Group床重量1, Me.GroupBox120, Me.GroupBox85, Me.Group内壁重量1, Me.GroupBox86, Me.Group外壁重量1, Me.GroupBox87})
         Me.Panel詳細建物重量.Location = New System.Drawing.Point(6, 6)
+        Me.Panel詳細建物重量.Dock = System.Windows.Forms.DockStyle.Top
+        Me.Panel詳細建物重量.AutoScroll = True
         Me.Panel詳細建物重量.Size = New System.Drawing.Size(637, 3422)
         Me.Panel詳細建物重量.Name = "Panel詳細建物重量"
         Me.Group屋根重量3.Controls.AddRange(New System.Windows.Forms.Control() {Me.Text屋根仕上重量34, Me.Label387, Me.Text屋根面積03, Me.Text屋根地震時重量3, Me.Text屋根地震時単位重量3, Me.Text屋根地震時積載3, Me.Label388, Me.Button屋根積雪計算3, Me.Text屋根仕上重量35, Me.Label屋根重量3, Me.Label389})
@@ -12828,6 +12830,7 @@ Partial Class maincad
         Me.Label602.Name = "Label602"
         Me.Panel必要壁量.Controls.AddRange(New System.Windows.Forms.Control() {Me.GroupBox88, Me.Group層せん断力3, Me.Group詳細建物辺長3, Me.GroupBox91, Me.GroupBox90, Me.GroupBox93, Me.GroupBox92, Me.GroupBox97, Me.GroupBox96, Me.GroupBox95, Me.GroupBox94, Me.GroupBox98})
         Me.Panel必要壁量.Location = New System.Drawing.Point(6, 3434)
+        Me.Panel必要壁量.Dock = System.Windows.Forms.DockStyle.Top
         Me.Panel必要壁量.Size = New System.Drawing.Size(711, 334)
         Me.Panel必要壁量.Name = "Panel必要壁量"
         Me.GroupBox88.Controls.AddRange(New System.Windows.Forms.Control() {Me.Button耐震壁量修正, Me.Button必要壁量計算})
