@@ -955,7 +955,8 @@ Namespace StructuralCalc
         End Function
 
         Public Function CoefficientText() As String
-            Return "CoefficientText"
+            ' The factor the slope and eaves boxes start from, read back with Val (as ioz, which their first options write).
+            Return "1.00"
         End Function
 
         ' numeric format pattern for Format()
@@ -6952,15 +6953,18 @@ Namespace StructuralCalc
         End Function
 
         Public Function AdjustmentFactorText() As String
-            Return "AdjustmentFactorText"
+            ' The adjustment factor start, read back with Val: that of the default 構造体分類3 (ipl).
+            Return "1.00"
         End Function
 
         Public Function SlopeCoefficientText3() As String
-            Return "SlopeCoefficientText3"
+            ' Floor 3's slope factor start, read back with Val (as CoefficientText).
+            Return "1.00"
         End Function
 
         Public Function EavesCoefficientText3() As String
-            Return "EavesCoefficientText3"
+            ' Floor 3's eaves factor start, read back with Val (as CoefficientText).
+            Return "1.00"
         End Function
 
         ' encoding name for Encoding.GetEncoding
