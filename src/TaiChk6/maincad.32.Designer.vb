@@ -11313,9 +11313,9 @@ Partial Class maincad
         Me.lineShape232.X2 = 360
         Me.lineShape232.Y2 = 82
         Me.lineShape232.Name = "lineShape232"
-        Me.Group屋根重量1.Controls.AddRange(New System.Windows.Forms.Control() {Me.label876, Me.Button地耐力登録2, Me.label820, Me.Label2階面積, Me.Text屋根床面積1, Me.Text屋根単位重量11, Me.label435})
+        Me.Group屋根重量1.Controls.AddRange(New System.Windows.Forms.Control() {Me.label876, Me.Button地耐力登録2, Me.label820, Me.Label2階面積, Me.Text屋根床面積1, Me.Text屋根単位重量11, Me.label435, Me.label436, Me.Text屋根仕上重量14, Me.Text屋根面積01, Me.Button屋根積雪計算1, Me.Text屋根地震時重量1, Me.Text屋根地震時単位重量1, Me.label437, Me.Text屋根地震時積載1, Me.Text屋根仕上重量15, Me.Label屋根重量1, Me.Label438})
         Me.Group屋根重量1.Location = New System.Drawing.Point(6, 1069)
-        Me.Group屋根重量1.Size = New System.Drawing.Size(360, 74)
+        Me.Group屋根重量1.Size = New System.Drawing.Size(406, 128)
         Me.Group屋根重量1.Name = "Group屋根重量1"
         Me.Group屋根重量1.Text = "屋根重量1"
         Me.Group屋根重量1.Visible = False
@@ -11341,17 +11341,17 @@ Partial Class maincad
         Me.Text屋根床面積1.Location = New System.Drawing.Point(278, 18)
         Me.Text屋根床面積1.Size = New System.Drawing.Size(70, 19)
         Me.Text屋根床面積1.Name = "Text屋根床面積1"
-        Me.Text屋根単位重量11.Location = New System.Drawing.Point(6, 47)
+        Me.Text屋根単位重量11.Location = New System.Drawing.Point(6, 101)
         Me.Text屋根単位重量11.Size = New System.Drawing.Size(70, 19)
         Me.Text屋根単位重量11.Name = "Text屋根単位重量11"
-        Me.label435.Location = New System.Drawing.Point(82, 47)
+        Me.label435.Location = New System.Drawing.Point(82, 101)
         Me.label435.AutoSize = True
         Me.label435.Size = New System.Drawing.Size(63, 12)
         Me.label435.Name = "label435"
         Me.label435.Text = "Label 435"
-        Me.Group詳細建物辺長1.Controls.AddRange(New System.Windows.Forms.Control() {Me.label786, Me.label782, Me.Text詳細建物長辺長1, Me.Text詳細建物短辺長1, Me.Check未計算, Me.label436, Me.Text屋根仕上重量14, Me.Text屋根面積01, Me.Button屋根積雪計算1, Me.Text屋根地震時重量1, Me.Text屋根地震時単位重量1, Me.label437, Me.Text屋根地震時積載1, Me.Text屋根仕上重量15, Me.Label屋根重量1, Me.Label438, Me.Button初期化})
-        Me.Group詳細建物辺長1.Location = New System.Drawing.Point(6, 1149)
-        Me.Group詳細建物辺長1.Size = New System.Drawing.Size(406, 128)
+        Me.Group詳細建物辺長1.Controls.AddRange(New System.Windows.Forms.Control() {Me.label786, Me.label782, Me.Text詳細建物長辺長1, Me.Text詳細建物短辺長1, Me.Check未計算, Me.Button初期化})
+        Me.Group詳細建物辺長1.Location = New System.Drawing.Point(6, 1203)
+        Me.Group詳細建物辺長1.Size = New System.Drawing.Size(406, 74)
         Me.Group詳細建物辺長1.Name = "Group詳細建物辺長1"
         Me.Group詳細建物辺長1.Text = "詳細建物辺長1"
         Me.label786.Location = New System.Drawing.Point(6, 18)
@@ -11417,7 +11417,7 @@ Partial Class maincad
         Me.Label438.AutoSize = True
         Me.Label438.Size = New System.Drawing.Size(8, 12)
         Me.Label438.Name = "Label438"
-        Me.Button初期化.Location = New System.Drawing.Point(6, 97)
+        Me.Button初期化.Location = New System.Drawing.Point(6, 43)
         Me.Button初期化.Size = New System.Drawing.Size(75, 23)
         Me.Button初期化.Name = "Button初期化"
         Me.Button初期化.Text = "初期化"
