@@ -10888,37 +10888,37 @@ Partial Class maincad
         Me.LineShape222.X2 = 60
         Me.LineShape222.Y2 = 82
         Me.LineShape222.Name = "LineShape222"
-        Me.Group屋根重量2.Controls.AddRange(New System.Windows.Forms.Control() {Me.Label884, Me.Label821, Me.Text屋根床面積2, Me.Text屋根単位重量21, Me.Label1階面積, Me.Label635})
+        Me.Group屋根重量2.Controls.AddRange(New System.Windows.Forms.Control() {Me.Label884, Me.Label821, Me.Text屋根床面積2, Me.Text屋根単位重量21, Me.Label1階面積, Me.Label635, Me.Text屋根仕上重量24, Me.Label411, Me.Text屋根面積02, Me.Text屋根地震時重量2, Me.Text屋根地震時単位重量2, Me.Button屋根積雪計算2, Me.Text屋根地震時積載2, Me.Label412, Me.Text屋根仕上重量25, Me.Label屋根重量2, Me.Label413})
         Me.Group屋根重量2.Location = New System.Drawing.Point(6, 420)
-        Me.Group屋根重量2.Size = New System.Drawing.Size(255, 45)
+        Me.Group屋根重量2.Size = New System.Drawing.Size(410, 99)
         Me.Group屋根重量2.Name = "Group屋根重量2"
         Me.Group屋根重量2.Text = "屋根重量2"
-        Me.Label884.Location = New System.Drawing.Point(6, 18)
+        Me.Label884.Location = New System.Drawing.Point(166, 72)
         Me.Label884.AutoSize = True
         Me.Label884.Size = New System.Drawing.Size(8, 12)
         Me.Label884.Name = "Label884"
-        Me.Label821.Location = New System.Drawing.Point(20, 18)
+        Me.Label821.Location = New System.Drawing.Point(180, 72)
         Me.Label821.AutoSize = True
         Me.Label821.Size = New System.Drawing.Size(8, 12)
         Me.Label821.Name = "Label821"
-        Me.Text屋根床面積2.Location = New System.Drawing.Point(34, 18)
+        Me.Text屋根床面積2.Location = New System.Drawing.Point(194, 72)
         Me.Text屋根床面積2.Size = New System.Drawing.Size(70, 19)
         Me.Text屋根床面積2.Name = "Text屋根床面積2"
-        Me.Text屋根単位重量21.Location = New System.Drawing.Point(110, 18)
+        Me.Text屋根単位重量21.Location = New System.Drawing.Point(270, 72)
         Me.Text屋根単位重量21.Size = New System.Drawing.Size(70, 19)
         Me.Text屋根単位重量21.Name = "Text屋根単位重量21"
-        Me.Label1階面積.Location = New System.Drawing.Point(186, 18)
+        Me.Label1階面積.Location = New System.Drawing.Point(346, 72)
         Me.Label1階面積.AutoSize = True
         Me.Label1階面積.Size = New System.Drawing.Size(43, 12)
         Me.Label1階面積.Name = "Label1階面積"
         Me.Label1階面積.Text = "1階面積"
-        Me.Label635.Location = New System.Drawing.Point(235, 18)
+        Me.Label635.Location = New System.Drawing.Point(395, 72)
         Me.Label635.AutoSize = True
         Me.Label635.Size = New System.Drawing.Size(8, 12)
         Me.Label635.Name = "Label635"
-        Me.Group詳細建物辺長2.Controls.AddRange(New System.Windows.Forms.Control() {Me.Label787, Me.Label788, Me.Text詳細建物長辺長2, Me.Text詳細建物短辺長2, Me.Text屋根仕上重量24, Me.Label411, Me.Text屋根面積02, Me.Text屋根地震時重量2, Me.Text屋根地震時単位重量2, Me.Button屋根積雪計算2, Me.Text屋根地震時積載2, Me.Label412, Me.Text屋根仕上重量25, Me.Label屋根重量2, Me.Label413})
-        Me.Group詳細建物辺長2.Location = New System.Drawing.Point(267, 420)
-        Me.Group詳細建物辺長2.Size = New System.Drawing.Size(358, 99)
+        Me.Group詳細建物辺長2.Controls.AddRange(New System.Windows.Forms.Control() {Me.Label787, Me.Label788, Me.Text詳細建物長辺長2, Me.Text詳細建物短辺長2})
+        Me.Group詳細建物辺長2.Location = New System.Drawing.Point(422, 420)
+        Me.Group詳細建物辺長2.Size = New System.Drawing.Size(190, 45)
         Me.Group詳細建物辺長2.Name = "Group詳細建物辺長2"
         Me.Group詳細建物辺長2.Text = "詳細建物辺長2"
         Me.Label787.Location = New System.Drawing.Point(6, 18)
