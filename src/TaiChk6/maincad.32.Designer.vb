@@ -3829,7 +3829,7 @@ Partial Class maincad
         Me.原点右下ToolStripMenuItem.Name = "原点右下ToolStripMenuItem"
         Me.原点右下ToolStripMenuItem.Text = "原点右下"
         Me.原点右下ToolStripMenuItem.Tag = 3
-        Me.TabPage8.Controls.AddRange(New System.Windows.Forms.Control() {Me.Panel詳細建物重量, Me.Panel必要壁量})
+        Me.TabPage8.Controls.AddRange(New System.Windows.Forms.Control() {Me.Panel必要壁量, Me.Panel詳細建物重量})
         Me.TabPage8.AutoScroll = True
         Me.TabPage8.Location = New System.Drawing.Point(4, 22)
         Me.TabPage8.Size = New System.Drawing.Size(842, 574)
@@ -10574,6 +10574,8 @@ Partial Class maincad
         Me.RadioButton床面積ライン.Tag = 120
         Me.Panel詳細建物重量.Controls.AddRange(New System.Windows.Forms.Control() {Me.Group屋根重量3, Me.GroupBox72, Me.GroupBox61, Me.GroupBox62, Me.GroupBox63, Me.GroupBox64, Me.Group屋根重量2, Me.Group詳細建物辺長2, Me.GroupBox71, Me.groupBox65, Me.groupBox66, Me.groupBox67, Me.groupBox68, Me.Group屋根重量1, Me.Group詳細建物辺長1, Me.GroupBox70, Me.GroupBox69, Me.GroupBox73, Me.GroupBox74, Me.GroupBox75, Me.Group内壁重量3, Me.GroupBox80, Me.Group外壁重量3, Me.GroupBox81, Me.Groupバルコニー重量2, Me.Group床重量2, Me.GroupBox82, Me.Group内壁重量2, Me.GroupBox83, Me.Group外壁重量2, Me.GroupBox84, Me.Groupバルコニー重量1, Me.Group床重量1, Me.GroupBox120, Me.GroupBox85, Me.Group内壁重量1, Me.GroupBox86, Me.Group外壁重量1, Me.GroupBox87})
         Me.Panel詳細建物重量.Location = New System.Drawing.Point(6, 6)
+        Me.Panel詳細建物重量.Dock = System.Windows.Forms.DockStyle.Top
+        Me.Panel詳細建物重量.AutoScroll = True
         Me.Panel詳細建物重量.Size = New System.Drawing.Size(637, 3422)
         Me.Panel詳細建物重量.Name = "Panel詳細建物重量"
         Me.Group屋根重量3.Controls.AddRange(New System.Windows.Forms.Control() {Me.Text屋根仕上重量34, Me.Label387, Me.Text屋根面積03, Me.Text屋根地震時重量3, Me.Text屋根地震時単位重量3, Me.Text屋根地震時積載3, Me.Label388, Me.Button屋根積雪計算3, Me.Text屋根仕上重量35, Me.Label屋根重量3, Me.Label389})
@@ -10888,37 +10890,37 @@ Partial Class maincad
         Me.LineShape222.X2 = 60
         Me.LineShape222.Y2 = 82
         Me.LineShape222.Name = "LineShape222"
-        Me.Group屋根重量2.Controls.AddRange(New System.Windows.Forms.Control() {Me.Label884, Me.Label821, Me.Text屋根床面積2, Me.Text屋根単位重量21, Me.Label1階面積, Me.Label635})
+        Me.Group屋根重量2.Controls.AddRange(New System.Windows.Forms.Control() {Me.Label884, Me.Label821, Me.Text屋根床面積2, Me.Text屋根単位重量21, Me.Label1階面積, Me.Label635, Me.Text屋根仕上重量24, Me.Label411, Me.Text屋根面積02, Me.Text屋根地震時重量2, Me.Text屋根地震時単位重量2, Me.Button屋根積雪計算2, Me.Text屋根地震時積載2, Me.Label412, Me.Text屋根仕上重量25, Me.Label屋根重量2, Me.Label413})
         Me.Group屋根重量2.Location = New System.Drawing.Point(6, 420)
-        Me.Group屋根重量2.Size = New System.Drawing.Size(255, 45)
+        Me.Group屋根重量2.Size = New System.Drawing.Size(410, 99)
         Me.Group屋根重量2.Name = "Group屋根重量2"
         Me.Group屋根重量2.Text = "屋根重量2"
-        Me.Label884.Location = New System.Drawing.Point(6, 18)
+        Me.Label884.Location = New System.Drawing.Point(166, 72)
         Me.Label884.AutoSize = True
         Me.Label884.Size = New System.Drawing.Size(8, 12)
         Me.Label884.Name = "Label884"
-        Me.Label821.Location = New System.Drawing.Point(20, 18)
+        Me.Label821.Location = New System.Drawing.Point(180, 72)
         Me.Label821.AutoSize = True
         Me.Label821.Size = New System.Drawing.Size(8, 12)
         Me.Label821.Name = "Label821"
-        Me.Text屋根床面積2.Location = New System.Drawing.Point(34, 18)
+        Me.Text屋根床面積2.Location = New System.Drawing.Point(194, 72)
         Me.Text屋根床面積2.Size = New System.Drawing.Size(70, 19)
         Me.Text屋根床面積2.Name = "Text屋根床面積2"
-        Me.Text屋根単位重量21.Location = New System.Drawing.Point(110, 18)
+        Me.Text屋根単位重量21.Location = New System.Drawing.Point(270, 72)
         Me.Text屋根単位重量21.Size = New System.Drawing.Size(70, 19)
         Me.Text屋根単位重量21.Name = "Text屋根単位重量21"
-        Me.Label1階面積.Location = New System.Drawing.Point(186, 18)
+        Me.Label1階面積.Location = New System.Drawing.Point(346, 72)
         Me.Label1階面積.AutoSize = True
         Me.Label1階面積.Size = New System.Drawing.Size(43, 12)
         Me.Label1階面積.Name = "Label1階面積"
         Me.Label1階面積.Text = "1階面積"
-        Me.Label635.Location = New System.Drawing.Point(235, 18)
+        Me.Label635.Location = New System.Drawing.Point(395, 72)
         Me.Label635.AutoSize = True
         Me.Label635.Size = New System.Drawing.Size(8, 12)
         Me.Label635.Name = "Label635"
-        Me.Group詳細建物辺長2.Controls.AddRange(New System.Windows.Forms.Control() {Me.Label787, Me.Label788, Me.Text詳細建物長辺長2, Me.Text詳細建物短辺長2, Me.Text屋根仕上重量24, Me.Label411, Me.Text屋根面積02, Me.Text屋根地震時重量2, Me.Text屋根地震時単位重量2, Me.Button屋根積雪計算2, Me.Text屋根地震時積載2, Me.Label412, Me.Text屋根仕上重量25, Me.Label屋根重量2, Me.Label413})
-        Me.Group詳細建物辺長2.Location = New System.Drawing.Point(267, 420)
-        Me.Group詳細建物辺長2.Size = New System.Drawing.Size(358, 99)
+        Me.Group詳細建物辺長2.Controls.AddRange(New System.Windows.Forms.Control() {Me.Label787, Me.Label788, Me.Text詳細建物長辺長2, Me.Text詳細建物短辺長2})
+        Me.Group詳細建物辺長2.Location = New System.Drawing.Point(422, 420)
+        Me.Group詳細建物辺長2.Size = New System.Drawing.Size(190, 45)
         Me.Group詳細建物辺長2.Name = "Group詳細建物辺長2"
         Me.Group詳細建物辺長2.Text = "詳細建物辺長2"
         Me.Label787.Location = New System.Drawing.Point(6, 18)
@@ -11313,9 +11315,9 @@ Partial Class maincad
         Me.lineShape232.X2 = 360
         Me.lineShape232.Y2 = 82
         Me.lineShape232.Name = "lineShape232"
-        Me.Group屋根重量1.Controls.AddRange(New System.Windows.Forms.Control() {Me.label876, Me.Button地耐力登録2, Me.label820, Me.Label2階面積, Me.Text屋根床面積1, Me.Text屋根単位重量11, Me.label435})
+        Me.Group屋根重量1.Controls.AddRange(New System.Windows.Forms.Control() {Me.label876, Me.Button地耐力登録2, Me.label820, Me.Label2階面積, Me.Text屋根床面積1, Me.Text屋根単位重量11, Me.label435, Me.label436, Me.Text屋根仕上重量14, Me.Text屋根面積01, Me.Button屋根積雪計算1, Me.Text屋根地震時重量1, Me.Text屋根地震時単位重量1, Me.label437, Me.Text屋根地震時積載1, Me.Text屋根仕上重量15, Me.Label屋根重量1, Me.Label438})
         Me.Group屋根重量1.Location = New System.Drawing.Point(6, 1069)
-        Me.Group屋根重量1.Size = New System.Drawing.Size(360, 74)
+        Me.Group屋根重量1.Size = New System.Drawing.Size(406, 128)
         Me.Group屋根重量1.Name = "Group屋根重量1"
         Me.Group屋根重量1.Text = "屋根重量1"
         Me.Group屋根重量1.Visible = False
@@ -11341,17 +11343,17 @@ Partial Class maincad
         Me.Text屋根床面積1.Location = New System.Drawing.Point(278, 18)
         Me.Text屋根床面積1.Size = New System.Drawing.Size(70, 19)
         Me.Text屋根床面積1.Name = "Text屋根床面積1"
-        Me.Text屋根単位重量11.Location = New System.Drawing.Point(6, 47)
+        Me.Text屋根単位重量11.Location = New System.Drawing.Point(6, 101)
         Me.Text屋根単位重量11.Size = New System.Drawing.Size(70, 19)
         Me.Text屋根単位重量11.Name = "Text屋根単位重量11"
-        Me.label435.Location = New System.Drawing.Point(82, 47)
+        Me.label435.Location = New System.Drawing.Point(82, 101)
         Me.label435.AutoSize = True
         Me.label435.Size = New System.Drawing.Size(63, 12)
         Me.label435.Name = "label435"
         Me.label435.Text = "Label 435"
-        Me.Group詳細建物辺長1.Controls.AddRange(New System.Windows.Forms.Control() {Me.label786, Me.label782, Me.Text詳細建物長辺長1, Me.Text詳細建物短辺長1, Me.Check未計算, Me.label436, Me.Text屋根仕上重量14, Me.Text屋根面積01, Me.Button屋根積雪計算1, Me.Text屋根地震時重量1, Me.Text屋根地震時単位重量1, Me.label437, Me.Text屋根地震時積載1, Me.Text屋根仕上重量15, Me.Label屋根重量1, Me.Label438, Me.Button初期化})
-        Me.Group詳細建物辺長1.Location = New System.Drawing.Point(6, 1149)
-        Me.Group詳細建物辺長1.Size = New System.Drawing.Size(406, 128)
+        Me.Group詳細建物辺長1.Controls.AddRange(New System.Windows.Forms.Control() {Me.label786, Me.label782, Me.Text詳細建物長辺長1, Me.Text詳細建物短辺長1, Me.Check未計算, Me.Button初期化})
+        Me.Group詳細建物辺長1.Location = New System.Drawing.Point(6, 1203)
+        Me.Group詳細建物辺長1.Size = New System.Drawing.Size(406, 74)
         Me.Group詳細建物辺長1.Name = "Group詳細建物辺長1"
         Me.Group詳細建物辺長1.Text = "詳細建物辺長1"
         Me.label786.Location = New System.Drawing.Point(6, 18)
@@ -11417,7 +11419,7 @@ Partial Class maincad
         Me.Label438.AutoSize = True
         Me.Label438.Size = New System.Drawing.Size(8, 12)
         Me.Label438.Name = "Label438"
-        Me.Button初期化.Location = New System.Drawing.Point(6, 97)
+        Me.Button初期化.Location = New System.Drawing.Point(6, 43)
         Me.Button初期化.Size = New System.Drawing.Size(75, 23)
         Me.Button初期化.Name = "Button初期化"
         Me.Button初期化.Text = "初期化"
@@ -12830,6 +12832,7 @@ Partial Class maincad
         Me.Label602.Name = "Label602"
         Me.Panel必要壁量.Controls.AddRange(New System.Windows.Forms.Control() {Me.GroupBox88, Me.Group層せん断力3, Me.Group詳細建物辺長3, Me.GroupBox91, Me.GroupBox90, Me.GroupBox93, Me.GroupBox92, Me.GroupBox97, Me.GroupBox96, Me.GroupBox95, Me.GroupBox94, Me.GroupBox98})
         Me.Panel必要壁量.Location = New System.Drawing.Point(6, 3434)
+        Me.Panel必要壁量.Dock = System.Windows.Forms.DockStyle.Top
         Me.Panel必要壁量.Size = New System.Drawing.Size(711, 334)
         Me.Panel必要壁量.Name = "Panel必要壁量"
         Me.GroupBox88.Controls.AddRange(New System.Windows.Forms.Control() {Me.Button耐震壁量修正, Me.Button必要壁量計算})
