@@ -14543,34 +14543,28 @@ Namespace StructuralCalc
             Return "pbz"
         End Function
 
-        ' a file bundled with the program (Load copies it from Application.StartupPath): a leading separator, as nmm
         Public Function pce() As String
-            Return "\pce"
+            Return "pce"
         End Function
 
-        ' a file bundled with the program (Load copies it from Application.StartupPath): a leading separator, as nmm
         Public Function pcf() As String
-            Return "\pcf"
+            Return "pcf"
         End Function
 
-        ' a file bundled with the program (Load copies it from Application.StartupPath): a leading separator, as nmm
         Public Function pcg() As String
-            Return "\pcg"
+            Return "pcg"
         End Function
 
-        ' a file bundled with the program (Load copies it from Application.StartupPath): a leading separator, as nmm
         Public Function pch() As String
-            Return "\pch"
+            Return "pch"
         End Function
 
-        ' a file bundled with the program (Load copies it from Application.StartupPath): a leading separator, as nmm
         Public Function pci() As String
-            Return "\pci"
+            Return "pci"
         End Function
 
-        ' a file bundled with the program (Load copies it from Application.StartupPath): a leading separator, as nmm
         Public Function pcj() As String
-            Return "\pcj"
+            Return "pcj"
         End Function
 
         Public Function pct() As String
@@ -15513,9 +15507,9 @@ Namespace StructuralCalc
             Return "-"
         End Function
 
-        ' Backspace key let through (e.KeyChar), as in the other numeric boxes
+        ' plus key let through (e.KeyChar)
         Public Function PlusKey() As String
-            Return ChrW(8)
+            Return "+"
         End Function
 
         ' decimal point key let through (e.KeyChar)

@@ -1,3 +1,5 @@
+' Stand-in: SharedState members that no piece declared; the hidden strings (nmn–nmq, lzo) return
+' their own names, as in Messages.vb.
 Namespace StructuralCalc
 Partial Module SharedState
 

@@ -249,6 +249,7 @@ Partial Module SharedState
     Public WWCoordY3
     Public TegWidth As Integer
     Public Situmei As String
+    Public Situmei1 As String
     Public Situmei2 As String
     Public SitumeiHyoji
     Public SitumeiHyoji1

@@ -1,3 +1,5 @@
+' Stand-in: members of maincad and of its message classes (Tmsg_…) that no piece declared; the
+' message members return their own names, except where the code's use dictates a value (commented).
 Namespace TaiChk6
 Partial Public Class maincad
     Inherits System.Windows.Forms.Form
@@ -1234,11 +1236,10 @@ Partial Public Class maincad
     End Class
 
     ' maincad.165: the format of the snow addition cut to two decimals, and the numbers written
-    ' into the boxes beside SekisetuYane = 1.73, SekisetuTaniJ's default 3 (maincad.204) and
-    ' SekisetuJisin = 0.35.
+    ' into the boxes beside SekisetuTaniJ's default 3 (maincad.204) and SekisetuJisin = 0.35.
     Private Class 積雪
         Public Const Tmsg_01358 As String = "0.00"
-        Public Const Tmsg_01359 As String = "1.73"
+        Public Const Tmsg_01359 As String = "Tmsg_01359"
         Public Const Tmsg_01361 As String = "3"
         Public Const Tmsg_01364 As String = "0.35"
     End Class
