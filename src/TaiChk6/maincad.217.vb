@@ -34,7 +34,7 @@ Partial Public Class maincad
         baseData(105) = TasetuTiku
         baseData(106) = SekisetuHukasa
         baseData(107) = JisinTiikiKeisuButton
-        baseData(108) = IIf(WYukaSiyoHukinuke, jue, iss)
+        If WYukaSiyoHukinuke Then baseData(108) = jue Else baseData(108) = iss
         baseData(109) = YaneSyuruiKaju
         baseData(110) = TaiShindan
         baseData(111) = TaiShindanKOHO
@@ -68,17 +68,17 @@ Partial Public Class maincad
         baseData(203) = YukaGoseiCount
         baseData(204) = KyoyoHensinRitu
         baseData(205) = Miman900Chk
-        baseData(206) = IIf(Check形状割増.Checked, 1, 0)
-        baseData(207) = IIf(DFRenkabe, jue, iss)
+        If Check形状割増.Checked Then baseData(206) = 1 Else baseData(206) = 0
+        If DFRenkabe Then baseData(207) = jue Else baseData(207) = iss
         baseData(208) = KabeCount
         baseData(210) = HokokusyoBango
         ' The reader turns iss into JokaiChk1 = True (Radio壁位置階数), so jue stands for
         ' Radio建物階数.
-        baseData(233) = IIf(JokaiChk1, iss, jue)
+        If JokaiChk1 Then baseData(233) = iss Else baseData(233) = jue
         baseData(234) = SindanNaiyoChk
         baseData(235) = HituyouTairyokuChk
-        baseData(236) = IIf(RekkaHokyoChk, jue, iss)
-        baseData(237) = IIf(RekkaTeigenChk, jue, iss)
+        If RekkaHokyoChk Then baseData(236) = jue Else baseData(236) = iss
+        If RekkaTeigenChk Then baseData(237) = jue Else baseData(237) = iss
         baseData(250) = TSBairitudataChk
         baseData(251) = TSdataChk1
         baseData(252) = TSdataChk2
@@ -91,10 +91,12 @@ Partial Public Class maincad
         For i = 0 To 39
             k = i Mod 10
             For j = 0 To 10
+                Dim field As Integer = j
+                If j >= 7 Then field = j + 1
                 If i < 10 Then
-                    baseData(300 + k * 11 + j) = KabeYoso(i, IIf(j < 7, j, j + 1))
+                    baseData(300 + k * 11 + j) = KabeYoso(i, field)
                 Else
-                    extData(13500 + (i \ 10) * 200 + k * 11 + j) = KabeYoso(i, IIf(j < 7, j, j + 1))
+                    extData(13500 + (i \ 10) * 200 + k * 11 + j) = KabeYoso(i, field)
                 End If
             Next
             If i < 10 Then
@@ -125,14 +127,14 @@ Partial Public Class maincad
             CheckDegradationPoints12, CheckDegradationPoints13, DeteriorationBelow10Check10,
             DeteriorationBelow10Check11, DeteriorationBelow10Check12, DeteriorationBelow10Check13}
         For i = 0 To 38
-            baseData(500 + i) = IIf(deteriorationChecks(i).Checked, 1, 0)
+            If deteriorationChecks(i).Checked Then baseData(500 + i) = 1 Else baseData(500 + i) = 0
         Next
         baseData(550) = Label劣化計算.Text
         baseData(555) = LabelDegradationUnderTotal.Text
         baseData(556) = LabelDegradationOrAboveTotal.Text
         baseData(557) = Label劣化点数.Text
-        baseData(560) = IIf(DeteriorationUnder10YearsRadio.Checked, jue, iss)
-        baseData(562) = IIf(Check劣化切捨.Checked, jue, iss)
+        If DeteriorationUnder10YearsRadio.Checked Then baseData(560) = jue Else baseData(560) = iss
+        If Check劣化切捨.Checked Then baseData(562) = jue Else baseData(562) = iss
 
         baseData(600) = Text地盤注意事項.Text
         baseData(601) = Text地形注意事項.Text
@@ -170,7 +172,7 @@ Partial Public Class maincad
             CheckPrecisionPart1, CheckPrecisionPart2, CheckPrecisionPart3, CheckPrecisionPart4,
             CheckPrecisionPart5, CheckPrecisionPart6}
         For i = 0 To 27
-            baseData(900 + i) = IIf(precisionChecks(i).Checked, 1, 0)
+            If precisionChecks(i).Checked Then baseData(900 + i) = 1 Else baseData(900 + i) = 0
         Next
         Dim basicRadios As RadioButton() = {
             BasicGoodRadio1, BasicSomewhatPoorRadio1, BasicVeryPoorRadio1,
@@ -239,10 +241,10 @@ Partial Public Class maincad
         extData(35320) = SharedState.XAxisLabel
         extData(35321) = SharedState.YAxisLabel
         extData(35322) = SinGenten
-        extData(35323) = IIf(L1HasiraCHK, jue, iss)
+        If L1HasiraCHK Then extData(35323) = jue Else extData(35323) = iss
         extData(35324) = KanaKeisanCHK
-        extData(35325) = IIf(任意軸名ToolStripMenuItem.Checked, jue, iss)
-        extData(35326) = IIf(SetugoSiyoChk, jue, iss)
+        If 任意軸名ToolStripMenuItem.Checked Then extData(35325) = jue Else extData(35325) = iss
+        If SetugoSiyoChk Then extData(35326) = jue Else extData(35326) = iss
         extData(35330) = SinCount
         extData(35331) = XSinCount
         extData(35332) = YSinCount
@@ -254,14 +256,14 @@ Partial Public Class maincad
             extData(35510 + i) = MukaikoKabeYoNagasa(0, i)
             extData(35520 + i) = MukaikoKabeYoNagasa(1, i)
         Next
-        extData(35539) = IIf(TyokuKaberituMensekiChk, jue, iss)
+        If TyokuKaberituMensekiChk Then extData(35539) = jue Else extData(35539) = iss
         For i = 0 To 3
             For j = 0 To 3
                 extData(35540 + i * 10 + j) = MaxKaberituMenseki(i, j)
             Next
         Next
-        extData(35590) = IIf(TyokuYukaMensekiChk, jue, iss)
-        extData(35592) = IIf(YukamensekiKoryoChk, jue, iss)
+        If TyokuYukaMensekiChk Then extData(35590) = jue Else extData(35590) = iss
+        If YukamensekiKoryoChk Then extData(35592) = jue Else extData(35592) = iss
         '床配置面積・床面積外6面積
         For i = 1 To 3
             extData(35600 + (i - 1) * 10) = TyokuYukaMenseki(i)
@@ -274,7 +276,7 @@ Partial Public Class maincad
             extData(35607 + (i - 1) * 10) = TyokuSinseiMenseki(i)
             extData(35608 + (i - 1) * 10) = TyokuKoryoHoseiMenseki(i)
         Next
-        extData(35700) = IIf(FloorDisplayChk, jue, iss)
+        If FloorDisplayChk Then extData(35700) = jue Else extData(35700) = iss
         extData(35701) = FloorDisplayNo
         For i = 0 To 4
             extData(35800 + i * 2) = TokuYukaSiyo(i, 0)
