@@ -7805,9 +7805,9 @@ Partial Class maincad
         Me.Combo耐震Ｃｏｎ１.Location = New System.Drawing.Point(378, 35)
         Me.Combo耐震Ｃｏｎ１.Size = New System.Drawing.Size(120, 20)
         Me.Combo耐震Ｃｏｎ１.Name = "Combo耐震Ｃｏｎ１"
-        Me.Panel精密荷重設定.Controls.AddRange(New System.Windows.Forms.Control() {Me.GroupBox41, Me.GroupBox42, Me.GroupBox44, Me.GroupBox43})
+        Me.Panel精密荷重設定.Controls.AddRange(New System.Windows.Forms.Control() {Me.GroupBox41, Me.GroupBox42, Me.GroupBox44, Me.GroupBox43, Me.GroupBox20})
         Me.Panel精密荷重設定.Location = New System.Drawing.Point(75, 80)
-        Me.Panel精密荷重設定.Size = New System.Drawing.Size(555, 707)
+        Me.Panel精密荷重設定.Size = New System.Drawing.Size(835, 402)
         Me.Panel精密荷重設定.Name = "Panel精密荷重設定"
         Me.Panel精密荷重設定.Visible = False
         Me.GroupBox41.Controls.AddRange(New System.Windows.Forms.Control() {Me.Label281, Me.PreciseLoadFloor1Input7, Me.PreciseLoadFloor2Input7, Me.PreciseLoadFloor3Input7, Me.Label280, Me.PreciseLoadFloor1Input6, Me.PreciseLoadFloor2Input6, Me.PreciseLoadFloor3Input6, Me.Label279, Me.PreciseLoadFloor1Input5, Me.PreciseLoadFloor2Input5, Me.PreciseLoadFloor3Input5, Me.Label278, Me.PreciseLoadFloor1Input4, Me.PreciseLoadFloor2Input4, Me.PreciseLoadFloor3Input4, Me.Label277, Me.PreciseLoadFloor1Input3, Me.CargoSetting2Floor3Box, Me.CargoSetting3Floor3Box, Me.Label276, Me.CargoSetting1Floor2Box, Me.CargoSetting2Floor2Box, Me.CargoSetting3Floor2Box, Me.Label275, Me.CargoSetting1Floor1Box, Me.CargoSetting2Floor1Box, Me.Label272, Me.Label273, Me.Label274, Me.CargoSetting3Floor1Box, Me.CargoSetting1Floor5Label, Me.CargoSetting2Floor5Label, Me.CargoSetting3Floor5Label, Me.CargoSetting1Floor4Label, Me.CargoSetting2Floor4Label, Me.CargoSetting3Floor4Label, Me.CargoSetting1Floor3Label, Me.CargoSetting2Floor3Label, Me.CargoSetting3Floor3Label, Me.CargoSetting1Floor2Label, Me.CargoSetting2Floor2Label, Me.CargoSetting3Floor2Label, Me.CargoSetting1Floor1Label, Me.CargoSetting2Floor1Label, Me.CargoSetting3Floor1Label, Me.Label282, Me.Label283, Me.Label284, Me.Label285, Me.Label286})
@@ -8019,8 +8019,8 @@ Partial Class maincad
         Me.Label286.AutoSize = True
         Me.Label286.Size = New System.Drawing.Size(8, 12)
         Me.Label286.Name = "Label286"
-        Me.GroupBox42.Controls.AddRange(New System.Windows.Forms.Control() {Me.Label332, Me.Layer1Direct4Label, Me.Layer2Direct4Label, Me.Layer3Direct4Label, Me.Layer1Direct3Label, Me.Layer2Direct3Label, Me.Layer3Direct3Label, Me.Layer1Direct2Label, Me.Layer2Direct2Label, Me.Layer3Direct2Label, Me.Layer1Direct1Label, Me.Layer2Direct1Label, Me.Layer3Direct1Label, Me.Label318, Me.Label319, Me.Label320, Me.Label321, Me.Label325, Me.Layer1Direct4Box, Me.Layer2Direct4Box, Me.Layer3Direct4Box, Me.Label326, Me.Layer1Direct3Box, Me.Layer2Direct3Box, Me.Layer3Direct3Box, Me.Label327, Me.Layer1Direct2Box, Me.Layer2Direct2Box, Me.Layer3Direct2Box, Me.Label328, Me.Layer1Direct1Box, Me.Layer2Direct1Box, Me.Label329, Me.Label330, Me.Label331, Me.Layer3Direct1Box, Me.Label322, Me.Check精層面直入, Me.Face1Direct4Label, Me.Face1Direct3Label, Me.Face1Direct2Label, Me.Face1Direct1Label, Me.Face1Direct4Box, Me.FirstFloorFaceStraight3Box, Me.FirstFloorFaceStraight2Box, Me.FirstFloorFaceStraight1Box, Me.Button精密荷キャンセル, Me.Button精密荷設定, Me.Button精密荷非常重, Me.Button精密荷重い, Me.Button精密荷軽い, Me.Label精密設定荷, Me.Label精密建物仕, Me.Label324, Me.Label323})
-        Me.GroupBox42.Location = New System.Drawing.Point(6, 301)
+        Me.GroupBox42.Controls.AddRange(New System.Windows.Forms.Control() {Me.Label332, Me.Layer1Direct4Label, Me.Layer2Direct4Label, Me.Layer3Direct4Label, Me.Layer1Direct3Label, Me.Layer2Direct3Label, Me.Layer3Direct3Label, Me.Layer1Direct2Label, Me.Layer2Direct2Label, Me.Layer3Direct2Label, Me.Layer1Direct1Label, Me.Layer2Direct1Label, Me.Layer3Direct1Label, Me.Label318, Me.Label319, Me.Label320, Me.Label321, Me.Label325, Me.Layer1Direct4Box, Me.Layer2Direct4Box, Me.Layer3Direct4Box, Me.Label326, Me.Layer1Direct3Box, Me.Layer2Direct3Box, Me.Layer3Direct3Box, Me.Label327, Me.Layer1Direct2Box, Me.Layer2Direct2Box, Me.Layer3Direct2Box, Me.Label328, Me.Layer1Direct1Box, Me.Layer2Direct1Box, Me.Label329, Me.Label330, Me.Label331, Me.Layer3Direct1Box, Me.Label322, Me.Check精層面直入, Me.Button床面積内訳転写, Me.Face1Direct4Label, Me.Face1Direct3Label, Me.Face1Direct2Label, Me.Face1Direct1Label, Me.Face1Direct4Box, Me.FirstFloorFaceStraight3Box, Me.FirstFloorFaceStraight2Box, Me.FirstFloorFaceStraight1Box, Me.Button精密荷キャンセル, Me.Button精密荷設定, Me.Button精密荷非常重, Me.Button精密荷重い, Me.Button精密荷軽い, Me.Label精密設定荷, Me.Label精密建物仕, Me.Label324, Me.Label323})
+        Me.GroupBox42.Location = New System.Drawing.Point(418, 6)
         Me.GroupBox42.Size = New System.Drawing.Size(411, 322)
         Me.GroupBox42.Name = "GroupBox42"
         Me.Label332.Location = New System.Drawing.Point(6, 18)
@@ -8252,7 +8252,7 @@ Partial Class maincad
         Me.Label323.Size = New System.Drawing.Size(8, 12)
         Me.Label323.Name = "Label323"
         Me.GroupBox44.Controls.AddRange(New System.Windows.Forms.Control() {Me.Label336, Me.Text精密荷せん断})
-        Me.GroupBox44.Location = New System.Drawing.Point(423, 301)
+        Me.GroupBox44.Location = New System.Drawing.Point(418, 334)
         Me.GroupBox44.Size = New System.Drawing.Size(120, 45)
         Me.GroupBox44.Name = "GroupBox44"
         Me.Label336.Location = New System.Drawing.Point(6, 18)
@@ -8262,9 +8262,9 @@ Partial Class maincad
         Me.Text精密荷せん断.Location = New System.Drawing.Point(20, 18)
         Me.Text精密荷せん断.Size = New System.Drawing.Size(70, 19)
         Me.Text精密荷せん断.Name = "Text精密荷せん断"
-        Me.GroupBox43.Controls.AddRange(New System.Windows.Forms.Control() {Me.PreciseSecondFloorRigidityYBox, Me.PreciseThirdFloorRigidityYBox, Me.PreciseSecondFloorRigidityXBox, Me.PreciseThirdFloorRigidityXBox, Me.PreciseFirstFloorHeightBox, Me.PreciseSecondFloorHeightBox, Me.Label358, Me.Label359, Me.Label360, Me.PreciseThirdFloorHeightBox})
-        Me.GroupBox43.Location = New System.Drawing.Point(6, 629)
-        Me.GroupBox43.Size = New System.Drawing.Size(392, 70)
+        Me.GroupBox43.Controls.AddRange(New System.Windows.Forms.Control() {Me.PreciseSecondFloorRigidityYBox, Me.PreciseThirdFloorRigidityYBox, Me.PreciseSecondFloorRigidityXBox, Me.PreciseThirdFloorRigidityXBox, Me.PreciseFirstFloorHeightBox, Me.PreciseSecondFloorHeightBox, Me.Label358, Me.Label359, Me.Label360, Me.PreciseThirdFloorHeightBox, Me.Text施行令最高高, Me.Button階高複写, Me.Text階高割増1, Me.Text階高割増2, Me.Text階高割増3})
+        Me.GroupBox43.Location = New System.Drawing.Point(6, 301)
+        Me.GroupBox43.Size = New System.Drawing.Size(392, 95)
         Me.GroupBox43.Name = "GroupBox43"
         Me.PreciseSecondFloorRigidityYBox.Location = New System.Drawing.Point(6, 18)
         Me.PreciseSecondFloorRigidityYBox.Size = New System.Drawing.Size(70, 19)
@@ -8281,7 +8281,6 @@ Partial Class maincad
         Me.PreciseFirstFloorHeightBox.Location = New System.Drawing.Point(310, 18)
         Me.PreciseFirstFloorHeightBox.Size = New System.Drawing.Size(70, 19)
         Me.PreciseFirstFloorHeightBox.Name = "PreciseFirstFloorHeightBox"
-        Me.PreciseFirstFloorHeightBox.Enabled = False
         Me.PreciseSecondFloorHeightBox.Location = New System.Drawing.Point(6, 43)
         Me.PreciseSecondFloorHeightBox.Size = New System.Drawing.Size(70, 19)
         Me.PreciseSecondFloorHeightBox.Name = "PreciseSecondFloorHeightBox"
@@ -8875,7 +8874,7 @@ Partial Class maincad
         Me.Panel接合２階.Location = New System.Drawing.Point(0, 24)
         Me.Panel接合２階.Size = New System.Drawing.Size(202, 24)
         Me.Panel接合２階.Name = "Panel接合２階"
-        Me.Panel接合１階.Controls.AddRange(New System.Windows.Forms.Control() {Me.JointPrecision1FRadio1, Me.JointPrecision1FRadio2, Me.JointPrecision1FRadio3, Me.JointPrecision1FRadio4, Me.JointPrecision1FLabel, Me.Button床面積内訳転写, Me.Label230, Me.Label43, Me.Label42, Me.Label231, Me.Label評点X, Me.Label評点Y, Me.Label評点表Y, Me.Label評点表X, Me.Label精密調整係数, Me.Label232})
+        Me.Panel接合１階.Controls.AddRange(New System.Windows.Forms.Control() {Me.JointPrecision1FRadio1, Me.JointPrecision1FRadio2, Me.JointPrecision1FRadio3, Me.JointPrecision1FRadio4, Me.JointPrecision1FLabel, Me.Label230, Me.Label43, Me.Label42, Me.Label231, Me.Label評点X, Me.Label評点Y, Me.Label評点表Y, Me.Label評点表X, Me.Label精密調整係数, Me.Label232})
         Me.Panel接合１階.Location = New System.Drawing.Point(0, 48)
         Me.Panel接合１階.Size = New System.Drawing.Size(202, 24)
         Me.Panel接合１階.Name = "Panel接合１階"
@@ -8959,7 +8958,7 @@ Partial Class maincad
         Me.JointPrecision1FLabel.Size = New System.Drawing.Size(161, 12)
         Me.JointPrecision1FLabel.Name = "JointPrecision1FLabel"
         Me.JointPrecision1FLabel.Text = "Joint Precision 1FLabel"
-        Me.Button床面積内訳転写.Location = New System.Drawing.Point(173, 94)
+        Me.Button床面積内訳転写.Location = New System.Drawing.Point(290, 194)
         Me.Button床面積内訳転写.Size = New System.Drawing.Size(96, 23)
         Me.Button床面積内訳転写.Name = "Button床面積内訳転写"
         Me.Button床面積内訳転写.Text = "床面積内訳転写"
@@ -13144,7 +13143,7 @@ Partial Class maincad
         Me.Button重心算定用簡易重量.Size = New System.Drawing.Size(120, 23)
         Me.Button重心算定用簡易重量.Name = "Button重心算定用簡易重量"
         Me.Button重心算定用簡易重量.Text = "重心算定用簡易重量"
-        Me.Panel簡易重量算定.Controls.AddRange(New System.Windows.Forms.Control() {Me.Label482, Me.Button簡易補正設定戻る, Me.Label481, Me.Label積雪名, Me.Label１階壁名, Me.Label２階壁名, Me.Label３階壁名, Me.Label補正２層, Me.Label補正１層, Me.Label補正３層, Me.Label補正積雪, Me.Label474, Me.Label重量１層, Me.Label473, Me.Label１層名, Me.Label２層名, Me.Text補正重量３層, Me.Text補正重量１層, Me.Label建物の仕様, Me.Label重量２層, Me.Label重量３層, Me.Text補正重量２層, Me.Button簡易重量補正計算, Me.Label３層名, Me.Label１階壁名2, Me.Label２階壁名2, Me.Label３階壁名2, Me.Label235, Me.Check開口部加算3, Me.Check開口部加算2, Me.Check開口部加算1, Me.Button1, Me.GroundQualityGoodRadio, Me.Label463, Me.Label515, Me.Text床面積3, Me.BraceCountLabel, Me.Button階高複写, Me.SeismicWeight3StoryRc2Label, Me.SeismicWeight3StoryRcLabel, Me.SeismicWeightRoofRcLabel, Me.SeismicWeightRoofRc2Label, Me.Label非木造通知, Me.Button床名称1, Me.Button床名称2, Me.Buttonバル床名称2, Me.Buttonバル床名称1, Me.Button内壁名称2, Me.Button外壁名称2, Me.Button内壁名称1, Me.Button外壁名称1, Me.Button建告1460呼出, Me.Label203, Me.Text施行令最高高, Me.Label209, Me.Text階高割増1, Me.Text階高割増2, Me.Text階高割増3, Me.Button2, Me.Label210})
+        Me.Panel簡易重量算定.Controls.AddRange(New System.Windows.Forms.Control() {Me.Label482, Me.Button簡易補正設定戻る, Me.Label481, Me.Label積雪名, Me.Label１階壁名, Me.Label２階壁名, Me.Label３階壁名, Me.Label補正２層, Me.Label補正１層, Me.Label補正３層, Me.Label補正積雪, Me.Label474, Me.Label重量１層, Me.Label473, Me.Label１層名, Me.Label２層名, Me.Text補正重量３層, Me.Text補正重量１層, Me.Label建物の仕様, Me.Label重量２層, Me.Label重量３層, Me.Text補正重量２層, Me.Button簡易重量補正計算, Me.Label３層名, Me.Label１階壁名2, Me.Label２階壁名2, Me.Label３階壁名2, Me.Label235, Me.Check開口部加算3, Me.Check開口部加算2, Me.Check開口部加算1, Me.Button1, Me.GroundQualityGoodRadio, Me.Label463, Me.Label515, Me.Text床面積3, Me.BraceCountLabel, Me.SeismicWeight3StoryRc2Label, Me.SeismicWeight3StoryRcLabel, Me.SeismicWeightRoofRcLabel, Me.SeismicWeightRoofRc2Label, Me.Label非木造通知, Me.Button床名称1, Me.Button床名称2, Me.Buttonバル床名称2, Me.Buttonバル床名称1, Me.Button内壁名称2, Me.Button外壁名称2, Me.Button内壁名称1, Me.Button外壁名称1, Me.Button建告1460呼出, Me.Label203, Me.Label209, Me.Button2, Me.Label210})
         Me.Panel簡易重量算定.Location = New System.Drawing.Point(75, 80)
         Me.Panel簡易重量算定.Size = New System.Drawing.Size(709, 200)
         Me.Panel簡易重量算定.Name = "Panel簡易重量算定"
@@ -13322,7 +13321,7 @@ Partial Class maincad
         Me.BraceCountLabel.Size = New System.Drawing.Size(119, 12)
         Me.BraceCountLabel.Name = "BraceCountLabel"
         Me.BraceCountLabel.Text = "Brace Count Label"
-        Me.Button階高複写.Location = New System.Drawing.Point(235, 93)
+        Me.Button階高複写.Location = New System.Drawing.Point(276, 41)
         Me.Button階高複写.Size = New System.Drawing.Size(75, 23)
         Me.Button階高複写.Name = "Button階高複写"
         Me.Button階高複写.Text = "階高複写"
@@ -13391,20 +13390,20 @@ Partial Class maincad
         Me.Label203.AutoSize = True
         Me.Label203.Size = New System.Drawing.Size(8, 12)
         Me.Label203.Name = "Label203"
-        Me.Text施行令最高高.Location = New System.Drawing.Point(114, 169)
+        Me.Text施行令最高高.Location = New System.Drawing.Point(200, 43)
         Me.Text施行令最高高.Size = New System.Drawing.Size(70, 19)
         Me.Text施行令最高高.Name = "Text施行令最高高"
         Me.Label209.Location = New System.Drawing.Point(190, 169)
         Me.Label209.AutoSize = True
         Me.Label209.Size = New System.Drawing.Size(8, 12)
         Me.Label209.Name = "Label209"
-        Me.Text階高割増1.Location = New System.Drawing.Point(204, 169)
+        Me.Text階高割増1.Location = New System.Drawing.Point(6, 68)
         Me.Text階高割増1.Size = New System.Drawing.Size(70, 19)
         Me.Text階高割増1.Name = "Text階高割増1"
-        Me.Text階高割増2.Location = New System.Drawing.Point(280, 169)
+        Me.Text階高割増2.Location = New System.Drawing.Point(82, 68)
         Me.Text階高割増2.Size = New System.Drawing.Size(70, 19)
         Me.Text階高割増2.Name = "Text階高割増2"
-        Me.Text階高割増3.Location = New System.Drawing.Point(356, 169)
+        Me.Text階高割増3.Location = New System.Drawing.Point(158, 68)
         Me.Text階高割増3.Size = New System.Drawing.Size(70, 19)
         Me.Text階高割増3.Name = "Text階高割増3"
         Me.Button2.Location = New System.Drawing.Point(432, 169)
@@ -14106,7 +14105,7 @@ Partial Class maincad
         Me.TabPage2.Size = New System.Drawing.Size(842, 574)
         Me.TabPage2.Name = "TabPage2"
         Me.TabPage2.Text = "壁仕様"
-        Me.Panel設計概要.Controls.AddRange(New System.Windows.Forms.Control() {Me.GroupBox4, Me.GroupBox5, Me.GroupBox39, Me.GroupBox8, Me.GroupBox13, Me.GroupBox14, Me.GroupBox15, Me.GroupBox16, Me.Group切り上げ, Me.GroupBox17, Me.Radio積雪一般, Me.Radio積雪多雪, Me.Group最深積雪量, Me.GroupBox20, Me.GroupBox11, Me.Group床仕様, Me.GroupBox12, Me.GroupBox19, Me.GroupBox18, Me.GroupBox6, Me.GroupBox50})
+        Me.Panel設計概要.Controls.AddRange(New System.Windows.Forms.Control() {Me.GroupBox4, Me.GroupBox5, Me.GroupBox39, Me.GroupBox8, Me.GroupBox13, Me.GroupBox14, Me.GroupBox15, Me.GroupBox16, Me.Group切り上げ, Me.GroupBox17, Me.Radio積雪一般, Me.Radio積雪多雪, Me.Group最深積雪量, Me.GroupBox11, Me.Group床仕様, Me.GroupBox12, Me.GroupBox19, Me.GroupBox18, Me.GroupBox6, Me.GroupBox50})
         Me.Panel設計概要.Location = New System.Drawing.Point(6, 6)
         Me.Panel設計概要.Size = New System.Drawing.Size(799, 535)
         Me.Panel設計概要.Name = "Panel設計概要"
@@ -14351,7 +14350,7 @@ Partial Class maincad
         Me.RadioButton垂腰壁.TextAlign = System.Drawing.ContentAlignment.MiddleCenter
         Me.RadioButton垂腰壁.Tag = 69
         Me.GroupBox20.Controls.AddRange(New System.Windows.Forms.Control() {Me.Button積雪割増1, Me.Text積雪割増})
-        Me.GroupBox20.Location = New System.Drawing.Point(618, 223)
+        Me.GroupBox20.Location = New System.Drawing.Point(544, 334)
         Me.GroupBox20.Size = New System.Drawing.Size(169, 49)
         Me.GroupBox20.Name = "GroupBox20"
         Me.GroupBox20.Text = "積雪割増"

@@ -159,6 +159,36 @@ Public Class DiagnosisTests
         main.TabControl1.SelectedIndex = 0
     End Sub
 
+    ' Job 11 under 精密診断: the precise load panel, with its heights, maximum height and typed areas
+    ' on it and within the window, is accepted and gives each storey a required strength.
+    <Fact>
+    Public Sub PreciseLoadPanelIsAcceptedAndGivesTheRequiredStrength()
+        Dim main = BuildHouse()
+        main.Radio精密診断.Checked = True
+        Try
+            ShowTabs(main, main.TabControl1.TabPages.IndexOf(main.TabPage5))
+            main.Button基準施行床荷重.PerformClick()
+            main.Button精密荷軽い.PerformClick()
+            Dim boxes = {main.PreciseFirstFloorHeightBox, main.PreciseSecondFloorHeightBox, main.Text施行令最高高, main.FirstFloorFaceStraight1Box, main.Layer1Direct2Box, main.Layer2Direct2Box}
+            Assert.True(main.ClientRectangle.Contains(main.Panel精密荷重設定.Bounds))
+            Assert.All(New Control() {main.Check精層面直入, main.Button床面積内訳転写, main.Button階高複写, main.Button積雪割増1, main.Button精密荷設定}.Concat(boxes),
+                       Sub(c) Assert.True(c.Visible AndAlso c.Parent.ClientRectangle.Contains(c.Bounds), c.Name))
+            main.Check精層面直入.Checked = True
+            Dim values = {"3.0", "2.8", "6.5", "39.75", "39.75", "39.75"}
+            For i = 0 To 5
+                Assert.True(boxes(i).Enabled, boxes(i).Name)
+                boxes(i).Text = values(i)
+            Next
+            main.Button精密荷設定.PerformClick()
+            Application.DoEvents()
+            Assert.False(main.Panel精密荷重設定.Visible)
+            Assert.True(SharedState.HituyoTairyoku(1) > 0 And SharedState.HituyoTairyoku(2) > 0)
+        Finally
+            main.Radio一般診断.Checked = True
+            main.TabControl1.SelectedIndex = 0
+        End Try
+    End Sub
+
     ' Job 12: 計算結果 shows area, required strength, wall amounts and the score per direction.
     <Fact>
     Public Sub ResultsShowScoresOfTheDrawnHouse()
