@@ -69,9 +69,9 @@ Partial Public Class maincad
                 Call GamenSaihyoji()
             End If
         ElseIf SharedState.WorkStyle = 6 Then
-            '選択: a line; in 床 and 小屋裏 mode a floor where no line is hit
+            '選択: a line (in 柱 mode a column); in 床 and 小屋裏 mode a floor where no line is hit
             If SharedState.WorkSentakuSyile = 0 Or SharedState.WorkSentakuSyile = 6 Then SharedState.SentakuZumiChk = False
-            HandleSelection()
+            If SharedState.WorkSentakuSyile = 3 Then DrawHighlights() Else HandleSelection()
             If (SharedState.WorkSentakuSyile = 0 Or SharedState.WorkSentakuSyile = 6) And SharedState.SentakuZumiChk = False Then HandleSelectionClick()
         ElseIf (SharedState.WorkStyle = 4 Or SharedState.WorkStyle = 5) And SharedState.MoveCopyChk = True Then
             '移動・複写: base point, then the point the held rows move to

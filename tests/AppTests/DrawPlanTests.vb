@@ -84,6 +84,21 @@ Public Class DrawPlanTests
         Assert.Equal(0.0, SharedState.CadData(2, 0))
     End Sub
 
+    ' 選択 in 柱 mode picks the column for 属性編集, also one standing on a line.
+    <Fact>
+    Public Sub ColumnIsSelectedInColumnMode()
+        Dim main = NewPlan()
+        main.RadioButton柱入力.Checked = True
+        main.RadioButton補助線.Checked = True
+        Click(main, -1820, 910) : Click(main, 1820, 910)
+        main.RadioButton単柱.Checked = True
+        Click(main, 0, 910)
+        main.RadioButton選択.Checked = True
+        Click(main, 0, 910)
+        Assert.Equal({2.0, 0, 910}, {SharedState.WWorkLine, SharedState.WWCoordX1, SharedState.WWCoordY1}.Select(Function(o) CDbl(o)).ToArray())
+        Assert.True(main.属性編集ToolStripMenuItem.Enabled)
+    End Sub
+
     <Fact>
     Public Sub DeleteToolRemovesTheClickedLine()
         Dim main = NewPlan()
