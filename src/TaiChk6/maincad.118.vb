@@ -19,10 +19,11 @@ Partial Public Class maincad
         Dim skipLineCheck As Boolean
 
         '作業行より前の状態へ移行の際
-        If _clickCount > 0 Then
-            ' With _clickCount above 0, the whole plan is reloaded from the saved copy instead of
-            ' clearing rows. The stage file is then deleted and undo switched off, so this reload
-            ' happens once.
+        If _clickCount > 0 Or _guideLineUndo Then
+            ' With _clickCount above 0, or after 補助線延長/連結, the whole plan is reloaded from the
+            ' saved copy instead of clearing rows. The stage file is then deleted and undo switched
+            ' off, so this reload happens once.
+            _guideLineUndo = False
             Call LoadCadData()
             Call DeleteStageFile()
             戻るToolStripMenuItem.Enabled = False

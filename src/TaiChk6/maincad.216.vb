@@ -3,6 +3,8 @@ Partial Public Class maincad
     Inherits System.Windows.Forms.Form
 
     Dim _selectAllOnMouseDown As Boolean = False
+    ' Set when 補助線延長/連結 has saved the plan, which 戻る then reloads (ApplyWorkStyle).
+    Dim _guideLineUndo As Boolean = False
 
     Private Sub HandleBoardMouseUp(ByVal eventSender As System.Object, ByVal eventArgs As System.Windows.Forms.MouseEventArgs) Handles main_bord.MouseUp
         Dim boardWidth As Integer
@@ -39,6 +41,7 @@ Partial Public Class maincad
             PickGuideLine(offsetX, offsetY)
             Exit Sub
         End If
+        _guideLineUndo = False
 
         If SharedState.bDown = True Then
             ' A frame started by the press (WorkStyle 2, 4, 5, 110 and 112) ends here.
@@ -463,7 +466,8 @@ Partial Public Class maincad
     ''' 補助線延長 (_clickCount 1) and 補助線連結 (2): the first click picks the guide line to change
     ''' (FindNearestIntersection finds only guide lines then), the second the line it reaches to.
     ''' 延長 moves the first line's end nearer the crossing of the two lines onto it; 連結 does so
-    ''' for both lines. Then the controls LockMenusAndSetStage1/2 locked are given back.
+    ''' for both lines. Then the controls LockMenusAndSetStage1/2 locked are given back, and
+    ''' 戻る reloads the plan saved before the change.
     ''' </summary>
     Private Sub PickGuideLine(ByVal offsetX As Integer, ByVal offsetY As Integer)
         FindNearestIntersection()
@@ -483,6 +487,8 @@ Partial Public Class maincad
             ' Parallel lines never cross.
             Console.Beep()
         Else
+            SaveCadData()
+            _guideLineUndo = True
             Dim t As Double = ((b(0) - a(0)) * (b(3) - b(1)) - (b(1) - a(1)) * (b(2) - b(0))) / d
             Dim px As Double = Int((a(0) + t * (a(2) - a(0))) * 10 + 0.1) / 10
             Dim py As Double = Int((a(1) + t * (a(3) - a(1))) * 10 + 0.1) / 10
@@ -492,6 +498,8 @@ Partial Public Class maincad
                 SharedState.CadData(row, k + 1) = py
             Next
             SharedState.HozonCHK = True
+            戻るToolStripMenuItem.Enabled = True
+            ToolStrip戻る.Enabled = True
         End If
         _clickCount = 0
         ToolStripStatusLabel1.Text = _previousStatusText
