@@ -115,6 +115,29 @@ Public Class ConditionsTests
         End Try
     End Sub
 
+    ' Job 10: with 精密診断 and 必耐精算重量, a storey left in 面積ライン mode for the 概要 tab, and
+    ' the next storey, come back with that mode's palette.
+    <Fact>
+    Public Sub AreaLineModeComesBackFromTheOverviewAndOnTheNextStorey()
+        Dim main = MainWindow()
+        Raise(main, "NewFileClick")
+        main.Radio精密診断.Checked = True
+        main.Radio必耐精算重量.Checked = True
+        Try
+            Raise(main, "UpdateFormForMode", main.ToolStrip１階)
+            main.RadioButton面積ライン.Checked = True
+            Raise(main, "UpdateFormForMode", main.ToolStrip概要)
+            For Each storey In {main.ToolStrip１階, main.ToolStrip２階}
+                Raise(main, "UpdateFormForMode", storey)
+                Assert.True(main.RadioButton面積ライン.Checked And main.GroupBox2.Visible)
+            Next
+        Finally
+            main.Radio必耐基準施行.Checked = True
+            main.Radio一般診断.Checked = True
+            Application.DoEvents()
+        End Try
+    End Sub
+
     ' Job 16: unticking ＤＦ壁率比面積 fills the 壁率面積 boxes of storey 1 with the floor area in each
     ' side quarter, and walls drawn in the quarters give each its sufficiency ratio. Floors: A 6370
     ' x 4550 at x -8645..-2275, y 910..5460, and B 2730 x 2275 at x -2275..455, y 3185..5460;
