@@ -47,7 +47,9 @@ Partial Public Class insatu
             For k = 0 To 3
                 v(k) = 0
             Next
-            Select Case _sectionIndex * 10 + IIf(_isAlternate, 1, 2)
+            Dim direction As Integer = 2
+            If _isAlternate Then direction = 1
+            Select Case _sectionIndex * 10 + direction
                 Case 11 : v(0) = SharedState.KabeSyuturyokuData1X(i, 0) : v(1) = SharedState.KabeSyuturyokuData1X(i, 1) : v(2) = SharedState.KabeSyuturyokuData1X(i, col) : v(3) = SharedState.KabeSyuturyokuData1X(i, col + 1)
                 Case 12 : v(0) = SharedState.KabeSyuturyokuData1Y(i, 0) : v(1) = SharedState.KabeSyuturyokuData1Y(i, 1) : v(2) = SharedState.KabeSyuturyokuData1Y(i, col) : v(3) = SharedState.KabeSyuturyokuData1Y(i, col + 1)
                 Case 21 : v(0) = SharedState.KabeSyuturyokuData2X(i, 0) : v(1) = SharedState.KabeSyuturyokuData2X(i, 1) : v(2) = SharedState.KabeSyuturyokuData2X(i, col) : v(3) = SharedState.KabeSyuturyokuData2X(i, col + 1)

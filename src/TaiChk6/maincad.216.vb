@@ -131,7 +131,7 @@ Partial Public Class maincad
             DispatchPointStyle()
             XStart = ClickX : YStart = BaseOffset
             XEnd = ClickX : YEnd = BaseOffset
-            AddBoardRow(IIf(SharedState.WorkStyle = 19, 6, SharedState.WorkStyle - 15))
+            If SharedState.WorkStyle = 19 Then AddBoardRow(6) Else AddBoardRow(SharedState.WorkStyle - 15)
         ElseIf SharedState.WorkSentakuSyile = 4 And SharedState.WorkStyle = 20 Then
             '梁: start point, then end point
             DispatchPointStyle()
@@ -220,13 +220,15 @@ Partial Public Class maincad
             Else
                 XEnd = ClickX
                 YEnd = BaseOffset
-                AddBoardRow(IIf(SharedState.WorkStyle = 37, 74, 75))
+                If SharedState.WorkStyle = 37 Then AddBoardRow(74) Else AddBoardRow(75)
             End If
         ElseIf SharedState.WorkStyle = 32 Then
             '火打: the brace OffsetBord shows (corner HiutiNO, offset OsetHiuti) is added at the click
             DispatchPointStyle()
-            Dim sx As Integer = IIf(SharedState.HiutiNO < 2, 1, -1)
-            Dim sy As Integer = IIf(SharedState.HiutiNO = 0 Or SharedState.HiutiNO = 3, 1, -1)
+            Dim sx As Integer = 1
+            Dim sy As Integer = 1
+            If SharedState.HiutiNO >= 2 Then sx = -1
+            If SharedState.HiutiNO = 1 Or SharedState.HiutiNO = 2 Then sy = -1
             XStart = ClickX + SharedState.OsetHiuti(0) + sx * 747
             YStart = BaseOffset + SharedState.OsetHiuti(1) + sy * 153
             XEnd = ClickX + SharedState.OsetHiuti(0) + sx * 153
@@ -492,8 +494,11 @@ Partial Public Class maincad
             Dim t As Double = ((b(0) - a(0)) * (b(3) - b(1)) - (b(1) - a(1)) * (b(2) - b(0))) / d
             Dim px As Double = Int((a(0) + t * (a(2) - a(0))) * 10 + 0.1) / 10
             Dim py As Double = Int((a(1) + t * (a(3) - a(1))) * 10 + 0.1) / 10
-            For Each row As Integer In IIf(_clickCount = 2, New Integer() {_selectedRow, _hitIndex}, New Integer() {_selectedRow})
-                Dim k As Integer = IIf((SharedState.CadData(row, 1) - px) ^ 2 + (SharedState.CadData(row, 2) - py) ^ 2 < (SharedState.CadData(row, 3) - px) ^ 2 + (SharedState.CadData(row, 4) - py) ^ 2, 1, 3)
+            Dim rows As Integer() = {_selectedRow}
+            If _clickCount = 2 Then rows = New Integer() {_selectedRow, _hitIndex}
+            For Each row As Integer In rows
+                Dim k As Integer = 3
+                If (SharedState.CadData(row, 1) - px) ^ 2 + (SharedState.CadData(row, 2) - py) ^ 2 < (SharedState.CadData(row, 3) - px) ^ 2 + (SharedState.CadData(row, 4) - py) ^ 2 Then k = 1
                 SharedState.CadData(row, k) = px
                 SharedState.CadData(row, k + 1) = py
             Next

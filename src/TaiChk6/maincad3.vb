@@ -1028,9 +1028,17 @@ cde:            ListBox7.Visible = False
                         RadioButton直角点.Checked = True
                     End If
 
-                    For Each ModeButton As Control In GroupBox1.Controls
-                        If TypeOf ModeButton Is RadioButton Then CType(ModeButton, RadioButton).Checked = False
-                    Next
+                    RadioButton床入力.Checked = False
+                    RadioButton壁入力.Checked = False
+                    RadioButton通り芯入力.Checked = False
+                    RadioButton柱入力.Checked = False
+                    RadioButton梁入力.Checked = False
+                    RadioButton床面積入力.Checked = False
+                    RadioButton小屋裏物置.Checked = False
+                    RadioButton部屋線消去.Checked = False
+                    RadioButton床剛性.Checked = False
+                    RadioButton面積ライン.Checked = False
+                    RadioButton壁長ライン.Checked = False
                     If SharedState.WorkSentakuSyile = 0 Then
                         RadioButton床入力.Checked = True
                     End If
