@@ -6227,9 +6227,9 @@ Partial Class maincad
         Me.Panel3.Location = New System.Drawing.Point(6, 6)
         Me.Panel3.Size = New System.Drawing.Size(460, 479)
         Me.Panel3.Name = "Panel3"
-        Me.GroupBox21.Controls.AddRange(New System.Windows.Forms.Control() {Me.Label171, Me.Label178, Me.Label177, Me.Label176, Me.Label175, Me.Label174, Me.Label173, Me.Label170, Me.Label161, Me.Label160, Me.Text地盤注意事項, Me.Label181, Me.Label158, Me.Label150, Me.Label54, Me.Label55, Me.GroundBadRadio3, Me.GroundBadRadio2, Me.GroundBadRadio1, Me.Radio地盤普通, Me.Radio地盤良い, Me.ShapeContainer7})
+        Me.GroupBox21.Controls.AddRange(New System.Windows.Forms.Control() {Me.Label171, Me.Label178, Me.Label177, Me.Label176, Me.Label175, Me.Label174, Me.Label173, Me.Label170, Me.Label161, Me.Label160, Me.Text地盤注意事項, Me.Label181, Me.Label158, Me.Label150, Me.Label54, Me.Label55, Me.GroundBadRadio3, Me.GroundBadRadio2, Me.GroundBadRadio1, Me.Radio地盤普通, Me.Radio地盤良い, Me.GroundQualityGoodRadio, Me.ShapeContainer7})
         Me.GroupBox21.Location = New System.Drawing.Point(6, 6)
-        Me.GroupBox21.Size = New System.Drawing.Size(316, 89)
+        Me.GroupBox21.Size = New System.Drawing.Size(316, 111)
         Me.GroupBox21.Name = "GroupBox21"
         Me.Label171.Location = New System.Drawing.Point(6, 18)
         Me.Label171.AutoSize = True
@@ -6380,8 +6380,8 @@ Partial Class maincad
         Me.GroupBox24.Location = New System.Drawing.Point(328, 6)
         Me.GroupBox24.Size = New System.Drawing.Size(120, 40)
         Me.GroupBox24.Name = "GroupBox24"
-        Me.GroupBox25.Controls.AddRange(New System.Windows.Forms.Control() {Me.Button基礎仕様変換, Me.Label基礎仕様, Me.Label199, Me.Label198, Me.Label197, Me.Label196, Me.Radio基礎その他, Me.FoundationCobbleRadio2, Me.FoundationCobbleRadio1, Me.FoundationPlainRadio2, Me.FoundationPlainRadio1, Me.FoundationRebarRadio2, Me.FoundationRebarRadio1, Me.Label183, Me.Label184, Me.Label186, Me.Label187, Me.Label188, Me.Label189, Me.Label190, Me.Label191, Me.Label192, Me.Label193, Me.Label194, Me.Label195, Me.Text基礎注意事項, Me.ShapeContainer10})
-        Me.GroupBox25.Location = New System.Drawing.Point(6, 101)
+        Me.GroupBox25.Controls.AddRange(New System.Windows.Forms.Control() {Me.Button基礎仕様変換, Me.Label基礎仕様, Me.Label199, Me.Label198, Me.Label197, Me.Label196, Me.Radio基礎その他, Me.FoundationCobbleRadio2, Me.FoundationCobbleRadio1, Me.FoundationPlainRadio2, Me.FoundationPlainRadio1, Me.FoundationRebarRadio2, Me.FoundationRebarRadio1, Me.Label183, Me.Label184, Me.Label186, Me.Label187, Me.Label188, Me.Label189, Me.Label190, Me.Label191, Me.Label192, Me.Label193, Me.Label194, Me.Label195, Me.Text基礎注意事項, Me.FoundationUnreinforcedRadio3, Me.ShapeContainer10})
+        Me.GroupBox25.Location = New System.Drawing.Point(6, 123)
         Me.GroupBox25.Size = New System.Drawing.Size(407, 162)
         Me.GroupBox25.Name = "GroupBox25"
         Me.Button基礎仕様変換.Location = New System.Drawing.Point(6, 18)
@@ -6564,7 +6564,7 @@ Partial Class maincad
         Me.LineShape169.Y2 = 58
         Me.LineShape169.Name = "LineShape169"
         Me.GroupBox23.Controls.AddRange(New System.Windows.Forms.Control() {Me.TerrainCutRadio3, Me.TerrainCutRadio2, Me.TerrainCutRadio1, Me.Radio地形平坦, Me.Label15, Me.Label16, Me.Label159, Me.Label162, Me.Label168, Me.Label169, Me.Label179, Me.Label180, Me.Label182, Me.Label185, Me.Text地形注意事項, Me.ShapeContainer9})
-        Me.GroupBox23.Location = New System.Drawing.Point(6, 269)
+        Me.GroupBox23.Location = New System.Drawing.Point(6, 291)
         Me.GroupBox23.Size = New System.Drawing.Size(385, 89)
         Me.GroupBox23.Name = "GroupBox23"
         Me.TerrainCutRadio3.Location = New System.Drawing.Point(6, 18)
@@ -6683,7 +6683,7 @@ Partial Class maincad
         Me.LineShape159.X2 = 360
         Me.LineShape159.Y2 = 58
         Me.LineShape159.Name = "LineShape159"
-        Me.Panel4.Controls.AddRange(New System.Windows.Forms.Control() {Me.GroupBox26, Me.GroupBox27, Me.GroupBox28, Me.GroupBox29, Me.GroupBox30, Me.GroupBox31, Me.GroupBox51})
+        Me.Panel4.Controls.AddRange(New System.Windows.Forms.Control() {Me.GroupBox26, Me.GroupBox27, Me.GroupBox28, Me.GroupBox29, Me.GroupBox30, Me.GroupBox45, Me.GroupBox31, Me.GroupBox51})
         Me.Panel4.Location = New System.Drawing.Point(6, 6)
         Me.Panel4.Size = New System.Drawing.Size(699, 839)
         Me.Panel4.Name = "Panel4"
@@ -6721,7 +6721,7 @@ Partial Class maincad
         Me.PrecisionGroundCheck1.Size = New System.Drawing.Size(188, 16)
         Me.PrecisionGroundCheck1.Name = "PrecisionGroundCheck1"
         Me.PrecisionGroundCheck1.Text = "Precision Ground Check 1"
-        Me.GroupBox27.Controls.AddRange(New System.Windows.Forms.Control() {Me.Text精密地盤所見, Me.PrecisionGroundCheck7, Me.Label206, Me.Label205, Me.Label204, Me.Label202, Me.Label214, Me.Label213, Me.Label212, Me.Label208, Me.BasicSomewhatPoorRadio3, Me.BasicGoodRadio3, radioSetPanel1, radioSetPanel2, Me.ShapeContainer11})
+        Me.GroupBox27.Controls.AddRange(New System.Windows.Forms.Control() {Me.Text精密地盤所見, Me.PrecisionGroundCheck7, Me.Label206, Me.Label205, Me.Label204, Me.Label202, Me.Label214, Me.Label213, Me.Label212, Me.Label208, Me.BasicSomewhatPoorRadio3, Me.BasicGoodRadio3, radioSetPanel1, radioSetPanel2, Me.RadioFoundationVeryPoor3, Me.ShapeContainer11})
         Me.GroupBox27.Location = New System.Drawing.Point(6, 98)
         Me.GroupBox27.Size = New System.Drawing.Size(584, 159)
         Me.GroupBox27.Name = "GroupBox27"
@@ -6927,7 +6927,7 @@ Partial Class maincad
         Me.CheckPrecisionBeamMaterial1.Size = New System.Drawing.Size(195, 16)
         Me.CheckPrecisionBeamMaterial1.Name = "CheckPrecisionBeamMaterial1"
         Me.CheckPrecisionBeamMaterial1.Text = "Precision Beam Material 1"
-        Me.GroupBox30.Controls.AddRange(New System.Windows.Forms.Control() {Me.Radio屋根落下該当無, Me.Radio屋根落下金属, Me.Radio屋根落下瓦, Me.Label215, Me.Label216, Me.Label217, Me.Label218, Me.Label219, Me.Label220, Me.Label221, Me.Label222, Me.Label223, Me.Label224, Me.RadioFoundationVeryPoor3, Me.ShapeContainer12})
+        Me.GroupBox30.Controls.AddRange(New System.Windows.Forms.Control() {Me.Radio屋根落下該当無, Me.Radio屋根落下金属, Me.Radio屋根落下瓦, Me.Label215, Me.Label216, Me.Label217, Me.Label218, Me.Label219, Me.Label220, Me.Label221, Me.Label222, Me.Label223, Me.Label224, Me.ShapeContainer12})
         Me.GroupBox30.Location = New System.Drawing.Point(6, 380)
         Me.GroupBox30.Size = New System.Drawing.Size(404, 64)
         Me.GroupBox30.Name = "GroupBox30"
@@ -7044,13 +7044,13 @@ Partial Class maincad
         Me.LineShape197.X2 = 420
         Me.LineShape197.Y2 = 66
         Me.LineShape197.Name = "LineShape197"
-        Me.RadioFoundationVeryPoor3.Location = New System.Drawing.Point(48, 40)
+        Me.RadioFoundationVeryPoor3.Location = New System.Drawing.Point(373, 43)
         Me.RadioFoundationVeryPoor3.AutoSize = True
         Me.RadioFoundationVeryPoor3.Size = New System.Drawing.Size(174, 16)
         Me.RadioFoundationVeryPoor3.Name = "RadioFoundationVeryPoor3"
         Me.RadioFoundationVeryPoor3.Text = "Foundation Very Poor 3"
         Me.GroupBox31.Controls.AddRange(New System.Windows.Forms.Control() {Me.Label精密独立柱総本数, Me.Label精密独立柱損傷, Me.Label225, Me.Label207, Me.Button精密独立柱算定, Me.CheckPrecisionPart6, Me.CheckPrecisionPart5, Me.CheckPrecisionPart4, Me.CheckPrecisionPart3, Me.CheckPrecisionPart2, Me.CheckPrecisionPart1, Me.TextPrecisionPartFinding6, Me.TextPrecisionPartFinding5, Me.TextPrecisionPartFinding4, Me.TextPrecisionPartFinding3, Me.TextPrecisionPartFinding2, Me.TextPrecisionPartFinding1, Me.ShapeContainer13})
-        Me.GroupBox31.Location = New System.Drawing.Point(6, 450)
+        Me.GroupBox31.Location = New System.Drawing.Point(6, 542)
         Me.GroupBox31.Size = New System.Drawing.Size(392, 143)
         Me.GroupBox31.Name = "GroupBox31"
         Me.Label精密独立柱総本数.Location = New System.Drawing.Point(6, 18)
@@ -7187,7 +7187,7 @@ Partial Class maincad
         Me.LineShape189.Y2 = 74
         Me.LineShape189.Name = "LineShape189"
         Me.GroupBox51.Controls.AddRange(New System.Windows.Forms.Control() {Me.Label228, Me.Label227, Me.TextCylatixConsultant4, Me.TextCylatixConsultant3, Me.TextCylatixConsultant2, Me.TextCylatixConsultant1, Me.Label238, Me.Label234, Me.Label172})
-        Me.GroupBox51.Location = New System.Drawing.Point(6, 599)
+        Me.GroupBox51.Location = New System.Drawing.Point(6, 691)
         Me.GroupBox51.Size = New System.Drawing.Size(386, 45)
         Me.GroupBox51.Name = "GroupBox51"
         Me.Label228.Location = New System.Drawing.Point(6, 18)
@@ -8310,10 +8310,9 @@ Partial Class maincad
         Me.Button上部構造戻る.Name = "Button上部構造戻る"
         Me.Button上部構造戻る.Text = "上部構造戻る"
         Me.GroupBox45.Controls.AddRange(New System.Windows.Forms.Control() {Me.Label343, Me.Label342, Me.Label341, Me.Label340, Me.Label339, Me.Label338, Me.Label337, Me.Label335, Me.Label349, Me.Label348, Me.Label347, Me.Label346, Me.Label345, Me.Label344, Me.RoofFallingFlatTile3CheckBox, Me.RoofFallingFlatTile2CheckBox, Me.RoofFallingFlatTile1CheckBox, Me.RoofFallingRidgeTile2CheckBox, Me.RoofFallingRidgeTile1CheckBox, Me.ShapeContainer14})
-        Me.GroupBox45.Location = New System.Drawing.Point(75, 80)
+        Me.GroupBox45.Location = New System.Drawing.Point(6, 450)
         Me.GroupBox45.Size = New System.Drawing.Size(540, 86)
         Me.GroupBox45.Name = "GroupBox45"
-        Me.GroupBox45.Visible = False
         Me.Label343.Location = New System.Drawing.Point(6, 18)
         Me.Label343.AutoSize = True
         Me.Label343.Size = New System.Drawing.Size(8, 12)
@@ -9274,11 +9273,11 @@ Partial Class maincad
         Me.ReportRadio1.Tag = 1
         Me.Panel9.Controls.AddRange(New System.Windows.Forms.Control() {Me.Group無開口壁率})
         Me.Panel9.Location = New System.Drawing.Point(6, 175)
-        Me.Panel9.Size = New System.Drawing.Size(438, 392)
+        Me.Panel9.Size = New System.Drawing.Size(438, 442)
         Me.Panel9.Name = "Panel9"
         Me.Group無開口壁率.Controls.AddRange(New System.Windows.Forms.Control() {Me.Group無開口壁率X, Me.GroupBox9, Me.Group無開口壁率Y, Me.GroupBox35})
         Me.Group無開口壁率.Location = New System.Drawing.Point(6, 6)
-        Me.Group無開口壁率.Size = New System.Drawing.Size(420, 378)
+        Me.Group無開口壁率.Size = New System.Drawing.Size(420, 428)
         Me.Group無開口壁率.Name = "Group無開口壁率"
         Me.Group無開口壁率.Text = "無開口壁率"
         Me.Group無開口壁率X.Controls.AddRange(New System.Windows.Forms.Control() {Me.Labelαwx3, Me.Labelαwx2, Me.Labelαwx1, Me.Label253, Me.Label241, Me.Label240, Me.Label239, Me.Label237, Me.Label236, Me.Text無開壁長X1, Me.Text無開壁長X2, Me.Text無開壁長X3, Me.Text無開建長X1, Me.Text無開建長X2, Me.Text無開建長X3})
@@ -9379,9 +9378,9 @@ Partial Class maincad
         Me.Button無開口率建物長.Size = New System.Drawing.Size(96, 23)
         Me.Button無開口率建物長.Name = "Button無開口率建物長"
         Me.Button無開口率建物長.Text = "無開口率建物長"
-        Me.Group無開口壁率Y.Controls.AddRange(New System.Windows.Forms.Control() {Me.Checkαwy3, Me.Checkαwy2, Me.Checkαwy1, Me.Labelαwy3, Me.Labelαwy2, Me.Labelαwy1, Me.Label271, Me.Label287, Me.Label288, Me.Label291, Me.Label292, Me.Label293, Me.Text制震仕口剛性, Me.Text制震仕口耐力, Me.Label制震仕1, Me.Label制震仕3, Me.Label制震仕2, Me.Text制震仕口, Me.Check制震仕口})
+        Me.Group無開口壁率Y.Controls.AddRange(New System.Windows.Forms.Control() {Me.Checkαwy3, Me.Checkαwy2, Me.Checkαwy1, Me.Labelαwy3, Me.Labelαwy2, Me.Labelαwy1, Me.Label271, Me.Label287, Me.Label288, Me.Label291, Me.Label292, Me.Label293, Me.Text制震仕口剛性, Me.Text制震仕口耐力, Me.Label制震仕1, Me.Label制震仕3, Me.Label制震仕2, Me.Text制震仕口, Me.Check制震仕口, Me.Text無開壁長Y1, Me.Text無開壁長Y2, Me.Text無開壁長Y3, Me.Text無開建長Y1, Me.Text無開建長Y2, Me.Text無開建長Y3})
         Me.Group無開口壁率Y.Location = New System.Drawing.Point(6, 171)
-        Me.Group無開口壁率Y.Size = New System.Drawing.Size(402, 89)
+        Me.Group無開口壁率Y.Size = New System.Drawing.Size(402, 139)
         Me.Group無開口壁率Y.Name = "Group無開口壁率Y"
         Me.Group無開口壁率Y.Text = "無開口壁率Y"
         Me.Checkαwy3.Location = New System.Drawing.Point(6, 18)
@@ -9471,7 +9470,7 @@ Partial Class maincad
         Me.Check制震仕口.Name = "Check制震仕口"
         Me.Check制震仕口.Text = "制震仕口"
         Me.GroupBox35.Controls.AddRange(New System.Windows.Forms.Control() {Me.Label制震壁4, Me.Label233, Me.Button制震壁付, Me.Text制震壁付間隔, Me.Text制震壁付剛性, Me.Text制震壁付耐力, Me.Label制震壁3, Me.Label制震壁2, Me.Label制震壁1, Me.Text制震壁付, Me.Combo制震壁付, Me.Check制震壁付, Me.Button制震金具表示})
-        Me.GroupBox35.Location = New System.Drawing.Point(6, 266)
+        Me.GroupBox35.Location = New System.Drawing.Point(6, 316)
         Me.GroupBox35.Size = New System.Drawing.Size(384, 104)
         Me.GroupBox35.Name = "GroupBox35"
         Me.Label制震壁4.Location = New System.Drawing.Point(6, 18)
@@ -10112,7 +10111,7 @@ Partial Class maincad
         Me.listBox8.Name = "listBox8"
         Me.listBox8.Visible = False
         Me.groupBox34.Controls.AddRange(New System.Windows.Forms.Control() {Me.Text地盤基礎サンプル, Me.Button地盤サンプル保存, Me.label201, Me.Label基礎仕様DF, Me.Button筋かい耐力計算, Me.Radio接合一般21, Me.Radio接合一般1, Me.Radio接合一般2, Me.Radio接合一般3, Me.Radio接合一般4, Me.Button階高呼出})
-        Me.groupBox34.Location = New System.Drawing.Point(6, 364)
+        Me.groupBox34.Location = New System.Drawing.Point(6, 386)
         Me.groupBox34.Size = New System.Drawing.Size(364, 107)
         Me.groupBox34.Name = "groupBox34"
         Me.groupBox34.Text = "Group Box 34"
@@ -10258,7 +10257,7 @@ Partial Class maincad
         Me.GroupBox47.Location = New System.Drawing.Point(294, 115)
         Me.GroupBox47.Size = New System.Drawing.Size(120, 40)
         Me.GroupBox47.Name = "GroupBox47"
-        Me.GroupBox55.Controls.AddRange(New System.Windows.Forms.Control() {Me.StoryHeightThirdFloorTextBox, Me.Label368, Me.Label302, Me.Label303, Me.StoryHeightSecondFloorTextBox, Me.StoryHeightFirstFloorTextBox, Me.Button階高登録, Me.FoundationUnreinforcedRadio3, Me.Label371, Me.Button階高設定戻る, Me.Button階高登録呼出, Me.Button横架材間寸法説明, Me.Button耐力壁階高一括, Me.Label階高3階割増2, Me.Label階高2階割増2, Me.Label階高1階割増2, Me.Label階高3階割増1, Me.Label階高2階割増1, Me.Label階高1階割増1, Me.Label373})
+        Me.GroupBox55.Controls.AddRange(New System.Windows.Forms.Control() {Me.StoryHeightThirdFloorTextBox, Me.Label368, Me.Label302, Me.Label303, Me.StoryHeightSecondFloorTextBox, Me.StoryHeightFirstFloorTextBox, Me.Button階高登録, Me.Label371, Me.Button階高設定戻る, Me.Button階高登録呼出, Me.Button横架材間寸法説明, Me.Button耐力壁階高一括, Me.Label階高3階割増2, Me.Label階高2階割増2, Me.Label階高1階割増2, Me.Label階高3階割増1, Me.Label階高2階割増1, Me.Label階高1階割増1, Me.Label373})
         Me.GroupBox55.Location = New System.Drawing.Point(6, 166)
         Me.GroupBox55.Size = New System.Drawing.Size(412, 143)
         Me.GroupBox55.Name = "GroupBox55"
@@ -10287,7 +10286,7 @@ Partial Class maincad
         Me.Button階高登録.Size = New System.Drawing.Size(75, 23)
         Me.Button階高登録.Name = "Button階高登録"
         Me.Button階高登録.Text = "階高登録"
-        Me.FoundationUnreinforcedRadio3.Location = New System.Drawing.Point(6, 47)
+        Me.FoundationUnreinforcedRadio3.Location = New System.Drawing.Point(207, 47)
         Me.FoundationUnreinforcedRadio3.AutoSize = True
         Me.FoundationUnreinforcedRadio3.Size = New System.Drawing.Size(237, 16)
         Me.FoundationUnreinforcedRadio3.Name = "FoundationUnreinforcedRadio3"
@@ -11818,9 +11817,9 @@ Partial Class maincad
         Me.Text内壁面積3.Location = New System.Drawing.Point(179, 76)
         Me.Text内壁面積3.Size = New System.Drawing.Size(70, 19)
         Me.Text内壁面積3.Name = "Text内壁面積3"
-        Me.GroupBox80.Controls.AddRange(New System.Windows.Forms.Control() {Me.Radio内壁仕上30, Me.Radio内壁仕上32, Me.Radio内壁仕上31, Me.Label524, Me.Label525})
+        Me.GroupBox80.Controls.AddRange(New System.Windows.Forms.Control() {Me.Radio内壁仕上30, Me.Radio内壁仕上32, Me.Radio内壁仕上31, Me.Label524, Me.Label525, Me.Button内壁名称2})
         Me.GroupBox80.Location = New System.Drawing.Point(6, 1869)
-        Me.GroupBox80.Size = New System.Drawing.Size(304, 42)
+        Me.GroupBox80.Size = New System.Drawing.Size(379, 42)
         Me.GroupBox80.Name = "GroupBox80"
         Me.Radio内壁仕上30.Location = New System.Drawing.Point(6, 18)
         Me.Radio内壁仕上30.AutoSize = True
@@ -11845,7 +11844,7 @@ Partial Class maincad
         Me.Label525.AutoSize = True
         Me.Label525.Size = New System.Drawing.Size(8, 12)
         Me.Label525.Name = "Label525"
-        Me.Group外壁重量3.Controls.AddRange(New System.Windows.Forms.Control() {Me.Text外壁仕上重量35, Me.Label643, Me.Label526, Me.Text外壁開口面積3, Me.Check外壁開口面積率3, Me.Text外壁仕上重量34, Me.Label527, Me.Button外壁長計算3, Me.Text外壁採用重量3, Me.Label528, Me.Label529, Me.Label530, Me.Label531, Me.Label532, Me.Text外壁仕上重量33, Me.Text外壁仕上重量32, Me.Label533, Me.Text外壁仕上重量31, Me.Text外壁開口率3, Me.Text外壁長3, Me.Button外壁重量計算3, Me.Button外壁面積計算3, Me.Text外壁重量3, Me.Text外壁面積3})
+        Me.Group外壁重量3.Controls.AddRange(New System.Windows.Forms.Control() {Me.Text外壁仕上重量35, Me.Label643, Me.Label526, Me.Text外壁開口面積3, Me.Check外壁開口面積率3, Me.Text外壁仕上重量34, Me.Label527, Me.Button外壁長計算3, Me.Text外壁採用重量3, Me.Label528, Me.Label529, Me.Label530, Me.Label531, Me.Label532, Me.Text外壁仕上重量33, Me.Text外壁仕上重量32, Me.Label533, Me.Text外壁仕上重量31, Me.Text外壁開口率3, Me.Text外壁長3, Me.Button外壁重量計算3, Me.Button外壁面積計算3, Me.Text外壁重量3, Me.Text外壁面積3, Me.Check開口部加算3})
         Me.Group外壁重量3.Location = New System.Drawing.Point(6, 1917)
         Me.Group外壁重量3.Size = New System.Drawing.Size(409, 132)
         Me.Group外壁重量3.Name = "Group外壁重量3"
@@ -11936,9 +11935,9 @@ Partial Class maincad
         Me.Text外壁面積3.Location = New System.Drawing.Point(179, 101)
         Me.Text外壁面積3.Size = New System.Drawing.Size(70, 19)
         Me.Text外壁面積3.Name = "Text外壁面積3"
-        Me.GroupBox81.Controls.AddRange(New System.Windows.Forms.Control() {Me.Radio外壁仕上30, Me.Radio外壁仕上33, Me.Radio外壁仕上32, Me.Radio外壁仕上31, Me.Label534, Me.Label535})
+        Me.GroupBox81.Controls.AddRange(New System.Windows.Forms.Control() {Me.Radio外壁仕上30, Me.Radio外壁仕上33, Me.Radio外壁仕上32, Me.Radio外壁仕上31, Me.Label534, Me.Label535, Me.Button外壁名称2})
         Me.GroupBox81.Location = New System.Drawing.Point(6, 2055)
-        Me.GroupBox81.Size = New System.Drawing.Size(392, 42)
+        Me.GroupBox81.Size = New System.Drawing.Size(467, 42)
         Me.GroupBox81.Name = "GroupBox81"
         Me.Radio外壁仕上30.Location = New System.Drawing.Point(6, 18)
         Me.Radio外壁仕上30.AutoSize = True
@@ -12052,9 +12051,9 @@ Partial Class maincad
         Me.Text床地震時積載荷重2.Location = New System.Drawing.Point(96, 18)
         Me.Text床地震時積載荷重2.Size = New System.Drawing.Size(70, 19)
         Me.Text床地震時積載荷重2.Name = "Text床地震時積載荷重2"
-        Me.GroupBox82.Controls.AddRange(New System.Windows.Forms.Control() {Me.Radio床仕上20, Me.Radio床仕上22, Me.Radio床仕上21, Me.Label542, Me.Label543, Me.Label544, Me.Label545, Me.Text床仕上重量23, Me.Text床仕上重量22, Me.Text床仕上重量21, Me.Text床採用重量2, Me.Label546, Me.Text床積載荷重2, Me.Button床重量計算2, Me.Button床面積計算2, Me.Text床重量2, Me.Text床面積2, Me.Label547, Me.Label548, Me.Label549})
+        Me.GroupBox82.Controls.AddRange(New System.Windows.Forms.Control() {Me.Radio床仕上20, Me.Radio床仕上22, Me.Radio床仕上21, Me.Label542, Me.Label543, Me.Label544, Me.Label545, Me.Text床仕上重量23, Me.Text床仕上重量22, Me.Text床仕上重量21, Me.Text床採用重量2, Me.Label546, Me.Text床積載荷重2, Me.Button床重量計算2, Me.Button床面積計算2, Me.Text床重量2, Me.Text床面積2, Me.Label547, Me.Label548, Me.Label549, Me.Button床名称2, Me.Buttonバル床名称2})
         Me.GroupBox82.Location = New System.Drawing.Point(6, 2212)
-        Me.GroupBox82.Size = New System.Drawing.Size(376, 99)
+        Me.GroupBox82.Size = New System.Drawing.Size(455, 99)
         Me.GroupBox82.Name = "GroupBox82"
         Me.Radio床仕上20.Location = New System.Drawing.Point(6, 18)
         Me.Radio床仕上20.AutoSize = True
@@ -12201,9 +12200,9 @@ Partial Class maincad
         Me.Text内壁面積2.Location = New System.Drawing.Point(179, 76)
         Me.Text内壁面積2.Size = New System.Drawing.Size(70, 19)
         Me.Text内壁面積2.Name = "Text内壁面積2"
-        Me.GroupBox83.Controls.AddRange(New System.Windows.Forms.Control() {Me.Radio内壁仕上20, Me.Radio内壁仕上22, Me.Radio内壁仕上21, Me.Label557, Me.Label558})
+        Me.GroupBox83.Controls.AddRange(New System.Windows.Forms.Control() {Me.Radio内壁仕上20, Me.Radio内壁仕上22, Me.Radio内壁仕上21, Me.Label557, Me.Label558, Me.Button内壁名称1})
         Me.GroupBox83.Location = New System.Drawing.Point(6, 2430)
-        Me.GroupBox83.Size = New System.Drawing.Size(304, 42)
+        Me.GroupBox83.Size = New System.Drawing.Size(379, 42)
         Me.GroupBox83.Name = "GroupBox83"
         Me.Radio内壁仕上20.Location = New System.Drawing.Point(6, 18)
         Me.Radio内壁仕上20.AutoSize = True
@@ -12228,7 +12227,7 @@ Partial Class maincad
         Me.Label558.AutoSize = True
         Me.Label558.Size = New System.Drawing.Size(8, 12)
         Me.Label558.Name = "Label558"
-        Me.Group外壁重量2.Controls.AddRange(New System.Windows.Forms.Control() {Me.Button外壁補助説明2, Me.Label935, Me.Label936, Me.Text軒上壁面積22, Me.Text軒上壁面積21, Me.Label937, Me.Text外壁仕上重量25, Me.Label639, Me.Label559, Me.Text外壁開口面積2, Me.Check外壁開口面積率2, Me.Label560, Me.Text外壁仕上重量24, Me.Button外壁長計算2, Me.Text外壁採用重量2, Me.Label561, Me.Label562, Me.Label563, Me.Label564, Me.Label565, Me.Text外壁仕上重量23, Me.Text外壁仕上重量22, Me.Label566, Me.Text外壁仕上重量21, Me.Text外壁開口率2, Me.Text外壁長2, Me.Button外壁重量計算2, Me.Button外壁面積計算2, Me.Text外壁重量2, Me.Text外壁面積2})
+        Me.Group外壁重量2.Controls.AddRange(New System.Windows.Forms.Control() {Me.Button外壁補助説明2, Me.Label935, Me.Label936, Me.Text軒上壁面積22, Me.Text軒上壁面積21, Me.Label937, Me.Text外壁仕上重量25, Me.Label639, Me.Label559, Me.Text外壁開口面積2, Me.Check外壁開口面積率2, Me.Label560, Me.Text外壁仕上重量24, Me.Button外壁長計算2, Me.Text外壁採用重量2, Me.Label561, Me.Label562, Me.Label563, Me.Label564, Me.Label565, Me.Text外壁仕上重量23, Me.Text外壁仕上重量22, Me.Label566, Me.Text外壁仕上重量21, Me.Text外壁開口率2, Me.Text外壁長2, Me.Button外壁重量計算2, Me.Button外壁面積計算2, Me.Text外壁重量2, Me.Text外壁面積2, Me.Check開口部加算2})
         Me.Group外壁重量2.Location = New System.Drawing.Point(6, 2478)
         Me.Group外壁重量2.Size = New System.Drawing.Size(407, 157)
         Me.Group外壁重量2.Name = "Group外壁重量2"
@@ -12341,9 +12340,9 @@ Partial Class maincad
         Me.Text外壁面積2.Location = New System.Drawing.Point(82, 130)
         Me.Text外壁面積2.Size = New System.Drawing.Size(70, 19)
         Me.Text外壁面積2.Name = "Text外壁面積2"
-        Me.GroupBox84.Controls.AddRange(New System.Windows.Forms.Control() {Me.Radio外壁仕上20, Me.Radio外壁仕上23, Me.Radio外壁仕上22, Me.Radio外壁仕上21, Me.Label567, Me.Label568})
+        Me.GroupBox84.Controls.AddRange(New System.Windows.Forms.Control() {Me.Radio外壁仕上20, Me.Radio外壁仕上23, Me.Radio外壁仕上22, Me.Radio外壁仕上21, Me.Label567, Me.Label568, Me.Button外壁名称1})
         Me.GroupBox84.Location = New System.Drawing.Point(6, 2641)
-        Me.GroupBox84.Size = New System.Drawing.Size(392, 42)
+        Me.GroupBox84.Size = New System.Drawing.Size(467, 42)
         Me.GroupBox84.Name = "GroupBox84"
         Me.Radio外壁仕上20.Location = New System.Drawing.Point(6, 18)
         Me.Radio外壁仕上20.AutoSize = True
@@ -12487,9 +12486,9 @@ Partial Class maincad
         Me.Text床地震時積載荷重1.Location = New System.Drawing.Point(276, 18)
         Me.Text床地震時積載荷重1.Size = New System.Drawing.Size(70, 19)
         Me.Text床地震時積載荷重1.Name = "Text床地震時積載荷重1"
-        Me.GroupBox85.Controls.AddRange(New System.Windows.Forms.Control() {Me.Button地耐力登録6, Me.Radio床仕上10, Me.Radio床仕上12, Me.Radio床仕上11, Me.Label575, Me.Label576, Me.Label577, Me.Label578, Me.Text床仕上重量13, Me.Text床仕上重量12, Me.Text床仕上重量11, Me.Text床採用重量1, Me.Label579, Me.Text床積載荷重1, Me.Button床重量計算1, Me.Button床面積計算1, Me.Text床重量1, Me.Text床面積1, Me.Label580, Me.Label581, Me.Label582})
+        Me.GroupBox85.Controls.AddRange(New System.Windows.Forms.Control() {Me.Button地耐力登録6, Me.Radio床仕上10, Me.Radio床仕上12, Me.Radio床仕上11, Me.Label575, Me.Label576, Me.Label577, Me.Label578, Me.Text床仕上重量13, Me.Text床仕上重量12, Me.Text床仕上重量11, Me.Text床採用重量1, Me.Label579, Me.Text床積載荷重1, Me.Button床重量計算1, Me.Button床面積計算1, Me.Text床重量1, Me.Text床面積1, Me.Label580, Me.Label581, Me.Label582, Me.Button床名称1, Me.Buttonバル床名称1})
         Me.GroupBox85.Location = New System.Drawing.Point(6, 2878)
-        Me.GroupBox85.Size = New System.Drawing.Size(406, 103)
+        Me.GroupBox85.Size = New System.Drawing.Size(485, 103)
         Me.GroupBox85.Name = "GroupBox85"
         Me.Button地耐力登録6.Location = New System.Drawing.Point(6, 18)
         Me.Button地耐力登録6.Size = New System.Drawing.Size(79, 23)
@@ -12676,7 +12675,7 @@ Partial Class maincad
         Me.Label591.AutoSize = True
         Me.Label591.Size = New System.Drawing.Size(8, 12)
         Me.Label591.Name = "Label591"
-        Me.Group外壁重量1.Controls.AddRange(New System.Windows.Forms.Control() {Me.Button外壁補助説明1, Me.Label934, Me.Label933, Me.Text軒上壁面積12, Me.Text軒上壁面積11, Me.Label932, Me.Button外壁開口面積率登録, Me.Text外壁仕上重量15, Me.Label638, Me.Label592, Me.Text外壁開口面積1, Me.Check外壁開口面積率1, Me.Text外壁仕上重量14, Me.Label593, Me.Button外壁長計算1, Me.Text外壁採用重量1, Me.Label594, Me.Label595, Me.Label596, Me.Label597, Me.Label599, Me.Text外壁仕上重量13, Me.Text外壁仕上重量12, Me.Label600, Me.Text外壁仕上重量11, Me.Text外壁開口率1, Me.Text外壁長1, Me.Button外壁重量計算1, Me.Button外壁面積計算1, Me.Text外壁重量1, Me.Text外壁面積1})
+        Me.Group外壁重量1.Controls.AddRange(New System.Windows.Forms.Control() {Me.Button外壁補助説明1, Me.Label934, Me.Label933, Me.Text軒上壁面積12, Me.Text軒上壁面積11, Me.Label932, Me.Button外壁開口面積率登録, Me.Text外壁仕上重量15, Me.Label638, Me.Label592, Me.Text外壁開口面積1, Me.Check外壁開口面積率1, Me.Text外壁仕上重量14, Me.Label593, Me.Button外壁長計算1, Me.Text外壁採用重量1, Me.Label594, Me.Label595, Me.Label596, Me.Label597, Me.Label599, Me.Text外壁仕上重量13, Me.Text外壁仕上重量12, Me.Label600, Me.Text外壁仕上重量11, Me.Text外壁開口率1, Me.Text外壁長1, Me.Button外壁重量計算1, Me.Button外壁面積計算1, Me.Text外壁重量1, Me.Text外壁面積1, Me.Check開口部加算1})
         Me.Group外壁重量1.Location = New System.Drawing.Point(6, 3151)
         Me.Group外壁重量1.Size = New System.Drawing.Size(408, 186)
         Me.Group外壁重量1.Name = "Group外壁重量1"
@@ -13144,7 +13143,7 @@ Partial Class maincad
         Me.Button重心算定用簡易重量.Size = New System.Drawing.Size(120, 23)
         Me.Button重心算定用簡易重量.Name = "Button重心算定用簡易重量"
         Me.Button重心算定用簡易重量.Text = "重心算定用簡易重量"
-        Me.Panel簡易重量算定.Controls.AddRange(New System.Windows.Forms.Control() {Me.Label482, Me.Button簡易補正設定戻る, Me.Label481, Me.Label積雪名, Me.Label１階壁名, Me.Label２階壁名, Me.Label３階壁名, Me.Label補正２層, Me.Label補正１層, Me.Label補正３層, Me.Label補正積雪, Me.Label474, Me.Label重量１層, Me.Label473, Me.Label１層名, Me.Label２層名, Me.Text補正重量３層, Me.Text補正重量１層, Me.Label建物の仕様, Me.Label重量２層, Me.Label重量３層, Me.Text補正重量２層, Me.Button簡易重量補正計算, Me.Label３層名, Me.Label１階壁名2, Me.Label２階壁名2, Me.Label３階壁名2, Me.Label235, Me.Check開口部加算3, Me.Check開口部加算2, Me.Check開口部加算1, Me.Button1, Me.GroundQualityGoodRadio, Me.Label463, Me.Label515, Me.Text床面積3, Me.BraceCountLabel, Me.Button階高複写, Me.SeismicWeight3StoryRc2Label, Me.SeismicWeight3StoryRcLabel, Me.SeismicWeightRoofRcLabel, Me.SeismicWeightRoofRc2Label, Me.Label非木造通知, Me.Button床名称1, Me.Button床名称2, Me.Buttonバル床名称2, Me.Buttonバル床名称1, Me.Button内壁名称2, Me.Button外壁名称2, Me.Button内壁名称1, Me.Button外壁名称1, Me.Button建告1460呼出, Me.Label203, Me.Text施行令最高高, Me.Label209, Me.Text階高割増1, Me.Text階高割増2, Me.Text階高割増3, Me.Button2, Me.Label210})
+        Me.Panel簡易重量算定.Controls.AddRange(New System.Windows.Forms.Control() {Me.Label482, Me.Button簡易補正設定戻る, Me.Label481, Me.Label積雪名, Me.Label１階壁名, Me.Label２階壁名, Me.Label３階壁名, Me.Label補正２層, Me.Label補正１層, Me.Label補正３層, Me.Label補正積雪, Me.Label474, Me.Label重量１層, Me.Label473, Me.Label１層名, Me.Label２層名, Me.Text補正重量３層, Me.Text補正重量１層, Me.Label建物の仕様, Me.Label重量２層, Me.Label重量３層, Me.Text補正重量２層, Me.Button簡易重量補正計算, Me.Label３層名, Me.Label１階壁名2, Me.Label２階壁名2, Me.Label３階壁名2, Me.Label235, Me.Button1, Me.Label463, Me.Label515, Me.Text床面積3, Me.BraceCountLabel, Me.Button階高複写, Me.SeismicWeight3StoryRc2Label, Me.SeismicWeight3StoryRcLabel, Me.SeismicWeightRoofRcLabel, Me.SeismicWeightRoofRc2Label, Me.Label非木造通知, Me.Button建告1460呼出, Me.Label203, Me.Text施行令最高高, Me.Label209, Me.Text階高割増1, Me.Text階高割増2, Me.Text階高割増3, Me.Button2, Me.Label210})
         Me.Panel簡易重量算定.Location = New System.Drawing.Point(75, 80)
         Me.Panel簡易重量算定.Size = New System.Drawing.Size(709, 200)
         Me.Panel簡易重量算定.Name = "Panel簡易重量算定"
@@ -13278,17 +13277,17 @@ Partial Class maincad
         Me.Label235.Name = "Label235"
         Me.横架材上端高ToolStripMenuItem.Name = "横架材上端高ToolStripMenuItem"
         Me.横架材上端高ToolStripMenuItem.Text = "横架材上端高"
-        Me.Check開口部加算3.Location = New System.Drawing.Point(142, 64)
+        Me.Check開口部加算3.Location = New System.Drawing.Point(255, 101)
         Me.Check開口部加算3.AutoSize = True
         Me.Check開口部加算3.Size = New System.Drawing.Size(87, 16)
         Me.Check開口部加算3.Name = "Check開口部加算3"
         Me.Check開口部加算3.Text = "開口部加算3"
-        Me.Check開口部加算2.Location = New System.Drawing.Point(235, 64)
+        Me.Check開口部加算2.Location = New System.Drawing.Point(158, 130)
         Me.Check開口部加算2.AutoSize = True
         Me.Check開口部加算2.Size = New System.Drawing.Size(87, 16)
         Me.Check開口部加算2.Name = "Check開口部加算2"
         Me.Check開口部加算2.Text = "開口部加算2"
-        Me.Check開口部加算1.Location = New System.Drawing.Point(328, 64)
+        Me.Check開口部加算1.Location = New System.Drawing.Point(82, 159)
         Me.Check開口部加算1.AutoSize = True
         Me.Check開口部加算1.Size = New System.Drawing.Size(87, 16)
         Me.Check開口部加算1.Name = "Check開口部加算1"
@@ -13296,7 +13295,7 @@ Partial Class maincad
         Me.Button1.Location = New System.Drawing.Point(421, 64)
         Me.Button1.Size = New System.Drawing.Size(75, 23)
         Me.Button1.Name = "Button1"
-        Me.GroundQualityGoodRadio.Location = New System.Drawing.Point(502, 64)
+        Me.GroundQualityGoodRadio.Location = New System.Drawing.Point(6, 87)
         Me.GroundQualityGoodRadio.AutoSize = True
         Me.GroundQualityGoodRadio.Size = New System.Drawing.Size(195, 16)
         Me.GroundQualityGoodRadio.Name = "GroundQualityGoodRadio"
@@ -13351,35 +13350,35 @@ Partial Class maincad
         Me.Label非木造通知.Size = New System.Drawing.Size(60, 12)
         Me.Label非木造通知.Name = "Label非木造通知"
         Me.Label非木造通知.Text = "非木造通知"
-        Me.Button床名称1.Location = New System.Drawing.Point(6, 140)
+        Me.Button床名称1.Location = New System.Drawing.Point(400, 14)
         Me.Button床名称1.Size = New System.Drawing.Size(75, 23)
         Me.Button床名称1.Name = "Button床名称1"
         Me.Button床名称1.Text = "床名称1"
-        Me.Button床名称2.Location = New System.Drawing.Point(87, 140)
+        Me.Button床名称2.Location = New System.Drawing.Point(370, 14)
         Me.Button床名称2.Size = New System.Drawing.Size(75, 23)
         Me.Button床名称2.Name = "Button床名称2"
         Me.Button床名称2.Text = "床名称2"
-        Me.Buttonバル床名称2.Location = New System.Drawing.Point(168, 140)
+        Me.Buttonバル床名称2.Location = New System.Drawing.Point(370, 43)
         Me.Buttonバル床名称2.Size = New System.Drawing.Size(79, 23)
         Me.Buttonバル床名称2.Name = "Buttonバル床名称2"
         Me.Buttonバル床名称2.Text = "バル床名称2"
-        Me.Buttonバル床名称1.Location = New System.Drawing.Point(253, 140)
+        Me.Buttonバル床名称1.Location = New System.Drawing.Point(400, 43)
         Me.Buttonバル床名称1.Size = New System.Drawing.Size(79, 23)
         Me.Buttonバル床名称1.Name = "Buttonバル床名称1"
         Me.Buttonバル床名称1.Text = "バル床名称1"
-        Me.Button内壁名称2.Location = New System.Drawing.Point(338, 140)
+        Me.Button内壁名称2.Location = New System.Drawing.Point(298, 14)
         Me.Button内壁名称2.Size = New System.Drawing.Size(75, 23)
         Me.Button内壁名称2.Name = "Button内壁名称2"
         Me.Button内壁名称2.Text = "内壁名称2"
-        Me.Button外壁名称2.Location = New System.Drawing.Point(419, 140)
+        Me.Button外壁名称2.Location = New System.Drawing.Point(386, 14)
         Me.Button外壁名称2.Size = New System.Drawing.Size(75, 23)
         Me.Button外壁名称2.Name = "Button外壁名称2"
         Me.Button外壁名称2.Text = "外壁名称2"
-        Me.Button内壁名称1.Location = New System.Drawing.Point(500, 140)
+        Me.Button内壁名称1.Location = New System.Drawing.Point(298, 14)
         Me.Button内壁名称1.Size = New System.Drawing.Size(75, 23)
         Me.Button内壁名称1.Name = "Button内壁名称1"
         Me.Button内壁名称1.Text = "内壁名称1"
-        Me.Button外壁名称1.Location = New System.Drawing.Point(581, 140)
+        Me.Button外壁名称1.Location = New System.Drawing.Point(386, 14)
         Me.Button外壁名称1.Size = New System.Drawing.Size(75, 23)
         Me.Button外壁名称1.Name = "Button外壁名称1"
         Me.Button外壁名称1.Text = "外壁名称1"
@@ -14246,7 +14245,6 @@ Partial Class maincad
         Me.Panel壁仕様複写.Name = "Panel壁仕様複写"
         Me.Panel壁仕様複写.Visible = False
         Me.Panel壁仕様複写.Tag = 3
-        Me.GroupBox52.Controls.AddRange(New System.Windows.Forms.Control() {Me.Text無開壁長Y1, Me.Text無開壁長Y2, Me.Text無開壁長Y3, Me.Text無開建長Y1, Me.Text無開建長Y2, Me.Text無開建長Y3})
         Me.GroupBox52.Location = New System.Drawing.Point(6, 182)
         Me.GroupBox52.Size = New System.Drawing.Size(392, 70)
         Me.GroupBox52.Name = "GroupBox52"
@@ -14286,22 +14284,22 @@ Partial Class maincad
         Me.Radio壁複仕様O.Name = "Radio壁複仕様O"
         Me.Radio壁複仕様O.Text = "壁複仕様O"
         Me.Radio壁複仕様O.Tag = 35
-        Me.Text無開壁長Y1.Location = New System.Drawing.Point(6, 18)
+        Me.Text無開壁長Y1.Location = New System.Drawing.Point(6, 87)
         Me.Text無開壁長Y1.Size = New System.Drawing.Size(70, 19)
         Me.Text無開壁長Y1.Name = "Text無開壁長Y1"
-        Me.Text無開壁長Y2.Location = New System.Drawing.Point(82, 18)
+        Me.Text無開壁長Y2.Location = New System.Drawing.Point(82, 87)
         Me.Text無開壁長Y2.Size = New System.Drawing.Size(70, 19)
         Me.Text無開壁長Y2.Name = "Text無開壁長Y2"
-        Me.Text無開壁長Y3.Location = New System.Drawing.Point(158, 18)
+        Me.Text無開壁長Y3.Location = New System.Drawing.Point(158, 87)
         Me.Text無開壁長Y3.Size = New System.Drawing.Size(70, 19)
         Me.Text無開壁長Y3.Name = "Text無開壁長Y3"
-        Me.Text無開建長Y1.Location = New System.Drawing.Point(234, 18)
+        Me.Text無開建長Y1.Location = New System.Drawing.Point(6, 112)
         Me.Text無開建長Y1.Size = New System.Drawing.Size(70, 19)
         Me.Text無開建長Y1.Name = "Text無開建長Y1"
-        Me.Text無開建長Y2.Location = New System.Drawing.Point(310, 18)
+        Me.Text無開建長Y2.Location = New System.Drawing.Point(82, 112)
         Me.Text無開建長Y2.Size = New System.Drawing.Size(70, 19)
         Me.Text無開建長Y2.Name = "Text無開建長Y2"
-        Me.Text無開建長Y3.Location = New System.Drawing.Point(6, 43)
+        Me.Text無開建長Y3.Location = New System.Drawing.Point(158, 112)
         Me.Text無開建長Y3.Size = New System.Drawing.Size(70, 19)
         Me.Text無開建長Y3.Name = "Text無開建長Y3"
         Me.GroupBox36.Controls.AddRange(New System.Windows.Forms.Control() {Me.Button制震仕口読込, Me.Button制震仕口登録, Me.Label269, Me.Label268, Me.Label267})
@@ -15121,7 +15119,6 @@ Partial Class maincad
         Me.Controls.Add(Me.Panel耐震Converter)
         Me.Controls.Add(Me.Panel精密荷重設定)
         Me.Controls.Add(Me.Panel上部構造評点)
-        Me.Controls.Add(Me.GroupBox45)
         Me.Controls.Add(Me.Group精密Box)
         Me.Controls.Add(Me.Panel計測)
         Me.Controls.Add(Me.Panelドラッグドロップ)
