@@ -12,6 +12,25 @@ Namespace Microsoft.VisualBasic.PowerPacks
             SetStyle(ControlStyles.AllPaintingInWmPaint Or ControlStyles.OptimizedDoubleBuffer Or ControlStyles.ResizeRedraw, True)
         End Sub
 
+        ' The shapes lie under the parent's other controls. Mono can leave their windows stacked
+        ' in reverse, this one above most, so once all are made each is raised back over it in order.
+        Protected Overrides Sub OnHandleCreated(e As EventArgs)
+            MyBase.OnHandleCreated(e)
+            BeginInvoke(New MethodInvoker(AddressOf Restack))
+        End Sub
+
+        Private Sub Restack()
+            If IsDisposed OrElse Parent Is Nothing Then Return
+            Dim others As New List(Of Control)
+            For Each c As Control In Parent.Controls
+                If c IsNot Me Then others.Add(c)
+            Next
+            BringToFront()
+            For i As Integer = others.Count - 1 To 0 Step -1
+                others(i).BringToFront()
+            Next
+        End Sub
+
         Protected Overrides Sub OnPaint(e As PaintEventArgs)
             MyBase.OnPaint(e)
             For Each s As Shape In Shapes
