@@ -3683,9 +3683,9 @@ Partial Class maincad
         Me.Button壁番号戻る.Name = "Button壁番号戻る"
         Me.Button壁番号戻る.Text = "壁番号戻る"
         Me.Button壁番号戻る.Tag = 2
-        Me.Panel属性移動.Controls.AddRange(New System.Windows.Forms.Control() {Me.Button属性移動設定, Me.Label98, Me.Label97, Me.Text属性移動Ｙ, Me.Text属性移動Ｘ})
+        Me.Panel属性移動.Controls.AddRange(New System.Windows.Forms.Control() {Me.Button属性移動設定, Me.Label98, Me.Label97, Me.Text属性移動Ｙ, Me.Text属性移動Ｘ, Me.LabelＹ方向, Me.LabelＸ方向, Me.Label座標, Me.Text属性移動座標Ｙ, Me.Text属性移動座標Ｘ, Me.Labelオフセット})
         Me.Panel属性移動.Location = New System.Drawing.Point(75, 80)
-        Me.Panel属性移動.Size = New System.Drawing.Size(282, 40)
+        Me.Panel属性移動.Size = New System.Drawing.Size(282, 72)
         Me.Panel属性移動.Name = "Panel属性移動"
         Me.Panel属性移動.Visible = False
         Me.Button属性移動設定.Location = New System.Drawing.Point(6, 6)
@@ -3700,10 +3700,10 @@ Partial Class maincad
         Me.Label97.AutoSize = True
         Me.Label97.Size = New System.Drawing.Size(8, 12)
         Me.Label97.Name = "Label97"
-        Me.Text属性移動Ｙ.Location = New System.Drawing.Point(124, 6)
+        Me.Text属性移動Ｙ.Location = New System.Drawing.Point(124, 47)
         Me.Text属性移動Ｙ.Size = New System.Drawing.Size(70, 19)
         Me.Text属性移動Ｙ.Name = "Text属性移動Ｙ"
-        Me.Text属性移動Ｘ.Location = New System.Drawing.Point(200, 6)
+        Me.Text属性移動Ｘ.Location = New System.Drawing.Point(200, 47)
         Me.Text属性移動Ｘ.Size = New System.Drawing.Size(70, 19)
         Me.Text属性移動Ｘ.Name = "Text属性移動Ｘ"
         Me.Panel部屋名編集.Controls.AddRange(New System.Windows.Forms.Control() {Me.Button部屋名編集戻る, Me.Button部屋名編集設定, Me.Text部屋名編集, Me.Label99})
@@ -5993,7 +5993,7 @@ Partial Class maincad
         Me.Label21.AutoSize = True
         Me.Label21.Size = New System.Drawing.Size(8, 12)
         Me.Label21.Name = "Label21"
-        Me.Panel2.Controls.AddRange(New System.Windows.Forms.Control() {Me.DeteriorationOver10YearsRadio, Me.DeteriorationUnder10YearsRadio, Me.Check劣化切捨, Me.Button劣化度差違, Me.Label27, Me.Label26, Me.Label25, Me.Label24, Me.Label23, Me.Label20, Me.Label19, Me.Label18, Me.Label38, Me.Label37, Me.Label36, Me.Label35, Me.Label34, Me.Label33, Me.Label32, Me.Label31, Me.Label30, Me.Label29, Me.Label28, Me.DeteriorationPointsCheck3, Me.CheckDegradationPoints1, Me.CheckDegradationPoints2, Me.CheckDegradationPoints4, Me.CheckDegradationPoints5, Me.CheckDegradationPoints6, Me.CheckDegradationPoints7, Me.CheckDegradationPoints8, Me.CheckDegradationPoints9, Me.CheckDegradationPoints10, Me.CheckDegradationPoints11, Me.CheckDegradationPoints12, Me.CheckDegradationPoints13, Me.Label劣化点数, Me.Label劣化計算, Me.Label劣化計算値, Me.DeteriorationAtLeast10Check3, Me.CheckDegradation10OrAbove1, Me.CheckDegradation10OrAbove2, Me.CheckDegradation10OrAbove4, Me.CheckDegradation10OrAbove5, Me.CheckDegradation10OrAbove6, Me.CheckDegradation10OrAbove7, Me.CheckDegradation10OrAbove8, Me.CheckDegradation10OrAbove9, Me.CheckDegradation10OrAbove10, Me.CheckDegradation10OrAbove11, Me.CheckDegradation10OrAbove12, Me.CheckDegradation10OrAbove13, Me.LabelDegradationOrAboveTotal, Me.DeteriorationUnder10Check3, Me.CheckDegradation10Under1, Me.CheckDegradation10Under2, Me.CheckDegradation10Under4, Me.CheckDegradation10Under5, Me.CheckDegradation10Under6, Me.CheckDegradation10Under7, Me.CheckDegradation10Under8, Me.CheckDegradation10Under9, Me.LabelDegradationUnderTotal, Me.DeteriorationBelow10Check13, Me.DeteriorationBelow10Check12, Me.DeteriorationBelow10Check11, Me.DeteriorationBelow10Check10})
+        Me.Panel2.Controls.AddRange(New System.Windows.Forms.Control() {Me.DeteriorationOver10YearsRadio, Me.DeteriorationUnder10YearsRadio, Me.Check劣化切捨, Me.Check劣化補強後09, Me.Button劣化度差違, Me.Label27, Me.Label26, Me.Label25, Me.Label24, Me.Label23, Me.Label20, Me.Label19, Me.Label18, Me.Label38, Me.Label37, Me.Label36, Me.Label35, Me.Label34, Me.Label33, Me.Label32, Me.Label31, Me.Label30, Me.Label29, Me.Label28, Me.DeteriorationPointsCheck3, Me.CheckDegradationPoints1, Me.CheckDegradationPoints2, Me.CheckDegradationPoints4, Me.CheckDegradationPoints5, Me.CheckDegradationPoints6, Me.CheckDegradationPoints7, Me.CheckDegradationPoints8, Me.CheckDegradationPoints9, Me.CheckDegradationPoints10, Me.CheckDegradationPoints11, Me.CheckDegradationPoints12, Me.CheckDegradationPoints13, Me.Label劣化点数, Me.Label劣化計算, Me.Label劣化計算値, Me.DeteriorationAtLeast10Check3, Me.CheckDegradation10OrAbove1, Me.CheckDegradation10OrAbove2, Me.CheckDegradation10OrAbove4, Me.CheckDegradation10OrAbove5, Me.CheckDegradation10OrAbove6, Me.CheckDegradation10OrAbove7, Me.CheckDegradation10OrAbove8, Me.CheckDegradation10OrAbove9, Me.CheckDegradation10OrAbove10, Me.CheckDegradation10OrAbove11, Me.CheckDegradation10OrAbove12, Me.CheckDegradation10OrAbove13, Me.LabelDegradationOrAboveTotal, Me.DeteriorationUnder10Check3, Me.CheckDegradation10Under1, Me.CheckDegradation10Under2, Me.CheckDegradation10Under4, Me.CheckDegradation10Under5, Me.CheckDegradation10Under6, Me.CheckDegradation10Under7, Me.CheckDegradation10Under8, Me.CheckDegradation10Under9, Me.LabelDegradationUnderTotal, Me.DeteriorationBelow10Check13, Me.DeteriorationBelow10Check12, Me.DeteriorationBelow10Check11, Me.DeteriorationBelow10Check10})
         Me.Panel2.Location = New System.Drawing.Point(6, 417)
         Me.Panel2.Size = New System.Drawing.Size(701, 190)
         Me.Panel2.Name = "Panel2"
@@ -7541,7 +7541,7 @@ Partial Class maincad
         Me.Label246.AutoSize = True
         Me.Label246.Size = New System.Drawing.Size(8, 12)
         Me.Label246.Name = "Label246"
-        Me.Panel壁仕様設定新.Controls.AddRange(New System.Windows.Forms.Control() {Me.Button壁仕設新３０, Me.Button壁仕設新１０, Me.Button壁仕設新１１, Me.WallSpecButton21, Me.Button壁仕設新３１, Me.Button壁仕設新設定, Me.Button壁仕設新戻る, Me.Label256, Me.Label255, Me.Label254, Me.Label壁仕設新, Me.WallSpecCombo3, Me.WallSpecCombo2, Me.WallSpecCombo1, Me.Group接合仕様低減})
+        Me.Panel壁仕様設定新.Controls.AddRange(New System.Windows.Forms.Control() {Me.Button壁仕設新３０, Me.Button壁仕設新１０, Me.Button壁仕設新１１, Me.WallSpecButton21, Me.Button壁仕設新３１, Me.Button壁仕設新設定, Me.Button壁仕設新戻る, Me.Label256, Me.Label255, Me.Label254, Me.Label壁仕設新, Me.WallSpecCombo3, Me.WallSpecCombo2, Me.WallSpecCombo1, Me.Button内Copy, Me.Button外Copy, Me.Group接合仕様低減})
         Me.Panel壁仕様設定新.Location = New System.Drawing.Point(75, 80)
         Me.Panel壁仕様設定新.Size = New System.Drawing.Size(703, 221)
         Me.Panel壁仕様設定新.Name = "Panel壁仕様設定新"
@@ -8767,7 +8767,7 @@ Partial Class maincad
         Me.Radio精密開口無.Enabled = False
         Me.Group精密開口.Controls.AddRange(New System.Windows.Forms.Control() {Me.GroupBox48, Me.Group精密接合, Me.Group精密基礎, Me.Group精密劣化})
         Me.Group精密開口.Location = New System.Drawing.Point(2, 55)
-        Me.Group精密開口.Size = New System.Drawing.Size(64, 266)
+        Me.Group精密開口.Size = New System.Drawing.Size(64, 270)
         Me.Group精密開口.Name = "Group精密開口"
         Me.Group精密開口.Text = "精密開口"
         Me.Group精密開口.Enabled = False
@@ -8787,9 +8787,9 @@ Partial Class maincad
         Me.Radio精密開口窓.Name = "Radio精密開口窓"
         Me.Radio精密開口窓.Text = "精密開口窓"
         Me.Radio精密開口窓.TabIndex = 1
-        Me.Group精密接合.Controls.AddRange(New System.Windows.Forms.Control() {Me.Radio精密接合4, Me.Radio精密接合3, Me.Radio精密接合2, Me.Radio精密接合1})
+        Me.Group精密接合.Controls.AddRange(New System.Windows.Forms.Control() {Me.Radio精密接合4, Me.Radio精密接合3, Me.Radio精密接合2, Me.Radio精密接合21, Me.Radio精密接合1})
         Me.Group精密接合.Location = New System.Drawing.Point(2, 55)
-        Me.Group精密接合.Size = New System.Drawing.Size(60, 74)
+        Me.Group精密接合.Size = New System.Drawing.Size(60, 79)
         Me.Group精密接合.Name = "Group精密接合"
         Me.Group精密接合.Text = "精密接合"
         Me.Radio精密接合4.Location = New System.Drawing.Point(3, 11)
@@ -8797,23 +8797,23 @@ Partial Class maincad
         Me.Radio精密接合4.Size = New System.Drawing.Size(75, 16)
         Me.Radio精密接合4.Name = "Radio精密接合4"
         Me.Radio精密接合4.Text = "精密接合4"
-        Me.Radio精密接合3.Location = New System.Drawing.Point(3, 26)
+        Me.Radio精密接合3.Location = New System.Drawing.Point(3, 24)
         Me.Radio精密接合3.AutoSize = True
         Me.Radio精密接合3.Size = New System.Drawing.Size(75, 16)
         Me.Radio精密接合3.Name = "Radio精密接合3"
         Me.Radio精密接合3.Text = "精密接合3"
-        Me.Radio精密接合2.Location = New System.Drawing.Point(3, 41)
+        Me.Radio精密接合2.Location = New System.Drawing.Point(3, 37)
         Me.Radio精密接合2.AutoSize = True
         Me.Radio精密接合2.Size = New System.Drawing.Size(75, 16)
         Me.Radio精密接合2.Name = "Radio精密接合2"
         Me.Radio精密接合2.Text = "精密接合2"
-        Me.Radio精密接合1.Location = New System.Drawing.Point(3, 56)
+        Me.Radio精密接合1.Location = New System.Drawing.Point(3, 63)
         Me.Radio精密接合1.AutoSize = True
         Me.Radio精密接合1.Size = New System.Drawing.Size(75, 16)
         Me.Radio精密接合1.Name = "Radio精密接合1"
         Me.Radio精密接合1.Text = "精密接合1"
         Me.Group精密基礎.Controls.AddRange(New System.Windows.Forms.Control() {Me.Radio精密基礎3, Me.Radio精密基礎2, Me.Radio精密基礎1})
-        Me.Group精密基礎.Location = New System.Drawing.Point(2, 129)
+        Me.Group精密基礎.Location = New System.Drawing.Point(2, 134)
         Me.Group精密基礎.Size = New System.Drawing.Size(60, 59)
         Me.Group精密基礎.Name = "Group精密基礎"
         Me.Group精密基礎.Text = "精密基礎"
@@ -8836,7 +8836,7 @@ Partial Class maincad
         Me.Radio精密基礎1.Text = "精密基礎1"
         Me.Radio精密基礎1.TabIndex = 1
         Me.Group精密劣化.Controls.AddRange(New System.Windows.Forms.Control() {Me.Group劣化低減係数})
-        Me.Group精密劣化.Location = New System.Drawing.Point(2, 188)
+        Me.Group精密劣化.Location = New System.Drawing.Point(2, 193)
         Me.Group精密劣化.Size = New System.Drawing.Size(60, 76)
         Me.Group精密劣化.Name = "Group精密劣化"
         Me.Group精密劣化.Text = "精密劣化"
@@ -8867,15 +8867,15 @@ Partial Class maincad
         Me.Group精密Box.Name = "Group精密Box"
         Me.Group精密Box.Text = "精密Box"
         Me.Group精密Box.Visible = False
-        Me.Panel接合３階.Controls.AddRange(New System.Windows.Forms.Control() {Me.Radio接合精密３階1, Me.Radio接合精密３階2, Me.Radio接合精密３階3, Me.Radio接合精密３階4, Me.JointPrecision3FLabel})
+        Me.Panel接合３階.Controls.AddRange(New System.Windows.Forms.Control() {Me.Radio接合精密３階1, Me.JointPrecision3FloorRadio21, Me.Radio接合精密３階2, Me.Radio接合精密３階3, Me.Radio接合精密３階4, Me.JointPrecision3FLabel})
         Me.Panel接合３階.Location = New System.Drawing.Point(0, 0)
         Me.Panel接合３階.Size = New System.Drawing.Size(202, 24)
         Me.Panel接合３階.Name = "Panel接合３階"
-        Me.Panel接合２階.Controls.AddRange(New System.Windows.Forms.Control() {Me.JointPrecision2FRadio1, Me.JointPrecision2FRadio2, Me.JointPrecision2FRadio3, Me.JointPrecision2FRadio4, Me.JointPrecision2FLabel})
+        Me.Panel接合２階.Controls.AddRange(New System.Windows.Forms.Control() {Me.JointPrecision2FRadio1, Me.JointPrecision2FloorRadio21, Me.JointPrecision2FRadio2, Me.JointPrecision2FRadio3, Me.JointPrecision2FRadio4, Me.JointPrecision2FLabel})
         Me.Panel接合２階.Location = New System.Drawing.Point(0, 24)
         Me.Panel接合２階.Size = New System.Drawing.Size(202, 24)
         Me.Panel接合２階.Name = "Panel接合２階"
-        Me.Panel接合１階.Controls.AddRange(New System.Windows.Forms.Control() {Me.JointPrecision1FRadio1, Me.JointPrecision1FRadio2, Me.JointPrecision1FRadio3, Me.JointPrecision1FRadio4, Me.JointPrecision1FLabel, Me.Button床面積内訳転写, Me.Label230, Me.Label43, Me.Label42, Me.Label231, Me.Label評点X, Me.Label評点Y, Me.Label評点表Y, Me.Label評点表X, Me.Label精密調整係数, Me.Label232})
+        Me.Panel接合１階.Controls.AddRange(New System.Windows.Forms.Control() {Me.JointPrecision1FRadio1, Me.JointPrecision1FloorRadio21, Me.JointPrecision1FRadio2, Me.JointPrecision1FRadio3, Me.JointPrecision1FRadio4, Me.JointPrecision1FLabel, Me.Button床面積内訳転写, Me.Label230, Me.Label43, Me.Label42, Me.Label231, Me.Label評点X, Me.Label評点Y, Me.Label評点表Y, Me.Label評点表X, Me.Label精密調整係数, Me.Label232})
         Me.Panel接合１階.Location = New System.Drawing.Point(0, 48)
         Me.Panel接合１階.Size = New System.Drawing.Size(202, 24)
         Me.Panel接合１階.Name = "Panel接合１階"
@@ -8885,17 +8885,17 @@ Partial Class maincad
         Me.Radio接合精密３階4.Size = New System.Drawing.Size(99, 16)
         Me.Radio接合精密３階4.Name = "Radio接合精密３階4"
         Me.Radio接合精密３階4.Text = "接合精密３階4"
-        Me.Radio接合精密３階3.Location = New System.Drawing.Point(77, 4)
+        Me.Radio接合精密３階3.Location = New System.Drawing.Point(69, 4)
         Me.Radio接合精密３階3.AutoSize = True
         Me.Radio接合精密３階3.Size = New System.Drawing.Size(99, 16)
         Me.Radio接合精密３階3.Name = "Radio接合精密３階3"
         Me.Radio接合精密３階3.Text = "接合精密３階3"
-        Me.Radio接合精密３階2.Location = New System.Drawing.Point(118, 4)
+        Me.Radio接合精密３階2.Location = New System.Drawing.Point(102, 4)
         Me.Radio接合精密３階2.AutoSize = True
         Me.Radio接合精密３階2.Size = New System.Drawing.Size(99, 16)
         Me.Radio接合精密３階2.Name = "Radio接合精密３階2"
         Me.Radio接合精密３階2.Text = "接合精密３階2"
-        Me.Radio接合精密３階1.Location = New System.Drawing.Point(159, 4)
+        Me.Radio接合精密３階1.Location = New System.Drawing.Point(168, 4)
         Me.Radio接合精密３階1.AutoSize = True
         Me.Radio接合精密３階1.Size = New System.Drawing.Size(99, 16)
         Me.Radio接合精密３階1.Name = "Radio接合精密３階1"
@@ -8910,17 +8910,17 @@ Partial Class maincad
         Me.JointPrecision2FRadio4.Size = New System.Drawing.Size(195, 16)
         Me.JointPrecision2FRadio4.Name = "JointPrecision2FRadio4"
         Me.JointPrecision2FRadio4.Text = "Joint Precision 2FRadio 4"
-        Me.JointPrecision2FRadio3.Location = New System.Drawing.Point(77, 4)
+        Me.JointPrecision2FRadio3.Location = New System.Drawing.Point(69, 4)
         Me.JointPrecision2FRadio3.AutoSize = True
         Me.JointPrecision2FRadio3.Size = New System.Drawing.Size(195, 16)
         Me.JointPrecision2FRadio3.Name = "JointPrecision2FRadio3"
         Me.JointPrecision2FRadio3.Text = "Joint Precision 2FRadio 3"
-        Me.JointPrecision2FRadio2.Location = New System.Drawing.Point(118, 4)
+        Me.JointPrecision2FRadio2.Location = New System.Drawing.Point(102, 4)
         Me.JointPrecision2FRadio2.AutoSize = True
         Me.JointPrecision2FRadio2.Size = New System.Drawing.Size(195, 16)
         Me.JointPrecision2FRadio2.Name = "JointPrecision2FRadio2"
         Me.JointPrecision2FRadio2.Text = "Joint Precision 2FRadio 2"
-        Me.JointPrecision2FRadio1.Location = New System.Drawing.Point(159, 4)
+        Me.JointPrecision2FRadio1.Location = New System.Drawing.Point(168, 4)
         Me.JointPrecision2FRadio1.AutoSize = True
         Me.JointPrecision2FRadio1.Size = New System.Drawing.Size(195, 16)
         Me.JointPrecision2FRadio1.Name = "JointPrecision2FRadio1"
@@ -8936,19 +8936,19 @@ Partial Class maincad
         Me.JointPrecision1FRadio4.Name = "JointPrecision1FRadio4"
         Me.JointPrecision1FRadio4.Text = "Joint Precision 1FRadio 4"
         Me.JointPrecision1FRadio4.Enabled = False
-        Me.JointPrecision1FRadio3.Location = New System.Drawing.Point(77, 4)
+        Me.JointPrecision1FRadio3.Location = New System.Drawing.Point(69, 4)
         Me.JointPrecision1FRadio3.AutoSize = True
         Me.JointPrecision1FRadio3.Size = New System.Drawing.Size(195, 16)
         Me.JointPrecision1FRadio3.Name = "JointPrecision1FRadio3"
         Me.JointPrecision1FRadio3.Text = "Joint Precision 1FRadio 3"
         Me.JointPrecision1FRadio3.Enabled = False
-        Me.JointPrecision1FRadio2.Location = New System.Drawing.Point(118, 4)
+        Me.JointPrecision1FRadio2.Location = New System.Drawing.Point(102, 4)
         Me.JointPrecision1FRadio2.AutoSize = True
         Me.JointPrecision1FRadio2.Size = New System.Drawing.Size(195, 16)
         Me.JointPrecision1FRadio2.Name = "JointPrecision1FRadio2"
         Me.JointPrecision1FRadio2.Text = "Joint Precision 1FRadio 2"
         Me.JointPrecision1FRadio2.Enabled = False
-        Me.JointPrecision1FRadio1.Location = New System.Drawing.Point(159, 4)
+        Me.JointPrecision1FRadio1.Location = New System.Drawing.Point(168, 4)
         Me.JointPrecision1FRadio1.AutoSize = True
         Me.JointPrecision1FRadio1.Size = New System.Drawing.Size(195, 16)
         Me.JointPrecision1FRadio1.Name = "JointPrecision1FRadio1"
@@ -9246,7 +9246,7 @@ Partial Class maincad
         Me.Panel8.Location = New System.Drawing.Point(6, 52)
         Me.Panel8.Size = New System.Drawing.Size(120, 40)
         Me.Panel8.Name = "Panel8"
-        Me.GroupBox33.Controls.AddRange(New System.Windows.Forms.Control() {Me.Button報告書記入, Me.ReportRadio4, Me.ReportRadio2, Me.ReportRadio1})
+        Me.GroupBox33.Controls.AddRange(New System.Windows.Forms.Control() {Me.Button報告書記入, Me.ReportRadio4, Me.ReportRadio2, Me.ReportRadio1, Me.ReportFormRadio})
         Me.GroupBox33.Location = New System.Drawing.Point(6, 98)
         Me.GroupBox33.Size = New System.Drawing.Size(341, 71)
         Me.GroupBox33.Name = "GroupBox33"
@@ -9662,7 +9662,7 @@ Partial Class maincad
         Me.Text床倍率仕様1.Location = New System.Drawing.Point(82, 68)
         Me.Text床倍率仕様1.Size = New System.Drawing.Size(70, 19)
         Me.Text床倍率仕様1.Name = "Text床倍率仕様1"
-        Me.Panelドラッグドロップ.Controls.AddRange(New System.Windows.Forms.Control() {Me.Label334, Me.ButtonDragDrop, Me.ListBox1, Me.WallSettingRadio, Me.Label350, Me.PictureBox1, Me.PictureBox2, Me.Label304, Me.Button壁仕設新32, Me.Button壁仕設新12, Me.LabelＹ方向, Me.LabelＸ方向, Me.Labelオフセット, Me.Text属性移動座標Ｙ, Me.Text属性移動座標Ｘ, Me.Label座標, Me.Check偏心充足計算, Me.Label305, Me.Check接合, Me.Button内Copy, Me.Button外Copy, Me.Check概要接合部, Me.Button特殊床倍率保存, Me.Button特殊床倍率読込})
+        Me.Panelドラッグドロップ.Controls.AddRange(New System.Windows.Forms.Control() {Me.Label334, Me.ButtonDragDrop, Me.ListBox1, Me.WallSettingRadio, Me.Label350, Me.PictureBox1, Me.PictureBox2, Me.Label304, Me.Button壁仕設新32, Me.Button壁仕設新12, Me.Check偏心充足計算, Me.Label305, Me.Check接合, Me.Button特殊床倍率保存, Me.Button特殊床倍率読込})
         Me.Panelドラッグドロップ.Location = New System.Drawing.Point(75, 80)
         Me.Panelドラッグドロップ.Size = New System.Drawing.Size(696, 249)
         Me.Panelドラッグドロップ.Name = "Panelドラッグドロップ"
@@ -9724,30 +9724,30 @@ Partial Class maincad
         Me.Button壁仕設新12.Name = "Button壁仕設新12"
         Me.Button壁仕設新12.Text = "壁仕設新12"
         Me.Panel壁仕様設定新.Controls.AddRange(New System.Windows.Forms.Control() {Me.Button壁仕設新32, Me.Button壁仕設新12})
-        Me.LabelＹ方向.Location = New System.Drawing.Point(388, 112)
+        Me.LabelＹ方向.Location = New System.Drawing.Point(124, 6)
         Me.LabelＹ方向.AutoSize = True
         Me.LabelＹ方向.Size = New System.Drawing.Size(36, 12)
         Me.LabelＹ方向.Name = "LabelＹ方向"
         Me.LabelＹ方向.Text = "Ｙ方向"
-        Me.LabelＸ方向.Location = New System.Drawing.Point(430, 112)
+        Me.LabelＸ方向.Location = New System.Drawing.Point(200, 6)
         Me.LabelＸ方向.AutoSize = True
         Me.LabelＸ方向.Size = New System.Drawing.Size(36, 12)
         Me.LabelＸ方向.Name = "LabelＸ方向"
         Me.LabelＸ方向.Text = "Ｘ方向"
-        Me.Labelオフセット.Location = New System.Drawing.Point(472, 112)
+        Me.Labelオフセット.Location = New System.Drawing.Point(58, 50)
         Me.Labelオフセット.AutoSize = True
         Me.Labelオフセット.Size = New System.Drawing.Size(60, 12)
         Me.Labelオフセット.Name = "Labelオフセット"
         Me.Labelオフセット.Text = "オフセット"
-        Me.Text属性移動座標Ｙ.Location = New System.Drawing.Point(538, 112)
+        Me.Text属性移動座標Ｙ.Location = New System.Drawing.Point(124, 22)
         Me.Text属性移動座標Ｙ.Size = New System.Drawing.Size(70, 19)
         Me.Text属性移動座標Ｙ.Name = "Text属性移動座標Ｙ"
         Me.Text属性移動座標Ｙ.Enabled = False
-        Me.Text属性移動座標Ｘ.Location = New System.Drawing.Point(614, 112)
+        Me.Text属性移動座標Ｘ.Location = New System.Drawing.Point(200, 22)
         Me.Text属性移動座標Ｘ.Size = New System.Drawing.Size(70, 19)
         Me.Text属性移動座標Ｘ.Name = "Text属性移動座標Ｘ"
         Me.Text属性移動座標Ｘ.Enabled = False
-        Me.Label座標.Location = New System.Drawing.Point(6, 218)
+        Me.Label座標.Location = New System.Drawing.Point(94, 25)
         Me.Label座標.AutoSize = True
         Me.Label座標.Size = New System.Drawing.Size(24, 12)
         Me.Label座標.Name = "Label座標"
@@ -9782,15 +9782,15 @@ Partial Class maincad
         Me.ToolStripSeparator32.Name = "ToolStripSeparator32"
         Me.接合部仕様ToolStripMenuItem.Name = "接合部仕様ToolStripMenuItem"
         Me.接合部仕様ToolStripMenuItem.Text = "接合部仕様"
-        Me.Button内Copy.Location = New System.Drawing.Point(198, 218)
+        Me.Button内Copy.Location = New System.Drawing.Point(186, 64)
         Me.Button内Copy.Size = New System.Drawing.Size(75, 23)
         Me.Button内Copy.Name = "Button内Copy"
         Me.Button内Copy.Text = "内Copy"
-        Me.Button外Copy.Location = New System.Drawing.Point(279, 218)
+        Me.Button外Copy.Location = New System.Drawing.Point(270, 64)
         Me.Button外Copy.Size = New System.Drawing.Size(75, 23)
         Me.Button外Copy.Name = "Button外Copy"
         Me.Button外Copy.Text = "外Copy"
-        Me.Check概要接合部.Location = New System.Drawing.Point(360, 218)
+        Me.Check概要接合部.Location = New System.Drawing.Point(554, 391)
         Me.Check概要接合部.AutoSize = True
         Me.Check概要接合部.Size = New System.Drawing.Size(80, 16)
         Me.Check概要接合部.Name = "Check概要接合部"
@@ -10431,23 +10431,23 @@ Partial Class maincad
         Me.TabPage10.Size = New System.Drawing.Size(842, 574)
         Me.TabPage10.Name = "TabPage10"
         Me.TabPage10.Text = "報告書"
-        Me.TabPage11.Controls.AddRange(New System.Windows.Forms.Control() {Me.JointPrecision3FloorRadio21, Me.JointPrecision2FloorRadio21, Me.JointPrecision1FloorRadio21, Me.Group制震金具, Me.Group層せん断力2, Me.Group層せん断力1, Me.GroupBox89})
+        Me.TabPage11.Controls.AddRange(New System.Windows.Forms.Control() {Me.Group制震金具, Me.Group層せん断力2, Me.Group層せん断力1, Me.GroupBox89})
         Me.TabPage11.AutoScroll = True
         Me.TabPage11.Location = New System.Drawing.Point(4, 22)
         Me.TabPage11.Size = New System.Drawing.Size(842, 574)
         Me.TabPage11.Name = "TabPage11"
         Me.TabPage11.Text = "層せん断力"
-        Me.JointPrecision3FloorRadio21.Location = New System.Drawing.Point(6, 6)
+        Me.JointPrecision3FloorRadio21.Location = New System.Drawing.Point(135, 4)
         Me.JointPrecision3FloorRadio21.AutoSize = True
         Me.JointPrecision3FloorRadio21.Size = New System.Drawing.Size(237, 16)
         Me.JointPrecision3FloorRadio21.Name = "JointPrecision3FloorRadio21"
         Me.JointPrecision3FloorRadio21.Text = "Joint Precision 3Floor Radio 21"
-        Me.JointPrecision2FloorRadio21.Location = New System.Drawing.Point(249, 6)
+        Me.JointPrecision2FloorRadio21.Location = New System.Drawing.Point(135, 4)
         Me.JointPrecision2FloorRadio21.AutoSize = True
         Me.JointPrecision2FloorRadio21.Size = New System.Drawing.Size(237, 16)
         Me.JointPrecision2FloorRadio21.Name = "JointPrecision2FloorRadio21"
         Me.JointPrecision2FloorRadio21.Text = "Joint Precision 2Floor Radio 21"
-        Me.JointPrecision1FloorRadio21.Location = New System.Drawing.Point(492, 6)
+        Me.JointPrecision1FloorRadio21.Location = New System.Drawing.Point(135, 4)
         Me.JointPrecision1FloorRadio21.AutoSize = True
         Me.JointPrecision1FloorRadio21.Size = New System.Drawing.Size(237, 16)
         Me.JointPrecision1FloorRadio21.Name = "JointPrecision1FloorRadio21"
@@ -10461,7 +10461,7 @@ Partial Class maincad
         Me.Label382.AutoSize = True
         Me.Label382.Size = New System.Drawing.Size(8, 12)
         Me.Label382.Name = "Label382"
-        Me.GroupBox60.Controls.AddRange(New System.Windows.Forms.Control() {Me.Label384, Me.Label383, Me.JointRank4TextBox, Me.JointRank3TextBox, Me.JointRank2TextBox, Me.Label379, Me.Label380, Me.Label381, Me.JointRank21TextBox, Me.JointRank1TextBox, Me.Label385, Me.Radio精密接合21, Me.Label386, Me.Text式低減Ta})
+        Me.GroupBox60.Controls.AddRange(New System.Windows.Forms.Control() {Me.Label384, Me.Label383, Me.JointRank4TextBox, Me.JointRank3TextBox, Me.JointRank2TextBox, Me.Label379, Me.Label380, Me.Label381, Me.JointRank21TextBox, Me.JointRank1TextBox, Me.Label385, Me.Label386, Me.Text式低減Ta})
         Me.GroupBox60.Location = New System.Drawing.Point(6, 1178)
         Me.GroupBox60.Size = New System.Drawing.Size(386, 70)
         Me.GroupBox60.Name = "GroupBox60"
@@ -10504,7 +10504,7 @@ Partial Class maincad
         Me.Label385.AutoSize = True
         Me.Label385.Size = New System.Drawing.Size(8, 12)
         Me.Label385.Name = "Label385"
-        Me.Radio精密接合21.Location = New System.Drawing.Point(96, 43)
+        Me.Radio精密接合21.Location = New System.Drawing.Point(3, 50)
         Me.Radio精密接合21.AutoSize = True
         Me.Radio精密接合21.Size = New System.Drawing.Size(82, 16)
         Me.Radio精密接合21.Name = "Radio精密接合21"
@@ -14106,7 +14106,7 @@ Partial Class maincad
         Me.TabPage2.Size = New System.Drawing.Size(842, 574)
         Me.TabPage2.Name = "TabPage2"
         Me.TabPage2.Text = "壁仕様"
-        Me.Panel設計概要.Controls.AddRange(New System.Windows.Forms.Control() {Me.GroupBox4, Me.GroupBox5, Me.GroupBox39, Me.GroupBox8, Me.GroupBox13, Me.GroupBox14, Me.GroupBox15, Me.GroupBox16, Me.Group切り上げ, Me.GroupBox17, Me.Radio積雪一般, Me.Radio積雪多雪, Me.Group最深積雪量, Me.GroupBox20, Me.GroupBox11, Me.Group床仕様, Me.GroupBox12, Me.GroupBox19, Me.GroupBox18, Me.GroupBox6, Me.GroupBox50})
+        Me.Panel設計概要.Controls.AddRange(New System.Windows.Forms.Control() {Me.GroupBox4, Me.GroupBox5, Me.GroupBox39, Me.GroupBox8, Me.GroupBox13, Me.GroupBox14, Me.GroupBox15, Me.GroupBox16, Me.Group切り上げ, Me.GroupBox17, Me.Radio積雪一般, Me.Radio積雪多雪, Me.Group最深積雪量, Me.GroupBox20, Me.GroupBox11, Me.Group床仕様, Me.GroupBox12, Me.Check概要接合部, Me.GroupBox19, Me.GroupBox18, Me.GroupBox6, Me.GroupBox50})
         Me.Panel設計概要.Location = New System.Drawing.Point(6, 6)
         Me.Panel設計概要.Size = New System.Drawing.Size(799, 535)
         Me.Panel設計概要.Name = "Panel設計概要"
@@ -14328,16 +14328,15 @@ Partial Class maincad
         Me.Label267.AutoSize = True
         Me.Label267.Size = New System.Drawing.Size(8, 12)
         Me.Label267.Name = "Label267"
-        Me.GroupBox10.Controls.AddRange(New System.Windows.Forms.Control() {Me.Check劣化補強後09, Me.ReportFormRadio})
         Me.GroupBox10.Location = New System.Drawing.Point(6, 258)
         Me.GroupBox10.Size = New System.Drawing.Size(257, 42)
         Me.GroupBox10.Name = "GroupBox10"
-        Me.Check劣化補強後09.Location = New System.Drawing.Point(6, 18)
+        Me.Check劣化補強後09.Location = New System.Drawing.Point(256, 28)
         Me.Check劣化補強後09.AutoSize = True
         Me.Check劣化補強後09.Size = New System.Drawing.Size(94, 16)
         Me.Check劣化補強後09.Name = "Check劣化補強後09"
         Me.Check劣化補強後09.Text = "劣化補強後09"
-        Me.ReportFormRadio.Location = New System.Drawing.Point(106, 18)
+        Me.ReportFormRadio.Location = New System.Drawing.Point(130, 47)
         Me.ReportFormRadio.AutoSize = True
         Me.ReportFormRadio.Size = New System.Drawing.Size(139, 16)
         Me.ReportFormRadio.Name = "ReportFormRadio"
