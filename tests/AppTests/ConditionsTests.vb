@@ -108,6 +108,12 @@ Public Class ConditionsTests
             Application.DoEvents()
             Assert.True(main.JointPrecision1FRadio1.Checked)
             Assert.True(main.JointPrecision2FRadio1.Checked)
+            ' Each floor's fifth choice (code 21) sits with that floor's other four.
+            main.JointPrecision2FloorRadio21.PerformClick()
+            main.JointPrecision1FloorRadio21.PerformClick()
+            Assert.False(main.JointPrecision2FRadio1.Checked)
+            Assert.True(main.JointPrecision2FloorRadio21.Checked)
+            Assert.Equal(21, SharedState.WWSetugoNo(2))
         Finally
             main.Radio一般診断.Checked = True
             main.Radio平家建.Checked = True
