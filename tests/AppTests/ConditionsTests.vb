@@ -85,12 +85,14 @@ Public Class ConditionsTests
         Dim main = MainWindow()
         main.TabControl1.SelectedTab = main.TabPage1
         main.Radio精密診断.Focus()
+        Dim reduction = SharedState.耐力低減計算
         Try
             main.Radio精密診断.Checked = True
             Application.DoEvents()
             Assert.True(main.TabControl1.TabPages.Contains(main.TabPage6))
         Finally
             main.Radio一般診断.Checked = True
+            SharedState.耐力低減計算 = reduction
             Application.DoEvents()
         End Try
         Assert.False(main.TabControl1.TabPages.Contains(main.TabPage6))
@@ -103,6 +105,7 @@ Public Class ConditionsTests
         Dim main = MainWindow()
         main.Radio一般診断.Checked = True
         main.Radio２階建.Checked = True
+        Dim reduction = SharedState.耐力低減計算
         Try
             main.Radio精密診断.Checked = True
             Application.DoEvents()
@@ -115,8 +118,11 @@ Public Class ConditionsTests
             Assert.True(main.JointPrecision2FloorRadio21.Checked)
             Assert.Equal(21, SharedState.WWSetugoNo(2))
         Finally
+            main.JointPrecision1FRadio1.PerformClick()
+            main.JointPrecision2FRadio1.PerformClick()
             main.Radio一般診断.Checked = True
             main.Radio平家建.Checked = True
+            SharedState.耐力低減計算 = reduction
             Application.DoEvents()
         End Try
     End Sub
@@ -127,6 +133,8 @@ Public Class ConditionsTests
     Public Sub AreaLineModeComesBackFromTheOverviewAndOnTheNextStorey()
         Dim main = MainWindow()
         Raise(main, "NewFileClick")
+        Dim chosen = main.GroupBox57.Controls.OfType(Of RadioButton)().First(Function(r) r.Checked)
+        Dim reduction = SharedState.耐力低減計算
         main.Radio精密診断.Checked = True
         main.Radio必耐精算重量.Checked = True
         Try
@@ -138,8 +146,9 @@ Public Class ConditionsTests
                 Assert.True(main.RadioButton面積ライン.Checked And main.GroupBox2.Visible)
             Next
         Finally
-            main.Radio必耐基準施行.Checked = True
             main.Radio一般診断.Checked = True
+            chosen.Checked = True
+            SharedState.耐力低減計算 = reduction
             Application.DoEvents()
         End Try
     End Sub

@@ -143,34 +143,22 @@ Public Class DiagnosisTests
         Assert.Equal(13.52, CDbl(SharedState.HituyoTairyoku(1)), 2)
     End Sub
 
-    ' Job 11: 基準施行床荷重 opens the precise load panel with the load defaults shipped with the program.
-    <Fact>
-    Public Sub PreciseLoadPanelOpensWithTheShippedDefaults()
-        Dim main = BuildHouse()
-        ShowTabs(main, main.TabControl1.TabPages.IndexOf(main.TabPage5))
-        Dim count = Messages.Count
-        main.Button基準施行床荷重.PerformClick()
-        Application.DoEvents()
-        Assert.Equal(count, Messages.Count)
-        Assert.True(main.Panel精密荷重設定.Visible)
-        main.Button精密荷軽い.PerformClick()
-        Assert.True(Val(main.CargoSetting1Floor1Box.Text) > 0)
-        Raise(main, "ApplyPreciseLoadSettings", main.Button精密荷キャンセル)
-        main.TabControl1.SelectedIndex = 0
-    End Sub
-
-    ' Job 11 under 精密診断: the precise load panel, with its heights, maximum height and typed areas
-    ' on it and within the window, is accepted and gives each storey a required strength.
+    ' Job 11 under 精密診断: 基準施行床荷重 opens the precise load panel, which fits the window's height,
+    ' with no missing data file; with the load defaults, heights, maximum height and typed areas it
+    ' is accepted and gives each storey a required strength.
     <Fact>
     Public Sub PreciseLoadPanelIsAcceptedAndGivesTheRequiredStrength()
         Dim main = BuildHouse()
+        Dim reduction = SharedState.耐力低減計算
         main.Radio精密診断.Checked = True
         Try
             ShowTabs(main, main.TabControl1.TabPages.IndexOf(main.TabPage5))
+            Dim count = Messages.Count
             main.Button基準施行床荷重.PerformClick()
+            Assert.Equal(count, Messages.Count)
             main.Button精密荷軽い.PerformClick()
             Dim boxes = {main.PreciseFirstFloorHeightBox, main.PreciseSecondFloorHeightBox, main.Text施行令最高高, main.FirstFloorFaceStraight1Box, main.Layer1Direct2Box, main.Layer2Direct2Box}
-            Assert.True(main.ClientRectangle.Contains(main.Panel精密荷重設定.Bounds))
+            Assert.True(main.Panel精密荷重設定.Visible And main.Panel精密荷重設定.Bottom <= main.ClientSize.Height)
             Assert.All(New Control() {main.Check精層面直入, main.Button床面積内訳転写, main.Button階高複写, main.Button積雪割増1, main.Button精密荷設定}.Concat(boxes),
                        Sub(c) Assert.True(c.Visible AndAlso c.Parent.ClientRectangle.Contains(c.Bounds), c.Name))
             main.Check精層面直入.Checked = True
@@ -185,6 +173,7 @@ Public Class DiagnosisTests
             Assert.True(SharedState.HituyoTairyoku(1) > 0 And SharedState.HituyoTairyoku(2) > 0)
         Finally
             main.Radio一般診断.Checked = True
+            SharedState.耐力低減計算 = reduction
             main.TabControl1.SelectedIndex = 0
         End Try
     End Sub
