@@ -5734,8 +5734,9 @@ Namespace StructuralCalc
             Return "ΙҒ"
         End Function
 
+        ' joint-spec code (SetugoSiyo, 1 to 5) compared as a number, as hnq in SetugoKekka's count
         Public Function sm() As String
-            Return "sm"
+            Return "1"
         End Function
 
         Public Function 比較偏心率梁強制的に適用() As String

@@ -210,6 +210,17 @@ Public Class ReferenceSheetTests
         Assert.Equal(symbol0, SharedState.Table3Result1(2, 3))
         Assert.Equal(4, CInt(SharedState.KanaITIRAN(1, 0)))
         CloseSheets()
+        ' 金物数量一覧 with 接合部仕様 ticked counts only the joints of spec code 1: three of the four.
+        Dim spec = main.接合部仕様ToolStripMenuItem.Checked
+        main.接合部仕様ToolStripMenuItem.Checked = True
+        Try
+            Raise(main, "OnFittingViewChanged", main.金物数量一覧ToolStripMenuItem)
+            Assert.True(Global.My.MyProject.Forms.kankyo.Visible)
+            Assert.Equal(3, CInt(SharedState.KanaITIRAN(1, 0)))
+        Finally
+            main.接合部仕様ToolStripMenuItem.Checked = spec
+            Global.My.MyProject.Forms.kankyo.Close()
+        End Try
     End Sub
 
     ' Job 19: 床剛性一覧表 shows the floor specification table once; a second click while it is
