@@ -25,7 +25,7 @@ Partial Public Class SankozuSansyo
                     ' Exact match. Two X lines at the same position give two list items, and each
                     ' item matches both lines, so each line appears twice.
                     If SharedState.SinData(i1, 0) = 1 And SharedState.SinData(i1, 1) = (Val(MyServices.Forms.mainCAD.ListBox2.Items.Item(i).ToString) - 500000) / 10 Then
-                        DataGridViewFreeX.Rows.Add(Messages.ist() & SharedState.SinData(i1, 9), SharedState.SinData(i1, 18))
+                        DataGridViewFreeX.Rows.Add(Messages.ist() & SharedState.SinData(i1, 9), CStr(SharedState.SinData(i1, 18)))
                     End If
                 Next i1
             Next i
@@ -42,7 +42,7 @@ Partial Public Class SankozuSansyo
         For i = 0 To MyServices.Forms.mainCAD.ListBox2.Items.Count - 1
             For i1 = 1 To SharedState.SinCount
                 If SharedState.SinData(i1, 0) = 2 And SharedState.SinData(i1, 2) = (Val(MyServices.Forms.mainCAD.ListBox2.Items.Item(i).ToString) - 500000) / 10 Then
-                    DataGridViewFreeY.Rows.Add(Messages.isu() & SharedState.SinData(i1, 9), SharedState.SinData(i1, 18))
+                    DataGridViewFreeY.Rows.Add(Messages.isu() & SharedState.SinData(i1, 9), CStr(SharedState.SinData(i1, 18)))
                 End If
             Next i1
         Next i

@@ -223,6 +223,35 @@ Public Class ReferenceSheetTests
         End Try
     End Sub
 
+    ' Job 6: 通芯任意一括 takes a name in letters for every axis of both grids (an unnamed axis
+    ' holds the number 0), and 設定 gives each axis its name.
+    <Fact>
+    Public Sub AxisNamesTakeLetters()
+        Dim main = NewHouse("W1,1.0", "", "")
+        main.RadioButton壁入力.Checked = True
+        main.RadioButton壁01.Checked = True
+        ClickAt(main, 0, 0) : ClickAt(main, 3640, 0)
+        ClickAt(main, 0, 2730) : ClickAt(main, 3640, 2730)
+        ClickAt(main, 0, 0) : ClickAt(main, 0, 2730)
+        Answer = DialogResult.Yes
+        Raise(main, "RebuildSinDataClick", main.通り芯一括作成ToolStripMenuItem)
+        Raise(main, "OpenReferenceDiagram", main.通芯任意一括ToolStripMenuItem)
+        Dim f = Global.My.MyProject.Forms.SankozuSansyo
+        Dim names As New List(Of String)
+        For Each g In {f.DataGridViewFreeX, f.DataGridViewFreeY}
+            For Each r As DataGridViewRow In g.Rows
+                names.Add("N" & names.Count)
+                g.CurrentCell = r.Cells(1)
+                g.BeginEdit(True)
+                g.EditingControl.Text = names.Last
+                Assert.True(g.EndEdit())
+            Next
+        Next
+        Raise(f, "ProcessSankozuAndClose", f.Button設定)
+        Assert.Equal(3, names.Count)
+        Assert.Equal(names, Enumerable.Range(1, SharedState.SinCount).Select(Function(i) CStr(SharedState.SinData(i, 18))).OrderBy(Function(n) n))
+    End Sub
+
     ' Job 19: 床剛性一覧表 shows the floor specification table once; a second click while it is
     ' open does not open it again. It sits in the 表示 menu with the other floor-rigidity items
     ' (表示２ shows only with joint hardware).
