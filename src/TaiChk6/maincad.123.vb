@@ -10,6 +10,7 @@ Partial Public Class maincad
         Dim floor As Integer = SharedState.Kaisu
         Dim path As String
         SaveFileDialog1.Filter = Messages.ofn()
+        SaveFileDialog1.FileName = System.IO.Path.ChangeExtension(SaveFileDialog1.FileName, ".dxf")
         If SaveFileDialog1.ShowDialog() <> System.Windows.Forms.DialogResult.OK Then Exit Sub
         If sender Is dxfExportCurrentFloorToolStripMenuItem Then
             WriteDxfFile()

@@ -3,7 +3,7 @@ Public Class SettingsDxfPrintTests
 
     Private Shared ReadOnly Folder As String = IO.Path.Combine(Global.My.MyProject.Computer.FileSystem.SpecialDirectories.MyDocuments, "サポートツール")
 
-    ' Answers the next file dialog of the main window with the given path.
+    ' Answers the next file dialog of the main window with the given path (Nothing: the one proposed).
     Private Shared WithEvents _dialogTimer As Timer
     Private Shared _dialog As FileDialog
     Private Shared _dialogPath As String
@@ -20,7 +20,7 @@ Public Class SettingsDxfPrintTests
         Dim form = TryCast(GetType(CommonDialog).GetField("form", BindingFlags.Instance Or BindingFlags.NonPublic).GetValue(_dialog), Form)
         If form Is Nothing OrElse Not form.Visible Then Return
         Dim flags = BindingFlags.Instance Or BindingFlags.NonPublic
-        CType(GetType(FileDialog).GetField("fileNameComboBox", flags).GetValue(_dialog), Control).Text = _dialogPath
+        If _dialogPath IsNot Nothing Then CType(GetType(FileDialog).GetField("fileNameComboBox", flags).GetValue(_dialog), Control).Text = _dialogPath
         CType(GetType(FileDialog).GetField("openSaveButton", flags).GetValue(_dialog), Button).PerformClick()
         _dialog = Nothing
         _dialogTimer.Enabled = False
@@ -209,6 +209,24 @@ Public Class SettingsDxfPrintTests
             SharedState.LineCount = saved
             For c = 0 To 79 : SharedState.CadData(1, c) = row(c) : Next
         End Try
+    End Sub
+
+    ' The export proposes the building's name as a DXF file, not the building file itself.
+    <Fact>
+    Public Sub DxfExportProposesADxfName()
+        Dim main = MainWindow()
+        ' Saving the building leaves its name in the dialog.
+        main.SaveFileDialog1.InitialDirectory = IO.Path.GetTempPath()
+        main.SaveFileDialog1.FileName = IO.Path.Combine(IO.Path.GetTempPath(), "h25.ltc")
+        AnswerFileDialog(main.SaveFileDialog1, Nothing)
+        ' Yes to writing over the file of an earlier run.
+        Answer = DialogResult.Yes
+        Try
+            Raise(main, "ExportDxfClick", main.dxfExportCurrentFloorToolStripMenuItem)
+        Finally
+            Answer = DialogResult.Cancel
+        End Try
+        Assert.Equal("h25.dxf", IO.Path.GetFileName(main.SaveFileDialog1.FileName))
     End Sub
 
 End Class
