@@ -101,9 +101,12 @@ Partial Public Class maincad
             ' The match uses the process name without ".exe", as ProcessName reports it. While
             ' that program runs the record is kept; otherwise it is deleted below so the counts
             ' restart from 1.
-            If myproc.ProcessName = "設計支援for CW" Then
-                GoTo プロセス確認済
-            End If
+            Try
+                If myproc.ProcessName = "設計支援for CW" Then
+                    GoTo プロセス確認済
+                End If
+            Catch ex As InvalidOperationException ' ended since the list was taken: no name, passed over
+            End Try
         Next
         ' Both branches delete the file; FozonHenkoChk2 only chooses between File.Delete and Kill.
         If FozonHenkoChk2 = True Then
