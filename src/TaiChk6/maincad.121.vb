@@ -142,6 +142,7 @@ Partial Public Class maincad
     End Sub
 
     Private Sub OpenProjectFile()
+        _guideLineUndo = False
 
         Dim sSPC As Integer
         Dim Result As DialogResult

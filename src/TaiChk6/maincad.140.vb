@@ -184,6 +184,7 @@ cccdd:
 
     End Sub
     Private Sub ResetToNewFile()
+        _guideLineUndo = False
 
         Dim fn1 As String
 

@@ -150,7 +150,10 @@ Public Class DiagnosisTests
     Public Sub PreciseLoadPanelIsAcceptedAndGivesTheRequiredStrength()
         Dim main = BuildHouse()
         Dim reduction = SharedState.耐力低減計算
+        Dim chosen = main.GroupBox57.Controls.OfType(Of RadioButton)().First(Function(r) r.Checked)
         main.Radio精密診断.Checked = True
+        main.Radio必耐精算重量.Checked = True
+        main.Radio必耐基準施行.Checked = True
         Try
             ShowTabs(main, main.TabControl1.TabPages.IndexOf(main.TabPage5))
             Dim count = Messages.Count
@@ -173,6 +176,7 @@ Public Class DiagnosisTests
             Assert.True(SharedState.HituyoTairyoku(1) > 0 And SharedState.HituyoTairyoku(2) > 0)
         Finally
             main.Radio一般診断.Checked = True
+            chosen.Checked = True
             SharedState.耐力低減計算 = reduction
             main.TabControl1.SelectedIndex = 0
         End Try
