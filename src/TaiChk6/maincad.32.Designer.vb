@@ -3706,7 +3706,7 @@ Partial Class maincad
         Me.Text属性移動Ｘ.Location = New System.Drawing.Point(200, 47)
         Me.Text属性移動Ｘ.Size = New System.Drawing.Size(70, 19)
         Me.Text属性移動Ｘ.Name = "Text属性移動Ｘ"
-        Me.Panel部屋名編集.Controls.AddRange(New System.Windows.Forms.Control() {Me.Button部屋名編集戻る, Me.Button部屋名編集設定, Me.Text部屋名編集, Me.Label99})
+        Me.Panel部屋名編集.Controls.AddRange(New System.Windows.Forms.Control() {Me.Button部屋名編集戻る, Me.Button部屋名編集設定, Me.Text部屋名編集, Me.Label99, Me.Label344, Me.Label345, Me.Label346, Me.Label347, Me.Label348, Me.Label349})
         Me.Panel部屋名編集.Location = New System.Drawing.Point(75, 80)
         Me.Panel部屋名編集.Size = New System.Drawing.Size(400, 491)
         Me.Panel部屋名編集.Name = "Panel部屋名編集"
@@ -8299,32 +8299,32 @@ Partial Class maincad
         Me.PreciseThirdFloorHeightBox.Location = New System.Drawing.Point(124, 43)
         Me.PreciseThirdFloorHeightBox.Size = New System.Drawing.Size(70, 19)
         Me.PreciseThirdFloorHeightBox.Name = "PreciseThirdFloorHeightBox"
-        Me.Panel上部構造評点.Controls.AddRange(New System.Windows.Forms.Control() {Me.Button上部構造戻る})
+        Me.Panel上部構造評点.Controls.AddRange(New System.Windows.Forms.Control() {Me.Button上部構造戻る, Me.Label335, Me.Label337, Me.Label340, Me.Label341, Me.Label342, Me.Label343})
         Me.Panel上部構造評点.Location = New System.Drawing.Point(75, 80)
-        Me.Panel上部構造評点.Size = New System.Drawing.Size(120, 40)
+        Me.Panel上部構造評点.Size = New System.Drawing.Size(400, 60)
         Me.Panel上部構造評点.Name = "Panel上部構造評点"
         Me.Panel上部構造評点.Visible = False
         Me.Button上部構造戻る.Location = New System.Drawing.Point(6, 6)
         Me.Button上部構造戻る.Size = New System.Drawing.Size(84, 23)
         Me.Button上部構造戻る.Name = "Button上部構造戻る"
         Me.Button上部構造戻る.Text = "上部構造戻る"
-        Me.GroupBox45.Controls.AddRange(New System.Windows.Forms.Control() {Me.Label343, Me.Label342, Me.Label341, Me.Label340, Me.Label339, Me.Label338, Me.Label337, Me.Label335, Me.Label349, Me.Label348, Me.Label347, Me.Label346, Me.Label345, Me.Label344, Me.RoofFallingFlatTile3CheckBox, Me.RoofFallingFlatTile2CheckBox, Me.RoofFallingFlatTile1CheckBox, Me.RoofFallingRidgeTile2CheckBox, Me.RoofFallingRidgeTile1CheckBox, Me.ShapeContainer14})
+        Me.GroupBox45.Controls.AddRange(New System.Windows.Forms.Control() {Me.Label339, Me.Label338, Me.RoofFallingFlatTile3CheckBox, Me.RoofFallingFlatTile2CheckBox, Me.RoofFallingFlatTile1CheckBox, Me.RoofFallingRidgeTile2CheckBox, Me.RoofFallingRidgeTile1CheckBox, Me.ShapeContainer14})
         Me.GroupBox45.Location = New System.Drawing.Point(6, 450)
         Me.GroupBox45.Size = New System.Drawing.Size(540, 86)
         Me.GroupBox45.Name = "GroupBox45"
-        Me.Label343.Location = New System.Drawing.Point(6, 18)
+        Me.Label343.Location = New System.Drawing.Point(306, 36)
         Me.Label343.AutoSize = True
         Me.Label343.Size = New System.Drawing.Size(8, 12)
         Me.Label343.Name = "Label343"
-        Me.Label342.Location = New System.Drawing.Point(20, 18)
+        Me.Label342.Location = New System.Drawing.Point(246, 36)
         Me.Label342.AutoSize = True
         Me.Label342.Size = New System.Drawing.Size(8, 12)
         Me.Label342.Name = "Label342"
-        Me.Label341.Location = New System.Drawing.Point(34, 18)
+        Me.Label341.Location = New System.Drawing.Point(186, 36)
         Me.Label341.AutoSize = True
         Me.Label341.Size = New System.Drawing.Size(8, 12)
         Me.Label341.Name = "Label341"
-        Me.Label340.Location = New System.Drawing.Point(48, 18)
+        Me.Label340.Location = New System.Drawing.Point(126, 36)
         Me.Label340.AutoSize = True
         Me.Label340.Size = New System.Drawing.Size(8, 12)
         Me.Label340.Name = "Label340"
@@ -8336,11 +8336,11 @@ Partial Class maincad
         Me.Label338.AutoSize = True
         Me.Label338.Size = New System.Drawing.Size(8, 12)
         Me.Label338.Name = "Label338"
-        Me.Label337.Location = New System.Drawing.Point(90, 18)
+        Me.Label337.Location = New System.Drawing.Point(66, 36)
         Me.Label337.AutoSize = True
         Me.Label337.Size = New System.Drawing.Size(8, 12)
         Me.Label337.Name = "Label337"
-        Me.Label335.Location = New System.Drawing.Point(104, 18)
+        Me.Label335.Location = New System.Drawing.Point(6, 36)
         Me.Label335.AutoSize = True
         Me.Label335.Size = New System.Drawing.Size(8, 12)
         Me.Label335.Name = "Label335"
@@ -8387,27 +8387,27 @@ Partial Class maincad
         Me.LineShape208.X2 = 420
         Me.LineShape208.Y2 = 74
         Me.LineShape208.Name = "LineShape208"
-        Me.Label349.Location = New System.Drawing.Point(118, 18)
+        Me.Label349.Location = New System.Drawing.Point(350, 6)
         Me.Label349.AutoSize = True
         Me.Label349.Size = New System.Drawing.Size(8, 12)
         Me.Label349.Name = "Label349"
-        Me.Label348.Location = New System.Drawing.Point(132, 18)
+        Me.Label348.Location = New System.Drawing.Point(300, 6)
         Me.Label348.AutoSize = True
         Me.Label348.Size = New System.Drawing.Size(8, 12)
         Me.Label348.Name = "Label348"
-        Me.Label347.Location = New System.Drawing.Point(146, 18)
+        Me.Label347.Location = New System.Drawing.Point(250, 6)
         Me.Label347.AutoSize = True
         Me.Label347.Size = New System.Drawing.Size(8, 12)
         Me.Label347.Name = "Label347"
-        Me.Label346.Location = New System.Drawing.Point(160, 18)
+        Me.Label346.Location = New System.Drawing.Point(200, 6)
         Me.Label346.AutoSize = True
         Me.Label346.Size = New System.Drawing.Size(8, 12)
         Me.Label346.Name = "Label346"
-        Me.Label345.Location = New System.Drawing.Point(174, 18)
+        Me.Label345.Location = New System.Drawing.Point(150, 6)
         Me.Label345.AutoSize = True
         Me.Label345.Size = New System.Drawing.Size(8, 12)
         Me.Label345.Name = "Label345"
-        Me.Label344.Location = New System.Drawing.Point(188, 18)
+        Me.Label344.Location = New System.Drawing.Point(100, 6)
         Me.Label344.AutoSize = True
         Me.Label344.Size = New System.Drawing.Size(8, 12)
         Me.Label344.Name = "Label344"
