@@ -8873,7 +8873,7 @@ Partial Class maincad
         Me.Panel接合２階.Location = New System.Drawing.Point(0, 24)
         Me.Panel接合２階.Size = New System.Drawing.Size(202, 24)
         Me.Panel接合２階.Name = "Panel接合２階"
-        Me.Panel接合１階.Controls.AddRange(New System.Windows.Forms.Control() {Me.JointPrecision1FRadio1, Me.JointPrecision1FRadio2, Me.JointPrecision1FRadio3, Me.JointPrecision1FRadio4, Me.JointPrecision1FLabel, Me.Label230, Me.Label43, Me.Label42, Me.Label231, Me.Label評点X, Me.Label評点Y, Me.Label評点表Y, Me.Label評点表X, Me.Label精密調整係数, Me.Label232, Me.JointPrecision1FloorRadio21})
+        Me.Panel接合１階.Controls.AddRange(New System.Windows.Forms.Control() {Me.JointPrecision1FRadio1, Me.JointPrecision1FRadio2, Me.JointPrecision1FRadio3, Me.JointPrecision1FRadio4, Me.JointPrecision1FLabel, Me.Label230, Me.Label43, Me.Label42, Me.Label評点X, Me.Label評点Y, Me.Label評点表Y, Me.Label評点表X, Me.Label精密調整係数, Me.Label232, Me.JointPrecision1FloorRadio21})
         Me.Panel接合１階.Location = New System.Drawing.Point(0, 48)
         Me.Panel接合１階.Size = New System.Drawing.Size(202, 24)
         Me.Panel接合１階.Name = "Panel接合１階"
@@ -9538,7 +9538,7 @@ Partial Class maincad
         Me.RadioButton計測.Appearance = System.Windows.Forms.Appearance.Button
         Me.RadioButton計測.TextAlign = System.Drawing.ContentAlignment.MiddleCenter
         Me.RadioButton計測.Tag = 111
-        Me.Panel計測.Controls.AddRange(New System.Windows.Forms.Control() {Me.Label306, Me.Label309, Me.Label計測表示, Me.Label壁仕設変更, Me.Label壁仕設複写})
+        Me.Panel計測.Controls.AddRange(New System.Windows.Forms.Control() {Me.Label306, Me.Label309, Me.Label計測表示})
         Me.Panel計測.Location = New System.Drawing.Point(75, 80)
         Me.Panel計測.Size = New System.Drawing.Size(226, 40)
         Me.Panel計測.Name = "Panel計測"
@@ -9660,7 +9660,7 @@ Partial Class maincad
         Me.Text床倍率仕様1.Location = New System.Drawing.Point(82, 68)
         Me.Text床倍率仕様1.Size = New System.Drawing.Size(70, 19)
         Me.Text床倍率仕様1.Name = "Text床倍率仕様1"
-        Me.Panelドラッグドロップ.Controls.AddRange(New System.Windows.Forms.Control() {Me.Label334, Me.ButtonDragDrop, Me.ListBox1, Me.WallSettingRadio, Me.Label350, Me.PictureBox1, Me.PictureBox2, Me.Label304, Me.Button壁仕設新32, Me.Button壁仕設新12, Me.Check偏心充足計算, Me.Label305, Me.Check接合, Me.Button特殊床倍率保存, Me.Button特殊床倍率読込})
+        Me.Panelドラッグドロップ.Controls.AddRange(New System.Windows.Forms.Control() {Me.Label334, Me.ButtonDragDrop, Me.ListBox1, Me.Label350, Me.PictureBox1, Me.PictureBox2, Me.Label304, Me.Label305, Me.Check接合})
         Me.Panelドラッグドロップ.Location = New System.Drawing.Point(75, 80)
         Me.Panelドラッグドロップ.Size = New System.Drawing.Size(696, 249)
         Me.Panelドラッグドロップ.Name = "Panelドラッグドロップ"
@@ -14359,7 +14359,7 @@ Partial Class maincad
         Me.Text積雪割増.Location = New System.Drawing.Point(87, 18)
         Me.Text積雪割増.Size = New System.Drawing.Size(70, 19)
         Me.Text積雪割増.Name = "Text積雪割増"
-        Me.Panel積雪割増.Controls.AddRange(New System.Windows.Forms.Control() {Me.Label300, Me.Text積割増計5, Me.Text積割増計4, Me.Text積割増計3, Me.Text積割増計2, Me.Text積割増計1, Me.Label299, Me.Label298, Me.Label297, Me.Label296, Me.Label295, Me.Label294, Me.Button積雪割増3, Me.Button積雪割増2, Me.Label301, Me.サブパネルButton, Me.WallSpecNewClearButton})
+        Me.Panel積雪割増.Controls.AddRange(New System.Windows.Forms.Control() {Me.Label300, Me.Text積割増計5, Me.Text積割増計4, Me.Text積割増計3, Me.Text積割増計2, Me.Text積割増計1, Me.Label299, Me.Label298, Me.Label297, Me.Label296, Me.Label295, Me.Label294, Me.Button積雪割増3, Me.Button積雪割増2, Me.Label301, Me.サブパネルButton})
         Me.Panel積雪割増.Location = New System.Drawing.Point(75, 80)
         Me.Panel積雪割増.Size = New System.Drawing.Size(699, 66)
         Me.Panel積雪割増.Name = "Panel積雪割増"
