@@ -142,7 +142,6 @@ Partial Public Class maincad
     End Sub
 
     Private Sub OpenProjectFile()
-        _guideLineUndo = False
 
         Dim sSPC As Integer
         Dim Result As DialogResult
@@ -354,6 +353,8 @@ Partial Public Class maincad
                 _isCreatingNewFile = True              'ダイアログが複数回実行されないように
                 SharedState.FileNew()
                 _isCreatingNewFile = False              'ダイアログが複数回実行されないように
+                ' The guide-line undo belongs to the plan FileNew replaces.
+                _guideLineUndo = False
                 Me.Text = Messages.lvb
                 SharedState.FileName = ""
                 If LCase(VB.Right(OpenFileDialog1.FileName, 4)) = Messages.npw Then

@@ -184,7 +184,6 @@ cccdd:
 
     End Sub
     Private Sub ResetToNewFile()
-        _guideLineUndo = False
 
         Dim fn1 As String
 
@@ -225,6 +224,8 @@ cccdd:
         _isCreatingNewFile = True
 
         SharedState.FileNew()
+        ' The guide-line undo belongs to the plan FileNew replaces.
+        _guideLineUndo = False
 
         _isCreatingNewFile = False
 
