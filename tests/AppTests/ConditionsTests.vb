@@ -8,26 +8,6 @@ Public Class ConditionsTests
         Answer = DialogResult.Cancel
     End Sub
 
-    Private Shared ReadOnly Hidden As BindingFlags = BindingFlags.Instance Or BindingFlags.NonPublic
-
-    Private Shared Sub ClickBoard(main As TaiChk6.maincad, x As Integer, y As Integer)
-        main.GetType().GetMethod("HandleBoardMouseUp", Hidden).Invoke(main, {main.main_bord, New MouseEventArgs(MouseButtons.Left, 1, x, y, 0)})
-        Application.DoEvents()
-    End Sub
-
-    ' Answers the next showing of a file dialog with a path, as a user typing it and pressing OK.
-    Private Shared Sub AnswerFileDialog(dialog As FileDialog, path As String)
-        Dim t As New Timer With {.Interval = 100}
-        AddHandler t.Tick, Sub()
-                               Dim f = CType(GetType(FileDialog).GetField("form", Hidden).GetValue(dialog), Form)
-                               If f Is Nothing OrElse Not f.Visible Then Return
-                               t.Stop()
-                               CType(GetType(FileDialog).GetField("fileNameComboBox", Hidden).GetValue(dialog), ComboBox).Text = path
-                               CType(GetType(FileDialog).GetField("openSaveButton", Hidden).GetValue(dialog), Button).PerformClick()
-                           End Sub
-        t.Start()
-    End Sub
-
     ' Job 10: a new building starts with 積雪一般, and 積雪多雪 can still be chosen to type the depth.
     <Fact>
     Public Sub HeavySnowCanBeChosenOnANewBuilding()

@@ -6,19 +6,6 @@ Public Class DiagnosisTests
         Answer = DialogResult.Cancel
     End Sub
 
-    ' Presses and releases the left button on main_bord at plan point (x, y) in mm.
-    Private Shared Sub ClickAt(main As TaiChk6.maincad, x As Double, y As Double)
-        Dim bw = CInt(Int(main.main_bord.Width / SharedState.scaleFactor))
-        Dim bh = CInt(Int(main.main_bord.Height / SharedState.scaleFactor))
-        Dim ox = CInt(Int(-bw / 2 - (bw * SharedState.GentenX)))
-        Dim oy = CInt(Int(bh / 2 + (bh * SharedState.GentenY)))
-        Dim e As New MouseEventArgs(MouseButtons.Left, 1, CInt((x - ox) * SharedState.scaleFactor), CInt((oy - y) * SharedState.scaleFactor), 0)
-        For Each h In {"HandleBoardMouseDown", "HandleBoardMouseUp"}
-            main.GetType().GetMethod(h, Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).Invoke(main, {main.main_bord, e})
-        Next
-        Application.DoEvents()
-    End Sub
-
     ' A new two-storey building: wall spec A = 1.0 + 0.5, a 7280 x 5460 floor on storey 1 and four
     ' walls of spec A (two along X of 3640, two along Y of 2730), drawn with the mouse.
     Private Shared Function BuildHouse() As TaiChk6.maincad
@@ -36,13 +23,13 @@ Public Class DiagnosisTests
         main.RadioButtonグリッド.Checked = True
         main.RadioButton床入力.Checked = True
         main.RadioButton四角床.Checked = True
-        ClickAt(main, 0, 0) : ClickAt(main, 7280, 5460)
+        Click(main, 0, 0) : Click(main, 7280, 5460)
         main.RadioButton壁入力.Checked = True
         main.RadioButton壁01.Checked = True
-        ClickAt(main, 0, 0) : ClickAt(main, 3640, 0)
-        ClickAt(main, 0, 0) : ClickAt(main, 0, 2730)
-        ClickAt(main, 7280, 5460) : ClickAt(main, 3640, 5460)
-        ClickAt(main, 7280, 5460) : ClickAt(main, 7280, 2730)
+        Click(main, 0, 0) : Click(main, 3640, 0)
+        Click(main, 0, 0) : Click(main, 0, 2730)
+        Click(main, 7280, 5460) : Click(main, 3640, 5460)
+        Click(main, 7280, 5460) : Click(main, 7280, 2730)
         Return main
     End Function
 

@@ -2,28 +2,6 @@
 ' 小屋裏物置, 梁 of 伝統構法, 境界線), driven through the board's own mouse handlers.
 Public Class DrawToolsTests
 
-    Private Shared Function NewPlan() As TaiChk6.maincad
-        Dim main = MainWindow()
-        Raise(main, "NewFileClick")
-        Raise(main, "UpdateFormForMode", main.ToolStrip１階)
-        Return main
-    End Function
-
-    ' Presses and releases the left button on main_bord at the pixel of plan point (x, y).
-    Private Shared Sub Click(main As TaiChk6.maincad, x As Double, y As Double)
-        Dim s = SharedState.scaleFactor
-        Dim w = Int(main.main_bord.Width / s), h = Int(main.main_bord.Height / s)
-        Dim e As New MouseEventArgs(MouseButtons.Left, 1, CInt((x - Int(-w / 2 - w * SharedState.GentenX)) * s), CInt((Int(h / 2 + h * SharedState.GentenY) - y) * s), 0)
-        For Each handler In {"HandleBoardMouseDown", "HandleBoardMouseUp"}
-            main.GetType().GetMethod(handler, BindingFlags.Instance Or BindingFlags.NonPublic).Invoke(main, {main.main_bord, e})
-        Next
-        Application.DoEvents()
-    End Sub
-
-    Private Shared Function Row(i As Integer) As Double()
-        Return {SharedState.CadData(i, 0), SharedState.CadData(i, 1), SharedState.CadData(i, 2), SharedState.CadData(i, 3), SharedState.CadData(i, 4)}
-    End Function
-
     Private Shared Function Vals(ParamArray v() As Object) As Double()
         Return v.Select(Function(o) CDbl(o)).ToArray()
     End Function

@@ -16,18 +16,6 @@ Public Class FileTests
         Application.DoEvents()
     End Sub
 
-    ' Answers the next showing of a file dialog with a path, as a user typing it and pressing OK.
-    Private Shared Sub AnswerFileDialog(dialog As FileDialog, path As String)
-        Dim t As New Timer With {.Interval = 100}
-        AddHandler t.Tick, Sub()
-                               Dim f = CType(GetType(FileDialog).GetField("form", Hidden).GetValue(dialog), Form)
-                               If f Is Nothing OrElse Not f.Visible Then Return
-                               t.Stop()
-                               CType(GetType(FileDialog).GetField("fileNameComboBox", Hidden).GetValue(dialog), ComboBox).Text = path
-                               CType(GetType(FileDialog).GetField("openSaveButton", Hidden).GetValue(dialog), Button).PerformClick()
-                           End Sub
-        t.Start()
-    End Sub
 
     Private Shared Function TempFile(name As String) As String
         Dim dir = IO.Path.Combine(IO.Path.GetTempPath(), "filetests-" & Guid.NewGuid().ToString("N"))

@@ -10,11 +10,6 @@ Public Class ReferenceSheetTests
         CloseSheets()
     End Sub
 
-    Private Shared Sub ClickBoard(main As TaiChk6.maincad, x As Integer, y As Integer)
-        main.GetType().GetMethod("HandleBoardMouseUp", BindingFlags.Instance Or BindingFlags.NonPublic).Invoke(main, {main.main_bord, New MouseEventArgs(MouseButtons.Left, 1, x, y, 0)})
-        Application.DoEvents()
-    End Sub
-
     Private Shared Function DrawnHouse() As TaiChk6.maincad
         Dim main = MainWindow()
         CloseSheets()
@@ -74,17 +69,6 @@ Public Class ReferenceSheetTests
         CloseSheets()
     End Sub
 
-    ' Presses and releases the left button on main_bord at plan point (x, y) in mm.
-    Private Shared Sub ClickAt(main As TaiChk6.maincad, x As Double, y As Double)
-        Dim s = SharedState.scaleFactor
-        Dim w = Int(main.main_bord.Width / s), h = Int(main.main_bord.Height / s)
-        Dim e As New MouseEventArgs(MouseButtons.Left, 1, CInt((x - Int(-w / 2 - w * SharedState.GentenX)) * s), CInt((Int(h / 2 + h * SharedState.GentenY) - y) * s), 0)
-        For Each handler In {"HandleBoardMouseDown", "HandleBoardMouseUp"}
-            main.GetType().GetMethod(handler, BindingFlags.Instance Or BindingFlags.NonPublic).Invoke(main, {main.main_bord, e})
-        Next
-        Application.DoEvents()
-    End Sub
-
     ' A new building on storey 1 with wall spec A set from the three parts given.
     Private Shared Function NewHouse(spec1 As String, spec2 As String, spec3 As String) As TaiChk6.maincad
         Dim main = MainWindow()
@@ -111,20 +95,20 @@ Public Class ReferenceSheetTests
         main.Radio２階建.Checked = True
         main.RadioButton床入力.Checked = True
         main.RadioButton四角床.Checked = True
-        ClickAt(main, 0, 0) : ClickAt(main, 7280, 5460)
+        Click(main, 0, 0) : Click(main, 7280, 5460)
         main.RadioButton壁入力.Checked = True
         main.RadioButton壁01.Checked = True
-        ClickAt(main, 0, 0) : ClickAt(main, 3640, 0)
-        ClickAt(main, 0, 0) : ClickAt(main, 0, 5460)
+        Click(main, 0, 0) : Click(main, 3640, 0)
+        Click(main, 0, 0) : Click(main, 0, 5460)
         main.RadioButton柱入力.Checked = True
         main.RadioButton単柱.Checked = True
-        ClickAt(main, 7280, 0) : ClickAt(main, 7280, 5460)
+        Click(main, 7280, 0) : Click(main, 7280, 5460)
         Raise(main, "UpdateFormForMode", main.ToolStrip２階)
         main.RadioButton柱入力.Checked = True
-        ClickAt(main, 7280, 5460) : ClickAt(main, 3640, 5460)
+        Click(main, 7280, 5460) : Click(main, 3640, 5460)
         main.RadioButton壁入力.Checked = True
-        ClickAt(main, 0, 0) : ClickAt(main, 7280, 0)
-        ClickAt(main, 0, 0) : ClickAt(main, 0, 2730)
+        Click(main, 0, 0) : Click(main, 7280, 0)
+        Click(main, 0, 0) : Click(main, 0, 2730)
         main.直下壁柱ToolStripMenuItem.PerformClick()
         Application.DoEvents()
         Dim f = Sheet()
@@ -159,8 +143,8 @@ Public Class ReferenceSheetTests
         Raise(main, "SaveWallSpec", main.Button壁仕変設定)
         main.RadioButton壁入力.Checked = True
         main.RadioButton壁01.Checked = True
-        ClickAt(main, 0, 0) : ClickAt(main, 910, 0)
-        ClickAt(main, 0, 0) : ClickAt(main, 0, 3640)
+        Click(main, 0, 0) : Click(main, 910, 0)
+        Click(main, 0, 0) : Click(main, 0, 3640)
         main.BeamStoryHeightFirstFloorTextBox.Text = "3.6"
         Answer = DialogResult.Yes
         main.階高変更低減ToolStripMenuItem.PerformClick()
@@ -186,14 +170,14 @@ Public Class ReferenceSheetTests
         Dim main = NewHouse("W1,6.0", "", "W3,4.0")
         main.RadioButton床入力.Checked = True
         main.RadioButton四角床.Checked = True
-        ClickAt(main, 0, 0) : ClickAt(main, 3640, 2730)
+        Click(main, 0, 0) : Click(main, 3640, 2730)
         main.RadioButton壁入力.Checked = True
         main.RadioButton壁01.Checked = True
-        ClickAt(main, 0, 0) : ClickAt(main, 1820, 0)
-        ClickAt(main, 0, 0) : ClickAt(main, 0, 2730)
+        Click(main, 0, 0) : Click(main, 1820, 0)
+        Click(main, 0, 0) : Click(main, 0, 2730)
         main.RadioButton柱入力.Checked = True
         main.RadioButton単柱.Checked = True
-        ClickAt(main, 3640, 0)
+        Click(main, 3640, 0)
         Answer = DialogResult.Yes
         Raise(main, "RebuildSinDataClick", main.通り芯一括作成ToolStripMenuItem)
         Answer = DialogResult.OK
@@ -230,9 +214,9 @@ Public Class ReferenceSheetTests
         Dim main = NewHouse("W1,1.0", "", "")
         main.RadioButton壁入力.Checked = True
         main.RadioButton壁01.Checked = True
-        ClickAt(main, 0, 0) : ClickAt(main, 3640, 0)
-        ClickAt(main, 0, 2730) : ClickAt(main, 3640, 2730)
-        ClickAt(main, 0, 0) : ClickAt(main, 0, 2730)
+        Click(main, 0, 0) : Click(main, 3640, 0)
+        Click(main, 0, 2730) : Click(main, 3640, 2730)
+        Click(main, 0, 0) : Click(main, 0, 2730)
         Answer = DialogResult.Yes
         Raise(main, "RebuildSinDataClick", main.通り芯一括作成ToolStripMenuItem)
         Raise(main, "OpenReferenceDiagram", main.通芯任意一括ToolStripMenuItem)
