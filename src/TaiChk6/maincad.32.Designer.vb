@@ -402,12 +402,12 @@ Partial Class maincad
         Me.Group切り上げ = New System.Windows.Forms.GroupBox()
         Me.GroupBox19 = New System.Windows.Forms.GroupBox()
         Me.GroupBox17 = New System.Windows.Forms.GroupBox()
-        Me.GroupBox12 = New System.Windows.Forms.GroupBox()
+        Me.GroupBox7 = New System.Windows.Forms.GroupBox()
         Me.GroupBox11 = New System.Windows.Forms.GroupBox()
         Me.Check形状割増 = New System.Windows.Forms.CheckBox()
         Me.Group床仕様 = New System.Windows.Forms.GroupBox()
         Me.Group接合部仕様 = New System.Windows.Forms.GroupBox()
-        Me.GroupBox7 = New System.Windows.Forms.GroupBox()
+        Me.GroupBox12 = New System.Windows.Forms.GroupBox()
         Me.GroupBox6 = New System.Windows.Forms.GroupBox()
         Me.Radio加筆改完了 = New System.Windows.Forms.RadioButton()
         Me.Radio加筆改診断 = New System.Windows.Forms.RadioButton()
@@ -2826,11 +2826,11 @@ Partial Class maincad
         Me.Group切り上げ.SuspendLayout()
         Me.GroupBox19.SuspendLayout()
         Me.GroupBox17.SuspendLayout()
-        Me.GroupBox12.SuspendLayout()
+        Me.GroupBox7.SuspendLayout()
         Me.GroupBox11.SuspendLayout()
         Me.Group床仕様.SuspendLayout()
         Me.Group接合部仕様.SuspendLayout()
-        Me.GroupBox7.SuspendLayout()
+        Me.GroupBox12.SuspendLayout()
         Me.GroupBox6.SuspendLayout()
         Me.GroupBox5.SuspendLayout()
         Me.GroupBox4.SuspendLayout()
@@ -4605,11 +4605,11 @@ Partial Class maincad
         Me.GroupBox17.Size = New System.Drawing.Size(364, 64)
         Me.GroupBox17.Name = "GroupBox17"
         Me.GroupBox17.Text = "地域係数"
-        Me.GroupBox12.Controls.AddRange(New System.Windows.Forms.Control() {Me.Radio接合金物計算無, Me.Radio接合金物計算有})
-        Me.GroupBox12.Location = New System.Drawing.Point(6, 373)
-        Me.GroupBox12.Size = New System.Drawing.Size(232, 42)
-        Me.GroupBox12.Name = "GroupBox12"
-        Me.GroupBox12.Text = "接合金物計算"
+        Me.GroupBox7.Controls.AddRange(New System.Windows.Forms.Control() {Me.Radio接合金物計算無, Me.Radio接合金物計算有})
+        Me.GroupBox7.Location = New System.Drawing.Point(6, 373)
+        Me.GroupBox7.Size = New System.Drawing.Size(232, 42)
+        Me.GroupBox7.Name = "GroupBox7"
+        Me.GroupBox7.Text = "接合金物計算"
         Me.GroupBox11.Controls.AddRange(New System.Windows.Forms.Control() {Me.Check形状割増, Me.Button形状割増係数, Me.Label形状割1, Me.Text形状割増１階, Me.Label形状割2, Me.Text形状割増２階, Me.Label形状割3, Me.Text形状割増３階})
         Me.GroupBox11.Location = New System.Drawing.Point(6, 293)
         Me.GroupBox11.Size = New System.Drawing.Size(350, 74)
@@ -4625,15 +4625,14 @@ Partial Class maincad
         Me.Group床仕様.Size = New System.Drawing.Size(308, 42)
         Me.Group床仕様.Name = "Group床仕様"
         Me.Group床仕様.Text = "床仕様"
-        Me.Group接合部仕様.Controls.AddRange(New System.Windows.Forms.Control() {Me.GroupBox7, Me.Panel精密接合部仕様})
-        Me.Group接合部仕様.Location = New System.Drawing.Point(6, 86)
-        Me.Group接合部仕様.Size = New System.Drawing.Size(729, 152)
+        Me.Group接合部仕様.Controls.AddRange(New System.Windows.Forms.Control() {Me.Panel精密接合部仕様})
+        Me.Group接合部仕様.Location = New System.Drawing.Point(10, 86)
+        Me.Group接合部仕様.Size = New System.Drawing.Size(210, 87)
         Me.Group接合部仕様.Name = "Group接合部仕様"
         Me.Group接合部仕様.Text = "接合部仕様"
-        Me.Group接合部仕様.Enabled = False
-        Me.GroupBox7.Location = New System.Drawing.Point(6, 18)
-        Me.GroupBox7.Size = New System.Drawing.Size(120, 40)
-        Me.GroupBox7.Name = "GroupBox7"
+        Me.GroupBox12.Location = New System.Drawing.Point(6, 18)
+        Me.GroupBox12.Size = New System.Drawing.Size(120, 40)
+        Me.GroupBox12.Name = "GroupBox12"
         Me.GroupBox6.Controls.AddRange(New System.Windows.Forms.Control() {Me.Radio加筆無し, Me.Radio加筆補強前, Me.Radio加筆補強後, Me.Radio加筆診断時, Me.Radio加筆改診断, Me.Radio加筆改完了})
         Me.GroupBox6.Location = New System.Drawing.Point(6, 428)
         Me.GroupBox6.Size = New System.Drawing.Size(344, 64)
@@ -5994,7 +5993,7 @@ Partial Class maincad
         Me.Label21.Size = New System.Drawing.Size(8, 12)
         Me.Label21.Name = "Label21"
         Me.Panel2.Controls.AddRange(New System.Windows.Forms.Control() {Me.DeteriorationOver10YearsRadio, Me.DeteriorationUnder10YearsRadio, Me.Check劣化切捨, Me.Check劣化補強後09, Me.Button劣化度差違, Me.Label27, Me.Label26, Me.Label25, Me.Label24, Me.Label23, Me.Label20, Me.Label19, Me.Label18, Me.Label38, Me.Label37, Me.Label36, Me.Label35, Me.Label34, Me.Label33, Me.Label32, Me.Label31, Me.Label30, Me.Label29, Me.Label28, Me.DeteriorationPointsCheck3, Me.CheckDegradationPoints1, Me.CheckDegradationPoints2, Me.CheckDegradationPoints4, Me.CheckDegradationPoints5, Me.CheckDegradationPoints6, Me.CheckDegradationPoints7, Me.CheckDegradationPoints8, Me.CheckDegradationPoints9, Me.CheckDegradationPoints10, Me.CheckDegradationPoints11, Me.CheckDegradationPoints12, Me.CheckDegradationPoints13, Me.Label劣化点数, Me.Label劣化計算, Me.Label劣化計算値, Me.DeteriorationAtLeast10Check3, Me.CheckDegradation10OrAbove1, Me.CheckDegradation10OrAbove2, Me.CheckDegradation10OrAbove4, Me.CheckDegradation10OrAbove5, Me.CheckDegradation10OrAbove6, Me.CheckDegradation10OrAbove7, Me.CheckDegradation10OrAbove8, Me.CheckDegradation10OrAbove9, Me.CheckDegradation10OrAbove10, Me.CheckDegradation10OrAbove11, Me.CheckDegradation10OrAbove12, Me.CheckDegradation10OrAbove13, Me.LabelDegradationOrAboveTotal, Me.DeteriorationUnder10Check3, Me.CheckDegradation10Under1, Me.CheckDegradation10Under2, Me.CheckDegradation10Under4, Me.CheckDegradation10Under5, Me.CheckDegradation10Under6, Me.CheckDegradation10Under7, Me.CheckDegradation10Under8, Me.CheckDegradation10Under9, Me.LabelDegradationUnderTotal, Me.DeteriorationBelow10Check13, Me.DeteriorationBelow10Check12, Me.DeteriorationBelow10Check11, Me.DeteriorationBelow10Check10})
-        Me.Panel2.Location = New System.Drawing.Point(6, 417)
+        Me.Panel2.Location = New System.Drawing.Point(6, 430)
         Me.Panel2.Size = New System.Drawing.Size(701, 190)
         Me.Panel2.Name = "Panel2"
         Me.DeteriorationOver10YearsRadio.Location = New System.Drawing.Point(6, 6)
@@ -8873,7 +8872,7 @@ Partial Class maincad
         Me.Panel接合２階.Location = New System.Drawing.Point(0, 24)
         Me.Panel接合２階.Size = New System.Drawing.Size(202, 24)
         Me.Panel接合２階.Name = "Panel接合２階"
-        Me.Panel接合１階.Controls.AddRange(New System.Windows.Forms.Control() {Me.JointPrecision1FRadio1, Me.JointPrecision1FRadio2, Me.JointPrecision1FRadio3, Me.JointPrecision1FRadio4, Me.JointPrecision1FLabel, Me.Label230, Me.Label43, Me.Label42, Me.Label評点X, Me.Label評点Y, Me.Label評点表Y, Me.Label評点表X, Me.Label精密調整係数, Me.Label232, Me.JointPrecision1FloorRadio21})
+        Me.Panel接合１階.Controls.AddRange(New System.Windows.Forms.Control() {Me.JointPrecision1FRadio1, Me.JointPrecision1FloorRadio21, Me.JointPrecision1FRadio2, Me.JointPrecision1FRadio3, Me.JointPrecision1FRadio4, Me.JointPrecision1FLabel, Me.Label230, Me.Label43, Me.Label42, Me.Label評点X, Me.Label評点Y, Me.Label評点表Y, Me.Label評点表X, Me.Label精密調整係数, Me.Label232})
         Me.Panel接合１階.Location = New System.Drawing.Point(0, 48)
         Me.Panel接合１階.Size = New System.Drawing.Size(202, 24)
         Me.Panel接合１階.Name = "Panel接合１階"
@@ -10184,7 +10183,7 @@ Partial Class maincad
         Me.Button階高設定.Name = "Button階高設定"
         Me.Button階高設定.Text = "階高設定"
         Me.groupBox56.Controls.AddRange(New System.Windows.Forms.Control() {Me.Button横架材間計算})
-        Me.groupBox56.Location = New System.Drawing.Point(6, 60)
+        Me.groupBox56.Location = New System.Drawing.Point(6, 6)
         Me.groupBox56.Size = New System.Drawing.Size(120, 49)
         Me.groupBox56.Name = "groupBox56"
         Me.groupBox56.Text = "Group Box 56"
@@ -10193,7 +10192,7 @@ Partial Class maincad
         Me.Button横架材間計算.Name = "Button横架材間計算"
         Me.Button横架材間計算.Text = "横架材間計算"
         Me.groupBox58.Controls.AddRange(New System.Windows.Forms.Control() {Me.Text横架３階, Me.label370, Me.label366, Me.Label367, Me.BeamSpanSecondFloorTextBox, Me.BeamSpanFirstFloorTextBox})
-        Me.groupBox58.Location = New System.Drawing.Point(132, 60)
+        Me.groupBox58.Location = New System.Drawing.Point(132, 6)
         Me.groupBox58.Size = New System.Drawing.Size(392, 45)
         Me.groupBox58.Name = "groupBox58"
         Me.groupBox58.Text = "Group Box 58"
@@ -10221,7 +10220,7 @@ Partial Class maincad
         Me.BeamSpanFirstFloorTextBox.Size = New System.Drawing.Size(70, 19)
         Me.BeamSpanFirstFloorTextBox.Name = "BeamSpanFirstFloorTextBox"
         Me.GroupBox124.Controls.AddRange(New System.Windows.Forms.Control() {Me.NValueCorrectionButton})
-        Me.GroupBox124.Location = New System.Drawing.Point(530, 60)
+        Me.GroupBox124.Location = New System.Drawing.Point(530, 6)
         Me.GroupBox124.Size = New System.Drawing.Size(198, 49)
         Me.GroupBox124.Name = "GroupBox124"
         Me.NValueCorrectionButton.Location = New System.Drawing.Point(6, 18)
@@ -10229,7 +10228,7 @@ Partial Class maincad
         Me.NValueCorrectionButton.Name = "NValueCorrectionButton"
         Me.NValueCorrectionButton.Text = "NValue Correction Button"
         Me.GroupBox128.Controls.AddRange(New System.Windows.Forms.Control() {Me.NCorrectionThirdFloorTextBox, Me.Label369, Me.Label897, Me.Label898, Me.NCorrectionSecondFloorTextBox, Me.NCorrectionFirstFloorTextBox})
-        Me.GroupBox128.Location = New System.Drawing.Point(6, 115)
+        Me.GroupBox128.Location = New System.Drawing.Point(226, 60)
         Me.GroupBox128.Size = New System.Drawing.Size(282, 45)
         Me.GroupBox128.Name = "GroupBox128"
         Me.NCorrectionThirdFloorTextBox.Location = New System.Drawing.Point(6, 18)
@@ -10253,11 +10252,11 @@ Partial Class maincad
         Me.NCorrectionFirstFloorTextBox.Location = New System.Drawing.Point(200, 18)
         Me.NCorrectionFirstFloorTextBox.Size = New System.Drawing.Size(70, 19)
         Me.NCorrectionFirstFloorTextBox.Name = "NCorrectionFirstFloorTextBox"
-        Me.GroupBox47.Location = New System.Drawing.Point(294, 115)
+        Me.GroupBox47.Location = New System.Drawing.Point(514, 60)
         Me.GroupBox47.Size = New System.Drawing.Size(120, 40)
         Me.GroupBox47.Name = "GroupBox47"
         Me.GroupBox55.Controls.AddRange(New System.Windows.Forms.Control() {Me.StoryHeightThirdFloorTextBox, Me.Label368, Me.Label302, Me.Label303, Me.StoryHeightSecondFloorTextBox, Me.StoryHeightFirstFloorTextBox, Me.Button階高登録, Me.Label371, Me.Button階高設定戻る, Me.Button階高登録呼出, Me.Button横架材間寸法説明, Me.Button耐力壁階高一括, Me.Label階高3階割増2, Me.Label階高2階割増2, Me.Label階高1階割増2, Me.Label階高3階割増1, Me.Label階高2階割増1, Me.Label階高1階割増1, Me.Label373})
-        Me.GroupBox55.Location = New System.Drawing.Point(6, 166)
+        Me.GroupBox55.Location = New System.Drawing.Point(6, 179)
         Me.GroupBox55.Size = New System.Drawing.Size(412, 143)
         Me.GroupBox55.Name = "GroupBox55"
         Me.StoryHeightThirdFloorTextBox.Location = New System.Drawing.Point(6, 18)
@@ -10352,7 +10351,7 @@ Partial Class maincad
         Me.Label373.Size = New System.Drawing.Size(8, 12)
         Me.Label373.Name = "Label373"
         Me.GroupBox53.Controls.AddRange(New System.Windows.Forms.Control() {Me.Label374})
-        Me.GroupBox53.Location = New System.Drawing.Point(424, 166)
+        Me.GroupBox53.Location = New System.Drawing.Point(424, 179)
         Me.GroupBox53.Size = New System.Drawing.Size(120, 40)
         Me.GroupBox53.Name = "GroupBox53"
         Me.Label374.Location = New System.Drawing.Point(6, 18)
@@ -10360,7 +10359,7 @@ Partial Class maincad
         Me.Label374.Size = New System.Drawing.Size(8, 12)
         Me.Label374.Name = "Label374"
         Me.GroupBox57.Controls.AddRange(New System.Windows.Forms.Control() {Me.BeamStoryHeightThirdFloorTextBox, Me.Label375, Me.Label376, Me.Label377, Me.BeamStoryHeightSecondFloorTextBox, Me.BeamStoryHeightFirstFloorTextBox, Me.Label372, Me.Label378, Me.Radio必耐略算偏心2, Me.Radio必耐基準施行, Me.Radio必耐略算偏心1, Me.Radio必耐精算重量, Me.Button基準施行床荷重})
-        Me.GroupBox57.Location = New System.Drawing.Point(6, 315)
+        Me.GroupBox57.Location = New System.Drawing.Point(6, 328)
         Me.GroupBox57.Size = New System.Drawing.Size(320, 96)
         Me.GroupBox57.Name = "GroupBox57"
         Me.BeamStoryHeightThirdFloorTextBox.Location = New System.Drawing.Point(6, 18)
@@ -14104,11 +14103,11 @@ Partial Class maincad
         Me.TabPage2.Size = New System.Drawing.Size(842, 574)
         Me.TabPage2.Name = "TabPage2"
         Me.TabPage2.Text = "壁仕様"
-        Me.Panel設計概要.Controls.AddRange(New System.Windows.Forms.Control() {Me.GroupBox4, Me.GroupBox5, Me.GroupBox39, Me.GroupBox8, Me.GroupBox13, Me.GroupBox14, Me.GroupBox15, Me.GroupBox16, Me.Group切り上げ, Me.GroupBox17, Me.Radio積雪一般, Me.Radio積雪多雪, Me.Group最深積雪量, Me.GroupBox11, Me.Group床仕様, Me.GroupBox12, Me.GroupBox19, Me.GroupBox18, Me.GroupBox6, Me.GroupBox50, Me.Check概要接合部})
+        Me.Panel設計概要.Controls.AddRange(New System.Windows.Forms.Control() {Me.GroupBox4, Me.GroupBox5, Me.GroupBox39, Me.GroupBox8, Me.GroupBox13, Me.GroupBox14, Me.GroupBox15, Me.GroupBox16, Me.Group切り上げ, Me.GroupBox17, Me.Radio積雪一般, Me.Radio積雪多雪, Me.Group最深積雪量, Me.GroupBox11, Me.Group床仕様, Me.GroupBox7, Me.GroupBox19, Me.GroupBox18, Me.GroupBox6, Me.GroupBox50, Me.Check概要接合部})
         Me.Panel設計概要.Location = New System.Drawing.Point(6, 6)
         Me.Panel設計概要.Size = New System.Drawing.Size(799, 535)
         Me.Panel設計概要.Name = "Panel設計概要"
-        Me.TabPage3.Controls.AddRange(New System.Windows.Forms.Control() {Me.Group上部構造評点一般, Me.GroupBox22, Me.Group必要耐力一般, Me.Group接合部仕様, Me.Group上部構造評点精密, Me.Group必要耐力精密, Me.Group支持重量計算, Me.GroupBox59, Me.GroupBox60})
+        Me.TabPage3.Controls.AddRange(New System.Windows.Forms.Control() {Me.Group上部構造評点一般, Me.GroupBox22, Me.Group必要耐力一般, Me.Group上部構造評点精密, Me.Group必要耐力精密, Me.Group支持重量計算, Me.GroupBox59, Me.GroupBox60})
         Me.TabPage3.AutoScroll = True
         Me.TabPage3.Location = New System.Drawing.Point(4, 22)
         Me.TabPage3.Size = New System.Drawing.Size(842, 574)
@@ -14120,7 +14119,7 @@ Partial Class maincad
         Me.TabPage4.Size = New System.Drawing.Size(842, 574)
         Me.TabPage4.Name = "TabPage4"
         Me.TabPage4.Text = "地盤・基礎"
-        Me.TabPage5.Controls.AddRange(New System.Windows.Forms.Control() {Me.Panel2, Me.groupBox56, Me.groupBox58, Me.GroupBox124, Me.GroupBox128, Me.GroupBox47, Me.GroupBox55, Me.GroupBox53, Me.GroupBox57})
+        Me.TabPage5.Controls.AddRange(New System.Windows.Forms.Control() {Me.Panel2, Me.Group接合部仕様, Me.groupBox56, Me.groupBox58, Me.GroupBox124, Me.GroupBox128, Me.GroupBox47, Me.GroupBox55, Me.GroupBox53, Me.GroupBox57})
         Me.TabPage5.AutoScroll = True
         Me.TabPage5.Location = New System.Drawing.Point(4, 22)
         Me.TabPage5.Size = New System.Drawing.Size(842, 574)
@@ -15526,16 +15525,16 @@ Partial Class maincad
         Me.GroupBox5.PerformLayout()
         Me.GroupBox6.ResumeLayout(False)
         Me.GroupBox6.PerformLayout()
-        Me.GroupBox7.ResumeLayout(False)
-        Me.GroupBox7.PerformLayout()
+        Me.GroupBox12.ResumeLayout(False)
+        Me.GroupBox12.PerformLayout()
         Me.Group接合部仕様.ResumeLayout(False)
         Me.Group接合部仕様.PerformLayout()
         Me.Group床仕様.ResumeLayout(False)
         Me.Group床仕様.PerformLayout()
         Me.GroupBox11.ResumeLayout(False)
         Me.GroupBox11.PerformLayout()
-        Me.GroupBox12.ResumeLayout(False)
-        Me.GroupBox12.PerformLayout()
+        Me.GroupBox7.ResumeLayout(False)
+        Me.GroupBox7.PerformLayout()
         Me.GroupBox17.ResumeLayout(False)
         Me.GroupBox17.PerformLayout()
         Me.GroupBox19.ResumeLayout(False)
