@@ -5993,7 +5993,7 @@ Partial Class maincad
         Me.Label21.Size = New System.Drawing.Size(8, 12)
         Me.Label21.Name = "Label21"
         Me.Panel2.Controls.AddRange(New System.Windows.Forms.Control() {Me.DeteriorationOver10YearsRadio, Me.DeteriorationUnder10YearsRadio, Me.Check劣化切捨, Me.Check劣化補強後09, Me.Button劣化度差違, Me.Label27, Me.Label26, Me.Label25, Me.Label24, Me.Label23, Me.Label20, Me.Label19, Me.Label18, Me.Label38, Me.Label37, Me.Label36, Me.Label35, Me.Label34, Me.Label33, Me.Label32, Me.Label31, Me.Label30, Me.Label29, Me.Label28, Me.DeteriorationPointsCheck3, Me.CheckDegradationPoints1, Me.CheckDegradationPoints2, Me.CheckDegradationPoints4, Me.CheckDegradationPoints5, Me.CheckDegradationPoints6, Me.CheckDegradationPoints7, Me.CheckDegradationPoints8, Me.CheckDegradationPoints9, Me.CheckDegradationPoints10, Me.CheckDegradationPoints11, Me.CheckDegradationPoints12, Me.CheckDegradationPoints13, Me.Label劣化点数, Me.Label劣化計算, Me.Label劣化計算値, Me.DeteriorationAtLeast10Check3, Me.CheckDegradation10OrAbove1, Me.CheckDegradation10OrAbove2, Me.CheckDegradation10OrAbove4, Me.CheckDegradation10OrAbove5, Me.CheckDegradation10OrAbove6, Me.CheckDegradation10OrAbove7, Me.CheckDegradation10OrAbove8, Me.CheckDegradation10OrAbove9, Me.CheckDegradation10OrAbove10, Me.CheckDegradation10OrAbove11, Me.CheckDegradation10OrAbove12, Me.CheckDegradation10OrAbove13, Me.LabelDegradationOrAboveTotal, Me.DeteriorationUnder10Check3, Me.CheckDegradation10Under1, Me.CheckDegradation10Under2, Me.CheckDegradation10Under4, Me.CheckDegradation10Under5, Me.CheckDegradation10Under6, Me.CheckDegradation10Under7, Me.CheckDegradation10Under8, Me.CheckDegradation10Under9, Me.LabelDegradationUnderTotal, Me.DeteriorationBelow10Check13, Me.DeteriorationBelow10Check12, Me.DeteriorationBelow10Check11, Me.DeteriorationBelow10Check10})
-        Me.Panel2.Location = New System.Drawing.Point(6, 430)
+        Me.Panel2.Location = New System.Drawing.Point(6, 190)
         Me.Panel2.Size = New System.Drawing.Size(701, 190)
         Me.Panel2.Name = "Panel2"
         Me.DeteriorationOver10YearsRadio.Location = New System.Drawing.Point(6, 6)
@@ -10108,7 +10108,7 @@ Partial Class maincad
         Me.listBox8.Size = New System.Drawing.Size(120, 88)
         Me.listBox8.Name = "listBox8"
         Me.listBox8.Visible = False
-        Me.groupBox34.Controls.AddRange(New System.Windows.Forms.Control() {Me.Text地盤基礎サンプル, Me.Button地盤サンプル保存, Me.label201, Me.Label基礎仕様DF, Me.Button筋かい耐力計算, Me.Radio接合一般21, Me.Radio接合一般1, Me.Radio接合一般2, Me.Radio接合一般3, Me.Radio接合一般4, Me.Button階高呼出})
+        Me.groupBox34.Controls.AddRange(New System.Windows.Forms.Control() {Me.Text地盤基礎サンプル, Me.Button地盤サンプル保存, Me.label201, Me.Label基礎仕様DF, Me.Button筋かい耐力計算, Me.Radio接合一般21, Me.Radio接合一般1, Me.Radio接合一般2, Me.Radio接合一般3, Me.Radio接合一般4})
         Me.groupBox34.Location = New System.Drawing.Point(6, 386)
         Me.groupBox34.Size = New System.Drawing.Size(364, 107)
         Me.groupBox34.Name = "groupBox34"
@@ -10169,13 +10169,13 @@ Partial Class maincad
         Me.Radio接合一般4.Size = New System.Drawing.Size(75, 16)
         Me.Radio接合一般4.Name = "Radio接合一般4"
         Me.Radio接合一般4.Text = "接合一般4"
-        Me.Button階高呼出.Location = New System.Drawing.Point(168, 76)
+        Me.Button階高呼出.Location = New System.Drawing.Point(10, 40)
         Me.Button階高呼出.Size = New System.Drawing.Size(75, 23)
         Me.Button階高呼出.Name = "Button階高呼出"
         Me.Button階高呼出.Text = "階高呼出"
-        Me.Panel階高設定.Controls.AddRange(New System.Windows.Forms.Control() {Me.Button階高設定})
+        Me.Panel階高設定.Controls.AddRange(New System.Windows.Forms.Control() {Me.Button階高設定, Me.groupBox56, Me.GroupBox124, Me.GroupBox55, Me.groupBox58, Me.GroupBox47, Me.GroupBox128})
         Me.Panel階高設定.Location = New System.Drawing.Point(75, 80)
-        Me.Panel階高設定.Size = New System.Drawing.Size(120, 40)
+        Me.Panel階高設定.Size = New System.Drawing.Size(584, 360)
         Me.Panel階高設定.Name = "Panel階高設定"
         Me.Panel階高設定.Visible = False
         Me.Button階高設定.Location = New System.Drawing.Point(6, 6)
@@ -10183,7 +10183,7 @@ Partial Class maincad
         Me.Button階高設定.Name = "Button階高設定"
         Me.Button階高設定.Text = "階高設定"
         Me.groupBox56.Controls.AddRange(New System.Windows.Forms.Control() {Me.Button横架材間計算})
-        Me.groupBox56.Location = New System.Drawing.Point(6, 6)
+        Me.groupBox56.Location = New System.Drawing.Point(140, 6)
         Me.groupBox56.Size = New System.Drawing.Size(120, 49)
         Me.groupBox56.Name = "groupBox56"
         Me.groupBox56.Text = "Group Box 56"
@@ -10192,7 +10192,7 @@ Partial Class maincad
         Me.Button横架材間計算.Name = "Button横架材間計算"
         Me.Button横架材間計算.Text = "横架材間計算"
         Me.groupBox58.Controls.AddRange(New System.Windows.Forms.Control() {Me.Text横架３階, Me.label370, Me.label366, Me.Label367, Me.BeamSpanSecondFloorTextBox, Me.BeamSpanFirstFloorTextBox})
-        Me.groupBox58.Location = New System.Drawing.Point(132, 6)
+        Me.groupBox58.Location = New System.Drawing.Point(6, 210)
         Me.groupBox58.Size = New System.Drawing.Size(392, 45)
         Me.groupBox58.Name = "groupBox58"
         Me.groupBox58.Text = "Group Box 58"
@@ -10220,7 +10220,7 @@ Partial Class maincad
         Me.BeamSpanFirstFloorTextBox.Size = New System.Drawing.Size(70, 19)
         Me.BeamSpanFirstFloorTextBox.Name = "BeamSpanFirstFloorTextBox"
         Me.GroupBox124.Controls.AddRange(New System.Windows.Forms.Control() {Me.NValueCorrectionButton})
-        Me.GroupBox124.Location = New System.Drawing.Point(530, 6)
+        Me.GroupBox124.Location = New System.Drawing.Point(266, 6)
         Me.GroupBox124.Size = New System.Drawing.Size(198, 49)
         Me.GroupBox124.Name = "GroupBox124"
         Me.NValueCorrectionButton.Location = New System.Drawing.Point(6, 18)
@@ -10228,7 +10228,7 @@ Partial Class maincad
         Me.NValueCorrectionButton.Name = "NValueCorrectionButton"
         Me.NValueCorrectionButton.Text = "NValue Correction Button"
         Me.GroupBox128.Controls.AddRange(New System.Windows.Forms.Control() {Me.NCorrectionThirdFloorTextBox, Me.Label369, Me.Label897, Me.Label898, Me.NCorrectionSecondFloorTextBox, Me.NCorrectionFirstFloorTextBox})
-        Me.GroupBox128.Location = New System.Drawing.Point(226, 60)
+        Me.GroupBox128.Location = New System.Drawing.Point(294, 261)
         Me.GroupBox128.Size = New System.Drawing.Size(282, 45)
         Me.GroupBox128.Name = "GroupBox128"
         Me.NCorrectionThirdFloorTextBox.Location = New System.Drawing.Point(6, 18)
@@ -10252,11 +10252,12 @@ Partial Class maincad
         Me.NCorrectionFirstFloorTextBox.Location = New System.Drawing.Point(200, 18)
         Me.NCorrectionFirstFloorTextBox.Size = New System.Drawing.Size(70, 19)
         Me.NCorrectionFirstFloorTextBox.Name = "NCorrectionFirstFloorTextBox"
-        Me.GroupBox47.Location = New System.Drawing.Point(514, 60)
-        Me.GroupBox47.Size = New System.Drawing.Size(120, 40)
+        Me.GroupBox47.Controls.AddRange(New System.Windows.Forms.Control() {Me.BeamStoryHeightThirdFloorTextBox, Me.Label375, Me.Label376, Me.Label377, Me.BeamStoryHeightSecondFloorTextBox, Me.BeamStoryHeightFirstFloorTextBox})
+        Me.GroupBox47.Location = New System.Drawing.Point(6, 261)
+        Me.GroupBox47.Size = New System.Drawing.Size(282, 45)
         Me.GroupBox47.Name = "GroupBox47"
         Me.GroupBox55.Controls.AddRange(New System.Windows.Forms.Control() {Me.StoryHeightThirdFloorTextBox, Me.Label368, Me.Label302, Me.Label303, Me.StoryHeightSecondFloorTextBox, Me.StoryHeightFirstFloorTextBox, Me.Button階高登録, Me.Label371, Me.Button階高設定戻る, Me.Button階高登録呼出, Me.Button横架材間寸法説明, Me.Button耐力壁階高一括, Me.Label階高3階割増2, Me.Label階高2階割増2, Me.Label階高1階割増2, Me.Label階高3階割増1, Me.Label階高2階割増1, Me.Label階高1階割増1, Me.Label373})
-        Me.GroupBox55.Location = New System.Drawing.Point(6, 179)
+        Me.GroupBox55.Location = New System.Drawing.Point(6, 61)
         Me.GroupBox55.Size = New System.Drawing.Size(412, 143)
         Me.GroupBox55.Name = "GroupBox55"
         Me.StoryHeightThirdFloorTextBox.Location = New System.Drawing.Point(6, 18)
@@ -10351,15 +10352,15 @@ Partial Class maincad
         Me.Label373.Size = New System.Drawing.Size(8, 12)
         Me.Label373.Name = "Label373"
         Me.GroupBox53.Controls.AddRange(New System.Windows.Forms.Control() {Me.Label374})
-        Me.GroupBox53.Location = New System.Drawing.Point(424, 179)
+        Me.GroupBox53.Location = New System.Drawing.Point(556, 86)
         Me.GroupBox53.Size = New System.Drawing.Size(120, 40)
         Me.GroupBox53.Name = "GroupBox53"
         Me.Label374.Location = New System.Drawing.Point(6, 18)
         Me.Label374.AutoSize = True
         Me.Label374.Size = New System.Drawing.Size(8, 12)
         Me.Label374.Name = "Label374"
-        Me.GroupBox57.Controls.AddRange(New System.Windows.Forms.Control() {Me.BeamStoryHeightThirdFloorTextBox, Me.Label375, Me.Label376, Me.Label377, Me.BeamStoryHeightSecondFloorTextBox, Me.BeamStoryHeightFirstFloorTextBox, Me.Label372, Me.Label378, Me.Radio必耐略算偏心2, Me.Radio必耐基準施行, Me.Radio必耐略算偏心1, Me.Radio必耐精算重量, Me.Button基準施行床荷重})
-        Me.GroupBox57.Location = New System.Drawing.Point(6, 328)
+        Me.GroupBox57.Controls.AddRange(New System.Windows.Forms.Control() {Me.Label372, Me.Label378, Me.Radio必耐略算偏心2, Me.Radio必耐基準施行, Me.Radio必耐略算偏心1, Me.Radio必耐精算重量, Me.Button基準施行床荷重})
+        Me.GroupBox57.Location = New System.Drawing.Point(230, 86)
         Me.GroupBox57.Size = New System.Drawing.Size(320, 96)
         Me.GroupBox57.Name = "GroupBox57"
         Me.BeamStoryHeightThirdFloorTextBox.Location = New System.Drawing.Point(6, 18)
@@ -14119,7 +14120,7 @@ Partial Class maincad
         Me.TabPage4.Size = New System.Drawing.Size(842, 574)
         Me.TabPage4.Name = "TabPage4"
         Me.TabPage4.Text = "地盤・基礎"
-        Me.TabPage5.Controls.AddRange(New System.Windows.Forms.Control() {Me.Panel2, Me.Group接合部仕様, Me.groupBox56, Me.groupBox58, Me.GroupBox124, Me.GroupBox128, Me.GroupBox47, Me.GroupBox55, Me.GroupBox53, Me.GroupBox57})
+        Me.TabPage5.Controls.AddRange(New System.Windows.Forms.Control() {Me.Panel2, Me.Button階高呼出, Me.Group接合部仕様, Me.GroupBox53, Me.GroupBox57})
         Me.TabPage5.AutoScroll = True
         Me.TabPage5.Location = New System.Drawing.Point(4, 22)
         Me.TabPage5.Size = New System.Drawing.Size(842, 574)

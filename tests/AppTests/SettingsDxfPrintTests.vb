@@ -115,6 +115,24 @@ Public Class SettingsDxfPrintTests
         Assert.Equal("2.85", main.StoryHeightFirstFloorTextBox.Text)
     End Sub
 
+    ' 階高呼出 disables the tabs while its panel shows: what 階高設定 reads, and the way back, stand in it.
+    <Fact>
+    Public Sub StoreyHeightPanelHoldsTheBoxesItsButtonsRead()
+        Dim main = MainWindow()
+        main.Radio平家建.Checked = True
+        Raise(main, "RefreshFloorHeights", main.Button階高呼出)
+        Try
+            Assert.False(main.TabControl1.Enabled)
+            For Each c As Control In {main.StoryHeightFirstFloorTextBox, main.BeamStoryHeightFirstFloorTextBox, main.NCorrectionFirstFloorTextBox, main.BeamSpanFirstFloorTextBox, main.Button階高登録, main.Button階高設定戻る}
+                Assert.True(c.Enabled AndAlso c.Visible, c.Name)
+            Next
+            main.Button階高設定戻る.PerformClick()
+            Assert.True(main.TabControl1.Enabled)
+        Finally
+            If Not main.TabControl1.Enabled Then Raise(main, "EnableMainControls")
+        End Try
+    End Sub
+
     <Fact>
     Public Sub DeletingTheSettingsRemovesTheFile()
         Dim main = MainWindow()
