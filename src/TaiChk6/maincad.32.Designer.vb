@@ -8876,7 +8876,6 @@ Partial Class maincad
         Me.Panel接合１階.Location = New System.Drawing.Point(0, 48)
         Me.Panel接合１階.Size = New System.Drawing.Size(202, 24)
         Me.Panel接合１階.Name = "Panel接合１階"
-        Me.Panel接合１階.Enabled = False
         Me.Radio接合精密３階4.Location = New System.Drawing.Point(36, 4)
         Me.Radio接合精密３階4.AutoSize = True
         Me.Radio接合精密３階4.Size = New System.Drawing.Size(99, 16)
