@@ -3426,21 +3426,21 @@ Partial Class maincad
         Me.ToolStrip斜め軸組.Text = "斜め軸組"
         Me.ToolStrip斜め軸組.DisplayStyle = System.Windows.Forms.ToolStripItemDisplayStyle.Text
         Me.ToolStrip斜め軸組.Tag = 22
-        Me.Panel座標面積.Controls.AddRange(New System.Windows.Forms.Control() {Me.Label壁量Ｙ, Me.Label壁量Ｘ, Me.LabelＹ座標D})
+        Me.Panel座標面積.Controls.AddRange(New System.Windows.Forms.Control() {Me.Label壁量Ｘ題, Me.Label壁量Ｘ, Me.Label壁量Ｙ題, Me.Label壁量Ｙ, Me.Label評点X, Me.Label評点表X, Me.Label評点Y, Me.Label評点表Y, Me.LabelＹ座標D})
         Me.Panel座標面積.Location = New System.Drawing.Point(75, 80)
         Me.Panel座標面積.Size = New System.Drawing.Size(145, 40)
         Me.Panel座標面積.Name = "Panel座標面積"
-        Me.Label壁量Ｙ.Location = New System.Drawing.Point(6, 6)
+        Me.Label壁量Ｙ.Location = New System.Drawing.Point(234, 4)
         Me.Label壁量Ｙ.AutoSize = True
         Me.Label壁量Ｙ.Size = New System.Drawing.Size(36, 12)
         Me.Label壁量Ｙ.Name = "Label壁量Ｙ"
         Me.Label壁量Ｙ.Text = "壁量Ｙ"
-        Me.Label壁量Ｘ.Location = New System.Drawing.Point(48, 6)
+        Me.Label壁量Ｘ.Location = New System.Drawing.Point(90, 4)
         Me.Label壁量Ｘ.AutoSize = True
         Me.Label壁量Ｘ.Size = New System.Drawing.Size(36, 12)
         Me.Label壁量Ｘ.Name = "Label壁量Ｘ"
         Me.Label壁量Ｘ.Text = "壁量Ｘ"
-        Me.LabelＹ座標D.Location = New System.Drawing.Point(90, 6)
+        Me.LabelＹ座標D.Location = New System.Drawing.Point(520, 4)
         Me.LabelＹ座標D.AutoSize = True
         Me.LabelＹ座標D.Size = New System.Drawing.Size(43, 12)
         Me.LabelＹ座標D.Name = "LabelＹ座標D"
@@ -8872,7 +8872,7 @@ Partial Class maincad
         Me.Panel接合２階.Location = New System.Drawing.Point(0, 24)
         Me.Panel接合２階.Size = New System.Drawing.Size(202, 24)
         Me.Panel接合２階.Name = "Panel接合２階"
-        Me.Panel接合１階.Controls.AddRange(New System.Windows.Forms.Control() {Me.JointPrecision1FRadio1, Me.JointPrecision1FloorRadio21, Me.JointPrecision1FRadio2, Me.JointPrecision1FRadio3, Me.JointPrecision1FRadio4, Me.JointPrecision1FLabel, Me.Label230, Me.Label43, Me.Label42, Me.Label評点X, Me.Label評点Y, Me.Label評点表Y, Me.Label評点表X, Me.Label精密調整係数, Me.Label232})
+        Me.Panel接合１階.Controls.AddRange(New System.Windows.Forms.Control() {Me.JointPrecision1FRadio1, Me.JointPrecision1FloorRadio21, Me.JointPrecision1FRadio2, Me.JointPrecision1FRadio3, Me.JointPrecision1FRadio4, Me.JointPrecision1FLabel, Me.Label230, Me.Label43, Me.Label42, Me.Label精密調整係数, Me.Label232})
         Me.Panel接合１階.Location = New System.Drawing.Point(0, 48)
         Me.Panel接合１階.Size = New System.Drawing.Size(202, 24)
         Me.Panel接合１階.Name = "Panel接合１階"
@@ -9176,22 +9176,22 @@ Partial Class maincad
         Me.LabelDegradationUnderTotal.Size = New System.Drawing.Size(161, 12)
         Me.LabelDegradationUnderTotal.Name = "LabelDegradationUnderTotal"
         Me.LabelDegradationUnderTotal.Text = "Degradation Under Total"
-        Me.Label評点X.Location = New System.Drawing.Point(658, 145)
+        Me.Label評点X.Location = New System.Drawing.Point(294, 4)
         Me.Label評点X.AutoSize = True
         Me.Label評点X.Size = New System.Drawing.Size(31, 12)
         Me.Label評点X.Name = "Label評点X"
         Me.Label評点X.Text = "評点X"
-        Me.Label評点Y.Location = New System.Drawing.Point(6, 167)
+        Me.Label評点Y.Location = New System.Drawing.Point(400, 4)
         Me.Label評点Y.AutoSize = True
         Me.Label評点Y.Size = New System.Drawing.Size(31, 12)
         Me.Label評点Y.Name = "Label評点Y"
         Me.Label評点Y.Text = "評点Y"
-        Me.Label評点表Y.Location = New System.Drawing.Point(43, 167)
+        Me.Label評点表Y.Location = New System.Drawing.Point(446, 4)
         Me.Label評点表Y.AutoSize = True
         Me.Label評点表Y.Size = New System.Drawing.Size(43, 12)
         Me.Label評点表Y.Name = "Label評点表Y"
         Me.Label評点表Y.Text = "評点表Y"
-        Me.Label評点表X.Location = New System.Drawing.Point(92, 167)
+        Me.Label評点表X.Location = New System.Drawing.Point(340, 4)
         Me.Label評点表X.AutoSize = True
         Me.Label評点表X.Size = New System.Drawing.Size(43, 12)
         Me.Label評点表X.Name = "Label評点表X"
@@ -13547,7 +13547,7 @@ Partial Class maincad
         Me.RadioButton床入力.Appearance = System.Windows.Forms.Appearance.Button
         Me.RadioButton床入力.TextAlign = System.Drawing.ContentAlignment.MiddleCenter
         Me.RadioButton床入力.Tag = 1
-        Me.GroupBox2.Controls.AddRange(New System.Windows.Forms.Control() {Me.RadioButton特殊S, Me.RadioButton特殊R, Me.RadioButton特殊Q, Me.RadioButton特殊P, Me.RadioButton特殊O, Me.RadioButton特殊N, Me.RadioButton特殊M, Me.RadioButton特殊L, Me.RadioButton特殊K, Me.RadioButton特殊J, Me.RadioButton特殊I, Me.RadioButton壁20, Me.RadioButton壁19, Me.RadioButton壁18, Me.RadioButton壁17, Me.RadioButton壁16, Me.RadioButton壁15, Me.RadioButton壁14, Me.RadioButton壁13, Me.RadioButton壁12, Me.RadioButton壁11, Me.RadioButton制震壁, Me.RadioButton垂れ壁, Me.RadioButton三角編集, Me.RadioButton計測, Me.RadioButton選択2, Me.Button通り芯一括, Me.RadioButton境界線, Me.RadioButton内壁ライン, Me.RadioButton外壁ライン, Me.RadioButton小屋裏ライン, Me.RadioButtonバルライン, Me.RadioButton屋根ライン, Me.RadioButton床面積ライン, Me.RadioButton特殊H, Me.RadioButton特殊G, Me.RadioButton特殊F, Me.RadioButton特殊E, Me.RadioButton特殊D, Me.RadioButton特殊C, Me.RadioButton特殊B, Me.RadioButton特殊A, Me.RadioButton制震金具, Me.RadioButton数値入力, Me.RadioButton特殊壁, Me.RadioButton耐壁線, Me.RadioButton火打, Me.RadioButton多角入力, Me.RadioButton準壁6, Me.RadioButton準壁5, Me.RadioButton準壁4, Me.RadioButton準壁3, Me.RadioButton準壁2, Me.RadioButton出隅柱, Me.RadioButton準壁1, Me.RadioButton通し柱, Me.YDirection, Me.XDirection, Me.RadioButton梁配置, Me.RadioButton単柱, Me.RadioButton平行複写, Me.RadioButton壁10, Me.RadioButton壁09, Me.RadioButton壁08, Me.RadioButton壁07, Me.RadioButton壁06, Me.RadioButton壁05, Me.RadioButton壁04, Me.RadioButton壁03, Me.RadioButton壁02, Me.RadioButton壁01, Me.RadioButton三角床, Me.RadioButton複写, Me.RadioButton選択, Me.RadioButton移動, Me.RadioButton四角床, Me.RadioButtonエリア削除, Me.RadioButton単線削除, Me.RadioButton補助線, Me.RadioButton特殊T, Me.LabelＸ座標D, Me.LabelＹ座標, Me.LabelＸ座標, Me.Label壁量Ｙ題, Me.Label壁量Ｘ題, Me.LabelＹ座標D題, Me.LabelＸ座標D題, Me.LabelＹ座標題, Me.LabelＸ座標題, Me.RadioButton垂腰壁})
+        Me.GroupBox2.Controls.AddRange(New System.Windows.Forms.Control() {Me.RadioButton特殊S, Me.RadioButton特殊R, Me.RadioButton特殊Q, Me.RadioButton特殊P, Me.RadioButton特殊O, Me.RadioButton特殊N, Me.RadioButton特殊M, Me.RadioButton特殊L, Me.RadioButton特殊K, Me.RadioButton特殊J, Me.RadioButton特殊I, Me.RadioButton壁20, Me.RadioButton壁19, Me.RadioButton壁18, Me.RadioButton壁17, Me.RadioButton壁16, Me.RadioButton壁15, Me.RadioButton壁14, Me.RadioButton壁13, Me.RadioButton壁12, Me.RadioButton壁11, Me.RadioButton制震壁, Me.RadioButton垂れ壁, Me.RadioButton三角編集, Me.RadioButton計測, Me.RadioButton選択2, Me.Button通り芯一括, Me.RadioButton境界線, Me.RadioButton内壁ライン, Me.RadioButton外壁ライン, Me.RadioButton小屋裏ライン, Me.RadioButtonバルライン, Me.RadioButton屋根ライン, Me.RadioButton床面積ライン, Me.RadioButton特殊H, Me.RadioButton特殊G, Me.RadioButton特殊F, Me.RadioButton特殊E, Me.RadioButton特殊D, Me.RadioButton特殊C, Me.RadioButton特殊B, Me.RadioButton特殊A, Me.RadioButton制震金具, Me.RadioButton数値入力, Me.RadioButton特殊壁, Me.RadioButton耐壁線, Me.RadioButton火打, Me.RadioButton多角入力, Me.RadioButton準壁6, Me.RadioButton準壁5, Me.RadioButton準壁4, Me.RadioButton準壁3, Me.RadioButton準壁2, Me.RadioButton出隅柱, Me.RadioButton準壁1, Me.RadioButton通し柱, Me.YDirection, Me.XDirection, Me.RadioButton梁配置, Me.RadioButton単柱, Me.RadioButton平行複写, Me.RadioButton壁10, Me.RadioButton壁09, Me.RadioButton壁08, Me.RadioButton壁07, Me.RadioButton壁06, Me.RadioButton壁05, Me.RadioButton壁04, Me.RadioButton壁03, Me.RadioButton壁02, Me.RadioButton壁01, Me.RadioButton三角床, Me.RadioButton複写, Me.RadioButton選択, Me.RadioButton移動, Me.RadioButton四角床, Me.RadioButtonエリア削除, Me.RadioButton単線削除, Me.RadioButton補助線, Me.RadioButton特殊T, Me.LabelＸ座標D, Me.LabelＹ座標, Me.LabelＸ座標, Me.LabelＹ座標D題, Me.LabelＸ座標D題, Me.LabelＹ座標題, Me.LabelＸ座標題, Me.RadioButton垂腰壁})
         Me.GroupBox2.Location = New System.Drawing.Point(9, 179)
         Me.GroupBox2.Size = New System.Drawing.Size(55, 130)
         Me.GroupBox2.Name = "GroupBox2"
@@ -13893,12 +13893,12 @@ Partial Class maincad
         Me.LabelＸ座標.Name = "LabelＸ座標"
         Me.LabelＸ座標.Text = "Ｘ座標"
         Me.LabelＸ座標.Visible = False
-        Me.Label壁量Ｙ題.Location = New System.Drawing.Point(418, 179)
+        Me.Label壁量Ｙ題.Location = New System.Drawing.Point(150, 4)
         Me.Label壁量Ｙ題.AutoSize = True
         Me.Label壁量Ｙ題.Size = New System.Drawing.Size(48, 12)
         Me.Label壁量Ｙ題.Name = "Label壁量Ｙ題"
         Me.Label壁量Ｙ題.Text = "壁量Ｙ題"
-        Me.Label壁量Ｘ題.Location = New System.Drawing.Point(472, 179)
+        Me.Label壁量Ｘ題.Location = New System.Drawing.Point(6, 4)
         Me.Label壁量Ｘ題.AutoSize = True
         Me.Label壁量Ｘ題.Size = New System.Drawing.Size(48, 12)
         Me.Label壁量Ｘ題.Name = "Label壁量Ｘ題"
