@@ -10174,7 +10174,7 @@ Partial Class maincad
         Me.Button階高呼出.Text = "階高呼出"
         Me.Panel階高設定.Controls.AddRange(New System.Windows.Forms.Control() {Me.Button階高設定, Me.groupBox56, Me.GroupBox124, Me.GroupBox55, Me.groupBox58, Me.GroupBox47, Me.GroupBox128})
         Me.Panel階高設定.Location = New System.Drawing.Point(75, 80)
-        Me.Panel階高設定.Size = New System.Drawing.Size(584, 360)
+        Me.Panel階高設定.Size = New System.Drawing.Size(584, 312)
         Me.Panel階高設定.Name = "Panel階高設定"
         Me.Panel階高設定.Visible = False
         Me.Button階高設定.Location = New System.Drawing.Point(6, 6)
@@ -10218,7 +10218,7 @@ Partial Class maincad
         Me.BeamSpanFirstFloorTextBox.Location = New System.Drawing.Point(310, 18)
         Me.BeamSpanFirstFloorTextBox.Size = New System.Drawing.Size(70, 19)
         Me.BeamSpanFirstFloorTextBox.Name = "BeamSpanFirstFloorTextBox"
-        Me.GroupBox124.Controls.AddRange(New System.Windows.Forms.Control() {Me.NValueCorrectionButton})
+        Me.GroupBox124.Controls.AddRange(New System.Windows.Forms.Control() {Me.NValueCorrectionButton, Me.Label372})
         Me.GroupBox124.Location = New System.Drawing.Point(266, 6)
         Me.GroupBox124.Size = New System.Drawing.Size(198, 49)
         Me.GroupBox124.Name = "GroupBox124"
@@ -10358,7 +10358,7 @@ Partial Class maincad
         Me.Label374.AutoSize = True
         Me.Label374.Size = New System.Drawing.Size(8, 12)
         Me.Label374.Name = "Label374"
-        Me.GroupBox57.Controls.AddRange(New System.Windows.Forms.Control() {Me.Label372, Me.Label378, Me.Radio必耐略算偏心2, Me.Radio必耐基準施行, Me.Radio必耐略算偏心1, Me.Radio必耐精算重量, Me.Button基準施行床荷重})
+        Me.GroupBox57.Controls.AddRange(New System.Windows.Forms.Control() {Me.Label378, Me.Radio必耐略算偏心2, Me.Radio必耐基準施行, Me.Radio必耐略算偏心1, Me.Radio必耐精算重量, Me.Button基準施行床荷重})
         Me.GroupBox57.Location = New System.Drawing.Point(230, 86)
         Me.GroupBox57.Size = New System.Drawing.Size(320, 96)
         Me.GroupBox57.Name = "GroupBox57"
@@ -10383,7 +10383,7 @@ Partial Class maincad
         Me.BeamStoryHeightFirstFloorTextBox.Location = New System.Drawing.Point(200, 18)
         Me.BeamStoryHeightFirstFloorTextBox.Size = New System.Drawing.Size(70, 19)
         Me.BeamStoryHeightFirstFloorTextBox.Name = "BeamStoryHeightFirstFloorTextBox"
-        Me.Label372.Location = New System.Drawing.Point(276, 18)
+        Me.Label372.Location = New System.Drawing.Point(188, 22)
         Me.Label372.AutoSize = True
         Me.Label372.Size = New System.Drawing.Size(8, 12)
         Me.Label372.Name = "Label372"
