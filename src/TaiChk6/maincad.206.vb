@@ -1043,8 +1043,8 @@ IkinaiPass3:
         If 検討階 = 1 Then
 
             ' _isCalculating is set for the duration of the five dependent reruns and cleared
-            ' after them. pxd takes the floor areas anew and, in 精算 mode, the required strength
-            ' from CalculateFloorLoads.
+            ' after them. pxd counts the floor areas anew and runs CalculateShearCapacity on them
+            ' (緒凝床面積, ComputeFloorCenters), then, in 精算 mode, CalculateFloorLoads again.
             _isCalculating = True
             pxd()
             ProcessCadData()

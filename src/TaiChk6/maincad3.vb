@@ -1069,8 +1069,12 @@ cde:            ListBox7.Visible = False
                     If SharedState.WorkSentakuSyile = 11 Then
                         RadioButton床剛性.Checked = True
                     End If
-                    If SharedState.WorkSentakuSyile = 12 Then RadioButton面積ライン.Checked = True
-                    If SharedState.WorkSentakuSyile = 13 Then RadioButton壁長ライン.Checked = True
+                    If SharedState.WorkSentakuSyile = 12 Then
+                        RadioButton面積ライン.Checked = True
+                    End If
+                    If SharedState.WorkSentakuSyile = 13 Then
+                        RadioButton壁長ライン.Checked = True
+                    End If
 
                     RadioButton補助線.Checked = False
                     If SharedState.WorkStyle = 0 Then
@@ -1284,7 +1288,12 @@ cde:            ListBox7.Visible = False
                 If RadioButton床剛性.Checked And RadioButton床剛性.Enabled = False Then
                     RadioButton床入力.Checked = True
                 End If
-                If (RadioButton面積ライン.Checked Or RadioButton壁長ライン.Checked) And RadioButton面積ライン.Enabled = False Then RadioButton床入力.Checked = True
+                If RadioButton面積ライン.Checked And RadioButton面積ライン.Enabled = False Then
+                    RadioButton床入力.Checked = True
+                End If
+                If RadioButton壁長ライン.Checked And RadioButton壁長ライン.Enabled = False Then
+                    RadioButton床入力.Checked = True
+                End If
                 If SharedState.WorkSentakuSyile = 1 Then
                     ' Style codes 8–17, 38–47 and 49–68 are the wall and special-wall buttons
                     ' 壁01–壁10, 壁11–壁20 and 特殊A–特殊T. Code 48 (制震壁) is left out of this test.

@@ -107,23 +107,25 @@ Public Class ConditionsTests
         End Try
     End Sub
 
-    ' Job 10: with 精密診断 and 必耐精算重量, a storey left in 面積ライン mode for the 概要 tab, and
-    ' the next storey, come back with that mode's palette.
+    ' Job 5: a storey left in wall mode, or (with 精密診断 and 必耐精算重量) in 面積ライン mode, for the
+    ' 概要 tab, and the next storey, come back with that mode's palette.
     <Fact>
-    Public Sub AreaLineModeComesBackFromTheOverviewAndOnTheNextStorey()
+    Public Sub InputModeComesBackFromTheOverviewAndOnTheNextStorey()
         Dim main = MainWindow()
         Raise(main, "NewFileClick")
         Dim chosen = main.GroupBox57.Controls.OfType(Of RadioButton)().First(Function(r) r.Checked)
         Dim reduction = SharedState.耐力低減計算
-        main.Radio精密診断.Checked = True
-        main.Radio必耐精算重量.Checked = True
         Try
-            Raise(main, "UpdateFormForMode", main.ToolStrip１階)
-            main.RadioButton面積ライン.Checked = True
-            Raise(main, "UpdateFormForMode", main.ToolStrip概要)
-            For Each storey In {main.ToolStrip１階, main.ToolStrip２階}
-                Raise(main, "UpdateFormForMode", storey)
-                Assert.True(main.RadioButton面積ライン.Checked And main.GroupBox2.Visible)
+            For Each mode In {main.RadioButton壁入力, main.RadioButton面積ライン}
+                Raise(main, "UpdateFormForMode", main.ToolStrip１階)
+                mode.Checked = True
+                Raise(main, "UpdateFormForMode", main.ToolStrip概要)
+                For Each storey In {main.ToolStrip１階, main.ToolStrip２階}
+                    Raise(main, "UpdateFormForMode", storey)
+                    Assert.True(mode.Checked And main.GroupBox1.Visible And main.GroupBox2.Visible, mode.Name)
+                Next
+                main.Radio精密診断.Checked = True
+                main.Radio必耐精算重量.Checked = True
             Next
         Finally
             main.Radio一般診断.Checked = True

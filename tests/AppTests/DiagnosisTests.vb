@@ -157,6 +157,8 @@ Public Class DiagnosisTests
                 Assert.True(boxes(i).Enabled, boxes(i).Name)
                 boxes(i).Text = values(i)
             Next
+            ' What a test before this one left is cleared: only the acceptance gives the strengths.
+            SharedState.HituyoTairyoku(1) = 0 : SharedState.HituyoTairyoku(2) = 0
             main.Button精密荷設定.PerformClick()
             Application.DoEvents()
             Assert.False(main.Panel精密荷重設定.Visible)

@@ -27,16 +27,6 @@ Public Class DrawPlanTests
         Next
     End Sub
 
-    ' A storey left in wall mode for the 概要 tab comes back with its input palette.
-    <Fact>
-    Public Sub PaletteComesBackAfterTheOverview()
-        Dim main = NewPlan()
-        main.RadioButton壁入力.Checked = True
-        Raise(main, "UpdateFormForMode", main.ToolStrip概要)
-        Raise(main, "UpdateFormForMode", main.ToolStrip１階)
-        Assert.True(main.GroupBox1.Visible AndAlso main.GroupBox2.Visible)
-    End Sub
-
     <Fact>
     Public Sub ColumnTakesOneClickAndBeamTwo()
         Dim main = NewPlan()

@@ -208,7 +208,10 @@ Public Class SettingsDxfPrintTests
             SharedState.CadData(1, 3) = 5460 : SharedState.CadData(1, 4) = 3640
             SharedState.CadData(1, 8) = 1
             If IO.File.Exists(file) Then IO.File.Delete(file)
-            AnswerFileDialog(main.SaveFileDialog1, file)
+            ' The dialog proposes the building's name as a DXF file, and it is taken as proposed.
+            main.SaveFileDialog1.InitialDirectory = IO.Path.GetTempPath()
+            main.SaveFileDialog1.FileName = IO.Path.ChangeExtension(file, ".ltc")
+            AnswerFileDialog(main.SaveFileDialog1, Nothing)
             Raise(main, "ExportDxfClick", main.dxfExportCurrentFloorToolStripMenuItem)
             Assert.True(IO.File.Exists(file))
             ' Other DXF readers take the file: each pair starts with an integer group code, and the
@@ -226,25 +229,8 @@ Public Class SettingsDxfPrintTests
         Finally
             SharedState.LineCount = saved
             For c = 0 To 79 : SharedState.CadData(1, c) = row(c) : Next
+            IO.File.Delete(file)
         End Try
-    End Sub
-
-    ' The export proposes the building's name as a DXF file, not the building file itself.
-    <Fact>
-    Public Sub DxfExportProposesADxfName()
-        Dim main = MainWindow()
-        ' Saving the building leaves its name in the dialog.
-        main.SaveFileDialog1.InitialDirectory = IO.Path.GetTempPath()
-        main.SaveFileDialog1.FileName = IO.Path.Combine(IO.Path.GetTempPath(), "h25.ltc")
-        AnswerFileDialog(main.SaveFileDialog1, Nothing)
-        ' Yes to writing over the file of an earlier run.
-        Answer = DialogResult.Yes
-        Try
-            Raise(main, "ExportDxfClick", main.dxfExportCurrentFloorToolStripMenuItem)
-        Finally
-            Answer = DialogResult.Cancel
-        End Try
-        Assert.Equal("h25.dxf", IO.Path.GetFileName(main.SaveFileDialog1.FileName))
     End Sub
 
 End Class
