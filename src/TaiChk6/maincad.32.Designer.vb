@@ -11860,99 +11860,99 @@ Partial Class maincad
         Me.Label525.AutoSize = True
         Me.Label525.Size = New System.Drawing.Size(8, 12)
         Me.Label525.Name = "Label525"
-        Me.Group外壁重量3.Controls.AddRange(New System.Windows.Forms.Control() {Me.Text外壁仕上重量35, Me.Label643, Me.Label526, Me.Text外壁開口面積3, Me.Check外壁開口面積率3, Me.Text外壁仕上重量34, Me.Label527, Me.Button外壁長計算3, Me.Text外壁採用重量3, Me.Label528, Me.Label529, Me.Label530, Me.Label531, Me.Label532, Me.Text外壁仕上重量33, Me.Text外壁仕上重量32, Me.Label533, Me.Text外壁仕上重量31, Me.Text外壁開口率3, Me.Text外壁長3, Me.Button外壁重量計算3, Me.Button外壁面積計算3, Me.Text外壁重量3, Me.Text外壁面積3, Me.Check開口部加算3})
+        Me.Group外壁重量3.Controls.AddRange(New System.Windows.Forms.Control() {Me.Button外壁補助説明3, Me.Label689, Me.Label690, Me.Text軒上壁面積32, Me.Text軒上壁面積31, Me.Label691, Me.Text外壁仕上重量35, Me.Label643, Me.Label526, Me.Text外壁開口面積3, Me.Check外壁開口面積率3, Me.Text外壁仕上重量34, Me.Label527, Me.Button外壁長計算3, Me.Text外壁採用重量3, Me.Label528, Me.Label529, Me.Label530, Me.Label531, Me.Label532, Me.Text外壁仕上重量33, Me.Text外壁仕上重量32, Me.Label533, Me.Text外壁仕上重量31, Me.Text外壁開口率3, Me.Text外壁長3, Me.Button外壁重量計算3, Me.Button外壁面積計算3, Me.Text外壁重量3, Me.Text外壁面積3, Me.Check開口部加算3})
         Me.Group外壁重量3.Location = New System.Drawing.Point(6, 1917)
-        Me.Group外壁重量3.Size = New System.Drawing.Size(409, 132)
+        Me.Group外壁重量3.Size = New System.Drawing.Size(409, 161)
         Me.Group外壁重量3.Name = "Group外壁重量3"
         Me.Group外壁重量3.Text = "外壁重量3"
-        Me.Text外壁仕上重量35.Location = New System.Drawing.Point(6, 18)
+        Me.Text外壁仕上重量35.Location = New System.Drawing.Point(6, 47)
         Me.Text外壁仕上重量35.Size = New System.Drawing.Size(70, 19)
         Me.Text外壁仕上重量35.Name = "Text外壁仕上重量35"
-        Me.Label643.Location = New System.Drawing.Point(82, 18)
+        Me.Label643.Location = New System.Drawing.Point(82, 47)
         Me.Label643.AutoSize = True
         Me.Label643.Size = New System.Drawing.Size(8, 12)
         Me.Label643.Name = "Label643"
-        Me.Label526.Location = New System.Drawing.Point(96, 18)
+        Me.Label526.Location = New System.Drawing.Point(96, 47)
         Me.Label526.AutoSize = True
         Me.Label526.Size = New System.Drawing.Size(8, 12)
         Me.Label526.Name = "Label526"
-        Me.Text外壁開口面積3.Location = New System.Drawing.Point(110, 18)
+        Me.Text外壁開口面積3.Location = New System.Drawing.Point(110, 47)
         Me.Text外壁開口面積3.Size = New System.Drawing.Size(70, 19)
         Me.Text外壁開口面積3.Name = "Text外壁開口面積3"
-        Me.Check外壁開口面積率3.Location = New System.Drawing.Point(186, 18)
+        Me.Check外壁開口面積率3.Location = New System.Drawing.Point(186, 47)
         Me.Check外壁開口面積率3.AutoSize = True
         Me.Check外壁開口面積率3.Size = New System.Drawing.Size(111, 16)
         Me.Check外壁開口面積率3.Name = "Check外壁開口面積率3"
         Me.Check外壁開口面積率3.Text = "外壁開口面積率3"
-        Me.Text外壁仕上重量34.Location = New System.Drawing.Point(303, 18)
+        Me.Text外壁仕上重量34.Location = New System.Drawing.Point(303, 47)
         Me.Text外壁仕上重量34.Size = New System.Drawing.Size(70, 19)
         Me.Text外壁仕上重量34.Name = "Text外壁仕上重量34"
-        Me.Label527.Location = New System.Drawing.Point(379, 18)
+        Me.Label527.Location = New System.Drawing.Point(379, 47)
         Me.Label527.AutoSize = True
         Me.Label527.Size = New System.Drawing.Size(8, 12)
         Me.Label527.Name = "Label527"
-        Me.Button外壁長計算3.Location = New System.Drawing.Point(6, 43)
+        Me.Button外壁長計算3.Location = New System.Drawing.Point(6, 72)
         Me.Button外壁長計算3.Size = New System.Drawing.Size(79, 23)
         Me.Button外壁長計算3.Name = "Button外壁長計算3"
         Me.Button外壁長計算3.Text = "外壁長計算3"
-        Me.Text外壁採用重量3.Location = New System.Drawing.Point(91, 43)
+        Me.Text外壁採用重量3.Location = New System.Drawing.Point(91, 72)
         Me.Text外壁採用重量3.Size = New System.Drawing.Size(70, 19)
         Me.Text外壁採用重量3.Name = "Text外壁採用重量3"
-        Me.Label528.Location = New System.Drawing.Point(167, 43)
+        Me.Label528.Location = New System.Drawing.Point(167, 72)
         Me.Label528.AutoSize = True
         Me.Label528.Size = New System.Drawing.Size(8, 12)
         Me.Label528.Name = "Label528"
-        Me.Label529.Location = New System.Drawing.Point(181, 43)
+        Me.Label529.Location = New System.Drawing.Point(181, 72)
         Me.Label529.AutoSize = True
         Me.Label529.Size = New System.Drawing.Size(8, 12)
         Me.Label529.Name = "Label529"
-        Me.Label530.Location = New System.Drawing.Point(195, 43)
+        Me.Label530.Location = New System.Drawing.Point(195, 72)
         Me.Label530.AutoSize = True
         Me.Label530.Size = New System.Drawing.Size(8, 12)
         Me.Label530.Name = "Label530"
-        Me.Label531.Location = New System.Drawing.Point(209, 43)
+        Me.Label531.Location = New System.Drawing.Point(209, 72)
         Me.Label531.AutoSize = True
         Me.Label531.Size = New System.Drawing.Size(8, 12)
         Me.Label531.Name = "Label531"
-        Me.Label532.Location = New System.Drawing.Point(223, 43)
+        Me.Label532.Location = New System.Drawing.Point(223, 72)
         Me.Label532.AutoSize = True
         Me.Label532.Size = New System.Drawing.Size(8, 12)
         Me.Label532.Name = "Label532"
-        Me.Text外壁仕上重量33.Location = New System.Drawing.Point(237, 43)
+        Me.Text外壁仕上重量33.Location = New System.Drawing.Point(237, 72)
         Me.Text外壁仕上重量33.Size = New System.Drawing.Size(70, 19)
         Me.Text外壁仕上重量33.Name = "Text外壁仕上重量33"
-        Me.Text外壁仕上重量32.Location = New System.Drawing.Point(313, 43)
+        Me.Text外壁仕上重量32.Location = New System.Drawing.Point(313, 72)
         Me.Text外壁仕上重量32.Size = New System.Drawing.Size(70, 19)
         Me.Text外壁仕上重量32.Name = "Text外壁仕上重量32"
-        Me.Label533.Location = New System.Drawing.Point(389, 43)
+        Me.Label533.Location = New System.Drawing.Point(389, 72)
         Me.Label533.AutoSize = True
         Me.Label533.Size = New System.Drawing.Size(8, 12)
         Me.Label533.Name = "Label533"
-        Me.Text外壁仕上重量31.Location = New System.Drawing.Point(6, 72)
+        Me.Text外壁仕上重量31.Location = New System.Drawing.Point(6, 101)
         Me.Text外壁仕上重量31.Size = New System.Drawing.Size(70, 19)
         Me.Text外壁仕上重量31.Name = "Text外壁仕上重量31"
-        Me.Text外壁開口率3.Location = New System.Drawing.Point(82, 72)
+        Me.Text外壁開口率3.Location = New System.Drawing.Point(82, 101)
         Me.Text外壁開口率3.Size = New System.Drawing.Size(70, 19)
         Me.Text外壁開口率3.Name = "Text外壁開口率3"
-        Me.Text外壁長3.Location = New System.Drawing.Point(158, 72)
+        Me.Text外壁長3.Location = New System.Drawing.Point(158, 101)
         Me.Text外壁長3.Size = New System.Drawing.Size(70, 19)
         Me.Text外壁長3.Name = "Text外壁長3"
-        Me.Button外壁重量計算3.Location = New System.Drawing.Point(234, 72)
+        Me.Button外壁重量計算3.Location = New System.Drawing.Point(234, 101)
         Me.Button外壁重量計算3.Size = New System.Drawing.Size(91, 23)
         Me.Button外壁重量計算3.Name = "Button外壁重量計算3"
         Me.Button外壁重量計算3.Text = "外壁重量計算3"
-        Me.Button外壁面積計算3.Location = New System.Drawing.Point(6, 101)
+        Me.Button外壁面積計算3.Location = New System.Drawing.Point(6, 130)
         Me.Button外壁面積計算3.Size = New System.Drawing.Size(91, 23)
         Me.Button外壁面積計算3.Name = "Button外壁面積計算3"
         Me.Button外壁面積計算3.Text = "外壁面積計算3"
-        Me.Text外壁重量3.Location = New System.Drawing.Point(103, 101)
+        Me.Text外壁重量3.Location = New System.Drawing.Point(103, 130)
         Me.Text外壁重量3.Size = New System.Drawing.Size(70, 19)
         Me.Text外壁重量3.Name = "Text外壁重量3"
-        Me.Text外壁面積3.Location = New System.Drawing.Point(179, 101)
+        Me.Text外壁面積3.Location = New System.Drawing.Point(179, 130)
         Me.Text外壁面積3.Size = New System.Drawing.Size(70, 19)
         Me.Text外壁面積3.Name = "Text外壁面積3"
         Me.GroupBox81.Controls.AddRange(New System.Windows.Forms.Control() {Me.Radio外壁仕上30, Me.Radio外壁仕上33, Me.Radio外壁仕上32, Me.Radio外壁仕上31, Me.Label534, Me.Label535, Me.Button外壁名称2})
-        Me.GroupBox81.Location = New System.Drawing.Point(6, 2055)
+        Me.GroupBox81.Location = New System.Drawing.Point(6, 2084)
         Me.GroupBox81.Size = New System.Drawing.Size(467, 42)
         Me.GroupBox81.Name = "GroupBox81"
         Me.Radio外壁仕上30.Location = New System.Drawing.Point(6, 18)
@@ -11984,7 +11984,7 @@ Partial Class maincad
         Me.Label535.Size = New System.Drawing.Size(8, 12)
         Me.Label535.Name = "Label535"
         Me.Groupバルコニー重量2.Controls.AddRange(New System.Windows.Forms.Control() {Me.Textバル積雪荷重2, Me.Buttonバル積雪計算2, Me.Textバル断熱荷重2, Me.Label536, Me.Textバル地震時重量2, Me.Textバル地震時積載2, Me.Label537, Me.Textバル採用重量2, Me.Label538, Me.Label539, Me.Textバル積載2, Me.Textバル荷重2, Me.Buttonバル床重量計算2, Me.Buttonバル床面積計算2, Me.Textバル重量2, Me.Textバル面積2, Me.Label540, Me.Label541})
-        Me.Groupバルコニー重量2.Location = New System.Drawing.Point(6, 2103)
+        Me.Groupバルコニー重量2.Location = New System.Drawing.Point(6, 2132)
         Me.Groupバルコニー重量2.Size = New System.Drawing.Size(410, 103)
         Me.Groupバルコニー重量2.Name = "Groupバルコニー重量2"
         Me.Groupバルコニー重量2.Text = "バルコニー重量2"
@@ -12053,7 +12053,7 @@ Partial Class maincad
         Me.Label541.Size = New System.Drawing.Size(8, 12)
         Me.Label541.Name = "Label541"
         Me.Group床重量2.Controls.AddRange(New System.Windows.Forms.Control() {Me.Label824, Me.Text床地震時重量2, Me.Text床地震時積載荷重2})
-        Me.Group床重量2.Location = New System.Drawing.Point(422, 2103)
+        Me.Group床重量2.Location = New System.Drawing.Point(422, 2132)
         Me.Group床重量2.Size = New System.Drawing.Size(178, 45)
         Me.Group床重量2.Name = "Group床重量2"
         Me.Group床重量2.Text = "床重量2"
@@ -12068,7 +12068,7 @@ Partial Class maincad
         Me.Text床地震時積載荷重2.Size = New System.Drawing.Size(70, 19)
         Me.Text床地震時積載荷重2.Name = "Text床地震時積載荷重2"
         Me.GroupBox82.Controls.AddRange(New System.Windows.Forms.Control() {Me.Radio床仕上20, Me.Radio床仕上22, Me.Radio床仕上21, Me.Label542, Me.Label543, Me.Label544, Me.Label545, Me.Text床仕上重量23, Me.Text床仕上重量22, Me.Text床仕上重量21, Me.Text床採用重量2, Me.Label546, Me.Text床積載荷重2, Me.Button床重量計算2, Me.Button床面積計算2, Me.Text床重量2, Me.Text床面積2, Me.Label547, Me.Label548, Me.Label549, Me.Button床名称2, Me.Buttonバル床名称2})
-        Me.GroupBox82.Location = New System.Drawing.Point(6, 2212)
+        Me.GroupBox82.Location = New System.Drawing.Point(6, 2241)
         Me.GroupBox82.Size = New System.Drawing.Size(455, 99)
         Me.GroupBox82.Name = "GroupBox82"
         Me.Radio床仕上20.Location = New System.Drawing.Point(6, 18)
@@ -12148,7 +12148,7 @@ Partial Class maincad
         Me.Label549.Size = New System.Drawing.Size(8, 12)
         Me.Label549.Name = "Label549"
         Me.Group内壁重量2.Controls.AddRange(New System.Windows.Forms.Control() {Me.Label550, Me.Button内壁長計算2, Me.Text内壁採用重量2, Me.Label551, Me.Label552, Me.Label553, Me.Label554, Me.Label555, Me.Text内壁仕上重量23, Me.Text内壁仕上重量22, Me.Label556, Me.Text内壁仕上重量21, Me.Text内壁開口率2, Me.Text内壁長2, Me.Button内壁重量計算2, Me.Button内壁面積計算2, Me.Text内壁重量2, Me.Text内壁面積2})
-        Me.Group内壁重量2.Location = New System.Drawing.Point(6, 2317)
+        Me.Group内壁重量2.Location = New System.Drawing.Point(6, 2346)
         Me.Group内壁重量2.Size = New System.Drawing.Size(409, 107)
         Me.Group内壁重量2.Name = "Group内壁重量2"
         Me.Group内壁重量2.Text = "内壁重量2"
@@ -12217,7 +12217,7 @@ Partial Class maincad
         Me.Text内壁面積2.Size = New System.Drawing.Size(70, 19)
         Me.Text内壁面積2.Name = "Text内壁面積2"
         Me.GroupBox83.Controls.AddRange(New System.Windows.Forms.Control() {Me.Radio内壁仕上20, Me.Radio内壁仕上22, Me.Radio内壁仕上21, Me.Label557, Me.Label558, Me.Button内壁名称1})
-        Me.GroupBox83.Location = New System.Drawing.Point(6, 2430)
+        Me.GroupBox83.Location = New System.Drawing.Point(6, 2459)
         Me.GroupBox83.Size = New System.Drawing.Size(379, 42)
         Me.GroupBox83.Name = "GroupBox83"
         Me.Radio内壁仕上20.Location = New System.Drawing.Point(6, 18)
@@ -12244,7 +12244,7 @@ Partial Class maincad
         Me.Label558.Size = New System.Drawing.Size(8, 12)
         Me.Label558.Name = "Label558"
         Me.Group外壁重量2.Controls.AddRange(New System.Windows.Forms.Control() {Me.Button外壁補助説明2, Me.Label935, Me.Label936, Me.Text軒上壁面積22, Me.Text軒上壁面積21, Me.Label937, Me.Text外壁仕上重量25, Me.Label639, Me.Label559, Me.Text外壁開口面積2, Me.Check外壁開口面積率2, Me.Label560, Me.Text外壁仕上重量24, Me.Button外壁長計算2, Me.Text外壁採用重量2, Me.Label561, Me.Label562, Me.Label563, Me.Label564, Me.Label565, Me.Text外壁仕上重量23, Me.Text外壁仕上重量22, Me.Label566, Me.Text外壁仕上重量21, Me.Text外壁開口率2, Me.Text外壁長2, Me.Button外壁重量計算2, Me.Button外壁面積計算2, Me.Text外壁重量2, Me.Text外壁面積2, Me.Check開口部加算2})
-        Me.Group外壁重量2.Location = New System.Drawing.Point(6, 2478)
+        Me.Group外壁重量2.Location = New System.Drawing.Point(6, 2507)
         Me.Group外壁重量2.Size = New System.Drawing.Size(407, 157)
         Me.Group外壁重量2.Name = "Group外壁重量2"
         Me.Group外壁重量2.Text = "外壁重量2"
@@ -12357,7 +12357,7 @@ Partial Class maincad
         Me.Text外壁面積2.Size = New System.Drawing.Size(70, 19)
         Me.Text外壁面積2.Name = "Text外壁面積2"
         Me.GroupBox84.Controls.AddRange(New System.Windows.Forms.Control() {Me.Radio外壁仕上20, Me.Radio外壁仕上23, Me.Radio外壁仕上22, Me.Radio外壁仕上21, Me.Label567, Me.Label568, Me.Button外壁名称1})
-        Me.GroupBox84.Location = New System.Drawing.Point(6, 2641)
+        Me.GroupBox84.Location = New System.Drawing.Point(6, 2670)
         Me.GroupBox84.Size = New System.Drawing.Size(467, 42)
         Me.GroupBox84.Name = "GroupBox84"
         Me.Radio外壁仕上20.Location = New System.Drawing.Point(6, 18)
@@ -12389,7 +12389,7 @@ Partial Class maincad
         Me.Label568.Size = New System.Drawing.Size(8, 12)
         Me.Label568.Name = "Label568"
         Me.Groupバルコニー重量1.Controls.AddRange(New System.Windows.Forms.Control() {Me.Label823, Me.Textバル積雪荷重1, Me.Buttonバル積雪計算1, Me.Textバル断熱荷重1, Me.Label569, Me.Textバル地震時重量1, Me.Textバル地震時積載1, Me.Button地耐力登録7, Me.Label570, Me.Textバル採用重量1, Me.Label571, Me.Label572, Me.Textバル積載1, Me.Textバル荷重1, Me.Buttonバル床重量計算1, Me.Buttonバル床面積計算1, Me.Textバル重量1, Me.Textバル面積1, Me.Label573, Me.Label574})
-        Me.Groupバルコニー重量1.Location = New System.Drawing.Point(6, 2689)
+        Me.Groupバルコニー重量1.Location = New System.Drawing.Point(6, 2718)
         Me.Groupバルコニー重量1.Size = New System.Drawing.Size(382, 132)
         Me.Groupバルコニー重量1.Name = "Groupバルコニー重量1"
         Me.Groupバルコニー重量1.Text = "バルコニー重量1"
@@ -12466,7 +12466,7 @@ Partial Class maincad
         Me.Label574.Size = New System.Drawing.Size(8, 12)
         Me.Label574.Name = "Label574"
         Me.Group床重量1.Controls.AddRange(New System.Windows.Forms.Control() {Me.Label822})
-        Me.Group床重量1.Location = New System.Drawing.Point(394, 2689)
+        Me.Group床重量1.Location = New System.Drawing.Point(394, 2718)
         Me.Group床重量1.Size = New System.Drawing.Size(120, 40)
         Me.Group床重量1.Name = "Group床重量1"
         Me.Group床重量1.Text = "床重量1"
@@ -12475,7 +12475,7 @@ Partial Class maincad
         Me.Label822.Size = New System.Drawing.Size(8, 12)
         Me.Label822.Name = "Label822"
         Me.GroupBox120.Controls.AddRange(New System.Windows.Forms.Control() {Me.Label598, Me.Text小屋裏面積11, Me.Label710, Me.Text小屋裏荷重11, Me.Label709, Me.Text床地震時重量1, Me.Text床地震時積載荷重1})
-        Me.GroupBox120.Location = New System.Drawing.Point(6, 2827)
+        Me.GroupBox120.Location = New System.Drawing.Point(6, 2856)
         Me.GroupBox120.Size = New System.Drawing.Size(358, 45)
         Me.GroupBox120.Name = "GroupBox120"
         Me.Label598.Location = New System.Drawing.Point(6, 18)
@@ -12503,7 +12503,7 @@ Partial Class maincad
         Me.Text床地震時積載荷重1.Size = New System.Drawing.Size(70, 19)
         Me.Text床地震時積載荷重1.Name = "Text床地震時積載荷重1"
         Me.GroupBox85.Controls.AddRange(New System.Windows.Forms.Control() {Me.Button地耐力登録6, Me.Radio床仕上10, Me.Radio床仕上12, Me.Radio床仕上11, Me.Label575, Me.Label576, Me.Label577, Me.Label578, Me.Text床仕上重量13, Me.Text床仕上重量12, Me.Text床仕上重量11, Me.Text床採用重量1, Me.Label579, Me.Text床積載荷重1, Me.Button床重量計算1, Me.Button床面積計算1, Me.Text床重量1, Me.Text床面積1, Me.Label580, Me.Label581, Me.Label582, Me.Button床名称1, Me.Buttonバル床名称1})
-        Me.GroupBox85.Location = New System.Drawing.Point(6, 2878)
+        Me.GroupBox85.Location = New System.Drawing.Point(6, 2907)
         Me.GroupBox85.Size = New System.Drawing.Size(485, 103)
         Me.GroupBox85.Name = "GroupBox85"
         Me.Button地耐力登録6.Location = New System.Drawing.Point(6, 18)
@@ -12587,7 +12587,7 @@ Partial Class maincad
         Me.Label582.Size = New System.Drawing.Size(8, 12)
         Me.Label582.Name = "Label582"
         Me.Group内壁重量1.Controls.AddRange(New System.Windows.Forms.Control() {Me.Button内壁開口面積率登録, Me.Label583, Me.Button内壁長計算1, Me.Text内壁採用重量1, Me.Label584, Me.Label585, Me.Label586, Me.Label587, Me.Label588, Me.Text内壁仕上重量13, Me.Text内壁仕上重量12, Me.Label589, Me.Text内壁仕上重量11, Me.Text内壁開口率1, Me.Text内壁長1, Me.Button内壁重量計算1, Me.Button内壁面積計算1, Me.Text内壁重量1, Me.Text内壁面積1})
-        Me.Group内壁重量1.Location = New System.Drawing.Point(6, 2987)
+        Me.Group内壁重量1.Location = New System.Drawing.Point(6, 3016)
         Me.Group内壁重量1.Size = New System.Drawing.Size(406, 103)
         Me.Group内壁重量1.Name = "Group内壁重量1"
         Me.Group内壁重量1.Text = "内壁重量1"
@@ -12661,7 +12661,7 @@ Partial Class maincad
         Me.Text内壁面積1.Size = New System.Drawing.Size(70, 19)
         Me.Text内壁面積1.Name = "Text内壁面積1"
         Me.GroupBox86.Controls.AddRange(New System.Windows.Forms.Control() {Me.Button地耐力登録5, Me.Radio内壁仕上10, Me.Radio内壁仕上12, Me.Radio内壁仕上11, Me.Label590, Me.Label591})
-        Me.GroupBox86.Location = New System.Drawing.Point(6, 3096)
+        Me.GroupBox86.Location = New System.Drawing.Point(6, 3125)
         Me.GroupBox86.Size = New System.Drawing.Size(389, 49)
         Me.GroupBox86.Name = "GroupBox86"
         Me.Button地耐力登録5.Location = New System.Drawing.Point(6, 18)
@@ -12692,7 +12692,7 @@ Partial Class maincad
         Me.Label591.Size = New System.Drawing.Size(8, 12)
         Me.Label591.Name = "Label591"
         Me.Group外壁重量1.Controls.AddRange(New System.Windows.Forms.Control() {Me.Button外壁補助説明1, Me.Label934, Me.Label933, Me.Text軒上壁面積12, Me.Text軒上壁面積11, Me.Label932, Me.Button外壁開口面積率登録, Me.Text外壁仕上重量15, Me.Label638, Me.Label592, Me.Text外壁開口面積1, Me.Check外壁開口面積率1, Me.Text外壁仕上重量14, Me.Label593, Me.Button外壁長計算1, Me.Text外壁採用重量1, Me.Label594, Me.Label595, Me.Label596, Me.Label597, Me.Label599, Me.Text外壁仕上重量13, Me.Text外壁仕上重量12, Me.Label600, Me.Text外壁仕上重量11, Me.Text外壁開口率1, Me.Text外壁長1, Me.Button外壁重量計算1, Me.Button外壁面積計算1, Me.Text外壁重量1, Me.Text外壁面積1, Me.Check開口部加算1})
-        Me.Group外壁重量1.Location = New System.Drawing.Point(6, 3151)
+        Me.Group外壁重量1.Location = New System.Drawing.Point(6, 3180)
         Me.Group外壁重量1.Size = New System.Drawing.Size(408, 186)
         Me.Group外壁重量1.Name = "Group外壁重量1"
         Me.Group外壁重量1.Text = "外壁重量1"
@@ -12810,7 +12810,7 @@ Partial Class maincad
         Me.Text外壁面積1.Size = New System.Drawing.Size(70, 19)
         Me.Text外壁面積1.Name = "Text外壁面積1"
         Me.GroupBox87.Controls.AddRange(New System.Windows.Forms.Control() {Me.Button地耐力登録4, Me.Radio外壁仕上10, Me.Radio外壁仕上13, Me.Radio外壁仕上12, Me.Radio外壁仕上11, Me.Label601, Me.Label602})
-        Me.GroupBox87.Location = New System.Drawing.Point(6, 3343)
+        Me.GroupBox87.Location = New System.Drawing.Point(6, 3372)
         Me.GroupBox87.Size = New System.Drawing.Size(361, 71)
         Me.GroupBox87.Name = "GroupBox87"
         Me.Button地耐力登録4.Location = New System.Drawing.Point(6, 18)
@@ -13293,7 +13293,7 @@ Partial Class maincad
         Me.Label235.Name = "Label235"
         Me.横架材上端高ToolStripMenuItem.Name = "横架材上端高ToolStripMenuItem"
         Me.横架材上端高ToolStripMenuItem.Text = "横架材上端高"
-        Me.Check開口部加算3.Location = New System.Drawing.Point(255, 101)
+        Me.Check開口部加算3.Location = New System.Drawing.Point(255, 130)
         Me.Check開口部加算3.AutoSize = True
         Me.Check開口部加算3.Size = New System.Drawing.Size(87, 16)
         Me.Check開口部加算3.Name = "Check開口部加算3"
@@ -14839,7 +14839,7 @@ Partial Class maincad
         Me.Label658.AutoSize = True
         Me.Label658.Size = New System.Drawing.Size(8, 12)
         Me.Label658.Name = "Label658"
-        Me.Group層せん断力1.Controls.AddRange(New System.Windows.Forms.Control() {Me.Label外壁重量R層軒説, Me.Label外壁重量R層軒上, Me.Text建物地震地域係数, Me.Label660, Me.Label661, Me.Label662, Me.Text建物軒高, Me.Text建物最高高, Me.Label663, Me.Labelせん断力C0, Me.Label固有周期, Me.Text建物高h, Me.Label667, Me.Label669, Me.Label一般木造住宅, Me.Label673, Me.Label674, Me.Label677, Me.LabelＱR層, Me.Label678, Me.Label小計重量R層, Me.Label679, Me.LabelＣR層, Me.Label680, Me.LabelＡR層, Me.Label681, Me.LabelαR層, Me.Label683, Me.LabelΣＷR層, Me.Label684, Me.Label内壁重量R層, Me.Label685, Me.Label686, Me.Label687, Me.Label外壁重量R層, Me.Label小屋裏重量R層, Me.Label太陽Ｐ重量R層, Me.Label屋根重量R層, Me.Label688, Me.Label698, Me.Text屋根床面積3, Me.Text屋根単位重量31, Me.Label697, Me.Label696, Me.Label695, Me.Text屋根仕上30, Me.Button外壁補助説明3, Me.Label689, Me.Label690, Me.Text軒上壁面積32, Me.Text軒上壁面積31, Me.Label691})
+        Me.Group層せん断力1.Controls.AddRange(New System.Windows.Forms.Control() {Me.Label外壁重量R層軒説, Me.Label外壁重量R層軒上, Me.Text建物地震地域係数, Me.Label660, Me.Label661, Me.Label662, Me.Text建物軒高, Me.Text建物最高高, Me.Label663, Me.Labelせん断力C0, Me.Label固有周期, Me.Text建物高h, Me.Label667, Me.Label669, Me.Label一般木造住宅, Me.Label673, Me.Label674, Me.Label677, Me.LabelＱR層, Me.Label678, Me.Label小計重量R層, Me.Label679, Me.LabelＣR層, Me.Label680, Me.LabelＡR層, Me.Label681, Me.LabelαR層, Me.Label683, Me.LabelΣＷR層, Me.Label684, Me.Label内壁重量R層, Me.Label685, Me.Label686, Me.Label687, Me.Label外壁重量R層, Me.Label小屋裏重量R層, Me.Label太陽Ｐ重量R層, Me.Label屋根重量R層, Me.Label688, Me.Label698, Me.Text屋根床面積3, Me.Text屋根単位重量31, Me.Label697, Me.Label696, Me.Label695, Me.Text屋根仕上30})
         Me.Group層せん断力1.Location = New System.Drawing.Point(6, 126)
         Me.Group層せん断力1.Size = New System.Drawing.Size(406, 160)
         Me.Group層せん断力1.Name = "Group層せん断力1"
@@ -15057,25 +15057,25 @@ Partial Class maincad
         Me.LineShape245.X2 = 210
         Me.LineShape245.Y2 = 90
         Me.LineShape245.Name = "LineShape245"
-        Me.Button外壁補助説明3.Location = New System.Drawing.Point(6, 129)
+        Me.Button外壁補助説明3.Location = New System.Drawing.Point(6, 18)
         Me.Button外壁補助説明3.Size = New System.Drawing.Size(91, 23)
         Me.Button外壁補助説明3.Name = "Button外壁補助説明3"
         Me.Button外壁補助説明3.Text = "外壁補助説明3"
-        Me.Label689.Location = New System.Drawing.Point(103, 129)
+        Me.Label689.Location = New System.Drawing.Point(103, 18)
         Me.Label689.AutoSize = True
         Me.Label689.Size = New System.Drawing.Size(8, 12)
         Me.Label689.Name = "Label689"
-        Me.Label690.Location = New System.Drawing.Point(117, 129)
+        Me.Label690.Location = New System.Drawing.Point(117, 18)
         Me.Label690.AutoSize = True
         Me.Label690.Size = New System.Drawing.Size(8, 12)
         Me.Label690.Name = "Label690"
-        Me.Text軒上壁面積32.Location = New System.Drawing.Point(131, 129)
+        Me.Text軒上壁面積32.Location = New System.Drawing.Point(131, 18)
         Me.Text軒上壁面積32.Size = New System.Drawing.Size(70, 19)
         Me.Text軒上壁面積32.Name = "Text軒上壁面積32"
-        Me.Text軒上壁面積31.Location = New System.Drawing.Point(207, 129)
+        Me.Text軒上壁面積31.Location = New System.Drawing.Point(207, 18)
         Me.Text軒上壁面積31.Size = New System.Drawing.Size(70, 19)
         Me.Text軒上壁面積31.Name = "Text軒上壁面積31"
-        Me.Label691.Location = New System.Drawing.Point(283, 129)
+        Me.Label691.Location = New System.Drawing.Point(283, 18)
         Me.Label691.AutoSize = True
         Me.Label691.Size = New System.Drawing.Size(8, 12)
         Me.Label691.Name = "Label691"
