@@ -203,4 +203,45 @@ Public Class ConditionsTests
         End Try
     End Sub
 
+    ' Job 11 under 精密診断: 基準施行床荷重 opens the precise load panel with the 1F load boxes open
+    ' to typing (the designer disabled them; only the 必耐 radios' handler enabled them).
+    <Fact>
+    Public Sub PreciseLoadPanelTakesFirstFloorLoads()
+        Dim main = MainWindow()
+        Dim reduction = SharedState.耐力低減計算
+        main.Radio精密診断.Checked = True
+        Try
+            Dim page As Control = main.Button基準施行床荷重
+            Do Until TypeOf page Is TabPage : page = page.Parent : Loop
+            main.TabControl1.SelectedTab = page
+            main.Button基準施行床荷重.PerformClick()
+            Assert.True(main.Panel精密荷重設定.Visible)
+            Assert.All(New Control() {main.CargoSetting1Floor1Box, main.CargoSetting1Floor2Box, main.PreciseLoadFloor1Input3, main.PreciseLoadFloor1Input4, main.PreciseLoadFloor1Input5, main.PreciseLoadFloor1Input6, main.PreciseLoadFloor1Input7},
+                       Sub(c) Assert.True(c.Enabled, c.Name))
+        Finally
+            main.Button精密荷キャンセル.PerformClick()
+            main.Radio一般診断.Checked = True
+            SharedState.耐力低減計算 = reduction
+            Application.DoEvents()
+        End Try
+    End Sub
+
+    ' Job 11: 外壁重量計算3 takes the 3F eaves-wall area typed in its own group, Group外壁重量3, and
+    ' gives that wall's weight (finish weights 10 + 20 over 2.5 m2 = 75.00) beside it.
+    <Fact>
+    Public Sub ExteriorWeight3TakesTheEavesWallAreaInItsGroup()
+        Dim main = MainWindow()
+        Assert.True(main.Group外壁重量3.Contains(main.Text軒上壁面積31) And main.Group外壁重量3.Contains(main.Text軒上壁面積32))
+        Dim boxes = {main.Text外壁仕上重量31, main.Text外壁仕上重量32, main.Text外壁仕上重量33, main.Text外壁仕上重量34, main.Text軒上壁面積31, main.Text軒上壁面積32}
+        Dim kept = boxes.Select(Function(b) b.Text).ToList()
+        Dim typed = {"10", "20", "", "", "2.5"}
+        For i = 0 To 4 : boxes(i).Text = typed(i) : Next
+        Try
+            Raise(main, "UpdateExteriorWeight3", main.Button外壁重量計算3)
+            Assert.Equal(75.0, Val(main.Text軒上壁面積32.Text))
+        Finally
+            For i = 0 To 5 : boxes(i).Text = kept(i) : Next
+        End Try
+    End Sub
+
 End Class
