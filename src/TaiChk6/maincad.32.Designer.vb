@@ -6381,7 +6381,7 @@ Partial Class maincad
         Me.GroupBox24.Name = "GroupBox24"
         Me.GroupBox25.Controls.AddRange(New System.Windows.Forms.Control() {Me.Button基礎仕様変換, Me.Label基礎仕様, Me.Label199, Me.Label198, Me.Label197, Me.Label196, Me.Radio基礎その他, Me.FoundationCobbleRadio2, Me.FoundationCobbleRadio1, Me.FoundationPlainRadio2, Me.FoundationPlainRadio1, Me.FoundationRebarRadio2, Me.FoundationRebarRadio1, Me.Label183, Me.Label184, Me.Label186, Me.Label187, Me.Label188, Me.Label189, Me.Label190, Me.Label191, Me.Label192, Me.Label193, Me.Label194, Me.Label195, Me.Text基礎注意事項, Me.FoundationUnreinforcedRadio3, Me.ShapeContainer10})
         Me.GroupBox25.Location = New System.Drawing.Point(6, 123)
-        Me.GroupBox25.Size = New System.Drawing.Size(407, 162)
+        Me.GroupBox25.Size = New System.Drawing.Size(450, 162)
         Me.GroupBox25.Name = "GroupBox25"
         Me.Button基礎仕様変換.Location = New System.Drawing.Point(6, 18)
         Me.Button基礎仕様変換.Size = New System.Drawing.Size(84, 23)
