@@ -1,10 +1,10 @@
 Namespace StructuralCalc
 Partial Module SharedState
     ''' <summary>
-    ''' Computes WKaikoTeigen and KaikoKijunTairyoku. Unless TasetuTiku is 2, it also computes
-    ''' WSetugoTeigen and WW部分階数検討. It takes no arguments and returns nothing: inputs and results
-    ''' are module-level fields, so the wall's fields must be loaded before the call and the results
-    ''' read afterwards.
+    ''' Computes WKaikoTeigen, KaikoKijunTairyoku, WSetugoTeigen and WW部分階数検討 (through
+    ''' KabeTairyokuTeigen2 when TasetuTiku is 2). It takes no arguments and returns nothing:
+    ''' inputs and results are module-level fields, so the wall's fields must be loaded before the
+    ''' call and the results read afterwards.
     ''' </summary>
     Public Sub KabeTairyokuTeigen()
         ' Only the foundation class 2 formulas use these, as the two halves of an average.
@@ -41,9 +41,11 @@ Partial Module SharedState
         End If
         ' This check must stay after the two steps above. The TasetuTiku 2 path skips everything
         ' below, so WKaikoTeigen and KaikoKijunTairyoku have to be set before KabeTairyokuTeigen2
-        ' runs. This procedure assigns neither WSetugoTeigen nor WW部分階数検討 on that path.
+        ' runs: it keys its tables on KaikoKijunTairyoku as Fw, and its Kj is the joint factor.
         If TasetuTiku = 2 Then
+            LintelStrengthFw = KaikoKijunTairyoku
             KabeTairyokuTeigen2()
+            WSetugoTeigen = RekkaSetugoTeigenKj
             Exit Sub
         End If
         ' 耐力低減計算 1 selects the stepped tables that follow. Any other value goes to the formula

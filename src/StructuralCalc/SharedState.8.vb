@@ -413,7 +413,7 @@ Line27:
             RekkaHasiraSetugoT0 = Fix((0.3 * Val(LintelStrengthFw) + 5 - ((14 * SekisetuHukasa) / Val(LintelStrengthFw))) * 100 + 0.5) / 100
             If Val(RekkaHasiraSetugoT0) < 0 Then RekkaHasiraSetugoT0 = 0
             If RekkaHasiraSetugoT0 = 0 Then
-                RekkaSetugoTeigenKj = Fix(0.01 * ((Val(WHasiraSetugoTa) * RekkaSetugokDj) ^ 2 + 1) * 100) / 100
+                RekkaSetugoTeigenKj = Fix((0.01 * (Val(WHasiraSetugoTa) * RekkaSetugokDj) ^ 2 + 1) * 100) / 100
             Else
                 RekkaSetugoTeigenKj = Fix((0.01 * ((Val(WHasiraSetugoTa) * RekkaSetugokDj) ^ 2 - Val(RekkaHasiraSetugoT0) ^ 2) + 1) * 100) / 100
             End If

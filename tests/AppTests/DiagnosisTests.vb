@@ -276,4 +276,39 @@ Public Class DiagnosisTests
         Assert.Equal(CDbl(SharedState.SekisetuTuika), Val(main.Text積雪割増.Text))
     End Sub
 
+    ' The X wall amount and the X score in 計算結果 after the conditions on 概要 are read again.
+    Private Shared Function XResult(main As TaiChk6.maincad) As String
+        main.GetType().GetMethod("RefreshAll", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).Invoke(main, Nothing)
+        Raise(main, "UpdateFormForMode", main.ToolStrip計算結果)
+        Dim kk = Global.My.MyProject.Forms.keisan_kekka
+        Dim r = Rows(kk.ListView8)(2).Split("|"c)(1) & " " & main.Label評点表X.Text
+        kk.Close()
+        Application.DoEvents()
+        Return r
+    End Function
+
+    ' Issue 30, 積雪多雪: each wall's joint factor is the snow routine's, keyed on its strength.
+    ' Spec A 7.0 on storey 1 (T0 = 0.35 x 7 + 4 - 14 x depth / 7): 0.80 at 1.0 m and 0.93 at
+    ' 2.0 m, so 2 x 3.64 x 7 x factor along X; a storey-2 wall of 1.5 (T0 floored at 0) keeps 1.
+    <Fact>
+    Public Sub HeavySnowGivesWallsTheirStrengthByDepth()
+        Dim main = BuildHouse()
+        Raise(main, "UpdateFormForMode", main.ToolStrip２階)
+        Click(main, 0, 0) : Click(main, 3640, 0)
+        Raise(main, "UpdateFormForMode", main.ToolStrip１階)
+        Answer = DialogResult.OK
+        main.Radio積雪多雪.Checked = True
+        main.Text最深積雪量.Text = "2.0"
+        XResult(main)
+        Assert.Equal(1.0, CDbl(SharedState.KabeSyuturyokuData2X(1, 17)))
+        Raise(main, "LoadWallSpecPanel", main.Button壁仕様Ａ)
+        main.WallSpecCombo1.Text = "W1,6.5"
+        Raise(main, "ApplyWallSpecChanges", main.Button壁仕設新設定)
+        main.Text最深積雪量.Text = "1.0"
+        Assert.Equal("40.76 1.70", XResult(main))
+        main.Text最深積雪量.Text = "2.0"
+        Assert.Equal("47.38 1.38", XResult(main))
+        main.Radio積雪一般.Checked = True
+    End Sub
+
 End Class
