@@ -755,6 +755,7 @@ Partial Public Class maincad
                 SharedState.WKaikoHaba = SharedState.CadData(_rowIndex, 20)
                 SharedState.WKaikoBetu = SharedState.CadData(_rowIndex, 21)
                 SharedState.WKabeTiryoku = SharedState.CadData(_rowIndex, 14)
+                SharedState.WHasiraSetugoTa = SharedState.CadData(_rowIndex, 27)
 
                 If SharedState.CadData(_rowIndex, 1) = SharedState.CadData(_rowIndex, 3) Then
                     SharedState.WKabeNagasa = Math.Abs((Val(SharedState.CadData(_rowIndex, 4)) - Val(SharedState.CadData(_rowIndex, 2))) / 1000)

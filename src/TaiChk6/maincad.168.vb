@@ -662,6 +662,9 @@ Namespace TaiChk6
                     If Radio精密接合4.Checked = True Then
                         SharedState.CadData(SharedState.LineCount, 16) = 4
                     End If
+                    If SharedState.耐力低減計算 = 2 Then
+                        SharedState.CadData(SharedState.LineCount, 27) = Val(Text式低減Ta.Text)
+                    End If
 
                     SharedState.CadData(SharedState.LineCount, 50) = 1
                     SharedState.CadData(SharedState.LineCount, 53) = 1

@@ -110,6 +110,7 @@ Partial Public Class maincad
             SharedState.WKaikoHaba = 0
             SharedState.WKaikoBetu = 0
             SharedState.WKabeTiryoku = SharedState.CadData(i, 14)
+            SharedState.WHasiraSetugoTa = SharedState.CadData(i, 27)
             SharedState.WKabeNagasa = L / 1000
             If Val(SharedState.CadData(i, 23)) = 0 Then
                 SharedState.WKisoBunRui = SharedState.KisoBunRui

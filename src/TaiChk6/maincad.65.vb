@@ -465,6 +465,7 @@ Namespace TaiChk6
                         SharedState.WKaikoHaba = Val(SharedState.CadData(_rowIndex, 20))
                         SharedState.WKaikoBetu = Val(SharedState.CadData(_rowIndex, 21))
                         SharedState.WKabeTiryoku = Val(SharedState.CadData(_rowIndex, 14))
+                        SharedState.WHasiraSetugoTa = Val(SharedState.CadData(_rowIndex, 27))
                         If SharedState.CadData(_rowIndex, 1) = SharedState.CadData(_rowIndex, 3) Then
                             SharedState.WKabeNagasa = Math.Abs(Val(SharedState.CadData(_rowIndex, 4)) - Val(SharedState.CadData(_rowIndex, 2))) / 1000
                         ElseIf SharedState.CadData(_rowIndex, 2) = SharedState.CadData(_rowIndex, 4) Then

@@ -311,4 +311,34 @@ Public Class DiagnosisTests
         main.Radio積雪一般.Checked = True
     End Sub
 
+    ' Issue 30, 略算偏心2: the 接合部短期引張 typed in 属性編集 enters the wall's joint factor
+    ' (T0 = 0.35 x 1.5 + 4: Ta 0 gives 0.79, Ta 5 gives 1), and a wall drawn next carries the Ta
+    ' shown in Text式低減Ta, which the palette's joint radios fill.
+    <Fact>
+    Public Sub JointTaReachesTheWallStrength()
+        Dim main = BuildHouse()
+        Dim reduction = SharedState.耐力低減計算
+        Dim chosen = main.GroupBox57.Controls.OfType(Of RadioButton)().First(Function(r) r.Checked)
+        main.Radio必耐略算偏心2.Checked = True
+        Try
+            Assert.Equal("8.62 0.63", XResult(main))
+            main.RadioButton選択.Checked = True
+            Click(main, 1820, 0)
+            Raise(main, "AttributeEditMenuClick")
+            Dim f = Global.My.MyProject.Forms.AttributeEditForm
+            f.Text接合部短期引張.Text = "5"
+            Raise(f, "OnApplyClicked", f.Button設定)
+            Raise(f, "OnApplyClicked", f.Button終了)
+            Assert.Equal("9.77 0.72", XResult(main))
+            main.Text式低減Ta.Text = "4.5"
+            main.RadioButton壁入力.Checked = True
+            main.RadioButton壁01.Checked = True
+            Click(main, 0, 5460) : Click(main, 1820, 5460)
+            Assert.Equal(4.5, Val(SharedState.CadData(SharedState.LineCount, 27)))
+        Finally
+            chosen.Checked = True
+            SharedState.耐力低減計算 = reduction
+        End Try
+    End Sub
+
 End Class
