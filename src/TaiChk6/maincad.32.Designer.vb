@@ -5993,7 +5993,7 @@ Partial Class maincad
         Me.Label21.Size = New System.Drawing.Size(8, 12)
         Me.Label21.Name = "Label21"
         Me.Panel2.Controls.AddRange(New System.Windows.Forms.Control() {Me.DeteriorationOver10YearsRadio, Me.DeteriorationUnder10YearsRadio, Me.Check劣化切捨, Me.Check劣化補強後09, Me.Button劣化度差違, Me.Label27, Me.Label26, Me.Label25, Me.Label24, Me.Label23, Me.Label20, Me.Label19, Me.Label18, Me.Label38, Me.Label37, Me.Label36, Me.Label35, Me.Label34, Me.Label33, Me.Label32, Me.Label31, Me.Label30, Me.Label29, Me.Label28, Me.DeteriorationPointsCheck3, Me.CheckDegradationPoints1, Me.CheckDegradationPoints2, Me.CheckDegradationPoints4, Me.CheckDegradationPoints5, Me.CheckDegradationPoints6, Me.CheckDegradationPoints7, Me.CheckDegradationPoints8, Me.CheckDegradationPoints9, Me.CheckDegradationPoints10, Me.CheckDegradationPoints11, Me.CheckDegradationPoints12, Me.CheckDegradationPoints13, Me.Label劣化点数, Me.Label劣化計算, Me.Label劣化計算値, Me.DeteriorationAtLeast10Check3, Me.CheckDegradation10OrAbove1, Me.CheckDegradation10OrAbove2, Me.CheckDegradation10OrAbove4, Me.CheckDegradation10OrAbove5, Me.CheckDegradation10OrAbove6, Me.CheckDegradation10OrAbove7, Me.CheckDegradation10OrAbove8, Me.CheckDegradation10OrAbove9, Me.CheckDegradation10OrAbove10, Me.CheckDegradation10OrAbove11, Me.CheckDegradation10OrAbove12, Me.CheckDegradation10OrAbove13, Me.LabelDegradationOrAboveTotal, Me.DeteriorationUnder10Check3, Me.CheckDegradation10Under1, Me.CheckDegradation10Under2, Me.CheckDegradation10Under4, Me.CheckDegradation10Under5, Me.CheckDegradation10Under6, Me.CheckDegradation10Under7, Me.CheckDegradation10Under8, Me.CheckDegradation10Under9, Me.LabelDegradationUnderTotal, Me.DeteriorationBelow10Check13, Me.DeteriorationBelow10Check12, Me.DeteriorationBelow10Check11, Me.DeteriorationBelow10Check10})
-        Me.Panel2.Location = New System.Drawing.Point(6, 190)
+        Me.Panel2.Location = New System.Drawing.Point(6, 6)
         Me.Panel2.Size = New System.Drawing.Size(701, 190)
         Me.Panel2.Name = "Panel2"
         Me.DeteriorationOver10YearsRadio.Location = New System.Drawing.Point(6, 6)
@@ -6223,7 +6223,7 @@ Partial Class maincad
         Me.LineShape109.Y2 = 42
         Me.LineShape109.Name = "LineShape109"
         Me.Panel3.Controls.AddRange(New System.Windows.Forms.Control() {Me.GroupBox21, Me.GroupBox24, Me.GroupBox25, Me.GroupBox23, Me.groupBox34})
-        Me.Panel3.Location = New System.Drawing.Point(6, 6)
+        Me.Panel3.Location = New System.Drawing.Point(6, 190)
         Me.Panel3.Size = New System.Drawing.Size(460, 479)
         Me.Panel3.Name = "Panel3"
         Me.GroupBox21.Controls.AddRange(New System.Windows.Forms.Control() {Me.Label171, Me.Label178, Me.Label177, Me.Label176, Me.Label175, Me.Label174, Me.Label173, Me.Label170, Me.Label161, Me.Label160, Me.Text地盤注意事項, Me.Label181, Me.Label158, Me.Label150, Me.Label54, Me.Label55, Me.GroundBadRadio3, Me.GroundBadRadio2, Me.GroundBadRadio1, Me.Radio地盤普通, Me.Radio地盤良い, Me.GroundQualityGoodRadio, Me.ShapeContainer7})
@@ -14078,12 +14078,12 @@ Partial Class maincad
         Me.TabControl1.Controls.Add(Me.TabPage1)
         Me.TabControl1.Controls.Add(Me.TabPage2)
         Me.TabControl1.Controls.Add(Me.TabPage3)
-        Me.TabControl1.Controls.Add(Me.TabPage4)
         Me.TabControl1.Controls.Add(Me.TabPage5)
+        Me.TabControl1.Controls.Add(Me.TabPage4)
         Me.TabControl1.Controls.Add(Me.TabPage6)
         Me.TabControl1.Controls.Add(Me.TabPage7)
-        Me.TabControl1.Controls.Add(Me.TabPage8)
         Me.TabControl1.Controls.Add(Me.TabPage9)
+        Me.TabControl1.Controls.Add(Me.TabPage8)
         Me.TabControl1.Controls.Add(Me.TabPage10)
         Me.TabControl1.Controls.Add(Me.TabPage11)
         Me.TabControl1.SelectedIndex = 0
@@ -14113,18 +14113,18 @@ Partial Class maincad
         Me.TabPage3.Size = New System.Drawing.Size(842, 574)
         Me.TabPage3.Name = "TabPage3"
         Me.TabPage3.Text = "評点"
-        Me.TabPage4.Controls.AddRange(New System.Windows.Forms.Control() {Me.Panel3})
+        Me.TabPage4.Controls.AddRange(New System.Windows.Forms.Control() {Me.Panel3, Me.Button階高呼出, Me.Group接合部仕様, Me.GroupBox53, Me.GroupBox57})
         Me.TabPage4.AutoScroll = True
         Me.TabPage4.Location = New System.Drawing.Point(4, 22)
         Me.TabPage4.Size = New System.Drawing.Size(842, 574)
         Me.TabPage4.Name = "TabPage4"
         Me.TabPage4.Text = "地盤・基礎"
-        Me.TabPage5.Controls.AddRange(New System.Windows.Forms.Control() {Me.Panel2, Me.Button階高呼出, Me.Group接合部仕様, Me.GroupBox53, Me.GroupBox57})
+        Me.TabPage5.Controls.AddRange(New System.Windows.Forms.Control() {Me.Panel2})
         Me.TabPage5.AutoScroll = True
         Me.TabPage5.Location = New System.Drawing.Point(4, 22)
         Me.TabPage5.Size = New System.Drawing.Size(842, 574)
         Me.TabPage5.Name = "TabPage5"
-        Me.TabPage5.Text = "階高・必要耐力"
+        Me.TabPage5.Text = "劣化度"
         Me.GroupBox8.Controls.AddRange(New System.Windows.Forms.Control() {Me.Radio１種地盤, Me.Radio２種地盤, Me.Radio３種地盤, Me.Check軟弱地盤, Me.Text軟弱地盤割増})
         Me.GroupBox8.Location = New System.Drawing.Point(6, 102)
         Me.GroupBox8.Size = New System.Drawing.Size(384, 45)

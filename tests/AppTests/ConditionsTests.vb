@@ -203,4 +203,26 @@ Public Class ConditionsTests
         End Try
     End Sub
 
+    ' Job 10: the tab handler takes 精密診断's third tab for 地盤・基礎 (Panel3) and, under 精算重量, the
+    ' seventh for the required wall amounts; the deterioration list (Panel2) is 一般 only.
+    <Fact>
+    Public Sub DetailedMethodShowsThePagesWhereTheTabHandlerLooks()
+        Dim main = MainWindow()
+        Dim reduction = SharedState.耐力低減計算
+        Dim chosen = main.GroupBox57.Controls.OfType(Of RadioButton)().First(Function(r) r.Checked)
+        Try
+            main.Radio精密診断.Checked = True
+            main.Radio必耐精算重量.Checked = True
+            Application.DoEvents()
+            Assert.Same(main.Panel3.Parent, main.TabControl1.TabPages(2))
+            Assert.Same(main.Panel必要壁量.Parent, main.TabControl1.TabPages(6))
+            Assert.False(main.TabControl1.TabPages.Contains(main.Panel2.Parent))
+        Finally
+            main.Radio一般診断.Checked = True
+            chosen.Checked = True
+            SharedState.耐力低減計算 = reduction
+            Application.DoEvents()
+        End Try
+    End Sub
+
 End Class

@@ -142,7 +142,7 @@ Public Class DiagnosisTests
         main.Radio必耐精算重量.Checked = True
         main.Radio必耐基準施行.Checked = True
         Try
-            ShowTabs(main, main.TabControl1.TabPages.IndexOf(main.TabPage5))
+            ShowTabs(main, main.TabControl1.TabPages.IndexOf(main.TabPage4))
             Dim count = Messages.Count
             main.Button基準施行床荷重.PerformClick()
             Assert.Equal(count, Messages.Count)
