@@ -10172,9 +10172,9 @@ Partial Class maincad
         Me.Button階高呼出.Size = New System.Drawing.Size(75, 23)
         Me.Button階高呼出.Name = "Button階高呼出"
         Me.Button階高呼出.Text = "階高呼出"
-        Me.Panel階高設定.Controls.AddRange(New System.Windows.Forms.Control() {Me.Button階高設定, Me.groupBox56, Me.GroupBox124, Me.GroupBox55, Me.groupBox58, Me.GroupBox47, Me.GroupBox128})
+        Me.Panel階高設定.Controls.AddRange(New System.Windows.Forms.Control() {Me.Button階高設定, Me.groupBox56, Me.GroupBox124, Me.GroupBox55, Me.groupBox58, Me.GroupBox47, Me.GroupBox128, Me.GroupBox60})
         Me.Panel階高設定.Location = New System.Drawing.Point(75, 80)
-        Me.Panel階高設定.Size = New System.Drawing.Size(584, 312)
+        Me.Panel階高設定.Size = New System.Drawing.Size(584, 388)
         Me.Panel階高設定.Name = "Panel階高設定"
         Me.Panel階高設定.Visible = False
         Me.Button階高設定.Location = New System.Drawing.Point(6, 6)
@@ -10459,7 +10459,7 @@ Partial Class maincad
         Me.Label382.Size = New System.Drawing.Size(8, 12)
         Me.Label382.Name = "Label382"
         Me.GroupBox60.Controls.AddRange(New System.Windows.Forms.Control() {Me.Label384, Me.Label383, Me.JointRank4TextBox, Me.JointRank3TextBox, Me.JointRank2TextBox, Me.Label379, Me.Label380, Me.Label381, Me.JointRank21TextBox, Me.JointRank1TextBox, Me.Label385, Me.Label386, Me.Text式低減Ta})
-        Me.GroupBox60.Location = New System.Drawing.Point(6, 1178)
+        Me.GroupBox60.Location = New System.Drawing.Point(6, 312)
         Me.GroupBox60.Size = New System.Drawing.Size(386, 70)
         Me.GroupBox60.Name = "GroupBox60"
         Me.Label384.Location = New System.Drawing.Point(6, 18)
@@ -14107,7 +14107,7 @@ Partial Class maincad
         Me.Panel設計概要.Location = New System.Drawing.Point(6, 6)
         Me.Panel設計概要.Size = New System.Drawing.Size(799, 535)
         Me.Panel設計概要.Name = "Panel設計概要"
-        Me.TabPage3.Controls.AddRange(New System.Windows.Forms.Control() {Me.Group上部構造評点一般, Me.GroupBox22, Me.Group必要耐力一般, Me.Group上部構造評点精密, Me.Group必要耐力精密, Me.Group支持重量計算, Me.GroupBox59, Me.GroupBox60})
+        Me.TabPage3.Controls.AddRange(New System.Windows.Forms.Control() {Me.Group上部構造評点一般, Me.GroupBox22, Me.Group必要耐力一般, Me.Group上部構造評点精密, Me.Group必要耐力精密, Me.Group支持重量計算, Me.GroupBox59})
         Me.TabPage3.AutoScroll = True
         Me.TabPage3.Location = New System.Drawing.Point(4, 22)
         Me.TabPage3.Size = New System.Drawing.Size(842, 574)

@@ -123,7 +123,7 @@ Public Class SettingsDxfPrintTests
         Raise(main, "RefreshFloorHeights", main.Button階高呼出)
         Try
             Assert.False(main.TabControl1.Enabled)
-            For Each c As Control In {main.StoryHeightFirstFloorTextBox, main.BeamStoryHeightFirstFloorTextBox, main.NCorrectionFirstFloorTextBox, main.BeamSpanFirstFloorTextBox, main.Button階高登録, main.Button階高設定戻る}
+            For Each c As Control In {main.StoryHeightFirstFloorTextBox, main.BeamStoryHeightFirstFloorTextBox, main.NCorrectionFirstFloorTextBox, main.BeamSpanFirstFloorTextBox, main.JointRank1TextBox, main.Button階高登録, main.Button階高設定戻る}
                 Assert.True(c.Enabled AndAlso c.Visible, c.Name)
             Next
             main.Button階高設定戻る.PerformClick()
