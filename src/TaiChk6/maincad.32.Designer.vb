@@ -3799,6 +3799,7 @@ Partial Class maincad
         Me.ListBox2.Location = New System.Drawing.Point(6, 112)
         Me.ListBox2.Size = New System.Drawing.Size(120, 88)
         Me.ListBox2.Name = "ListBox2"
+        Me.ListBox2.Sorted = True
         Me.ListBox4.Location = New System.Drawing.Point(132, 112)
         Me.ListBox4.Size = New System.Drawing.Size(120, 88)
         Me.ListBox4.Name = "ListBox4"

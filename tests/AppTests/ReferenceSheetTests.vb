@@ -171,19 +171,21 @@ Public Class ReferenceSheetTests
         main.RadioButton床入力.Checked = True
         main.RadioButton四角床.Checked = True
         Click(main, 0, 0) : Click(main, 3640, 2730)
+        main.RadioButton柱入力.Checked = True
+        main.RadioButton単柱.Checked = True
+        Click(main, 3640, 0)
         main.RadioButton壁入力.Checked = True
         main.RadioButton壁01.Checked = True
         Click(main, 0, 0) : Click(main, 1820, 0)
         Click(main, 0, 0) : Click(main, 0, 2730)
-        main.RadioButton柱入力.Checked = True
-        main.RadioButton単柱.Checked = True
-        Click(main, 3640, 0)
         Answer = DialogResult.Yes
         Raise(main, "RebuildSinDataClick", main.通り芯一括作成ToolStripMenuItem)
         Answer = DialogResult.OK
         Raise(main, "UpdateFormForMode", main.ToolStripＸ方向軸組)
         Dim k = SharedState.KenkokuSetugo1
         Assert.Equal(3, SharedState.KenkokuSetugoCount)
+        ' The joints run left to right, though the column was drawn first.
+        Assert.Equal({0.0, 1820.0, 3640.0}, {CDbl(k(1, 1)), CDbl(k(2, 1)), CDbl(k(3, 1))})
         Assert.Equal({1.8, -0.1, -0.1, -1}, {CDbl(k(1, 2)), Math.Round(CDbl(k(1, 12)), 2), Math.Round(CDbl(k(2, 12)), 2), CDbl(k(3, 12))})
         Dim symbol0 = SharedState.KanaITIRAN(0, 0)
         Assert.Equal(symbol0, k(1, 13))
