@@ -3799,6 +3799,7 @@ Partial Class maincad
         Me.ListBox2.Location = New System.Drawing.Point(6, 112)
         Me.ListBox2.Size = New System.Drawing.Size(120, 88)
         Me.ListBox2.Name = "ListBox2"
+        Me.ListBox2.Sorted = True
         Me.ListBox4.Location = New System.Drawing.Point(132, 112)
         Me.ListBox4.Size = New System.Drawing.Size(120, 88)
         Me.ListBox4.Name = "ListBox4"
@@ -5993,7 +5994,7 @@ Partial Class maincad
         Me.Label21.Size = New System.Drawing.Size(8, 12)
         Me.Label21.Name = "Label21"
         Me.Panel2.Controls.AddRange(New System.Windows.Forms.Control() {Me.DeteriorationOver10YearsRadio, Me.DeteriorationUnder10YearsRadio, Me.Check劣化切捨, Me.Check劣化補強後09, Me.Button劣化度差違, Me.Label27, Me.Label26, Me.Label25, Me.Label24, Me.Label23, Me.Label20, Me.Label19, Me.Label18, Me.Label38, Me.Label37, Me.Label36, Me.Label35, Me.Label34, Me.Label33, Me.Label32, Me.Label31, Me.Label30, Me.Label29, Me.Label28, Me.DeteriorationPointsCheck3, Me.CheckDegradationPoints1, Me.CheckDegradationPoints2, Me.CheckDegradationPoints4, Me.CheckDegradationPoints5, Me.CheckDegradationPoints6, Me.CheckDegradationPoints7, Me.CheckDegradationPoints8, Me.CheckDegradationPoints9, Me.CheckDegradationPoints10, Me.CheckDegradationPoints11, Me.CheckDegradationPoints12, Me.CheckDegradationPoints13, Me.Label劣化点数, Me.Label劣化計算, Me.Label劣化計算値, Me.DeteriorationAtLeast10Check3, Me.CheckDegradation10OrAbove1, Me.CheckDegradation10OrAbove2, Me.CheckDegradation10OrAbove4, Me.CheckDegradation10OrAbove5, Me.CheckDegradation10OrAbove6, Me.CheckDegradation10OrAbove7, Me.CheckDegradation10OrAbove8, Me.CheckDegradation10OrAbove9, Me.CheckDegradation10OrAbove10, Me.CheckDegradation10OrAbove11, Me.CheckDegradation10OrAbove12, Me.CheckDegradation10OrAbove13, Me.LabelDegradationOrAboveTotal, Me.DeteriorationUnder10Check3, Me.CheckDegradation10Under1, Me.CheckDegradation10Under2, Me.CheckDegradation10Under4, Me.CheckDegradation10Under5, Me.CheckDegradation10Under6, Me.CheckDegradation10Under7, Me.CheckDegradation10Under8, Me.CheckDegradation10Under9, Me.LabelDegradationUnderTotal, Me.DeteriorationBelow10Check13, Me.DeteriorationBelow10Check12, Me.DeteriorationBelow10Check11, Me.DeteriorationBelow10Check10})
-        Me.Panel2.Location = New System.Drawing.Point(6, 190)
+        Me.Panel2.Location = New System.Drawing.Point(6, 6)
         Me.Panel2.Size = New System.Drawing.Size(701, 190)
         Me.Panel2.Name = "Panel2"
         Me.DeteriorationOver10YearsRadio.Location = New System.Drawing.Point(6, 6)
@@ -6223,7 +6224,7 @@ Partial Class maincad
         Me.LineShape109.Y2 = 42
         Me.LineShape109.Name = "LineShape109"
         Me.Panel3.Controls.AddRange(New System.Windows.Forms.Control() {Me.GroupBox21, Me.GroupBox24, Me.GroupBox25, Me.GroupBox23, Me.groupBox34})
-        Me.Panel3.Location = New System.Drawing.Point(6, 6)
+        Me.Panel3.Location = New System.Drawing.Point(6, 190)
         Me.Panel3.Size = New System.Drawing.Size(460, 479)
         Me.Panel3.Name = "Panel3"
         Me.GroupBox21.Controls.AddRange(New System.Windows.Forms.Control() {Me.Label171, Me.Label178, Me.Label177, Me.Label176, Me.Label175, Me.Label174, Me.Label173, Me.Label170, Me.Label161, Me.Label160, Me.Text地盤注意事項, Me.Label181, Me.Label158, Me.Label150, Me.Label54, Me.Label55, Me.GroundBadRadio3, Me.GroundBadRadio2, Me.GroundBadRadio1, Me.Radio地盤普通, Me.Radio地盤良い, Me.GroundQualityGoodRadio, Me.ShapeContainer7})
@@ -10190,9 +10191,9 @@ Partial Class maincad
         Me.Button階高呼出.Size = New System.Drawing.Size(75, 23)
         Me.Button階高呼出.Name = "Button階高呼出"
         Me.Button階高呼出.Text = "階高呼出"
-        Me.Panel階高設定.Controls.AddRange(New System.Windows.Forms.Control() {Me.Button階高設定, Me.groupBox56, Me.GroupBox124, Me.GroupBox55, Me.groupBox58, Me.GroupBox47, Me.GroupBox128})
+        Me.Panel階高設定.Controls.AddRange(New System.Windows.Forms.Control() {Me.Button階高設定, Me.groupBox56, Me.GroupBox124, Me.GroupBox55, Me.groupBox58, Me.GroupBox47, Me.GroupBox128, Me.GroupBox60})
         Me.Panel階高設定.Location = New System.Drawing.Point(75, 80)
-        Me.Panel階高設定.Size = New System.Drawing.Size(584, 312)
+        Me.Panel階高設定.Size = New System.Drawing.Size(584, 388)
         Me.Panel階高設定.Name = "Panel階高設定"
         Me.Panel階高設定.Visible = False
         Me.Button階高設定.Location = New System.Drawing.Point(6, 6)
@@ -10477,7 +10478,7 @@ Partial Class maincad
         Me.Label382.Size = New System.Drawing.Size(8, 12)
         Me.Label382.Name = "Label382"
         Me.GroupBox60.Controls.AddRange(New System.Windows.Forms.Control() {Me.Label384, Me.Label383, Me.JointRank4TextBox, Me.JointRank3TextBox, Me.JointRank2TextBox, Me.Label379, Me.Label380, Me.Label381, Me.JointRank21TextBox, Me.JointRank1TextBox, Me.Label385, Me.Label386, Me.Text式低減Ta})
-        Me.GroupBox60.Location = New System.Drawing.Point(6, 1178)
+        Me.GroupBox60.Location = New System.Drawing.Point(6, 312)
         Me.GroupBox60.Size = New System.Drawing.Size(386, 70)
         Me.GroupBox60.Name = "GroupBox60"
         Me.Label384.Location = New System.Drawing.Point(6, 18)
@@ -14096,12 +14097,12 @@ Partial Class maincad
         Me.TabControl1.Controls.Add(Me.TabPage1)
         Me.TabControl1.Controls.Add(Me.TabPage2)
         Me.TabControl1.Controls.Add(Me.TabPage3)
-        Me.TabControl1.Controls.Add(Me.TabPage4)
         Me.TabControl1.Controls.Add(Me.TabPage5)
+        Me.TabControl1.Controls.Add(Me.TabPage4)
         Me.TabControl1.Controls.Add(Me.TabPage6)
         Me.TabControl1.Controls.Add(Me.TabPage7)
-        Me.TabControl1.Controls.Add(Me.TabPage8)
         Me.TabControl1.Controls.Add(Me.TabPage9)
+        Me.TabControl1.Controls.Add(Me.TabPage8)
         Me.TabControl1.Controls.Add(Me.TabPage10)
         Me.TabControl1.Controls.Add(Me.TabPage11)
         Me.TabControl1.SelectedIndex = 0
@@ -14125,24 +14126,24 @@ Partial Class maincad
         Me.Panel設計概要.Location = New System.Drawing.Point(6, 6)
         Me.Panel設計概要.Size = New System.Drawing.Size(799, 535)
         Me.Panel設計概要.Name = "Panel設計概要"
-        Me.TabPage3.Controls.AddRange(New System.Windows.Forms.Control() {Me.Group上部構造評点一般, Me.GroupBox22, Me.Group必要耐力一般, Me.Group上部構造評点精密, Me.Group必要耐力精密, Me.Group支持重量計算, Me.GroupBox59, Me.GroupBox60})
+        Me.TabPage3.Controls.AddRange(New System.Windows.Forms.Control() {Me.Group上部構造評点一般, Me.GroupBox22, Me.Group必要耐力一般, Me.Group上部構造評点精密, Me.Group必要耐力精密, Me.Group支持重量計算, Me.GroupBox59})
         Me.TabPage3.AutoScroll = True
         Me.TabPage3.Location = New System.Drawing.Point(4, 22)
         Me.TabPage3.Size = New System.Drawing.Size(842, 574)
         Me.TabPage3.Name = "TabPage3"
         Me.TabPage3.Text = "評点"
-        Me.TabPage4.Controls.AddRange(New System.Windows.Forms.Control() {Me.Panel3})
+        Me.TabPage4.Controls.AddRange(New System.Windows.Forms.Control() {Me.Panel3, Me.Button階高呼出, Me.Group接合部仕様, Me.GroupBox53, Me.GroupBox57})
         Me.TabPage4.AutoScroll = True
         Me.TabPage4.Location = New System.Drawing.Point(4, 22)
         Me.TabPage4.Size = New System.Drawing.Size(842, 574)
         Me.TabPage4.Name = "TabPage4"
         Me.TabPage4.Text = "地盤・基礎"
-        Me.TabPage5.Controls.AddRange(New System.Windows.Forms.Control() {Me.Panel2, Me.Button階高呼出, Me.Group接合部仕様, Me.GroupBox53, Me.GroupBox57})
+        Me.TabPage5.Controls.AddRange(New System.Windows.Forms.Control() {Me.Panel2})
         Me.TabPage5.AutoScroll = True
         Me.TabPage5.Location = New System.Drawing.Point(4, 22)
         Me.TabPage5.Size = New System.Drawing.Size(842, 574)
         Me.TabPage5.Name = "TabPage5"
-        Me.TabPage5.Text = "階高・必要耐力"
+        Me.TabPage5.Text = "劣化度"
         Me.GroupBox8.Controls.AddRange(New System.Windows.Forms.Control() {Me.Radio１種地盤, Me.Radio２種地盤, Me.Radio３種地盤, Me.Check軟弱地盤, Me.Text軟弱地盤割増})
         Me.GroupBox8.Location = New System.Drawing.Point(6, 102)
         Me.GroupBox8.Size = New System.Drawing.Size(384, 45)
