@@ -6223,9 +6223,9 @@ Partial Class maincad
         Me.LineShape109.X2 = 540
         Me.LineShape109.Y2 = 42
         Me.LineShape109.Name = "LineShape109"
-        Me.Panel3.Controls.AddRange(New System.Windows.Forms.Control() {Me.GroupBox21, Me.GroupBox24, Me.GroupBox25, Me.GroupBox23, Me.groupBox34})
+        Me.Panel3.Controls.AddRange(New System.Windows.Forms.Control() {Me.GroupBox21, Me.GroupBox24, Me.GroupBox23, Me.groupBox34})
         Me.Panel3.Location = New System.Drawing.Point(6, 190)
-        Me.Panel3.Size = New System.Drawing.Size(460, 479)
+        Me.Panel3.Size = New System.Drawing.Size(476, 479)
         Me.Panel3.Name = "Panel3"
         Me.GroupBox21.Controls.AddRange(New System.Windows.Forms.Control() {Me.Label171, Me.Label178, Me.Label177, Me.Label176, Me.Label175, Me.Label174, Me.Label173, Me.Label170, Me.Label161, Me.Label160, Me.Text地盤注意事項, Me.Label181, Me.Label158, Me.Label150, Me.Label54, Me.Label55, Me.GroundBadRadio3, Me.GroundBadRadio2, Me.GroundBadRadio1, Me.Radio地盤普通, Me.Radio地盤良い, Me.GroundQualityGoodRadio, Me.ShapeContainer7})
         Me.GroupBox21.Location = New System.Drawing.Point(6, 6)
@@ -6377,11 +6377,12 @@ Partial Class maincad
         Me.Radio地盤良い.Size = New System.Drawing.Size(68, 16)
         Me.Radio地盤良い.Name = "Radio地盤良い"
         Me.Radio地盤良い.Text = "地盤良い"
-        Me.GroupBox24.Location = New System.Drawing.Point(328, 6)
-        Me.GroupBox24.Size = New System.Drawing.Size(120, 40)
+        Me.GroupBox24.Controls.Add(Me.GroupBox25)
+        Me.GroupBox24.Location = New System.Drawing.Point(6, 327)
+        Me.GroupBox24.Size = New System.Drawing.Size(462, 182)
         Me.GroupBox24.Name = "GroupBox24"
         Me.GroupBox25.Controls.AddRange(New System.Windows.Forms.Control() {Me.Button基礎仕様変換, Me.Label基礎仕様, Me.Label199, Me.Label198, Me.Label197, Me.Label196, Me.Radio基礎その他, Me.FoundationCobbleRadio2, Me.FoundationCobbleRadio1, Me.FoundationPlainRadio2, Me.FoundationPlainRadio1, Me.FoundationRebarRadio2, Me.FoundationRebarRadio1, Me.Label183, Me.Label184, Me.Label186, Me.Label187, Me.Label188, Me.Label189, Me.Label190, Me.Label191, Me.Label192, Me.Label193, Me.Label194, Me.Label195, Me.Text基礎注意事項, Me.FoundationUnreinforcedRadio3, Me.ShapeContainer10})
-        Me.GroupBox25.Location = New System.Drawing.Point(6, 123)
+        Me.GroupBox25.Location = New System.Drawing.Point(6, 14)
         Me.GroupBox25.Size = New System.Drawing.Size(450, 162)
         Me.GroupBox25.Name = "GroupBox25"
         Me.Button基礎仕様変換.Location = New System.Drawing.Point(6, 18)
@@ -6564,7 +6565,7 @@ Partial Class maincad
         Me.LineShape169.Y2 = 58
         Me.LineShape169.Name = "LineShape169"
         Me.GroupBox23.Controls.AddRange(New System.Windows.Forms.Control() {Me.TerrainCutRadio3, Me.TerrainCutRadio2, Me.TerrainCutRadio1, Me.Radio地形平坦, Me.Label15, Me.Label16, Me.Label159, Me.Label162, Me.Label168, Me.Label169, Me.Label179, Me.Label180, Me.Label182, Me.Label185, Me.Text地形注意事項, Me.ShapeContainer9})
-        Me.GroupBox23.Location = New System.Drawing.Point(6, 291)
+        Me.GroupBox23.Location = New System.Drawing.Point(6, 123)
         Me.GroupBox23.Size = New System.Drawing.Size(385, 89)
         Me.GroupBox23.Name = "GroupBox23"
         Me.TerrainCutRadio3.Location = New System.Drawing.Point(6, 18)
@@ -10127,7 +10128,7 @@ Partial Class maincad
         Me.listBox8.Name = "listBox8"
         Me.listBox8.Visible = False
         Me.groupBox34.Controls.AddRange(New System.Windows.Forms.Control() {Me.Text地盤基礎サンプル, Me.Button地盤サンプル保存, Me.label201, Me.Label基礎仕様DF, Me.Button筋かい耐力計算, Me.Radio接合一般21, Me.Radio接合一般1, Me.Radio接合一般2, Me.Radio接合一般3, Me.Radio接合一般4})
-        Me.groupBox34.Location = New System.Drawing.Point(6, 386)
+        Me.groupBox34.Location = New System.Drawing.Point(6, 515)
         Me.groupBox34.Size = New System.Drawing.Size(364, 107)
         Me.groupBox34.Name = "groupBox34"
         Me.groupBox34.Text = "Group Box 34"
