@@ -7,9 +7,9 @@ Namespace StructuralCalc
 
     Public Module Messages
 
-        ' numeric format pattern for Format()
+        ' numeric format pattern for Format(): two decimals, as the values cut to hundredths just before it (Fix(x * 100) / 100) dictate
         Public Function ieo() As String
-            Return "0.0"
+            Return "0.00"
         End Function
 
         ' Tag value / stored code compared as a number

@@ -236,7 +236,7 @@ Public Class DiagnosisTests
     Public Sub RoofAreaButtonTakesTheDrawnFloors()
         Dim main = BuildHouse()
         Raise(main, "RecalculateRoofArea", main.Button屋根面積計算3)
-        Assert.Equal("39.8", main.Text屋根面積03.Text)
+        Assert.Equal("39.75", main.Text屋根面積03.Text)
     End Sub
 
     ' Job 14: deterioration points lower the factor that the score uses.
