@@ -724,9 +724,9 @@ Namespace StructuralCalc
             Return "ohx"
         End Function
 
-        ' numeric format pattern for Format()
+        ' numeric format pattern for Format(): the precise-load subtotals keep their boxes' two decimals, and are read back with Val (no grouping)
         Public Function LoadNumberFormat() As String
-            Return "0"
+            Return "0.00"
         End Function
 
         ' Tag value / stored code compared as a number

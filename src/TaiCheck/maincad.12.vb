@@ -190,8 +190,7 @@ pass_sekkei:
                 SharedState.Sekoreikaju(42) = Layer3Direct3Box.Text
                 SharedState.Sekoreikaju(43) = Layer3Direct4Box.Text
 
-                ' These are the formatted label texts, so they carry the separators added by
-                ' LoadNumberFormat.
+                ' These are the formatted label texts, in LoadNumberFormat, read back with Val.
                 SharedState.Sekoreikaju(52) = CargoSetting1Floor1Label.Text
                 SharedState.Sekoreikaju(53) = CargoSetting1Floor2Label.Text
                 SharedState.Sekoreikaju(54) = CargoSetting1Floor3Label.Text
@@ -267,7 +266,7 @@ pass_sekkei:
         ' Val reads only the leading number, so an empty box counts as 0 and "1,200" counts as 1.
         ' Label 1 is box 1 alone, label 2 is box 2 plus Input3, label 3 is Input4 plus Input5, and
         ' labels 4 and 5 copy Input6 and Input7. For example, 1200 in box 2 and 300 in Input3 show
-        ' as 1500 in LoadNumberFormat.
+        ' as 1500.00 in LoadNumberFormat.
         CargoSetting1Floor1Label.Text = Format(Val(CargoSetting1Floor1Box.Text), Messages.LoadNumberFormat())            'カンマ追加処理
         CargoSetting1Floor2Label.Text = Format(Val(CargoSetting1Floor2Box.Text) + Val(PreciseLoadFloor1Input3.Text), Messages.LoadNumberFormat())
         CargoSetting1Floor3Label.Text = Format(Val(PreciseLoadFloor1Input4.Text) + Val(PreciseLoadFloor1Input5.Text), Messages.LoadNumberFormat())
