@@ -1,0 +1,65 @@
+' Figures keep their second decimal (issue 30, points 3 and 4).
+Public Class FiguresTests
+    Implements IDisposable
+
+    Public Sub Dispose() Implements IDisposable.Dispose
+        Answer = DialogResult.Cancel
+    End Sub
+
+    ' Check劣化切捨 cuts the deterioration factor to hundredths: 3 points over a total of 11 give
+    ' 1 - 0.2727, which reads 0.72 with the check and 0.73 without.
+    <Fact>
+    Public Sub TruncatingTheDeteriorationFactorChangesIt()
+        Dim main = NewPlan()
+        main.DeteriorationUnder10YearsRadio.Checked = True
+        Dim checks = {main.CheckDegradation10Under1, main.CheckDegradation10Under2, main.DeteriorationUnder10Check3, main.CheckDegradation10Under4, main.CheckDegradation10Under5, main.CheckDegradationPoints1, main.CheckDegradationPoints5}
+        Try
+            For Each c In checks
+                c.Checked = True
+            Next
+            main.Check劣化切捨.Checked = True
+            Assert.Equal(0.72, CDbl(SharedState.WWWRekaTeigen), 3)
+            main.Check劣化切捨.Checked = False
+            Assert.Equal(0.73, CDbl(SharedState.WWWRekaTeigen), 3)
+        Finally
+            For Each c In checks
+                c.Checked = False
+            Next
+        End Try
+    End Sub
+
+    ' 重い fills the precise-load boxes with 1.5, which the subtotals store as 1.5; a 3.0 m storey
+    ' gives the ratio 3.0 / 2.8 = 1.07.
+    <Fact>
+    Public Sub PreciseLoadsKeepTheirDecimals()
+        Dim main = NewPlan()
+        Dim reduction = SharedState.耐力低減計算
+        Dim chosen = main.GroupBox57.Controls.OfType(Of RadioButton)().First(Function(r) r.Checked)
+        IO.File.Copy(IO.Path.Combine(IO.Path.GetDirectoryName(GetType(TaiChk6.maincad).Assembly.Location), "nzq"), SharedState.KihonFolder & "\nzq", True)
+        main.Radio精密診断.Checked = True
+        main.Radio必耐精算重量.Checked = True
+        main.Radio必耐基準施行.Checked = True
+        Try
+            Raise(main, "UpdateFormForMode", main.ToolStrip概要)
+            main.TabControl1.SelectedTab = main.TabPage5
+            main.Button基準施行床荷重.PerformClick()
+            main.Button精密荷重い.PerformClick()
+            main.StoryHeightFirstFloorTextBox.Text = "3.0"
+            main.StoryHeightSecondFloorTextBox.Text = "2.8"
+            Answer = DialogResult.Yes
+            main.Button階高複写.PerformClick()
+            Assert.Equal("1.07", main.Text階高割増1.Text)
+            main.Text施行令最高高.Text = "6.5"
+            main.Button精密荷設定.PerformClick()
+            Assert.False(main.Panel精密荷重設定.Visible)
+            Assert.Equal(1.5, Val(SharedState.Sekoreikaju(52)))
+        Finally
+            If main.Panel精密荷重設定.Visible Then main.Button精密荷キャンセル.PerformClick()
+            main.Radio一般診断.Checked = True
+            chosen.Checked = True
+            SharedState.耐力低減計算 = reduction
+            main.TabControl1.SelectedIndex = 0
+        End Try
+    End Sub
+
+End Class
