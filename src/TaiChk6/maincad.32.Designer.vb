@@ -9071,7 +9071,7 @@ Partial Class maincad
         Me.Label劣化計算.Size = New System.Drawing.Size(48, 12)
         Me.Label劣化計算.Name = "Label劣化計算"
         Me.Label劣化計算.Text = "劣化計算"
-        Me.Label劣化計算値.Location = New System.Drawing.Point(180, 123)
+        Me.Label劣化計算値.Location = New System.Drawing.Point(180, 101)
         Me.Label劣化計算値.AutoSize = True
         Me.Label劣化計算値.Size = New System.Drawing.Size(60, 12)
         Me.Label劣化計算値.Name = "Label劣化計算値"
