@@ -41,7 +41,7 @@ Public Class FiguresTests
         main.Radio必耐基準施行.Checked = True
         Try
             Raise(main, "UpdateFormForMode", main.ToolStrip概要)
-            main.TabControl1.SelectedTab = main.TabPage5
+            main.TabControl1.SelectedTab = main.TabPage4
             main.Button基準施行床荷重.PerformClick()
             main.Button精密荷重い.PerformClick()
             main.StoryHeightFirstFloorTextBox.Text = "3.0"
