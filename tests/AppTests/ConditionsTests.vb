@@ -213,6 +213,8 @@ Public Class ConditionsTests
         Dim reduction = SharedState.耐力低減計算
         main.Radio精密診断.Checked = True
         Try
+            Raise(main, "UpdateFormForMode", main.ToolStrip概要)
+            main.TabControl1.SelectedTab = main.TabPage4
             Raise(main, "Button基準施行床荷重_Click", main.Button基準施行床荷重)
             Assert.True(main.Panel精密荷重設定.Visible)
             Assert.All(New Control() {main.CargoSetting1Floor1Box, main.CargoSetting1Floor2Box, main.PreciseLoadFloor1Input3, main.PreciseLoadFloor1Input4, main.PreciseLoadFloor1Input5, main.PreciseLoadFloor1Input6, main.PreciseLoadFloor1Input7},
