@@ -11,7 +11,7 @@ Partial Module SharedState
         End Get
     End Property
 
-    ' One decimal, as the other formats of the same KabeYoso columns.
+    ' One decimal, as 壁仕変設定 rounds these KabeYoso columns when it stores them (maincad.157.vb).
     Public TaniFormat As String = "0.0"
     ' Base64 of its own name; DecodeFirstStoredText decodes it.
     Public acettaa As String = "YWNldHRhYQ=="
