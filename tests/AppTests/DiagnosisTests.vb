@@ -343,4 +343,24 @@ Public Class DiagnosisTests
         End Try
     End Sub
 
+    ' Job 12 under 積雪多雪: a depth typed on 概要 counts when 計算結果 is opened, with no other refresh.
+    <Fact>
+    Public Sub TypedSnowDepthCountsInResults()
+        Dim main = BuildHouse()
+        Answer = DialogResult.OK
+        main.Radio積雪多雪.Checked = True
+        main.Text最深積雪量.Text = "1.0"
+        Dim one = XResult(main)
+        main.Text最深積雪量.Text = "2.0"
+        Dim two = XResult(main)
+        main.Text最深積雪量.Text = "1.0"
+        Raise(main, "UpdateFormForMode", main.ToolStrip計算結果)
+        Dim kk = Global.My.MyProject.Forms.keisan_kekka
+        Dim typed = Rows(kk.ListView8)(2).Split("|"c)(1) & " " & main.Label評点表X.Text
+        kk.Close()
+        main.Radio積雪一般.Checked = True
+        Assert.NotEqual(two, one)
+        Assert.Equal(one, typed)
+    End Sub
+
 End Class
