@@ -205,17 +205,19 @@ Public Class ConditionsTests
         End Try
     End Sub
 
-    ' Job 11 under 精密診断: 基準施行床荷重 opens the precise load panel with the 1F load boxes open
-    ' to typing (the designer disabled them; only the 必耐 radios' handler enabled them).
+    ' Job 11 under 精密診断, chosen from 略算偏心1: the switch to 基準施行 sets that method up, so
+    ' 基準施行床荷重 opens the precise load panel with the 1F load boxes open to typing.
     <Fact>
     Public Sub PreciseLoadPanelTakesFirstFloorLoads()
         Dim main = MainWindow()
         Dim reduction = SharedState.耐力低減計算
+        main.Radio必耐略算偏心2.Checked = True
+        main.Radio必耐略算偏心1.Checked = True
         main.Radio精密診断.Checked = True
         Try
             Raise(main, "UpdateFormForMode", main.ToolStrip概要)
             main.TabControl1.SelectedTab = main.TabPage4
-            Raise(main, "Button基準施行床荷重_Click", main.Button基準施行床荷重)
+            main.Button基準施行床荷重.PerformClick()
             Assert.True(main.Panel精密荷重設定.Visible)
             Assert.All(New Control() {main.CargoSetting1Floor1Box, main.CargoSetting1Floor2Box, main.PreciseLoadFloor1Input3, main.PreciseLoadFloor1Input4, main.PreciseLoadFloor1Input5, main.PreciseLoadFloor1Input6, main.PreciseLoadFloor1Input7},
                        Sub(c) Assert.True(c.Enabled, c.Name))
