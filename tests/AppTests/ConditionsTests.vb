@@ -211,8 +211,13 @@ Public Class ConditionsTests
     Public Sub PreciseLoadPanelTakesFirstFloorLoads()
         Dim main = MainWindow()
         Dim reduction = SharedState.耐力低減計算
+        ' The load defaults the button reads, which a new settings folder lacks.
+        IO.File.Copy(IO.Path.Combine(IO.Path.GetDirectoryName(GetType(TaiChk6.maincad).Assembly.Location), "nzq"), SharedState.KihonFolder & "\nzq", True)
+        main.Radio一般診断.Checked = True
         main.Radio必耐略算偏心2.Checked = True
         main.Radio必耐略算偏心1.Checked = True
+        ' The method switch counts its two events; what a test before this one left is cleared.
+        SharedState.SeimituSinKai = 0
         main.Radio精密診断.Checked = True
         Try
             Raise(main, "UpdateFormForMode", main.ToolStrip概要)
