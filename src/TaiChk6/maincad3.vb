@@ -537,10 +537,11 @@ PPP:
                 Panel進捗.Visible = True '*** 2009.11.16 追加
                 Label進捗.Text = Messages.CalculatingMessage
                 Application.DoEvents()
-                ' What was typed on 概要 (the snow depth) is read and the storeys' required strength
-                ' worked out with it, as each option change does, before the walls are summed.
-                RefreshAll()
+                ' What was typed on 概要 (the snow depth) is read, and the storeys' required strength
+                ' worked out with it before the walls are summed, as each option change does.
+                _isCalculating = True : qdm() : _isCalculating = False
                 ProcessCadData()
+                pxd()
                 ProgressBar進捗.Value = 10 '*** 2009.11.16 追加
                 ProgressBar進捗.Value = 20
                 ComputeWallAmounts()
