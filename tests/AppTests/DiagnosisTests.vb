@@ -278,9 +278,8 @@ Public Class DiagnosisTests
         Assert.Equal(CDbl(SharedState.SekisetuTuika), Val(main.Text積雪割増.Text))
     End Sub
 
-    ' The X wall amount and the X score in 計算結果 after the conditions on 概要 are read again.
+    ' The X wall amount and the X score that 計算結果 shows.
     Private Shared Function XResult(main As TaiChk6.maincad) As String
-        main.GetType().GetMethod("RefreshAll", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).Invoke(main, Nothing)
         Raise(main, "UpdateFormForMode", main.ToolStrip計算結果)
         Dim kk = Global.My.MyProject.Forms.keisan_kekka
         Dim r = Rows(kk.ListView8)(2).Split("|"c)(1) & " " & main.Label評点表X.Text
@@ -289,7 +288,8 @@ Public Class DiagnosisTests
         Return r
     End Function
 
-    ' Issue 30, 積雪多雪: each wall's joint factor is the snow routine's, keyed on its strength.
+    ' Job 12 under 積雪多雪: each wall's joint factor is the snow routine's, keyed on its strength,
+    ' and the depth typed on 概要 counts when 計算結果 opens.
     ' Spec A 7.0 on storey 1 (T0 = 0.35 x 7 + 4 - 14 x depth / 7): 0.80 at 1.0 m and 0.93 at
     ' 2.0 m, so 2 x 3.64 x 7 x factor along X; a storey-2 wall of 1.5 (T0 floored at 0) keeps 1.
     <Fact>
@@ -313,7 +313,7 @@ Public Class DiagnosisTests
         main.Radio積雪一般.Checked = True
     End Sub
 
-    ' Issue 30, 略算偏心2: the 接合部短期引張 typed in 属性編集 enters the wall's joint factor
+    ' Job 12 under 略算偏心2: the 接合部短期引張 typed in 属性編集 enters the wall's joint factor
     ' (T0 = 0.35 x 1.5 + 4: Ta 0 gives 0.79, Ta 5 gives 1), and a wall drawn next carries the Ta
     ' shown in Text式低減Ta, which the palette's joint radios fill.
     <Fact>
@@ -341,26 +341,6 @@ Public Class DiagnosisTests
             chosen.Checked = True
             SharedState.耐力低減計算 = reduction
         End Try
-    End Sub
-
-    ' Job 12 under 積雪多雪: a depth typed on 概要 counts when 計算結果 is opened, with no other refresh.
-    <Fact>
-    Public Sub TypedSnowDepthCountsInResults()
-        Dim main = BuildHouse()
-        Answer = DialogResult.OK
-        main.Radio積雪多雪.Checked = True
-        main.Text最深積雪量.Text = "1.0"
-        Dim one = XResult(main)
-        main.Text最深積雪量.Text = "2.0"
-        Dim two = XResult(main)
-        main.Text最深積雪量.Text = "1.0"
-        Raise(main, "UpdateFormForMode", main.ToolStrip計算結果)
-        Dim kk = Global.My.MyProject.Forms.keisan_kekka
-        Dim typed = Rows(kk.ListView8)(2).Split("|"c)(1) & " " & main.Label評点表X.Text
-        kk.Close()
-        main.Radio積雪一般.Checked = True
-        Assert.NotEqual(two, one)
-        Assert.Equal(one, typed)
     End Sub
 
 End Class

@@ -1,4 +1,4 @@
-' Figures keep their second decimal (issue 30, points 3 and 4).
+' Figures keep their second decimal.
 Public Class FiguresTests
     Implements IDisposable
 
