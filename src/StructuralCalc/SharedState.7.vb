@@ -42,8 +42,11 @@ Partial Module SharedState
         ' This check must stay after the two steps above. The TasetuTiku 2 path skips everything
         ' below, so WKaikoTeigen and KaikoKijunTairyoku have to be set before KabeTairyokuTeigen2
         ' runs: it keys its tables on KaikoKijunTairyoku as Fw, and its Kj is the joint factor.
+        ' Its ranks are the WSetugoNo columns below at foundation class 1: 1 and 21, then 2, then
+        ' 3, 4 and any other.
         If TasetuTiku = 2 Then
             LintelStrengthFw = KaikoKijunTairyoku
+            RekkaRanku = If(WSetugoNo = 1 Or WSetugoNo = 21, 1, If(WSetugoNo = 2, 2, 3))
             KabeTairyokuTeigen2()
             WSetugoTeigen = RekkaSetugoTeigenKj
             Exit Sub

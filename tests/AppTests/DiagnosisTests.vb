@@ -288,29 +288,50 @@ Public Class DiagnosisTests
         Return r
     End Function
 
-    ' Job 12 under 積雪多雪: each wall's joint factor is the snow routine's, keyed on its strength,
-    ' and the depth typed on 概要 counts when 計算結果 opens.
+    ' Job 12 under 積雪多雪: each wall's joint factor is the snow routine's, keyed on its strength
+    ' and its joint's rank, and the depth typed on 概要 counts when 計算結果 opens.
     ' Spec A 7.0 on storey 1 (T0 = 0.35 x 7 + 4 - 14 x depth / 7): 0.80 at 1.0 m and 0.93 at
     ' 2.0 m, so 2 x 3.64 x 7 x factor along X; a storey-2 wall of 1.5 (T0 floored at 0) keeps 1.
+    ' One X wall given joint 3 (rank 3, Dj 0.58 at 7) and Ta 5 under 略算偏心2: 0.01 x ((5 x
+    ' 0.58)^2 - 4.45^2) + 1 = 0.88 at 1.0 m, so 3.64 x 7 x (0.80 + 0.88).
     <Fact>
     Public Sub HeavySnowGivesWallsTheirStrengthByDepth()
         Dim main = BuildHouse()
+        Dim reduction = SharedState.耐力低減計算
+        Dim chosen = main.GroupBox57.Controls.OfType(Of RadioButton)().First(Function(r) r.Checked)
         Raise(main, "UpdateFormForMode", main.ToolStrip２階)
         Click(main, 0, 0) : Click(main, 3640, 0)
         Raise(main, "UpdateFormForMode", main.ToolStrip１階)
         Answer = DialogResult.OK
         main.Radio積雪多雪.Checked = True
-        main.Text最深積雪量.Text = "2.0"
-        XResult(main)
-        Assert.Equal(1.0, CDbl(SharedState.KabeSyuturyokuData2X(1, 17)))
-        Raise(main, "LoadWallSpecPanel", main.Button壁仕様Ａ)
-        main.WallSpecCombo1.Text = "W1,6.5"
-        Raise(main, "ApplyWallSpecChanges", main.Button壁仕設新設定)
-        main.Text最深積雪量.Text = "1.0"
-        Assert.Equal("40.76 1.70", XResult(main))
-        main.Text最深積雪量.Text = "2.0"
-        Assert.Equal("47.38 1.38", XResult(main))
-        main.Radio積雪一般.Checked = True
+        Try
+            main.Text最深積雪量.Text = "2.0"
+            XResult(main)
+            Assert.Equal(1.0, CDbl(SharedState.KabeSyuturyokuData2X(1, 17)))
+            Raise(main, "LoadWallSpecPanel", main.Button壁仕様Ａ)
+            main.WallSpecCombo1.Text = "W1,6.5"
+            Raise(main, "ApplyWallSpecChanges", main.Button壁仕設新設定)
+            main.Text最深積雪量.Text = "1.0"
+            Assert.Equal("40.76 1.70", XResult(main))
+            main.Text最深積雪量.Text = "2.0"
+            Assert.Equal("47.38 1.38", XResult(main))
+            main.Radio必耐略算偏心2.Checked = True
+            main.Text最深積雪量.Text = "1.0"
+            main.RadioButton選択.Checked = True
+            Click(main, 1820, 0)
+            Raise(main, "AttributeEditMenuClick")
+            Dim f = Global.My.MyProject.Forms.AttributeEditForm
+            f.Check接合部仕様.Checked = True
+            f.Radio接仕変3.Checked = True
+            f.Text接合部短期引張.Text = "5"
+            Raise(f, "OnApplyClicked", f.Button設定)
+            Raise(f, "OnApplyClicked", f.Button終了)
+            Assert.Equal("42.80 1.79", XResult(main))
+        Finally
+            main.Radio積雪一般.Checked = True
+            chosen.Checked = True
+            SharedState.耐力低減計算 = reduction
+        End Try
     End Sub
 
     ' Job 12 under 略算偏心2: the 接合部短期引張 typed in 属性編集 enters the wall's joint factor
