@@ -557,6 +557,7 @@ Partial Module SharedState
 
         My.Forms.maincad.Radio必耐略算偏心1.Checked = True
         TairyokuKeisan = 2
+        耐力低減計算 = 1
 
         My.Forms.maincad.Check４ｍ吹抜.Checked = False
         WYukaSiyoHukinuke = False  '20120417

@@ -653,6 +653,9 @@ Namespace TaiChk6
                     If Radio精密接合1.Checked = True Then
                         SharedState.CadData(SharedState.LineCount, 16) = 1
                     End If
+                    If Radio精密接合21.Checked = True Then
+                        SharedState.CadData(SharedState.LineCount, 16) = 21
+                    End If
                     If Radio精密接合2.Checked = True Then
                         SharedState.CadData(SharedState.LineCount, 16) = 2
                     End If
@@ -663,6 +666,7 @@ Namespace TaiChk6
                         SharedState.CadData(SharedState.LineCount, 16) = 4
                     End If
                     If SharedState.耐力低減計算 = 2 Then
+                        Radio精密接合RadioCheckedChanged(Nothing, Nothing)
                         SharedState.CadData(SharedState.LineCount, 27) = Val(Text式低減Ta.Text)
                     End If
 

@@ -173,7 +173,7 @@ Public Class ConditionsTests
         Raise(main, "OnSplitLineMenuClick", main.分割ライン表示ToolStripMenuItem)
         Assert.Equal(0, greenDots())
 
-        ' Walls of 1.5 (joint factor 0.7): X 6.37 m at y 910 (lower quarter) and 2.73 m at y 5460
+        ' Walls of 1.5 (joint factor 1, 略算偏心1's table): X 6.37 m at y 910 (lower quarter) and 2.73 m at y 5460
         ' (upper), Y 4.55 m at x -8645 (left) and 2.275 m at x 455 (right). 計算結果 shows per
         ' quarter the required amount (area x 9.86 / 35.2, rounded up), the existing one and
         ' their ratio, cut to hundredths.
@@ -192,44 +192,15 @@ Public Class ConditionsTests
         Dim kk = Global.My.MyProject.Forms.keisan_kekka
         Try
             Dim cells = Function(lv As ListView) lv.Items.Cast(Of ListViewItem).Select(Function(it) it.SubItems(2).Text).ToList()
-            Assert.Equal({"10.36", "2.91", "2.86", "0.98"}, cells(kk.ListView10))
-            Assert.Equal({"7.25", "2.03", "6.68", "3.29"}, cells(kk.ListView11))
-            Assert.Equal("1.63", cells(kk.ListView12)(3))
-            Assert.Equal("1.64", cells(kk.ListView13)(3))
+            Assert.Equal({"10.36", "2.91", "4.09", "1.40"}, cells(kk.ListView10))
+            Assert.Equal({"7.25", "2.03", "9.55", "4.70"}, cells(kk.ListView11))
+            Assert.Equal("2.34", cells(kk.ListView12)(3))
+            Assert.Equal("2.35", cells(kk.ListView13)(3))
             ' Side ratio: smaller over larger ratio, cut to hundredths (Y in column 0, X in 1).
             Assert.Equal(0.99, CDbl(SharedState.JusokuKabeRitu(1, 0)), 2)
             Assert.Equal(0.29, CDbl(SharedState.JusokuKabeRitu(1, 1)), 2)
         Finally
             kk.Close()
-            Application.DoEvents()
-        End Try
-    End Sub
-
-    ' Job 11 under 精密診断, chosen from 略算偏心1: the switch to 基準施行 sets that method up, so
-    ' 基準施行床荷重 opens the precise load panel with the 1F load boxes open to typing.
-    <Fact>
-    Public Sub PreciseLoadPanelTakesFirstFloorLoads()
-        Dim main = MainWindow()
-        Dim reduction = SharedState.耐力低減計算
-        ' The load defaults the button reads, which a new settings folder lacks.
-        IO.File.Copy(IO.Path.Combine(IO.Path.GetDirectoryName(GetType(TaiChk6.maincad).Assembly.Location), "nzq"), SharedState.KihonFolder & "\nzq", True)
-        main.Radio一般診断.Checked = True
-        main.Radio必耐略算偏心2.Checked = True
-        main.Radio必耐略算偏心1.Checked = True
-        ' The method switch counts its two events; what a test before this one left is cleared.
-        SharedState.SeimituSinKai = 0
-        main.Radio精密診断.Checked = True
-        Try
-            Raise(main, "UpdateFormForMode", main.ToolStrip概要)
-            main.TabControl1.SelectedTab = main.TabPage4
-            main.Button基準施行床荷重.PerformClick()
-            Assert.True(main.Panel精密荷重設定.Visible)
-            Assert.All(New Control() {main.CargoSetting1Floor1Box, main.CargoSetting1Floor2Box, main.PreciseLoadFloor1Input3, main.PreciseLoadFloor1Input4, main.PreciseLoadFloor1Input5, main.PreciseLoadFloor1Input6, main.PreciseLoadFloor1Input7},
-                       Sub(c) Assert.True(c.Enabled, c.Name))
-        Finally
-            main.Button精密荷キャンセル.PerformClick()
-            main.Radio一般診断.Checked = True
-            SharedState.耐力低減計算 = reduction
             Application.DoEvents()
         End Try
     End Sub

@@ -130,42 +130,48 @@ Public Class DiagnosisTests
         Assert.Equal(13.52, CDbl(SharedState.HituyoTairyoku(1)), 2)
     End Sub
 
-    ' Job 11 under 精密診断: 基準施行床荷重 opens the precise load panel, which fits the window's height,
-    ' with no missing data file; with the load defaults, heights, maximum height and typed areas it
-    ' is accepted and gives each storey a required strength.
+    ' Job 11 under 精密診断, chosen from 略算偏心1: the switch sets 基準施行 up, so 基準施行床荷重 opens the
+    ' precise load panel, which fits the window's height, with no missing data file and its boxes
+    ' open to typing. 重い fills the loads with 1.5, which the subtotals keep; 階高複写 gives the
+    ' ratio 3.0 / 2.8 = 1.07; with the maximum height and typed areas the panel is accepted and
+    ' gives each storey a required strength.
     <Fact>
     Public Sub PreciseLoadPanelIsAcceptedAndGivesTheRequiredStrength()
         Dim main = BuildHouse()
         Dim reduction = SharedState.耐力低減計算
-        Dim chosen = main.GroupBox57.Controls.OfType(Of RadioButton)().First(Function(r) r.Checked)
         main.Radio精密診断.Checked = True
-        main.Radio必耐精算重量.Checked = True
-        main.Radio必耐基準施行.Checked = True
         Try
             ShowTabs(main, main.TabControl1.TabPages.IndexOf(main.TabPage4))
             Dim count = Messages.Count
             main.Button基準施行床荷重.PerformClick()
             Assert.Equal(count, Messages.Count)
-            main.Button精密荷軽い.PerformClick()
-            Dim boxes = {main.PreciseFirstFloorHeightBox, main.PreciseSecondFloorHeightBox, main.Text施行令最高高, main.FirstFloorFaceStraight1Box, main.Layer1Direct2Box, main.Layer2Direct2Box}
+            main.Button精密荷重い.PerformClick()
+            main.StoryHeightFirstFloorTextBox.Text = "3.0"
+            main.StoryHeightSecondFloorTextBox.Text = "2.8"
+            Answer = DialogResult.Yes
+            main.Button階高複写.PerformClick()
+            Assert.Equal("1.07", main.Text階高割増1.Text)
+            Dim boxes = {main.Text施行令最高高, main.FirstFloorFaceStraight1Box, main.Layer1Direct2Box, main.Layer2Direct2Box}
+            Dim loads = {main.PreciseFirstFloorHeightBox, main.PreciseSecondFloorHeightBox, main.CargoSetting1Floor1Box, main.CargoSetting1Floor2Box, main.PreciseLoadFloor1Input3, main.PreciseLoadFloor1Input4, main.PreciseLoadFloor1Input5, main.PreciseLoadFloor1Input6, main.PreciseLoadFloor1Input7}
             Assert.True(main.Panel精密荷重設定.Visible And main.Panel精密荷重設定.Bottom <= main.ClientSize.Height)
-            Assert.All(New Control() {main.Check精層面直入, main.Button床面積内訳転写, main.Button階高複写, main.Button積雪割増1, main.Button精密荷設定}.Concat(boxes),
+            Assert.All(New Control() {main.Check精層面直入, main.Button床面積内訳転写, main.Button階高複写, main.Button積雪割増1, main.Button精密荷設定}.Concat(boxes).Concat(loads),
                        Sub(c) Assert.True(c.Visible AndAlso c.Parent.ClientRectangle.Contains(c.Bounds), c.Name))
             main.Check精層面直入.Checked = True
-            Dim values = {"3.0", "2.8", "6.5", "39.75", "39.75", "39.75"}
-            For i = 0 To 5
-                Assert.True(boxes(i).Enabled, boxes(i).Name)
+            Dim values = {"6.5", "39.75", "39.75", "39.75"}
+            For i = 0 To 3
                 boxes(i).Text = values(i)
             Next
+            Assert.All(boxes.Concat(loads), Sub(c) Assert.True(c.Enabled, c.Name))
             ' What a test before this one left is cleared: only the acceptance gives the strengths.
             SharedState.HituyoTairyoku(1) = 0 : SharedState.HituyoTairyoku(2) = 0
             main.Button精密荷設定.PerformClick()
             Application.DoEvents()
             Assert.False(main.Panel精密荷重設定.Visible)
+            Assert.Equal(1.5, Val(SharedState.Sekoreikaju(52)))
             Assert.True(SharedState.HituyoTairyoku(1) > 0 And SharedState.HituyoTairyoku(2) > 0)
         Finally
+            If main.Panel精密荷重設定.Visible Then main.Button精密荷キャンセル.PerformClick()
             main.Radio一般診断.Checked = True
-            chosen.Checked = True
             SharedState.耐力低減計算 = reduction
             main.TabControl1.SelectedIndex = 0
         End Try
@@ -183,20 +189,24 @@ Public Class DiagnosisTests
             Assert.True(kk.Label16.Font.Height <= kk.Label16.Height)
             Assert.True(kk.ListView8.Items(2).Bounds.Bottom <= kk.ListView8.ClientSize.Height)
             Assert.Contains(Rows(kk.ListView3), Function(r) r.Contains("|39.75|") And r.EndsWith("|13.52"))
-            ' 2 walls x 3.64 m x 1.5 x joint factor 0.7 = 7.64 along X; 2 x 2.73 x 1.5 x 0.7 = 5.72 along Y.
-            Assert.Contains(Rows(kk.ListView8), Function(r) r.StartsWith("|7.64|"))
-            Assert.Contains(Rows(kk.ListView9), Function(r) r.StartsWith("|5.72|"))
-            ' Each X wall's torsion term, 3.82 x 2.729 m squared about the centre 2729 (the sum 56.94 is taTGX).
-            Assert.Contains(Rows(kk.ListView1), Function(r) r.EndsWith("|3.82|28.45"))
-            Assert.Equal("0.56", main.Label評点表X.Text)
-            Assert.Equal(Drawing.Color.Red, main.Label評点表X.ForeColor)
+            ' 略算偏心1 takes the joint factor from the tables: 1 for joint 1 on foundation 1 below
+            ' strength 2, so 2 walls x 3.64 m x 1.5 = 10.92 along X and 2 x 4.09 (2.73 x 1.5 cut to
+            ' hundredths) = 8.18 along Y.
+            Assert.Contains(Rows(kk.ListView8), Function(r) r.StartsWith("|10.92|"))
+            Assert.Contains(Rows(kk.ListView9), Function(r) r.StartsWith("|8.18|"))
+            ' Each X wall's torsion term, 5.46 x 2.729 m squared about the centre 2729.
+            Assert.Contains(Rows(kk.ListView1), Function(r) r.EndsWith("|5.46|40.66"))
+            ' 10.92 / 13.52 = 0.80, in the band from 0.7 to 1.
+            Assert.Equal("0.80", main.Label評点表X.Text)
+            Assert.Equal(Drawing.Color.FromArgb(255, 192, 128), main.Label評点表X.ForeColor)
         Finally
             kk.Close()
             Application.DoEvents()
         End Try
     End Sub
 
-    ' Job 12 under 精密診断: each storey lists its walls with their amounts (3.64 x 1.5 x 0.7 = 3.82).
+    ' Job 12 under 精密診断: each storey lists its walls with their amounts (3.64 x 1.5 x joint
+    ' factor 1 = 5.46).
     <Fact>
     Public Sub PreciseResultsListTheWallsOfEachStorey()
         Dim main = BuildHouse()
@@ -206,7 +216,7 @@ Public Class DiagnosisTests
         Try
             kk.Radio１階.Checked = True
             Assert.Equal(2, kk.ListView1.Items.Count)
-            Assert.Contains(Rows(kk.ListView1), Function(r) r.EndsWith("|3.64|3.82|0.00"))
+            Assert.Contains(Rows(kk.ListView1), Function(r) r.EndsWith("|3.64|5.46|0.00"))
         Finally
             kk.Close()
             Application.DoEvents()
@@ -313,9 +323,11 @@ Public Class DiagnosisTests
         main.Radio積雪一般.Checked = True
     End Sub
 
-    ' Job 12 under 略算偏心2: the 接合部短期引張 typed in 属性編集 enters the wall's joint factor
-    ' (T0 = 0.35 x 1.5 + 4: Ta 0 gives 0.79, Ta 5 gives 1), and a wall drawn next carries the Ta
-    ' shown in Text式低減Ta, which the palette's joint radios fill.
+    ' Job 12 under 略算偏心2 (storey 1 of 2, T0 = 0.35 x 1.5 + 4 = 4.52: Ta 0 gives 0.79, Ta 5 or more
+    ' 1): a wall drawn right after the choice carries the palette joint's 接合部KN (joint 1, 10) as
+    ' its Ta; one drawn after a click on joint 21 keeps 21, which 属性編集 shows, and the
+    ' 接合部短期引張 typed there (5) enters its factor. X: 2 x 3.64 x 1.5 x 0.79 (4.31 each) + 2 x 1.82 x
+    ' 1.5 x 1 (2.73 each) = 14.08.
     <Fact>
     Public Sub JointTaReachesTheWallStrength()
         Dim main = BuildHouse()
@@ -323,21 +335,22 @@ Public Class DiagnosisTests
         Dim chosen = main.GroupBox57.Controls.OfType(Of RadioButton)().First(Function(r) r.Checked)
         main.Radio必耐略算偏心2.Checked = True
         Try
-            Assert.Equal("8.62 0.63", XResult(main))
+            Click(main, 0, 5460) : Click(main, 1820, 5460)
+            Assert.Equal(10.0, Val(SharedState.CadData(SharedState.LineCount, 27)))
+            main.Radio精密接合21.PerformClick()
+            Click(main, 1820, 5460) : Click(main, 3640, 5460)
             main.RadioButton選択.Checked = True
-            Click(main, 1820, 0)
+            Click(main, 2730, 5460)
             Raise(main, "AttributeEditMenuClick")
             Dim f = Global.My.MyProject.Forms.AttributeEditForm
+            Raise(f, "RefreshControlStates", f.Timer1)
+            Assert.True(f.Radio接仕変21.Checked)
             f.Text接合部短期引張.Text = "5"
             Raise(f, "OnApplyClicked", f.Button設定)
             Raise(f, "OnApplyClicked", f.Button終了)
-            Assert.Equal("9.77 0.72", XResult(main))
-            main.Text式低減Ta.Text = "4.5"
-            main.RadioButton壁入力.Checked = True
-            main.RadioButton壁01.Checked = True
-            Click(main, 0, 5460) : Click(main, 1820, 5460)
-            Assert.Equal(4.5, Val(SharedState.CadData(SharedState.LineCount, 27)))
+            Assert.StartsWith("14.08 ", XResult(main))
         Finally
+            main.Radio精密接合1.PerformClick()
             chosen.Checked = True
             SharedState.耐力低減計算 = reduction
         End Try

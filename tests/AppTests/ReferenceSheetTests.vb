@@ -162,9 +162,10 @@ Public Class ReferenceSheetTests
 
     ' Job 18: a 3640 x 2730 floor, walls of spec A (10.0) along y 0 from x 0 to 1820 and along x 0,
     ' a column at (3640, 0), and the grid axes built from the walls. The X frame of axis 1 (y 0)
-    ' has joints at x 0, 1820 and 3640: the wall rates 10 x joint factor 0.36 / 1.96 = 1.8 on one
-    ' side of the first two, so N = 1.8 x 0.5 - 1 = -0.1 there and -1 at the column, all of
-    ' symbol 0. 接合金物一覧 puts the symbols in the whole-building table and counts them.
+    ' has joints at x 0, 1820 and 3640: the wall rates 10 x joint factor 1 (略算偏心1's table at 10)
+    ' / 1.96 = 5.1 on one side of the first two, so N = 5.1 x 0.5 - 1 = 1.55 there (symbol 4, N
+    ' 1.4 to 1.6) and -1 at the column (symbol 0). 接合金物一覧 puts the symbols in the
+    ' whole-building table and counts them.
     <Fact>
     Public Sub JointViewsShowNValuesAndHardware()
         Dim main = NewHouse("W1,6.0", "", "W3,4.0")
@@ -186,23 +187,24 @@ Public Class ReferenceSheetTests
         Assert.Equal(3, SharedState.KenkokuSetugoCount)
         ' The joints run left to right, though the column was drawn first.
         Assert.Equal({0.0, 1820.0, 3640.0}, {CDbl(k(1, 1)), CDbl(k(2, 1)), CDbl(k(3, 1))})
-        Assert.Equal({1.8, -0.1, -0.1, -1}, {CDbl(k(1, 2)), Math.Round(CDbl(k(1, 12)), 2), Math.Round(CDbl(k(2, 12)), 2), CDbl(k(3, 12))})
-        Dim symbol0 = SharedState.KanaITIRAN(0, 0)
-        Assert.Equal(symbol0, k(1, 13))
+        Assert.Equal({5.1, 1.55, 1.55, -1}, {Math.Round(CDbl(k(1, 2)), 2), Math.Round(CDbl(k(1, 12)), 2), Math.Round(CDbl(k(2, 12)), 2), CDbl(k(3, 12))})
+        Dim symbol4 = SharedState.KanaITIRAN(0, 4)
+        Assert.Equal(symbol4, k(1, 13))
         Raise(main, "UpdateFormForMode", main.ToolStrip１階)
         Raise(main, "ShowJointHardwareList")
-        ' Row x 0 (axis t1), column y 0 (axis u1) of the table; four joints carry a symbol.
+        ' Row x 0 (axis t1), column y 0 (axis u1) of the table; three wall joints carry symbol 4, the
+        ' column symbol 0.
         Assert.Equal({"t1", "u1"}, {SharedState.Table3Result1(2, 1), SharedState.Table3Result1(1, 3)})
-        Assert.Equal(symbol0, SharedState.Table3Result1(2, 3))
-        Assert.Equal(4, CInt(SharedState.KanaITIRAN(1, 0)))
+        Assert.Equal(symbol4, SharedState.Table3Result1(2, 3))
+        Assert.Equal({3, 1}, {CInt(SharedState.KanaITIRAN(1, 4)), CInt(SharedState.KanaITIRAN(1, 0))})
         CloseSheets()
-        ' 金物数量一覧 with 接合部仕様 ticked counts only the joints of spec code 1: three of the four.
+        ' 金物数量一覧 with 接合部仕様 ticked counts only the joints of spec code 1: the three walls'.
         Dim spec = main.接合部仕様ToolStripMenuItem.Checked
         main.接合部仕様ToolStripMenuItem.Checked = True
         Try
             Raise(main, "OnFittingViewChanged", main.金物数量一覧ToolStripMenuItem)
             Assert.True(Global.My.MyProject.Forms.kankyo.Visible)
-            Assert.Equal(3, CInt(SharedState.KanaITIRAN(1, 0)))
+            Assert.Equal({3, 0}, {CInt(SharedState.KanaITIRAN(1, 4)), CInt(SharedState.KanaITIRAN(1, 0))})
         Finally
             main.接合部仕様ToolStripMenuItem.Checked = spec
             Global.My.MyProject.Forms.kankyo.Close()
