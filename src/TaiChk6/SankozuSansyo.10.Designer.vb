@@ -2285,7 +2285,7 @@ Partial Class SankozuSansyo
         '
         'PublicLoanRadio1
         '
-        Me.PublicLoanRadio1.AutoSize = True
+        Me.PublicLoanRadio1.AutoSize = False
         Me.PublicLoanRadio1.Location = New System.Drawing.Point(128, 18)
         Me.PublicLoanRadio1.Name = "PublicLoanRadio1"
         Me.PublicLoanRadio1.Size = New System.Drawing.Size(116, 16)
@@ -2295,7 +2295,7 @@ Partial Class SankozuSansyo
         '
         'DisasterCheck2
         '
-        Me.DisasterCheck2.AutoSize = True
+        Me.DisasterCheck2.AutoSize = False
         Me.DisasterCheck2.Location = New System.Drawing.Point(250, 18)
         Me.DisasterCheck2.Name = "DisasterCheck2"
         Me.DisasterCheck2.Size = New System.Drawing.Size(104, 16)
@@ -2375,7 +2375,7 @@ Partial Class SankozuSansyo
         '
         'DrawingPresenceRadio1
         '
-        Me.DrawingPresenceRadio1.AutoSize = True
+        Me.DrawingPresenceRadio1.AutoSize = False
         Me.DrawingPresenceRadio1.Location = New System.Drawing.Point(6, 40)
         Me.DrawingPresenceRadio1.Name = "DrawingPresenceRadio1"
         Me.DrawingPresenceRadio1.Size = New System.Drawing.Size(146, 16)
@@ -2385,7 +2385,7 @@ Partial Class SankozuSansyo
         '
         'DrawingCheck6
         '
-        Me.DrawingCheck6.AutoSize = True
+        Me.DrawingCheck6.AutoSize = False
         Me.DrawingCheck6.Location = New System.Drawing.Point(158, 40)
         Me.DrawingCheck6.Name = "DrawingCheck6"
         Me.DrawingCheck6.Size = New System.Drawing.Size(98, 16)
@@ -2395,7 +2395,7 @@ Partial Class SankozuSansyo
         '
         'DrawingCheck5
         '
-        Me.DrawingCheck5.AutoSize = True
+        Me.DrawingCheck5.AutoSize = False
         Me.DrawingCheck5.Location = New System.Drawing.Point(262, 40)
         Me.DrawingCheck5.Name = "DrawingCheck5"
         Me.DrawingCheck5.Size = New System.Drawing.Size(98, 16)
@@ -2405,7 +2405,7 @@ Partial Class SankozuSansyo
         '
         'DrawingCheck4
         '
-        Me.DrawingCheck4.AutoSize = True
+        Me.DrawingCheck4.AutoSize = False
         Me.DrawingCheck4.Location = New System.Drawing.Point(366, 40)
         Me.DrawingCheck4.Name = "DrawingCheck4"
         Me.DrawingCheck4.Size = New System.Drawing.Size(98, 16)
@@ -2415,7 +2415,7 @@ Partial Class SankozuSansyo
         '
         'DrawingCheck3
         '
-        Me.DrawingCheck3.AutoSize = True
+        Me.DrawingCheck3.AutoSize = False
         Me.DrawingCheck3.Location = New System.Drawing.Point(470, 40)
         Me.DrawingCheck3.Name = "DrawingCheck3"
         Me.DrawingCheck3.Size = New System.Drawing.Size(98, 16)
@@ -3355,7 +3355,7 @@ Partial Class SankozuSansyo
         '
         'CheckInterviewOther1
         '
-        Me.CheckInterviewOther1.AutoSize = True
+        Me.CheckInterviewOther1.AutoSize = False
         Me.CheckInterviewOther1.Location = New System.Drawing.Point(350, 18)
         Me.CheckInterviewOther1.Name = "CheckInterviewOther1"
         Me.CheckInterviewOther1.Size = New System.Drawing.Size(110, 16)
@@ -3365,7 +3365,7 @@ Partial Class SankozuSansyo
         '
         'CheckInterviewOther2
         '
-        Me.CheckInterviewOther2.AutoSize = True
+        Me.CheckInterviewOther2.AutoSize = False
         Me.CheckInterviewOther2.Location = New System.Drawing.Point(466, 18)
         Me.CheckInterviewOther2.Name = "CheckInterviewOther2"
         Me.CheckInterviewOther2.Size = New System.Drawing.Size(110, 16)
@@ -3385,7 +3385,7 @@ Partial Class SankozuSansyo
         '
         'CheckInterviewOther4
         '
-        Me.CheckInterviewOther4.AutoSize = True
+        Me.CheckInterviewOther4.AutoSize = False
         Me.CheckInterviewOther4.Location = New System.Drawing.Point(6, 40)
         Me.CheckInterviewOther4.Name = "CheckInterviewOther4"
         Me.CheckInterviewOther4.Size = New System.Drawing.Size(110, 16)
@@ -3395,7 +3395,7 @@ Partial Class SankozuSansyo
         '
         'CheckInterviewOther5
         '
-        Me.CheckInterviewOther5.AutoSize = True
+        Me.CheckInterviewOther5.AutoSize = False
         Me.CheckInterviewOther5.Location = New System.Drawing.Point(122, 40)
         Me.CheckInterviewOther5.Name = "CheckInterviewOther5"
         Me.CheckInterviewOther5.Size = New System.Drawing.Size(110, 16)
@@ -3405,7 +3405,7 @@ Partial Class SankozuSansyo
         '
         'CheckInterviewOther6
         '
-        Me.CheckInterviewOther6.AutoSize = True
+        Me.CheckInterviewOther6.AutoSize = False
         Me.CheckInterviewOther6.Location = New System.Drawing.Point(238, 40)
         Me.CheckInterviewOther6.Name = "CheckInterviewOther6"
         Me.CheckInterviewOther6.Size = New System.Drawing.Size(110, 16)
@@ -3415,7 +3415,7 @@ Partial Class SankozuSansyo
         '
         'CheckInterviewOther7
         '
-        Me.CheckInterviewOther7.AutoSize = True
+        Me.CheckInterviewOther7.AutoSize = False
         Me.CheckInterviewOther7.Location = New System.Drawing.Point(354, 40)
         Me.CheckInterviewOther7.Name = "CheckInterviewOther7"
         Me.CheckInterviewOther7.Size = New System.Drawing.Size(110, 16)
@@ -4601,7 +4601,7 @@ Partial Class SankozuSansyo
         '
         'AgedStorageCheck95
         '
-        Me.AgedStorageCheck95.AutoSize = True
+        Me.AgedStorageCheck95.AutoSize = False
         Me.AgedStorageCheck95.Location = New System.Drawing.Point(180, 36)
         Me.AgedStorageCheck95.Name = "AgedStorageCheck95"
         Me.AgedStorageCheck95.Size = New System.Drawing.Size(128, 16)
@@ -4611,7 +4611,7 @@ Partial Class SankozuSansyo
         '
         'AgedStorageCheck94
         '
-        Me.AgedStorageCheck94.AutoSize = True
+        Me.AgedStorageCheck94.AutoSize = False
         Me.AgedStorageCheck94.Location = New System.Drawing.Point(314, 36)
         Me.AgedStorageCheck94.Name = "AgedStorageCheck94"
         Me.AgedStorageCheck94.Size = New System.Drawing.Size(128, 16)
@@ -4621,7 +4621,7 @@ Partial Class SankozuSansyo
         '
         'AgedStorageCheck83
         '
-        Me.AgedStorageCheck83.AutoSize = True
+        Me.AgedStorageCheck83.AutoSize = False
         Me.AgedStorageCheck83.Location = New System.Drawing.Point(448, 36)
         Me.AgedStorageCheck83.Name = "AgedStorageCheck83"
         Me.AgedStorageCheck83.Size = New System.Drawing.Size(128, 16)
@@ -4641,7 +4641,7 @@ Partial Class SankozuSansyo
         '
         'AgedStorageCheck76
         '
-        Me.AgedStorageCheck76.AutoSize = True
+        Me.AgedStorageCheck76.AutoSize = False
         Me.AgedStorageCheck76.Location = New System.Drawing.Point(6, 58)
         Me.AgedStorageCheck76.Name = "AgedStorageCheck76"
         Me.AgedStorageCheck76.Size = New System.Drawing.Size(128, 16)
@@ -4651,7 +4651,7 @@ Partial Class SankozuSansyo
         '
         'AgedStorageCheck82
         '
-        Me.AgedStorageCheck82.AutoSize = True
+        Me.AgedStorageCheck82.AutoSize = False
         Me.AgedStorageCheck82.Location = New System.Drawing.Point(140, 58)
         Me.AgedStorageCheck82.Name = "AgedStorageCheck82"
         Me.AgedStorageCheck82.Size = New System.Drawing.Size(128, 16)
@@ -4661,7 +4661,7 @@ Partial Class SankozuSansyo
         '
         'AgedStorageCheck65
         '
-        Me.AgedStorageCheck65.AutoSize = True
+        Me.AgedStorageCheck65.AutoSize = False
         Me.AgedStorageCheck65.Location = New System.Drawing.Point(274, 58)
         Me.AgedStorageCheck65.Name = "AgedStorageCheck65"
         Me.AgedStorageCheck65.Size = New System.Drawing.Size(128, 16)
@@ -4671,7 +4671,7 @@ Partial Class SankozuSansyo
         '
         'AgedStorageCheck77
         '
-        Me.AgedStorageCheck77.AutoSize = True
+        Me.AgedStorageCheck77.AutoSize = False
         Me.AgedStorageCheck77.Location = New System.Drawing.Point(408, 58)
         Me.AgedStorageCheck77.Name = "AgedStorageCheck77"
         Me.AgedStorageCheck77.Size = New System.Drawing.Size(128, 16)
@@ -4691,7 +4691,7 @@ Partial Class SankozuSansyo
         '
         'AgedStorageCheck54
         '
-        Me.AgedStorageCheck54.AutoSize = True
+        Me.AgedStorageCheck54.AutoSize = False
         Me.AgedStorageCheck54.Location = New System.Drawing.Point(6, 80)
         Me.AgedStorageCheck54.Name = "AgedStorageCheck54"
         Me.AgedStorageCheck54.Size = New System.Drawing.Size(128, 16)
@@ -4701,7 +4701,7 @@ Partial Class SankozuSansyo
         '
         'AgedStorageCheck75
         '
-        Me.AgedStorageCheck75.AutoSize = True
+        Me.AgedStorageCheck75.AutoSize = False
         Me.AgedStorageCheck75.Location = New System.Drawing.Point(140, 80)
         Me.AgedStorageCheck75.Name = "AgedStorageCheck75"
         Me.AgedStorageCheck75.Size = New System.Drawing.Size(128, 16)
@@ -4711,7 +4711,7 @@ Partial Class SankozuSansyo
         '
         'AgedStorageCheck15
         '
-        Me.AgedStorageCheck15.AutoSize = True
+        Me.AgedStorageCheck15.AutoSize = False
         Me.AgedStorageCheck15.Location = New System.Drawing.Point(274, 80)
         Me.AgedStorageCheck15.Name = "AgedStorageCheck15"
         Me.AgedStorageCheck15.Size = New System.Drawing.Size(128, 16)
@@ -4721,7 +4721,7 @@ Partial Class SankozuSansyo
         '
         'AgedStorageCheck24
         '
-        Me.AgedStorageCheck24.AutoSize = True
+        Me.AgedStorageCheck24.AutoSize = False
         Me.AgedStorageCheck24.Location = New System.Drawing.Point(408, 80)
         Me.AgedStorageCheck24.Name = "AgedStorageCheck24"
         Me.AgedStorageCheck24.Size = New System.Drawing.Size(128, 16)
@@ -4741,7 +4741,7 @@ Partial Class SankozuSansyo
         '
         'AgedStorageCheck45
         '
-        Me.AgedStorageCheck45.AutoSize = True
+        Me.AgedStorageCheck45.AutoSize = False
         Me.AgedStorageCheck45.Location = New System.Drawing.Point(6, 102)
         Me.AgedStorageCheck45.Name = "AgedStorageCheck45"
         Me.AgedStorageCheck45.Size = New System.Drawing.Size(128, 16)
@@ -4751,7 +4751,7 @@ Partial Class SankozuSansyo
         '
         'AgedStorageCheck64
         '
-        Me.AgedStorageCheck64.AutoSize = True
+        Me.AgedStorageCheck64.AutoSize = False
         Me.AgedStorageCheck64.Location = New System.Drawing.Point(140, 102)
         Me.AgedStorageCheck64.Name = "AgedStorageCheck64"
         Me.AgedStorageCheck64.Size = New System.Drawing.Size(128, 16)
@@ -4761,7 +4761,7 @@ Partial Class SankozuSansyo
         '
         'AgedStorageCheck52
         '
-        Me.AgedStorageCheck52.AutoSize = True
+        Me.AgedStorageCheck52.AutoSize = False
         Me.AgedStorageCheck52.Location = New System.Drawing.Point(274, 102)
         Me.AgedStorageCheck52.Name = "AgedStorageCheck52"
         Me.AgedStorageCheck52.Size = New System.Drawing.Size(128, 16)
@@ -4771,7 +4771,7 @@ Partial Class SankozuSansyo
         '
         'AgedStorageCheck81
         '
-        Me.AgedStorageCheck81.AutoSize = True
+        Me.AgedStorageCheck81.AutoSize = False
         Me.AgedStorageCheck81.Location = New System.Drawing.Point(408, 102)
         Me.AgedStorageCheck81.Name = "AgedStorageCheck81"
         Me.AgedStorageCheck81.Size = New System.Drawing.Size(128, 16)
@@ -4791,7 +4791,7 @@ Partial Class SankozuSansyo
         '
         'AgedStorageCheck91
         '
-        Me.AgedStorageCheck91.AutoSize = True
+        Me.AgedStorageCheck91.AutoSize = False
         Me.AgedStorageCheck91.Location = New System.Drawing.Point(6, 124)
         Me.AgedStorageCheck91.Name = "AgedStorageCheck91"
         Me.AgedStorageCheck91.Size = New System.Drawing.Size(128, 16)
@@ -4801,7 +4801,7 @@ Partial Class SankozuSansyo
         '
         'AgedStorageCheck92
         '
-        Me.AgedStorageCheck92.AutoSize = True
+        Me.AgedStorageCheck92.AutoSize = False
         Me.AgedStorageCheck92.Location = New System.Drawing.Point(140, 124)
         Me.AgedStorageCheck92.Name = "AgedStorageCheck92"
         Me.AgedStorageCheck92.Size = New System.Drawing.Size(128, 16)
@@ -4811,7 +4811,7 @@ Partial Class SankozuSansyo
         '
         'AgedStorageCheck51
         '
-        Me.AgedStorageCheck51.AutoSize = True
+        Me.AgedStorageCheck51.AutoSize = False
         Me.AgedStorageCheck51.Location = New System.Drawing.Point(274, 124)
         Me.AgedStorageCheck51.Name = "AgedStorageCheck51"
         Me.AgedStorageCheck51.Size = New System.Drawing.Size(128, 16)
@@ -4821,7 +4821,7 @@ Partial Class SankozuSansyo
         '
         'AgedStorageCheck22
         '
-        Me.AgedStorageCheck22.AutoSize = True
+        Me.AgedStorageCheck22.AutoSize = False
         Me.AgedStorageCheck22.Location = New System.Drawing.Point(408, 124)
         Me.AgedStorageCheck22.Name = "AgedStorageCheck22"
         Me.AgedStorageCheck22.Size = New System.Drawing.Size(128, 16)
@@ -4841,7 +4841,7 @@ Partial Class SankozuSansyo
         '
         'AgedStorageCheck63
         '
-        Me.AgedStorageCheck63.AutoSize = True
+        Me.AgedStorageCheck63.AutoSize = False
         Me.AgedStorageCheck63.Location = New System.Drawing.Point(6, 146)
         Me.AgedStorageCheck63.Name = "AgedStorageCheck63"
         Me.AgedStorageCheck63.Size = New System.Drawing.Size(128, 16)
@@ -4851,7 +4851,7 @@ Partial Class SankozuSansyo
         '
         'AgedStorageCheck55
         '
-        Me.AgedStorageCheck55.AutoSize = True
+        Me.AgedStorageCheck55.AutoSize = False
         Me.AgedStorageCheck55.Location = New System.Drawing.Point(140, 146)
         Me.AgedStorageCheck55.Name = "AgedStorageCheck55"
         Me.AgedStorageCheck55.Size = New System.Drawing.Size(128, 16)
@@ -4861,7 +4861,7 @@ Partial Class SankozuSansyo
         '
         'AgedStorageCheck44
         '
-        Me.AgedStorageCheck44.AutoSize = True
+        Me.AgedStorageCheck44.AutoSize = False
         Me.AgedStorageCheck44.Location = New System.Drawing.Point(274, 146)
         Me.AgedStorageCheck44.Name = "AgedStorageCheck44"
         Me.AgedStorageCheck44.Size = New System.Drawing.Size(128, 16)
@@ -4871,7 +4871,7 @@ Partial Class SankozuSansyo
         '
         'AgedStorageCheck34
         '
-        Me.AgedStorageCheck34.AutoSize = True
+        Me.AgedStorageCheck34.AutoSize = False
         Me.AgedStorageCheck34.Location = New System.Drawing.Point(408, 146)
         Me.AgedStorageCheck34.Name = "AgedStorageCheck34"
         Me.AgedStorageCheck34.Size = New System.Drawing.Size(128, 16)
@@ -4891,7 +4891,7 @@ Partial Class SankozuSansyo
         '
         'AgedStorageCheck71
         '
-        Me.AgedStorageCheck71.AutoSize = True
+        Me.AgedStorageCheck71.AutoSize = False
         Me.AgedStorageCheck71.Location = New System.Drawing.Point(6, 168)
         Me.AgedStorageCheck71.Name = "AgedStorageCheck71"
         Me.AgedStorageCheck71.Size = New System.Drawing.Size(128, 16)
@@ -4901,7 +4901,7 @@ Partial Class SankozuSansyo
         '
         'AgedStorageCheck41
         '
-        Me.AgedStorageCheck41.AutoSize = True
+        Me.AgedStorageCheck41.AutoSize = False
         Me.AgedStorageCheck41.Location = New System.Drawing.Point(140, 168)
         Me.AgedStorageCheck41.Name = "AgedStorageCheck41"
         Me.AgedStorageCheck41.Size = New System.Drawing.Size(128, 16)
@@ -4911,7 +4911,7 @@ Partial Class SankozuSansyo
         '
         'AgedStorageCheck31
         '
-        Me.AgedStorageCheck31.AutoSize = True
+        Me.AgedStorageCheck31.AutoSize = False
         Me.AgedStorageCheck31.Location = New System.Drawing.Point(274, 168)
         Me.AgedStorageCheck31.Name = "AgedStorageCheck31"
         Me.AgedStorageCheck31.Size = New System.Drawing.Size(128, 16)
@@ -4921,7 +4921,7 @@ Partial Class SankozuSansyo
         '
         'AgedStorageCheck62
         '
-        Me.AgedStorageCheck62.AutoSize = True
+        Me.AgedStorageCheck62.AutoSize = False
         Me.AgedStorageCheck62.Location = New System.Drawing.Point(408, 168)
         Me.AgedStorageCheck62.Name = "AgedStorageCheck62"
         Me.AgedStorageCheck62.Size = New System.Drawing.Size(128, 16)
@@ -4941,7 +4941,7 @@ Partial Class SankozuSansyo
         '
         'AgedStorageCheck43
         '
-        Me.AgedStorageCheck43.AutoSize = True
+        Me.AgedStorageCheck43.AutoSize = False
         Me.AgedStorageCheck43.Location = New System.Drawing.Point(6, 190)
         Me.AgedStorageCheck43.Name = "AgedStorageCheck43"
         Me.AgedStorageCheck43.Size = New System.Drawing.Size(128, 16)
@@ -4951,7 +4951,7 @@ Partial Class SankozuSansyo
         '
         'AgedStorageCheck33
         '
-        Me.AgedStorageCheck33.AutoSize = True
+        Me.AgedStorageCheck33.AutoSize = False
         Me.AgedStorageCheck33.Location = New System.Drawing.Point(140, 190)
         Me.AgedStorageCheck33.Name = "AgedStorageCheck33"
         Me.AgedStorageCheck33.Size = New System.Drawing.Size(128, 16)
@@ -4961,7 +4961,7 @@ Partial Class SankozuSansyo
         '
         'AgedStorageCheck14
         '
-        Me.AgedStorageCheck14.AutoSize = True
+        Me.AgedStorageCheck14.AutoSize = False
         Me.AgedStorageCheck14.Location = New System.Drawing.Point(274, 190)
         Me.AgedStorageCheck14.Name = "AgedStorageCheck14"
         Me.AgedStorageCheck14.Size = New System.Drawing.Size(128, 16)
@@ -4971,7 +4971,7 @@ Partial Class SankozuSansyo
         '
         'AgedStorageCheck21
         '
-        Me.AgedStorageCheck21.AutoSize = True
+        Me.AgedStorageCheck21.AutoSize = False
         Me.AgedStorageCheck21.Location = New System.Drawing.Point(408, 190)
         Me.AgedStorageCheck21.Name = "AgedStorageCheck21"
         Me.AgedStorageCheck21.Size = New System.Drawing.Size(128, 16)
@@ -4991,7 +4991,7 @@ Partial Class SankozuSansyo
         '
         'AgedStorageCheck73
         '
-        Me.AgedStorageCheck73.AutoSize = True
+        Me.AgedStorageCheck73.AutoSize = False
         Me.AgedStorageCheck73.Location = New System.Drawing.Point(6, 212)
         Me.AgedStorageCheck73.Name = "AgedStorageCheck73"
         Me.AgedStorageCheck73.Size = New System.Drawing.Size(128, 16)
@@ -5001,7 +5001,7 @@ Partial Class SankozuSansyo
         '
         'AgedStorageCheck72
         '
-        Me.AgedStorageCheck72.AutoSize = True
+        Me.AgedStorageCheck72.AutoSize = False
         Me.AgedStorageCheck72.Location = New System.Drawing.Point(140, 212)
         Me.AgedStorageCheck72.Name = "AgedStorageCheck72"
         Me.AgedStorageCheck72.Size = New System.Drawing.Size(128, 16)
@@ -5011,7 +5011,7 @@ Partial Class SankozuSansyo
         '
         'AgedStorageCheck32
         '
-        Me.AgedStorageCheck32.AutoSize = True
+        Me.AgedStorageCheck32.AutoSize = False
         Me.AgedStorageCheck32.Location = New System.Drawing.Point(274, 212)
         Me.AgedStorageCheck32.Name = "AgedStorageCheck32"
         Me.AgedStorageCheck32.Size = New System.Drawing.Size(128, 16)
@@ -5021,7 +5021,7 @@ Partial Class SankozuSansyo
         '
         'AgedStorageCheck42
         '
-        Me.AgedStorageCheck42.AutoSize = True
+        Me.AgedStorageCheck42.AutoSize = False
         Me.AgedStorageCheck42.Location = New System.Drawing.Point(408, 212)
         Me.AgedStorageCheck42.Name = "AgedStorageCheck42"
         Me.AgedStorageCheck42.Size = New System.Drawing.Size(128, 16)
@@ -5041,7 +5041,7 @@ Partial Class SankozuSansyo
         '
         'AgedStorageCheck90
         '
-        Me.AgedStorageCheck90.AutoSize = True
+        Me.AgedStorageCheck90.AutoSize = False
         Me.AgedStorageCheck90.Location = New System.Drawing.Point(6, 234)
         Me.AgedStorageCheck90.Name = "AgedStorageCheck90"
         Me.AgedStorageCheck90.Size = New System.Drawing.Size(128, 16)
@@ -5051,7 +5051,7 @@ Partial Class SankozuSansyo
         '
         'AgedStorageCheck80
         '
-        Me.AgedStorageCheck80.AutoSize = True
+        Me.AgedStorageCheck80.AutoSize = False
         Me.AgedStorageCheck80.Location = New System.Drawing.Point(140, 234)
         Me.AgedStorageCheck80.Name = "AgedStorageCheck80"
         Me.AgedStorageCheck80.Size = New System.Drawing.Size(128, 16)
@@ -5061,7 +5061,7 @@ Partial Class SankozuSansyo
         '
         'AgedStorageCheck70
         '
-        Me.AgedStorageCheck70.AutoSize = True
+        Me.AgedStorageCheck70.AutoSize = False
         Me.AgedStorageCheck70.Location = New System.Drawing.Point(274, 234)
         Me.AgedStorageCheck70.Name = "AgedStorageCheck70"
         Me.AgedStorageCheck70.Size = New System.Drawing.Size(128, 16)
@@ -5071,7 +5071,7 @@ Partial Class SankozuSansyo
         '
         'AgedStorageCheck60
         '
-        Me.AgedStorageCheck60.AutoSize = True
+        Me.AgedStorageCheck60.AutoSize = False
         Me.AgedStorageCheck60.Location = New System.Drawing.Point(408, 234)
         Me.AgedStorageCheck60.Name = "AgedStorageCheck60"
         Me.AgedStorageCheck60.Size = New System.Drawing.Size(128, 16)
@@ -5091,7 +5091,7 @@ Partial Class SankozuSansyo
         '
         'AgedStorageCheck40
         '
-        Me.AgedStorageCheck40.AutoSize = True
+        Me.AgedStorageCheck40.AutoSize = False
         Me.AgedStorageCheck40.Location = New System.Drawing.Point(6, 256)
         Me.AgedStorageCheck40.Name = "AgedStorageCheck40"
         Me.AgedStorageCheck40.Size = New System.Drawing.Size(128, 16)
@@ -5101,7 +5101,7 @@ Partial Class SankozuSansyo
         '
         'AgedStorageCheck30
         '
-        Me.AgedStorageCheck30.AutoSize = True
+        Me.AgedStorageCheck30.AutoSize = False
         Me.AgedStorageCheck30.Location = New System.Drawing.Point(140, 256)
         Me.AgedStorageCheck30.Name = "AgedStorageCheck30"
         Me.AgedStorageCheck30.Size = New System.Drawing.Size(128, 16)
@@ -5111,7 +5111,7 @@ Partial Class SankozuSansyo
         '
         'AgedStorageCheck20
         '
-        Me.AgedStorageCheck20.AutoSize = True
+        Me.AgedStorageCheck20.AutoSize = False
         Me.AgedStorageCheck20.Location = New System.Drawing.Point(274, 256)
         Me.AgedStorageCheck20.Name = "AgedStorageCheck20"
         Me.AgedStorageCheck20.Size = New System.Drawing.Size(128, 16)
@@ -5121,7 +5121,7 @@ Partial Class SankozuSansyo
         '
         'AgedStorageCheck10
         '
-        Me.AgedStorageCheck10.AutoSize = True
+        Me.AgedStorageCheck10.AutoSize = False
         Me.AgedStorageCheck10.Location = New System.Drawing.Point(408, 256)
         Me.AgedStorageCheck10.Name = "AgedStorageCheck10"
         Me.AgedStorageCheck10.Size = New System.Drawing.Size(128, 16)
@@ -5434,7 +5434,7 @@ Partial Class SankozuSansyo
         '
         'AgedStorageBCheck44
         '
-        Me.AgedStorageBCheck44.AutoSize = True
+        Me.AgedStorageBCheck44.AutoSize = False
         Me.AgedStorageBCheck44.Location = New System.Drawing.Point(6, 18)
         Me.AgedStorageBCheck44.Name = "AgedStorageBCheck44"
         Me.AgedStorageBCheck44.Size = New System.Drawing.Size(134, 16)
@@ -5444,7 +5444,7 @@ Partial Class SankozuSansyo
         '
         'AgedStorageBCheck43
         '
-        Me.AgedStorageBCheck43.AutoSize = True
+        Me.AgedStorageBCheck43.AutoSize = False
         Me.AgedStorageBCheck43.Location = New System.Drawing.Point(146, 18)
         Me.AgedStorageBCheck43.Name = "AgedStorageBCheck43"
         Me.AgedStorageBCheck43.Size = New System.Drawing.Size(134, 16)
@@ -5454,7 +5454,7 @@ Partial Class SankozuSansyo
         '
         'AgedStorageBCheck52
         '
-        Me.AgedStorageBCheck52.AutoSize = True
+        Me.AgedStorageBCheck52.AutoSize = False
         Me.AgedStorageBCheck52.Location = New System.Drawing.Point(286, 18)
         Me.AgedStorageBCheck52.Name = "AgedStorageBCheck52"
         Me.AgedStorageBCheck52.Size = New System.Drawing.Size(134, 16)
@@ -5464,7 +5464,7 @@ Partial Class SankozuSansyo
         '
         'AgedStorageBCheck36
         '
-        Me.AgedStorageBCheck36.AutoSize = True
+        Me.AgedStorageBCheck36.AutoSize = False
         Me.AgedStorageBCheck36.Location = New System.Drawing.Point(426, 18)
         Me.AgedStorageBCheck36.Name = "AgedStorageBCheck36"
         Me.AgedStorageBCheck36.Size = New System.Drawing.Size(134, 16)
@@ -5484,7 +5484,7 @@ Partial Class SankozuSansyo
         '
         'AgedStorageBCheck25
         '
-        Me.AgedStorageBCheck25.AutoSize = True
+        Me.AgedStorageBCheck25.AutoSize = False
         Me.AgedStorageBCheck25.Location = New System.Drawing.Point(6, 40)
         Me.AgedStorageBCheck25.Name = "AgedStorageBCheck25"
         Me.AgedStorageBCheck25.Size = New System.Drawing.Size(134, 16)
@@ -5494,7 +5494,7 @@ Partial Class SankozuSansyo
         '
         'AgedStorageBCheck37
         '
-        Me.AgedStorageBCheck37.AutoSize = True
+        Me.AgedStorageBCheck37.AutoSize = False
         Me.AgedStorageBCheck37.Location = New System.Drawing.Point(146, 40)
         Me.AgedStorageBCheck37.Name = "AgedStorageBCheck37"
         Me.AgedStorageBCheck37.Size = New System.Drawing.Size(134, 16)
@@ -5504,7 +5504,7 @@ Partial Class SankozuSansyo
         '
         'AgedStorageBCheck16
         '
-        Me.AgedStorageBCheck16.AutoSize = True
+        Me.AgedStorageBCheck16.AutoSize = False
         Me.AgedStorageBCheck16.Location = New System.Drawing.Point(286, 40)
         Me.AgedStorageBCheck16.Name = "AgedStorageBCheck16"
         Me.AgedStorageBCheck16.Size = New System.Drawing.Size(134, 16)
@@ -5514,7 +5514,7 @@ Partial Class SankozuSansyo
         '
         'AgedStorageBCheck14
         '
-        Me.AgedStorageBCheck14.AutoSize = True
+        Me.AgedStorageBCheck14.AutoSize = False
         Me.AgedStorageBCheck14.Location = New System.Drawing.Point(426, 40)
         Me.AgedStorageBCheck14.Name = "AgedStorageBCheck14"
         Me.AgedStorageBCheck14.Size = New System.Drawing.Size(134, 16)
@@ -5534,7 +5534,7 @@ Partial Class SankozuSansyo
         '
         'AgedStorageBCheck24
         '
-        Me.AgedStorageBCheck24.AutoSize = True
+        Me.AgedStorageBCheck24.AutoSize = False
         Me.AgedStorageBCheck24.Location = New System.Drawing.Point(6, 62)
         Me.AgedStorageBCheck24.Name = "AgedStorageBCheck24"
         Me.AgedStorageBCheck24.Size = New System.Drawing.Size(134, 16)
@@ -5544,7 +5544,7 @@ Partial Class SankozuSansyo
         '
         'AgedStorageBCheck12
         '
-        Me.AgedStorageBCheck12.AutoSize = True
+        Me.AgedStorageBCheck12.AutoSize = False
         Me.AgedStorageBCheck12.Location = New System.Drawing.Point(146, 62)
         Me.AgedStorageBCheck12.Name = "AgedStorageBCheck12"
         Me.AgedStorageBCheck12.Size = New System.Drawing.Size(134, 16)
@@ -5554,7 +5554,7 @@ Partial Class SankozuSansyo
         '
         'AgedStorageBCheck41
         '
-        Me.AgedStorageBCheck41.AutoSize = True
+        Me.AgedStorageBCheck41.AutoSize = False
         Me.AgedStorageBCheck41.Location = New System.Drawing.Point(286, 62)
         Me.AgedStorageBCheck41.Name = "AgedStorageBCheck41"
         Me.AgedStorageBCheck41.Size = New System.Drawing.Size(134, 16)
@@ -5564,7 +5564,7 @@ Partial Class SankozuSansyo
         '
         'AgedStorageBCheck21
         '
-        Me.AgedStorageBCheck21.AutoSize = True
+        Me.AgedStorageBCheck21.AutoSize = False
         Me.AgedStorageBCheck21.Location = New System.Drawing.Point(426, 62)
         Me.AgedStorageBCheck21.Name = "AgedStorageBCheck21"
         Me.AgedStorageBCheck21.Size = New System.Drawing.Size(134, 16)
@@ -5584,7 +5584,7 @@ Partial Class SankozuSansyo
         '
         'AgedStorageBCheck11
         '
-        Me.AgedStorageBCheck11.AutoSize = True
+        Me.AgedStorageBCheck11.AutoSize = False
         Me.AgedStorageBCheck11.Location = New System.Drawing.Point(6, 84)
         Me.AgedStorageBCheck11.Name = "AgedStorageBCheck11"
         Me.AgedStorageBCheck11.Size = New System.Drawing.Size(134, 16)
@@ -5594,7 +5594,7 @@ Partial Class SankozuSansyo
         '
         'AgedStorageBCheck34
         '
-        Me.AgedStorageBCheck34.AutoSize = True
+        Me.AgedStorageBCheck34.AutoSize = False
         Me.AgedStorageBCheck34.Location = New System.Drawing.Point(146, 84)
         Me.AgedStorageBCheck34.Name = "AgedStorageBCheck34"
         Me.AgedStorageBCheck34.Size = New System.Drawing.Size(134, 16)
@@ -5604,7 +5604,7 @@ Partial Class SankozuSansyo
         '
         'AgedStorageBCheck23
         '
-        Me.AgedStorageBCheck23.AutoSize = True
+        Me.AgedStorageBCheck23.AutoSize = False
         Me.AgedStorageBCheck23.Location = New System.Drawing.Point(286, 84)
         Me.AgedStorageBCheck23.Name = "AgedStorageBCheck23"
         Me.AgedStorageBCheck23.Size = New System.Drawing.Size(134, 16)
@@ -5614,7 +5614,7 @@ Partial Class SankozuSansyo
         '
         'AgedStorageBCheck15
         '
-        Me.AgedStorageBCheck15.AutoSize = True
+        Me.AgedStorageBCheck15.AutoSize = False
         Me.AgedStorageBCheck15.Location = New System.Drawing.Point(426, 84)
         Me.AgedStorageBCheck15.Name = "AgedStorageBCheck15"
         Me.AgedStorageBCheck15.Size = New System.Drawing.Size(134, 16)
@@ -5634,7 +5634,7 @@ Partial Class SankozuSansyo
         '
         'AgedStorageBCheck22
         '
-        Me.AgedStorageBCheck22.AutoSize = True
+        Me.AgedStorageBCheck22.AutoSize = False
         Me.AgedStorageBCheck22.Location = New System.Drawing.Point(6, 106)
         Me.AgedStorageBCheck22.Name = "AgedStorageBCheck22"
         Me.AgedStorageBCheck22.Size = New System.Drawing.Size(134, 16)
@@ -5644,7 +5644,7 @@ Partial Class SankozuSansyo
         '
         'AgedStorageBCheck13
         '
-        Me.AgedStorageBCheck13.AutoSize = True
+        Me.AgedStorageBCheck13.AutoSize = False
         Me.AgedStorageBCheck13.Location = New System.Drawing.Point(146, 106)
         Me.AgedStorageBCheck13.Name = "AgedStorageBCheck13"
         Me.AgedStorageBCheck13.Size = New System.Drawing.Size(134, 16)
@@ -5654,7 +5654,7 @@ Partial Class SankozuSansyo
         '
         'AgedStorageBCheck33
         '
-        Me.AgedStorageBCheck33.AutoSize = True
+        Me.AgedStorageBCheck33.AutoSize = False
         Me.AgedStorageBCheck33.Location = New System.Drawing.Point(286, 106)
         Me.AgedStorageBCheck33.Name = "AgedStorageBCheck33"
         Me.AgedStorageBCheck33.Size = New System.Drawing.Size(134, 16)
@@ -5664,7 +5664,7 @@ Partial Class SankozuSansyo
         '
         'AgedStorageBCheck32
         '
-        Me.AgedStorageBCheck32.AutoSize = True
+        Me.AgedStorageBCheck32.AutoSize = False
         Me.AgedStorageBCheck32.Location = New System.Drawing.Point(426, 106)
         Me.AgedStorageBCheck32.Name = "AgedStorageBCheck32"
         Me.AgedStorageBCheck32.Size = New System.Drawing.Size(134, 16)
@@ -5684,7 +5684,7 @@ Partial Class SankozuSansyo
         '
         'AgedStorageBCheck40
         '
-        Me.AgedStorageBCheck40.AutoSize = True
+        Me.AgedStorageBCheck40.AutoSize = False
         Me.AgedStorageBCheck40.Location = New System.Drawing.Point(6, 128)
         Me.AgedStorageBCheck40.Name = "AgedStorageBCheck40"
         Me.AgedStorageBCheck40.Size = New System.Drawing.Size(134, 16)
