@@ -2206,7 +2206,7 @@ Partial Class SankozuSansyo
         '
         'RadioAtrium1
         '
-        Me.RadioAtrium1.AutoSize = True
+        Me.RadioAtrium1.AutoSize = False
         Me.RadioAtrium1.Location = New System.Drawing.Point(484, 18)
         Me.RadioAtrium1.Name = "RadioAtrium1"
         Me.RadioAtrium1.Size = New System.Drawing.Size(62, 16)
@@ -2216,7 +2216,7 @@ Partial Class SankozuSansyo
         '
         'RadioAtrium2
         '
-        Me.RadioAtrium2.AutoSize = True
+        Me.RadioAtrium2.AutoSize = False
         Me.RadioAtrium2.Location = New System.Drawing.Point(552, 18)
         Me.RadioAtrium2.Name = "RadioAtrium2"
         Me.RadioAtrium2.Size = New System.Drawing.Size(62, 16)
@@ -2275,7 +2275,7 @@ Partial Class SankozuSansyo
         '
         'PublicLoanRadio2
         '
-        Me.PublicLoanRadio2.AutoSize = True
+        Me.PublicLoanRadio2.AutoSize = False
         Me.PublicLoanRadio2.Location = New System.Drawing.Point(6, 18)
         Me.PublicLoanRadio2.Name = "PublicLoanRadio2"
         Me.PublicLoanRadio2.Size = New System.Drawing.Size(116, 16)
@@ -2335,7 +2335,7 @@ Partial Class SankozuSansyo
         '
         'DrawingPresenceRadio5
         '
-        Me.DrawingPresenceRadio5.AutoSize = True
+        Me.DrawingPresenceRadio5.AutoSize = False
         Me.DrawingPresenceRadio5.Location = New System.Drawing.Point(6, 18)
         Me.DrawingPresenceRadio5.Name = "DrawingPresenceRadio5"
         Me.DrawingPresenceRadio5.Size = New System.Drawing.Size(146, 16)
@@ -2345,7 +2345,7 @@ Partial Class SankozuSansyo
         '
         'DrawingPresenceRadio4
         '
-        Me.DrawingPresenceRadio4.AutoSize = True
+        Me.DrawingPresenceRadio4.AutoSize = False
         Me.DrawingPresenceRadio4.Location = New System.Drawing.Point(158, 18)
         Me.DrawingPresenceRadio4.Name = "DrawingPresenceRadio4"
         Me.DrawingPresenceRadio4.Size = New System.Drawing.Size(146, 16)
@@ -2355,7 +2355,7 @@ Partial Class SankozuSansyo
         '
         'DrawingPresenceRadio3
         '
-        Me.DrawingPresenceRadio3.AutoSize = True
+        Me.DrawingPresenceRadio3.AutoSize = False
         Me.DrawingPresenceRadio3.Location = New System.Drawing.Point(310, 18)
         Me.DrawingPresenceRadio3.Name = "DrawingPresenceRadio3"
         Me.DrawingPresenceRadio3.Size = New System.Drawing.Size(146, 16)
@@ -2488,7 +2488,7 @@ Partial Class SankozuSansyo
         '
         'ShortSpanRadio3
         '
-        Me.ShortSpanRadio3.AutoSize = True
+        Me.ShortSpanRadio3.AutoSize = False
         Me.ShortSpanRadio3.Location = New System.Drawing.Point(196, 18)
         Me.ShortSpanRadio3.Name = "ShortSpanRadio3"
         Me.ShortSpanRadio3.Size = New System.Drawing.Size(110, 16)
@@ -2498,7 +2498,7 @@ Partial Class SankozuSansyo
         '
         'ShortSpanRadio2
         '
-        Me.ShortSpanRadio2.AutoSize = True
+        Me.ShortSpanRadio2.AutoSize = False
         Me.ShortSpanRadio2.Location = New System.Drawing.Point(312, 18)
         Me.ShortSpanRadio2.Name = "ShortSpanRadio2"
         Me.ShortSpanRadio2.Size = New System.Drawing.Size(110, 16)
@@ -2508,7 +2508,7 @@ Partial Class SankozuSansyo
         '
         'ShortSpanRadio1
         '
-        Me.ShortSpanRadio1.AutoSize = True
+        Me.ShortSpanRadio1.AutoSize = False
         Me.ShortSpanRadio1.Location = New System.Drawing.Point(428, 18)
         Me.ShortSpanRadio1.Name = "ShortSpanRadio1"
         Me.ShortSpanRadio1.Size = New System.Drawing.Size(110, 16)
@@ -2738,7 +2738,7 @@ Partial Class SankozuSansyo
         '
         'SurveyWorkRadio22
         '
-        Me.SurveyWorkRadio22.AutoSize = True
+        Me.SurveyWorkRadio22.AutoSize = False
         Me.SurveyWorkRadio22.Location = New System.Drawing.Point(6, 18)
         Me.SurveyWorkRadio22.Name = "SurveyWorkRadio22"
         Me.SurveyWorkRadio22.Size = New System.Drawing.Size(122, 16)
@@ -2748,7 +2748,7 @@ Partial Class SankozuSansyo
         '
         'SurveyWorkRadio21
         '
-        Me.SurveyWorkRadio21.AutoSize = True
+        Me.SurveyWorkRadio21.AutoSize = False
         Me.SurveyWorkRadio21.Location = New System.Drawing.Point(134, 18)
         Me.SurveyWorkRadio21.Name = "SurveyWorkRadio21"
         Me.SurveyWorkRadio21.Size = New System.Drawing.Size(122, 16)
@@ -2793,7 +2793,7 @@ Partial Class SankozuSansyo
         '
         'SurveyWorkRadio12
         '
-        Me.SurveyWorkRadio12.AutoSize = True
+        Me.SurveyWorkRadio12.AutoSize = False
         Me.SurveyWorkRadio12.Location = New System.Drawing.Point(6, 18)
         Me.SurveyWorkRadio12.Name = "SurveyWorkRadio12"
         Me.SurveyWorkRadio12.Size = New System.Drawing.Size(122, 16)
@@ -2803,7 +2803,7 @@ Partial Class SankozuSansyo
         '
         'SurveyWorkRadio11
         '
-        Me.SurveyWorkRadio11.AutoSize = True
+        Me.SurveyWorkRadio11.AutoSize = False
         Me.SurveyWorkRadio11.Location = New System.Drawing.Point(134, 18)
         Me.SurveyWorkRadio11.Name = "SurveyWorkRadio11"
         Me.SurveyWorkRadio11.Size = New System.Drawing.Size(122, 16)
@@ -2880,7 +2880,7 @@ Partial Class SankozuSansyo
         '
         'ReinforcementRadio3
         '
-        Me.ReinforcementRadio3.AutoSize = True
+        Me.ReinforcementRadio3.AutoSize = False
         Me.ReinforcementRadio3.Location = New System.Drawing.Point(6, 18)
         Me.ReinforcementRadio3.Name = "ReinforcementRadio3"
         Me.ReinforcementRadio3.Size = New System.Drawing.Size(134, 16)
@@ -2890,7 +2890,7 @@ Partial Class SankozuSansyo
         '
         'ReinforcementRadio2
         '
-        Me.ReinforcementRadio2.AutoSize = True
+        Me.ReinforcementRadio2.AutoSize = False
         Me.ReinforcementRadio2.Location = New System.Drawing.Point(146, 18)
         Me.ReinforcementRadio2.Name = "ReinforcementRadio2"
         Me.ReinforcementRadio2.Size = New System.Drawing.Size(134, 16)
@@ -2926,7 +2926,7 @@ Partial Class SankozuSansyo
         '
         'FootingRadio3
         '
-        Me.FootingRadio3.AutoSize = True
+        Me.FootingRadio3.AutoSize = False
         Me.FootingRadio3.Location = New System.Drawing.Point(6, 18)
         Me.FootingRadio3.Name = "FootingRadio3"
         Me.FootingRadio3.Size = New System.Drawing.Size(98, 16)
@@ -2936,7 +2936,7 @@ Partial Class SankozuSansyo
         '
         'FootingRadio2
         '
-        Me.FootingRadio2.AutoSize = True
+        Me.FootingRadio2.AutoSize = False
         Me.FootingRadio2.Location = New System.Drawing.Point(110, 18)
         Me.FootingRadio2.Name = "FootingRadio2"
         Me.FootingRadio2.Size = New System.Drawing.Size(98, 16)
@@ -2946,7 +2946,7 @@ Partial Class SankozuSansyo
         '
         'FootingRadio1
         '
-        Me.FootingRadio1.AutoSize = True
+        Me.FootingRadio1.AutoSize = False
         Me.FootingRadio1.Location = New System.Drawing.Point(214, 18)
         Me.FootingRadio1.Name = "FootingRadio1"
         Me.FootingRadio1.Size = New System.Drawing.Size(98, 16)
@@ -3099,7 +3099,7 @@ Partial Class SankozuSansyo
         '
         'AxisCrackRadio23
         '
-        Me.AxisCrackRadio23.AutoSize = True
+        Me.AxisCrackRadio23.AutoSize = False
         Me.AxisCrackRadio23.Location = New System.Drawing.Point(6, 18)
         Me.AxisCrackRadio23.Name = "AxisCrackRadio23"
         Me.AxisCrackRadio23.Size = New System.Drawing.Size(116, 16)
@@ -3109,7 +3109,7 @@ Partial Class SankozuSansyo
         '
         'AxisCrackRadio22
         '
-        Me.AxisCrackRadio22.AutoSize = True
+        Me.AxisCrackRadio22.AutoSize = False
         Me.AxisCrackRadio22.Location = New System.Drawing.Point(128, 18)
         Me.AxisCrackRadio22.Name = "AxisCrackRadio22"
         Me.AxisCrackRadio22.Size = New System.Drawing.Size(116, 16)
@@ -3150,7 +3150,7 @@ Partial Class SankozuSansyo
         '
         'AxisCrackRadio13
         '
-        Me.AxisCrackRadio13.AutoSize = True
+        Me.AxisCrackRadio13.AutoSize = False
         Me.AxisCrackRadio13.Location = New System.Drawing.Point(6, 18)
         Me.AxisCrackRadio13.Name = "AxisCrackRadio13"
         Me.AxisCrackRadio13.Size = New System.Drawing.Size(116, 16)
@@ -3160,7 +3160,7 @@ Partial Class SankozuSansyo
         '
         'AxisCrackRadio12
         '
-        Me.AxisCrackRadio12.AutoSize = True
+        Me.AxisCrackRadio12.AutoSize = False
         Me.AxisCrackRadio12.Location = New System.Drawing.Point(128, 18)
         Me.AxisCrackRadio12.Name = "AxisCrackRadio12"
         Me.AxisCrackRadio12.Size = New System.Drawing.Size(116, 16)
@@ -3170,7 +3170,7 @@ Partial Class SankozuSansyo
         '
         'AxisCrackRadio11
         '
-        Me.AxisCrackRadio11.AutoSize = True
+        Me.AxisCrackRadio11.AutoSize = False
         Me.AxisCrackRadio11.Location = New System.Drawing.Point(250, 18)
         Me.AxisCrackRadio11.Name = "AxisCrackRadio11"
         Me.AxisCrackRadio11.Size = New System.Drawing.Size(116, 16)
@@ -3642,7 +3642,7 @@ Partial Class SankozuSansyo
         '
         'RadioPlywood1
         '
-        Me.RadioPlywood1.AutoSize = True
+        Me.RadioPlywood1.AutoSize = False
         Me.RadioPlywood1.Location = New System.Drawing.Point(6, 18)
         Me.RadioPlywood1.Name = "RadioPlywood1"
         Me.RadioPlywood1.Size = New System.Drawing.Size(68, 16)
@@ -3652,7 +3652,7 @@ Partial Class SankozuSansyo
         '
         'RadioPlywood2
         '
-        Me.RadioPlywood2.AutoSize = True
+        Me.RadioPlywood2.AutoSize = False
         Me.RadioPlywood2.Location = New System.Drawing.Point(80, 18)
         Me.RadioPlywood2.Name = "RadioPlywood2"
         Me.RadioPlywood2.Size = New System.Drawing.Size(68, 16)
@@ -3684,7 +3684,7 @@ Partial Class SankozuSansyo
         '
         'RadioLowerRoofMetal1
         '
-        Me.RadioLowerRoofMetal1.AutoSize = True
+        Me.RadioLowerRoofMetal1.AutoSize = False
         Me.RadioLowerRoofMetal1.Location = New System.Drawing.Point(6, 18)
         Me.RadioLowerRoofMetal1.Name = "RadioLowerRoofMetal1"
         Me.RadioLowerRoofMetal1.Size = New System.Drawing.Size(110, 16)
@@ -3694,7 +3694,7 @@ Partial Class SankozuSansyo
         '
         'RadioLowerRoofMetal2
         '
-        Me.RadioLowerRoofMetal2.AutoSize = True
+        Me.RadioLowerRoofMetal2.AutoSize = False
         Me.RadioLowerRoofMetal2.Location = New System.Drawing.Point(122, 18)
         Me.RadioLowerRoofMetal2.Name = "RadioLowerRoofMetal2"
         Me.RadioLowerRoofMetal2.Size = New System.Drawing.Size(110, 16)
@@ -3725,7 +3725,7 @@ Partial Class SankozuSansyo
         '
         'RadioFireBrace21
         '
-        Me.RadioFireBrace21.AutoSize = True
+        Me.RadioFireBrace21.AutoSize = False
         Me.RadioFireBrace21.Location = New System.Drawing.Point(6, 18)
         Me.RadioFireBrace21.Name = "RadioFireBrace21"
         Me.RadioFireBrace21.Size = New System.Drawing.Size(86, 16)
@@ -3757,7 +3757,7 @@ Partial Class SankozuSansyo
         '
         'RadioConcreteBlockFence1
         '
-        Me.RadioConcreteBlockFence1.AutoSize = True
+        Me.RadioConcreteBlockFence1.AutoSize = False
         Me.RadioConcreteBlockFence1.Location = New System.Drawing.Point(6, 18)
         Me.RadioConcreteBlockFence1.Name = "RadioConcreteBlockFence1"
         Me.RadioConcreteBlockFence1.Size = New System.Drawing.Size(134, 16)
@@ -3767,7 +3767,7 @@ Partial Class SankozuSansyo
         '
         'RadioConcreteBlockFence2
         '
-        Me.RadioConcreteBlockFence2.AutoSize = True
+        Me.RadioConcreteBlockFence2.AutoSize = False
         Me.RadioConcreteBlockFence2.Location = New System.Drawing.Point(146, 18)
         Me.RadioConcreteBlockFence2.Name = "RadioConcreteBlockFence2"
         Me.RadioConcreteBlockFence2.Size = New System.Drawing.Size(134, 16)
@@ -3804,7 +3804,7 @@ Partial Class SankozuSansyo
         '
         'RadioInterviewBrace1
         '
-        Me.RadioInterviewBrace1.AutoSize = True
+        Me.RadioInterviewBrace1.AutoSize = False
         Me.RadioInterviewBrace1.Location = New System.Drawing.Point(6, 18)
         Me.RadioInterviewBrace1.Name = "RadioInterviewBrace1"
         Me.RadioInterviewBrace1.Size = New System.Drawing.Size(110, 16)
@@ -3814,7 +3814,7 @@ Partial Class SankozuSansyo
         '
         'RadioInterviewBrace2
         '
-        Me.RadioInterviewBrace2.AutoSize = True
+        Me.RadioInterviewBrace2.AutoSize = False
         Me.RadioInterviewBrace2.Location = New System.Drawing.Point(122, 18)
         Me.RadioInterviewBrace2.Name = "RadioInterviewBrace2"
         Me.RadioInterviewBrace2.Size = New System.Drawing.Size(110, 16)
@@ -3824,7 +3824,7 @@ Partial Class SankozuSansyo
         '
         'RadioInterviewBrace3
         '
-        Me.RadioInterviewBrace3.AutoSize = True
+        Me.RadioInterviewBrace3.AutoSize = False
         Me.RadioInterviewBrace3.Location = New System.Drawing.Point(238, 18)
         Me.RadioInterviewBrace3.Name = "RadioInterviewBrace3"
         Me.RadioInterviewBrace3.Size = New System.Drawing.Size(110, 16)
@@ -3875,7 +3875,7 @@ Partial Class SankozuSansyo
         '
         'RadioFireBrace11
         '
-        Me.RadioFireBrace11.AutoSize = True
+        Me.RadioFireBrace11.AutoSize = False
         Me.RadioFireBrace11.Location = New System.Drawing.Point(3, 367)
         Me.RadioFireBrace11.Name = "RadioFireBrace11"
         Me.RadioFireBrace11.Size = New System.Drawing.Size(86, 16)
@@ -3885,7 +3885,7 @@ Partial Class SankozuSansyo
         '
         'RadioFireBrace12
         '
-        Me.RadioFireBrace12.AutoSize = True
+        Me.RadioFireBrace12.AutoSize = False
         Me.RadioFireBrace12.Location = New System.Drawing.Point(95, 367)
         Me.RadioFireBrace12.Name = "RadioFireBrace12"
         Me.RadioFireBrace12.Size = New System.Drawing.Size(86, 16)
@@ -3895,7 +3895,7 @@ Partial Class SankozuSansyo
         '
         'RadioFireBrace13
         '
-        Me.RadioFireBrace13.AutoSize = True
+        Me.RadioFireBrace13.AutoSize = False
         Me.RadioFireBrace13.Location = New System.Drawing.Point(187, 367)
         Me.RadioFireBrace13.Name = "RadioFireBrace13"
         Me.RadioFireBrace13.Size = New System.Drawing.Size(86, 16)

@@ -279,10 +279,10 @@ Public Class ReferenceSheetTests
         End Try
     End Sub
 
-    ' Job 10 (報告書記入): no check box on the sheet's pages reaches over a neighbour's box, as the
-    ' 老朽 page's AgedStorageCheck40 did over AgedStorageCheck30's (a click there ticked 40).
+    ' Job 10 (報告書記入): no check box or radio on the sheet's pages reaches over a neighbour's box, as
+    ' the 老朽 page's AgedStorageCheck40 did over AgedStorageCheck30's (a click there ticked 40).
     <Fact>
-    Public Sub SurveySheetCheckBoxesLeaveTheirNeighboursFree()
+    Public Sub SurveySheetChoicesLeaveTheirNeighboursFree()
         Dim main = MainWindow()
         Raise(main, "HandleReferenceDrawingOpen", main.Button報告書記入)
         Dim f = Global.My.MyProject.Forms.SankozuSansyo
@@ -291,7 +291,7 @@ Public Class ReferenceSheetTests
             While todo.Count > 0
                 Dim c = todo(0) : todo.RemoveAt(0)
                 todo.AddRange(c.Controls.Cast(Of Control))
-                If TypeOf c Is CheckBox Then
+                If TypeOf c Is CheckBox OrElse TypeOf c Is RadioButton Then
                     Dim hit = c.Parent.Controls.Cast(Of Control).Where(Function(o) o IsNot c AndAlso TypeOf o IsNot Microsoft.VisualBasic.PowerPacks.ShapeContainer AndAlso o.Bounds.IntersectsWith(c.Bounds))
                     Assert.Equal("", String.Join(" ", hit.Select(Function(o) c.Name & "/" & o.Name)))
                 End If
