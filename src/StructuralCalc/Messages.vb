@@ -22,9 +22,9 @@ Namespace StructuralCalc
             Return "0"
         End Function
 
-        ' numeric format pattern for Format()
+        ' numeric format pattern for Format(): three decimals, as the one required-strength column kept to three decimals (beside ieo) and the storey heights read back with Val (2.895) dictate
         Public Function ihk() As String
-            Return "0.00"
+            Return "0.000"
         End Function
 
         Public Function imb() As String
@@ -663,9 +663,9 @@ Namespace StructuralCalc
             Return "SelectedMark"
         End Function
 
-        ' numeric format pattern for Format()
+        ' numeric format pattern for Format(): three decimals, as ihk, since 階高呼出 puts the stored heights back into the boxes that 階高設定 formats with ihk (default beam span 2.895)
         Public Function 階高_書式() As String
-            Return "0.00"
+            Return "0.000"
         End Function
 
         Public Function ShortBraceTitle() As String

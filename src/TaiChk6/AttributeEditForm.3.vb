@@ -1472,8 +1472,8 @@ Partial Public Class AttributeEditForm
                 If Val(SharedState.CadData(SharedState.WWorkLine, 10)) = 24 Then Me.Radio面材35.Checked = True
 
                 ' The division uses the label text as formatted with Messages.ieo, not the raw
-                ' CadData value. For example, 12.0 over HiutiSeinoMCount 4 shows 3.0. A count of
-                ' zero blanks the result instead of dividing.
+                ' CadData value. For example, 12.346 shows 12.35, and over HiutiSeinoMCount 5 that
+                ' shows 2.47. A count of zero blanks the result instead of dividing.
                 Me.Label火打面積.Text = Format(Val(SharedState.CadData(SharedState.WWorkLine, 11)), Messages.ieo)
                 Me.Label火打面積1.Text = SharedState.HiutiSeinoMCount
                 If SharedState.HiutiSeinoMCount = 0 Then

@@ -404,9 +404,9 @@ Partial Public Class kankyo
 
             Text斜め壁誤差.Text = NanameGosa
 
-            ' The saved text must equal Messages.SelectedOptionText() exactly to count as on. Key
-            ' 280 below uses the same rule.
-            If KankyoSettei(100) = Messages.SelectedOptionText() Then
+            ' The saved text is the CheckBox's own "True" (Messages.jue) when on. Key 280 below
+            ' uses the same rule.
+            If KankyoSettei(100) = Messages.jue() Then
                 ContinuousWallUnder900CheckBox.Checked = True
 
             Else
@@ -549,7 +549,7 @@ Partial Public Class kankyo
             Text壁内法３階.Text = Format(UtinoriKabeTaka(3), Messages.WallHeightFormat())
 
 
-            If KankyoSettei(280) = Messages.SelectedOptionText() Then
+            If KankyoSettei(280) = Messages.jue() Then
                 _isSyncing = True
             Else
                 _isSyncing = False

@@ -77,6 +77,8 @@ Public Class SettingsDxfPrintTests
         k.Textグリッド寸法.Text = CStr(grid)
         Dim saveMethod = Not SharedState.FozonHenkoChk2
         k.Check保存方式変更.Checked = saveMethod
+        k.ContinuousWallUnder900CheckBox.Checked = True
+        k.RadioＮ値計算１.Checked = True
         Answer = DialogResult.Yes
         Try
             Raise(k, "SaveEnvironmentSettings", k.Button設定)
@@ -84,6 +86,13 @@ Public Class SettingsDxfPrintTests
             Answer = DialogResult.Cancel
         End Try
         Assert.False(k.Visible)
+        ' Opened again, box 33 and the first N-value method show as saved.
+        Raise(main, "OpenEnvironmentSettings", main.環境設定ToolStripMenuItem)
+        k = Global.My.MyProject.Forms.kankyo
+        Assert.True(k.ContinuousWallUnder900CheckBox.Checked)
+        Assert.True(k.RadioＮ値計算１.Checked)
+        k.Buttonキャンセル.PerformClick()
+        Application.DoEvents()
         ' What maincad's Load does at the next start.
         SharedState.KankyoSettei(20) = ""
         SharedState.DfGRIDReg = 0
@@ -120,14 +129,22 @@ Public Class SettingsDxfPrintTests
     Public Sub StoreyHeightPanelHoldsTheBoxesItsButtonsRead()
         Dim main = MainWindow()
         main.Radio平家建.Checked = True
+        main.StoryHeightFirstFloorTextBox.Text = ""
         Raise(main, "RefreshFloorHeights", main.Button階高呼出)
         Try
             Assert.False(main.TabControl1.Enabled)
             For Each c As Control In {main.StoryHeightFirstFloorTextBox, main.BeamStoryHeightFirstFloorTextBox, main.NCorrectionFirstFloorTextBox, main.BeamSpanFirstFloorTextBox, main.JointRank1TextBox, main.Button階高登録, main.Button階高設定戻る}
                 Assert.True(c.Enabled AndAlso c.Visible, c.Name)
             Next
+            ' An empty box takes the defaults: the beam span 2.895 stays as 階高設定 (answered No)
+            ' puts it to be stored, and as 階高呼出 shows it again.
+            main.Button階高設定.PerformClick()
+            Assert.Equal("2.895", main.BeamSpanFirstFloorTextBox.Text)
             main.Button階高設定戻る.PerformClick()
             Assert.True(main.TabControl1.Enabled)
+            Raise(main, "RefreshFloorHeights", main.Button階高呼出)
+            Assert.Equal("2.895", main.BeamSpanFirstFloorTextBox.Text)
+            main.Button階高設定戻る.PerformClick()
         Finally
             If Not main.TabControl1.Enabled Then Raise(main, "EnableMainControls")
         End Try
