@@ -141,6 +141,8 @@ Partial Public Class maincad
                         ToolStrip戻る.Enabled = False
                     End If
                     Call ProcessCadData()
+                    ' The wall amounts and the eccentricity follow a wall taken back, as after drawing it.
+                    Call pxk()
                 End If
             ElseIf StructuralCalc.SharedState.WorkStyle = 4 Then             '壁
                 ' ProcessCadData runs before the shift, and the shift is applied to the rows it

@@ -5,6 +5,9 @@ Public Class DrawPlanTests
     <Fact>
     Public Sub WallIsDrawnWithTwoClicks()
         Dim main = NewPlan()
+        Raise(main, "LoadWallSpecPanel", main.Button壁仕様Ａ)
+        main.WallSpecCombo1.Text = "W1,1.0"
+        Raise(main, "ApplyWallSpecChanges", main.Button壁仕設新設定)
         main.RadioButton壁入力.Checked = True
         main.RadioButton壁01.Checked = True
         Click(main, -4550, 2730)
@@ -12,6 +15,12 @@ Public Class DrawPlanTests
         Assert.Equal(1, SharedState.LineCount)
         Assert.Equal({4.0, -4550, 2730, -910, 2730}, Row(1))
         Assert.Equal(1, SharedState.CadData(1, 12))
+        ' 戻る on a second wall moves the centre of the wall strengths back with it.
+        Dim centre = CDbl(SharedState.GosinYK(1))
+        Click(main, -4550, 0) : Click(main, -910, 0)
+        Assert.True(SharedState.GosinYK(1) < centre - 1000)
+        Raise(main, "UndoMenuClick")
+        Assert.Equal(centre, CDbl(SharedState.GosinYK(1)))
     End Sub
 
     ' Each input mode gives every tool it shows a place of its own in the palette, also after
