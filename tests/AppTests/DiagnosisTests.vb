@@ -247,14 +247,20 @@ Public Class DiagnosisTests
         Dim main = BuildHouse()
         Assert.Equal(1.0, Val(main.Label劣化計算値.Text))
         main.DeteriorationUnder10YearsRadio.Checked = True
-        main.CheckDegradation10Under1.Checked = True
-        main.CheckDegradationPoints1.Checked = True
+        For Each c In {main.CheckDegradation10Under1, main.CheckDegradation10Under2, main.DeteriorationUnder10Check3, main.CheckDegradation10Under4, main.CheckDegradation10Under5, main.CheckDegradationPoints1, main.CheckDegradationPoints5}
+            c.Checked = True
+        Next
+        main.Check劣化切捨.Checked = True
         Application.DoEvents()
         Dim total = Val(main.LabelDegradationUnderTotal.Text), points = Val(main.Label劣化点数.Text)
         Assert.True(points > 0 And total > 0)
-        ' 1 - points / total, floored at 0.7.
+        ' 1 - points / total, floored at 0.7 and cut to hundredths by 切捨: 3 points over 11 give
+        ' 1 - 0.2727, which reads 0.72 with 切捨 and 0.73 without.
         Assert.Equal(Math.Max(0.7, Fix((1 - points / total) * 100) / 100), Val(main.Label劣化計算値.Text), 2)
-        Assert.Equal(Val(main.Label劣化計算値.Text), CDbl(SharedState.WWWRekaTeigen), 2)
+        Assert.Equal(0.72, CDbl(SharedState.WWWRekaTeigen), 3)
+        main.Check劣化切捨.Checked = False
+        Assert.Equal(0.73, CDbl(SharedState.WWWRekaTeigen), 3)
+        main.Check劣化切捨.Checked = True
         ' The check lists sit with the age choice, inside its panel, where they can be clicked.
         Assert.All({main.CheckDegradation10Under1, main.DeteriorationBelow10Check13, main.CheckDegradationPoints1, main.CheckDegradation10OrAbove13},
                    Sub(c) Assert.True(c.Parent Is main.DeteriorationUnder10YearsRadio.Parent AndAlso c.Parent.ClientRectangle.Contains(c.Bounds), c.Name))
