@@ -10,7 +10,7 @@ Partial Public Class maincad
     ''' handlers. Exactly one button ends up in the highlight colour and the rest go back to
     ''' Control.
     ''' </summary>
-    Private Sub GeneralJointRadiosChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Radio接合一般21.CheckedChanged
+    Private Sub GeneralJointRadiosChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Radio接合一般4.CheckedChanged, Radio接合一般3.CheckedChanged, Radio接合一般2.CheckedChanged, Radio接合一般1.CheckedChanged, Radio接合一般21.CheckedChanged
         ' Set before any branch, so every Checked change marks the project unsaved, including an
         ' uncheck or a change made from code.
         SharedState.HozonCHK = True

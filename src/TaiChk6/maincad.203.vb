@@ -288,6 +288,9 @@ Keisan2:
             Group層せん断力2.Top = 745
             Panel必要壁量.Height = 960
         End If
+        ' The page scrolls over both panels' heights: Mono measures them from where the docked panels
+        ' stand, which a scroll made before a storey or page change leaves out of date.
+        TabPage8.AutoScrollMinSize = New Size(0, Panel詳細建物重量.Height + Panel必要壁量.Height)
         '表示にあわせた重量設定（デフォルト）
         SharedState.建物重量デフォルト値()
 

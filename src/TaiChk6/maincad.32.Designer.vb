@@ -1208,6 +1208,9 @@ Partial Class maincad
         Me.Label358 = New System.Windows.Forms.Label()
         Me.Label359 = New System.Windows.Forms.Label()
         Me.Label360 = New System.Windows.Forms.Label()
+        Me.Label精密階高 = New System.Windows.Forms.Label()
+        Me.Label精密階高割増 = New System.Windows.Forms.Label()
+        Me.Label施行令最高高 = New System.Windows.Forms.Label()
         Me.PreciseThirdFloorHeightBox = New System.Windows.Forms.TextBox()
         Me.Panel上部構造評点 = New System.Windows.Forms.Panel()
         Me.Button上部構造戻る = New System.Windows.Forms.Button()
@@ -1702,8 +1705,6 @@ Partial Class maincad
         Me.Label階高2階割増1 = New System.Windows.Forms.Label()
         Me.Label階高1階割増1 = New System.Windows.Forms.Label()
         Me.Label373 = New System.Windows.Forms.Label()
-        Me.GroupBox53 = New System.Windows.Forms.GroupBox()
-        Me.Label374 = New System.Windows.Forms.Label()
         Me.GroupBox57 = New System.Windows.Forms.GroupBox()
         Me.BeamStoryHeightThirdFloorTextBox = New System.Windows.Forms.TextBox()
         Me.Label375 = New System.Windows.Forms.Label()
@@ -2907,7 +2908,6 @@ Partial Class maincad
         Me.GroupBox128.SuspendLayout()
         Me.GroupBox47.SuspendLayout()
         Me.GroupBox55.SuspendLayout()
-        Me.GroupBox53.SuspendLayout()
         Me.GroupBox57.SuspendLayout()
         Me.TabPage10.SuspendLayout()
         Me.TabPage11.SuspendLayout()
@@ -4626,7 +4626,7 @@ Partial Class maincad
         Me.Group床仕様.Size = New System.Drawing.Size(308, 42)
         Me.Group床仕様.Name = "Group床仕様"
         Me.Group床仕様.Text = "床仕様"
-        Me.Group接合部仕様.Controls.AddRange(New System.Windows.Forms.Control() {Me.Panel精密接合部仕様})
+        Me.Group接合部仕様.Controls.AddRange(New System.Windows.Forms.Control() {Me.Panel精密接合部仕様, Me.Radio接合一般1, Me.Radio接合一般21, Me.Radio接合一般2, Me.Radio接合一般3, Me.Radio接合一般4})
         Me.Group接合部仕様.Location = New System.Drawing.Point(10, 86)
         Me.Group接合部仕様.Size = New System.Drawing.Size(210, 87)
         Me.Group接合部仕様.Name = "Group接合部仕様"
@@ -7808,7 +7808,7 @@ Partial Class maincad
         Me.Combo耐震Ｃｏｎ１.Name = "Combo耐震Ｃｏｎ１"
         Me.Panel精密荷重設定.Controls.AddRange(New System.Windows.Forms.Control() {Me.GroupBox41, Me.GroupBox42, Me.GroupBox44, Me.GroupBox43, Me.GroupBox20})
         Me.Panel精密荷重設定.Location = New System.Drawing.Point(75, 80)
-        Me.Panel精密荷重設定.Size = New System.Drawing.Size(835, 402)
+        Me.Panel精密荷重設定.Size = New System.Drawing.Size(835, 416)
         Me.Panel精密荷重設定.Name = "Panel精密荷重設定"
         Me.Panel精密荷重設定.Visible = False
         Me.GroupBox41.Controls.AddRange(New System.Windows.Forms.Control() {Me.Label281, Me.PreciseLoadFloor1Input7, Me.PreciseLoadFloor2Input7, Me.PreciseLoadFloor3Input7, Me.Label280, Me.PreciseLoadFloor1Input6, Me.PreciseLoadFloor2Input6, Me.PreciseLoadFloor3Input6, Me.Label279, Me.PreciseLoadFloor1Input5, Me.PreciseLoadFloor2Input5, Me.PreciseLoadFloor3Input5, Me.Label278, Me.PreciseLoadFloor1Input4, Me.PreciseLoadFloor2Input4, Me.PreciseLoadFloor3Input4, Me.Label277, Me.PreciseLoadFloor1Input3, Me.CargoSetting2Floor3Box, Me.CargoSetting3Floor3Box, Me.Label276, Me.CargoSetting1Floor2Box, Me.CargoSetting2Floor2Box, Me.CargoSetting3Floor2Box, Me.Label275, Me.CargoSetting1Floor1Box, Me.CargoSetting2Floor1Box, Me.Label272, Me.Label273, Me.Label274, Me.CargoSetting3Floor1Box, Me.CargoSetting1Floor5Label, Me.CargoSetting2Floor5Label, Me.CargoSetting3Floor5Label, Me.CargoSetting1Floor4Label, Me.CargoSetting2Floor4Label, Me.CargoSetting3Floor4Label, Me.CargoSetting1Floor3Label, Me.CargoSetting2Floor3Label, Me.CargoSetting3Floor3Label, Me.CargoSetting1Floor2Label, Me.CargoSetting2Floor2Label, Me.CargoSetting3Floor2Label, Me.CargoSetting1Floor1Label, Me.CargoSetting2Floor1Label, Me.CargoSetting3Floor1Label, Me.Label282, Me.Label283, Me.Label284, Me.Label285, Me.Label286})
@@ -7819,7 +7819,7 @@ Partial Class maincad
         Me.Label281.AutoSize = True
         Me.Label281.Size = New System.Drawing.Size(36, 12)
         Me.Label281.Name = "Label281"
-        Me.Label281.Text = "Load 7"
+        Me.Label281.Text = "荷重7"
         Me.PreciseLoadFloor1Input7.Location = New System.Drawing.Point(350, 34)
         Me.PreciseLoadFloor1Input7.Size = New System.Drawing.Size(46, 19)
         Me.PreciseLoadFloor1Input7.Name = "PreciseLoadFloor1Input7"
@@ -7833,7 +7833,7 @@ Partial Class maincad
         Me.Label280.AutoSize = True
         Me.Label280.Size = New System.Drawing.Size(36, 12)
         Me.Label280.Name = "Label280"
-        Me.Label280.Text = "Load 6"
+        Me.Label280.Text = "荷重6"
         Me.PreciseLoadFloor1Input6.Location = New System.Drawing.Point(300, 34)
         Me.PreciseLoadFloor1Input6.Size = New System.Drawing.Size(46, 19)
         Me.PreciseLoadFloor1Input6.Name = "PreciseLoadFloor1Input6"
@@ -7847,7 +7847,7 @@ Partial Class maincad
         Me.Label279.AutoSize = True
         Me.Label279.Size = New System.Drawing.Size(36, 12)
         Me.Label279.Name = "Label279"
-        Me.Label279.Text = "Load 5"
+        Me.Label279.Text = "荷重5"
         Me.PreciseLoadFloor1Input5.Location = New System.Drawing.Point(250, 34)
         Me.PreciseLoadFloor1Input5.Size = New System.Drawing.Size(46, 19)
         Me.PreciseLoadFloor1Input5.Name = "PreciseLoadFloor1Input5"
@@ -7861,7 +7861,7 @@ Partial Class maincad
         Me.Label278.AutoSize = True
         Me.Label278.Size = New System.Drawing.Size(36, 12)
         Me.Label278.Name = "Label278"
-        Me.Label278.Text = "Load 4"
+        Me.Label278.Text = "荷重4"
         Me.PreciseLoadFloor1Input4.Location = New System.Drawing.Point(200, 34)
         Me.PreciseLoadFloor1Input4.Size = New System.Drawing.Size(46, 19)
         Me.PreciseLoadFloor1Input4.Name = "PreciseLoadFloor1Input4"
@@ -7875,7 +7875,7 @@ Partial Class maincad
         Me.Label277.AutoSize = True
         Me.Label277.Size = New System.Drawing.Size(36, 12)
         Me.Label277.Name = "Label277"
-        Me.Label277.Text = "Load 3"
+        Me.Label277.Text = "荷重3"
         Me.PreciseLoadFloor1Input3.Location = New System.Drawing.Point(150, 34)
         Me.PreciseLoadFloor1Input3.Size = New System.Drawing.Size(46, 19)
         Me.PreciseLoadFloor1Input3.Name = "PreciseLoadFloor1Input3"
@@ -7889,7 +7889,7 @@ Partial Class maincad
         Me.Label276.AutoSize = True
         Me.Label276.Size = New System.Drawing.Size(36, 12)
         Me.Label276.Name = "Label276"
-        Me.Label276.Text = "Load 2"
+        Me.Label276.Text = "荷重2"
         Me.CargoSetting1Floor2Box.Location = New System.Drawing.Point(100, 34)
         Me.CargoSetting1Floor2Box.Size = New System.Drawing.Size(46, 19)
         Me.CargoSetting1Floor2Box.Name = "CargoSetting1Floor2Box"
@@ -7903,7 +7903,7 @@ Partial Class maincad
         Me.Label275.AutoSize = True
         Me.Label275.Size = New System.Drawing.Size(36, 12)
         Me.Label275.Name = "Label275"
-        Me.Label275.Text = "Load 1"
+        Me.Label275.Text = "荷重1"
         Me.CargoSetting1Floor1Box.Location = New System.Drawing.Point(50, 34)
         Me.CargoSetting1Floor1Box.Size = New System.Drawing.Size(46, 19)
         Me.CargoSetting1Floor1Box.Name = "CargoSetting1Floor1Box"
@@ -7914,17 +7914,17 @@ Partial Class maincad
         Me.Label272.AutoSize = True
         Me.Label272.Size = New System.Drawing.Size(42, 12)
         Me.Label272.Name = "Label272"
-        Me.Label272.Text = "Floor 1"
+        Me.Label272.Text = "1階"
         Me.Label273.Location = New System.Drawing.Point(6, 62)
         Me.Label273.AutoSize = True
         Me.Label273.Size = New System.Drawing.Size(42, 12)
         Me.Label273.Name = "Label273"
-        Me.Label273.Text = "Floor 2"
+        Me.Label273.Text = "2階"
         Me.Label274.Location = New System.Drawing.Point(6, 87)
         Me.Label274.AutoSize = True
         Me.Label274.Size = New System.Drawing.Size(42, 12)
         Me.Label274.Name = "Label274"
-        Me.Label274.Text = "Floor 3"
+        Me.Label274.Text = "3階"
         Me.CargoSetting3Floor1Box.Location = New System.Drawing.Point(50, 84)
         Me.CargoSetting3Floor1Box.Size = New System.Drawing.Size(46, 19)
         Me.CargoSetting3Floor1Box.Name = "CargoSetting3Floor1Box"
@@ -8015,17 +8015,17 @@ Partial Class maincad
         Me.Label284.AutoSize = True
         Me.Label284.Size = New System.Drawing.Size(42, 12)
         Me.Label284.Name = "Label284"
-        Me.Label284.Text = "Floor 1"
+        Me.Label284.Text = "1階"
         Me.Label285.Location = New System.Drawing.Point(6, 133)
         Me.Label285.AutoSize = True
         Me.Label285.Size = New System.Drawing.Size(42, 12)
         Me.Label285.Name = "Label285"
-        Me.Label285.Text = "Floor 2"
+        Me.Label285.Text = "2階"
         Me.Label286.Location = New System.Drawing.Point(6, 151)
         Me.Label286.AutoSize = True
         Me.Label286.Size = New System.Drawing.Size(42, 12)
         Me.Label286.Name = "Label286"
-        Me.Label286.Text = "Floor 3"
+        Me.Label286.Text = "3階"
         Me.GroupBox42.Controls.AddRange(New System.Windows.Forms.Control() {Me.Label332, Me.Layer1Direct4Label, Me.Layer2Direct4Label, Me.Layer3Direct4Label, Me.Layer1Direct3Label, Me.Layer2Direct3Label, Me.Layer3Direct3Label, Me.Layer1Direct2Label, Me.Layer2Direct2Label, Me.Layer3Direct2Label, Me.Layer1Direct1Label, Me.Layer2Direct1Label, Me.Layer3Direct1Label, Me.Label318, Me.Label319, Me.Label320, Me.Label321, Me.Label325, Me.Layer1Direct4Box, Me.Layer2Direct4Box, Me.Layer3Direct4Box, Me.Label326, Me.Layer1Direct3Box, Me.Layer2Direct3Box, Me.Layer3Direct3Box, Me.Label327, Me.Layer1Direct2Box, Me.Layer2Direct2Box, Me.Layer3Direct2Box, Me.Label328, Me.Layer1Direct1Box, Me.Layer2Direct1Box, Me.Label329, Me.Label330, Me.Label331, Me.Layer3Direct1Box, Me.Label322, Me.Check精層面直入, Me.Button床面積内訳転写, Me.Face1Direct4Label, Me.Face1Direct3Label, Me.Face1Direct2Label, Me.Face1Direct1Label, Me.Face1Direct4Box, Me.FirstFloorFaceStraight3Box, Me.FirstFloorFaceStraight2Box, Me.FirstFloorFaceStraight1Box, Me.Button精密荷キャンセル, Me.Button精密荷設定, Me.Button精密荷非常重, Me.Button精密荷重い, Me.Button精密荷軽い, Me.Label精密設定荷, Me.Label精密建物仕, Me.Label324, Me.Label323})
         Me.GroupBox42.Location = New System.Drawing.Point(418, 6)
         Me.GroupBox42.Size = New System.Drawing.Size(411, 322)
@@ -8034,67 +8034,55 @@ Partial Class maincad
         Me.Label332.AutoSize = True
         Me.Label332.Size = New System.Drawing.Size(42, 12)
         Me.Label332.Name = "Label332"
-        Me.Label332.Text = "Face 1"
+        Me.Label332.Text = "1階面"
         Me.Layer1Direct4Label.Location = New System.Drawing.Point(20, 18)
         Me.Layer1Direct4Label.AutoSize = True
         Me.Layer1Direct4Label.Size = New System.Drawing.Size(140, 12)
         Me.Layer1Direct4Label.Name = "Layer1Direct4Label"
-        Me.Layer1Direct4Label.Text = "Layer 1Direct 4Label"
         Me.Layer2Direct4Label.Location = New System.Drawing.Point(166, 18)
         Me.Layer2Direct4Label.AutoSize = True
         Me.Layer2Direct4Label.Size = New System.Drawing.Size(140, 12)
         Me.Layer2Direct4Label.Name = "Layer2Direct4Label"
-        Me.Layer2Direct4Label.Text = "Layer 2Direct 4Label"
         Me.Layer3Direct4Label.Location = New System.Drawing.Point(6, 36)
         Me.Layer3Direct4Label.AutoSize = True
         Me.Layer3Direct4Label.Size = New System.Drawing.Size(140, 12)
         Me.Layer3Direct4Label.Name = "Layer3Direct4Label"
-        Me.Layer3Direct4Label.Text = "Layer 3Direct 4Label"
         Me.Layer1Direct3Label.Location = New System.Drawing.Point(152, 36)
         Me.Layer1Direct3Label.AutoSize = True
         Me.Layer1Direct3Label.Size = New System.Drawing.Size(140, 12)
         Me.Layer1Direct3Label.Name = "Layer1Direct3Label"
-        Me.Layer1Direct3Label.Text = "Layer 1Direct 3Label"
         Me.Layer2Direct3Label.Location = New System.Drawing.Point(6, 54)
         Me.Layer2Direct3Label.AutoSize = True
         Me.Layer2Direct3Label.Size = New System.Drawing.Size(140, 12)
         Me.Layer2Direct3Label.Name = "Layer2Direct3Label"
-        Me.Layer2Direct3Label.Text = "Layer 2Direct 3Label"
         Me.Layer3Direct3Label.Location = New System.Drawing.Point(152, 54)
         Me.Layer3Direct3Label.AutoSize = True
         Me.Layer3Direct3Label.Size = New System.Drawing.Size(140, 12)
         Me.Layer3Direct3Label.Name = "Layer3Direct3Label"
-        Me.Layer3Direct3Label.Text = "Layer 3Direct 3Label"
         Me.Layer1Direct2Label.Location = New System.Drawing.Point(6, 72)
         Me.Layer1Direct2Label.AutoSize = True
         Me.Layer1Direct2Label.Size = New System.Drawing.Size(140, 12)
         Me.Layer1Direct2Label.Name = "Layer1Direct2Label"
-        Me.Layer1Direct2Label.Text = "Layer 1Direct 2Label"
         Me.Layer2Direct2Label.Location = New System.Drawing.Point(152, 72)
         Me.Layer2Direct2Label.AutoSize = True
         Me.Layer2Direct2Label.Size = New System.Drawing.Size(140, 12)
         Me.Layer2Direct2Label.Name = "Layer2Direct2Label"
-        Me.Layer2Direct2Label.Text = "Layer 2Direct 2Label"
         Me.Layer3Direct2Label.Location = New System.Drawing.Point(6, 90)
         Me.Layer3Direct2Label.AutoSize = True
         Me.Layer3Direct2Label.Size = New System.Drawing.Size(140, 12)
         Me.Layer3Direct2Label.Name = "Layer3Direct2Label"
-        Me.Layer3Direct2Label.Text = "Layer 3Direct 2Label"
         Me.Layer1Direct1Label.Location = New System.Drawing.Point(152, 90)
         Me.Layer1Direct1Label.AutoSize = True
         Me.Layer1Direct1Label.Size = New System.Drawing.Size(140, 12)
         Me.Layer1Direct1Label.Name = "Layer1Direct1Label"
-        Me.Layer1Direct1Label.Text = "Layer 1Direct 1Label"
         Me.Layer2Direct1Label.Location = New System.Drawing.Point(6, 108)
         Me.Layer2Direct1Label.AutoSize = True
         Me.Layer2Direct1Label.Size = New System.Drawing.Size(140, 12)
         Me.Layer2Direct1Label.Name = "Layer2Direct1Label"
-        Me.Layer2Direct1Label.Text = "Layer 2Direct 1Label"
         Me.Layer3Direct1Label.Location = New System.Drawing.Point(152, 108)
         Me.Layer3Direct1Label.AutoSize = True
         Me.Layer3Direct1Label.Size = New System.Drawing.Size(140, 12)
         Me.Layer3Direct1Label.Name = "Layer3Direct1Label"
-        Me.Layer3Direct1Label.Text = "Layer 3Direct 1Label"
         Me.Label318.Location = New System.Drawing.Point(298, 108)
         Me.Label318.AutoSize = True
         Me.Label318.Size = New System.Drawing.Size(8, 12)
@@ -8115,7 +8103,7 @@ Partial Class maincad
         Me.Label325.AutoSize = True
         Me.Label325.Size = New System.Drawing.Size(48, 12)
         Me.Label325.Name = "Label325"
-        Me.Label325.Text = "Direct 4"
+        Me.Label325.Text = "面積4"
         Me.Layer1Direct4Box.Location = New System.Drawing.Point(280, 59)
         Me.Layer1Direct4Box.Size = New System.Drawing.Size(70, 19)
         Me.Layer1Direct4Box.Name = "Layer1Direct4Box"
@@ -8129,7 +8117,7 @@ Partial Class maincad
         Me.Label326.AutoSize = True
         Me.Label326.Size = New System.Drawing.Size(48, 12)
         Me.Label326.Name = "Label326"
-        Me.Label326.Text = "Direct 3"
+        Me.Label326.Text = "面積3"
         Me.Layer1Direct3Box.Location = New System.Drawing.Point(204, 59)
         Me.Layer1Direct3Box.Size = New System.Drawing.Size(70, 19)
         Me.Layer1Direct3Box.Name = "Layer1Direct3Box"
@@ -8143,7 +8131,7 @@ Partial Class maincad
         Me.Label327.AutoSize = True
         Me.Label327.Size = New System.Drawing.Size(48, 12)
         Me.Label327.Name = "Label327"
-        Me.Label327.Text = "Direct 2"
+        Me.Label327.Text = "面積2"
         Me.Layer1Direct2Box.Location = New System.Drawing.Point(128, 59)
         Me.Layer1Direct2Box.Size = New System.Drawing.Size(70, 19)
         Me.Layer1Direct2Box.Name = "Layer1Direct2Box"
@@ -8157,7 +8145,7 @@ Partial Class maincad
         Me.Label328.AutoSize = True
         Me.Label328.Size = New System.Drawing.Size(48, 12)
         Me.Label328.Name = "Label328"
-        Me.Label328.Text = "Direct 1"
+        Me.Label328.Text = "面積1"
         Me.Layer1Direct1Box.Location = New System.Drawing.Point(52, 59)
         Me.Layer1Direct1Box.Size = New System.Drawing.Size(70, 19)
         Me.Layer1Direct1Box.Name = "Layer1Direct1Box"
@@ -8168,17 +8156,17 @@ Partial Class maincad
         Me.Label329.AutoSize = True
         Me.Label329.Size = New System.Drawing.Size(42, 12)
         Me.Label329.Name = "Label329"
-        Me.Label329.Text = "Layer 1"
+        Me.Label329.Text = "1層面"
         Me.Label330.Location = New System.Drawing.Point(6, 87)
         Me.Label330.AutoSize = True
         Me.Label330.Size = New System.Drawing.Size(42, 12)
         Me.Label330.Name = "Label330"
-        Me.Label330.Text = "Layer 2"
+        Me.Label330.Text = "2層面"
         Me.Label331.Location = New System.Drawing.Point(6, 112)
         Me.Label331.AutoSize = True
         Me.Label331.Size = New System.Drawing.Size(42, 12)
         Me.Label331.Name = "Label331"
-        Me.Label331.Text = "Layer 3"
+        Me.Label331.Text = "3層面"
         Me.Layer3Direct1Box.Location = New System.Drawing.Point(52, 109)
         Me.Layer3Direct1Box.Size = New System.Drawing.Size(70, 19)
         Me.Layer3Direct1Box.Name = "Layer3Direct1Box"
@@ -8195,22 +8183,18 @@ Partial Class maincad
         Me.Face1Direct4Label.AutoSize = True
         Me.Face1Direct4Label.Size = New System.Drawing.Size(133, 12)
         Me.Face1Direct4Label.Name = "Face1Direct4Label"
-        Me.Face1Direct4Label.Text = "Face 1Direct 4Label"
         Me.Face1Direct3Label.Location = New System.Drawing.Point(145, 201)
         Me.Face1Direct3Label.AutoSize = True
         Me.Face1Direct3Label.Size = New System.Drawing.Size(133, 12)
         Me.Face1Direct3Label.Name = "Face1Direct3Label"
-        Me.Face1Direct3Label.Text = "Face 1Direct 3Label"
         Me.Face1Direct2Label.Location = New System.Drawing.Point(6, 219)
         Me.Face1Direct2Label.AutoSize = True
         Me.Face1Direct2Label.Size = New System.Drawing.Size(133, 12)
         Me.Face1Direct2Label.Name = "Face1Direct2Label"
-        Me.Face1Direct2Label.Text = "Face 1Direct 2Label"
         Me.Face1Direct1Label.Location = New System.Drawing.Point(145, 219)
         Me.Face1Direct1Label.AutoSize = True
         Me.Face1Direct1Label.Size = New System.Drawing.Size(133, 12)
         Me.Face1Direct1Label.Name = "Face1Direct1Label"
-        Me.Face1Direct1Label.Text = "Face 1Direct 1Label"
         Me.Face1Direct4Box.Location = New System.Drawing.Point(280, 34)
         Me.Face1Direct4Box.Size = New System.Drawing.Size(70, 19)
         Me.Face1Direct4Box.Name = "Face1Direct4Box"
@@ -8278,44 +8262,56 @@ Partial Class maincad
         Me.Text精密荷せん断.Location = New System.Drawing.Point(6, 33)
         Me.Text精密荷せん断.Size = New System.Drawing.Size(70, 19)
         Me.Text精密荷せん断.Name = "Text精密荷せん断"
-        Me.GroupBox43.Controls.AddRange(New System.Windows.Forms.Control() {Me.PreciseSecondFloorRigidityYBox, Me.PreciseThirdFloorRigidityYBox, Me.PreciseSecondFloorRigidityXBox, Me.PreciseThirdFloorRigidityXBox, Me.PreciseFirstFloorHeightBox, Me.PreciseSecondFloorHeightBox, Me.Label358, Me.Label359, Me.Label360, Me.PreciseThirdFloorHeightBox, Me.Text施行令最高高, Me.Button階高複写, Me.Text階高割増1, Me.Text階高割増2, Me.Text階高割増3})
+        Me.GroupBox43.Controls.AddRange(New System.Windows.Forms.Control() {Me.PreciseSecondFloorRigidityYBox, Me.PreciseThirdFloorRigidityYBox, Me.PreciseSecondFloorRigidityXBox, Me.PreciseThirdFloorRigidityXBox, Me.PreciseFirstFloorHeightBox, Me.PreciseSecondFloorHeightBox, Me.Label358, Me.Label359, Me.Label360, Me.PreciseThirdFloorHeightBox, Me.Text施行令最高高, Me.Button階高複写, Me.Text階高割増1, Me.Text階高割増2, Me.Text階高割増3, Me.Label精密階高, Me.Label精密階高割増, Me.Label施行令最高高})
         Me.GroupBox43.Location = New System.Drawing.Point(6, 301)
-        Me.GroupBox43.Size = New System.Drawing.Size(400, 95)
+        Me.GroupBox43.Size = New System.Drawing.Size(400, 109)
         Me.GroupBox43.Name = "GroupBox43"
-        Me.PreciseSecondFloorRigidityYBox.Location = New System.Drawing.Point(176, 41)
+        Me.PreciseSecondFloorRigidityYBox.Location = New System.Drawing.Point(176, 55)
         Me.PreciseSecondFloorRigidityYBox.Size = New System.Drawing.Size(58, 19)
         Me.PreciseSecondFloorRigidityYBox.Name = "PreciseSecondFloorRigidityYBox"
-        Me.PreciseThirdFloorRigidityYBox.Location = New System.Drawing.Point(176, 66)
+        Me.PreciseThirdFloorRigidityYBox.Location = New System.Drawing.Point(176, 80)
         Me.PreciseThirdFloorRigidityYBox.Size = New System.Drawing.Size(58, 19)
         Me.PreciseThirdFloorRigidityYBox.Name = "PreciseThirdFloorRigidityYBox"
-        Me.PreciseSecondFloorRigidityXBox.Location = New System.Drawing.Point(238, 41)
+        Me.PreciseSecondFloorRigidityXBox.Location = New System.Drawing.Point(238, 55)
         Me.PreciseSecondFloorRigidityXBox.Size = New System.Drawing.Size(58, 19)
         Me.PreciseSecondFloorRigidityXBox.Name = "PreciseSecondFloorRigidityXBox"
-        Me.PreciseThirdFloorRigidityXBox.Location = New System.Drawing.Point(238, 66)
+        Me.PreciseThirdFloorRigidityXBox.Location = New System.Drawing.Point(238, 80)
         Me.PreciseThirdFloorRigidityXBox.Size = New System.Drawing.Size(58, 19)
         Me.PreciseThirdFloorRigidityXBox.Name = "PreciseThirdFloorRigidityXBox"
-        Me.PreciseFirstFloorHeightBox.Location = New System.Drawing.Point(52, 16)
+        Me.PreciseFirstFloorHeightBox.Location = New System.Drawing.Point(52, 30)
         Me.PreciseFirstFloorHeightBox.Size = New System.Drawing.Size(58, 19)
         Me.PreciseFirstFloorHeightBox.Name = "PreciseFirstFloorHeightBox"
-        Me.PreciseSecondFloorHeightBox.Location = New System.Drawing.Point(52, 41)
+        Me.PreciseSecondFloorHeightBox.Location = New System.Drawing.Point(52, 55)
         Me.PreciseSecondFloorHeightBox.Size = New System.Drawing.Size(58, 19)
         Me.PreciseSecondFloorHeightBox.Name = "PreciseSecondFloorHeightBox"
-        Me.Label358.Location = New System.Drawing.Point(6, 19)
+        Me.Label358.Location = New System.Drawing.Point(6, 33)
         Me.Label358.AutoSize = True
         Me.Label358.Size = New System.Drawing.Size(42, 12)
         Me.Label358.Name = "Label358"
-        Me.Label358.Text = "Floor 1"
-        Me.Label359.Location = New System.Drawing.Point(6, 44)
+        Me.Label358.Text = "1階"
+        Me.Label359.Location = New System.Drawing.Point(6, 58)
         Me.Label359.AutoSize = True
         Me.Label359.Size = New System.Drawing.Size(42, 12)
         Me.Label359.Name = "Label359"
-        Me.Label359.Text = "Floor 2"
-        Me.Label360.Location = New System.Drawing.Point(6, 69)
+        Me.Label359.Text = "2階"
+        Me.Label360.Location = New System.Drawing.Point(6, 83)
         Me.Label360.AutoSize = True
         Me.Label360.Size = New System.Drawing.Size(42, 12)
         Me.Label360.Name = "Label360"
-        Me.Label360.Text = "Floor 3"
-        Me.PreciseThirdFloorHeightBox.Location = New System.Drawing.Point(52, 66)
+        Me.Label360.Text = "3階"
+        Me.Label精密階高.Location = New System.Drawing.Point(52, 14)
+        Me.Label精密階高.AutoSize = True
+        Me.Label精密階高.Name = "Label精密階高"
+        Me.Label精密階高.Text = "階高(m)"
+        Me.Label精密階高割増.Location = New System.Drawing.Point(114, 14)
+        Me.Label精密階高割増.AutoSize = True
+        Me.Label精密階高割増.Name = "Label精密階高割増"
+        Me.Label精密階高割増.Text = "階高割増"
+        Me.Label施行令最高高.Location = New System.Drawing.Point(304, 14)
+        Me.Label施行令最高高.AutoSize = True
+        Me.Label施行令最高高.Name = "Label施行令最高高"
+        Me.Label施行令最高高.Text = "最高高さ(m)"
+        Me.PreciseThirdFloorHeightBox.Location = New System.Drawing.Point(52, 80)
         Me.PreciseThirdFloorHeightBox.Size = New System.Drawing.Size(58, 19)
         Me.PreciseThirdFloorHeightBox.Name = "PreciseThirdFloorHeightBox"
         Me.Panel上部構造評点.Controls.AddRange(New System.Windows.Forms.Control() {Me.Button上部構造戻る, Me.Label335, Me.Label337, Me.Label340, Me.Label341, Me.Label342, Me.Label343})
@@ -10127,9 +10123,9 @@ Partial Class maincad
         Me.listBox8.Size = New System.Drawing.Size(120, 88)
         Me.listBox8.Name = "listBox8"
         Me.listBox8.Visible = False
-        Me.groupBox34.Controls.AddRange(New System.Windows.Forms.Control() {Me.Text地盤基礎サンプル, Me.Button地盤サンプル保存, Me.label201, Me.Label基礎仕様DF, Me.Button筋かい耐力計算, Me.Radio接合一般21, Me.Radio接合一般1, Me.Radio接合一般2, Me.Radio接合一般3, Me.Radio接合一般4})
+        Me.groupBox34.Controls.AddRange(New System.Windows.Forms.Control() {Me.Text地盤基礎サンプル, Me.Button地盤サンプル保存, Me.label201, Me.Label基礎仕様DF, Me.Button筋かい耐力計算})
         Me.groupBox34.Location = New System.Drawing.Point(6, 515)
-        Me.groupBox34.Size = New System.Drawing.Size(364, 107)
+        Me.groupBox34.Size = New System.Drawing.Size(364, 76)
         Me.groupBox34.Name = "groupBox34"
         Me.groupBox34.Text = "Group Box 34"
         Me.Text地盤基礎サンプル.Location = New System.Drawing.Point(6, 18)
@@ -10163,27 +10159,27 @@ Partial Class maincad
         Me.補助線延長ToolStripMenuItem.Text = "補助線延長"
         Me.補助線連結ToolStripMenuItem.Name = "補助線連結ToolStripMenuItem"
         Me.補助線連結ToolStripMenuItem.Text = "補助線連結"
-        Me.Radio接合一般21.Location = New System.Drawing.Point(108, 47)
+        Me.Radio接合一般21.Location = New System.Drawing.Point(106, 18)
         Me.Radio接合一般21.AutoSize = True
         Me.Radio接合一般21.Size = New System.Drawing.Size(82, 16)
         Me.Radio接合一般21.Name = "Radio接合一般21"
         Me.Radio接合一般21.Text = "接合一般21"
-        Me.Radio接合一般1.Location = New System.Drawing.Point(196, 47)
+        Me.Radio接合一般1.Location = New System.Drawing.Point(6, 18)
         Me.Radio接合一般1.AutoSize = True
         Me.Radio接合一般1.Size = New System.Drawing.Size(75, 16)
         Me.Radio接合一般1.Name = "Radio接合一般1"
         Me.Radio接合一般1.Text = "接合一般1"
-        Me.Radio接合一般2.Location = New System.Drawing.Point(277, 47)
+        Me.Radio接合一般2.Location = New System.Drawing.Point(6, 40)
         Me.Radio接合一般2.AutoSize = True
         Me.Radio接合一般2.Size = New System.Drawing.Size(75, 16)
         Me.Radio接合一般2.Name = "Radio接合一般2"
         Me.Radio接合一般2.Text = "接合一般2"
-        Me.Radio接合一般3.Location = New System.Drawing.Point(6, 76)
+        Me.Radio接合一般3.Location = New System.Drawing.Point(106, 40)
         Me.Radio接合一般3.AutoSize = True
         Me.Radio接合一般3.Size = New System.Drawing.Size(75, 16)
         Me.Radio接合一般3.Name = "Radio接合一般3"
         Me.Radio接合一般3.Text = "接合一般3"
-        Me.Radio接合一般4.Location = New System.Drawing.Point(87, 76)
+        Me.Radio接合一般4.Location = New System.Drawing.Point(6, 62)
         Me.Radio接合一般4.AutoSize = True
         Me.Radio接合一般4.Size = New System.Drawing.Size(75, 16)
         Me.Radio接合一般4.Name = "Radio接合一般4"
@@ -10370,14 +10366,6 @@ Partial Class maincad
         Me.Label373.AutoSize = True
         Me.Label373.Size = New System.Drawing.Size(8, 12)
         Me.Label373.Name = "Label373"
-        Me.GroupBox53.Controls.AddRange(New System.Windows.Forms.Control() {Me.Label374})
-        Me.GroupBox53.Location = New System.Drawing.Point(556, 86)
-        Me.GroupBox53.Size = New System.Drawing.Size(120, 40)
-        Me.GroupBox53.Name = "GroupBox53"
-        Me.Label374.Location = New System.Drawing.Point(6, 18)
-        Me.Label374.AutoSize = True
-        Me.Label374.Size = New System.Drawing.Size(8, 12)
-        Me.Label374.Name = "Label374"
         Me.GroupBox57.Controls.AddRange(New System.Windows.Forms.Control() {Me.Label378, Me.Radio必耐略算偏心2, Me.Radio必耐基準施行, Me.Radio必耐略算偏心1, Me.Radio必耐精算重量, Me.Button基準施行床荷重})
         Me.GroupBox57.Location = New System.Drawing.Point(230, 86)
         Me.GroupBox57.Size = New System.Drawing.Size(320, 96)
@@ -10482,55 +10470,63 @@ Partial Class maincad
         Me.GroupBox60.Location = New System.Drawing.Point(6, 312)
         Me.GroupBox60.Size = New System.Drawing.Size(386, 70)
         Me.GroupBox60.Name = "GroupBox60"
-        Me.Label384.Location = New System.Drawing.Point(6, 18)
+        Me.GroupBox60.Text = "接合部耐力"
+        Me.Label384.Location = New System.Drawing.Point(6, 21)
         Me.Label384.AutoSize = True
         Me.Label384.Size = New System.Drawing.Size(8, 12)
         Me.Label384.Name = "Label384"
-        Me.Label383.Location = New System.Drawing.Point(20, 18)
+        Me.Label384.Text = "4"
+        Me.Label383.Location = New System.Drawing.Point(96, 21)
         Me.Label383.AutoSize = True
         Me.Label383.Size = New System.Drawing.Size(8, 12)
         Me.Label383.Name = "Label383"
-        Me.JointRank4TextBox.Location = New System.Drawing.Point(34, 18)
+        Me.Label383.Text = "3"
+        Me.JointRank4TextBox.Location = New System.Drawing.Point(20, 18)
         Me.JointRank4TextBox.Size = New System.Drawing.Size(70, 19)
         Me.JointRank4TextBox.Name = "JointRank4TextBox"
         Me.JointRank3TextBox.Location = New System.Drawing.Point(110, 18)
         Me.JointRank3TextBox.Size = New System.Drawing.Size(70, 19)
         Me.JointRank3TextBox.Name = "JointRank3TextBox"
-        Me.JointRank2TextBox.Location = New System.Drawing.Point(186, 18)
+        Me.JointRank2TextBox.Location = New System.Drawing.Point(200, 18)
         Me.JointRank2TextBox.Size = New System.Drawing.Size(70, 19)
         Me.JointRank2TextBox.Name = "JointRank2TextBox"
-        Me.Label379.Location = New System.Drawing.Point(262, 18)
+        Me.Label379.Location = New System.Drawing.Point(186, 21)
         Me.Label379.AutoSize = True
         Me.Label379.Size = New System.Drawing.Size(8, 12)
         Me.Label379.Name = "Label379"
-        Me.Label380.Location = New System.Drawing.Point(276, 18)
+        Me.Label379.Text = "2"
+        Me.Label380.Location = New System.Drawing.Point(276, 21)
         Me.Label380.AutoSize = True
         Me.Label380.Size = New System.Drawing.Size(8, 12)
         Me.Label380.Name = "Label380"
-        Me.Label381.Location = New System.Drawing.Point(290, 18)
+        Me.Label380.Text = "21"
+        Me.Label381.Location = New System.Drawing.Point(6, 46)
         Me.Label381.AutoSize = True
         Me.Label381.Size = New System.Drawing.Size(8, 12)
         Me.Label381.Name = "Label381"
-        Me.JointRank21TextBox.Location = New System.Drawing.Point(304, 18)
+        Me.Label381.Text = "1"
+        Me.JointRank21TextBox.Location = New System.Drawing.Point(296, 18)
         Me.JointRank21TextBox.Size = New System.Drawing.Size(70, 19)
         Me.JointRank21TextBox.Name = "JointRank21TextBox"
-        Me.JointRank1TextBox.Location = New System.Drawing.Point(6, 43)
+        Me.JointRank1TextBox.Location = New System.Drawing.Point(20, 43)
         Me.JointRank1TextBox.Size = New System.Drawing.Size(70, 19)
         Me.JointRank1TextBox.Name = "JointRank1TextBox"
-        Me.Label385.Location = New System.Drawing.Point(82, 43)
+        Me.Label385.Location = New System.Drawing.Point(186, 46)
         Me.Label385.AutoSize = True
         Me.Label385.Size = New System.Drawing.Size(8, 12)
         Me.Label385.Name = "Label385"
+        Me.Label385.Text = "kN"
         Me.Radio精密接合21.Location = New System.Drawing.Point(3, 50)
         Me.Radio精密接合21.AutoSize = True
         Me.Radio精密接合21.Size = New System.Drawing.Size(82, 16)
         Me.Radio精密接合21.Name = "Radio精密接合21"
         Me.Radio精密接合21.Text = "21"
-        Me.Label386.Location = New System.Drawing.Point(184, 43)
+        Me.Label386.Location = New System.Drawing.Point(92, 46)
         Me.Label386.AutoSize = True
         Me.Label386.Size = New System.Drawing.Size(8, 12)
         Me.Label386.Name = "Label386"
-        Me.Text式低減Ta.Location = New System.Drawing.Point(198, 43)
+        Me.Label386.Text = "Ta"
+        Me.Text式低減Ta.Location = New System.Drawing.Point(110, 43)
         Me.Text式低減Ta.Size = New System.Drawing.Size(70, 19)
         Me.Text式低減Ta.Name = "Text式低減Ta"
         Me.RadioButton壁長ライン.Location = New System.Drawing.Point(27, 102)
@@ -13339,7 +13335,7 @@ Partial Class maincad
         Me.BraceCountLabel.Size = New System.Drawing.Size(119, 12)
         Me.BraceCountLabel.Name = "BraceCountLabel"
         Me.BraceCountLabel.Text = "Brace Count Label"
-        Me.Button階高複写.Location = New System.Drawing.Point(304, 39)
+        Me.Button階高複写.Location = New System.Drawing.Point(304, 53)
         Me.Button階高複写.Size = New System.Drawing.Size(75, 23)
         Me.Button階高複写.Name = "Button階高複写"
         Me.Button階高複写.Text = "階高複写"
@@ -13408,20 +13404,20 @@ Partial Class maincad
         Me.Label203.AutoSize = True
         Me.Label203.Size = New System.Drawing.Size(8, 12)
         Me.Label203.Name = "Label203"
-        Me.Text施行令最高高.Location = New System.Drawing.Point(304, 16)
+        Me.Text施行令最高高.Location = New System.Drawing.Point(304, 30)
         Me.Text施行令最高高.Size = New System.Drawing.Size(84, 19)
         Me.Text施行令最高高.Name = "Text施行令最高高"
         Me.Label209.Location = New System.Drawing.Point(190, 169)
         Me.Label209.AutoSize = True
         Me.Label209.Size = New System.Drawing.Size(8, 12)
         Me.Label209.Name = "Label209"
-        Me.Text階高割増1.Location = New System.Drawing.Point(114, 16)
+        Me.Text階高割増1.Location = New System.Drawing.Point(114, 30)
         Me.Text階高割増1.Size = New System.Drawing.Size(58, 19)
         Me.Text階高割増1.Name = "Text階高割増1"
-        Me.Text階高割増2.Location = New System.Drawing.Point(114, 41)
+        Me.Text階高割増2.Location = New System.Drawing.Point(114, 55)
         Me.Text階高割増2.Size = New System.Drawing.Size(58, 19)
         Me.Text階高割増2.Name = "Text階高割増2"
-        Me.Text階高割増3.Location = New System.Drawing.Point(114, 66)
+        Me.Text階高割増3.Location = New System.Drawing.Point(114, 80)
         Me.Text階高割増3.Size = New System.Drawing.Size(58, 19)
         Me.Text階高割増3.Name = "Text階高割増3"
         Me.Button2.Location = New System.Drawing.Point(432, 169)
@@ -14133,7 +14129,7 @@ Partial Class maincad
         Me.TabPage3.Size = New System.Drawing.Size(842, 574)
         Me.TabPage3.Name = "TabPage3"
         Me.TabPage3.Text = "評点"
-        Me.TabPage4.Controls.AddRange(New System.Windows.Forms.Control() {Me.Panel3, Me.Button階高呼出, Me.Group接合部仕様, Me.GroupBox53, Me.GroupBox57})
+        Me.TabPage4.Controls.AddRange(New System.Windows.Forms.Control() {Me.Panel3, Me.Button階高呼出, Me.Group接合部仕様, Me.GroupBox57})
         Me.TabPage4.AutoScroll = True
         Me.TabPage4.Location = New System.Drawing.Point(4, 22)
         Me.TabPage4.Size = New System.Drawing.Size(842, 574)
@@ -15391,8 +15387,6 @@ Partial Class maincad
         Me.TabPage10.PerformLayout()
         Me.GroupBox57.ResumeLayout(False)
         Me.GroupBox57.PerformLayout()
-        Me.GroupBox53.ResumeLayout(False)
-        Me.GroupBox53.PerformLayout()
         Me.GroupBox55.ResumeLayout(False)
         Me.GroupBox55.PerformLayout()
         Me.GroupBox47.ResumeLayout(False)

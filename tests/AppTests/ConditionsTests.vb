@@ -107,6 +107,51 @@ Public Class ConditionsTests
         End Try
     End Sub
 
+    ' Job 10: under 一般診断 the five joint radios stand in 接合部仕様 (they stood far below, in
+    ' GroupBox34), and the one clicked is the joint of every floor.
+    <Fact>
+    Public Sub GeneralMethodJointRadiosStandInTheirGroup()
+        Dim main = MainWindow()
+        main.Radio一般診断.Checked = True
+        Dim radios = {main.Radio接合一般1, main.Radio接合一般21, main.Radio接合一般2, main.Radio接合一般3, main.Radio接合一般4}
+        Assert.All(radios, Sub(r) Assert.Same(main.Group接合部仕様, r.Parent))
+        Try
+            main.Radio接合一般3.PerformClick()
+            Assert.True(main.Radio接合一般3.Checked)
+            Assert.Equal(3, CInt(SharedState.WWSetugoNo(2)))
+        Finally
+            main.Radio接合一般1.PerformClick()
+        End Try
+    End Sub
+
+    ' Job 11: under 精算重量 the 建物重量 page scrolls to the end of its two panels (C0 and the
+    ' buttons under it at the bottom), also after it was scrolled on fewer storeys.
+    <Fact>
+    Public Sub DetailedWeightPageScrollsToTheEndOfItsPanels()
+        Dim main = MainWindow()
+        Dim reduction = SharedState.耐力低減計算
+        Dim page = main.TabPage8
+        Dim chosen = main.GroupBox57.Controls.OfType(Of RadioButton)().First(Function(r) r.Checked)
+        Try
+            main.Radio精密診断.Checked = True
+            main.Radio必耐精算重量.Checked = True
+            For Each storeys In {main.Radio平家建, main.Radio２階建, main.Radio３階建}
+                storeys.Checked = True
+                main.TabControl1.SelectedTab = page
+                page.AutoScrollPosition = New Drawing.Point(0, page.DisplayRectangle.Height)
+                Application.DoEvents()
+                Assert.True(main.Panel必要壁量.Bottom = page.ClientSize.Height, storeys.Name)
+                main.TabControl1.SelectedTab = main.TabPage1
+            Next
+        Finally
+            main.Radio一般診断.Checked = True
+            main.Radio平家建.Checked = True
+            chosen.Checked = True
+            SharedState.耐力低減計算 = reduction
+            Application.DoEvents()
+        End Try
+    End Sub
+
     ' Job 5: a storey left in wall mode, or (with 精密診断 and 必耐精算重量) in 面積ライン mode, for the
     ' 概要 tab, and the next storey, come back with that mode's palette.
     <Fact>
