@@ -8262,7 +8262,7 @@ Partial Class maincad
         Me.Text精密荷せん断.Location = New System.Drawing.Point(6, 33)
         Me.Text精密荷せん断.Size = New System.Drawing.Size(70, 19)
         Me.Text精密荷せん断.Name = "Text精密荷せん断"
-        Me.GroupBox43.Controls.AddRange(New System.Windows.Forms.Control() {Me.PreciseSecondFloorRigidityYBox, Me.PreciseThirdFloorRigidityYBox, Me.PreciseSecondFloorRigidityXBox, Me.PreciseThirdFloorRigidityXBox, Me.PreciseFirstFloorHeightBox, Me.PreciseSecondFloorHeightBox, Me.Label358, Me.Label359, Me.Label360, Me.PreciseThirdFloorHeightBox, Me.Text施行令最高高, Me.Button階高複写, Me.Text階高割増1, Me.Text階高割増2, Me.Text階高割増3, Me.Label精密階高, Me.Label精密階高割増, Me.Label施行令最高高})
+        Me.GroupBox43.Controls.AddRange(New System.Windows.Forms.Control() {Me.PreciseFirstFloorHeightBox, Me.PreciseSecondFloorHeightBox, Me.Label358, Me.Label359, Me.Label360, Me.PreciseThirdFloorHeightBox, Me.Text施行令最高高, Me.Button階高複写, Me.Text階高割増1, Me.Text階高割増2, Me.Text階高割増3, Me.Label精密階高, Me.Label精密階高割増, Me.Label施行令最高高})
         Me.GroupBox43.Location = New System.Drawing.Point(6, 301)
         Me.GroupBox43.Size = New System.Drawing.Size(400, 109)
         Me.GroupBox43.Name = "GroupBox43"
@@ -10436,7 +10436,7 @@ Partial Class maincad
         Me.TabPage10.Size = New System.Drawing.Size(842, 574)
         Me.TabPage10.Name = "TabPage10"
         Me.TabPage10.Text = "報告書"
-        Me.TabPage11.Controls.AddRange(New System.Windows.Forms.Control() {Me.Group制震金具, Me.Group層せん断力2, Me.Group層せん断力1, Me.GroupBox89})
+        Me.TabPage11.Controls.AddRange(New System.Windows.Forms.Control() {Me.Group制震金具, Me.Group層せん断力1, Me.GroupBox89})
         Me.TabPage11.AutoScroll = True
         Me.TabPage11.Location = New System.Drawing.Point(4, 22)
         Me.TabPage11.Size = New System.Drawing.Size(842, 574)
@@ -12843,7 +12843,7 @@ Partial Class maincad
         Me.Label602.AutoSize = True
         Me.Label602.Size = New System.Drawing.Size(8, 12)
         Me.Label602.Name = "Label602"
-        Me.Panel必要壁量.Controls.AddRange(New System.Windows.Forms.Control() {Me.GroupBox88, Me.Group層せん断力3, Me.Group詳細建物辺長3, Me.GroupBox91, Me.GroupBox90, Me.GroupBox93, Me.GroupBox92, Me.GroupBox97, Me.GroupBox96, Me.GroupBox95, Me.GroupBox94, Me.GroupBox98})
+        Me.Panel必要壁量.Controls.AddRange(New System.Windows.Forms.Control() {Me.GroupBox88, Me.Group層せん断力3, Me.Group層せん断力2, Me.Group詳細建物辺長3, Me.GroupBox91, Me.GroupBox90, Me.GroupBox93, Me.GroupBox92, Me.GroupBox97, Me.GroupBox96, Me.GroupBox95, Me.GroupBox94, Me.GroupBox98})
         Me.Panel必要壁量.Location = New System.Drawing.Point(6, 3434)
         Me.Panel必要壁量.Dock = System.Windows.Forms.DockStyle.Top
         Me.Panel必要壁量.Size = New System.Drawing.Size(711, 334)
@@ -14688,7 +14688,7 @@ Partial Class maincad
         Me.Label634.Size = New System.Drawing.Size(8, 12)
         Me.Label634.Name = "Label634"
         Me.Group層せん断力2.Controls.AddRange(New System.Windows.Forms.Control() {Me.Label下外壁重量2層軒説, Me.Label下外壁重量2層軒上, Me.Label床重量2層, Me.Label637, Me.Label642, Me.Label644, Me.Label645, Me.Label小計重量2層, Me.Label下内壁重量2層, Me.Label下外壁重量2層, Me.Label647, Me.LabelＱ2層, Me.Label648, Me.Label上内壁重量2層, Me.Label649, Me.LabelＣ2層, Me.Label650, Me.LabelＡ2層, Me.Label651, Me.Labelα2層, Me.Label653, Me.LabelΣＷ2層, Me.Label654, Me.Label上外壁重量2層, Me.Label655, Me.Label656, Me.Label657, Me.Labelバル重量2層, Me.Label小屋裏重量2層, Me.Label太陽Ｐ重量2層, Me.Label屋根重量2層, Me.Label658})
-        Me.Group層せん断力2.Location = New System.Drawing.Point(371, 28)
+        Me.Group層せん断力2.Location = New System.Drawing.Point(204, 535)
         Me.Group層せん断力2.Size = New System.Drawing.Size(405, 92)
         Me.Group層せん断力2.Name = "Group層せん断力2"
         Me.Group層せん断力2.Text = "層せん断力2"
