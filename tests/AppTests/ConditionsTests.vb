@@ -143,6 +143,8 @@ Public Class ConditionsTests
                 Assert.True(main.Panel必要壁量.Bottom = page.ClientSize.Height, storeys.Name)
                 main.TabControl1.SelectedTab = main.TabPage1
             Next
+            ' 層せん断力2 is among the panel's groups that UpdateFloorLayout places (745 under 3 storeys).
+            Assert.True(main.Panel必要壁量.Contains(main.Group層せん断力2))
         Finally
             main.Radio一般診断.Checked = True
             main.Radio平家建.Checked = True
