@@ -477,9 +477,9 @@ Namespace StructuralCalc
             Return "isb"
         End Function
 
-        ' numeric format pattern for Format()
+        ' numeric format pattern for Format(): three decimals, as 階高_書式, since 階高登録呼出 puts the registered heights into the same boxes (default beam span 2.895)
         Public Function FormatKV1() As String
-            Return "0.00"
+            Return "0.000"
         End Function
 
         Public Function OutMsg(ByVal value As String) As String

@@ -110,7 +110,7 @@ Public Class SettingsDxfPrintTests
         main.StoryHeightFirstFloorTextBox.Text = "2.85"
         main.BeamStoryHeightFirstFloorTextBox.Text = "2.7"
         main.NCorrectionFirstFloorTextBox.Text = "1"
-        main.BeamSpanFirstFloorTextBox.Text = "2.5"
+        main.BeamSpanFirstFloorTextBox.Text = "2.895"
         Answer = DialogResult.Yes
         Try
             Raise(main, "SaveEnvironmentSettings", main.Button階高登録)
@@ -121,7 +121,8 @@ Public Class SettingsDxfPrintTests
         Invoke(main, "LoadEnvironmentSettings")
         main.StoryHeightFirstFloorTextBox.Text = ""
         Invoke(main, "LoadEnvironmentSettings", main.Button階高登録呼出, EventArgs.Empty)
-        Assert.Equal("2.85", main.StoryHeightFirstFloorTextBox.Text)
+        Assert.Equal("2.850", main.StoryHeightFirstFloorTextBox.Text)
+        Assert.Equal("2.895", main.BeamSpanFirstFloorTextBox.Text)
     End Sub
 
     ' 階高呼出 disables the tabs while its panel shows: what 階高設定 reads, and the way back, stand in it.
