@@ -10201,7 +10201,7 @@ Partial Class maincad
         Me.groupBox56.Location = New System.Drawing.Point(140, 6)
         Me.groupBox56.Size = New System.Drawing.Size(120, 49)
         Me.groupBox56.Name = "groupBox56"
-        Me.groupBox56.Text = "Group Box 56"
+        Me.groupBox56.Text = ""
         Me.Button横架材間計算.Location = New System.Drawing.Point(6, 18)
         Me.Button横架材間計算.Size = New System.Drawing.Size(84, 23)
         Me.Button横架材間計算.Name = "Button横架材間計算"
@@ -10210,7 +10210,7 @@ Partial Class maincad
         Me.groupBox58.Location = New System.Drawing.Point(6, 210)
         Me.groupBox58.Size = New System.Drawing.Size(392, 45)
         Me.groupBox58.Name = "groupBox58"
-        Me.groupBox58.Text = "Group Box 58"
+        Me.groupBox58.Text = "横架材間(m)"
         Me.Text横架３階.Location = New System.Drawing.Point(6, 18)
         Me.Text横架３階.Size = New System.Drawing.Size(70, 19)
         Me.Text横架３階.Name = "Text横架３階"
@@ -10218,12 +10218,12 @@ Partial Class maincad
         Me.label370.AutoSize = True
         Me.label370.Size = New System.Drawing.Size(63, 12)
         Me.label370.Name = "label370"
-        Me.label370.Text = "Label 370"
+        Me.label370.Text = ""
         Me.label366.Location = New System.Drawing.Point(151, 18)
         Me.label366.AutoSize = True
         Me.label366.Size = New System.Drawing.Size(63, 12)
         Me.label366.Name = "label366"
-        Me.label366.Text = "Label 366"
+        Me.label366.Text = ""
         Me.Label367.Location = New System.Drawing.Point(220, 18)
         Me.Label367.AutoSize = True
         Me.Label367.Size = New System.Drawing.Size(8, 12)
@@ -10241,11 +10241,12 @@ Partial Class maincad
         Me.NValueCorrectionButton.Location = New System.Drawing.Point(6, 18)
         Me.NValueCorrectionButton.Size = New System.Drawing.Size(180, 23)
         Me.NValueCorrectionButton.Name = "NValueCorrectionButton"
-        Me.NValueCorrectionButton.Text = "NValue Correction Button"
+        Me.NValueCorrectionButton.Text = "N値補正"
         Me.GroupBox128.Controls.AddRange(New System.Windows.Forms.Control() {Me.NCorrectionThirdFloorTextBox, Me.Label369, Me.Label897, Me.Label898, Me.NCorrectionSecondFloorTextBox, Me.NCorrectionFirstFloorTextBox})
         Me.GroupBox128.Location = New System.Drawing.Point(294, 261)
         Me.GroupBox128.Size = New System.Drawing.Size(282, 45)
         Me.GroupBox128.Name = "GroupBox128"
+        Me.GroupBox128.Text = "N値補正"
         Me.NCorrectionThirdFloorTextBox.Location = New System.Drawing.Point(6, 18)
         Me.NCorrectionThirdFloorTextBox.Size = New System.Drawing.Size(70, 19)
         Me.NCorrectionThirdFloorTextBox.Name = "NCorrectionThirdFloorTextBox"
@@ -10271,10 +10272,12 @@ Partial Class maincad
         Me.GroupBox47.Location = New System.Drawing.Point(6, 261)
         Me.GroupBox47.Size = New System.Drawing.Size(282, 45)
         Me.GroupBox47.Name = "GroupBox47"
+        Me.GroupBox47.Text = "横架材階高(m)"
         Me.GroupBox55.Controls.AddRange(New System.Windows.Forms.Control() {Me.StoryHeightThirdFloorTextBox, Me.Label368, Me.Label302, Me.Label303, Me.StoryHeightSecondFloorTextBox, Me.StoryHeightFirstFloorTextBox, Me.Button階高登録, Me.Label371, Me.Button階高設定戻る, Me.Button階高登録呼出, Me.Button横架材間寸法説明, Me.Button耐力壁階高一括, Me.Label階高3階割増2, Me.Label階高2階割増2, Me.Label階高1階割増2, Me.Label階高3階割増1, Me.Label階高2階割増1, Me.Label階高1階割増1, Me.Label373})
         Me.GroupBox55.Location = New System.Drawing.Point(6, 61)
         Me.GroupBox55.Size = New System.Drawing.Size(412, 143)
         Me.GroupBox55.Name = "GroupBox55"
+        Me.GroupBox55.Text = "階高(m)"
         Me.StoryHeightThirdFloorTextBox.Location = New System.Drawing.Point(6, 18)
         Me.StoryHeightThirdFloorTextBox.Size = New System.Drawing.Size(70, 19)
         Me.StoryHeightThirdFloorTextBox.Name = "StoryHeightThirdFloorTextBox"
