@@ -35,7 +35,8 @@ Partial Module SharedState
             N1N2KeisanSekisetu()
 
             ' Floor 2 (or a one-storey building's floor 1) carries only its own storey.
-            KenkokuSetugo2(i, 12) = Fix((Val(KenkokuSetugo2(i, 10)) - Val(KenkokuSetugo2(i, 9))) * 100) / 100
+            n = Val(KenkokuSetugo2(i, 10)) - Val(KenkokuSetugo2(i, 9))
+            KenkokuSetugo2(i, 12) = Fix(n * 100) / 100
             If Kaidate = 0 Then
                 n = Val(KenkokuSetugo1(i, 10)) - Val(KenkokuSetugo1(i, 9))
             Else

@@ -160,15 +160,18 @@ Public Class ReferenceSheetTests
         CloseSheets()
     End Sub
 
-    ' Job 18: a 3640 x 2730 floor, walls of spec A (10.0) along y 0 from x 0 to 1820 and along x 0,
-    ' a column at (3640, 0), and the grid axes built from the walls. The X frame of axis 1 (y 0)
-    ' has joints at x 0, 1820 and 3640: the wall rates 10 x joint factor 1 (略算偏心1's table at 10)
-    ' / 1.96 = 5.1 on one side of the first two, so N = 5.1 x 0.5 - 1 = 1.55 there (symbol 4, N
-    ' 1.4 to 1.6) and -1 at the column (symbol 0). 接合金物一覧 puts the symbols in the
+    ' Job 18: on storey 2 of a two-storey house, a 3640 x 2730 floor, walls of spec A (10.0) along
+    ' y 0 from x 0 to 1820 and along x 0, a column at (3640, 0), and the grid axes built from the
+    ' walls. The X frame of axis 1 (y 0) has joints at x 0, 1820 and 3640: the wall rates 10 x
+    ' joint factor 1 (略算偏心1's table at 10) / 1.96 = 5.1 on one side of the first two, so N =
+    ' 5.1 x 0.5 - 0.6 = 1.95 there on storey 2 (symbol 6, N 1.8 to 2.8) and -0.6 at the column
+    ' (symbol 0), and 2.55 - 1 = 1.55 on storey 1. 接合金物一覧 puts the symbols in the
     ' whole-building table and counts them.
     <Fact>
     Public Sub JointViewsShowNValuesAndHardware()
         Dim main = NewHouse("W1,6.0", "", "W3,4.0")
+        main.Radio２階建.Checked = True
+        Raise(main, "UpdateFormForMode", main.ToolStrip２階)
         main.RadioButton床入力.Checked = True
         main.RadioButton四角床.Checked = True
         Click(main, 0, 0) : Click(main, 3640, 2730)
@@ -183,20 +186,21 @@ Public Class ReferenceSheetTests
         Raise(main, "RebuildSinDataClick", main.通り芯一括作成ToolStripMenuItem)
         Answer = DialogResult.OK
         Raise(main, "UpdateFormForMode", main.ToolStripＸ方向軸組)
-        Dim k = SharedState.KenkokuSetugo1
+        Dim k = SharedState.KenkokuSetugo1, k2 = SharedState.KenkokuSetugo2
         Assert.Equal(3, SharedState.KenkokuSetugoCount)
         ' The joints run left to right, though the column was drawn first.
-        Assert.Equal({0.0, 1820.0, 3640.0}, {CDbl(k(1, 1)), CDbl(k(2, 1)), CDbl(k(3, 1))})
-        Assert.Equal({5.1, 1.55, 1.55, -1}, {Math.Round(CDbl(k(1, 2)), 2), Math.Round(CDbl(k(1, 12)), 2), Math.Round(CDbl(k(2, 12)), 2), CDbl(k(3, 12))})
-        Dim symbol4 = SharedState.KanaITIRAN(0, 4)
-        Assert.Equal(symbol4, k(1, 13))
-        Raise(main, "UpdateFormForMode", main.ToolStrip１階)
+        Assert.Equal({0.0, 1820.0, 3640.0}, {CDbl(k2(1, 1)), CDbl(k2(2, 1)), CDbl(k2(3, 1))})
+        ' The Double difference 2.55 - 0.6 lies just below 1.95.
+        Assert.Equal({5.1, 1.95, 1.55, 1.55, -1}, {Math.Round(CDbl(k2(1, 2)), 2), Math.Round(CDbl(k2(1, 12)), 2), Math.Round(CDbl(k(1, 12)), 2), Math.Round(CDbl(k(2, 12)), 2), CDbl(k(3, 12))})
+        Dim symbol6 = SharedState.KanaITIRAN(0, 6)
+        Assert.Equal(symbol6, k2(1, 13))
+        Raise(main, "UpdateFormForMode", main.ToolStrip２階)
         Raise(main, "ShowJointHardwareList")
-        ' Row x 0 (axis t1), column y 0 (axis u1) of the table; three wall joints carry symbol 4, the
+        ' Row x 0 (axis t1), column y 0 (axis u1) of the table; three wall joints carry symbol 6, the
         ' column symbol 0.
-        Assert.Equal({"t1", "u1"}, {SharedState.Table3Result1(2, 1), SharedState.Table3Result1(1, 3)})
-        Assert.Equal(symbol4, SharedState.Table3Result1(2, 3))
-        Assert.Equal({3, 1}, {CInt(SharedState.KanaITIRAN(1, 4)), CInt(SharedState.KanaITIRAN(1, 0))})
+        Assert.Equal({"t1", "u1"}, {SharedState.Table3Result2(2, 1), SharedState.Table3Result2(1, 3)})
+        Assert.Equal(symbol6, SharedState.Table3Result2(2, 3))
+        Assert.Equal({3, 1}, {CInt(SharedState.KanaITIRAN(2, 6)), CInt(SharedState.KanaITIRAN(2, 0))})
         CloseSheets()
         ' 金物数量一覧 with 接合部仕様 ticked counts only the joints of spec code 1: the three walls'.
         Dim spec = main.接合部仕様ToolStripMenuItem.Checked
@@ -204,7 +208,7 @@ Public Class ReferenceSheetTests
         Try
             Raise(main, "OnFittingViewChanged", main.金物数量一覧ToolStripMenuItem)
             Assert.True(Global.My.MyProject.Forms.kankyo.Visible)
-            Assert.Equal({3, 0}, {CInt(SharedState.KanaITIRAN(1, 4)), CInt(SharedState.KanaITIRAN(1, 0))})
+            Assert.Equal({3, 0}, {CInt(SharedState.KanaITIRAN(2, 6)), CInt(SharedState.KanaITIRAN(2, 0))})
         Finally
             main.接合部仕様ToolStripMenuItem.Checked = spec
             Global.My.MyProject.Forms.kankyo.Close()
