@@ -46,7 +46,9 @@ Partial Module SharedState
         ' 3, 4 and any other.
         If TasetuTiku = 2 Then
             LintelStrengthFw = KaikoKijunTairyoku
-            RekkaRanku = If(WSetugoNo = 1 Or WSetugoNo = 21, 1, If(WSetugoNo = 2, 2, 3))
+            RekkaRanku = 3
+            If WSetugoNo = 2 Then RekkaRanku = 2
+            If WSetugoNo = 1 Or WSetugoNo = 21 Then RekkaRanku = 1
             KabeTairyokuTeigen2()
             WSetugoTeigen = RekkaSetugoTeigenKj
             Exit Sub
