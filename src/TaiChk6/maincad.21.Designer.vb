@@ -37,9 +37,9 @@ Partial Class maincad
     Friend WithEvents Label階高2階割増1 As System.Windows.Forms.Label
     Friend WithEvents Label階高1階割増1 As System.Windows.Forms.Label
     Friend WithEvents Label373 As System.Windows.Forms.Label
+    Friend WithEvents GroupBox53 As System.Windows.Forms.GroupBox
+    Friend WithEvents Label374 As System.Windows.Forms.Label
     Friend WithEvents Label精密階高 As System.Windows.Forms.Label
-    Friend WithEvents Label精密階高割増 As System.Windows.Forms.Label
-    Friend WithEvents Label施行令最高高 As System.Windows.Forms.Label
     Friend WithEvents GroupBox57 As System.Windows.Forms.GroupBox
     Friend WithEvents BeamStoryHeightThirdFloorTextBox As System.Windows.Forms.TextBox
     Friend WithEvents Label375 As System.Windows.Forms.Label

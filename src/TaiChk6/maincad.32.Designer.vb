@@ -1209,8 +1209,6 @@ Partial Class maincad
         Me.Label359 = New System.Windows.Forms.Label()
         Me.Label360 = New System.Windows.Forms.Label()
         Me.Label精密階高 = New System.Windows.Forms.Label()
-        Me.Label精密階高割増 = New System.Windows.Forms.Label()
-        Me.Label施行令最高高 = New System.Windows.Forms.Label()
         Me.PreciseThirdFloorHeightBox = New System.Windows.Forms.TextBox()
         Me.Panel上部構造評点 = New System.Windows.Forms.Panel()
         Me.Button上部構造戻る = New System.Windows.Forms.Button()
@@ -6381,7 +6379,7 @@ Partial Class maincad
         Me.GroupBox24.Location = New System.Drawing.Point(6, 327)
         Me.GroupBox24.Size = New System.Drawing.Size(462, 182)
         Me.GroupBox24.Name = "GroupBox24"
-        Me.GroupBox25.Controls.AddRange(New System.Windows.Forms.Control() {Me.Button基礎仕様変換, Me.Label基礎仕様, Me.Label199, Me.Label198, Me.Label197, Me.Label196, Me.Radio基礎その他, Me.FoundationCobbleRadio2, Me.FoundationCobbleRadio1, Me.FoundationPlainRadio2, Me.FoundationPlainRadio1, Me.FoundationRebarRadio2, Me.FoundationRebarRadio1, Me.Label183, Me.Label184, Me.Label186, Me.Label187, Me.Label188, Me.Label189, Me.Label190, Me.Label191, Me.Label192, Me.Label193, Me.Label194, Me.Label195, Me.Text基礎注意事項, Me.FoundationUnreinforcedRadio3, Me.ShapeContainer10})
+        Me.GroupBox25.Controls.AddRange(New System.Windows.Forms.Control() {Me.Button基礎仕様変換, Me.Radio基礎その他, Me.Label基礎仕様, Me.Label199, Me.Label198, Me.Label197, Me.Label196, Me.FoundationCobbleRadio2, Me.FoundationCobbleRadio1, Me.FoundationPlainRadio2, Me.FoundationPlainRadio1, Me.FoundationRebarRadio2, Me.FoundationRebarRadio1, Me.Label183, Me.Label184, Me.Label186, Me.Label187, Me.Label188, Me.Label189, Me.Label190, Me.Label191, Me.Label192, Me.Label193, Me.Label194, Me.Label195, Me.Text基礎注意事項, Me.FoundationUnreinforcedRadio3, Me.ShapeContainer10})
         Me.GroupBox25.Location = New System.Drawing.Point(6, 14)
         Me.GroupBox25.Size = New System.Drawing.Size(450, 162)
         Me.GroupBox25.Name = "GroupBox25"
@@ -8262,7 +8260,7 @@ Partial Class maincad
         Me.Text精密荷せん断.Location = New System.Drawing.Point(6, 33)
         Me.Text精密荷せん断.Size = New System.Drawing.Size(70, 19)
         Me.Text精密荷せん断.Name = "Text精密荷せん断"
-        Me.GroupBox43.Controls.AddRange(New System.Windows.Forms.Control() {Me.PreciseFirstFloorHeightBox, Me.PreciseSecondFloorHeightBox, Me.Label358, Me.Label359, Me.Label360, Me.PreciseThirdFloorHeightBox, Me.Text施行令最高高, Me.Button階高複写, Me.Text階高割増1, Me.Text階高割増2, Me.Text階高割増3, Me.Label精密階高, Me.Label精密階高割増, Me.Label施行令最高高})
+        Me.GroupBox43.Controls.AddRange(New System.Windows.Forms.Control() {Me.PreciseFirstFloorHeightBox, Me.PreciseSecondFloorHeightBox, Me.Label358, Me.Label359, Me.Label360, Me.PreciseThirdFloorHeightBox, Me.Text施行令最高高, Me.Button階高複写, Me.Text階高割増1, Me.Text階高割増2, Me.Text階高割増3, Me.Label精密階高, Me.Label209, Me.Label203})
         Me.GroupBox43.Location = New System.Drawing.Point(6, 301)
         Me.GroupBox43.Size = New System.Drawing.Size(400, 109)
         Me.GroupBox43.Name = "GroupBox43"
@@ -8303,14 +8301,6 @@ Partial Class maincad
         Me.Label精密階高.AutoSize = True
         Me.Label精密階高.Name = "Label精密階高"
         Me.Label精密階高.Text = "階高(m)"
-        Me.Label精密階高割増.Location = New System.Drawing.Point(114, 14)
-        Me.Label精密階高割増.AutoSize = True
-        Me.Label精密階高割増.Name = "Label精密階高割増"
-        Me.Label精密階高割増.Text = "階高割増"
-        Me.Label施行令最高高.Location = New System.Drawing.Point(304, 14)
-        Me.Label施行令最高高.AutoSize = True
-        Me.Label施行令最高高.Name = "Label施行令最高高"
-        Me.Label施行令最高高.Text = "最高高さ(m)"
         Me.PreciseThirdFloorHeightBox.Location = New System.Drawing.Point(52, 80)
         Me.PreciseThirdFloorHeightBox.Size = New System.Drawing.Size(58, 19)
         Me.PreciseThirdFloorHeightBox.Name = "PreciseThirdFloorHeightBox"
@@ -10473,7 +10463,7 @@ Partial Class maincad
         Me.GroupBox60.Location = New System.Drawing.Point(6, 312)
         Me.GroupBox60.Size = New System.Drawing.Size(386, 70)
         Me.GroupBox60.Name = "GroupBox60"
-        Me.GroupBox60.Text = "接合部耐力"
+        Me.GroupBox60.Text = "接合部KN"
         Me.Label384.Location = New System.Drawing.Point(6, 21)
         Me.Label384.AutoSize = True
         Me.Label384.Size = New System.Drawing.Size(8, 12)
@@ -13160,7 +13150,7 @@ Partial Class maincad
         Me.Button重心算定用簡易重量.Size = New System.Drawing.Size(120, 23)
         Me.Button重心算定用簡易重量.Name = "Button重心算定用簡易重量"
         Me.Button重心算定用簡易重量.Text = "重心算定用簡易重量"
-        Me.Panel簡易重量算定.Controls.AddRange(New System.Windows.Forms.Control() {Me.Label482, Me.Button簡易補正設定戻る, Me.Label481, Me.Label積雪名, Me.Label１階壁名, Me.Label２階壁名, Me.Label３階壁名, Me.Label補正２層, Me.Label補正１層, Me.Label補正３層, Me.Label補正積雪, Me.Label474, Me.Label重量１層, Me.Label473, Me.Label１層名, Me.Label２層名, Me.Text補正重量３層, Me.Text補正重量１層, Me.Label建物の仕様, Me.Label重量２層, Me.Label重量３層, Me.Text補正重量２層, Me.Button簡易重量補正計算, Me.Label３層名, Me.Label１階壁名2, Me.Label２階壁名2, Me.Label３階壁名2, Me.Label235, Me.Button1, Me.Label463, Me.Label515, Me.Text床面積3, Me.BraceCountLabel, Me.SeismicWeight3StoryRc2Label, Me.SeismicWeight3StoryRcLabel, Me.SeismicWeightRoofRcLabel, Me.SeismicWeightRoofRc2Label, Me.Label非木造通知, Me.Button建告1460呼出, Me.Label203, Me.Label209, Me.Button2, Me.Label210})
+        Me.Panel簡易重量算定.Controls.AddRange(New System.Windows.Forms.Control() {Me.Label482, Me.Button簡易補正設定戻る, Me.Label481, Me.Label積雪名, Me.Label１階壁名, Me.Label２階壁名, Me.Label３階壁名, Me.Label補正２層, Me.Label補正１層, Me.Label補正３層, Me.Label補正積雪, Me.Label474, Me.Label重量１層, Me.Label473, Me.Label１層名, Me.Label２層名, Me.Text補正重量３層, Me.Text補正重量１層, Me.Label建物の仕様, Me.Label重量２層, Me.Label重量３層, Me.Text補正重量２層, Me.Button簡易重量補正計算, Me.Label３層名, Me.Label１階壁名2, Me.Label２階壁名2, Me.Label３階壁名2, Me.Label235, Me.Button1, Me.Label463, Me.Label515, Me.Text床面積3, Me.BraceCountLabel, Me.SeismicWeight3StoryRc2Label, Me.SeismicWeight3StoryRcLabel, Me.SeismicWeightRoofRcLabel, Me.SeismicWeightRoofRc2Label, Me.Label非木造通知, Me.Button建告1460呼出, Me.Button2, Me.Label210})
         Me.Panel簡易重量算定.Location = New System.Drawing.Point(75, 80)
         Me.Panel簡易重量算定.Size = New System.Drawing.Size(709, 200)
         Me.Panel簡易重量算定.Name = "Panel簡易重量算定"
@@ -13403,17 +13393,17 @@ Partial Class maincad
         Me.Button建告1460呼出.Size = New System.Drawing.Size(88, 23)
         Me.Button建告1460呼出.Name = "Button建告1460呼出"
         Me.Button建告1460呼出.Text = "建告1460呼出"
-        Me.Label203.Location = New System.Drawing.Point(100, 169)
+        Me.Label203.Location = New System.Drawing.Point(304, 14)
         Me.Label203.AutoSize = True
-        Me.Label203.Size = New System.Drawing.Size(8, 12)
         Me.Label203.Name = "Label203"
+        Me.Label203.Text = "最高高さ(m)"
         Me.Text施行令最高高.Location = New System.Drawing.Point(304, 30)
         Me.Text施行令最高高.Size = New System.Drawing.Size(84, 19)
         Me.Text施行令最高高.Name = "Text施行令最高高"
-        Me.Label209.Location = New System.Drawing.Point(190, 169)
+        Me.Label209.Location = New System.Drawing.Point(114, 14)
         Me.Label209.AutoSize = True
-        Me.Label209.Size = New System.Drawing.Size(8, 12)
         Me.Label209.Name = "Label209"
+        Me.Label209.Text = "階高割増"
         Me.Text階高割増1.Location = New System.Drawing.Point(114, 30)
         Me.Text階高割増1.Size = New System.Drawing.Size(58, 19)
         Me.Text階高割増1.Name = "Text階高割増1"
