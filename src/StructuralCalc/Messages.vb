@@ -22,7 +22,7 @@ Namespace StructuralCalc
             Return "0"
         End Function
 
-        ' numeric format pattern for Format(): three decimals, as the one required-strength column kept to three decimals (beside ieo) and the storey heights read back with Val (2.895) dictate
+        ' numeric format pattern for Format(): three decimals, for heights such as 2.895
         Public Function ihk() As String
             Return "0.000"
         End Function
@@ -477,7 +477,7 @@ Namespace StructuralCalc
             Return "isb"
         End Function
 
-        ' numeric format pattern for Format(): three decimals, as 階高_書式, since 階高登録呼出 puts the registered heights into the same boxes (default beam span 2.895)
+        ' numeric format pattern for Format(): three decimals, as 階高_書式 (階高登録呼出 fills the same boxes)
         Public Function FormatKV1() As String
             Return "0.000"
         End Function
@@ -663,7 +663,7 @@ Namespace StructuralCalc
             Return "SelectedMark"
         End Function
 
-        ' numeric format pattern for Format(): three decimals, as ihk, since 階高呼出 puts the stored heights back into the boxes that 階高設定 formats with ihk (default beam span 2.895)
+        ' numeric format pattern for Format(): three decimals, as ihk (階高呼出 fills the boxes 階高設定 formats)
         Public Function 階高_書式() As String
             Return "0.000"
         End Function
