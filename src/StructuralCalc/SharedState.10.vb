@@ -208,13 +208,13 @@ err01:
             End If
             ' A sum within 0.01 below -0.15, -0.6, 1.05 or 4.2 is raised to that value. For
             ' example, 1.045 becomes 1.05 and -0.155 becomes -0.15.
-            If res8 > -0.16 And res8 <= -0.15 Then
+            If res8 > -0.16F And res8 <= -0.15 Then
                 KenkokuSetugo1(KeisanNo1, 11) = -0.15
             ElseIf res8 > -0.61 And res8 <= -0.6 Then
                 KenkokuSetugo1(KeisanNo1, 11) = -0.6
             ElseIf res8 > 1.04 And res8 <= 1.05 Then
                 KenkokuSetugo1(KeisanNo1, 11) = 1.05
-            ElseIf res8 > 4.19 And res8 <= 4.2 Then
+            ElseIf res8 > 4.19F And res8 <= 4.2 Then
                 KenkokuSetugo1(KeisanNo1, 11) = 4.2
             Else
                 KenkokuSetugo1(KeisanNo1, 11) = res8

@@ -41,13 +41,13 @@ Partial Module SharedState
 
         ' Results in a 0.01-wide band at or just below each limit (for example -0.155 or 1.045)
         ' are stored as the exact limit. All other results are stored unchanged.
-        If aa > -0.16 And aa <= -0.15 Then
+        If aa > -0.16F And aa <= -0.15 Then
             KenkokuSetugo1(KeisanNo1, 22) = -0.15
         ElseIf aa > -0.61 And aa <= -0.6 Then
             KenkokuSetugo1(KeisanNo1, 22) = -0.6
         ElseIf aa > 1.04 And aa <= 1.05 Then
             KenkokuSetugo1(KeisanNo1, 22) = 1.05
-        ElseIf aa > 4.19 And aa <= 4.2 Then
+        ElseIf aa > 4.19F And aa <= 4.2 Then
             KenkokuSetugo1(KeisanNo1, 22) = 4.2
         Else
             KenkokuSetugo1(KeisanNo1, 22) = aa
