@@ -334,7 +334,10 @@ Partial Module SharedState
 
             ElseIf (KenkokuSetugo2(iop, 3) = 40 Or KenkokuSetugo2(iop, 3) = 41 Or KenkokuSetugo2(iop, 3) = 42 Or KenkokuSetugo2(iop, 3) = 43) And
                     (KenkokuSetugo2(iop, 5) = 40 Or KenkokuSetugo2(iop, 5) = 41 Or KenkokuSetugo2(iop, 5) = 42 Or KenkokuSetugo2(iop, 5) = 43) Then
-                If (KenkokuSetugo2(iop, 3) = 37 Or KenkokuSetugo2(iop, 3) = 38) And (KenkokuSetugo2(iop, 5) = 37 Or KenkokuSetugo2(iop, 5) = 38) Then
+                If (KenkokuSetugo2(iop, 2) = 4 And (KenkokuSetugo2(iop, 3) = 40 Or KenkokuSetugo2(iop, 3) = 41) Or
+                    KenkokuSetugo2(iop, 2) = 4.5 And (KenkokuSetugo2(iop, 3) = 42 Or KenkokuSetugo2(iop, 3) = 43)) And
+                    (KenkokuSetugo2(iop, 4) = 4 And (KenkokuSetugo2(iop, 5) = 40 Or KenkokuSetugo2(iop, 5) = 41) Or
+                    KenkokuSetugo2(iop, 4) = 4.5 And (KenkokuSetugo2(iop, 5) = 42 Or KenkokuSetugo2(iop, 5) = 43)) Then
                     KenkokuSetugo2(iop, 7) = 4
                 ElseIf (KenkokuSetugo2(iop, 2) = 2 And (KenkokuSetugo2(iop, 3) = 40 Or KenkokuSetugo2(iop, 3) = 41) Or
                     KenkokuSetugo2(iop, 2) = 2.5 And (KenkokuSetugo2(iop, 3) = 42 Or KenkokuSetugo2(iop, 3) = 43)) And
@@ -343,10 +346,12 @@ Partial Module SharedState
                     ' Low means rating 2 for types 40/41 and 2.5 for 42/43. Low on both sides
                     ' gives 0, and low on one side gives 0.5 further down.
                     KenkokuSetugo2(iop, 7) = 0
-                ElseIf ((KenkokuSetugo2(iop, 3) = 37 Or KenkokuSetugo2(iop, 3) = 38) And
+                ElseIf ((KenkokuSetugo2(iop, 2) = 4 And (KenkokuSetugo2(iop, 3) = 40 Or KenkokuSetugo2(iop, 3) = 41) Or
+                    KenkokuSetugo2(iop, 2) = 4.5 And (KenkokuSetugo2(iop, 3) = 42 Or KenkokuSetugo2(iop, 3) = 43)) And
                     (KenkokuSetugo2(iop, 4) = 2 And (KenkokuSetugo2(iop, 5) = 40 Or KenkokuSetugo2(iop, 5) = 41) Or
                     KenkokuSetugo2(iop, 4) = 2.5 And (KenkokuSetugo2(iop, 5) = 42 Or KenkokuSetugo2(iop, 5) = 43))) Or
-                    ((KenkokuSetugo2(iop, 5) = 37 Or KenkokuSetugo2(iop, 5) = 38) And
+                    ((KenkokuSetugo2(iop, 4) = 4 And (KenkokuSetugo2(iop, 5) = 40 Or KenkokuSetugo2(iop, 5) = 41) Or
+                    KenkokuSetugo2(iop, 4) = 4.5 And (KenkokuSetugo2(iop, 5) = 42 Or KenkokuSetugo2(iop, 5) = 43)) And
                     (KenkokuSetugo2(iop, 2) = 2 And (KenkokuSetugo2(iop, 3) = 40 Or KenkokuSetugo2(iop, 3) = 41) Or
                     KenkokuSetugo2(iop, 2) = 2.5 And (KenkokuSetugo2(iop, 3) = 42 Or KenkokuSetugo2(iop, 3) = 43))) Then
                     KenkokuSetugo2(iop, 7) = 2
@@ -355,7 +360,10 @@ Partial Module SharedState
                     (KenkokuSetugo2(iop, 4) = 2 And (KenkokuSetugo2(iop, 5) = 40 Or KenkokuSetugo2(iop, 5) = 41) Or
                     KenkokuSetugo2(iop, 4) = 2.5 And (KenkokuSetugo2(iop, 5) = 42 Or KenkokuSetugo2(iop, 5) = 43)) Then
                     KenkokuSetugo2(iop, 7) = 0.5
-                ElseIf (KenkokuSetugo2(iop, 3) = 37 Or KenkokuSetugo2(iop, 3) = 38) Or (KenkokuSetugo2(iop, 5) = 37 Or KenkokuSetugo2(iop, 5) = 38) Then
+                ElseIf (KenkokuSetugo2(iop, 2) = 4 And (KenkokuSetugo2(iop, 3) = 40 Or KenkokuSetugo2(iop, 3) = 41) Or
+                    KenkokuSetugo2(iop, 2) = 4.5 And (KenkokuSetugo2(iop, 3) = 42 Or KenkokuSetugo2(iop, 3) = 43)) Or
+                    (KenkokuSetugo2(iop, 4) = 4 And (KenkokuSetugo2(iop, 5) = 40 Or KenkokuSetugo2(iop, 5) = 41) Or
+                    KenkokuSetugo2(iop, 4) = 4.5 And (KenkokuSetugo2(iop, 5) = 42 Or KenkokuSetugo2(iop, 5) = 43)) Then
                     KenkokuSetugo2(iop, 7) = 2.5
                 Else
                     KenkokuSetugo2(iop, 7) = 1
