@@ -306,22 +306,24 @@ Namespace StructuralCalc
                 End If
             ElseIf (KenkokuSetugo1(MMeasure, 3) = 40 Or KenkokuSetugo1(MMeasure, 3) = 41 Or KenkokuSetugo1(MMeasure, 3) = 42 Or KenkokuSetugo1(MMeasure, 3) = 43) And _
                    (KenkokuSetugo1(MMeasure, 5) = 40 Or KenkokuSetugo1(MMeasure, 5) = 41 Or KenkokuSetugo1(MMeasure, 5) = 42 Or KenkokuSetugo1(MMeasure, 5) = 43) Then
-                If (KenkokuSetugo1(MMeasure, 3) = 37 Or KenkokuSetugo1(MMeasure, 3) = 38) And (KenkokuSetugo1(MMeasure, 5) = 37 Or KenkokuSetugo1(MMeasure, 5) = 38) Then
+                If ((KenkokuSetugo1(MMeasure, 2) = 4 And (KenkokuSetugo1(MMeasure, 3) = 40 Or KenkokuSetugo1(MMeasure, 3) = 41)) Or (KenkokuSetugo1(MMeasure, 2) = 4.5 And (KenkokuSetugo1(MMeasure, 3) = 42 Or KenkokuSetugo1(MMeasure, 3) = 43))) And _
+                   ((KenkokuSetugo1(MMeasure, 4) = 4 And (KenkokuSetugo1(MMeasure, 5) = 40 Or KenkokuSetugo1(MMeasure, 5) = 41)) Or (KenkokuSetugo1(MMeasure, 4) = 4.5 And (KenkokuSetugo1(MMeasure, 5) = 42 Or KenkokuSetugo1(MMeasure, 5) = 43))) Then
                     KenkokuSetugo1(MMeasure, 7) = 4
                 ElseIf ((KenkokuSetugo1(MMeasure, 2) = 2 And (KenkokuSetugo1(MMeasure, 3) = 40 Or KenkokuSetugo1(MMeasure, 3) = 41)) Or (KenkokuSetugo1(MMeasure, 2) = 2.5 And (KenkokuSetugo1(MMeasure, 3) = 42 Or KenkokuSetugo1(MMeasure, 3) = 43))) And _
                        ((KenkokuSetugo1(MMeasure, 4) = 2 And (KenkokuSetugo1(MMeasure, 5) = 40 Or KenkokuSetugo1(MMeasure, 5) = 41)) Or (KenkokuSetugo1(MMeasure, 4) = 2.5 And (KenkokuSetugo1(MMeasure, 5) = 42 Or KenkokuSetugo1(MMeasure, 5) = 43))) Then
                     ' Both meal entries at their own base rate give 0. For example, 2 with code 40
                     ' and 2.5 with code 42 gives 0.
                     KenkokuSetugo1(MMeasure, 7) = 0
-                ElseIf ((KenkokuSetugo1(MMeasure, 3) = 37 Or KenkokuSetugo1(MMeasure, 3) = 38) And _
+                ElseIf (((KenkokuSetugo1(MMeasure, 2) = 4 And (KenkokuSetugo1(MMeasure, 3) = 40 Or KenkokuSetugo1(MMeasure, 3) = 41)) Or (KenkokuSetugo1(MMeasure, 2) = 4.5 And (KenkokuSetugo1(MMeasure, 3) = 42 Or KenkokuSetugo1(MMeasure, 3) = 43))) And _
                         ((KenkokuSetugo1(MMeasure, 4) = 2 And (KenkokuSetugo1(MMeasure, 5) = 40 Or KenkokuSetugo1(MMeasure, 5) = 41)) Or (KenkokuSetugo1(MMeasure, 4) = 2.5 And (KenkokuSetugo1(MMeasure, 5) = 42 Or KenkokuSetugo1(MMeasure, 5) = 43)))) Or _
-                       ((KenkokuSetugo1(MMeasure, 5) = 37 Or KenkokuSetugo1(MMeasure, 5) = 38) And _
+                       (((KenkokuSetugo1(MMeasure, 4) = 4 And (KenkokuSetugo1(MMeasure, 5) = 40 Or KenkokuSetugo1(MMeasure, 5) = 41)) Or (KenkokuSetugo1(MMeasure, 4) = 4.5 And (KenkokuSetugo1(MMeasure, 5) = 42 Or KenkokuSetugo1(MMeasure, 5) = 43))) And _
                         ((KenkokuSetugo1(MMeasure, 2) = 2 And (KenkokuSetugo1(MMeasure, 3) = 40 Or KenkokuSetugo1(MMeasure, 3) = 41)) Or (KenkokuSetugo1(MMeasure, 2) = 2.5 And (KenkokuSetugo1(MMeasure, 3) = 42 Or KenkokuSetugo1(MMeasure, 3) = 43)))) Then
                     KenkokuSetugo1(MMeasure, 7) = 2
                 ElseIf ((KenkokuSetugo1(MMeasure, 2) = 2 And (KenkokuSetugo1(MMeasure, 3) = 40 Or KenkokuSetugo1(MMeasure, 3) = 41)) Or (KenkokuSetugo1(MMeasure, 2) = 2.5 And (KenkokuSetugo1(MMeasure, 3) = 42 Or KenkokuSetugo1(MMeasure, 3) = 43))) Or _
                        ((KenkokuSetugo1(MMeasure, 4) = 2 And (KenkokuSetugo1(MMeasure, 5) = 40 Or KenkokuSetugo1(MMeasure, 5) = 41)) Or (KenkokuSetugo1(MMeasure, 4) = 2.5 And (KenkokuSetugo1(MMeasure, 5) = 42 Or KenkokuSetugo1(MMeasure, 5) = 43))) Then
                     KenkokuSetugo1(MMeasure, 7) = 0.5
-                ElseIf (KenkokuSetugo1(MMeasure, 3) = 37 Or KenkokuSetugo1(MMeasure, 3) = 38) Or (KenkokuSetugo1(MMeasure, 5) = 37 Or KenkokuSetugo1(MMeasure, 5) = 38) Then
+                ElseIf ((KenkokuSetugo1(MMeasure, 2) = 4 And (KenkokuSetugo1(MMeasure, 3) = 40 Or KenkokuSetugo1(MMeasure, 3) = 41)) Or (KenkokuSetugo1(MMeasure, 2) = 4.5 And (KenkokuSetugo1(MMeasure, 3) = 42 Or KenkokuSetugo1(MMeasure, 3) = 43))) Or _
+                       ((KenkokuSetugo1(MMeasure, 4) = 4 And (KenkokuSetugo1(MMeasure, 5) = 40 Or KenkokuSetugo1(MMeasure, 5) = 41)) Or (KenkokuSetugo1(MMeasure, 4) = 4.5 And (KenkokuSetugo1(MMeasure, 5) = 42 Or KenkokuSetugo1(MMeasure, 5) = 43))) Then
                     KenkokuSetugo1(MMeasure, 7) = 2.5
                 Else
                     KenkokuSetugo1(MMeasure, 7) = 1
