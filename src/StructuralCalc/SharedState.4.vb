@@ -37,8 +37,8 @@ Partial Module SharedState
         Dim TengiAll(10) As Object
 
         Dim filenum As Integer
-        ' From here on, any failed file operation jumps to err_, including failures in the
-        ' startup-folder copy below.
+        ' From here on, a failed read of the stored copy jumps to err_. Failures in the
+        ' startup-folder copy below jump to err2_.
         On Error GoTo err_
 
         ' Cleared first so that a failed load leaves the box empty rather than holding the
@@ -62,6 +62,8 @@ err_:
             MessageBox.Show(FileName & nmn() & FileName & nmo() & FileName & nmp(), imf(), MessageBoxButtons.OK, MessageBoxIcon.Warning)
             File.Delete(KihonFolder & FileName)
         End If
+        On Error GoTo -1
+        On Error GoTo err2_
 
 
         If Dir(Application.StartupPath & FileName) <> "" Then
@@ -81,6 +83,10 @@ err_:
             Exit Sub
         End If
         ' Reached only when no copy could be loaded from either folder.
+        MessageBox.Show(nmq(), imf(), MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
+        Exit Sub
+err2_:
+        FileClose(filenum)
         MessageBox.Show(nmq(), imf(), MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
     End Sub
 
@@ -344,14 +350,14 @@ err_:
                         ' that does not parse counts as 0. For example, "1820" plus an offset of
                         ' 910 is stored as 2730.
                         Table3Result1(i + 2, 0) = Val(Table3Result1(i + 2, 0)) + GentenIDOX
-                        Table3Result2(i + 2, 0) = Val(Table3Result1(i + 2, 0)) + GentenIDOX
+                        Table3Result2(i + 2, 0) = Val(Table3Result2(i + 2, 0)) + GentenIDOX
                     Next i
 
                     For j = 0 To SetugoTenY - 1
                         ' Row 0 from column 2 across holds the Y axis values, and SetugoTenY gives
                         ' how many there are.
                         Table3Result1(0, j + 2) = Val(Table3Result1(0, j + 2)) + GentenIDOY
-                        Table3Result2(0, j + 2) = Val(Table3Result1(0, j + 2)) + GentenIDOY
+                        Table3Result2(0, j + 2) = Val(Table3Result2(0, j + 2)) + GentenIDOY
 
                     Next j
 
@@ -457,12 +463,12 @@ err_:
 
                     '基礎梁の断面表を移動
                     For i = 0 To SetugoTenX - 1
-                        Table3Result2(i + 2, 0) = Val(Table3Result1(i + 2, 0)) + GentenIDOX
+                        Table3Result2(i + 2, 0) = Val(Table3Result2(i + 2, 0)) + GentenIDOX
 
                     Next i
 
                     For j = 0 To SetugoTenY - 1
-                        Table3Result2(0, j + 2) = Val(Table3Result1(0, j + 2)) + GentenIDOY
+                        Table3Result2(0, j + 2) = Val(Table3Result2(0, j + 2)) + GentenIDOY
 
                     Next j
 
