@@ -70,6 +70,7 @@ Partial Public Class insatu
                     And CadData(sud1, 1) <= ((CadData(sud1, 2) - NanameSinData(NTori, 2)) * Kabeatu) + NanameSinData(NTori, 1) + SakuzuGosa _
                     And CadData(sud1, 3) >= ((CadData(sud1, 4) - NanameSinData(NTori, 2)) * Kabeatu) + NanameSinData(NTori, 1) - SakuzuGosa _
                     And CadData(sud1, 3) <= ((CadData(sud1, 4) - NanameSinData(NTori, 2)) * Kabeatu) + NanameSinData(NTori, 1) + SakuzuGosa Then
+                        myPen.Dispose()
                         If Checkカラー印刷.Checked Then
                             myPen = New Pen(Brushes.Blue)
                         Else
@@ -193,6 +194,7 @@ Partial Public Class insatu
                             If CadData(_previewIndex, 10) = 0 Then
 
                             Else
+                                fillBrush.Dispose()
                                 fillBrush = New SolidBrush(ColorTranslator.FromOle(RGB(208, 208, 208)))
                                 ' The shade starts 50 inside each end so it meets the inner edges
                                 ' of the 100-wide end frames. Example: ends at 1000 and 2820 on
@@ -453,6 +455,7 @@ Partial Public Class insatu
                         End If
                     ElseIf (CadData(sud1, 0) = 4 Or CadData(sud1, 0) = 41 Or CadData(sud1, 0) = 6) And CadData(sud1, 1) >= ((CadData(sud1, 2) - NanameSinData(NTori, 2)) * Kabeatu) + NanameSinData(NTori, 1) - SakuzuGosa _
                      And CadData(sud1, 1) <= ((CadData(sud1, 2) - NanameSinData(NTori, 2)) * Kabeatu) + NanameSinData(NTori, 1) + SakuzuGosa Then
+                        myPen.Dispose()
                         If Checkカラー印刷.Checked Then
                             myPen = New Pen(Brushes.Blue)
                         Else
@@ -481,6 +484,7 @@ Partial Public Class insatu
                         ' Only the end point is on the line here. Type 6 is not tested in this
                         ' branch, so a type 6 element counts only by its start point, as in the
                         ' post search below.
+                        myPen.Dispose()
                         If Checkカラー印刷.Checked Then
                             myPen = New Pen(Brushes.Blue)
                         Else
@@ -572,6 +576,7 @@ SinEnd:
                     Next
 
 
+                    fillBrush.Dispose()
                     If Checkカラー印刷.Checked Then
                         fillBrush = New SolidBrush(Color.Red)
                     Else
@@ -608,6 +613,7 @@ SinEnd:
             ' Type 9 elements on the line are filled as one 100-wide bar within their own floor
             ' band, with a new brush for each element.
             For sud1 = 1 To LineCount
+                fillBrush.Dispose()
                 If Checkカラー印刷.Checked Then
                     fillBrush = New SolidBrush(ColorTranslator.FromOle(RGB(51, 0, 204)))
                 Else
@@ -629,6 +635,11 @@ SinEnd:
                 End If
             Next
         End If
+
+        fillBrush.Dispose()
+        myPen.Dispose()
+        hb1.Dispose()
+        myFont.Dispose()
 
     End Sub
 

@@ -62,6 +62,7 @@ Partial Public Class insatu
 
                         ' The outline colour follows the colour-print check. A new pen replaces
                         ' the one from the previous row.
+                        drawPen.Dispose()
                         If Checkカラー印刷.Checked = True Then drawPen = New Pen(Brushes.Blue) Else drawPen = New Pen(Brushes.Black)
                         drawPen.Width = 30
 
@@ -171,6 +172,7 @@ Partial Public Class insatu
                         If SharedState.CadData(_previewIndex, 10) = 0 Then
 
                         Else
+                            fillBrush.Dispose()
                             fillBrush = New SolidBrush(ColorTranslator.FromOle(RGB(208, 208, 208)))
                             rect.X = Int(_feedName + 50)
                             rect.Y = Int(_listItems + 50)
@@ -358,6 +360,7 @@ Partial Public Class insatu
                         ' This is a type 41 row with both ends on the diagonal. It gets both end
                         ' boxes and nothing more.
                         If SharedState.CadData(i, 0) = 41 And SharedState.CadData(i, 2) >= (SharedState.CadData(i, 1) - SharedState.NanameSinData(SharedState.NTori, 1)) * 打込寸法直線基本 + SharedState.NanameSinData(SharedState.NTori, 2) - SharedState.SakuzuGosa And SharedState.CadData(i, 2) <= (SharedState.CadData(i, 1) - SharedState.NanameSinData(SharedState.NTori, 1)) * 打込寸法直線基本 + SharedState.NanameSinData(SharedState.NTori, 2) + SharedState.SakuzuGosa And SharedState.CadData(i, 4) >= (SharedState.CadData(i, 3) - SharedState.NanameSinData(SharedState.NTori, 1)) * 打込寸法直線基本 + SharedState.NanameSinData(SharedState.NTori, 2) - SharedState.SakuzuGosa And SharedState.CadData(i, 4) <= (SharedState.CadData(i, 3) - SharedState.NanameSinData(SharedState.NTori, 1)) * 打込寸法直線基本 + SharedState.NanameSinData(SharedState.NTori, 2) + SharedState.SakuzuGosa Then
+                            drawPen.Dispose()
                             If Checkカラー印刷.Checked = True Then drawPen = New Pen(Brushes.Blue) Else drawPen = New Pen(Brushes.Black)
                             drawPen.Width = 30
 
@@ -387,6 +390,7 @@ Partial Public Class insatu
                                 pe.DrawRectangle(drawPen, rect)
                             End If
                         ElseIf (SharedState.CadData(i, 0) = 4 Or SharedState.CadData(i, 0) = 41 Or SharedState.CadData(i, 0) = 6) And (SharedState.CadData(i, 2) >= (SharedState.CadData(i, 1) - SharedState.NanameSinData(SharedState.NTori, 1)) * 打込寸法直線基本 + SharedState.NanameSinData(SharedState.NTori, 2) - SharedState.SakuzuGosa And SharedState.CadData(i, 2) <= (SharedState.CadData(i, 1) - SharedState.NanameSinData(SharedState.NTori, 1)) * 打込寸法直線基本 + SharedState.NanameSinData(SharedState.NTori, 2) + SharedState.SakuzuGosa) Then
+                            drawPen.Dispose()
                             If Checkカラー印刷.Checked = True Then drawPen = New Pen(Brushes.Blue) Else drawPen = New Pen(Brushes.Black)
                             drawPen.Width = 30
 
@@ -404,6 +408,7 @@ Partial Public Class insatu
                                 pe.DrawRectangle(drawPen, rect)
                             End If
                         ElseIf (SharedState.CadData(i, 0) = 4 Or SharedState.CadData(i, 0) = 41) And (SharedState.CadData(i, 4) >= (SharedState.CadData(i, 3) - SharedState.NanameSinData(SharedState.NTori, 1)) * 打込寸法直線基本 + SharedState.NanameSinData(SharedState.NTori, 2) - SharedState.SakuzuGosa And SharedState.CadData(i, 4) <= (SharedState.CadData(i, 3) - SharedState.NanameSinData(SharedState.NTori, 1)) * 打込寸法直線基本 + SharedState.NanameSinData(SharedState.NTori, 2) + SharedState.SakuzuGosa) Then
+                            drawPen.Dispose()
                             If Checkカラー印刷.Checked = True Then drawPen = New Pen(Brushes.Blue) Else drawPen = New Pen(Brushes.Black)
                             drawPen.Width = 30
 
@@ -461,6 +466,7 @@ NanameSinNextLoop:
                         End If
                     Next
                     ' Red marks custom posts in colour printing; otherwise they are black.
+                    fillBrush.Dispose()
                     If Checkカラー印刷.Checked = True Then fillBrush = New SolidBrush(Color.Red) Else fillBrush = New SolidBrush(Color.Black)
                     ' Posts are drawn only when Kaidate is 1. With both bands the post spans 500
                     ' to 6000. With only the lower band it spans 3000 to 6000, and with only the
@@ -492,6 +498,7 @@ NanameSinNextLoop:
             For i = 1 To SharedState.LineCount
                 ' The arrow colour follows the colour-print check: blue-violet in colour, grey
                 ' otherwise.
+                fillBrush.Dispose()
                 If Checkカラー印刷.Checked = True Then fillBrush = New SolidBrush(ColorTranslator.FromOle(RGB(51, 0, 204))) Else fillBrush = New SolidBrush(ColorTranslator.FromOle(RGB(128, 128, 128)))
                 ' A type 9 row whose start point is on the diagonal is an arrow. It is filled
                 ' solid over the same band its column 8 selects for segment outlines.
@@ -513,6 +520,10 @@ NanameSinNextLoop:
             Next
         End If
 
+        fillBrush.Dispose()
+        drawPen.Dispose()
+        hatch.Dispose()
+        drawFont.Dispose()
 
     End Sub
 
