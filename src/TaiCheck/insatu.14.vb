@@ -46,6 +46,7 @@ Private Sub DrawPageContents(ByVal graphics As Drawing.Graphics)
         _currentText = _versionPrefix & Messages.ikz & versionText & SharedState.VERSIONSUB & Messages.iky 'ラベルにバージョン印刷
     End If
     fontSize = 8
+    font.Dispose()
     If SharedState.InsatuFont = Messages.ә Then
         font = New Drawing.Font(Messages.hqg, fontSize, FontStyle.Regular)
     Else
@@ -55,6 +56,7 @@ Private Sub DrawPageContents(ByVal graphics As Drawing.Graphics)
     ' The version line sits 3 mm above the assessment caption drawn at PTop-7.
     y = SharedState.PTop - 10
     graphics.DrawString(_currentText, font, Drawing.Brushes.Black, x, y)
+    font.Dispose()
     font = New Drawing.Font(SharedState.InsatuFont, fontSize, FontStyle.Regular)
     If SharedState.SindanNaiyoChk = 0 Then ''デフォルト対応
         _currentText = Messages.ila & SharedState.EhimeSyosiki(3) & Messages.ilb
@@ -77,6 +79,7 @@ Private Sub DrawPageContents(ByVal graphics As Drawing.Graphics)
     ' drawn five times at 50 mm steps from PTop+40 to PTop+240.
     If _layoutMode = 1.4 Then
         fontSize = 72
+        font.Dispose()
         font = New Drawing.Font(Messages.ә, fontSize, FontStyle.Bold)
         _currentText = Messages.ilh
         ' Text and font are the same for all five copies, so the size is measured once.
@@ -98,6 +101,7 @@ Private Sub DrawPageContents(ByVal graphics As Drawing.Graphics)
         graphics.DrawString(_currentText, font, Drawing.Brushes.Silver, x, y)
     Else
         fontSize = 72
+        font.Dispose()
         font = New Drawing.Font(Messages.ә, fontSize, FontStyle.Bold)
         _currentText = Messages.ili
         size = graphics.MeasureString(_currentText, font, 5000, format)
@@ -119,6 +123,7 @@ Private Sub DrawPageContents(ByVal graphics As Drawing.Graphics)
     End If
 
     fontSize = 10.5
+    font.Dispose()
     font = New Drawing.Font(SharedState.InsatuFont, fontSize, FontStyle.Regular)
     If Checkページ印刷.Checked = True Then
         'ラベル印刷最終ページ考慮・総括票
@@ -169,6 +174,10 @@ Private Sub DrawPageContents(ByVal graphics As Drawing.Graphics)
             graphics.DrawString(_currentText, font, Drawing.Brushes.Black, x, y)
         End If
     End If
+    font.Dispose()
+    pen.Dispose()
+    brush.Dispose()
+    format.Dispose()
 End Sub
 End Class
 End Namespace
