@@ -820,7 +820,18 @@ Kasyonaisiyou19:
             GoTo Hosoku
         End If
         If Check目次印刷.Checked = False Then
-            GoTo SAIDO
+            ColumnIndex = 100
+            _sheetKind = 100
+            PartIndex = 100
+            SubStepIndex = 100
+            _sectionIndex = 100
+            ResetMarker = 100
+            SharedState.FloorPartitionDirection = 100
+            _pageNumber = 1
+            BatchIndex = 0
+            _pageCounter = 0
+            e.HasMorePages = False
+            Exit Sub
         End If
         ' _endPage becomes the largest recorded start page in _sheetCounts(1) to (30); entries of
         ' 0 belong to sections that were not printed. For example, entries 0, 4 and 9 give 9. The
@@ -2511,7 +2522,7 @@ Hituyo2_1:
         '必要保有耐力 ２次診断
         DrawPage13(e.Graphics)
         If SharedState.TairyokuKeisan = 1 AndAlso _sheetCounts(12) = 0 Then
-            _sheetCounts(12) = _pageNumber
+            _sheetCounts(12) = _pageNumber - 1
         End If
         If SharedState.TairyokuKeisan = 1 Then
             DrawReportSheet(e.Graphics)
@@ -2980,6 +2991,7 @@ JikuN_loop:
         DrawPrintLayout4(e.Graphics)
         CalculateAllMatches()
         _paperSize = SharedState.KenkokuSetugoCount
+        If _paperSize > 50 Then _paperSize = 50
         If _paperSize < 26 And BatchIndex = 0 Then
             SharedState.KenkokuSetugoCount = _paperSize
             _orientation = 0
@@ -3009,7 +3021,8 @@ JikuN_loop:
         End If
 JikuN_set:
         If _axisValue <> 0 Then
-            Exit Sub
+            _sectionIndex = 1
+            GoTo JikuN_end
         End If
         ' Diagonal axes are taken in plain NTori order, one step at a time up to NanameSinCount,
         ' instead of by a number search.
@@ -3023,8 +3036,12 @@ JikuN_set:
             GoTo JikuN_end
         End If
 JikuN_hozon:
-        ' Same two-frames-per-page pairing as JikuX_hozon, but without the early page break for a
-        ' split joint list.
+        ' Same early page break for a split joint list and two-frames-per-page pairing as
+        ' JikuX_hozon.
+        If _cachedFeedSetting = 0 And BatchIndex = 1 Then
+            e.HasMorePages = True
+            Exit Sub
+        End If
         If _cachedFeedSetting = 1 And ResetMarker = 2 Then
             ResetMarker = 1
         ElseIf _cachedFeedSetting = 1 And ResetMarker = 1 Then
