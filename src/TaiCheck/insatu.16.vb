@@ -37,6 +37,7 @@ Partial Public Class insatu
         If SharedState.HokokusyoBango = 2 Then
             fP.Width = 0.3 : _currentY = SharedState.PTop : _startY = _currentY
             e.DrawLine(fP, SharedState.PLeft, _currentY, SharedState.PLeft + 180, _currentY)
+            fn.Dispose()
             fn = New Font(SharedState.InsatuFont, 12, FontStyle.Regular)
             ' A PartIndex and _sectionIndex pair not listed here leaves _currentText holding
             ' whatever was last drawn, and that text becomes the heading.
@@ -98,6 +99,7 @@ Partial Public Class insatu
             e.FillRectangle(fB, fx(1), fx(2), fx(3), fx(4))
 
             e.DrawLine(fP, SharedState.PLeft, _currentY, SharedState.PLeft + 180, _currentY)
+            fn.Dispose()
             fn = New Font(SharedState.InsatuFont, 16, FontStyle.Regular)
             If PartIndex = 1 And _sectionIndex = 1 Then
                 _currentText = Messages.ief()
@@ -132,8 +134,7 @@ Partial Public Class insatu
             ElseIf PartIndex = 2 And _sectionIndex = 2 Then
                 _currentText = Messages.iej()
             End If
-        End If
-        ' This runs after either branch. It centres the heading across the 180 mm box, so a title
+        ' For the other report types this centres the heading across the 180 mm box, so a title
         ' 60 mm wide starts at PLeft + 60. y puts its middle 5 mm below _currentY, the middle of a
         ' 10 mm band.
         fnSm = e.MeasureString(_currentText, fn, 5000, fnSf)
@@ -142,12 +143,14 @@ Partial Public Class insatu
         e.DrawString(_currentText, fn, System.Drawing.Brushes.Black, x, y)
         _currentY = _currentY + 10
         e.DrawLine(fP, SharedState.PLeft, _currentY, SharedState.PLeft + 180, _currentY)
+        End If
 
         ' The side borders run from _startY, the top margin, down to the last rule, closing the
         ' heading box.
         e.DrawLine(fP, SharedState.PLeft, _startY, SharedState.PLeft, _currentY)
         e.DrawLine(fP, SharedState.PLeft + 180, _startY, SharedState.PLeft + 180, _currentY)
 
+        fn.Dispose()
         fn = New Font(SharedState.InsatuFont, 9, FontStyle.Regular)
         ' Grid rules are 0.2 mm, thinner than the 0.3 mm heading box.
         fP.Width = 0.2
@@ -576,6 +579,10 @@ Partial Public Class insatu
             End If
         End If
 
+        fn.Dispose()
+        fnSf.Dispose()
+        fB.Dispose()
+        fP.Dispose()
     End Sub
 End Class
 End Namespace
