@@ -86,6 +86,7 @@ Partial Public Class insatu
         g.DrawRectangle(pen1, rect1)
 
         font_s = 8
+        sFont為.Dispose()
         sFont為 = New Font(SharedState.InsatuFont, font_s, FontStyle.Regular)
 
 
@@ -103,6 +104,7 @@ Partial Public Class insatu
 
 
         font_s = 10.5
+        sFont為.Dispose()
         sFont為 = New Font(SharedState.InsatuFont, font_s, FontStyle.Regular)
 
         _currentText = Messages.kne()
@@ -119,6 +121,7 @@ Partial Public Class insatu
 
 
         font_s = 20
+        sFont為.Dispose()
         sFont為 = New Font(SharedState.InsatuFont, font_s, FontStyle.Regular)
 
         ' Only the value 1 selects knf. Every other value, including 0, prints kng.
@@ -138,6 +141,7 @@ Partial Public Class insatu
         g.DrawString(_currentText, sFont為, Brushes.Black, pux, puy)
 
         font_s = 10.5
+        sFont為.Dispose()
         sFont為 = New Font(SharedState.InsatuFont, font_s, FontStyle.Regular)
 
         ' Starts empty so the calculation type below can be appended. If neither code matches a
@@ -197,6 +201,7 @@ Partial Public Class insatu
                 _currentText = (Messages.knt)
             End If
             font_s = 14
+            sFont為.Dispose()
             sFont為 = New Font(SharedState.InsatuFont, font_s, FontStyle.Regular)
 
             ss = g.MeasureString(_currentText, sFont為, sPrintSize, fmat)
@@ -207,6 +212,7 @@ Partial Public Class insatu
         End If
 
         font_s = 10.5
+        sFont為.Dispose()
         sFont為 = New Font(SharedState.InsatuFont, font_s, FontStyle.Regular)
 
         _currentText = Messages.knu()
@@ -219,6 +225,7 @@ Partial Public Class insatu
         g.DrawString(_currentText, sFont為, Brushes.Black, pux, puy)
 
         font_s = 12
+        sFont為.Dispose()
         sFont為 = New Font(SharedState.InsatuFont, font_s, FontStyle.Regular)
 
         ' Names under 13 characters get their suffix in a fixed column at PLeft + 125. Longer
@@ -257,6 +264,7 @@ Partial Public Class insatu
 
 
         font_s = 10.5
+        sFont為.Dispose()
         sFont為 = New Font(SharedState.InsatuFont, font_s, FontStyle.Regular)
 
         _currentText = Messages.knw()
@@ -399,6 +407,7 @@ Partial Public Class insatu
         g.DrawLine(pen1, line1(1), line1(2), line1(3), line1(4))
 
         font_s = 10.5
+        sFont為.Dispose()
         sFont為 = New Font(SharedState.InsatuFont, font_s, FontStyle.Regular)
 
         ' _currentY already includes PTop, and each puy adds PTop again. For example, with PTop 10
@@ -421,6 +430,7 @@ Partial Public Class insatu
 
 
         font_s = 10.5
+        sFont為.Dispose()
         sFont為 = New Font(SharedState.InsatuFont, font_s, FontStyle.Regular)
 
         ' Each item listed below is drawn only when its value is non-empty. Each drawn item moves
@@ -638,12 +648,16 @@ Partial Public Class insatu
         puy = SharedState.PTop + _currentY
         g.DrawString(_currentText, sFont為, Brushes.Black, pux, puy)
 
+        sFont為.Dispose()
+        pen1.Dispose()
+        fmat.Dispose()
         Exit Sub
 
 Errprint:
 
         ' The notice uses the font Messages.ә rather than SharedState.InsatuFont, at 72 pt bold.
         font_s = 72
+        If sFont為 IsNot Nothing Then sFont為.Dispose()
         sFont為 = New Font(Messages.ә, font_s, FontStyle.Bold)
 
 
@@ -659,6 +673,9 @@ Errprint:
         ' The Silver brush makes the notice grey, so content drawn before the failure stays
         ' legible underneath it.
         g.DrawString(_currentText, sFont為, Brushes.Silver, pux, puy)
+        sFont為.Dispose()
+        If pen1 IsNot Nothing Then pen1.Dispose()
+        If fmat IsNot Nothing Then fmat.Dispose()
 
     End Sub
 
