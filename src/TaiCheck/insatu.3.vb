@@ -62,6 +62,7 @@ Namespace TaiChk6
             End If
 
             ALLSize = 8
+            ALLFont.Dispose()
             If SharedState.InsatuFont = firstread.ATENA.Text10 Then
                 ALLFont = New Font(firstread.ATENA.Text11, ALLSize, Drawing.FontStyle.Regular)
             Else
@@ -72,6 +73,7 @@ Namespace TaiChk6
             Ipy = SharedState.PTop - 10                             ' Y座標位置
             g.DrawString(_currentText, ALLFont, Brushes.Black, Ipx, Ipy)
 
+            ALLFont.Dispose()
             ALLFont = New Font(SharedState.InsatuFont, ALLSize, Drawing.FontStyle.Regular)
 
             ' Any value outside 0 to 5 keeps the version text from above, so that text is drawn
@@ -100,6 +102,7 @@ Namespace TaiChk6
             If _layoutMode = 1.4 Then
 
                 ALLSize = 72
+                ALLFont.Dispose()
                 ALLFont = New Font(firstread.ATENA.Text10, ALLSize, Drawing.FontStyle.Bold)
                 _currentText = firstread.ATENA.Text24
                 ' 文字エリアの取得
@@ -123,6 +126,7 @@ Namespace TaiChk6
                 g.DrawString(_currentText, ALLFont, Brushes.Silver, Ipx, Ipy)
             Else
                 ALLSize = 72
+                ALLFont.Dispose()
                 ALLFont = New Font(firstread.ATENA.Text10, ALLSize, Drawing.FontStyle.Bold)
                 _currentText = firstread.ATENA.Text25
                 ' 文字エリアの取得
@@ -150,6 +154,7 @@ Namespace TaiChk6
             ' ---- ページ番号
             ALLSize = 10.5
 
+            ALLFont.Dispose()
             ALLFont = New Font(SharedState.InsatuFont, ALLSize, Drawing.FontStyle.Regular)
 
             If Checkページ印刷.Checked = True Then
@@ -211,6 +216,9 @@ Namespace TaiChk6
                 End If
 
             End If
+            ALLFont.Dispose()
+            P1.Dispose()
+            B1.Dispose()
         End Sub
 #End Region
 
