@@ -52,6 +52,7 @@ Partial Public Class insatu
         End If
 
         Pitch = 8
+        printFont.Dispose()
         If SharedState.InsatuFont = Messages.ә() Then
             printFont = New System.Drawing.Font(Messages.hqg(), Pitch, FontStyle.Regular)
         Else
@@ -61,6 +62,7 @@ Partial Public Class insatu
         PNowY = SharedState.PTop - 10
         aa.DrawString(_currentText, printFont, Brushes.Black, PNowX, PNowY)
 
+        printFont.Dispose()
         printFont = New System.Drawing.Font(SharedState.InsatuFont, Pitch, FontStyle.Regular)
         ' Values outside 0–5 leave _currentText unchanged, so the version line is drawn again
         ' here.
@@ -82,6 +84,7 @@ Partial Public Class insatu
         PNowY = SharedState.PTop - 7
         aa.DrawString(_currentText, printFont, Brushes.Black, PNowX, PNowY)
 
+        printFont.Dispose()
         ' _layoutMode is untyped, so only an exact 1.4 takes the wide branch that centres the
         ' watermark at 205 mm; 1 and any other value centre it at 105 mm.
         If _layoutMode = 1.4 Then
@@ -129,6 +132,7 @@ Partial Public Class insatu
         End If
 
         Pitch = 10.5
+        printFont.Dispose()
         printFont = New System.Drawing.Font(SharedState.InsatuFont, Pitch, FontStyle.Regular)
         If Checkページ印刷.Checked = True Then
             ' And evaluates every operand, so _sheetCounts(5) and (17) are read even when
@@ -184,6 +188,9 @@ Partial Public Class insatu
         End If
 
 
+        printFont.Dispose()
+        MyPen.Dispose()
+        MyBrush.Dispose()
     End Sub
 End Class
 End Namespace
