@@ -49,6 +49,7 @@ Partial Public Class insatu
         g.DrawLine(Pen1, SharedState.PLeft, _currentY, SharedState.PLeft + 181, _currentY)
         '震度判定
         BingSize = 9
+        BingFont.Dispose()
         BingFont = New Font(SharedState.InsatuFont, BingSize, FontStyle.Regular)
         _currentY = _currentY + 3
         ' When _isAlternate is set, rows read JusinY, GosinY, HensinKyoriX, DanryokuHankeiX,
@@ -269,6 +270,7 @@ Partial Public Class insatu
         g.DrawString(_currentText, BingFont, Brushes.Black, FirstPoint, SecondPoint)
 
         BingSize = 7
+        BingFont.Dispose()
         BingFont = New Font(SharedState.InsatuFont, BingSize, FontStyle.Regular)
 
         _currentText = Messages.hno
@@ -284,6 +286,7 @@ Partial Public Class insatu
         ' The 9-point font must be restored before measuring the value and the rows below, or they
         ' would be sized for 7 points.
         BingSize = 9
+        BingFont.Dispose()
         BingFont = New Font(SharedState.InsatuFont, BingSize, FontStyle.Regular)
 
         ' The X and Y wall torsion sums for the floor are added into a single figure.
@@ -421,9 +424,14 @@ Partial Public Class insatu
 
         g.DrawLine(Pen1, SharedState.PLeft + 181, _startY, SharedState.PLeft + 181, _currentY)
 
+        Pen1.Dispose()
+        Brush1.Dispose()
+        BingFont.Dispose()
+        StrFormat.Dispose()
         Exit Sub
 Koumoku_Err:
 
+        BingFont.Dispose()
         BingFont = New Font(Messages.ә, 72, FontStyle.Bold)
         _currentText = Messages.iqx
         DrawSize = g.MeasureString(_currentText, BingFont, 5000, StrFormat)
@@ -432,6 +440,10 @@ Koumoku_Err:
         FirstPoint = 105 - DrawSize.Width / 2
         SecondPoint = SharedState.PTop + 140 - DrawSize.Height / 2
         g.DrawString(_currentText, BingFont, Brushes.Silver, FirstPoint, SecondPoint)
+        Pen1.Dispose()
+        Brush1.Dispose()
+        BingFont.Dispose()
+        StrFormat.Dispose()
 
     End Sub
 #End Region
