@@ -37,6 +37,7 @@ Partial Public Class insatu
 
             g.DrawLine(penW1, SharedState.PLeft, _currentY, SharedState.PLeft + 180, _currentY)
             fSize = 12
+            fnt.Dispose()
             fnt = New Font(SharedState.InsatuFont, fSize, FontStyle.Regular)
             _currentText = Messages.jce
             ' A layout width of 5000 is too wide to force any wrapping, so this measures a single
@@ -67,6 +68,7 @@ Partial Public Class insatu
             g.DrawLine(penW1, SharedState.PLeft, _currentY, SharedState.PLeft + 180, _currentY)
 
             fSize = 16
+            fnt.Dispose()
             fnt = New Font(SharedState.InsatuFont, fSize, FontStyle.Regular)
             _currentText = Messages.inj
             objSizeF = g.MeasureString(_currentText, fnt, 5000, sf)  '--- (文字列サイズ測定) ---
@@ -93,6 +95,7 @@ Partial Public Class insatu
         g.DrawLine(penW1, SharedState.PLeft, _currentY, SharedState.PLeft + 180, _currentY)
 
         fSize = 10.5
+        fnt.Dispose()
         fnt = New Font(SharedState.InsatuFont, fSize, FontStyle.Regular)
 
         _currentText = Messages.iyv
@@ -220,6 +223,10 @@ Partial Public Class insatu
 
         g.DrawLine(penW1, SharedState.PLeft, _startY, SharedState.PLeft, _currentY)  ' 左縦
         g.DrawLine(penW1, SharedState.PLeft + 180, _startY, SharedState.PLeft + 180, _currentY)
+
+        fnt.Dispose()
+        br1.Dispose()
+        penW1.Dispose()
 
     End Sub
 
