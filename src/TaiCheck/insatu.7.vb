@@ -50,6 +50,7 @@ Partial Public Class insatu
         End If
 
         'フォントを描画
+        fnt.Dispose()
         fntsize = 8
         If SharedState.InsatuFont = Messages.StandardFontName() Then
             fnt = New Font(Messages.SubstituteFontName(), fntsize, FontStyle.Regular)
@@ -60,6 +61,7 @@ Partial Public Class insatu
         b = SharedState.PTop - 10
         ev.DrawString(_currentText, fnt, Brushes.Black, a, b)
 
+        fnt.Dispose()
         fnt = New Font(SharedState.InsatuFont, fntsize, FontStyle.Regular)
         If SharedState.SindanNaiyoChk = 0 Then
             _currentText = Messages.NoticePrefix() & SharedState.EhimeSyosiki(3) & Messages.NoticeSuffix0()
@@ -81,6 +83,7 @@ Partial Public Class insatu
 
         ' The wide layout centres the watermark on x = 205 and the other layouts on 105. Five
         ' copies sit 50 mm apart, from PTop+40 to PTop+240, each centred on its line.
+        fnt.Dispose()
         If _layoutMode = 1.4 Then
             fntsize = 72
             fnt = New Font(Messages.StandardFontName(), fntsize, FontStyle.Bold)
@@ -124,6 +127,7 @@ Partial Public Class insatu
             ev.DrawString(_currentText, fnt, Brushes.Silver, a, b)
         End If
 
+        fnt.Dispose()
         fntsize = 10.5
         fnt = New Font(SharedState.InsatuFont, fntsize, FontStyle.Regular)
         If Checkページ印刷.Checked = True Then
@@ -186,6 +190,10 @@ Partial Public Class insatu
             End If
         End If
 
+        fnt.Dispose()
+        pn.Dispose()
+        br.Dispose()
+        stringFt.Dispose()
     End Sub
 #End Region
 End Class
