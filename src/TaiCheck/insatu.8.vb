@@ -58,6 +58,7 @@ Partial Public Class insatu
             _currentText = _versionPrefix & Messages.ikz() & Str計算書見出し & SharedState.VERSIONSUB & Messages.iky()
         End If
         TFontSize = 8
+        TextFonts.Dispose()
         If SharedState.InsatuFont = Messages.ә() Then
             TextFonts = New Font(Messages.hqg(), TFontSize, FontStyle.Regular)
         Else
@@ -69,6 +70,7 @@ Partial Public Class insatu
         g.DrawString(_currentText, TextFonts, Brushes.Black, Str印刷番号位置X, Str印刷番号位置Y)
 
         '頁数の表示
+        TextFonts.Dispose()
         TextFonts = New Font(SharedState.InsatuFont, TFontSize, FontStyle.Regular)
         ' Only values 0 to 5 replace the text. Any other value leaves the version header from
         ' above in _currentText, and that text is drawn again at PTop - 7.
@@ -88,6 +90,7 @@ Partial Public Class insatu
         Str印刷番号位置X = CSng(SharedState.PLeft)
         Str印刷番号位置Y = CSng(SharedState.PTop - 7)
         g.DrawString(_currentText, TextFonts, Brushes.Black, Str印刷番号位置X, Str印刷番号位置Y)
+        TextFonts.Dispose()
 
         ' The watermark repeats five times, 50 mm apart, from PTop + 40 to PTop + 240. Its centre
         ' X uses integer division: 400 \ 2 + 5 = 205 mm when _layoutMode is 1.4, otherwise 400 \ 4
@@ -143,6 +146,7 @@ Partial Public Class insatu
 
         'ページ数の印刷
         TFontSize = 10.5
+        TextFonts.Dispose()
         TextFonts = New Font(SharedState.InsatuFont, TFontSize, FontStyle.Regular)
 
         If Checkページ印刷.Checked = True Then
@@ -206,6 +210,10 @@ Partial Public Class insatu
                 g.DrawString(_currentText, TextFonts, Brushes.Black, Str印刷番号位置X, Str印刷番号位置Y)
             End If
         End If
+        TextFonts.Dispose()
+        objPen.Dispose()
+        objBrush.Dispose()
+        infmt.Dispose()
     End Sub
 
     '============================================================================
@@ -227,6 +235,7 @@ Partial Public Class insatu
 
         Dim InfoFmt As New StringFormat
 
+        Try
         '当該階に外周部データがない場合ここでは表示しない
         If _sectionIndex = 1 And My.Forms.maincad.Check非木造割増1.Checked = True Then
             Exit Sub
@@ -240,6 +249,7 @@ Partial Public Class insatu
         TFontSize = 800
         If _layoutMode = 1.4 Then TFontSize = Fix(TFontSize / 1.4)
 
+        TextFonts.Dispose()
         If SharedState.InsatuFont = Messages.ә() Then
             TextFonts = New Font(Messages.hqg(), TFontSize, FontStyle.Regular)
         Else
@@ -248,6 +258,8 @@ Partial Public Class insatu
 
         _currentText = Messages.jbz()
         Dim objSize As SizeF
+        objPen.Dispose()
+        objBrush.Dispose()
         ' One corner per call, chosen by _labelSource. Values outside 1 to 4 draw nothing.
         If _labelSource = 1 Then   '（・）の描画指定　左上角部
             If Checkカラー印刷.Checked = True Then
@@ -334,6 +346,12 @@ Partial Public Class insatu
             g.ScaleTransform(1, -1)
         End If
 
+        Finally
+            TextFonts.Dispose()
+            objPen.Dispose()
+            objBrush.Dispose()
+            InfoFmt.Dispose()
+        End Try
     End Sub
 
 End Class
