@@ -28,6 +28,7 @@ Partial Public Class insatu
         Dim textY As Single
         Dim format As New StringFormat
 
+        Try
         If SharedState.TairyokuKeisan <> 3 Then Exit Sub
 
         fontSize = 800
@@ -36,6 +37,7 @@ Partial Public Class insatu
             fontSize = Fix(fontSize / 1.4)
         End If
         '    印刷フォント
+        printFont.Dispose()
         If SharedState.InsatuFont = Messages.DefaultFontName() Then
             printFont = New Font(Messages.PrimaryFontName(), fontSize, FontStyle.Regular)
         Else
@@ -57,6 +59,8 @@ Partial Public Class insatu
             _markerA = Fix((SharedState.MaxWidthX1(_sectionIndex) - SharedState.MaxWidthX2(_sectionIndex)) / 4 + SharedState.MaxWidthX2(_sectionIndex))
             _layoutContext = Fix(SharedState.MaxWidthX1(_sectionIndex) - (SharedState.MaxWidthX1(_sectionIndex) - SharedState.MaxWidthX2(_sectionIndex)) / 4)
         End If
+        pen.Dispose()
+        brush.Dispose()
 
         '    カラー印刷のとき色を設定
         If Checkカラー印刷.Checked = True Then
@@ -107,6 +111,8 @@ Partial Public Class insatu
             _markerA = Fix((SharedState.MaxWidthY1(_sectionIndex) - SharedState.MaxWidthY2(_sectionIndex)) / 4 + SharedState.MaxWidthY2(_sectionIndex))
             _layoutContext = Fix(SharedState.MaxWidthY1(_sectionIndex) - (SharedState.MaxWidthY1(_sectionIndex) - SharedState.MaxWidthY2(_sectionIndex)) / 4)
         End If
+        pen.Dispose()
+        brush.Dispose()
 
         '    カラー印刷のとき色を設定
         If Checkカラー印刷.Checked = True Then
@@ -148,6 +154,11 @@ Partial Public Class insatu
 
         g.ScaleTransform(1, -1)
 
+        Finally
+            pen.Dispose()
+            brush.Dispose()
+            printFont.Dispose()
+        End Try
     End Sub
 End Class
 End Namespace
