@@ -36,6 +36,7 @@ Partial Public Class maincad
         ' Every mark and label in this method shares one magenta pen and brush.
         Dim drawBrush As New SolidBrush(ColorTranslator.FromOle(RGB(255, 0, 255)))
         Dim drawPen As New Pen(ColorTranslator.FromOle(RGB(255, 0, 255)))
+        Try
 
         ' The base text size is 220. It shrinks when scaleFactor is above 0.04. For example,
         ' scaleFactor 0.08 gives Fix(220 * 0.04 / 0.08) = 110. At 0.04 or below, including zero,
@@ -223,6 +224,7 @@ Partial Public Class maincad
             If SharedState.scaleFactor > 0.04 Then
                 Moji13Kazu = Fix(Moji13Kazu * 0.04 / SharedState.scaleFactor)
             End If
+            drawFont.Dispose()
             drawFont = New System.Drawing.Font(Messages.ә(), Moji13Kazu, FontStyle.Bold)
 
 
@@ -234,6 +236,7 @@ Partial Public Class maincad
             Ypset = -Int((Val(SharedState.WCoordY1) + Val(SharedState.WCoordY2)) / 2) - Math.Round(drawSize.Height / 2, 0)
             _graphics.DrawString(KariKaiko, drawFont, drawBrush, Xpset, Ypset)
             _graphics.ScaleTransform(1, -1)
+            drawFont.Dispose()
             drawFont = New System.Drawing.Font(Messages.ә(), Moji13Kazu, FontStyle.Regular)
 
         ElseIf Val(SharedState.CadData(_rowIndex, 0)) = 1 Then
@@ -872,6 +875,7 @@ Partial Public Class maincad
             End If
 
 line3:
+            drawFont.Dispose()
             Moji13Kazu = 220
             If SharedState.scaleFactor > 0.04 Then
                 Moji13Kazu = Fix(Moji13Kazu * 0.04 / SharedState.scaleFactor)
@@ -954,9 +958,15 @@ line4:
             End If
 
             _graphics.ScaleTransform(1, -1)
+            drawFont.Dispose()
             drawFont = New System.Drawing.Font(Messages.ә(), Moji13Kazu, FontStyle.Regular)   '文字サイズ指定
 
         End If
+        Finally
+            If drawFont IsNot Nothing Then drawFont.Dispose()
+            drawBrush.Dispose()
+            drawPen.Dispose()
+        End Try
     End Sub
 
 End Class
