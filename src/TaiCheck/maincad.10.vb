@@ -84,6 +84,7 @@ Partial Public Class maincad
         ' was just seen, so the next line lands in the right column.
         FileOpen(_fileNumber, FileName1, OpenMode.Input)
 
+        Try
         Do While Not EOF(_fileNumber)   ' ファイルの末尾まで繰り返し
             inp = LineInput(_fileNumber)
             ' Start markers are looked for only between entities. Until the entity's closing field
@@ -634,11 +635,10 @@ Partial Public Class maincad
                         ' When the line contains both jqv and jqw, the label kept is everything
                         ' after the first jta, minus the last character. If jta is absent, InStr
                         ' gives 0 and Mid starts at character 1, so only the last character is
-                        ' dropped. Strings.Left raises an ArgumentException when nothing follows
-                        ' jta, because the length passed becomes -1.
+                        ' dropped. When nothing follows jta, the label kept is empty.
                         If InStr(inp, Messages.jqv) > 0 And InStr(inp, Messages.jqw) > 0 Then
                             dln = Mid(inp, InStr(inp, Messages.jta) + 1)
-                            SharedState.DxfDataX(dxfdatanum, 6) = Strings.Left(dln, Len(dln) - 1)
+                            SharedState.DxfDataX(dxfdatanum, 6) = Strings.Left(dln, Max(Len(dln) - 1, 0))
                         Else
                             SharedState.DxfDataX(dxfdatanum, 6) = inp
                         End If
@@ -646,28 +646,28 @@ Partial Public Class maincad
                         ' Same label extraction as for the X-axis table.
                         If InStr(inp, Messages.jqv) > 0 And InStr(inp, Messages.jqw) > 0 Then
                             dln = Mid(inp, InStr(inp, Messages.jta) + 1)
-                            SharedState.DxfDataY(dxfdatanum, 6) = Strings.Left(dln, Len(dln) - 1)
+                            SharedState.DxfDataY(dxfdatanum, 6) = Strings.Left(dln, Max(Len(dln) - 1, 0))
                         Else
                             SharedState.DxfDataY(dxfdatanum, 6) = inp
                         End If
                     ElseIf SharedState.AxisDisplay = 0 And SharedState.Kaisu = 1 Then
                         If InStr(inp, Messages.jqv) > 0 And InStr(inp, Messages.jqw) > 0 Then
                             dln = Mid(inp, InStr(inp, Messages.jta) + 1)
-                            SharedState.DxfData1(dxfdatanum, 6) = Strings.Left(dln, Len(dln) - 1)
+                            SharedState.DxfData1(dxfdatanum, 6) = Strings.Left(dln, Max(Len(dln) - 1, 0))
                         Else
                             SharedState.DxfData1(dxfdatanum, 6) = inp
                         End If
                     ElseIf SharedState.AxisDisplay = 0 And SharedState.Kaisu = 2 Then
                         If InStr(inp, Messages.jqv) > 0 And InStr(inp, Messages.jqw) > 0 Then
                             dln = Mid(inp, InStr(inp, Messages.jta) + 1)
-                            SharedState.DxfData2(dxfdatanum, 6) = Strings.Left(dln, Len(dln) - 1)
+                            SharedState.DxfData2(dxfdatanum, 6) = Strings.Left(dln, Max(Len(dln) - 1, 0))
                         Else
                             SharedState.DxfData2(dxfdatanum, 6) = inp
                         End If
                     ElseIf SharedState.AxisDisplay = 0 And SharedState.Kaisu = 3 Then
                         If InStr(inp, Messages.jqv) > 0 And InStr(inp, Messages.jqw) > 0 Then
                             dln = Mid(inp, InStr(inp, Messages.jta) + 1)
-                            SharedState.DxfData3(dxfdatanum, 6) = Strings.Left(dln, Len(dln) - 1)
+                            SharedState.DxfData3(dxfdatanum, 6) = Strings.Left(dln, Max(Len(dln) - 1, 0))
                         Else
                             SharedState.DxfData3(dxfdatanum, 6) = inp
                         End If
@@ -681,8 +681,14 @@ Partial Public Class maincad
             End If
         Loop
 
-        ' Exit Do at the cap also lands here, so the file is closed on that path too.
-        FileClose(_fileNumber)
+        Catch
+            System.Windows.Forms.Cursor.Current = Cursors.Default
+            Throw
+        Finally
+            ' Exit Do at the cap and an exception in the loop both pass through here, so the file
+            ' is closed on those paths too.
+            FileClose(_fileNumber)
+        End Try
 
         Dim i1, i2, i4, i6 As Integer
         Dim i3, i5 As Object
