@@ -28,6 +28,7 @@ Partial Public Class maincad
 
         ' With no lines or no groups there is nothing to fill.
         If StructuralCalc.SharedState.LineCount <= 0 Or StructuralCalc.SharedState.YukaGoseiCount <= 0 Then
+            sb.Dispose()
             Exit Sub
         End If
         ' Group numbers are expected to run from 1 to YukaGoseiCount. A record whose column 9
@@ -627,6 +628,7 @@ Partial Public Class maincad
 ' of its pass.
 contFor:
         Next i
+        sb.Dispose()
     End Sub
 End Class
 End Namespace
