@@ -54,7 +54,7 @@ Partial Public Class maincad
         ' A zero ratio only shows an information message and does not stop the run. The whole
         ' length then counts as wall and the opening area is 0. A ratio above 1 makes the wall
         ' area negative, and Fix then rounds toward zero instead of up.
-        If Val(Text外壁開口率1.Text) = 0 Then
+        If Val(Text外壁開口率1.Text) = 0 AndAlso Check開口部加算1.Checked = False Then
             MessageBox.Show(Messages.ºν(), Messages.imm(), MessageBoxButtons.OK, MessageBoxIcon.Information, MessageBoxDefaultButton.Button1)
         End If
         kaiokuhiganbui = Fix(Val(Text外壁長1.Text) * (1 - Val(Text外壁開口率1.Text)) * tkeitou * 100 + 0.9) / 100
@@ -107,7 +107,7 @@ Partial Public Class maincad
             Text外壁開口面積2.Text = Format(kaiokukei, Messages.ieo())
         End If
 
-        If Val(Text外壁開口率2.Text) = 0 Then
+        If Val(Text外壁開口率2.Text) = 0 AndAlso Check開口部加算2.Checked = False Then
             MessageBox.Show(Messages.ºν(), Messages.imm(), MessageBoxButtons.OK, MessageBoxIcon.Information, MessageBoxDefaultButton.Button1)
         End If
         kaiokuhiganbui = Fix(Val(Text外壁長2.Text) * (1 - Val(Text外壁開口率2.Text)) * tkeitou * 100 + 0.9) / 100
@@ -148,7 +148,7 @@ Partial Public Class maincad
             Text外壁開口面積3.Text = Format(kaiokukei, Messages.ieo())
         End If
 
-        If Val(Text外壁開口率3.Text) = 0 Then
+        If Val(Text外壁開口率3.Text) = 0 AndAlso Check開口部加算3.Checked = False Then
             MessageBox.Show(Messages.ºν(), Messages.imm(), MessageBoxButtons.OK, MessageBoxIcon.Information, MessageBoxDefaultButton.Button1)
         End If
         kaiokuhiganbui = Fix(Val(Text外壁長3.Text) * (1 - Val(Text外壁開口率3.Text)) * tkeitou * 100 + 0.9) / 100
