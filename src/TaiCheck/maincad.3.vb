@@ -73,6 +73,9 @@ Partial Public Class maincad
         _graphics.DrawString(s, drawFont, Brushes.Red, P, H)
 
         _graphics.ScaleTransform(1, -1)
+        pen2.Dispose()
+        drawFont.Dispose()
+        sf.Dispose()
 
         SharedState.SetugoKekkaHyoji = 2
         SharedState.ReferenceDrawing = 1
