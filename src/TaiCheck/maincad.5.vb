@@ -234,6 +234,9 @@ Partial Public Class maincad
                 Next
             End If
         End If
+        Font1.Dispose()
+        Sbrs.Dispose()
+        sf.Dispose()
     End Sub
 
     ' 基準線表示（自社）
@@ -243,7 +246,7 @@ Partial Public Class maincad
         Dim DrawingPen1 As New Pen(ColorTranslator.FromOle(RGB(100, 100, 100)))
 
         ' Rows start at index 1, so a LineCount of 0 means there is nothing to draw.
-        If StructuralCalc.SharedState.LineCount = 0 Then Exit Sub
+        If StructuralCalc.SharedState.LineCount = 0 Then DrawingPen1.Dispose() : Exit Sub
         For i = 1 To StructuralCalc.SharedState.LineCount
             ' Every row of type 2 or 5 is drawn. There is no check on the floor in column 8.
             If Val(StructuralCalc.SharedState.CadData(i, 0)) = 2 Or Val(StructuralCalc.SharedState.CadData(i, 0)) = 5 Then  ' 線分 or  開口
@@ -256,6 +259,7 @@ Partial Public Class maincad
                 _graphics.DrawLine(DrawingPen1, rm(1), rm(2), rm(3), rm(4))
             End If
         Next i
+        DrawingPen1.Dispose()
     End Sub
 
 End Class
