@@ -57,7 +57,7 @@ Partial Public Class maincad
                         ' endpoint (1820,1825) is expected at y 1820, is off by 5, and so counts
                         ' as on the line.
                         If (SharedState.CadData(bx1, 0) = 4 And SharedState.CadData(bx1, 2) >= (((SharedState.CadData(bx1, 1) - SharedState.NanameSinData(SharedState.NTori, 1)) * ZCentor) + SharedState.NanameSinData(SharedState.NTori, 2) - SharedState.SakuzuGosa) And (SharedState.CadData(bx1, 2) <= (((SharedState.CadData(bx1, 1) - SharedState.NanameSinData(SharedState.NTori, 1)) * ZCentor) + SharedState.NanameSinData(SharedState.NTori, 2) + SharedState.SakuzuGosa)) And SharedState.CadData(bx1, 4) >= (((SharedState.CadData(bx1, 3) - SharedState.NanameSinData(SharedState.NTori, 1)) * ZCentor) + SharedState.NanameSinData(SharedState.NTori, 2) - SharedState.SakuzuGosa) And (SharedState.CadData(bx1, 4) <= (((SharedState.CadData(bx1, 3) - SharedState.NanameSinData(SharedState.NTori, 1)) * ZCentor) + SharedState.NanameSinData(SharedState.NTori, 2) + SharedState.SakuzuGosa))) Then
-                            LinePn = New System.Drawing.Pen(ColorTranslator.FromOle(RGB(51, 0, 204)))
+                            LinePn.Dispose() : LinePn = New System.Drawing.Pen(ColorTranslator.FromOle(RGB(51, 0, 204)))
                             ' The elevation's horizontal axis is the plan x itself, not the
                             ' distance measured along the diagonal. Each column outline is 100
                             ' wide and centred on the endpoint: an endpoint at x = 1820 gives a
@@ -159,7 +159,7 @@ Partial Public Class maincad
                             ' A type 41 wall with both endpoints on the line gets its two column
                             ' outlines only. No SavedCadData row is written and no length test is
                             ' applied.
-                            LinePn = New System.Drawing.Pen(ColorTranslator.FromOle(RGB(51, 0, 204)))
+                            LinePn.Dispose() : LinePn = New System.Drawing.Pen(ColorTranslator.FromOle(RGB(51, 0, 204)))
                             bb2.X = Int(Val(SharedState.CadData(bx1, 1))) - 50
                             bb2.Y = 500
                             bb2.Width = 100
@@ -171,7 +171,7 @@ Partial Public Class maincad
                             ' Only the first endpoint is on the line, so one outline is drawn.
                             ' Type 6 lines are tested only at this first point and never reach the
                             ' panel branches.
-                            LinePn = New System.Drawing.Pen(ColorTranslator.FromOle(RGB(51, 0, 204)))
+                            LinePn.Dispose() : LinePn = New System.Drawing.Pen(ColorTranslator.FromOle(RGB(51, 0, 204)))
                             bb2.X = Int(Val(SharedState.CadData(bx1, 1))) - 50
                             bb2.Y = 500
                             bb2.Width = 100
@@ -180,7 +180,7 @@ Partial Public Class maincad
                         ElseIf (SharedState.CadData(bx1, 0) = 4 Or SharedState.CadData(bx1, 0) = 41) And (SharedState.CadData(bx1, 4) >= (((SharedState.CadData(bx1, 3) - SharedState.NanameSinData(SharedState.NTori, 1)) * ZCentor) + SharedState.NanameSinData(SharedState.NTori, 2) - SharedState.SakuzuGosa)) And (SharedState.CadData(bx1, 4) <= (((SharedState.CadData(bx1, 3) - SharedState.NanameSinData(SharedState.NTori, 1)) * ZCentor) + SharedState.NanameSinData(SharedState.NTori, 2) + SharedState.SakuzuGosa)) Then
                             ' Only the second endpoint is on the line. Type 6 is not tested at
                             ' this point.
-                            LinePn = New System.Drawing.Pen(ColorTranslator.FromOle(RGB(51, 0, 204)))
+                            LinePn.Dispose() : LinePn = New System.Drawing.Pen(ColorTranslator.FromOle(RGB(51, 0, 204)))
                             bb2.X = Int(Val(SharedState.CadData(bx1, 3))) - 50
                             bb2.Y = 500
                             bb2.Width = 100
@@ -191,7 +191,7 @@ Partial Public Class maincad
                     ElseIf SharedState.CadData(bx1, 8) = 2 Then
                         ' Floor 2 repeats the floor 1 rules, drawing in the band Y 3300 to 6000.
                         If (SharedState.CadData(bx1, 0) = 4) And (SharedState.CadData(bx1, 2) >= ((SharedState.CadData(bx1, 1) - SharedState.NanameSinData(SharedState.NTori, 1)) * ZCentor) + SharedState.NanameSinData(SharedState.NTori, 2) - SharedState.SakuzuGosa) And (SharedState.CadData(bx1, 2) <= (((SharedState.CadData(bx1, 1) - SharedState.NanameSinData(SharedState.NTori, 1)) * ZCentor) + SharedState.NanameSinData(SharedState.NTori, 2) + SharedState.SakuzuGosa)) And (SharedState.CadData(bx1, 4) >= ((SharedState.CadData(bx1, 3) - SharedState.NanameSinData(SharedState.NTori, 1)) * ZCentor) + SharedState.NanameSinData(SharedState.NTori, 2) - SharedState.SakuzuGosa) And (SharedState.CadData(bx1, 4) <= (((SharedState.CadData(bx1, 3) - SharedState.NanameSinData(SharedState.NTori, 1)) * ZCentor) + SharedState.NanameSinData(SharedState.NTori, 2) + SharedState.SakuzuGosa)) Then
-                            LinePn = New System.Drawing.Pen(ColorTranslator.FromOle(RGB(51, 0, 204)))
+                            LinePn.Dispose() : LinePn = New System.Drawing.Pen(ColorTranslator.FromOle(RGB(51, 0, 204)))
                             ' The outline is 2700 high, spanning Y 3300 to 6000.
                             bb2.X = Int(Val(SharedState.CadData(bx1, 1))) - 50
                             bb2.Y = 3300
@@ -263,7 +263,7 @@ Partial Public Class maincad
                             If SharedState.CadData(bx1, 20) > 0 Then Continue For
                             Call DrawCellContent()
                         ElseIf (SharedState.CadData(bx1, 0) = 41) And (SharedState.CadData(bx1, 2) >= (((SharedState.CadData(bx1, 1) - SharedState.NanameSinData(SharedState.NTori, 1)) * ZCentor) + SharedState.NanameSinData(SharedState.NTori, 2) - SharedState.SakuzuGosa)) And (SharedState.CadData(bx1, 2) <= (((SharedState.CadData(bx1, 1) - SharedState.NanameSinData(SharedState.NTori, 1)) * ZCentor) + SharedState.NanameSinData(SharedState.NTori, 2) + SharedState.SakuzuGosa)) And (SharedState.CadData(bx1, 4) >= (((SharedState.CadData(bx1, 3) - SharedState.NanameSinData(SharedState.NTori, 1)) * ZCentor) + SharedState.NanameSinData(SharedState.NTori, 2) - SharedState.SakuzuGosa)) And (SharedState.CadData(bx1, 4) <= (((SharedState.CadData(bx1, 3) - SharedState.NanameSinData(SharedState.NTori, 1)) * ZCentor) + SharedState.NanameSinData(SharedState.NTori, 2) + SharedState.SakuzuGosa)) Then
-                            LinePn = New System.Drawing.Pen(ColorTranslator.FromOle(RGB(51, 0, 204)))
+                            LinePn.Dispose() : LinePn = New System.Drawing.Pen(ColorTranslator.FromOle(RGB(51, 0, 204)))
                             bb2.X = Int(Val(SharedState.CadData(bx1, 1))) - 50
                             bb2.Y = 3300
                             bb2.Width = 100
@@ -272,14 +272,14 @@ Partial Public Class maincad
                             bb2.X = Int(Val(SharedState.CadData(bx1, 3))) - 50
                             _drawGraphics.DrawRectangle(LinePn, bb2)
                         ElseIf (SharedState.CadData(bx1, 0) = 4 Or SharedState.CadData(bx1, 0) = 41 Or SharedState.CadData(bx1, 0) = 6) And (SharedState.CadData(bx1, 2) >= (((SharedState.CadData(bx1, 1) - SharedState.NanameSinData(SharedState.NTori, 1)) * ZCentor) + SharedState.NanameSinData(SharedState.NTori, 2) - SharedState.SakuzuGosa)) And (SharedState.CadData(bx1, 2) <= (((SharedState.CadData(bx1, 1) - SharedState.NanameSinData(SharedState.NTori, 1)) * ZCentor) + SharedState.NanameSinData(SharedState.NTori, 2) + SharedState.SakuzuGosa)) Then
-                            LinePn = New System.Drawing.Pen(ColorTranslator.FromOle(RGB(51, 0, 204)))
+                            LinePn.Dispose() : LinePn = New System.Drawing.Pen(ColorTranslator.FromOle(RGB(51, 0, 204)))
                             bb2.X = Int(Val(SharedState.CadData(bx1, 1))) - 50
                             bb2.Y = 3300
                             bb2.Width = 100
                             bb2.Height = 2700
                             _drawGraphics.DrawRectangle(LinePn, bb2)
                         ElseIf (SharedState.CadData(bx1, 0) = 4 Or SharedState.CadData(bx1, 0) = 41) And (SharedState.CadData(bx1, 4) >= (((SharedState.CadData(bx1, 3) - SharedState.NanameSinData(SharedState.NTori, 1)) * ZCentor) + SharedState.NanameSinData(SharedState.NTori, 2) - SharedState.SakuzuGosa)) And (SharedState.CadData(bx1, 4) <= (((SharedState.CadData(bx1, 3) - SharedState.NanameSinData(SharedState.NTori, 1)) * ZCentor) + SharedState.NanameSinData(SharedState.NTori, 2) + SharedState.SakuzuGosa)) Then
-                            LinePn = New System.Drawing.Pen(ColorTranslator.FromOle(RGB(51, 0, 204)))
+                            LinePn.Dispose() : LinePn = New System.Drawing.Pen(ColorTranslator.FromOle(RGB(51, 0, 204)))
                             bb2.X = Int(Val(SharedState.CadData(bx1, 3))) - 50
                             bb2.Y = 3300
                             bb2.Width = 100
@@ -304,7 +304,7 @@ Partial Public Class maincad
                         ' This uses the same panel rule as mode 3 with the roles of x and y
                         ' swapped.
                         If (SharedState.CadData(bx1, 0) = 4) And (SharedState.CadData(bx1, 1) >= ((SharedState.CadData(bx1, 2) - SharedState.NanameSinData(SharedState.NTori, 2)) * ZCentor) + SharedState.NanameSinData(SharedState.NTori, 1) - SharedState.SakuzuGosa) And (SharedState.CadData(bx1, 1) <= (((SharedState.CadData(bx1, 2) - SharedState.NanameSinData(SharedState.NTori, 2)) * ZCentor) + SharedState.NanameSinData(SharedState.NTori, 1) + SharedState.SakuzuGosa)) And (SharedState.CadData(bx1, 3) >= ((SharedState.CadData(bx1, 4) - SharedState.NanameSinData(SharedState.NTori, 2)) * ZCentor) + SharedState.NanameSinData(SharedState.NTori, 1) - SharedState.SakuzuGosa) And (SharedState.CadData(bx1, 3) <= (((SharedState.CadData(bx1, 4) - SharedState.NanameSinData(SharedState.NTori, 2)) * ZCentor) + SharedState.NanameSinData(SharedState.NTori, 1) + SharedState.SakuzuGosa)) Then
-                            LinePn = New System.Drawing.Pen(ColorTranslator.FromOle(RGB(51, 0, 204)))
+                            LinePn.Dispose() : LinePn = New System.Drawing.Pen(ColorTranslator.FromOle(RGB(51, 0, 204)))
                             ' In mode 4 the elevation's horizontal axis is the plan y.
                             bb2.X = Int(Val(SharedState.CadData(bx1, 2))) - 50
                             bb2.Y = 500
@@ -376,7 +376,7 @@ Partial Public Class maincad
                             If SharedState.CadData(bx1, 20) > 0 Then Continue For
                             Call DrawCellContent()
                         ElseIf (SharedState.CadData(bx1, 0) = 41) And (SharedState.CadData(bx1, 1) >= ((SharedState.CadData(bx1, 2) - SharedState.NanameSinData(SharedState.NTori, 2)) * ZCentor) + SharedState.NanameSinData(SharedState.NTori, 1) - SharedState.SakuzuGosa) And (SharedState.CadData(bx1, 1) <= (((SharedState.CadData(bx1, 2) - SharedState.NanameSinData(SharedState.NTori, 2)) * ZCentor) + SharedState.NanameSinData(SharedState.NTori, 1) + SharedState.SakuzuGosa)) And (SharedState.CadData(bx1, 3) >= ((SharedState.CadData(bx1, 4) - SharedState.NanameSinData(SharedState.NTori, 2)) * ZCentor) + SharedState.NanameSinData(SharedState.NTori, 1) - SharedState.SakuzuGosa) And (SharedState.CadData(bx1, 3) <= (((SharedState.CadData(bx1, 4) - SharedState.NanameSinData(SharedState.NTori, 2)) * ZCentor) + SharedState.NanameSinData(SharedState.NTori, 1) + SharedState.SakuzuGosa)) Then
-                            LinePn = New System.Drawing.Pen(ColorTranslator.FromOle(RGB(51, 0, 204)))
+                            LinePn.Dispose() : LinePn = New System.Drawing.Pen(ColorTranslator.FromOle(RGB(51, 0, 204)))
                             bb2.X = Int(Val(SharedState.CadData(bx1, 2))) - 50
                             bb2.Y = 500
                             bb2.Width = 100
@@ -385,14 +385,14 @@ Partial Public Class maincad
                             bb2.X = Int(Val(SharedState.CadData(bx1, 4))) - 50
                             _drawGraphics.DrawRectangle(LinePn, bb2)
                         ElseIf (SharedState.CadData(bx1, 0) = 4 Or SharedState.CadData(bx1, 0) = 41 Or SharedState.CadData(bx1, 0) = 6) And (SharedState.CadData(bx1, 1) >= ((SharedState.CadData(bx1, 2) - SharedState.NanameSinData(SharedState.NTori, 2)) * ZCentor) + SharedState.NanameSinData(SharedState.NTori, 1) - SharedState.SakuzuGosa) And (SharedState.CadData(bx1, 1) <= (((SharedState.CadData(bx1, 2) - SharedState.NanameSinData(SharedState.NTori, 2)) * ZCentor) + SharedState.NanameSinData(SharedState.NTori, 1) + SharedState.SakuzuGosa)) Then
-                            LinePn = New System.Drawing.Pen(ColorTranslator.FromOle(RGB(51, 0, 204)))
+                            LinePn.Dispose() : LinePn = New System.Drawing.Pen(ColorTranslator.FromOle(RGB(51, 0, 204)))
                             bb2.X = Int(Val(SharedState.CadData(bx1, 2))) - 50
                             bb2.Y = 500
                             bb2.Width = 100
                             bb2.Height = 2500
                             _drawGraphics.DrawRectangle(LinePn, bb2)
                         ElseIf (SharedState.CadData(bx1, 0) = 4 Or SharedState.CadData(bx1, 0) = 41) And (SharedState.CadData(bx1, 3) >= ((SharedState.CadData(bx1, 4) - SharedState.NanameSinData(SharedState.NTori, 2)) * ZCentor) + SharedState.NanameSinData(SharedState.NTori, 1) - SharedState.SakuzuGosa) And (SharedState.CadData(bx1, 3) <= (((SharedState.CadData(bx1, 4) - SharedState.NanameSinData(SharedState.NTori, 2)) * ZCentor) + SharedState.NanameSinData(SharedState.NTori, 1) + SharedState.SakuzuGosa)) Then
-                            LinePn = New System.Drawing.Pen(ColorTranslator.FromOle(RGB(51, 0, 204)))
+                            LinePn.Dispose() : LinePn = New System.Drawing.Pen(ColorTranslator.FromOle(RGB(51, 0, 204)))
                             bb2.X = Int(Val(SharedState.CadData(bx1, 4))) - 50
                             bb2.Y = 500
                             bb2.Width = 100
@@ -402,7 +402,7 @@ Partial Public Class maincad
                     ElseIf SharedState.CadData(bx1, 8) = 2 Then
                         ' Floor 2 in mode 4 follows the same rules, in the band Y 3300 to 6000.
                         If (SharedState.CadData(bx1, 0) = 4) And (SharedState.CadData(bx1, 1) >= ((SharedState.CadData(bx1, 2) - SharedState.NanameSinData(SharedState.NTori, 2)) * ZCentor) + SharedState.NanameSinData(SharedState.NTori, 1) - SharedState.SakuzuGosa) And (SharedState.CadData(bx1, 1) <= (((SharedState.CadData(bx1, 2) - SharedState.NanameSinData(SharedState.NTori, 2)) * ZCentor) + SharedState.NanameSinData(SharedState.NTori, 1) + SharedState.SakuzuGosa)) And (SharedState.CadData(bx1, 3) >= ((SharedState.CadData(bx1, 4) - SharedState.NanameSinData(SharedState.NTori, 2)) * ZCentor) + SharedState.NanameSinData(SharedState.NTori, 1) - SharedState.SakuzuGosa) And (SharedState.CadData(bx1, 3) <= (((SharedState.CadData(bx1, 4) - SharedState.NanameSinData(SharedState.NTori, 2)) * ZCentor) + SharedState.NanameSinData(SharedState.NTori, 1) + SharedState.SakuzuGosa)) Then
-                            LinePn = New System.Drawing.Pen(ColorTranslator.FromOle(RGB(51, 0, 204)))
+                            LinePn.Dispose() : LinePn = New System.Drawing.Pen(ColorTranslator.FromOle(RGB(51, 0, 204)))
                             ' The horizontal position is the plan y of the first endpoint.
                             bb2.X = Int(Val(SharedState.CadData(bx1, 2))) - 50
                             bb2.Y = 3300
@@ -470,7 +470,7 @@ Partial Public Class maincad
                             If SharedState.CadData(bx1, 20) > 0 Then Continue For
                             Call DrawCellContent()
                         ElseIf (SharedState.CadData(bx1, 0) = 41) And ((SharedState.CadData(bx1, 1) >= ((SharedState.CadData(bx1, 2) - SharedState.NanameSinData(SharedState.NTori, 2)) * ZCentor) + SharedState.NanameSinData(SharedState.NTori, 1) - SharedState.SakuzuGosa)) And (SharedState.CadData(bx1, 1) <= (((SharedState.CadData(bx1, 2) - SharedState.NanameSinData(SharedState.NTori, 2)) * ZCentor) + SharedState.NanameSinData(SharedState.NTori, 1) + SharedState.SakuzuGosa)) And (SharedState.CadData(bx1, 3) >= ((SharedState.CadData(bx1, 4) - SharedState.NanameSinData(SharedState.NTori, 2)) * ZCentor) + SharedState.NanameSinData(SharedState.NTori, 1) - SharedState.SakuzuGosa) And (SharedState.CadData(bx1, 3) <= (((SharedState.CadData(bx1, 4) - SharedState.NanameSinData(SharedState.NTori, 2)) * ZCentor) + SharedState.NanameSinData(SharedState.NTori, 1) + SharedState.SakuzuGosa)) Then
-                            LinePn = New System.Drawing.Pen(ColorTranslator.FromOle(RGB(51, 0, 204)))
+                            LinePn.Dispose() : LinePn = New System.Drawing.Pen(ColorTranslator.FromOle(RGB(51, 0, 204)))
                             bb2.X = Int(Val(SharedState.CadData(bx1, 2))) - 50
                             bb2.Y = 3300
                             bb2.Width = 100
@@ -479,14 +479,14 @@ Partial Public Class maincad
                             bb2.X = Int(Val(SharedState.CadData(bx1, 4))) - 50
                             _drawGraphics.DrawRectangle(LinePn, bb2)
                         ElseIf (SharedState.CadData(bx1, 0) = 4 Or SharedState.CadData(bx1, 0) = 41 Or SharedState.CadData(bx1, 0) = 6) And (SharedState.CadData(bx1, 1) >= ((SharedState.CadData(bx1, 2) - SharedState.NanameSinData(SharedState.NTori, 2)) * ZCentor) + SharedState.NanameSinData(SharedState.NTori, 1) - SharedState.SakuzuGosa) And (SharedState.CadData(bx1, 1) <= (((SharedState.CadData(bx1, 2) - SharedState.NanameSinData(SharedState.NTori, 2)) * ZCentor) + SharedState.NanameSinData(SharedState.NTori, 1) + SharedState.SakuzuGosa)) Then
-                            LinePn = New System.Drawing.Pen(ColorTranslator.FromOle(RGB(51, 0, 204)))
+                            LinePn.Dispose() : LinePn = New System.Drawing.Pen(ColorTranslator.FromOle(RGB(51, 0, 204)))
                             bb2.X = Int(Val(SharedState.CadData(bx1, 2))) - 50
                             bb2.Y = 3300
                             bb2.Width = 100
                             bb2.Height = 2700
                             _drawGraphics.DrawRectangle(LinePn, bb2)
                         ElseIf (SharedState.CadData(bx1, 0) = 4 Or SharedState.CadData(bx1, 0) = 41) And (SharedState.CadData(bx1, 3) >= (((SharedState.CadData(bx1, 4) - SharedState.NanameSinData(SharedState.NTori, 2)) * ZCentor) + SharedState.NanameSinData(SharedState.NTori, 1) - SharedState.SakuzuGosa)) And (SharedState.CadData(bx1, 3) <= (((SharedState.CadData(bx1, 4) - SharedState.NanameSinData(SharedState.NTori, 2)) * ZCentor) + SharedState.NanameSinData(SharedState.NTori, 1) + SharedState.SakuzuGosa)) Then
-                            LinePn = New System.Drawing.Pen(ColorTranslator.FromOle(RGB(51, 0, 204)))
+                            LinePn.Dispose() : LinePn = New System.Drawing.Pen(ColorTranslator.FromOle(RGB(51, 0, 204)))
                             bb2.X = Int(Val(SharedState.CadData(bx1, 4))) - 50
                             bb2.Y = 3300
                             bb2.Width = 100
@@ -545,7 +545,7 @@ Partial Public Class maincad
                     ' filled. A column with walls on both floors is filled from Y 500 to 6000.
                     If SharedState.Kaidate = 1 And floor1Hit = 1 And floor2Hit = 1 Then
 
-                        TextBB = New System.Drawing.SolidBrush(ColorTranslator.FromOle(RGB(255, 0, 0)))
+                        TextBB.Dispose() : TextBB = New System.Drawing.SolidBrush(ColorTranslator.FromOle(RGB(255, 0, 0)))
                         ' The fill is 120 wide, centred on the column, and drawn after the
                         ' 100-wide outlines. It therefore covers any outline at the same position.
                         bb2.X = Int(Val(SharedState.CadData(bx1, 1))) - 60
@@ -555,7 +555,7 @@ Partial Public Class maincad
                         _drawGraphics.FillRectangle(TextBB, bb2)
                     ElseIf SharedState.Kaidate = 1 And floor1Hit = 0 And floor2Hit = 1 Then
 
-                        TextBB = New System.Drawing.SolidBrush(ColorTranslator.FromOle(RGB(255, 0, 0)))
+                        TextBB.Dispose() : TextBB = New System.Drawing.SolidBrush(ColorTranslator.FromOle(RGB(255, 0, 0)))
                         ' With walls only on floor 2, the fill spans Y 3000 to 6000. It starts at
                         ' 3000 rather than 3300, so it also covers the gap between the two bands.
                         bb2.X = Int(Val(SharedState.CadData(bx1, 1))) - 60
@@ -564,7 +564,7 @@ Partial Public Class maincad
                         bb2.Height = 3000
                         _drawGraphics.FillRectangle(TextBB, bb2)
                     ElseIf SharedState.Kaidate = 1 And floor1Hit = 1 And floor2Hit = 0 Then
-                        TextBB = New System.Drawing.SolidBrush(ColorTranslator.FromOle(RGB(255, 0, 0)))
+                        TextBB.Dispose() : TextBB = New System.Drawing.SolidBrush(ColorTranslator.FromOle(RGB(255, 0, 0)))
                         ' With walls only on floor 1, the fill spans Y 500 to 3300, running past
                         ' the floor 1 band to the top of floor 2. A column with no walls on either
                         ' floor is not drawn.
@@ -607,7 +607,7 @@ Partial Public Class maincad
 
                     If SharedState.Kaidate = 1 And floor1Hit = 1 And floor2Hit = 1 Then
 
-                        TextBB = New System.Drawing.SolidBrush(ColorTranslator.FromOle(RGB(255, 0, 0)))
+                        TextBB.Dispose() : TextBB = New System.Drawing.SolidBrush(ColorTranslator.FromOle(RGB(255, 0, 0)))
                         ' In mode 4 the column is positioned by its plan y.
                         bb2.X = Int(Val(SharedState.CadData(bx1, 2))) - 60
                         bb2.Y = 500
@@ -616,14 +616,14 @@ Partial Public Class maincad
                         _drawGraphics.FillRectangle(TextBB, bb2)
                     ElseIf SharedState.Kaidate = 1 And floor1Hit = 0 And floor2Hit = 1 Then
 
-                        TextBB = New System.Drawing.SolidBrush(ColorTranslator.FromOle(RGB(255, 0, 0)))
+                        TextBB.Dispose() : TextBB = New System.Drawing.SolidBrush(ColorTranslator.FromOle(RGB(255, 0, 0)))
                         bb2.X = Int(Val(SharedState.CadData(bx1, 2))) - 60
                         bb2.Y = 3000
                         bb2.Width = 120
                         bb2.Height = 3000
                         _drawGraphics.FillRectangle(TextBB, bb2)
                     ElseIf SharedState.Kaidate = 1 And floor1Hit = 1 And floor2Hit = 0 Then
-                        TextBB = New System.Drawing.SolidBrush(ColorTranslator.FromOle(RGB(255, 0, 0)))
+                        TextBB.Dispose() : TextBB = New System.Drawing.SolidBrush(ColorTranslator.FromOle(RGB(255, 0, 0)))
                         bb2.X = Int(Val(SharedState.CadData(bx1, 2))) - 60
                         bb2.Y = 500
                         bb2.Width = 120
@@ -643,14 +643,14 @@ Partial Public Class maincad
 
                 ' A floor 1 type 9 column fills the floor 1 band, Y 500 to 3000, 120 wide.
                 If SharedState.CadData(bx1, 0) = 9 And SharedState.CadData(bx1, 8) = 1 And SharedState.CadData(bx1, 2) >= (((SharedState.CadData(bx1, 1) - SharedState.NanameSinData(SharedState.NTori, 1)) * ZCentor) + SharedState.NanameSinData(SharedState.NTori, 2) - SharedState.SakuzuGosa) And (SharedState.CadData(bx1, 2) <= (((SharedState.CadData(bx1, 1) - SharedState.NanameSinData(SharedState.NTori, 1)) * ZCentor) + SharedState.NanameSinData(SharedState.NTori, 2) + SharedState.SakuzuGosa)) Then
-                    TextBB = New System.Drawing.SolidBrush(ColorTranslator.FromOle(RGB(51, 0, 204)))
+                    TextBB.Dispose() : TextBB = New System.Drawing.SolidBrush(ColorTranslator.FromOle(RGB(51, 0, 204)))
                     bb2.X = Int(Val(SharedState.CadData(bx1, 1))) - 60
                     bb2.Y = 500
                     bb2.Width = 120
                     bb2.Height = 2500
                     _drawGraphics.FillRectangle(TextBB, bb2)
                 ElseIf SharedState.CadData(bx1, 0) = 9 And SharedState.CadData(bx1, 8) = 2 And SharedState.CadData(bx1, 2) >= (((SharedState.CadData(bx1, 1) - SharedState.NanameSinData(SharedState.NTori, 1)) * ZCentor) + SharedState.NanameSinData(SharedState.NTori, 2) - SharedState.SakuzuGosa) And (SharedState.CadData(bx1, 2) <= (((SharedState.CadData(bx1, 1) - SharedState.NanameSinData(SharedState.NTori, 1)) * ZCentor) + SharedState.NanameSinData(SharedState.NTori, 2) + SharedState.SakuzuGosa)) Then
-                    TextBB = New System.Drawing.SolidBrush(ColorTranslator.FromOle(RGB(51, 0, 204)))
+                    TextBB.Dispose() : TextBB = New System.Drawing.SolidBrush(ColorTranslator.FromOle(RGB(51, 0, 204)))
                     bb2.X = Int(Val(SharedState.CadData(bx1, 1))) - 60
                     ' A floor 2 type 9 column fills the floor 2 band, Y 3300 to 6000.
                     bb2.Y = 3300
@@ -664,7 +664,7 @@ Partial Public Class maincad
 
                 ' The mode 4 test places the column's x against the line at its y.
                 If SharedState.CadData(bx1, 0) = 9 And SharedState.CadData(bx1, 8) = 1 And (SharedState.CadData(bx1, 1) >= ((SharedState.CadData(bx1, 2) - SharedState.NanameSinData(SharedState.NTori, 2)) * ZCentor) + SharedState.NanameSinData(SharedState.NTori, 1) - SharedState.SakuzuGosa) And (SharedState.CadData(bx1, 1) <= (((SharedState.CadData(bx1, 2) - SharedState.NanameSinData(SharedState.NTori, 2)) * ZCentor) + SharedState.NanameSinData(SharedState.NTori, 1) + SharedState.SakuzuGosa)) Then
-                    TextBB = New System.Drawing.SolidBrush(ColorTranslator.FromOle(RGB(51, 0, 204)))
+                    TextBB.Dispose() : TextBB = New System.Drawing.SolidBrush(ColorTranslator.FromOle(RGB(51, 0, 204)))
                     ' In mode 4 the fill is positioned by the plan y.
                     bb2.X = Int(Val(SharedState.CadData(bx1, 2))) - 60
                     bb2.Y = 500
@@ -672,7 +672,7 @@ Partial Public Class maincad
                     bb2.Height = 2500
                     _drawGraphics.FillRectangle(TextBB, bb2)
                 ElseIf SharedState.CadData(bx1, 0) = 9 And SharedState.CadData(bx1, 8) = 2 And (SharedState.CadData(bx1, 1) >= ((SharedState.CadData(bx1, 2) - SharedState.NanameSinData(SharedState.NTori, 2)) * ZCentor) + SharedState.NanameSinData(SharedState.NTori, 1) - SharedState.SakuzuGosa) And (SharedState.CadData(bx1, 1) <= (((SharedState.CadData(bx1, 2) - SharedState.NanameSinData(SharedState.NTori, 2)) * ZCentor) + SharedState.NanameSinData(SharedState.NTori, 1) + SharedState.SakuzuGosa)) Then
-                    TextBB = New System.Drawing.SolidBrush(ColorTranslator.FromOle(RGB(51, 0, 204)))
+                    TextBB.Dispose() : TextBB = New System.Drawing.SolidBrush(ColorTranslator.FromOle(RGB(51, 0, 204)))
                     bb2.X = Int(Val(SharedState.CadData(bx1, 2))) - 60
                     bb2.Y = 3300
                     bb2.Width = 120
@@ -682,6 +682,8 @@ Partial Public Class maincad
             Next
         End If
 
+        LinePn.Dispose()
+        TextBB.Dispose()
     End Sub
 End Class
 End Namespace
