@@ -600,9 +600,9 @@ DrawEnd:
                     SharedState.CadData(SharedState.LineCount, 60) = SharedState.SutiNyurokuData(38)
                     SharedState.CadData(SharedState.LineCount, 61) = SharedState.SutiNyurokuData(35)
                     If SharedState.耐力低減計算 = 2 Then
-                        SharedState.CadData(SharedState.WWorkLine, 62) = SharedState.SutiNyurokuData(40)
-                        SharedState.CadData(SharedState.WWorkLine, 63) = SharedState.SutiNyurokuData(41)
-                        SharedState.CadData(SharedState.WWorkLine, 64) = SharedState.SutiNyurokuData(39)
+                        SharedState.CadData(SharedState.LineCount, 62) = SharedState.SutiNyurokuData(40)
+                        SharedState.CadData(SharedState.LineCount, 63) = SharedState.SutiNyurokuData(41)
+                        SharedState.CadData(SharedState.LineCount, 64) = SharedState.SutiNyurokuData(39)
                     End If
                 End If
 
