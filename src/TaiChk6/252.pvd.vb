@@ -101,7 +101,6 @@ Namespace TaiChk6
                        xxx1 - SharedState.SakuzuGosa < SharedState.CadData(_rowIndex, 26) And SharedState.CadData(_rowIndex, 26) < xxx2 + SharedState.SakuzuGosa And _
                        yyy1 - SharedState.SakuzuGosa < SharedState.CadData(_rowIndex, 27) And SharedState.CadData(_rowIndex, 27) < yyy2 + SharedState.SakuzuGosa Then
                         xyst = 2
-                        Exit Sub
                     ElseIf SharedState.CadData(_rowIndex, 0) = 201 And _
                        xxx1 - SharedState.SakuzuGosa < SharedState.CadData(_rowIndex, 28) And SharedState.CadData(_rowIndex, 28) < xxx2 + SharedState.SakuzuGosa And _
                        yyy1 - SharedState.SakuzuGosa < SharedState.CadData(_rowIndex, 29) And SharedState.CadData(_rowIndex, 29) < yyy2 + SharedState.SakuzuGosa Then
@@ -327,8 +326,10 @@ Namespace TaiChk6
                                         ' edge. The label below is reached only by GoTo.
                                         Continue For
 AddIntersection1:
-                                        Kouten_x(i1) = _pointXs(4)
-                                        Kouten_y(i1) = _pointYs(4)
+                                        If i1 < 2 Then
+                                            Kouten_x(i1) = _pointXs(4)
+                                            Kouten_y(i1) = _pointYs(4)
+                                        End If
                                         i1 = i1 + 1
 
                                         ' With two crossings the test line cuts the shape. The
@@ -496,8 +497,10 @@ CheckEndPoint:
                                         End If
                                         Continue For
 AddIntersection2:
-                                        Kouten_x(i1) = _pointXs(4)
-                                        Kouten_y(i1) = _pointYs(4)
+                                        If i1 < 2 Then
+                                            Kouten_x(i1) = _pointXs(4)
+                                            Kouten_y(i1) = _pointYs(4)
+                                        End If
                                         i1 = i1 + 1
 
                                         ' Two crossings found: the end point must lie between them
