@@ -56,6 +56,7 @@ Public Class sekeisya
                 GoTo Label0    'ファイル情報が異常な場合は未登録として表示
             End If
             Dim nn, mm As Integer
+            SekeiNO = 100
             For nn = 0 To 99
                 For mm = 0 To 9
                     SEKEI(nn, mm) = SekeiWW(nn * 10 + mm)
@@ -76,9 +77,9 @@ Public Class sekeisya
                     GoTo Label1
                 End If
             Next
-            ' With all main-form fields empty, the first record is shown instead of the "未登録"
-            ' state.
-            If Text郵便番号.Text = "" And Text住所１.Text = "" And Text住所２.Text = "" And Text事務所登録.Text = "" And Text事務所名１.Text = "" And Text事務所名２.Text = "" And Text資格.Text = "" And Text氏名.Text = "" And Text電話番号.Text = "" Then
+            ' With all main-form fields empty and at least one record, the first record is shown
+            ' instead of the "未登録" state.
+            If SekeiNO > 0 And Text郵便番号.Text = "" And Text住所１.Text = "" And Text住所２.Text = "" And Text事務所登録.Text = "" And Text事務所名１.Text = "" And Text事務所名２.Text = "" And Text資格.Text = "" And Text氏名.Text = "" And Text電話番号.Text = "" Then
                 Text郵便番号.Text = SEKEI(0, 0)
                 Text住所１.Text = SEKEI(0, 1)
                 Text住所２.Text = SEKEI(0, 2)
@@ -228,6 +229,11 @@ Errsyori1:
                 Exit Sub
             End If
         Next
+        ' The file holds 100 records; a full list takes no more.
+        If SekeiNO >= 100 Then
+            MessageBox.Show("登録できる事務所は100件までです", "確認", MessageBoxButtons.OK, MessageBoxIcon.Information)
+            Exit Sub
+        End If
         If MessageBox.Show("事務所の追加登録をしますか" & vbCrLf & "(登録済データの修正は""登録事項修正""から行ってください)", "確認", MessageBoxButtons.YesNo, MessageBoxIcon.Question, MessageBoxDefaultButton.Button2) = DialogResult.No Then
             Exit Sub
         End If
