@@ -71,6 +71,10 @@ Partial Public Class AttributeEditForm
                     End If
                     If Check内面材要素高.Checked = True Then
                         If Text内面材要素高.Enabled = True Then
+                            If Val(Text内面材要素高.Text) > 4 Then
+                                MessageBox.Show(Messages.kyt, Messages.imf, MessageBoxButtons.OK, MessageBoxIcon.Exclamation, MessageBoxDefaultButton.Button1)
+                                Exit Sub
+                            End If
                             If Check横架材上端上端.Checked = True Then
                                 If Val(Text階高変更.Text) > 4 Then
                                     MessageBox.Show(Messages.kym, Messages.imf, MessageBoxButtons.OK, MessageBoxIcon.Exclamation, MessageBoxDefaultButton.Button1)
@@ -1257,7 +1261,7 @@ Partial Public Class AttributeEditForm
                                             SharedState.SutiNyurokuDataCount = 3
 
                                             SharedState.ptSakuzu(0).x = Int(SharedState.WWCoordX2 * SharedState.scaleFactor * kaku)
-                                            SharedState.ptSakuzu(0).y = -Int((SharedState.WWCoordY2 - Val(TextYCoordBase.Text) * 2) * SharedState.scaleFactor * kaku)
+                                            SharedState.ptSakuzu(0).y = -Int(SharedState.WWCoordY2 * SharedState.scaleFactor * kaku)
                                             SharedState.ptSakuzu(1).x = Int(SharedState.WWCoordX2 * SharedState.scaleFactor * kaku)
                                             SharedState.ptSakuzu(1).y = Int((SharedState.WWCoordY1 - Val(TextYCoordBase.Text) * 2) * SharedState.scaleFactor * kaku)
                                             SharedState.ptSakuzu(2).x = Int(SharedState.WWCoordX1 * SharedState.scaleFactor * kaku)
