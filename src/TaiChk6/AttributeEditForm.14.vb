@@ -266,6 +266,7 @@ Partial Public Class AttributeEditForm
     Private Sub OnJointSpecCheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Check接合部仕様.CheckedChanged
         If Check接合部仕様.Checked = True Then
             Radio接仕変1.Enabled = True
+            Radio接仕変21.Enabled = True
             Radio接仕変2.Enabled = True
             Radio接仕変3.Enabled = True
             Radio接仕変4.Enabled = True
@@ -289,12 +290,14 @@ Partial Public Class AttributeEditForm
             Text接合部短期引張.Enabled = True
         Else
             Radio接仕変1.Enabled = False
+            Radio接仕変21.Enabled = False
             Radio接仕変2.Enabled = False
             Radio接仕変3.Enabled = False
             Radio接仕変4.Enabled = False
 
             ' With every radio unchecked, OnJointSpecChanged leaves W2SetugoNo unchanged.
             Radio接仕変1.Checked = False
+            Radio接仕変21.Checked = False
             Radio接仕変2.Checked = False
             Radio接仕変3.Checked = False
             Radio接仕変4.Checked = False
