@@ -1455,6 +1455,12 @@ ano7:
 
                 Else
                     DropWallXGroup.Enabled = True
+                    Radio垂壁厚X1.Enabled = True
+                    Radio垂壁厚X2.Enabled = True
+                    Radio垂壁厚X3.Enabled = True
+                    Radio垂壁厚X4.Enabled = True
+                    Radio垂壁厚X5.Enabled = True
+                    Radio垂壁厚X6.Enabled = True
                     If Val(SharedState.CadData(SharedState.WWorkLine, 17)) = 1 Then
                         Radio垂壁厚X1.Checked = True
                     End If
@@ -1518,6 +1524,13 @@ ano7:
                         DropWallYGroup.Enabled = True
                     End If
                 Else
+                    DropWallYGroup.Enabled = True
+                    Radio垂壁厚Y1.Enabled = True
+                    Radio垂壁厚Y2.Enabled = True
+                    Radio垂壁厚Y3.Enabled = True
+                    Radio垂壁厚Y4.Enabled = True
+                    Radio垂壁厚Y5.Enabled = True
+                    Radio垂壁厚Y6.Enabled = True
                     If Val(SharedState.CadData(SharedState.WWorkLine, 24)) = 1 Then
                         Radio垂壁厚Y1.Checked = True
                     End If
@@ -2194,6 +2207,7 @@ ano13:
 
             ' Drawing through CreateGraphics is not retained: the next repaint of main_bord erases
             ' it, and the redraw on each tick puts it back.
+            If _graphics IsNot Nothing Then _graphics.Dispose()
             _graphics = My.Forms.maincad.main_bord.CreateGraphics
             _canvasWidth = My.Forms.maincad.main_bord.Width
             _canvasHeight = My.Forms.maincad.main_bord.Height
@@ -2216,6 +2230,7 @@ ano13:
             ' The box is offset by half its size so the 100-unit circle is centred on the base
             ' point. No marker is drawn while KaitenChk is True.
             If SharedState.KaitenChk = False Then _graphics.DrawEllipse(penPW, ASCoord(1) - 50, ASCoord(2) - 50, 100, 100)
+            penPW.Dispose()
 
 
         End If
