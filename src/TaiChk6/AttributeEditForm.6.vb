@@ -15,9 +15,12 @@ Partial Public Class AttributeEditForm
             Exit Sub
         End If
         Dim pt(2) As Integer
+        Dim itemsSevenSame As Boolean = False
 
         '起点座標と配置ポイントの表示（丸）
         Dim myPen As New Pen(ColorTranslator.FromOle(RGB(245, 255, 255)))
+        Try
+        If _graphics IsNot Nothing Then _graphics.Dispose()
         _graphics = MyServices.Forms.maincad.main_bord.CreateGraphics()
         _canvasWidth = MyServices.Forms.maincad.main_bord.Width
         _canvasHeight = MyServices.Forms.maincad.main_bord.Height
@@ -40,6 +43,7 @@ Partial Public Class AttributeEditForm
             If SharedState.WWorkLine <> _itemNineteen Then
                 _itemNineteen = SharedState.WWorkLine
             ElseIf TextXCoordBase.Text <> Format((SharedState.WWCoordX1 + SharedState.WWCoordX2) / 2, Messages.idb()) Or TextYCoordBase.Text <> Format((SharedState.WWCoordY1 + SharedState.WWCoordY2) / 2, Messages.idb()) Then
+                myPen.Dispose()
                 myPen = New Pen(ColorTranslator.FromOle(RGB(255, 255, 255)))
                 myPen.Width = 50
                 ' A 100 by 100 box offset by 50 gives a circle of radius 50 around pt.
@@ -57,6 +61,8 @@ Partial Public Class AttributeEditForm
                 _itemsSeven(3) = SharedState.WWCoordY1
                 _itemsSeven(4) = SharedState.WWCoordY2
             Else
+                itemsSevenSame = True
+                myPen.Dispose()
                 myPen = New Pen(ColorTranslator.FromOle(RGB(255, 255, 255)))
                 myPen.Width = 50
                 _graphics.DrawEllipse(myPen, pt(1) - 5 * 10, pt(2) - 5 * 10, 10 * 10, 10 * 10)
@@ -172,6 +178,7 @@ Partial Public Class AttributeEditForm
         Text斜め軸増減.Text = Messages.idb()
 
 
+        myPen.Dispose()
         myPen = New Pen(ColorTranslator.FromOle(RGB(0, 0, 255)))
         ' This re-reads the box after the Select has refilled it, so the blue circle marks the new
         ' reference point.
@@ -198,7 +205,7 @@ Partial Public Class AttributeEditForm
                 Exit Sub
             End If
 
-            If _itemsSeven(1) = SharedState.WWCoordX1 And _itemsSeven(2) = SharedState.WWCoordX2 And _itemsSeven(3) = SharedState.WWCoordY1 And _itemsSeven(4) = SharedState.WWCoordY2 Then
+            If itemsSevenSame Then
                 Exit Sub
             End If
 
@@ -211,6 +218,9 @@ Partial Public Class AttributeEditForm
 
         End If
 
+        Finally
+            myPen.Dispose()
+        End Try
     End Sub
 End Class
 End Namespace
