@@ -57,6 +57,7 @@ Partial Public Class insatu
             _currentText = _versionPrefix & Messages.ikz & ele_num & SharedState.VERSIONSUB & Messages.iky
         End If
         pf = 8
+        sz.Dispose()
         If SharedState.InsatuFont = Messages.ә Then
             sz = New System.Drawing.Font(Messages.hqg, pf, System.Drawing.FontStyle.Regular)
         Else
@@ -66,6 +67,7 @@ Partial Public Class insatu
         py = SharedState.PTop - 10 '起点　Y座標
         g.DrawString(_currentText, sz, System.Drawing.Brushes.Black, px, py)
         ' Back to the user's print font at 8 pt for the office line.
+        sz.Dispose()
         sz = New System.Drawing.Font(SharedState.InsatuFont, pf, System.Drawing.FontStyle.Regular)
 
         If SharedState.SindanNaiyoChk = 0 Then
@@ -87,6 +89,7 @@ Partial Public Class insatu
         g.DrawString(_currentText, sz, System.Drawing.Brushes.Black, px, py)
 
         '---フロアー
+        sz.Dispose()
         If _layoutMode = 1.4 Then
             pf = 72
             sz = New System.Drawing.Font(Messages.ә, pf, System.Drawing.FontStyle.Bold)
@@ -142,6 +145,7 @@ Partial Public Class insatu
         End If
         '---
         pf = 10.5
+        sz.Dispose()
         sz = New System.Drawing.Font(SharedState.InsatuFont, pf, System.Drawing.FontStyle.Regular)
         If Checkページ印刷.Checked = True Then
             ' A jump applies only when the target exceeds the current count, so page numbers never
@@ -198,6 +202,10 @@ Partial Public Class insatu
                 g.DrawString(_currentText, sz, System.Drawing.Brushes.Black, px, py)
             End If
         End If
+        sz.Dispose()
+        sf.Dispose()
+        myBrush.Dispose()
+        myPen.Dispose()
 
     End Sub
 
