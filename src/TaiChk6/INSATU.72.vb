@@ -28,6 +28,7 @@ Partial Public Class insatu
             _startY = _currentY
             g.DrawLine(ppendashi, SharedState.PLeft, _currentY, SharedState.PLeft + 180, _currentY) '長方形表示
             fontsize = 12
+            sfont.Dispose()
             sfont = New System.Drawing.Font(SharedState.InsatuFont, fontsize, FontStyle.Regular)
             _currentText = Messages.iyg
 
@@ -51,6 +52,7 @@ Partial Public Class insatu
             g.FillRectangle(Brush, mypoint(1), mypoint(2), mypoint(3), mypoint(4))
             g.DrawLine(ppendashi, SharedState.PLeft, _currentY, SharedState.PLeft + 180, _currentY) '長方形表示
             fontsize = 16
+            sfont.Dispose()
             sfont = New System.Drawing.Font(SharedState.InsatuFont, fontsize, FontStyle.Regular)
             _currentText = Messages.ind
 
@@ -63,6 +65,10 @@ Partial Public Class insatu
             g.DrawLine(ppendashi, SharedState.PLeft, _startY, SharedState.PLeft, _currentY) '長方形表示
             g.DrawLine(ppendashi, SharedState.PLeft + 180, _startY, SharedState.PLeft + 180, _currentY) '長方形表示
         End If
+        sfont.Dispose()
+        ppendashi.Dispose()
+        Brush.Dispose()
+        sformat.Dispose()
     End Sub
     Private Sub DrawPageFooter2(ByVal g As System.Drawing.Graphics)
         Dim ppendashi As New System.Drawing.Pen(System.Drawing.ColorTranslator.FromOle(VB.RGB(0, 0, 0))) 'PenShapeの設定。実線を指定
@@ -93,6 +99,7 @@ Partial Public Class insatu
         ' and is not printed.
         If Val(_versionPrefix) = 0 Then _currentText = Messages.ikx + tname + SharedState.VERSIONSUB + Messages.iky Else _currentText = _versionPrefix & Messages.ikz & tname & SharedState.VERSIONSUB & Messages.iky
         fontsize = 8
+        sfont.Dispose()
         If SharedState.InsatuFont = Messages.ә Then
             sfont = New System.Drawing.Font(Messages.hqg, fontsize, FontStyle.Regular)
         Else
@@ -104,6 +111,7 @@ Partial Public Class insatu
         g.DrawString(_currentText, sfont, Brushes.Black, x, y)
 
         '説明書き
+        sfont.Dispose()
         sfont = New System.Drawing.Font(SharedState.InsatuFont, fontsize, FontStyle.Regular)
         ' A value outside 0 to 5 leaves _currentText holding the header line above, and that text
         ' is drawn again at PTop - 7.
@@ -127,6 +135,7 @@ Partial Public Class insatu
         '検査(報告書)
         If _layoutMode = 1.4 Then
             fontsize = 72
+            sfont.Dispose()
             sfont = New System.Drawing.Font(Messages.ә, fontsize, FontStyle.Bold)
             _currentText = Messages.ilh
             strSize = g.MeasureString(_currentText, sfont, 5000, sformat)
@@ -148,6 +157,7 @@ Partial Public Class insatu
 
         Else
             fontsize = 72
+            sfont.Dispose()
             sfont = New System.Drawing.Font(Messages.ә, fontsize, FontStyle.Bold)
             _currentText = Messages.ili
             strSize = g.MeasureString(_currentText, sfont, 5000, sformat)
@@ -169,6 +179,7 @@ Partial Public Class insatu
         End If
 
         fontsize = 10.5
+        sfont.Dispose()
         sfont = New System.Drawing.Font(SharedState.InsatuFont, fontsize, FontStyle.Regular)
 
         If Checkページ印刷.Checked = True Then
@@ -224,6 +235,10 @@ Partial Public Class insatu
                 g.DrawString(_currentText, sfont, Brushes.Black, x, y)
             End If
         End If
+        sfont.Dispose()
+        ppendashi.Dispose()
+        Brush.Dispose()
+        sformat.Dispose()
     End Sub
     Private Sub DrawSummaryBlock(ByVal g As System.Drawing.Graphics)
         Dim ppendashi As New System.Drawing.Pen(System.Drawing.ColorTranslator.FromOle(VB.RGB(0, 0, 0))) 'PenShapeの設定。実線を指定
@@ -247,6 +262,7 @@ Partial Public Class insatu
             _startY = _currentY
             g.DrawLine(ppendashi, SharedState.PLeft, _currentY, SharedState.PLeft + 181, _currentY) '長方形表示
             fontsize = 12
+            sfont.Dispose()
             sfont = New System.Drawing.Font(SharedState.InsatuFont, fontsize, FontStyle.Regular)
             _currentText = Messages.iyf
 
@@ -268,6 +284,7 @@ Partial Public Class insatu
             g.FillRectangle(Brush, mypoint(1), mypoint(2), mypoint(3), mypoint(4))
             g.DrawLine(ppendashi, SharedState.PLeft, _currentY, SharedState.PLeft + 181, _currentY) '長方形表示
             fontsize = 16
+            sfont.Dispose()
             sfont = New System.Drawing.Font(SharedState.InsatuFont, fontsize, FontStyle.Regular)
             _currentText = Messages.ine
 
@@ -281,7 +298,12 @@ Partial Public Class insatu
             g.DrawLine(ppendashi, SharedState.PLeft + 181, _startY, SharedState.PLeft + 181, _currentY) '長方形表示
         End If
         fontsize = 8
+        sfont.Dispose()
         sfont = New System.Drawing.Font(SharedState.InsatuFont, fontsize, FontStyle.Regular)
+        sfont.Dispose()
+        ppendashi.Dispose()
+        Brush.Dispose()
+        sformat.Dispose()
 
         ' Clears the flag so it stays set for only one call of this block.
         If _isPrinting = True Then
