@@ -24,12 +24,12 @@ Partial Public Class maincad
         tre = False
         For i = 1 To StructuralCalc.SharedState.LineCount
             If Val(StructuralCalc.SharedState.CadData(i, 8)) = StructuralCalc.SharedState.Kaisu And Val(StructuralCalc.SharedState.CadData(i, 0)) = 7 Then
-                StructuralCalc.SharedState.WCoordX1 = Val(StructuralCalc.SharedState.CadData(i, 1)) - 60
-                StructuralCalc.SharedState.WCoordY1 = Val(StructuralCalc.SharedState.CadData(i, 2)) - 60
-                StructuralCalc.SharedState.WCoordX2 = Val(StructuralCalc.SharedState.CadData(i, 3)) + 60
-                StructuralCalc.SharedState.WCoordY2 = Val(StructuralCalc.SharedState.CadData(i, 4)) + 60
+                StructuralCalc.SharedState.WCoordX1 = Math.Min(Val(StructuralCalc.SharedState.CadData(i, 1)), Val(StructuralCalc.SharedState.CadData(i, 3))) - 60
+                StructuralCalc.SharedState.WCoordY1 = Math.Min(Val(StructuralCalc.SharedState.CadData(i, 2)), Val(StructuralCalc.SharedState.CadData(i, 4))) - 60
+                StructuralCalc.SharedState.WCoordX2 = Math.Max(Val(StructuralCalc.SharedState.CadData(i, 1)), Val(StructuralCalc.SharedState.CadData(i, 3))) + 60
+                StructuralCalc.SharedState.WCoordY2 = Math.Max(Val(StructuralCalc.SharedState.CadData(i, 2)), Val(StructuralCalc.SharedState.CadData(i, 4))) + 60
                 ' Strict comparisons, so a click exactly on the widened edge misses. The window
-                ' widens the stored corners by 60 each way without reordering them.
+                ' spans the smaller to the larger stored coordinate, widened by 60 each way.
                 If StructuralCalc.SharedState.WCoordX1 < ClickX And ClickX < StructuralCalc.SharedState.WCoordX2 And StructuralCalc.SharedState.WCoordY1 < BaseOffset And BaseOffset < StructuralCalc.SharedState.WCoordY2 Then
                     ' ResetLineStates sets these back to 31 and 0.
                     StructuralCalc.SharedState.CadData(i, 7) = 5
@@ -49,8 +49,10 @@ Partial Public Class maincad
                     End If
                     ed.Width = Int(Math.Abs(Val(StructuralCalc.SharedState.CadData(i, 1)) - Val(StructuralCalc.SharedState.CadData(i, 3)))) + 120
                     ed.Height = Int(Math.Abs(Val(StructuralCalc.SharedState.CadData(i, 2)) - Val(StructuralCalc.SharedState.CadData(i, 4)))) + 120
+                    obj2brush.Dispose()
                     obj2brush = New SolidBrush(ColorTranslator.FromOle(RGB(255, 204, 255)))
                     _graphics.FillRectangle(obj2brush, ed)
+                    obj1col.Dispose()
                     obj1col = New Pen(ColorTranslator.FromOle(RGB(255, 0, 255)))
                     _graphics.DrawRectangle(obj1col, ed)
                     ' The end points are kept as stored, without the 60 margin.
@@ -65,6 +67,8 @@ Partial Public Class maincad
                 End If
             End If
         Next i
+        obj1col.Dispose()
+        obj2brush.Dispose()
         If tre = True Then
             属性編集ToolStripMenuItem.Enabled = True
             StructuralCalc.SharedState.SentakuZumiChk = True
