@@ -69,7 +69,7 @@ Partial Public Class maincad
                     ' A triangle must have exactly three lines of type 5 or 51.
                     If szthd <> 3 Then
                         For etsu4 = 1 To SharedState.LineCount
-                            If SharedState.CadData(etsu4, 0) = 5 And SharedState.CadData(etsu4, 9) = etsu2 Then
+                            If (SharedState.CadData(etsu4, 0) = 5 Or SharedState.CadData(etsu4, 0) = 51) And SharedState.CadData(etsu4, 9) = etsu2 Then
                                 For etsu3 As Integer = 0 To 79
                                     SharedState.CadData(etsu4, etsu3) = 0
                                 Next
