@@ -113,8 +113,9 @@ Public Class OffsetBord
             Text = Messages.njo()
             ' Each assignment raises TextChanged and so runs 火打描画, which reads both boxes as they
             ' stand at that moment.
+            Dim savedOsetY As Object = SharedState.OsetHiuti(1)
             DiagonalXBox.Text = Format(SharedState.OsetHiuti(0), Messages.idb())
-            DiagonalYBox.Text = Format(SharedState.OsetHiuti(1), Messages.idb())
+            DiagonalYBox.Text = Format(savedOsetY, Messages.idb())
 
             ' HiutiNO 0 to 3 means upper right, lower right, lower left and upper left. 火打描画 uses
             ' the same numbering. Popup style marks the chosen button, since these radios are
