@@ -50,9 +50,13 @@ Partial Public Class SankozuSansyo
 
     Private Sub OnCompletionEraChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Text調査竣工年.TextChanged
         StructuralCalc.SharedState.HozonCHK = True
+        If Text調査竣工年.Text = "" Then
+            Label調査竣工西暦年.Text = ""
+            Exit Sub
+        End If
         If Radio調査竣工明治.Checked = True Then
             ' The limits are Meiji 45, Taisho 15, Showa 64 and Heisei 31. Clearing the box raises
-            ' TextChanged again; Val("") is 0, so that second pass takes the conversion branch.
+            ' TextChanged again, and that second pass clears the label.
             If Val(Text調査竣工年.Text) > 45 Then
                 MessageBox.Show(StructuralCalc.Messages.明治警告表示文１, StructuralCalc.Messages.明治警告表示文２, MessageBoxButtons.OK, MessageBoxIcon.Information)
                 Text調査竣工年.Text = ""
@@ -100,6 +104,10 @@ Partial Public Class SankozuSansyo
     ''' </summary>
     Private Sub OnCompletionYearLegacyChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Radio調査竣工平成.CheckedChanged, Radio調査竣工昭和.CheckedChanged, Radio調査竣工大正.CheckedChanged, Radio調査竣工明治.CheckedChanged
         StructuralCalc.SharedState.HozonCHK = True
+        If Text調査竣工年.Text = "" Then
+            Label調査竣工西暦年.Text = ""
+            Exit Sub
+        End If
         If Radio調査竣工明治.Checked = True Then
             If Val(Text調査竣工年.Text) > 45 Then
                 MessageBox.Show(StructuralCalc.Messages.明治警告表示文１, StructuralCalc.Messages.明治警告表示文２, MessageBoxButtons.OK, MessageBoxIcon.Information)
