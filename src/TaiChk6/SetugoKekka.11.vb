@@ -59,7 +59,9 @@ Partial Public Class SetugoKekka
         ' The bitmap is exactly the box size; anything drawn beyond it is clipped, including grid
         ' columns and table rows that do not fit.
         ImgTable = New Bitmap(Me.PictureBox1.Width, Me.PictureBox1.Height)
+        Dim oldImage As Image = PictureBox1.Image
         PictureBox1.Image = ImgTable
+        If oldImage IsNot Nothing Then oldImage.Dispose()
         MyGraphic = Graphics.FromImage(PictureBox1.Image)
         MyGraphic.TextRenderingHint = System.Drawing.Text.TextRenderingHint.AntiAliasGridFit
 
@@ -199,6 +201,7 @@ Partial Public Class SetugoKekka
                     End If
 
                     If Ken = My.Resources.Setugo279 Then
+                        myPen.Dispose()
                         myPen = New Pen(ColorTranslator.FromOle(RGB(0, 0, 255)))
                         ' The outline is inset 4 px on the left, 3 px on the right and 2 px top
                         ' and bottom. Example cd=1, kd=1: x 54..87, y tate_sijyou+22..+52.
@@ -218,6 +221,7 @@ Partial Public Class SetugoKekka
                         Ken = CStr(SumiHashira2(cd, kd))
                     End If
                     If Ken = My.Resources.Setugo279 Then
+                        myPen.Dispose()
                         myPen = New Pen(ColorTranslator.FromOle(RGB(0, 0, 255)))
                         MyGraphic.DrawLine(myPen, 54 + (cd - 1) * 40, tate_sijyou + 22 + (kd - 1) * 34, 47 + (cd) * 40, tate_sijyou + 22 + (kd - 1) * 34) ''横
                         MyGraphic.DrawLine(myPen, 54 + (cd - 1) * 40, tate_sijyou + 18 + (kd) * 34, 47 + (cd) * 40, tate_sijyou + 18 + (kd) * 34)
@@ -236,8 +240,8 @@ Partial Public Class SetugoKekka
                     ' back, so the value row later shows the truncated figure: 3.789 becomes 3.78
                     ' and -1.235 becomes -1.23. Only indices 2..51 are touched; row and column 1
                     ' hold axis labels.
-                    SetugoKekka1(cd + 1, kd + 1) = Fix(Val(SetugoKekka1(cd + 1, kd + 1)) * 100) / 100
-                    SetugoKekka2(cd + 1, kd + 1) = Fix(Val(SetugoKekka2(cd + 1, kd + 1)) * 100) / 100
+                    SetugoKekka1(cd + 1, kd + 1) = Fix(CDec(Val(SetugoKekka1(cd + 1, kd + 1))) * 100) / 100
+                    SetugoKekka2(cd + 1, kd + 1) = Fix(CDec(Val(SetugoKekka2(cd + 1, kd + 1))) * 100) / 100
                 Next kd
             Next cd
 
@@ -269,6 +273,7 @@ Partial Public Class SetugoKekka
                     End If
                     ' Red marks a cell with no result code, black one with a code; floor 1 always
                     ' uses black.
+                    myPen.Dispose()
                     If Table3Result1(cd + 1, kd + 1) = "" Then
                         myPen = New Pen(ColorTranslator.FromOle(RGB(255, 0, 0)))
                     Else
@@ -286,7 +291,7 @@ Partial Public Class SetugoKekka
             For cd = 1 To 50
                 For kd = 1 To 50
                     ' Floor 1 truncates only the second result set.
-                    SetugoKekka2(cd + 1, kd + 1) = Fix(Val(SetugoKekka2(cd + 1, kd + 1)) * 100) / 100
+                    SetugoKekka2(cd + 1, kd + 1) = Fix(CDec(Val(SetugoKekka2(cd + 1, kd + 1))) * 100) / 100
                 Next kd
             Next cd
 
@@ -308,6 +313,7 @@ Partial Public Class SetugoKekka
                     Else
                         GoTo 診断表示K
                     End If
+                    myPen.Dispose()
                     myPen = New Pen(ColorTranslator.FromOle(RGB(0, 0, 0)))
 
                     MyGraphic.DrawLine(myPen, 50 + (cd - 1) * 40, tate_sijyou + 20 + (kd - 1) * 34, 50 + (cd) * 40, tate_sijyou + 20 + (kd) * 34)
@@ -319,6 +325,7 @@ Partial Public Class SetugoKekka
         End If
         '-------------------------------------------------------------------------------------------------------------
 
+        himozuke_font.Dispose()
         himozuke_font = New Font(My.Resources.SousaIcoFont, 9, FontStyle.Regular)
         ' The table top is kept so the vertical borders can be drawn after the last row.
         tate_sijyou_J = tate_sijyou
@@ -335,6 +342,7 @@ Partial Public Class SetugoKekka
                     ' Mid(...,2) drops the first character, so a label whose remaining text reads
                     ' 3 yields 3. A result of 0 or a non-numeric label gives a blank heading.
                     If Val(Mid(SetugoKekka1(cd + 1, 1), 2)) > 0 Then
+                        J1 = ""
                         For jd = 1 To SinCount '３列目の数値を文字に変換する
                             ' The match needs column 0 equal to 1 (2 for row labels) and column 9
                             ' equal to the number. Text comes from column 18, and when several
@@ -391,6 +399,7 @@ Partial Public Class SetugoKekka
             tate_sijyou = tate_sijyou + 10
             If My.Forms.maincad.任意軸名ToolStripMenuItem.Checked = True Then
                 If Val(Mid(SetugoKekka1(1, kd + 1), 2)) > 0 Then
+                    J1 = ""
                     For jd = 1 To SinCount '４列目の数値を文字に変換する
                         If SinData(jd, 0) = 2 And SinData(jd, 9) = Val(Mid(SetugoKekka1(1, kd + 1), 2)) Then
                             J1 = SinData(jd, 18)
@@ -475,12 +484,14 @@ Partial Public Class SetugoKekka
                     ' font is replaced for every cell and reset to regular after the row, so the
                     ' value line is always regular.
                     If Strings.Left(J1, 1) = My.Resources.W101_選択 Then
+                        himozuke_font.Dispose()
                         himozuke_font = New Font(My.Resources.SousaIcoFont, 9, FontStyle.Bold)
                         mySize = MyGraphic.MeasureString(J1, himozuke_font, 1000, sf)
                         ht = 10 + ((cd + 1) * 40) - Int((mySize.Width + 40) / 2)
                         vt = tate_sijyou - Int(mySize.Height / 2)
                         MyGraphic.DrawString(J1, himozuke_font, Brushes.Blue, ht, vt)
                     Else
+                        himozuke_font.Dispose()
                         himozuke_font = New Font(My.Resources.SousaIcoFont, 9, FontStyle.Regular)
                         mySize = MyGraphic.MeasureString(J1, himozuke_font, 1000, sf)
                         ht = 10 + ((cd + 1) * 40) - Int((mySize.Width + 40) / 2)
@@ -489,6 +500,7 @@ Partial Public Class SetugoKekka
                     End If
                 Next
             End If
+            himozuke_font.Dispose()
             himozuke_font = New Font(My.Resources.SousaIcoFont, 9, FontStyle.Regular)
 
             tate_sijyou = tate_sijyou + 14
@@ -624,6 +636,10 @@ Partial Public Class SetugoKekka
         For cd = 1 To 10
             MyGraphic.DrawLine(Pens.Black, 10 + (cd) * 40, tate_sijyou_J, 10 + (cd) * 40, tate_sijyou)
         Next
+
+        myPen.Dispose()
+        himozuke_font.Dispose()
+        MyGraphic.Dispose()
 
     End Sub
 

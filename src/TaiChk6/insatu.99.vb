@@ -335,8 +335,8 @@ kkjp:
                     ' itself, e.g. 3.456 becomes 3.45. The table is indexed from 2 to 51 because
                     ' row and column 1 hold axis labels. Running it again on the second pass
                     ' leaves the values unchanged.
-                    SharedState.SetugoKekka1(W2 + 1, T6 + 1) = Fix(Val(SharedState.SetugoKekka1(W2 + 1, T6 + 1)) * 100) / 100
-                    SharedState.SetugoKekka2(W2 + 1, T6 + 1) = Fix(Val(SharedState.SetugoKekka2(W2 + 1, T6 + 1)) * 100) / 100
+                    SharedState.SetugoKekka1(W2 + 1, T6 + 1) = Fix(CDec(Val(SharedState.SetugoKekka1(W2 + 1, T6 + 1))) * 100) / 100
+                    SharedState.SetugoKekka2(W2 + 1, T6 + 1) = Fix(CDec(Val(SharedState.SetugoKekka2(W2 + 1, T6 + 1))) * 100) / 100
                 Next
             Next
             For W2 = 1 + _orientation To _paperSize
@@ -384,7 +384,7 @@ gec:
             For W2 = 1 To 51 - 1
                 For T6 = 1 To 51 - 1
 
-                    SharedState.SetugoKekka2(W2 + 1, T6 + 1) = Fix(Val(SharedState.SetugoKekka2(W2 + 1, T6 + 1)) * 100) / 100
+                    SharedState.SetugoKekka2(W2 + 1, T6 + 1) = Fix(CDec(Val(SharedState.SetugoKekka2(W2 + 1, T6 + 1))) * 100) / 100
                 Next
             Next
             For W2 = 1 + _orientation To _paperSize
