@@ -138,7 +138,9 @@ Partial Public Class SetugoKekka
 		
 		' The bitmap keeps this full height after the box is shrunk.
 		bm = New Bitmap(PictureBox1.Width, PictureBox1.Height)
+		Dim oldImage As Image = PictureBox1.Image
 		PictureBox1.Image = bm
+		If oldImage IsNot Nothing Then oldImage.Dispose()
 		gr = Graphics.FromImage(PictureBox1.Image)
 		gr.TextRenderingHint = Drawing.Text.TextRenderingHint.AntiAliasGridFit
 		
@@ -149,6 +151,7 @@ Partial Public Class SetugoKekka
 		
 		strMoji = Messages.KoujiText6
 		' The title uses 12 pt bold. Everything below goes back to 9 pt.
+		MojiFont.Dispose()
 		MojiFont = New Font(Messages.TatePrintFont, 12, FontStyle.Bold)
 		' The 1000 limit only affects measuring. DrawString from a point does not wrap the text.
 		sizeMoji = gr.MeasureString(strMoji, MojiFont, 1000, sf)
@@ -170,6 +173,7 @@ Partial Public Class SetugoKekka
 		top = top + 14
 		
 		strMoji = Messages.SetugoKoumoku
+		MojiFont.Dispose()
 		MojiFont = New Font(Messages.TatePrintFont, 9, FontStyle.Regular)
 		sizeMoji = gr.MeasureString(strMoji, MojiFont, 1000, sf)
 		p1 = 277 - Int(sizeMoji.Width / 2)
@@ -589,6 +593,9 @@ Partial Public Class SetugoKekka
 		
 		' Leaves a 20 margin under the last line, so the visible area fits the content.
 		PictureBox1.Height = top + 20
+		gr.Dispose()
+		MojiFont.Dispose()
+		sf.Dispose()
 		
 	End Sub
 End Class
