@@ -74,7 +74,9 @@ Partial Public Class SetugoKekka
         Dim myBMP As Bitmap
         myBMP = New Bitmap(PictureBox1.Width, PictureBox1.Height)
         'ピクチャーボックスに画像をセット
+        Dim oldImage As Image = PictureBox1.Image
         PictureBox1.Image = myBMP
+        If oldImage IsNot Nothing Then oldImage.Dispose()
 
         'PictureBox1をGraphicsオブジェクトへ
         Dim myGraphics As Graphics
@@ -92,6 +94,7 @@ Partial Public Class SetugoKekka
         ' are skipped, and the bitmap is 100 px tall.
         If ListBox4.Items.Count = 0 Then
 
+            myFont2.Dispose()
             myFont2 = New Font(Messages.FontGyo, 14, FontStyle.Bold)
 
             _currentCode = Messages.Setugou
@@ -103,12 +106,17 @@ Partial Public Class SetugoKekka
             'グラフ描画（データ）
             myGraphics.DrawString(_currentCode, myFont2, Brushes.Red, Xx, Yy)
 
+            myFont2.Dispose()
+            myPen.Dispose()
+            myBrush.Dispose()
+            myGraphics.Dispose()
             Exit Sub
         End If
 
         ' The "page n of m" caption appears only when the list runs past one page.
         If ListBox4.Items.Count > 15 Then
 
+            myFont2.Dispose()
             myFont2 = New Font(Messages.FontGyo, 12, FontStyle.Bold)
             ' Rounds the page count up by adding 0.99 before truncating. For example, 16 items
             ' give Fix(1.07 + 0.99) = 2, 30 give Fix(2.99) = 2 and 31 give Fix(3.06) = 3.
@@ -122,6 +130,7 @@ Partial Public Class SetugoKekka
 
         End If
 
+        myFont2.Dispose()
         myFont2 = New Font(Messages.FontGyo, 9, FontStyle.Regular)
 
 
@@ -806,6 +815,7 @@ Partial Public Class SetugoKekka
             ' their size.
             If Val(myKahei(34)) > Val(myKahei(21)) Then
                 'フォント（行）
+                myFont2.Dispose()
                 myFont2 = New Font(Messages.FontGyo, 8, FontStyle.Regular)
 
 
@@ -818,6 +828,7 @@ Partial Public Class SetugoKekka
                 myGraphics.DrawString(_currentCode, myFont2, Brushes.Black, Xx, Yy)
 
                 'フォント（行）
+                myFont2.Dispose()
                 myFont2 = New Font(Messages.FontGyo, 9, FontStyle.Regular)
 
             Else
@@ -885,6 +896,11 @@ Partial Public Class SetugoKekka
 
         myGraphics.DrawLine(myPen, 10 + 108, Z, 10 + 108, Y)
         myGraphics.DrawLine(myPen, 10 + 144, Z, 10 + 144, Y)
+
+        myFont2.Dispose()
+        myPen.Dispose()
+        myBrush.Dispose()
+        myGraphics.Dispose()
 
     End Sub
 
