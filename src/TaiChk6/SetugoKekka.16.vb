@@ -46,7 +46,9 @@ Partial Public Class SetugoKekka
             PictureBox1.Height = (25 + (ListBox4.Items.Count - (_pageIndex - 1) * 20) * 24 + 30) * 3.8
         End If
         bmp = New Bitmap(PictureBox1.Width, PictureBox1.Height)
+        Dim oldImage As Image = PictureBox1.Image
         PictureBox1.Image = bmp
+        If oldImage IsNot Nothing Then oldImage.Dispose()
         g = Graphics.FromImage(PictureBox1.Image)
 
         ' From here on, every coordinate is in millimetres. The table runs from PenY (10) to PenY
@@ -55,16 +57,22 @@ Partial Public Class SetugoKekka
 
         ' For an empty list, only the notice is drawn, centred on the table's middle at PenY + 90.
         If ListBox4.Items.Count = 0 Then
+            Font1.Dispose()
             Font1 = New Font(Messages.ә, 14, FontStyle.Bold)
             _currentCode = Messages.lvf
             Dim MojiSize2 As SizeF = g.MeasureString(_currentCode, Font1, 5000, SF)
             x = CSng(PenY + 90.0 - MojiSize2.Width / 2)
             y = 10 - MojiSize2.Height / 2
             g.DrawString(_currentCode, Font1, Brushes.Red, x, y)
+            g.Dispose()
+            Font1.Dispose()
+            Pen1.Dispose()
+            Brush1.Dispose()
             Exit Sub
         End If
         ' The page label appears only when there is more than one page.
         If ListBox4.Items.Count > 20 Then
+            Font1.Dispose()
             Font1 = New Font(Messages.ә, 12, FontStyle.Bold)
             ' Fix(n / 20 + 0.99) rounds the page count up, so 41 items give 3 and 40 give 2. Any
             ' nonzero remainder of n / 20 is at least 0.05, so adding 0.99 always reaches the next
@@ -75,6 +83,7 @@ Partial Public Class SetugoKekka
             y = 5
             g.DrawString(_currentCode, Font1, Brushes.Red, x, y)
         End If
+        Font1.Dispose()
         Font1 = New Font(Messages.ә, 9, FontStyle.Regular)
         _currentCode = Messages.lvg
         Dim MojiSize1 As SizeF = g.MeasureString(_currentCode, Font1, 5000, SF)
@@ -506,6 +515,10 @@ Partial Public Class SetugoKekka
         g.DrawLine(Pen1, PenY + 126, Ypoint, PenY + 126, i)
         g.DrawLine(Pen1, PenY + 144, Ypoint, PenY + 144, i)
         g.DrawLine(Pen1, PenY + 162, Ypoint, PenY + 162, i)
+        g.Dispose()
+        Font1.Dispose()
+        Pen1.Dispose()
+        Brush1.Dispose()
     End Sub
 End Class
 End Namespace
