@@ -97,8 +97,8 @@ OOK:
                 gcnt2 = 50
             End If
             ' The result column is the one whose row-1 header, read from its second character on,
-            ' equals YTori. If none matches, RetuCount keeps its previous value, which is 0 on the
-            ' first level.
+            ' equals YTori. If none matches, RetuCount stays 0 and the level writes nothing.
+            RetuCount = 0
             For gcnt1 = 0 To gcnt2 'カレントスケジュールシートの列数分繰り返し
                 '基準位置が節番号を算出する
                 If SharedState.YTori = Val(Mid(CStr(SharedState.SetugoKekka1(1, gcnt1 + 2)), 2)) Then
@@ -113,6 +113,7 @@ OOK:
             Else
                 gcnt2 = 49
             End If
+            If RetuCount = 0 Then gcnt2 = -1
             For i = 0 To gcnt2 'カレントスケジュールシートの列数分繰り返し
                 For j = 0 To gcnt2 '健全性リストデータの行数分繰り返し
                     tmp$ = ""

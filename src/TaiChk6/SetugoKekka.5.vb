@@ -43,7 +43,7 @@ Partial Public Class SetugoKekka
             RunJoinCalculation() '最小の杭幅員にて重複部判定
 
             Dim Maxi As Object
-            Dim XLi As Integer
+            Dim XLi As Integer = 0
             ' Only the first 51 list indexes (0 to 50) are scanned.
             If ListBox1.Items.Count < 51 Then
                 Maxi = ListBox1.Items.Count - 1
@@ -66,6 +66,7 @@ Partial Public Class SetugoKekka
             Else
                 Maxj = 50
             End If
+            If XLi = 0 Then Maxj = -1
 
             Dim setugolist1 As String
             Dim setugolist2 As String

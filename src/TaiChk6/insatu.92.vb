@@ -86,6 +86,7 @@ Syori:
         End If
 
 
+        retu = 0
         For I = 0 To saisyu - 1
             ' Row 1 holds the column headers. Mid skips each header's first character before its
             ' number is compared with YTori.
@@ -100,6 +101,7 @@ Syori:
         Else
             saisyu = listBox1.Items.Count
         End If
+        If retu = 0 Then saisyu = 0
         For I = 0 To saisyu - 1
             For J = 0 To saisyu - 1
                 YLAt = ""

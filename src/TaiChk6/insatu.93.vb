@@ -53,6 +53,7 @@ Partial Public Class insatu
 
             ' Finds the result row for this line. It reads column 1 from the second character on,
             ' so "A12" gives 12.
+            Row1 = 0
             For ItemSUB1 = 0 To KijunRetu - 1
                 If XTori = Val(Mid(SetugoKekka1(ItemSUB1 + 2, 1), 2)) Then
                     Row1 = ItemSUB1 + 2
@@ -65,6 +66,7 @@ Partial Public Class insatu
             Else
                 KijunRetu = ListBox2.Items.Count
             End If
+            If Row1 = 0 Then KijunRetu = 0
 
             For ItemSUB1 = 0 To KijunRetu - 1
                 For ItemSUB2 = 0 To KijunRetu - 1
