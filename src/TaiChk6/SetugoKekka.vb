@@ -10,8 +10,9 @@ Partial Public Class SetugoKekka
     Private Sub OnSetugoKekkaLoad(ByVal sender As Object, ByVal e As EventArgs) Handles MyBase.Load
 
         ' With this in effect, a failing statement is passed over and the next one runs, so the
-        ' load always reaches the end, including the flag that marks the calculation as done.
+        ' load always reaches the end; the calculation is marked done only if no step failed.
         On Error Resume Next
+        Dim calcFailed As Boolean = False
 
         maincad.Timer2.Enabled = False
 
@@ -55,6 +56,7 @@ Partial Public Class SetugoKekka
             ' further down, so reopening this window keeps the stored results and just redraws
             ' them. _calcSkipped records which path was taken.
             If SetugoKekkaKeisanCHK = False Then
+                Err.Clear()
 
                 ' This clears indexes 0 to 52 in both dimensions of all nine tables before they
                 ' are refilled.
@@ -100,6 +102,8 @@ Partial Public Class SetugoKekka
 
 
                 maincad.ProgressBar進捗.Value = 100
+
+                If Err.Number <> 0 Then calcFailed = True
 
                 _calcSkipped = False
 
@@ -168,7 +172,7 @@ Partial Public Class SetugoKekka
             maincad.Panel進捗.Visible = False
 
 
-            SetugoKekkaKeisanCHK = True
+            SetugoKekkaKeisanCHK = Not calcFailed
 
 
             System.Windows.Forms.Cursor.Current = Cursors.Default
