@@ -39,6 +39,7 @@ Partial Public Class insatu
             g.DrawLine(ボールペン0, SharedState.PLeft * 1.0#, _currentY, (SharedState.PLeft + 180) * 1.0#, _currentY)
 
             文字サイズ = 12
+            表題.Dispose()
             表題 = New Font(SharedState.InsatuFont, 文字サイズ, FontStyle.Regular)
             _currentText = Messages.ReportTitleCompact
             文字サイズS = g.MeasureString(_currentText, 表題, 5000, Ａ_Ｂ以下区画)
@@ -47,6 +48,7 @@ Partial Public Class insatu
             g.DrawString(_currentText, 表題, Brushes.Black, 文字位置X, 文字位置Y)
 
             文字サイズ = 9
+            表題.Dispose()
             表題 = New Font(SharedState.InsatuFont, 文字サイズ, FontStyle.Regular)
             _currentText = Messages.HeaderCaption1
             文字サイズS = g.MeasureString(_currentText, 表題, 5000, Ａ_Ｂ以下区画)
@@ -95,6 +97,7 @@ Partial Public Class insatu
             g.DrawLine(ボールペン0, SharedState.PLeft * 1.0#, _currentY, (SharedState.PLeft + 180) * 1.0#, _currentY)
 
             文字サイズ = 16
+            表題.Dispose()
             表題 = New Font(SharedState.InsatuFont, 文字サイズ, FontStyle.Regular)
             _currentText = Messages.ReportTitle
             文字サイズS = g.MeasureString(_currentText, 表題, 5000, Ａ_Ｂ以下区画)
@@ -143,9 +146,9 @@ Partial Public Class insatu
                     End If
                 End If
             End If
-        ElseIf maincad.Check非木造割増1.Checked = True Then
+        ElseIf maincad.Check非木造割増2.Checked = False Then
             精密点 = Val(maincad.Label精評2階X点.Text)
-            ' With Check非木造割増1 checked, the first floor is left out and the minimum starts from
+            ' With only Check非木造割増1 checked, the first floor is left out and the minimum starts from
             ' the second-floor X score.
             If 精密点 > Val(maincad.Label精評2階Y点.Text) Then
                 精密点 = Val(maincad.Label精評2階Y点.Text)
@@ -167,6 +170,7 @@ Partial Public Class insatu
             End If
         End If
 
+        表題.Dispose()
         表題 = New Font(Messages.BoldFontName, 14, FontStyle.Bold)
         ' Only the overall score goes through Messages.ScoreFormat. The per-floor scores below are
         ' printed as the label text stands.
@@ -215,6 +219,7 @@ Partial Public Class insatu
 
         _currentY = _currentY + 5
         文字サイズ = 10.5
+        表題.Dispose()
         表題 = New Font(SharedState.InsatuFont, 文字サイズ, FontStyle.Regular)
         _currentText = Messages.ResultHeading
         文字サイズS = g.MeasureString(_currentText, 表題, 5000, Ａ_Ｂ以下区画)
@@ -238,6 +243,7 @@ Partial Public Class insatu
         End If
         '1段目
         文字サイズ = 9
+        表題.Dispose()
         表題 = New Font(SharedState.InsatuFont, 文字サイズ, FontStyle.Regular)
 
         ボールペン0.Width = 0.3!
@@ -882,6 +888,7 @@ Partial Public Class insatu
 
         _currentY = _currentY + 5
         文字サイズ = 10.5
+        表題.Dispose()
         表題 = New Font(SharedState.InsatuFont, 文字サイズ, FontStyle.Regular)
         _currentText = Messages.PartsHeading
         文字サイズS = g.MeasureString(_currentText, 表題, 5000, Ａ_Ｂ以下区画)
@@ -890,6 +897,7 @@ Partial Public Class insatu
         g.DrawString(_currentText, 表題, Brushes.Black, 文字位置X, 文字位置Y)
 
         文字サイズ = 9
+        表題.Dispose()
         表題 = New Font(SharedState.InsatuFont, 文字サイズ, FontStyle.Regular)
 
         ボールペン0.Width = 0.3!
@@ -1154,17 +1162,24 @@ Partial Public Class insatu
         ボールペン0.Width = 0.1!
         g.DrawLine(ボールペン0, (SharedState.PLeft + 15) * 1.0#, _startY, (SharedState.PLeft + 15) * 1.0#, _currentY)
         g.DrawLine(ボールペン0, (SharedState.PLeft + 65) * 1.0#, _startY, (SharedState.PLeft + 65) * 1.0#, _currentY)
+        表題.Dispose()
+        ボールペン0.Dispose()
+        ブラシ0.Dispose()
         Exit Sub
 ' Reached through On Error GoTo from any failing statement above. Whatever was already drawn stays
 ' on the page, and the large silver text is drawn over it.
 L1:
         文字サイズ = 72
+        表題.Dispose()
         表題 = New Font(Messages.BoldFontName, 文字サイズ, FontStyle.Bold)
         _currentText = Messages.ErrorWatermark
         文字サイズS = g.MeasureString(_currentText, 表題, 5000, Ａ_Ｂ以下区画)
         文字位置X = 105 - 文字サイズS.Width / 2
         文字位置Y = ((SharedState.PTop + 140) * 1.0#) - 文字サイズS.Height / 2
         g.DrawString(_currentText, 表題, Brushes.Silver, 文字位置X, 文字位置Y)
+        表題.Dispose()
+        ボールペン0.Dispose()
+        ブラシ0.Dispose()
     End Sub
 End Class
 End Namespace
