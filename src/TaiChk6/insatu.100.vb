@@ -61,6 +61,7 @@ Partial Public Class insatu
 		End If
 		
 		fontSize = 8
+		textFont.Dispose()
 		If SharedState.InsatuFont = Messages.ә() Then
 			textFont = New Font(Messages.hqg(), fontSize, FontStyle.Regular)
 		Else
@@ -71,6 +72,7 @@ Partial Public Class insatu
 		y = SharedState.PTop - 10
 		g.DrawString(_currentText, textFont, Brushes.Black, x, y)
 		
+		textFont.Dispose()
 		textFont = New Font(SharedState.InsatuFont, fontSize, FontStyle.Regular)
 		
 		If SharedState.SindanNaiyoChk = 0 Then
@@ -93,6 +95,7 @@ Partial Public Class insatu
 		
 		' The watermark text is measured once and drawn five times, 50 mm apart, from PTop+40 to
 		' PTop+240. Each copy is centred on x=205 in this layout and on x=105 otherwise.
+		textFont.Dispose()
 		If _layoutMode = 1.4 Then
 			
 			fontSize = 72
@@ -152,6 +155,7 @@ Partial Public Class insatu
 		
 		
 		fontSize = 10.5
+		textFont.Dispose()
 		textFont = New Font(SharedState.InsatuFont, fontSize, FontStyle.Regular)
 		
 		If Checkページ印刷.Checked = True Then
@@ -203,6 +207,10 @@ Partial Public Class insatu
 				g.DrawString(_currentText, textFont, Brushes.Black, x, y)
 			End If
 		End If
+		textFont.Dispose()
+		format.Dispose()
+		textBrush.Dispose()
+		linePen.Dispose()
 	End Sub
 End Class
 End Namespace
