@@ -30,6 +30,7 @@ Partial Public Class insatu
 
         ' The face depends on which font is selected for printing, and the size comes from the
         ' scale above.
+        fo.Dispose()
         If SharedState.InsatuFont = Messages.ә() Then
             fo = New Font(Messages.hqg(), f, FontStyle.Regular)
         Else
@@ -211,6 +212,8 @@ Partial Public Class insatu
                         Else
                             Continue For
                         End If
+                        p.Dispose()
+                        sb.Dispose()
                         p = New Pen(Brushes.Black)
                         sb = New SolidBrush(ColorTranslator.FromOle(RGB(208, 208, 208)))
 
@@ -239,6 +242,8 @@ Partial Public Class insatu
                         Else
                             Continue For
                         End If
+                        p.Dispose()
+                        sb.Dispose()
                         p = New Pen(Brushes.Black)
                         sb = New SolidBrush(ColorTranslator.FromOle(RGB(208, 208, 208)))
 
@@ -254,6 +259,11 @@ Partial Public Class insatu
                 End If
             Next
         Next
+
+        fo.Dispose()
+        sf.Dispose()
+        p.Dispose()
+        sb.Dispose()
 
     End Sub
 
