@@ -119,6 +119,7 @@ Partial Public Class insatu
             oGraphics.DrawLine(PenKei, CSng(SharedState.PLeft), _currentY, CSng(SharedState.PLeft + 180), _currentY)
 
             kSize = 12
+            myFont.Dispose()
             myFont = New Font(SharedState.InsatuFont, kSize, FontStyle.Regular)
 
             If _sectionIndex = 1 Then _currentText = Messages.iru()
@@ -151,6 +152,7 @@ Partial Public Class insatu
 
 
             kSize = 16
+            myFont.Dispose()
             myFont = New Font(SharedState.InsatuFont, kSize, FontStyle.Regular)
 
             If _sectionIndex = 1 Then _currentText = Messages.irw()
@@ -173,6 +175,7 @@ Partial Public Class insatu
         End If
 
         kSize = 9
+        myFont.Dispose()
         myFont = New Font(SharedState.InsatuFont, kSize, FontStyle.Regular)
 
         _currentY += 3
@@ -186,6 +189,7 @@ Partial Public Class insatu
         oGraphics.DrawString(_currentText, myFont, Brushes.Black, str念書き, hei念書き)
 
         kSize = 9
+        myFont.Dispose()
         myFont = New Font(SharedState.InsatuFont, kSize, FontStyle.Regular)
 
         ' When Check金物数量 is ticked, the tally table is not drawn.
@@ -276,6 +280,11 @@ Partial Public Class insatu
             oGraphics.DrawLine(PenKei, x1(1), x1(2), x1(3), x1(4))
 
         End If
+
+        myFont.Dispose()
+        F.Dispose()
+        Brh.Dispose()
+        PenKei.Dispose()
 
     End Sub
 
