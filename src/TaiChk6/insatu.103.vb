@@ -48,6 +48,7 @@ Partial Public Class insatu
             Next kx
             For kx = 1 To StructuralCalc.SharedState.LineCount
                 If StructuralCalc.SharedState.CadData(kx, 8) = _sectionIndex And StructuralCalc.SharedState.CadData(kx, 0) = 12 Then
+                    p.Dispose()
                     If Checkカラー印刷.Checked Then
                         ' A new pen replaces the black one, so this pass must stay after the type
                         ' 4 and 6 pass.
@@ -87,6 +88,8 @@ Partial Public Class insatu
                 kp = 0
                 For kx = 1 To StructuralCalc.SharedState.LineCount
                     If StructuralCalc.SharedState.CadData(kx, 8) = _sectionIndex And StructuralCalc.SharedState.CadData(kx, 0) = 13 And StructuralCalc.SharedState.CadData(kx, 9) = ky Then
+                        p.Dispose()
+                        b.Dispose()
                         If Checkカラー印刷.Checked Then
                             p = New System.Drawing.Pen(ColorTranslator.FromOle(RGB(0, 0, 255)))
                             b = New System.Drawing.SolidBrush(ColorTranslator.FromOle(RGB(0, 0, 255)))
@@ -237,6 +240,7 @@ Partial Public Class insatu
                     ksize = 2500
                     ' A size of 2500 is in drawing units, matching coordinates in the thousands,
                     ' not print points.
+                    fnt.Dispose()
                     fnt = New System.Drawing.Font(StructuralCalc.SharedState.InsatuFont, ksize, System.Drawing.FontStyle.Bold)
                     ' The label centres on the zone's bounding box. For example, X1 = 1000 and X2
                     ' = 4001 give Int(2500.5) = 2500. Int floors, so negative halves round down.
@@ -250,13 +254,16 @@ Partial Public Class insatu
                     ' 1600.
                     dTax = fX(1) - (Math.Round(size.Width / 2, 0))
                     dTay = -fX(2) - (Math.Round(size.Height / 2, 0))
-                    g.DrawString(_currentText, fnt, b, dTax, dTay)
+                    g.DrawString(_currentText, fnt, b, New RectangleF(dTax, dTay, 3000, size.Height), sf)
                     ' Flipping again restores the transform. The two calls must stay paired, or
                     ' every later zone is drawn mirrored.
                     g.ScaleTransform(1, -1)
                 End If
             Next ky
         End If
+        p.Dispose()
+        b.Dispose()
+        fnt.Dispose()
     End Sub
 End Class
 End Namespace
