@@ -32,6 +32,7 @@ Partial Public Class insatu
         On Error GoTo L0
 
         fontSize = 9
+        printFont.Dispose()
         printFont = New System.Drawing.Font(StructuralCalc.SharedState.InsatuFont, fontSize)
         ' 0.3 is the weight for outer borders and the lines around the header; inner lines use
         ' 0.1.
@@ -113,6 +114,7 @@ Partial Public Class insatu
             Call g.DrawString(_currentText, printFont, Brushes.Black, x, y)
         Next i
         fontSize = 8
+        printFont.Dispose()
         printFont = New System.Drawing.Font(StructuralCalc.SharedState.InsatuFont, fontSize)
         For i = 0 To 26
             _currentText = StructuralCalc.Messages.imu
@@ -152,6 +154,7 @@ Partial Public Class insatu
             Call g.DrawString(_currentText, printFont, Brushes.Black, x, y)
         Next i
         fontSize = 9
+        printFont.Dispose()
         printFont = New System.Drawing.Font(StructuralCalc.SharedState.InsatuFont, fontSize)
         ' Several rows reuse an earlier message: rows 5 and 13 share ipc; rows 8, 14 and 20 share
         ' ipf; rows 10 and 23 share iph; rows 12 and 24 share ipj. Changing one of these messages
@@ -276,8 +279,9 @@ Partial Public Class insatu
             ' not rounded to one decimal.
             _currentY = _currentY + 2.5
             fontSize = 9
+            printFont.Dispose()
             printFont = New System.Drawing.Font(StructuralCalc.SharedState.InsatuFont, fontSize)
-            For i = 17 To 21
+            For i = 19 To 23
                 If StructuralCalc.SharedState.YukaSiyoBango(i) = 1 Then
                     _currentText = StructuralCalc.Messages.ilj
                 Else
@@ -297,6 +301,7 @@ Partial Public Class insatu
                 Call g.DrawString(_currentText, printFont, Brushes.Black, x, y)
             Next i
             fontSize = 8
+            printFont.Dispose()
             printFont = New System.Drawing.Font(StructuralCalc.SharedState.InsatuFont, fontSize)
             _currentText = StructuralCalc.Messages.imu
             textSize = g.MeasureString(_currentText, printFont, 2000, textFormat)
@@ -309,6 +314,7 @@ Partial Public Class insatu
                 Call g.DrawString(_currentText, printFont, Brushes.Black, x, y)
             Next i
             fontSize = 9
+            printFont.Dispose()
             printFont = New System.Drawing.Font(StructuralCalc.SharedState.InsatuFont, fontSize)
             For i = 1 To 5
                 ' A value is drawn only when Val gives a positive number; otherwise the cell stays
@@ -360,6 +366,7 @@ Partial Public Class insatu
         g.DrawLine(linePen, StructuralCalc.SharedState.PLeft, _currentY, StructuralCalc.SharedState.PLeft + 180, _currentY)
         _currentY = _currentY + 3
         fontSize = 10.5
+        printFont.Dispose()
         printFont = New System.Drawing.Font(StructuralCalc.SharedState.InsatuFont, fontSize)
         _currentText = StructuralCalc.Messages.iqi
         textSize = g.MeasureString(_currentText, printFont, 5000, textFormat)
@@ -369,6 +376,7 @@ Partial Public Class insatu
         y = _currentY - textSize.Height / 2
         Call g.DrawString(_currentText, printFont, Brushes.Black, x, y)
         fontSize = 9
+        printFont.Dispose()
         printFont = New System.Drawing.Font(StructuralCalc.SharedState.InsatuFont, fontSize)
         linePen.Width = 0.1
         _currentY = _currentY + 3
@@ -714,6 +722,9 @@ L110:
         y = _currentY - textSize.Height / 2
         Call g.DrawString(_currentText, printFont, Brushes.Black, x, y)
         If StructuralCalc.SharedState.Kaidate = 0 Then
+            printFont.Dispose()
+            blackBrush.Dispose()
+            linePen.Dispose()
             Exit Sub
         End If
         _currentY = _currentY + 3.5
@@ -727,6 +738,9 @@ L110:
         y = _currentY - textSize.Height / 2
         Call g.DrawString(_currentText, printFont, Brushes.Black, x, y)
         If StructuralCalc.SharedState.Kaidate = 1 Then
+            printFont.Dispose()
+            blackBrush.Dispose()
+            linePen.Dispose()
             Exit Sub
         End If
         _currentY = _currentY + 3.5
@@ -740,18 +754,25 @@ L110:
         ' Without this exit, the normal path would fall into L0 and stamp the watermark on a
         ' completed page. Only Kaidate values other than 0 and 1 reach this line, because those
         ' two exit earlier.
+        printFont.Dispose()
+        blackBrush.Dispose()
+        linePen.Dispose()
         Exit Sub
 ' This is reached only through the error handler. The watermark is centered horizontally on
 ' absolute 105, not on PLeft, and vertically on PTop + 140. _currentY is left wherever drawing
 ' stopped. An error raised inside this handler is not caught again and passes to the caller.
 L0:
         fontSize = 72
+        printFont.Dispose()
         printFont = New System.Drawing.Font(StructuralCalc.Messages.ә, fontSize, FontStyle.Bold)
         _currentText = StructuralCalc.Messages.iqx
         textSize = g.MeasureString(_currentText, printFont, 5000, textFormat)
         x = 85 + 20 - (textSize.Width / 2)
         y = StructuralCalc.SharedState.PTop + 140 - textSize.Height / 2
         Call g.DrawString(_currentText, printFont, Brushes.Silver, x, y)
+        printFont.Dispose()
+        blackBrush.Dispose()
+        linePen.Dispose()
     End Sub
 
 End Class
