@@ -68,6 +68,7 @@ Partial Public Class insatu
         End If
 
         fFontSize = 8
+        fnt.Dispose()
 
         If SharedState.InsatuFont = Messages.BaseFontName() Then
             Dim ffs As Font
@@ -86,6 +87,7 @@ Partial Public Class insatu
 
         g.DrawString(_currentText, fnt, Brushes.Black, fX, fY)
 
+        fnt.Dispose()
         fnt = New System.Drawing.Font(SharedState.InsatuFont, fFontSize, FontStyle.Regular)
         If SharedState.SindanNaiyoChk = 0 Then
             _currentText = Messages.FormPrefix() & SharedState.EhimeSyosiki(3) & Messages.FormName1()
@@ -107,6 +109,7 @@ Partial Public Class insatu
 
         ' Watermark centres are fixed page positions, not offset by PLeft: x = 205 mm for layout
         ' 1.4, otherwise 105 mm.
+        fnt.Dispose()
         If _layoutMode = 1.4 Then
             fFontSize = 72
             fnt = New System.Drawing.Font(Messages.BaseFontName(), fFontSize, FontStyle.Bold)
@@ -164,6 +167,7 @@ Partial Public Class insatu
         End If
 
         fFontSize = 10.5
+        fnt.Dispose()
         fnt = New System.Drawing.Font(SharedState.InsatuFont, fFontSize, FontStyle.Regular)
 
 
@@ -221,8 +225,16 @@ Partial Public Class insatu
                 fY = SharedState.PTop - 10
                 g.DrawString(_currentText, fnt, Brushes.Black, fX, fY)
             End If
+            fnt.Dispose()
+            pen.Dispose()
+            brs.Dispose()
+            sFormat.Dispose()
             Exit Sub
         End If
+        fnt.Dispose()
+        pen.Dispose()
+        brs.Dispose()
+        sFormat.Dispose()
 
 
     End Sub
