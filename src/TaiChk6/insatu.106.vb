@@ -55,6 +55,7 @@ Partial Public Class insatu
         End If
 
         W = 8.0F
+        Fonte.Dispose()
         If SharedState.InsatuFont = Messages.ә Then
             Fonte = New Font(Messages.hqg, W, FontStyle.Regular)
         Else
@@ -67,6 +68,7 @@ Partial Public Class insatu
         gr.DrawString(_currentText, Fonte, Brushes.Black, x, y)
         ' Switches back to the configured print font, because the header may have used a different
         ' face.
+        Fonte.Dispose()
         Fonte = New Font(SharedState.InsatuFont, W, FontStyle.Regular) 'フォントオブジェクト作成
 
 
@@ -98,6 +100,7 @@ Partial Public Class insatu
         _currentY = SharedState.PTop + 15
         ''                        ＿＿＿＿      ■（タイトル）
         W = 14
+        Fonte.Dispose()
         Fonte = New Font(SharedState.InsatuFont, W, FontStyle.Regular) 'フォントオブジェクト作成
         _currentText = Messages.imt
         ' A layout width of 1000 mm keeps the title on one line.
@@ -114,6 +117,7 @@ Partial Public Class insatu
 
         ' All section rows use 10 pt in the configured print font.
         W = 10
+        Fonte.Dispose()
         Fonte = New Font(SharedState.InsatuFont, W, FontStyle.Regular) 'フォントオブジェクト作成
         ' The first row sits at PTop + 35. With all 18 rows, the last one is at PTop + 205, which
         ' is 220 mm for PTop 15 and within the 297 mm page.
@@ -511,6 +515,10 @@ Partial Public Class insatu
 
         End If
 
+        Fonte.Dispose()
+        sf.Dispose()
+        brush.Dispose()
+        p.Dispose()
     End Sub
 
 End Class
