@@ -66,6 +66,7 @@ Partial Public Class insatu
         Else
             _currentText = _versionPrefix & Messages.ikz() & YY & SharedState.VERSIONSUB & Messages.iky()
         End If
+        XMOJI.Dispose()
         PenNum = 8
         If SharedState.InsatuFont = Messages.ә() Then
             XMOJI = New System.Drawing.Font(Messages.hqg(), PenNum, System.Drawing.FontStyle.Regular) 'フォント設定
@@ -75,6 +76,7 @@ Partial Public Class insatu
         X1 = SharedState.PLeft
         Y1 = SharedState.PTop - 10
         g.DrawString(_currentText, XMOJI, Brushes.Black, X1, Y1)
+        XMOJI.Dispose()
         XMOJI = New System.Drawing.Font(SharedState.InsatuFont, PenNum, System.Drawing.FontStyle.Regular) 'フォント設定
         ' SindanNaiyoChk 0 to 5 picks the diagnosis-type suffix. Any other value leaves
         ' _currentText holding the version line, which is then drawn again below.
@@ -100,6 +102,7 @@ Partial Public Class insatu
         ' The first entry lands at PTop+35 once the 20 mm gap below is added. Each entry then
         ' moves down 10 mm.
         _currentY = SharedState.PTop + 15
+        XMOJI.Dispose()
         PenNum = 14
         XMOJI = New System.Drawing.Font(SharedState.InsatuFont, PenNum, System.Drawing.FontStyle.Regular) 'フォント設定
         _currentText = Messages.imt()
@@ -112,6 +115,7 @@ Partial Public Class insatu
 
         ' Page numbering starts at 1.
         aaa = 1
+        XMOJI.Dispose()
         PenNum = 10
         XMOJI = New System.Drawing.Font(SharedState.InsatuFont, PenNum, System.Drawing.FontStyle.Regular) 'フォント設定
         _currentY = _currentY + 20
@@ -921,6 +925,10 @@ LABELY:
             _currentY = _currentY + 10
         End If
 
+        XMOJI.Dispose()
+        PenA.Dispose()
+        PenB.Dispose()
+        SFORMAT.Dispose()
     End Sub
 End Class
 End Namespace
