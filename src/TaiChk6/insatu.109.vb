@@ -105,7 +105,7 @@ A1:
                     _sheetKind = 31
                     _pageNumber = 1
                     e.HasMorePages = False
-                    GoTo A1
+                    Exit Sub
                 Case Else
                     GoTo A1
             End Select
