@@ -46,6 +46,7 @@ Partial Public Class insatu
         Else
             _currentText = _versionPrefix & Messages.ikz() & aj & SharedState.VERSIONSUB & Messages.iky()
         End If
+        ab.Dispose()
         ac = 8
         If SharedState.InsatuFont = Messages.ә() Then
             ab = New Font(Messages.hqg(), ac, FontStyle.Regular)
@@ -56,6 +57,7 @@ Partial Public Class insatu
         ag = SharedState.PTop - 10
         aa.DrawString(_currentText, ab, Brushes.Black, af, ag)
 
+        ab.Dispose()
         ab = New Font(SharedState.InsatuFont, ac, FontStyle.Regular)
         ' A value outside 0 to 5 leaves the version line in _currentText, so it is drawn again as
         ' the title.
@@ -76,6 +78,7 @@ Partial Public Class insatu
         ag = SharedState.PTop - 7
         aa.DrawString(_currentText, ab, Brushes.Black, af, ag)
 
+        ab.Dispose()
         ' Only exactly 1.4 centres the stamp at x = 205 mm, and every other value centres it at
         ' 105 mm. The page-number code tests for 1, so 1.4 takes its wider branch.
         If _layoutMode = 1.4 Then
@@ -130,6 +133,7 @@ Partial Public Class insatu
 
         End If
 
+        ab.Dispose()
         ac = 10.5
         ab = New Font(SharedState.InsatuFont, ac, FontStyle.Regular)
         If Me.Checkページ印刷.Checked = True Then
@@ -179,6 +183,9 @@ Partial Public Class insatu
                 aa.DrawString(_currentText, ab, Brushes.Black, af, ag)
             End If
         End If
+        ab.Dispose()
+        ae.Dispose()
+        ad.Dispose()
     End Sub
 
 End Class
