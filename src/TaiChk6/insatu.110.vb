@@ -361,7 +361,9 @@ Partial Public Class insatu
             ResetMarker = 1
 
             SharedState.FloorPartitionDirection = 1
-            SharedState.NTori = 1
+            If Check直下率.Checked = True Or Check軸組斜め方向.Checked = False Or Text軸組斜め軸.Text = "" Then
+                SharedState.NTori = 1
+            End If
 
             ' The preview starts from the axes chosen during validation, or 0 where none was
             ' found.
