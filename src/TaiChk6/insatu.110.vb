@@ -262,7 +262,7 @@ Partial Public Class insatu
             ' string would match the first paper source.
             If (Check給紙方法.Checked = True) And (kyusisub <> "") Then
                 For i = 0 To Combo給紙.Items.Count - 1
-                    If InStr(Combo給紙.Items.Item(i).ToString, kyusisub) > 0 Then
+                    If i = Combo給紙.SelectedIndex Then
                         給紙SUBList.SelectedIndex = i
                         Exit For
                     End If

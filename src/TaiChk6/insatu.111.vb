@@ -33,8 +33,8 @@ Private Sub Comboプリンター_TextChanged(ByVal sender As System.Object, ByVa
     Private Sub SelectPaperSourceItem(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Combo給紙.SelectedIndexChanged
         Dim ii As Integer
         For ii = 0 To 給紙SUBList.Items.Count - 1
-            ' The first source whose text contains the chosen name is selected.
-            If InStr(給紙SUBList.Items(ii).ToString, Combo給紙.SelectedItem) > 0 Then
+            ' The source at the same position as the chosen name is selected.
+            If ii = Combo給紙.SelectedIndex Then
                 給紙SUBList.SelectedIndex = ii
                 Exit For
             End If
@@ -680,14 +680,14 @@ Private Sub Comboプリンター_TextChanged(ByVal sender As System.Object, ByVa
             CheckＮ値表示.Checked = False
             Check室名表示.Checked = False
         End If
-        ' The same preview rule as the plan handler: the preview stays only while both hardware
-        ' plan and N-value list are on.
+        ' Disabling happens only when the plan is also off, since the plan alone can still justify
+        ' the A3 preview.
         If Check平面図金物.Checked = True Then
             If Check平面図Ａ３.Checked = True Then
                 ButtonプレビューＡ３.Enabled = True
             End If
         Else
-            If Check平面図金物.Checked = False Or (CheckＮ値一覧.Checked = False And Check平面図金物.Checked = True) Then
+            If Check平面図.Checked = False Then
                 ButtonプレビューＡ３.Enabled = False
             End If
         End If
