@@ -47,7 +47,7 @@ Partial Public Class insatu
                     Check平面基礎.Checked = True
                     Check平面劣化.Checked = True
                     Check平面外内壁高.Checked = True
-                    If Check平面外内壁高.Enabled = True Then Check平面壁高さ.Checked = True
+                    If Check平面壁高さ.Enabled = True Then Check平面壁高さ.Checked = True
                     If Check面積壁長ライン図.Enabled = True Then Check面積壁長ライン図.Checked = True
                 Else
                     Check平面改修.Checked = False
