@@ -55,6 +55,7 @@ Partial Public Class insatu
             _currentText = _versionPrefix & Messages.ikz() & string_append_temp & SharedState.VERSIONSUB & Messages.iky()
         End If
 
+        font1.Dispose()
         fontsize = 8
         If SharedState.InsatuFont = Messages.ә() Then
             font1 = New Font(Messages.hqg(), fontsize, System.Drawing.FontStyle.Regular)
@@ -67,6 +68,7 @@ Partial Public Class insatu
         y = SharedState.PTop - 10
         g.DrawString(_currentText, font1, Brushes.Black, x, y)
 
+        font1.Dispose()
         ' fontsize is still 8 here, so the second header line is 8 pt, not 9.
         font1 = New System.Drawing.Font(SharedState.InsatuFont, fontsize, FontStyle.Regular)
 
@@ -87,6 +89,7 @@ Partial Public Class insatu
         y = SharedState.PTop - 7
         g.DrawString(_currentText, font1, Brushes.Black, x, y)
 
+        font1.Dispose()
         ' Layout 1.4 centres the watermark at x = 205 mm, and any other layout at 105 mm.
         If _layoutMode = 1.4 Then
             fontsize = 72
@@ -142,6 +145,10 @@ Partial Public Class insatu
             g.DrawString(_currentText, font1, Brushes.Silver, x, y)
         End If
 
+        font1.Dispose()
+        sf.Dispose()
+        pen.Dispose()
+        blacksb1.Dispose()
     End Sub
 End Class
 End Namespace
