@@ -17,6 +17,7 @@ Partial Public Class insatu
         Dim KF As Single
         Dim HbrushZ As SolidBrush
         Dim PenH As New Pen(ColorTranslator.FromOle(RGB(0, 0, 0)))
+        Dim SF As New StringFormat()
         HbrushZ = New SolidBrush(ColorTranslator.FromOle(RGB(0, 0, 0)))
         KF = 9
         HFont = New Font(SharedState.InsatuFont, KF, FontStyle.Regular)
@@ -35,6 +36,7 @@ Partial Public Class insatu
             Gps.DrawLine(PenH, SharedState.PLeft, _currentY, SharedState.PLeft + 180, _currentY)
 
             KF = 12
+            HFont.Dispose()
             HFont = New Font(SharedState.InsatuFont, KF, FontStyle.Regular)
 
             ' Only sections 2 and 3 set a title. Any other value leaves _currentText as the
@@ -45,7 +47,7 @@ Partial Public Class insatu
             If _sectionIndex = 3 Then
                 _currentText = Messages.ike()
             End If
-            Dim Sisumoji As SizeF = Gps.MeasureString(_currentText, HFont, 5000, New StringFormat())
+            Dim Sisumoji As SizeF = Gps.MeasureString(_currentText, HFont, 5000, SF)
             Dim X22 As Single = SharedState.PLeft + 5
             ' This centres the text vertically in the 10 mm band: top + 5 - height/2.
             Dim Y22 As Single = _currentY + 5 - Sisumoji.Height / 2
@@ -70,6 +72,7 @@ Partial Public Class insatu
             ' Font
 
             KF = 16
+            HFont.Dispose()
             HFont = New Font(SharedState.InsatuFont, KF, FontStyle.Regular)
 
             If _sectionIndex = 2 Then
@@ -79,7 +82,7 @@ Partial Public Class insatu
                 _currentText = Messages.ikg()
             End If
 
-            Dim Sisumoji As SizeF = Gps.MeasureString(_currentText, HFont, 5000, New StringFormat())
+            Dim Sisumoji As SizeF = Gps.MeasureString(_currentText, HFont, 5000, SF)
             ' This centres the text horizontally. For example, a title 60 mm wide starts at PLeft
             ' + (180 - 60)/2 = PLeft + 60.
             Dim X22 As Single = SharedState.PLeft + ((180 - Sisumoji.Width) / 2)
@@ -97,8 +100,10 @@ Partial Public Class insatu
 
         ' The band titles used 12 or 16 pt. The table text goes back to 9 pt.
         KF = 9
+        HFont.Dispose()
         HFont = New Font(SharedState.InsatuFont, KF, FontStyle.Regular)
         KF = 9
+        HFont.Dispose()
         HFont = New Font(SharedState.InsatuFont, KF, FontStyle.Regular)
         PenH.Width = 0.2
         ' PW is the table's left edge and PW2 the base of its rows. The shift by _leftOffset is
@@ -153,7 +158,7 @@ Partial Public Class insatu
         Dim XS As Single
         Dim YS As Single
         _currentText = Messages.ikh()
-        Dim Sisu4 As SizeF = Gps.MeasureString(_currentText, HFont, 1000, New StringFormat())
+        Dim Sisu4 As SizeF = Gps.MeasureString(_currentText, HFont, 1000, SF)
         XS = PW + 3
         YS = _currentY - Sisu4.Height / 2
         Gps.DrawString(_currentText, HFont, Brushes.Black, XS, YS)
@@ -164,7 +169,7 @@ Partial Public Class insatu
         ' PW+53.
         Dim Space4 As Integer = 10 - Len(_currentText)
         _currentText = Space(Space4) & _currentText
-        Dim Sisu5 As SizeF = Gps.MeasureString(_currentText, HFont, 1000, New StringFormat())
+        Dim Sisu5 As SizeF = Gps.MeasureString(_currentText, HFont, 1000, SF)
         XS = PW + 53 - Sisu5.Width
         YS = _currentY - Sisu5.Height / 2
         Gps.DrawString(_currentText, HFont, Brushes.Black, XS, YS)
@@ -173,7 +178,7 @@ Partial Public Class insatu
         _currentText = Messages.ikj() & Format(SharedState.TyokaKabeRituY(_sectionIndex - 1), Messages.ieo())
         Dim Space6 As Integer = 10 - Len(_currentText)
         _currentText = Space(Space6) & _currentText
-        Dim Sisu6 As SizeF = Gps.MeasureString(_currentText, HFont, 1000, New StringFormat())
+        Dim Sisu6 As SizeF = Gps.MeasureString(_currentText, HFont, 1000, SF)
         ' The Y-direction value ends at PW+80, to the right of the X value in the same row.
         XS = PW + 80 - Sisu6.Width
         YS = _currentY - Sisu6.Height / 2
@@ -182,7 +187,7 @@ Partial Public Class insatu
         If SharedState.TaiShindanKOHO <> 3 Then
             _currentY = _currentY + 6
             _currentText = Messages.ikk()
-            Dim Sisu7 As SizeF = Gps.MeasureString(_currentText, HFont, 1000, New StringFormat())
+            Dim Sisu7 As SizeF = Gps.MeasureString(_currentText, HFont, 1000, SF)
             XS = PW + 3
             YS = _currentY - Sisu7.Height / 2
             Gps.DrawString(_currentText, HFont, Brushes.Black, XS, YS)
@@ -191,20 +196,20 @@ Partial Public Class insatu
             _currentText = Format(SharedState.TyokaHasiraRitu(_sectionIndex - 1), Messages.ieo())
             Dim Space3 As Integer = 10 - Len(_currentText)
             _currentText = Space(Space3) & _currentText
-            Dim Sisu3 As SizeF = Gps.MeasureString(_currentText, HFont, 1000, New StringFormat())
+            Dim Sisu3 As SizeF = Gps.MeasureString(_currentText, HFont, 1000, SF)
             XS = PW + 53 - Sisu3.Width
             YS = _currentY - Sisu3.Height / 2
             Gps.DrawString(_currentText, HFont, Brushes.Black, XS, YS)
 
             _currentY = _currentY + 6
             _currentText = Messages.ikl()
-            Dim Sisu8 As SizeF = Gps.MeasureString(_currentText, HFont, 1000, New StringFormat())
+            Dim Sisu8 As SizeF = Gps.MeasureString(_currentText, HFont, 1000, SF)
             XS = PW + 3
             YS = _currentY - Sisu8.Height / 2
             Gps.DrawString(_currentText, HFont, Brushes.Black, XS, YS)
 
             _currentText = Messages.qia()
-            Dim Sisu11 As SizeF = Gps.MeasureString(_currentText, HFont, 1000, New StringFormat())
+            Dim Sisu11 As SizeF = Gps.MeasureString(_currentText, HFont, 1000, SF)
             ' Value-column labels start at PW+35, 3 mm right of the divider at PW+32.
             XS = PW + 35
             YS = _currentY - Sisu11.Height / 2
@@ -212,50 +217,50 @@ Partial Public Class insatu
 
             _currentY = _currentY + 6
             _currentText = Messages.ikm()
-            Dim Sisu9 As SizeF = Gps.MeasureString(_currentText, HFont, 1000, New StringFormat())
+            Dim Sisu9 As SizeF = Gps.MeasureString(_currentText, HFont, 1000, SF)
             XS = PW + 3
             YS = _currentY - Sisu9.Height / 2
             Gps.DrawString(_currentText, HFont, Brushes.Black, XS, YS)
 
             _currentText = Messages.ikn()
-            Dim Sisu10 As SizeF = Gps.MeasureString(_currentText, HFont, 1000, New StringFormat())
+            Dim Sisu10 As SizeF = Gps.MeasureString(_currentText, HFont, 1000, SF)
             XS = PW + 35
             YS = _currentY - Sisu10.Height / 2
             Gps.DrawString(_currentText, HFont, Brushes.Black, XS, YS)
 
             _currentY = _currentY + 6
             _currentText = Messages.iko()
-            Dim Sisu12 As SizeF = Gps.MeasureString(_currentText, HFont, 1000, New StringFormat())
+            Dim Sisu12 As SizeF = Gps.MeasureString(_currentText, HFont, 1000, SF)
             XS = PW + 3
             YS = _currentY - Sisu12.Height / 2
             Gps.DrawString(_currentText, HFont, Brushes.Black, XS, YS)
 
             _currentText = Messages.ikp()
-            Dim Sisu13 As SizeF = Gps.MeasureString(_currentText, HFont, 1000, New StringFormat())
+            Dim Sisu13 As SizeF = Gps.MeasureString(_currentText, HFont, 1000, SF)
             XS = PW + 35
             YS = _currentY - Sisu13.Height / 2
             Gps.DrawString(_currentText, HFont, Brushes.Black, XS, YS)
 
             _currentY = _currentY + 6
             _currentText = Messages.ikq()
-            Dim Sisu14 As SizeF = Gps.MeasureString(_currentText, HFont, 1000, New StringFormat())
+            Dim Sisu14 As SizeF = Gps.MeasureString(_currentText, HFont, 1000, SF)
             XS = PW + 3
             YS = _currentY - Sisu14.Height / 2
             Gps.DrawString(_currentText, HFont, Brushes.Black, XS, YS)
             _currentText = Messages.ikr()
-            Dim Sisu15 As SizeF = Gps.MeasureString(_currentText, HFont, 1000, New StringFormat())
+            Dim Sisu15 As SizeF = Gps.MeasureString(_currentText, HFont, 1000, SF)
             XS = PW + 35
             YS = _currentY - Sisu15.Height / 2
             Gps.DrawString(_currentText, HFont, Brushes.Black, XS, YS)
 
             _currentY = _currentY + 6
             _currentText = Messages.iks()
-            Dim Sisu16 As SizeF = Gps.MeasureString(_currentText, HFont, 1000, New StringFormat())
+            Dim Sisu16 As SizeF = Gps.MeasureString(_currentText, HFont, 1000, SF)
             XS = PW + 3
             YS = _currentY - Sisu16.Height / 2
             Gps.DrawString(_currentText, HFont, Brushes.Black, XS, YS)
             _currentText = Messages.ikt()
-            Dim Sisu17 As SizeF = Gps.MeasureString(_currentText, HFont, 1000, New StringFormat())
+            Dim Sisu17 As SizeF = Gps.MeasureString(_currentText, HFont, 1000, SF)
             XS = PW + 35
             YS = _currentY - Sisu17.Height / 2
             Gps.DrawString(_currentText, HFont, Brushes.Black, XS, YS)
@@ -263,43 +268,47 @@ Partial Public Class insatu
             ' Method 3 has three rows after the wall ratios. That fills the 4 rows ruled above.
             _currentY = _currentY + 6
             _currentText = Messages.iku()
-            Dim Sisu8 As SizeF = Gps.MeasureString(_currentText, HFont, 1000, New StringFormat())
+            Dim Sisu8 As SizeF = Gps.MeasureString(_currentText, HFont, 1000, SF)
             XS = PW + 3
             YS = _currentY - Sisu8.Height / 2
             Gps.DrawString(_currentText, HFont, Brushes.Black, XS, YS)
 
             _currentText = Messages.ikv()
-            Dim Sisu11 As SizeF = Gps.MeasureString(_currentText, HFont, 1000, New StringFormat())
+            Dim Sisu11 As SizeF = Gps.MeasureString(_currentText, HFont, 1000, SF)
             XS = PW + 35
             YS = _currentY - Sisu11.Height / 2
             Gps.DrawString(_currentText, HFont, Brushes.Black, XS, YS)
 
             _currentY = _currentY + 6
             _currentText = Messages.iko()
-            Dim Sisu9 As SizeF = Gps.MeasureString(_currentText, HFont, 1000, New StringFormat())
+            Dim Sisu9 As SizeF = Gps.MeasureString(_currentText, HFont, 1000, SF)
             XS = PW + 3
             YS = _currentY - Sisu9.Height / 2
             Gps.DrawString(_currentText, HFont, Brushes.Black, XS, YS)
 
             _currentText = Messages.ikp()
-            Dim Sisu10 As SizeF = Gps.MeasureString(_currentText, HFont, 1000, New StringFormat())
+            Dim Sisu10 As SizeF = Gps.MeasureString(_currentText, HFont, 1000, SF)
             XS = PW + 35
             YS = _currentY - Sisu10.Height / 2
             Gps.DrawString(_currentText, HFont, Brushes.Black, XS, YS)
 
             _currentY = _currentY + 6
             _currentText = Messages.iks()
-            Dim Sisu12 As SizeF = Gps.MeasureString(_currentText, HFont, 1000, New StringFormat())
+            Dim Sisu12 As SizeF = Gps.MeasureString(_currentText, HFont, 1000, SF)
             XS = PW + 3
             YS = _currentY - Sisu12.Height / 2
             Gps.DrawString(_currentText, HFont, Brushes.Black, XS, YS)
 
             _currentText = Messages.ikt()
-            Dim Sisu13 As SizeF = Gps.MeasureString(_currentText, HFont, 1000, New StringFormat())
+            Dim Sisu13 As SizeF = Gps.MeasureString(_currentText, HFont, 1000, SF)
             XS = PW + 35
             YS = _currentY - Sisu13.Height / 2
             Gps.DrawString(_currentText, HFont, Brushes.Black, XS, YS)
         End If
+        HFont.Dispose()
+        SF.Dispose()
+        PenH.Dispose()
+        HbrushZ.Dispose()
     End Sub
 End Class
 End Namespace
