@@ -31,11 +31,15 @@ Partial Public Class insatu
 
     ' With no CAD records nothing is drawn. All loops below index records from 1.
     If SharedState.LineCount = 0 Then
+      pen.Dispose()
+      brush.Dispose()
       Exit Sub
     End If
 
     ' The point circles and marker boxes further down reuse whichever grey pen is current,
     ' changing only its width.
+    pen.Dispose()
+    brush.Dispose()
     pen = New Pen(ColorTranslator.FromOle(RGB(100, 100, 100)))
     brush = New SolidBrush(ColorTranslator.FromOle(RGB(100, 100, 100)))
 
@@ -47,6 +51,7 @@ Partial Public Class insatu
     If SharedState.TaiShindanKOHO = 3 Then
       For i = 1 To SharedState.LineCount
         If SharedState.CadData(i, 8) = _sectionIndex - 1 And SharedState.CadData(i, 0) = 4 And SharedState.CadData(i, 20) = 0 Then
+          pen.Dispose()
           pen = New Pen(Brushes.White)
           pen.Width = 20
           For k = 1 To 4
@@ -61,6 +66,7 @@ Partial Public Class insatu
     For i = 1 To SharedState.LineCount
       If SharedState.CadData(i, 8) = _sectionIndex - 1 And SharedState.CadData(i, 0) = 4 And SharedState.CadData(i, 20) = 0 Then '柱
         If SharedState.TaiShindanKOHO = 3 Then
+          pen.Dispose()
           pen = New Pen(ColorTranslator.FromOle(RGB(100, 100, 100)))
           pen.Width = 40   '太線
           ' This vertical test also catches zero-length records, so the diagonal branch below
@@ -186,6 +192,7 @@ Partial Public Class insatu
     If SharedState.TaiShindanKOHO = 3 Then
       For i = 1 To SharedState.LineCount
         If SharedState.CadData(i, 8) = _sectionIndex And SharedState.CadData(i, 0) = 4 And SharedState.CadData(i, 20) = 0 Then '通り芯
+          pen.Dispose()
           pen = New Pen(Brushes.White)
           pen.Width = 20
           For k = 1 To 4
@@ -236,6 +243,7 @@ Partial Public Class insatu
 
         ' Diagonal or zero-length walls match no branch above, are never judged, keep 0 and are
         ' drawn red.
+        pen.Dispose()
         If SharedState.ProbeBounds(0) = 0 Then
           pen = New Pen(Brushes.Red)
         Else
@@ -301,6 +309,7 @@ Partial Public Class insatu
           SharedState.ProbeBounds(2) = SharedState.CadData(i, 2)   '始点Ｙ
           SharedState.ProbeBounds(3) = 0   '終点Ｘ
           SharedState.ProbeBounds(4) = 0   '終点Ｙ
+          brush.Dispose()
 
           SharedState.TyokkaHasiraHantei()
 
@@ -329,6 +338,7 @@ Partial Public Class insatu
           SharedState.ProbeBounds(2) = SharedState.CadData(i, 4)   '始点Ｙ
           SharedState.ProbeBounds(3) = 0   '終点Ｘ
           SharedState.ProbeBounds(4) = 0   '終点Ｙ
+          brush.Dispose()
 
           SharedState.TyokkaHasiraHantei()
 
@@ -347,6 +357,8 @@ Partial Public Class insatu
         End If
       Next
     End If
+    pen.Dispose()
+    brush.Dispose()
   End Sub
 End Class
 End Namespace
