@@ -35,6 +35,7 @@ Partial Public Class insatu
             _startY = _currentY
             g.DrawLine(p, CSng(SharedState.PLeft), _currentY, CSng(SharedState.PLeft + 180), _currentY)
             f_size = 12.0
+            a_fontp.Dispose()
             a_fontp = New Font(SharedState.InsatuFont, f_size, FontStyle.Regular)
             ' Only sections 2 and 3 set a title. For any other section, _currentText keeps
             ' whatever it held before.
@@ -64,6 +65,7 @@ Partial Public Class insatu
             g.FillRectangle(br, aspoint(1), aspoint(2), aspoint(3), aspoint(4))
             g.DrawLine(p, CSng(SharedState.PLeft), _currentY, CSng(SharedState.PLeft + 180), _currentY)
             f_size = 16.0
+            a_fontp.Dispose()
             a_fontp = New Font(SharedState.InsatuFont, f_size, FontStyle.Regular)
             If _sectionIndex = 2 Then
                 _currentText = Messages.ikf
@@ -87,6 +89,7 @@ Partial Public Class insatu
         End If
 
         f_size = 9.0
+        a_fontp.Dispose()
         a_fontp = New Font(SharedState.InsatuFont, f_size, FontStyle.Regular)
         p.Width = 0.2
         Dim yokoo As Object
@@ -285,6 +288,9 @@ Partial Public Class insatu
             g.DrawString(_currentText, a_fontp, Brushes.Black, wx, wy)
         End If
 
+        a_fontp.Dispose()
+        br.Dispose()
+        p.Dispose()
     End Sub
 
 End Class
