@@ -64,6 +64,7 @@ Partial Public Class insatu
         ' polygon. Lines or text that must stay visible over it have to be drawn after this method
         ' runs. The white brush still paints over earlier content; choosing it does not skip the
         ' fill.
+        msbrush.Dispose()
         If Checkカラー印刷.Checked = True Then
             msbrush = New System.Drawing.SolidBrush(ColorTranslator.FromOle(RGB(245, 255, 255)))
         Else
@@ -652,6 +653,7 @@ Partial Public Class insatu
 lebl0:
             Next j
         End If
+        msbrush.Dispose()
     End Sub
 End Class
 End Namespace
