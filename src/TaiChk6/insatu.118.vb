@@ -24,6 +24,7 @@ Partial Public Class insatu
                 ' or 5 are drawn.
                 If (StructuralCalc.SharedState.CadData(lineIndex, 8) = _sectionIndex) _
                 AndAlso (StructuralCalc.SharedState.CadData(lineIndex, 0) = 2 Or StructuralCalc.SharedState.CadData(lineIndex, 0) = 5) Then
+                    linePen.Dispose()
                     If (Checkカラー印刷.Checked = True) Then
                         linePen = New Pen(System.Drawing.ColorTranslator.FromOle(RGB(51, 0, 204)))
                     Else
@@ -46,6 +47,7 @@ Partial Public Class insatu
                 End If
             Next
         End If
+        linePen.Dispose()
 
     End Sub
 
