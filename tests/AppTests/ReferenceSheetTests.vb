@@ -215,6 +215,35 @@ Public Class ReferenceSheetTests
         End Try
     End Sub
 
+    ' Job 7 on the joint tables: 原点移動 of all the data (全ＤＡＴＡ, on storey 2) by 910, -455
+    ' moves the axes of the storey-1 and storey-2 tables once each.
+    <Fact>
+    Public Sub OriginMoveShiftsBothJointTablesOnce()
+        Dim main = NewHouse("W1,6.0", "", "W3,4.0")
+        main.Radio２階建.Checked = True
+        Raise(main, "UpdateFormForMode", main.ToolStrip２階)
+        main.RadioButton床入力.Checked = True
+        main.RadioButton四角床.Checked = True
+        Click(main, 0, 0) : Click(main, 3640, 2730)
+        main.RadioButton壁入力.Checked = True
+        main.RadioButton壁01.Checked = True
+        Click(main, 0, 0) : Click(main, 1820, 0)
+        Answer = DialogResult.Yes
+        Raise(main, "RebuildSinDataClick", main.通り芯一括作成ToolStripMenuItem)
+        Answer = DialogResult.OK
+        Raise(main, "ShowJointHardwareList")
+        CloseSheets()
+        Dim t1 = SharedState.Table3Result1, t2 = SharedState.Table3Result2
+        Dim x = Val(t2(2, 0)), y = Val(t2(0, 2))
+        Raise(main, "OpenAttributeEditor", main.全ＤＡＴＡToolStripMenuItem)
+        Dim z = Global.My.MyProject.Forms.zokuseihensyu1
+        z.Text移動Ｘ.Text = "910" : z.Text移動Ｙ.Text = "-455"
+        Answer = DialogResult.Yes
+        Raise(z, "基準点情報変更_Closed", z.ButtonＯＫ)
+        Answer = DialogResult.Cancel
+        Assert.Equal({x + 910, x + 910, y - 455, y - 455}, {Val(t1(2, 0)), Val(t2(2, 0)), Val(t1(0, 2)), Val(t2(0, 2))})
+    End Sub
+
     ' Job 6: 通芯任意一括 takes a name in letters for every axis of both grids (an unnamed axis
     ' holds the number 0), and 設定 gives each axis its name.
     <Fact>
