@@ -126,6 +126,43 @@ Public Class EditPlanTests
         Assert.Equal(0, SharedState.SinCount)
     End Sub
 
+    ' Job 8: 選択2 takes both walls in a frame, and 属性編集 then sets the inner-face height of
+    ' every one (wall spec A with an inner face, W3); a height over 4 is refused with its message,
+    ' as in the single-wall editor, and a valid one is stored.
+    <Fact>
+    Public Sub BulkEditRefusesAnInnerFaceHeightOver4()
+        Dim main = MainWindow()
+        Program.Answer = DialogResult.Yes
+        Raise(main, "NewFileClick", main.ToolStrip新規作成)
+        Program.Answer = DialogResult.OK
+        Raise(main, "UpdateFormForMode", main.ToolStrip１階)
+        Raise(main, "LoadWallSpecPanel", main.Button壁仕様Ａ)
+        main.WallSpecCombo1.Text = "W1,1.0" : main.WallSpecCombo2.Text = "" : main.WallSpecCombo3.Text = "W3,0.5"
+        Raise(main, "ApplyWallSpecChanges", main.Button壁仕設新設定)
+        main.RadioButton壁入力.Checked = True
+        main.RadioButton壁01.Checked = True
+        Click(main, 0, 0) : Click(main, 1820, 0)
+        Click(main, 0, 910) : Click(main, 1820, 910)
+        main.RadioButton選択2.Checked = True
+        Drag(main, -500, -500, 2500, 1500)
+        Raise(main, "AttributeEditMenuClick")
+        Dim f = Global.My.MyProject.Forms.AttributeEditForm
+        Try
+            f.Check内面材要素高.Checked = True
+            f.Text内面材要素高.Text = "5"
+            Dim shown = Program.Messages.Count
+            Raise(f, "OnApplyClicked", f.Button設定)
+            Assert.Equal(shown + 1, Program.Messages.Count)
+            Assert.Equal({0.0, 0.0}, {Val(SharedState.CadData(1, 36)), Val(SharedState.CadData(2, 36))})
+            f.Text内面材要素高.Text = "2.5"
+            Raise(f, "OnApplyClicked", f.Button設定)
+            Assert.Equal({2.5, 2.5}, {Val(SharedState.CadData(1, 36)), Val(SharedState.CadData(2, 36))})
+        Finally
+            Raise(f, "OnApplyClicked", f.Button終了)
+            Program.Answer = DialogResult.Cancel
+        End Try
+    End Sub
+
     <Fact>
     Public Sub OriginMoveShiftsThePlanAndUndoTakesItBack()
         Dim main = TwoWalls()
