@@ -58,6 +58,65 @@ Public Class ConditionsTests
         End Try
     End Sub
 
+    ' Job 10: once the last registered designer is deleted, the office file holds no record;
+    ' 設計者選択 on a new building then shows 0/0 with 修正 and 削除 off (it showed a record 1/0
+    ' whose 削除 drove the count negative and threw).
+    <Fact>
+    Public Sub DesignerFormWithNoRecordLeavesNothingToDelete()
+        Dim main = MainWindow()
+        Dim officeFile = SharedState.KihonFolder & "Sekeijimusyo.Dat"
+        Dim kept = If(IO.File.Exists(officeFile), IO.File.ReadAllBytes(officeFile), Nothing)
+        Try
+            IO.File.Delete(officeFile)
+            Answer = DialogResult.Yes
+            Raise(main, "NewFileClick", main.ToolStrip新規作成)
+            Raise(main, "OnDesignerSelectClick", main.Button設計者選択)
+            Dim sk = Global.My.MyProject.Forms.sekeisya
+            sk.Text氏名.Text = "designer " & Environment.TickCount
+            Raise(sk, "Button登録_Click", sk.Button登録)
+            Raise(sk, "Button削除_Click", sk.Button削除)
+            Raise(sk, "Buttonキャンセル_Click", sk.Buttonキャンセル)
+            Raise(main, "OnDesignerSelectClick", main.Button設計者選択)
+            sk = Global.My.MyProject.Forms.sekeisya
+            Assert.Equal("0/0", sk.Label登録数.Text)
+            Assert.False(sk.Button修正.Enabled Or sk.Button削除.Enabled)
+            Raise(sk, "Buttonキャンセル_Click", sk.Buttonキャンセル)
+        Finally
+            If kept Is Nothing Then IO.File.Delete(officeFile) Else IO.File.WriteAllBytes(officeFile, kept)
+        End Try
+    End Sub
+
+    ' Job 10: an office file full with 100 designers (written as 追加登録 writes it) shows them all
+    ' (1/100), and a further 追加登録 is refused without touching the file (it overwrote the first
+    ' record).
+    <Fact>
+    Public Sub FullDesignerFileRefusesAnotherRecord()
+        Dim main = MainWindow()
+        Dim officeFile = SharedState.KihonFolder & "Sekeijimusyo.Dat"
+        Dim kept = If(IO.File.Exists(officeFile), IO.File.ReadAllBytes(officeFile), Nothing)
+        Try
+            IO.File.Delete(officeFile)
+            Dim records(1000) As String
+            For i = 0 To 1000 : records(i) = If(i < 1000 And i Mod 10 = 7, "designer " & i \ 10, "") : Next
+            Dim n = FreeFile()
+            FileOpen(n, officeFile, OpenMode.Binary, OpenAccess.Write)
+            FilePut(n, records)
+            FileClose(n)
+            Dim written = IO.File.ReadAllBytes(officeFile)
+            Answer = DialogResult.Yes
+            Raise(main, "NewFileClick", main.ToolStrip新規作成)
+            Raise(main, "OnDesignerSelectClick", main.Button設計者選択)
+            Dim sk = Global.My.MyProject.Forms.sekeisya
+            Assert.Equal("1/100", sk.Label登録数.Text)
+            sk.Text氏名.Text = "designer 100"
+            Raise(sk, "Button登録_Click", sk.Button登録)
+            Assert.Equal(written, IO.File.ReadAllBytes(officeFile))
+            Raise(sk, "Buttonキャンセル_Click", sk.Buttonキャンセル)
+        Finally
+            If kept Is Nothing Then IO.File.Delete(officeFile) Else IO.File.WriteAllBytes(officeFile, kept)
+        End Try
+    End Sub
+
     ' Job 10: 精密診断 clicked on the 概要 tab, with the focus on it, shows the detailed method's
     ' pages (精密所見 among them); Mono threw when the page holding the focus was taken off.
     <Fact>
