@@ -45,6 +45,30 @@ Public Class DrawToolsTests
         Assert.Equal({12.0, 153, 747, 747, 153}, Row(5))
     End Sub
 
+    ' 火打: the offsets typed in OffsetBord are kept when it is closed, and it opens again on both
+    ' (the X box's redraw read the Y box while still empty and zeroed the kept Y offset).
+    <Fact>
+    Public Sub BraceOffsetsComeBackWhenTheBraceToolOpensAgain()
+        Dim main = NewPlan()
+        main.RadioButton床剛性.Checked = True
+        main.RadioButton火打.Checked = True
+        Dim f = Global.My.MyProject.Forms.OffsetBord
+        f.DiagonalXBox.Text = "100" : f.DiagonalYBox.Text = "200"
+        Raise(f, "火打テンキー_Click", f.Button火打キャンセル)
+        Assert.False(f.Visible)
+        main.RadioButton床剛性.Checked = True
+        main.RadioButton火打.Checked = True
+        f = Global.My.MyProject.Forms.OffsetBord
+        Try
+            Assert.Equal({100.0, 200.0}, {Val(f.DiagonalXBox.Text), Val(f.DiagonalYBox.Text)})
+            Assert.Equal(200.0, CDbl(SharedState.OsetHiuti(1)))
+        Finally
+            f.DiagonalXBox.Text = "0" : f.DiagonalYBox.Text = "0"
+            f.Close()
+            Application.DoEvents()
+        End Try
+    End Sub
+
     <Fact>
     Public Sub AreaLinePolygonBecomesAnAreaGroupOfItsKind()
         Dim main = NewPlan()
