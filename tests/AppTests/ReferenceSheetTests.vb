@@ -314,6 +314,31 @@ Public Class ReferenceSheetTests
         End Try
     End Sub
 
+    ' Job 10 (報告書記入): a completion year typed and then cleared leaves no western year, also
+    ' when another era is chosen afterwards, and 築年数 then takes none (the era's base year, 1925
+    ' for 昭和, stayed and gave 98 years).
+    <Fact>
+    Public Sub SurveySheetClearedCompletionYearGivesNoAge()
+        Dim main = MainWindow()
+        Raise(main, "HandleReferenceDrawingOpen", main.Button報告書記入)
+        Dim f = Global.My.MyProject.Forms.SankozuSansyo
+        Try
+            f.Combo調査年.SelectedIndex = 1
+            f.Text調査年.Text = "5"
+            f.Radio調査竣工昭和.Checked = True
+            f.Text調査竣工年.Text = "60"
+            f.Text調査竣工築年.Text = ""
+            f.Text調査竣工年.Text = ""
+            Assert.Equal("", f.Label調査竣工西暦年.Text)
+            f.Radio調査竣工平成.Checked = True
+            Assert.Equal("", f.Label調査竣工西暦年.Text)
+            Raise(f, "ComputeBuildingAge", f.Button築年数)
+            Assert.Equal("", f.Text調査竣工築年.Text)
+        Finally
+            CloseSheets()
+        End Try
+    End Sub
+
     ' Job 10 (報告書記入): no check box or radio on the sheet's pages reaches over a neighbour's box, as
     ' the 老朽 page's AgedStorageCheck40 did over AgedStorageCheck30's (a click there ticked 40).
     <Fact>
