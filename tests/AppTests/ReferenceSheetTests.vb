@@ -215,6 +215,32 @@ Public Class ReferenceSheetTests
         End Try
     End Sub
 
+    ' Job 18: the joint table keeps the N values it shows. In the house above (walls only), the
+    ' wall joints of storey 2 store 5.1 x 0.5 = 2.55; drawing the table for storey 1 and then for
+    ' storey 2 leaves 2.55 there, for the plan and the print that read it later.
+    <Fact>
+    Public Sub JointTableKeepsItsNValuesOnRedraw()
+        Dim main = NewHouse("W1,6.0", "", "W3,4.0")
+        main.Radio２階建.Checked = True
+        Raise(main, "UpdateFormForMode", main.ToolStrip２階)
+        main.RadioButton床入力.Checked = True
+        main.RadioButton四角床.Checked = True
+        Click(main, 0, 0) : Click(main, 3640, 2730)
+        main.RadioButton壁入力.Checked = True
+        main.RadioButton壁01.Checked = True
+        Click(main, 0, 0) : Click(main, 1820, 0)
+        Click(main, 0, 0) : Click(main, 0, 2730)
+        Answer = DialogResult.Yes
+        Raise(main, "RebuildSinDataClick", main.通り芯一括作成ToolStripMenuItem)
+        Answer = DialogResult.OK
+        Raise(main, "ShowJointHardwareList")
+        Dim f = Application.OpenForms.Cast(Of Form).First(Function(g) g.Name = "SetugoKekka" AndAlso g.Visible)
+        CType(f.Controls.Find("Radio２階", True)(0), RadioButton).PerformClick()
+        Application.DoEvents()
+        Assert.Equal(2.55, CDbl(SharedState.SetugoKekka2(2, 3)))
+        CloseSheets()
+    End Sub
+
     ' Job 7 on the joint tables: 原点移動 of all the data (全ＤＡＴＡ, on storey 2) by 910, -455
     ' moves the axes of the storey-1 and storey-2 tables once each.
     <Fact>
