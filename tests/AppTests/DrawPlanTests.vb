@@ -199,4 +199,39 @@ Public Class DrawPlanTests
         Assert.True(main.ToolStrip1.Enabled)
     End Sub
 
+    ' 数値 under 基準施行: the hanging and sill wall heights of the opening reduction set in the
+    ' editor go to the wall placed, and the wall selected before keeps its own.
+    <Fact>
+    Public Sub NumericWallTakesTheOpeningReductionHeightsSet()
+        Dim main = NewPlan()
+        Dim chosen = main.GroupBox57.Controls.OfType(Of RadioButton)().First(Function(r) r.Checked)
+        Dim reduction = SharedState.耐力低減計算
+        Try
+            main.Radio必耐略算偏心1.Checked = True
+            main.Radio必耐基準施行.Checked = True
+            main.RadioButton壁入力.Checked = True
+            main.RadioButton壁01.Checked = True
+            Click(main, -1820, 0) : Click(main, 1820, 0)
+            main.RadioButton選択.Checked = True
+            Click(main, 0, 0)
+            Assert.Equal(1, SharedState.WWorkLine)
+            main.RadioButton数値入力.Checked = True
+            Dim f = Global.My.MyProject.Forms.AttributeEditForm
+            f.Check開口低減方法.Checked = True
+            f.Text開口垂れ壁.Text = "0.4"
+            f.Text開口腰壁.Text = "0.9"
+            Raise(f, "OnApplyClicked", f.Button設定)
+            Click(main, 0, 1820)
+            Assert.Equal(2, SharedState.LineCount)
+            Assert.Equal({0.4, 0.9, 1}, {Val(SharedState.CadData(2, 62)), Val(SharedState.CadData(2, 63)), Val(SharedState.CadData(2, 64))})
+            Assert.Equal({0.0, 0, 0}, {Val(SharedState.CadData(1, 62)), Val(SharedState.CadData(1, 63)), Val(SharedState.CadData(1, 64))})
+            f = Global.My.MyProject.Forms.AttributeEditForm
+            Raise(f, "OnApplyClicked", f.Button終了)
+        Finally
+            chosen.Checked = True
+            SharedState.耐力低減計算 = reduction
+            Application.DoEvents()
+        End Try
+    End Sub
+
 End Class
