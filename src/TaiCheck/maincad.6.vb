@@ -58,7 +58,7 @@ Partial Public Class maincad
                         ' Column 10 is 1-based and is stored at slot number − 1, within 0 to 20.
                         SharedState.YukaSiyoBango(SharedState.CadData(ii, 10) - 1) = 1
                         If (Val(SharedState.CadData(ii, 12)) > 0) Then
-                            ' Column 12 values 18 to 38 map to flag slots 0 to 20.
+                            ' Column 12 values 17 to 25 (火打19 to 27) map to flag slots 0 to 8.
                             SharedState.HiutiSiyoBango(SharedState.CadData(ii, 12) - 17) = 1
                         End If
 
