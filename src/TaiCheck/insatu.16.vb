@@ -134,15 +134,15 @@ Partial Public Class insatu
             ElseIf PartIndex = 2 And _sectionIndex = 2 Then
                 _currentText = Messages.iej()
             End If
-        ' For the other report types this centres the heading across the 180 mm box, so a title
-        ' 60 mm wide starts at PLeft + 60. y puts its middle 5 mm below _currentY, the middle of a
-        ' 10 mm band.
-        fnSm = e.MeasureString(_currentText, fn, 5000, fnSf)
-        x = SharedState.PLeft + (180 - fnSm.Width) / 2
-        y = _currentY + 5 - fnSm.Height / 2
-        e.DrawString(_currentText, fn, System.Drawing.Brushes.Black, x, y)
-        _currentY = _currentY + 10
-        e.DrawLine(fP, SharedState.PLeft, _currentY, SharedState.PLeft + 180, _currentY)
+            ' For the other report types this centres the heading across the 180 mm box, so a title
+            ' 60 mm wide starts at PLeft + 60. y puts its middle 5 mm below _currentY, the middle of a
+            ' 10 mm band.
+            fnSm = e.MeasureString(_currentText, fn, 5000, fnSf)
+            x = SharedState.PLeft + (180 - fnSm.Width) / 2
+            y = _currentY + 5 - fnSm.Height / 2
+            e.DrawString(_currentText, fn, System.Drawing.Brushes.Black, x, y)
+            _currentY = _currentY + 10
+            e.DrawLine(fP, SharedState.PLeft, _currentY, SharedState.PLeft + 180, _currentY)
         End If
 
         ' The side borders run from _startY, the top margin, down to the last rule, closing the
