@@ -82,9 +82,8 @@ err_:
             maincad.Text地盤基礎サンプル.Text = TengiAll(0)
             Exit Sub
         End If
-        ' Reached only when no copy could be loaded from either folder.
-        MessageBox.Show(nmq(), imf(), MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
-        Exit Sub
+        ' Reached when no copy could be loaded from either folder, and at err2_ when the
+        ' startup-folder copy failed to read; FileClose leaves an unopened number alone.
 err2_:
         FileClose(filenum)
         MessageBox.Show(nmq(), imf(), MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
