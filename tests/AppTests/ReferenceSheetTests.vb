@@ -215,11 +215,9 @@ Public Class ReferenceSheetTests
         End Try
     End Sub
 
-    ' Job 18: the joint table keeps the N values it shows. In the house above (walls only), the
-    ' wall joints of storey 2 store 5.1 x 0.5 = 2.55; drawing the table for storey 1 and then for
-    ' storey 2 leaves 2.55 there, for the plan and the print that read it later.
-    <Fact>
-    Public Sub JointTableKeepsItsNValuesOnRedraw()
+    ' Storey 2 of a two-storey house: a 3640 x 2730 floor, walls of spec A along y 0 (x 0 to 1820)
+    ' and along x 0, the grid axes built from them, and 接合金物一覧 opened.
+    Private Shared Function StoreyTwoJointHouse() As TaiChk6.maincad
         Dim main = NewHouse("W1,6.0", "", "W3,4.0")
         main.Radio２階建.Checked = True
         Raise(main, "UpdateFormForMode", main.ToolStrip２階)
@@ -234,6 +232,15 @@ Public Class ReferenceSheetTests
         Raise(main, "RebuildSinDataClick", main.通り芯一括作成ToolStripMenuItem)
         Answer = DialogResult.OK
         Raise(main, "ShowJointHardwareList")
+        Return main
+    End Function
+
+    ' Job 18: the joint table keeps the N values it shows. In the house above (walls only), the
+    ' wall joints of storey 2 store 5.1 x 0.5 = 2.55; drawing the table for storey 1 and then for
+    ' storey 2 leaves 2.55 there, for the plan and the print that read it later.
+    <Fact>
+    Public Sub JointTableKeepsItsNValuesOnRedraw()
+        StoreyTwoJointHouse()
         Dim f = Application.OpenForms.Cast(Of Form).First(Function(g) g.Name = "SetugoKekka" AndAlso g.Visible)
         CType(f.Controls.Find("Radio２階", True)(0), RadioButton).PerformClick()
         Application.DoEvents()
@@ -245,19 +252,7 @@ Public Class ReferenceSheetTests
     ' moves the axes of the storey-1 and storey-2 tables once each.
     <Fact>
     Public Sub OriginMoveShiftsBothJointTablesOnce()
-        Dim main = NewHouse("W1,6.0", "", "W3,4.0")
-        main.Radio２階建.Checked = True
-        Raise(main, "UpdateFormForMode", main.ToolStrip２階)
-        main.RadioButton床入力.Checked = True
-        main.RadioButton四角床.Checked = True
-        Click(main, 0, 0) : Click(main, 3640, 2730)
-        main.RadioButton壁入力.Checked = True
-        main.RadioButton壁01.Checked = True
-        Click(main, 0, 0) : Click(main, 1820, 0)
-        Answer = DialogResult.Yes
-        Raise(main, "RebuildSinDataClick", main.通り芯一括作成ToolStripMenuItem)
-        Answer = DialogResult.OK
-        Raise(main, "ShowJointHardwareList")
+        Dim main = StoreyTwoJointHouse()
         CloseSheets()
         Dim t1 = SharedState.Table3Result1, t2 = SharedState.Table3Result2
         Dim x = Val(t2(2, 0)), y = Val(t2(0, 2))
