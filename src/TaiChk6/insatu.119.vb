@@ -57,7 +57,7 @@ Partial Public Class insatu
             _startY = _currentY
             g.DrawLine(linePen, PLeft, _currentY, PLeft + 180, _currentY)
             fontSize = 12
-            textFont = New Drawing.Font(SharedState.InsatuFont, fontSize, Drawing.FontStyle.Regular)
+            textFont.Dispose() : textFont = New Drawing.Font(SharedState.InsatuFont, fontSize, Drawing.FontStyle.Regular)
             _currentText = KomokuKakko & _currentText & KomokuKakkoTojiru
             textSize = g.MeasureString(_currentText, textFont, 5000, strFormat)
             ' The text centre sits 5 mm below the top rule, which is the middle of the 10 mm band.
@@ -77,7 +77,7 @@ Partial Public Class insatu
             g.FillRectangle(fillBrush, DaiRec(1), DaiRec(2), DaiRec(3), DaiRec(4))
             g.DrawLine(linePen, PLeft, _currentY, PLeft + 180, _currentY)
             fontSize = 16
-            textFont = New Drawing.Font(SharedState.InsatuFont, fontSize, Drawing.FontStyle.Regular)
+            textFont.Dispose() : textFont = New Drawing.Font(SharedState.InsatuFont, fontSize, Drawing.FontStyle.Regular)
 
             textSize = g.MeasureString(_currentText, textFont, 5000, strFormat)
             ' Centres the title across the 180 mm width: a 60 mm wide title starts at PLeft + 60.
@@ -94,7 +94,7 @@ Partial Public Class insatu
         ' Cells up to the first last-column total use SharedState.InsatuFont at 9 pt. After that
         ' total, ordinary cells use KomokuFont4() for the rest of both passes.
         fontSize = 9
-        textFont = New Drawing.Font(SharedState.InsatuFont, fontSize, Drawing.FontStyle.Regular)
+        textFont.Dispose() : textFont = New Drawing.Font(SharedState.InsatuFont, fontSize, Drawing.FontStyle.Regular)
 
         '部材リスト
         _currentY += 5
@@ -474,14 +474,14 @@ L0:
             ' back to KomokuFont4() right after, before the next cell is measured. MeasureString
             ' uses whatever font is current, so moving a switch shifts the centring of the
             ' following cells.
-            textFont = New Drawing.Font(KomokuFont(), 9, Drawing.FontStyle.Regular)
+            textFont.Dispose() : textFont = New Drawing.Font(KomokuFont(), 9, Drawing.FontStyle.Regular)
             _currentText = Kmk145
             textSize = g.MeasureString(_currentText, textFont, 1000, strFormat)
             textX = PLeft + 171 - textSize.Width / 2 : textY = _currentY - textSize.Height / 2
             g.DrawString(_currentText, textFont, Drawing.Brushes.Black, textX, textY)
             ' From here to the end of both passes, ordinary cells are measured and drawn in
             ' KomokuFont4() at 9 pt.
-            textFont = New Drawing.Font(KomokuFont4(), 9, Drawing.FontStyle.Regular)
+            textFont.Dispose() : textFont = New Drawing.Font(KomokuFont4(), 9, Drawing.FontStyle.Regular)
 
             _currentY += 3
 
@@ -514,12 +514,12 @@ L0:
                 g.DrawString(_currentText, textFont, Drawing.Brushes.Black, textX, textY)
             End If
 
-            textFont = New Drawing.Font(KomokuFont(), 9, Drawing.FontStyle.Regular)
+            textFont.Dispose() : textFont = New Drawing.Font(KomokuFont(), 9, Drawing.FontStyle.Regular)
             _currentText = Kmk114
             textSize = g.MeasureString(_currentText, textFont, 1000, strFormat)
             textX = PLeft + 171 - textSize.Width / 2 : textY = _currentY - textSize.Height / 2
             g.DrawString(_currentText, textFont, Drawing.Brushes.Black, textX, textY)
-            textFont = New Drawing.Font(KomokuFont4(), 9, Drawing.FontStyle.Regular)
+            textFont.Dispose() : textFont = New Drawing.Font(KomokuFont4(), 9, Drawing.FontStyle.Regular)
 
             _currentY += 2
             g.DrawLine(linePen, PLeft, _currentY, PLeft + 180, _currentY)
@@ -592,7 +592,7 @@ L0:
                 textX = PLeft + 135 - textSize.Width / 2 : textY = _currentY - textSize.Height / 2
                 g.DrawString(_currentText, textFont, Drawing.Brushes.Black, textX, textY)
             End If
-            textFont = New Drawing.Font(KomokuFont(), 9, Drawing.FontStyle.Regular)
+            textFont.Dispose() : textFont = New Drawing.Font(KomokuFont(), 9, Drawing.FontStyle.Regular)
 
             If floorMode = 3 Then
                 ' This is printed from Text屋根地震時重量 as it stands. Nothing in this method rebuilds
@@ -605,7 +605,7 @@ L0:
             textSize = g.MeasureString(_currentText, textFont, 1000, strFormat)
             textX = PLeft + 171 - textSize.Width / 2 : textY = _currentY - textSize.Height / 2
             g.DrawString(_currentText, textFont, Drawing.Brushes.Black, textX, textY)
-            textFont = New Drawing.Font(KomokuFont4(), 9, Drawing.FontStyle.Regular)
+            textFont.Dispose() : textFont = New Drawing.Font(KomokuFont4(), 9, Drawing.FontStyle.Regular)
 
             ' The thick rule closes the roof table; its dividers still run from the roof's own
             ' _bottomOffset.
@@ -687,13 +687,13 @@ L1:
             textSize = g.MeasureString(_currentText, textFont, 1000, strFormat)
             textX = PLeft + 27 - textSize.Width / 2 : textY = _currentY - textSize.Height / 2
             g.DrawString(_currentText, textFont, Drawing.Brushes.Black, textX, textY)
-            textFont = New Drawing.Font(KomokuFont(), 9, Drawing.FontStyle.Regular)
+            textFont.Dispose() : textFont = New Drawing.Font(KomokuFont(), 9, Drawing.FontStyle.Regular)
 
             _currentText = Kmk145
             textSize = g.MeasureString(_currentText, textFont, 1000, strFormat)
             textX = PLeft + 45 - textSize.Width / 2 : textY = _currentY - textSize.Height / 2
             g.DrawString(_currentText, textFont, Drawing.Brushes.Black, textX, textY)
-            textFont = New Drawing.Font(KomokuFont4(), 9, Drawing.FontStyle.Regular)
+            textFont.Dispose() : textFont = New Drawing.Font(KomokuFont4(), 9, Drawing.FontStyle.Regular)
 
 L5:
 
@@ -727,13 +727,13 @@ L5:
             textSize = g.MeasureString(_currentText, textFont, 1000, strFormat)
             textX = PLeft + 153 - textSize.Width / 2 : textY = _currentY - textSize.Height / 2
             g.DrawString(_currentText, textFont, Drawing.Brushes.Black, textX, textY)
-            textFont = New Drawing.Font(KomokuFont(), 9, Drawing.FontStyle.Regular)
+            textFont.Dispose() : textFont = New Drawing.Font(KomokuFont(), 9, Drawing.FontStyle.Regular)
 
             _currentText = Kmk145
             textSize = g.MeasureString(_currentText, textFont, 1000, strFormat)
             textX = PLeft + 171 - textSize.Width / 2 : textY = _currentY - textSize.Height / 2
             g.DrawString(_currentText, textFont, Drawing.Brushes.Black, textX, textY)
-            textFont = New Drawing.Font(KomokuFont4(), 9, Drawing.FontStyle.Regular)
+            textFont.Dispose() : textFont = New Drawing.Font(KomokuFont4(), 9, Drawing.FontStyle.Regular)
 
 L7:
 
@@ -759,12 +759,12 @@ L7:
             textSize = g.MeasureString(_currentText, textFont, 1000, strFormat)
             textX = PLeft + 27 - textSize.Width / 2 : textY = _currentY - textSize.Height / 2
             g.DrawString(_currentText, textFont, Drawing.Brushes.Black, textX, textY)
-            textFont = New Drawing.Font(KomokuFont(), 9, Drawing.FontStyle.Regular)
+            textFont.Dispose() : textFont = New Drawing.Font(KomokuFont(), 9, Drawing.FontStyle.Regular)
             _currentText = Kmk114
             textSize = g.MeasureString(_currentText, textFont, 1000, strFormat)
             textX = PLeft + 45 - textSize.Width / 2 : textY = _currentY - textSize.Height / 2
             g.DrawString(_currentText, textFont, Drawing.Brushes.Black, textX, textY)
-            textFont = New Drawing.Font(KomokuFont4(), 9, Drawing.FontStyle.Regular)
+            textFont.Dispose() : textFont = New Drawing.Font(KomokuFont4(), 9, Drawing.FontStyle.Regular)
 
 L9:
 
@@ -797,13 +797,13 @@ L9:
             textSize = g.MeasureString(_currentText, textFont, 1000, strFormat)
             textX = PLeft + 153 - textSize.Width / 2 : textY = _currentY - textSize.Height / 2
             g.DrawString(_currentText, textFont, Drawing.Brushes.Black, textX, textY)
-            textFont = New Drawing.Font(KomokuFont(), 9, Drawing.FontStyle.Regular)
+            textFont.Dispose() : textFont = New Drawing.Font(KomokuFont(), 9, Drawing.FontStyle.Regular)
 
             _currentText = Kmk114
             textSize = g.MeasureString(_currentText, textFont, 1000, strFormat)
             textX = PLeft + 171 - textSize.Width / 2 : textY = _currentY - textSize.Height / 2
             g.DrawString(_currentText, textFont, Drawing.Brushes.Black, textX, textY)
-            textFont = New Drawing.Font(KomokuFont4(), 9, Drawing.FontStyle.Regular)
+            textFont.Dispose() : textFont = New Drawing.Font(KomokuFont4(), 9, Drawing.FontStyle.Regular)
 L11:
 
             _currentY += 2
@@ -838,7 +838,7 @@ L11:
             textSize = g.MeasureString(_currentText, textFont, 1000, strFormat)
             textX = PLeft + 27 - textSize.Width / 2 : textY = _currentY - textSize.Height / 2
             g.DrawString(_currentText, textFont, Drawing.Brushes.Black, textX, textY)
-            textFont = New Drawing.Font(KomokuFont(), 9, Drawing.FontStyle.Regular)
+            textFont.Dispose() : textFont = New Drawing.Font(KomokuFont(), 9, Drawing.FontStyle.Regular)
 
             If floorMode = 3 Then
                 _currentText = Format(Val(maincad.Text太陽Ｐ重量1.Text), KmFMTcm)
@@ -848,7 +848,7 @@ L11:
             textSize = g.MeasureString(_currentText, textFont, 1000, strFormat)
             textX = PLeft + 45 - textSize.Width / 2 : textY = _currentY - textSize.Height / 2
             g.DrawString(_currentText, textFont, Drawing.Brushes.Black, textX, textY)
-            textFont = New Drawing.Font(KomokuFont4(), 9, Drawing.FontStyle.Regular)
+            textFont.Dispose() : textFont = New Drawing.Font(KomokuFont4(), 9, Drawing.FontStyle.Regular)
 
 L13:
 
@@ -899,7 +899,7 @@ L13:
             textSize = g.MeasureString(_currentText, textFont, 1000, strFormat)
             textX = PLeft + 153 - textSize.Width / 2 : textY = _currentY - textSize.Height / 2
             g.DrawString(_currentText, textFont, Drawing.Brushes.Black, textX, textY)
-            textFont = New Drawing.Font(KomokuFont(), 9, Drawing.FontStyle.Regular)
+            textFont.Dispose() : textFont = New Drawing.Font(KomokuFont(), 9, Drawing.FontStyle.Regular)
 
             If floorMode = 3 Then
                 _currentText = Format(Val(maincad.Text小屋裏地震時重量1.Text), KmFMTcm)
@@ -909,7 +909,7 @@ L13:
             textSize = g.MeasureString(_currentText, textFont, 1000, strFormat)
             textX = PLeft + 171 - textSize.Width / 2 : textY = _currentY - textSize.Height / 2
             g.DrawString(_currentText, textFont, Drawing.Brushes.Black, textX, textY)
-            textFont = New Drawing.Font(KomokuFont4(), 9, Drawing.FontStyle.Regular)
+            textFont.Dispose() : textFont = New Drawing.Font(KomokuFont4(), 9, Drawing.FontStyle.Regular)
 L15:
 
             _currentY += 2
@@ -972,7 +972,7 @@ L16:
             textX = PLeft + 20 : textY = _currentY - textSize.Height / 2
             g.DrawString(_currentText, textFont, Drawing.Brushes.Black, textX, textY)
 
-            textFont = New Drawing.Font(KomokuFont4(), 7, Drawing.FontStyle.Regular)
+            textFont.Dispose() : textFont = New Drawing.Font(KomokuFont4(), 7, Drawing.FontStyle.Regular)
             If floorMode = 3 Then
                 If maincad.Check開口部加算1.Checked = True Then
                     ' Opening addition = opening area × 外壁仕上重量15; an area of 2.5 and 0.4 gives 1.
@@ -1006,7 +1006,7 @@ L16:
             g.DrawString(_currentText, textFont, Drawing.Brushes.Black, textX, textY)
             ' Back to 9 pt after the 7 pt note; the header cells below are measured with this
             ' font.
-            textFont = New Drawing.Font(KomokuFont4(), 9, Drawing.FontStyle.Regular)
+            textFont.Dispose() : textFont = New Drawing.Font(KomokuFont4(), 9, Drawing.FontStyle.Regular)
             wallTotal = 0
             _currentY += 2
             _bottomOffset = _currentY
@@ -1060,12 +1060,12 @@ L16:
             textSize = g.MeasureString(_currentText, textFont, 1000, strFormat)
             textX = PLeft + 153 - textSize.Width / 2 : textY = _currentY - textSize.Height / 2
             g.DrawString(_currentText, textFont, Drawing.Brushes.Black, textX, textY)
-            textFont = New Drawing.Font(KomokuFont(), 9, Drawing.FontStyle.Regular)
+            textFont.Dispose() : textFont = New Drawing.Font(KomokuFont(), 9, Drawing.FontStyle.Regular)
             _currentText = Kmk145
             textSize = g.MeasureString(_currentText, textFont, 1000, strFormat)
             textX = PLeft + 171 - textSize.Width / 2 : textY = _currentY - textSize.Height / 2
             g.DrawString(_currentText, textFont, Drawing.Brushes.Black, textX, textY)
-            textFont = New Drawing.Font(KomokuFont4(), 9, Drawing.FontStyle.Regular)
+            textFont.Dispose() : textFont = New Drawing.Font(KomokuFont4(), 9, Drawing.FontStyle.Regular)
             '2行目
             _currentY += 3
             _currentText = Kmk142
@@ -1110,12 +1110,12 @@ L16:
             textX = PLeft + 153 - textSize.Width / 2 : textY = _currentY - textSize.Height / 2
             g.DrawString(_currentText, textFont, Drawing.Brushes.Black, textX, textY)
 
-            textFont = New Drawing.Font(KomokuFont(), 9, Drawing.FontStyle.Regular)
+            textFont.Dispose() : textFont = New Drawing.Font(KomokuFont(), 9, Drawing.FontStyle.Regular)
             _currentText = Kmk114
             textSize = g.MeasureString(_currentText, textFont, 1000, strFormat)
             textX = PLeft + 171 - textSize.Width / 2 : textY = _currentY - textSize.Height / 2
             g.DrawString(_currentText, textFont, Drawing.Brushes.Black, textX, textY)
-            textFont = New Drawing.Font(KomokuFont4(), 9, Drawing.FontStyle.Regular)
+            textFont.Dispose() : textFont = New Drawing.Font(KomokuFont4(), 9, Drawing.FontStyle.Regular)
             '3行目********************************************************
             _currentY += 2
             g.DrawLine(linePen, PLeft, _currentY, PLeft + 180, _currentY)
@@ -1208,7 +1208,7 @@ L16:
             textSize = g.MeasureString(_currentText, textFont, 1000, strFormat)
             textX = PLeft + 153 - textSize.Width / 2 : textY = _currentY - textSize.Height / 2
             g.DrawString(_currentText, textFont, Drawing.Brushes.Black, textX, textY)
-            textFont = New Drawing.Font(KomokuFont(), 9, Drawing.FontStyle.Regular)
+            textFont.Dispose() : textFont = New Drawing.Font(KomokuFont(), 9, Drawing.FontStyle.Regular)
 
             If floorMode = 3 Then
                 _currentText = Format(Val(maincad.Text外壁重量1.Text), KmFMTcm)
@@ -1218,7 +1218,7 @@ L16:
             textSize = g.MeasureString(_currentText, textFont, 1000, strFormat)
             textX = PLeft + 171 - textSize.Width / 2 : textY = _currentY - textSize.Height / 2
             g.DrawString(_currentText, textFont, Drawing.Brushes.Black, textX, textY)
-            textFont = New Drawing.Font(KomokuFont4(), 9, Drawing.FontStyle.Regular)
+            textFont.Dispose() : textFont = New Drawing.Font(KomokuFont4(), 9, Drawing.FontStyle.Regular)
 
             ' The eaves-wall rows print only when the label's value is above zero. Zero, negative
             ' or empty text jumps to L17, which closes the table at the current row.
@@ -1243,24 +1243,24 @@ L16:
             textX = PLeft + 81 - textSize.Width / 2 : textY = _currentY - textSize.Height / 2
             g.DrawString(_currentText, textFont, Drawing.Brushes.Black, textX, textY)
 
-            textFont = New Drawing.Font(KomokuFont(), 9, Drawing.FontStyle.Regular)
+            textFont.Dispose() : textFont = New Drawing.Font(KomokuFont(), 9, Drawing.FontStyle.Regular)
             _currentText = Kmk145
             textSize = g.MeasureString(_currentText, textFont, 1000, strFormat)
             textX = PLeft + 171 - textSize.Width / 2 : textY = _currentY - textSize.Height / 2
             g.DrawString(_currentText, textFont, Drawing.Brushes.Black, textX, textY)
-            textFont = New Drawing.Font(KomokuFont4(), 9, Drawing.FontStyle.Regular)
+            textFont.Dispose() : textFont = New Drawing.Font(KomokuFont4(), 9, Drawing.FontStyle.Regular)
 
             _currentY += 3
             _currentText = Kmk144
             textSize = g.MeasureString(_currentText, textFont, 1000, strFormat)
             textX = PLeft + 81 - textSize.Width / 2 : textY = _currentY - textSize.Height / 2
             g.DrawString(_currentText, textFont, Drawing.Brushes.Black, textX, textY)
-            textFont = New Drawing.Font(KomokuFont(), 9, Drawing.FontStyle.Regular)
+            textFont.Dispose() : textFont = New Drawing.Font(KomokuFont(), 9, Drawing.FontStyle.Regular)
             _currentText = Kmk114
             textSize = g.MeasureString(_currentText, textFont, 1000, strFormat)
             textX = PLeft + 171 - textSize.Width / 2 : textY = _currentY - textSize.Height / 2
             g.DrawString(_currentText, textFont, Drawing.Brushes.Black, textX, textY)
-            textFont = New Drawing.Font(KomokuFont4(), 9, Drawing.FontStyle.Regular)
+            textFont.Dispose() : textFont = New Drawing.Font(KomokuFont4(), 9, Drawing.FontStyle.Regular)
             _currentY += 2
             '4行目************************************************************************
             g.DrawLine(linePen, PLeft, _currentY, PLeft + 180, _currentY)
@@ -1274,7 +1274,7 @@ L16:
             textSize = g.MeasureString(_currentText, textFont, 1000, strFormat)
             textX = PLeft + 81 - textSize.Width / 2 : textY = _currentY - textSize.Height / 2
             g.DrawString(_currentText, textFont, Drawing.Brushes.Black, textX, textY)
-            textFont = New Drawing.Font(KomokuFont(), 9, Drawing.FontStyle.Regular)
+            textFont.Dispose() : textFont = New Drawing.Font(KomokuFont(), 9, Drawing.FontStyle.Regular)
 
             If floorMode = 3 Then
                 _currentText = Format(Val(maincad.Text軒上壁面積12.Text), KmFMTcm)
@@ -1284,7 +1284,7 @@ L16:
             textSize = g.MeasureString(_currentText, textFont, 1000, strFormat)
             textX = PLeft + 171 - textSize.Width / 2 : textY = _currentY - textSize.Height / 2
             g.DrawString(_currentText, textFont, Drawing.Brushes.Black, textX, textY)
-            textFont = New Drawing.Font(KomokuFont4(), 9, Drawing.FontStyle.Regular)
+            textFont.Dispose() : textFont = New Drawing.Font(KomokuFont4(), 9, Drawing.FontStyle.Regular)
 
 L17:
             ' Both routes into L17 leave _currentY at the centre of the last printed row. That
@@ -1390,13 +1390,13 @@ L17:
             textX = PLeft + 135 - textSize.Width / 2
             textY = _currentY - textSize.Height / 2
             g.DrawString(_currentText, textFont, Drawing.Brushes.Black, textX, textY)
-            textFont = New Drawing.Font(KomokuFont(), 9, Drawing.FontStyle.Regular)
+            textFont.Dispose() : textFont = New Drawing.Font(KomokuFont(), 9, Drawing.FontStyle.Regular)
             _currentText = Kmk145
             textSize = g.MeasureString(_currentText, textFont, 1000, strFormat)
             textX = PLeft + 171 - textSize.Width / 2
             textY = _currentY - textSize.Height / 2
             g.DrawString(_currentText, textFont, Drawing.Brushes.Black, textX, textY)
-            textFont = New Drawing.Font(KomokuFont4(), 9, Drawing.FontStyle.Regular)
+            textFont.Dispose() : textFont = New Drawing.Font(KomokuFont4(), 9, Drawing.FontStyle.Regular)
             '2行目
             _currentY += 3
             _currentText = Kmk142
@@ -1435,13 +1435,13 @@ L17:
             textSize = g.MeasureString(_currentText, textFont, 1000, strFormat)
             textX = PLeft + 135 - textSize.Width / 2 : textY = _currentY - textSize.Height / 2
             g.DrawString(_currentText, textFont, Drawing.Brushes.Black, textX, textY)
-            textFont = New Drawing.Font(KomokuFont(), 9, Drawing.FontStyle.Regular)
+            textFont.Dispose() : textFont = New Drawing.Font(KomokuFont(), 9, Drawing.FontStyle.Regular)
 
             _currentText = Kmk114
             textSize = g.MeasureString(_currentText, textFont, 1000, strFormat)
             textX = PLeft + 171 - textSize.Width / 2 : textY = _currentY - textSize.Height / 2
             g.DrawString(_currentText, textFont, Drawing.Brushes.Black, textX, textY)
-            textFont = New Drawing.Font(KomokuFont4(), 9, Drawing.FontStyle.Regular)
+            textFont.Dispose() : textFont = New Drawing.Font(KomokuFont4(), 9, Drawing.FontStyle.Regular)
             '3行目********************************************************
             _currentY += 2
             g.DrawLine(linePen, PLeft, _currentY, PLeft + 180, _currentY)
@@ -1525,7 +1525,7 @@ L17:
             textSize = g.MeasureString(_currentText, textFont, 1000, strFormat)
             textX = PLeft + 135 - textSize.Width / 2 : textY = _currentY - textSize.Height / 2
             g.DrawString(_currentText, textFont, Drawing.Brushes.Black, textX, textY)
-            textFont = New Drawing.Font(KomokuFont(), 9, Drawing.FontStyle.Regular)
+            textFont.Dispose() : textFont = New Drawing.Font(KomokuFont(), 9, Drawing.FontStyle.Regular)
 
             If floorMode = 3 Then
                 _currentText = Format(Val(maincad.Text内壁重量1.Text), KmFMTcm)
@@ -1535,7 +1535,7 @@ L17:
             textSize = g.MeasureString(_currentText, textFont, 1000, strFormat)
             textX = PLeft + 171 - textSize.Width / 2 : textY = _currentY - textSize.Height / 2
             g.DrawString(_currentText, textFont, Drawing.Brushes.Black, textX, textY)
-            textFont = New Drawing.Font(KomokuFont4(), 9, Drawing.FontStyle.Regular)
+            textFont.Dispose() : textFont = New Drawing.Font(KomokuFont4(), 9, Drawing.FontStyle.Regular)
 
             _currentY += 2
 
@@ -1574,7 +1574,7 @@ L17:
                     _currentText = Kmk128 & maincad.Radio床仕上21.Text
                 ElseIf maincad.Radio床仕上22.Checked = True Then
                     _currentText = Kmk128 & maincad.Radio床仕上22.Text
-                ElseIf maincad.Radio床仕上10.Checked = True Then
+                ElseIf maincad.Radio床仕上20.Checked = True Then
                     _currentText = ""
                 End If
             End If
@@ -1622,14 +1622,14 @@ L17:
             textSize = g.MeasureString(_currentText, textFont, 1000, strFormat)
             textX = PLeft + 99 - textSize.Width / 2 : textY = _currentY - textSize.Height / 2
             g.DrawString(_currentText, textFont, Drawing.Brushes.Black, textX, textY)
-            textFont = New Drawing.Font(KomokuFont(), 9, Drawing.FontStyle.Regular)
+            textFont.Dispose() : textFont = New Drawing.Font(KomokuFont(), 9, Drawing.FontStyle.Regular)
 
 
             _currentText = Kmk145
             textSize = g.MeasureString(_currentText, textFont, 1000, strFormat)
             textX = PLeft + 171 - textSize.Width / 2 : textY = _currentY - textSize.Height / 2
             g.DrawString(_currentText, textFont, Drawing.Brushes.Black, textX, textY)
-            textFont = New Drawing.Font(KomokuFont4(), 9, Drawing.FontStyle.Regular)
+            textFont.Dispose() : textFont = New Drawing.Font(KomokuFont4(), 9, Drawing.FontStyle.Regular)
 
             '3行目
             _currentY += 3
@@ -1654,13 +1654,13 @@ L17:
             textSize = g.MeasureString(_currentText, textFont, 1000, strFormat)
             textX = PLeft + 99 - textSize.Width / 2 : textY = _currentY - textSize.Height / 2
             g.DrawString(_currentText, textFont, Drawing.Brushes.Black, textX, textY)
-            textFont = New Drawing.Font(KomokuFont(), 9, Drawing.FontStyle.Regular)
+            textFont.Dispose() : textFont = New Drawing.Font(KomokuFont(), 9, Drawing.FontStyle.Regular)
 
             _currentText = Kmk114
             textSize = g.MeasureString(_currentText, textFont, 1000, strFormat)
             textX = PLeft + 171 - textSize.Width / 2 : textY = _currentY - textSize.Height / 2
             g.DrawString(_currentText, textFont, Drawing.Brushes.Black, textX, textY)
-            textFont = New Drawing.Font(KomokuFont4(), 9, Drawing.FontStyle.Regular)
+            textFont.Dispose() : textFont = New Drawing.Font(KomokuFont4(), 9, Drawing.FontStyle.Regular)
 
             _currentY += 2
             g.DrawLine(linePen, PLeft, _currentY, PLeft + 180, _currentY)
@@ -1722,7 +1722,7 @@ L17:
             textSize = g.MeasureString(_currentText, textFont, 1000, strFormat)
             textX = PLeft + 99 - textSize.Width / 2 : textY = _currentY - textSize.Height / 2
             g.DrawString(_currentText, textFont, Drawing.Brushes.Black, textX, textY)
-            textFont = New Drawing.Font(KomokuFont(), 9, Drawing.FontStyle.Regular)
+            textFont.Dispose() : textFont = New Drawing.Font(KomokuFont(), 9, Drawing.FontStyle.Regular)
 
             If floorMode = 3 Then
                 ' The floor seismic weight is printed from 床地震時重量 as it stands, not computed from
@@ -1735,7 +1735,7 @@ L17:
             textSize = g.MeasureString(_currentText, textFont, 1000, strFormat)
             textX = PLeft + 171 - textSize.Width / 2 : textY = _currentY - textSize.Height / 2
             g.DrawString(_currentText, textFont, Drawing.Brushes.Black, textX, textY)
-            textFont = New Drawing.Font(KomokuFont4(), 9, Drawing.FontStyle.Regular)
+            textFont.Dispose() : textFont = New Drawing.Font(KomokuFont4(), 9, Drawing.FontStyle.Regular)
 
             _currentY += 2
             linePen.Width = 0.3
@@ -1825,12 +1825,12 @@ L17:
 
             End If
 
-            textFont = New Drawing.Font(KomokuFont(), 9, Drawing.FontStyle.Regular)
+            textFont.Dispose() : textFont = New Drawing.Font(KomokuFont(), 9, Drawing.FontStyle.Regular)
             _currentText = Kmk145
             textSize = g.MeasureString(_currentText, textFont, 1000, strFormat)
             textX = PLeft + 171 - textSize.Width / 2 : textY = _currentY - textSize.Height / 2
             g.DrawString(_currentText, textFont, Drawing.Brushes.Black, textX, textY)
-            textFont = New Drawing.Font(KomokuFont4(), 9, Drawing.FontStyle.Regular)
+            textFont.Dispose() : textFont = New Drawing.Font(KomokuFont4(), 9, Drawing.FontStyle.Regular)
 
 
             '2行目
@@ -1873,12 +1873,12 @@ L17:
                 g.DrawString(_currentText, textFont, Drawing.Brushes.Black, textX, textY)
             End If
 
-            textFont = New Drawing.Font(KomokuFont(), 9, Drawing.FontStyle.Regular)
+            textFont.Dispose() : textFont = New Drawing.Font(KomokuFont(), 9, Drawing.FontStyle.Regular)
             _currentText = Kmk114
             textSize = g.MeasureString(_currentText, textFont, 1000, strFormat)
             textX = PLeft + 171 - textSize.Width / 2 : textY = _currentY - textSize.Height / 2
             g.DrawString(_currentText, textFont, Drawing.Brushes.Black, textX, textY)
-            textFont = New Drawing.Font(KomokuFont4(), 9, Drawing.FontStyle.Regular)
+            textFont.Dispose() : textFont = New Drawing.Font(KomokuFont4(), 9, Drawing.FontStyle.Regular)
             '3行目********************************************************
 
             _currentY += 2
@@ -1987,7 +1987,7 @@ L17:
 
             End If
 
-            textFont = New Drawing.Font(KomokuFont(), 9, Drawing.FontStyle.Regular)
+            textFont.Dispose() : textFont = New Drawing.Font(KomokuFont(), 9, Drawing.FontStyle.Regular)
 
             If floorMode = 3 Then
                 ' The balcony seismic weight is printed from バル地震時重量 as it stands, in the total
@@ -2001,7 +2001,7 @@ L17:
             textX = PLeft + 171 - textSize.Width / 2 : textY = _currentY - textSize.Height / 2
             g.DrawString(_currentText, textFont, Drawing.Brushes.Black, textX, textY)
 
-            textFont = New Drawing.Font(KomokuFont4(), 9, Drawing.FontStyle.Regular)
+            textFont.Dispose() : textFont = New Drawing.Font(KomokuFont4(), 9, Drawing.FontStyle.Regular)
 
             _currentY += 2
             linePen.Width = 0.3
@@ -2031,11 +2031,11 @@ L17:
             ' changes.
             If nextPass = Kmk228 Then GoTo L0
 
-            textFont = New Drawing.Font(KomokuFont4(), 7, Drawing.FontStyle.Regular)
+            textFont.Dispose() : textFont = New Drawing.Font(KomokuFont4(), 7, Drawing.FontStyle.Regular)
             ' These footnotes print once, after both passes, each 3 mm below the last one, in 7
             ' pt. The test is an exact equality on the Val result, so "0.42" and "0.420" match,
             ' but a nearby value does not.
-            If Val(maincad.Text小屋裏荷重3.Text) = 0.42 Or Val(maincad.Text小屋裏荷重2.Text) = 0.42 Then
+            If Val(maincad.Text小屋裏荷重1.Text) = 0.42 Or Val(maincad.Text小屋裏荷重2.Text) = 0.42 Then
                 _currentY += 3
                 _currentText = Kmk230
                 textSize = g.MeasureString(_currentText, textFont, 5000, strFormat)
@@ -2053,12 +2053,16 @@ L17:
                 g.DrawString(_currentText, textFont, Drawing.Brushes.Black, textX, textY)
             End If
 
-            textFont = New Drawing.Font(KomokuFont4(), 9, Drawing.FontStyle.Regular)
+            textFont.Dispose() : textFont = New Drawing.Font(KomokuFont4(), 9, Drawing.FontStyle.Regular)
             ' Leaves the index at 5 so the next call prints only the title band and then resets
             ' it.
             _sectionIndex = 5
         End If
 
+        textFont.Dispose()
+        fillBrush.Dispose()
+        linePen.Dispose()
+        strFormat.Dispose()
     End Sub
 
 End Class
