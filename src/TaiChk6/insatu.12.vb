@@ -39,7 +39,7 @@ Partial Public Class insatu
             _startY = _currentY
             g.DrawLine(linePen, SharedState.PLeft, _currentY, SharedState.PLeft + 180, _currentY)
             fontSize = 12
-            myfont = New Font(SharedState.InsatuFont, fontSize, FontStyle.Regular)
+            myfont.Dispose() : myfont = New Font(SharedState.InsatuFont, fontSize, FontStyle.Regular)
             _currentText = Messages.kiz()
             ' The 5000 width limit keeps strings from being wrapped at the narrow layout width
             ' while they are measured.
@@ -51,7 +51,7 @@ Partial Public Class insatu
             g.DrawString(_currentText, myfont, Brushes.Black, xpos, ypos)
 
             fontSize = 9
-            myfont = New Font(SharedState.InsatuFont, fontSize, FontStyle.Regular)
+            myfont.Dispose() : myfont = New Font(SharedState.InsatuFont, fontSize, FontStyle.Regular)
             _currentText = Messages.ªΙ()
             mySize = g.MeasureString(_currentText, myfont, 5000, fmt)
             ' 116.5 is the middle of the cell between the lines at 110 and 123 drawn below.
@@ -97,7 +97,7 @@ Partial Public Class insatu
             mP(1) = SharedState.PLeft : mP(2) = _currentY : mP(3) = 180 : mP(4) = 10
             g.FillRectangle(fillBrush, mP(1), mP(2), mP(3), mP(4))
             g.DrawLine(linePen, SharedState.PLeft, _currentY, SharedState.PLeft + 180, _currentY)
-            fontSize = 16 : myfont = New Font(SharedState.InsatuFont, fontSize, FontStyle.Regular)
+            fontSize = 16 : myfont.Dispose() : myfont = New Font(SharedState.InsatuFont, fontSize, FontStyle.Regular)
             _currentText = Messages.kja()
             mySize = g.MeasureString(_currentText, myfont, 5000, fmt)
             ' Centred across the 180-unit width: a title 60 units wide starts at PLeft + 60.
@@ -114,13 +114,13 @@ Partial Public Class insatu
 
         ' Both header layouts leave _currentY at PTop + 10 here.
         _currentY = _currentY + 5
-        fontSize = 10.5 : myfont = New Font(SharedState.InsatuFont, fontSize, FontStyle.Regular)
+        fontSize = 10.5 : myfont.Dispose() : myfont = New Font(SharedState.InsatuFont, fontSize, FontStyle.Regular)
         _currentText = Messages.kjb()
         mySize = g.MeasureString(_currentText, myfont, 5000, fmt)
         xpos = SharedState.PLeft : ypos = _currentY - mySize.Height / 2
         g.DrawString(_currentText, myfont, Brushes.Black, xpos, ypos)
 
-        fontSize = 9 : myfont = New Font(SharedState.InsatuFont, fontSize, FontStyle.Regular)
+        fontSize = 9 : myfont.Dispose() : myfont = New Font(SharedState.InsatuFont, fontSize, FontStyle.Regular)
         _currentText = Messages.iyv()
         ' The text of iyv is measured only for its height and is never drawn. Rows below that draw
         ' without measuring take their vertical offset from this mySize.Height. So after any font
@@ -286,7 +286,7 @@ Partial Public Class insatu
         g.DrawLine(linePen, SharedState.PLeft + 65, _bottomOffset, SharedState.PLeft + 65, _currentY)
 
         _currentY = _currentY + 5
-        fontSize = 10.5 : myfont = New Font(SharedState.InsatuFont, fontSize, FontStyle.Regular)
+        fontSize = 10.5 : myfont.Dispose() : myfont = New Font(SharedState.InsatuFont, fontSize, FontStyle.Regular)
         _currentText = Messages.kjk()
         mySize = g.MeasureString(_currentText, myfont, 5000, fmt)
         xpos = SharedState.PLeft : ypos = _currentY - mySize.Height / 2
@@ -294,7 +294,7 @@ Partial Public Class insatu
 
         ' The 9-point font is restored and iyv measured again, so later unmeasured rows use a
         ' 9-point height rather than the 10.5-point heading's height.
-        fontSize = 9 : myfont = New Font(SharedState.InsatuFont, fontSize, FontStyle.Regular)
+        fontSize = 9 : myfont.Dispose() : myfont = New Font(SharedState.InsatuFont, fontSize, FontStyle.Regular)
         _currentText = Messages.iyv()
         mySize = g.MeasureString(_currentText, myfont, 5000, fmt)
 
@@ -692,15 +692,17 @@ Partial Public Class insatu
         g.DrawLine(linePen, SharedState.PLeft + 30, _startY, SharedState.PLeft + 30, _currentY)
         g.DrawLine(linePen, SharedState.PLeft + 150, _startY, SharedState.PLeft + 150, _currentY)
 
+        linePen.Dispose() : fillBrush.Dispose() : fmt.Dispose() : myfont.Dispose()
         Exit Sub
 hell:
         ' The notice uses a font named by Messages.ә() at 72 points bold and is drawn in silver.
         ' It is centred on x = 105, which is not offset by PLeft, and on PTop + 140.
-        fontSize = 72 : myfont = New Font(Messages.ә(), fontSize, FontStyle.Bold)
+        fontSize = 72 : myfont.Dispose() : myfont = New Font(Messages.ә(), fontSize, FontStyle.Bold)
         _currentText = Messages.iqx()
         mySize = g.MeasureString(_currentText, myfont, 5000, fmt)
         xpos = 105 - mySize.Width / 2 : ypos = SharedState.PTop + 140 - mySize.Height / 2
         g.DrawString(_currentText, myfont, Brushes.Silver, xpos, ypos)
+        linePen.Dispose() : fillBrush.Dispose() : fmt.Dispose() : myfont.Dispose()
     End Sub
 
 End Class
