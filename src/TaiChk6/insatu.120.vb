@@ -35,6 +35,7 @@ Namespace TaiChk6
             Dim roomName As String = ""
             Dim textX As Single
             Dim textY As Single
+            Try
 
             ' With no CAD rows nothing is drawn at all, including the area and wall-quantity
             ' lines.
@@ -45,6 +46,7 @@ Namespace TaiChk6
             ' The label size shrinks as _scale grows: _scale 0 gives 800 and _scale 3 gives 200.
             ' This replaces the 9-point font created above.
             fontSize = 800 / (1 + _scale)
+            drawFont.Dispose()
             ' Only the face name depends on InsatuFont matching Messages.ә; the size is the same
             ' either way.
             If SharedState.InsatuFont = Messages.ә Then
@@ -86,6 +88,7 @@ Namespace TaiChk6
                             ' Segments whose text equals Messages.ifj get a wider purple pen, 30
                             ' against 20, so they stand apart from the black lines.
                             If roomName <> Messages.ifj Then
+                                linePen.Dispose()
                                 linePen = New Pen(ColorTranslator.FromOle(RGB(0, 0, 0)))
                                 linePen.Width = 20
                                 linePen.DashStyle = DashStyle.Solid
@@ -96,6 +99,7 @@ Namespace TaiChk6
                                 Next
                                 g.DrawLine(linePen, coords(1), coords(2), coords(3), coords(4))
                             Else
+                                linePen.Dispose()
                                 linePen = New Pen(ColorTranslator.FromOle(RGB(153, 0, 204)))
                                 linePen.Width = 30
                                 linePen.DashStyle = DashStyle.Solid
@@ -109,6 +113,7 @@ Namespace TaiChk6
                 Next
                 ' Every floor-below label uses this purple brush and the fixed caption
                 ' Messages.ifj.
+                textBrush.Dispose()
                 textBrush = New SolidBrush(ColorTranslator.FromOle(RGB(153, 0, 204)))
                 If SharedState.Kaku4Count > 0 Then
                     ' Each k is one room group, the rows whose column 9 equals k. Column 11 picks
@@ -334,10 +339,12 @@ Namespace TaiChk6
                                 ' one.
                                 GoTo 無22
                             End If
+                            linePen.Dispose()
                             linePen = New Pen(ColorTranslator.FromOle(RGB(4, 124, 32)))
                             linePen.DashStyle = DashStyle.Solid
                             linePen.Width = 40
                         Else
+                            linePen.Dispose()
                             linePen = New Pen(ColorTranslator.FromOle(RGB(255, 0, 0)))
                             linePen.DashStyle = DashStyle.Solid
                             linePen.Width = 40
@@ -414,9 +421,11 @@ Namespace TaiChk6
                                             If SharedState.TaiyoPmenseki = 0.0 Then
                                                 GoTo 無2
                                             End If
+                                            textBrush.Dispose()
                                             textBrush = New SolidBrush(ColorTranslator.FromOle(RGB(4, 124, 32)))
                                             caption = Messages.ifk
                                         Else
+                                            textBrush.Dispose()
                                             textBrush = New SolidBrush(ColorTranslator.FromOle(RGB(200, 0, 0)))
                                             caption = Messages.ifl
                                         End If
@@ -463,9 +472,11 @@ Namespace TaiChk6
                                         If SharedState.TaiyoPmenseki = 0.0 Then
                                             GoTo 無23
                                         End If
+                                        textBrush.Dispose()
                                         textBrush = New SolidBrush(ColorTranslator.FromOle(RGB(4, 124, 32)))
                                         caption = Messages.ifk
                                     Else
+                                        textBrush.Dispose()
                                         textBrush = New SolidBrush(ColorTranslator.FromOle(RGB(200, 0, 0)))
                                         caption = Messages.ifl
                                     End If
@@ -508,6 +519,7 @@ Namespace TaiChk6
                             roomName = SharedState.CadData(i, 5)
                         End If
                         If roomName <> Messages.ifj Then
+                            linePen.Dispose()
                             linePen = New Pen(ColorTranslator.FromOle(RGB(0, 128, 128)))
                             linePen.Width = 50
                             linePen.DashStyle = DashStyle.Solid
@@ -521,6 +533,7 @@ Namespace TaiChk6
             Next
 
             ' All current-floor labels use this teal brush and take their caption from column 5.
+            textBrush.Dispose()
             textBrush = New SolidBrush(ColorTranslator.FromOle(RGB(0, 128, 128)))
 
             If SharedState.Kaku4Count > 0 Then
@@ -737,8 +750,10 @@ Namespace TaiChk6
                 For i = 0 To SharedState.MensekiCount - 1
                     If Val(SharedState.MensekiData(i, 0)) = _sectionIndex Then
                         If Val(SharedState.MensekiData(i, 7)) = 2 Then
+                            linePen.Dispose()
                             linePen = New Pen(ColorTranslator.FromOle(RGB(153, 51, 204)))
                         ElseIf Val(SharedState.MensekiData(i, 7)) = 3 Then
+                            linePen.Dispose()
                             linePen = New Pen(ColorTranslator.FromOle(RGB(204, 153, 102)))
                         Else
                             ' Kinds other than 2 and 3 are skipped in this pass; only this row is
@@ -760,6 +775,7 @@ Namespace TaiChk6
                 For i = 0 To SharedState.MensekiCount - 1
                     If Val(SharedState.MensekiData(i, 0)) = _sectionIndex Then
                         If Val(SharedState.MensekiData(i, 7)) = 4 Then
+                            linePen.Dispose()
                             linePen = New Pen(ColorTranslator.FromOle(RGB(0, 128, 0)))
                             linePen.Width = 120
                             coords(1) = Int(Val(SharedState.MensekiData(i, 1)))
@@ -773,6 +789,7 @@ Namespace TaiChk6
                 For i = 0 To SharedState.MensekiCount - 1
                     If Val(SharedState.MensekiData(i, 0)) = _sectionIndex Then
                         If Val(SharedState.MensekiData(i, 7)) = 1 Then
+                            linePen.Dispose()
                             linePen = New Pen(ColorTranslator.FromOle(RGB(0, 0, 255)))
                             linePen.Width = 120
                             coords(1) = Int(Val(SharedState.MensekiData(i, 1)))
@@ -793,6 +810,7 @@ Namespace TaiChk6
 
                     If Val(SharedState.KabetyoData(i, 0)) = _sectionIndex Then
                         If Val(SharedState.KabetyoData(i, 7)) = 2 Then
+                            linePen.Dispose()
                             linePen = New Pen(ColorTranslator.FromOle(RGB(153, 51, 204)))
                             linePen.Width = 120
                             coords(1) = Int(Val(SharedState.KabetyoData(i, 1)))
@@ -809,6 +827,7 @@ Namespace TaiChk6
                     If Val(SharedState.KabetyoData(i, 0)) = _sectionIndex Then
                         If Val(SharedState.KabetyoData(i, 7)) = 1 Then
 
+                            linePen.Dispose()
                             linePen = New Pen(ColorTranslator.FromOle(RGB(0, 0, 255)))
                             linePen.Width = 120
                             coords(1) = Int(Val(SharedState.KabetyoData(i, 1)))
@@ -821,6 +840,12 @@ Namespace TaiChk6
                 Next
             End If
 
+            Finally
+                drawFont.Dispose()
+                fmt.Dispose()
+                linePen.Dispose()
+                textBrush.Dispose()
+            End Try
         End Sub
 
     End Class
