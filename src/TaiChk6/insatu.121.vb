@@ -79,6 +79,7 @@ Partial Public Class insatu
 
         gx(1) = Int(_originX)
         gx(2) = Int(_originY)
+        qpn.Dispose()
         qpn = New Pen(Brushes.Black)
         qpn.Width = 30
         qpn.DashStyle = Drawing2D.DashStyle.Solid
@@ -97,12 +98,14 @@ Partial Public Class insatu
 
 
 '座標目盛り表示
+        sb.Dispose()
         sb = New SolidBrush(Color.Black)
         ' Flips Y back so text is not drawn mirrored. Text Y positions in this frame are negated
         ' world values.
         aa.ScaleTransform(1, -1)                          '   表示座標系のYを反転（反転し元に戻す) 
 
         gr = 900 / (1 + _scale)                                        '    ｎｅ＝幅mm/ 表示フォントpt  X,Y座標スケールのフォントサイズを決定
+        gs.Dispose()
         If SharedState.InsatuFont = moji.Exinsatu1 Then
             gs = New Font(My.Resources.InsatuKanji1, gr, FontStyle.Regular)
         Else
@@ -125,8 +128,10 @@ Partial Public Class insatu
 
         ' Undoes the flip at 103, so the net transform is back to the world frame.
         aa.ScaleTransform(1, -1)                          '   表示座標系のYを反転
+        sb.Dispose()
         sb = New SolidBrush(Color.Black)
         gr = 600 / (1 + _scale)                                        '    ｎｅ＝幅mm/ 表示フォントpt  X,Y座標スケールのフォントサイズを決定
+        gs.Dispose()
         If SharedState.InsatuFont = moji.Exinsatu1 Then
             gs = New Font(My.Resources.InsatuKanji1, gr, FontStyle.Regular)
         Else
@@ -162,6 +167,7 @@ Partial Public Class insatu
                 gg = 0
                 Continue For
             End If
+            qpn.Dispose()
             qpn = New Pen(Brushes.Black)
             qpn.DashStyle = Drawing2D.DashStyle.Dot
             qpn.Width = 10
@@ -195,6 +201,7 @@ Partial Public Class insatu
                 gg = 0
                 Continue For
             End If
+            qpn.Dispose()
             qpn = New Pen(Brushes.Black)
             qpn.DashStyle = Drawing2D.DashStyle.Dot
             qpn.Width = 10
@@ -204,6 +211,10 @@ Partial Public Class insatu
             aa.DrawLine(qpn, -gx(1), gx(3), gx(1), gx(3))
             aa.DrawLine(qpn, -gx(1), -gx(3), gx(1), -gx(3))
         Next ga
+        qpn.Dispose()
+        sb.Dispose()
+        gs.Dispose()
+        sf.Dispose()
 
     End Sub
     '=========================================================
