@@ -57,6 +57,7 @@ Partial Public Class insatu
 
         fontSize = 8
 
+        printFont.Dispose()
         If SharedState.InsatuFont = Messages.ә Then
             printFont = New Font(Messages.hqg, fontSize, System.Drawing.FontStyle.Regular)
         Else
@@ -67,6 +68,7 @@ Partial Public Class insatu
         posY = SharedState.PTop - 10
         g.DrawString(_currentText, printFont, Brushes.Black, posX, posY)
 
+        printFont.Dispose()
         printFont = New Font(SharedState.InsatuFont, fontSize, System.Drawing.FontStyle.Regular)
 
         ' A value outside 0 to 5 leaves _currentText holding the version header, which is then
@@ -94,6 +96,7 @@ Partial Public Class insatu
         ' point by subtracting half the measured size.
         If _layoutMode = 1.4 Then
             fontSize = 72
+            printFont.Dispose()
             printFont = New Font(Messages.ә, fontSize, System.Drawing.FontStyle.Bold)
             _currentText = Messages.ilh
             ' The 5000 mm layout width keeps the text on one line.
@@ -120,6 +123,7 @@ Partial Public Class insatu
 
         Else
             fontSize = 72
+            printFont.Dispose()
             printFont = New Font(Messages.ә, fontSize, System.Drawing.FontStyle.Bold)
             _currentText = Messages.ili
             textSize = g.MeasureString(_currentText, printFont, 5000, format)
@@ -146,6 +150,7 @@ Partial Public Class insatu
         End If
 
         fontSize = 10.5
+        printFont.Dispose()
         printFont = New Font(SharedState.InsatuFont, fontSize, System.Drawing.FontStyle.Regular)
 
         If Checkページ印刷.Checked = True Then
@@ -207,6 +212,11 @@ Partial Public Class insatu
                 g.DrawString(_currentText, printFont, Brushes.Black, posX, posY)
             End If
         End If
+
+        printFont.Dispose()
+        format.Dispose()
+        blackBrush.Dispose()
+        blackPen.Dispose()
 
     End Sub
 
