@@ -37,6 +37,7 @@ Partial Public Class insatu
             _startY = _currentY
             aa.DrawLine(P1, SharedState.PLeft, _currentY, SharedState.PLeft + 180, _currentY)
             fontsize = 12
+            drawFont.Dispose()
             drawFont = New Font(SharedState.InsatuFont, fontsize, System.Drawing.FontStyle.Regular)
             _currentText = Messages.khp()
             ' A layout width of 5000 is far wider than the 180-wide table, so these measurements
@@ -48,6 +49,7 @@ Partial Public Class insatu
             yyy = _currentY + 5 - pt.Height / 2 '  Y座標
             aa.DrawString(_currentText, drawFont, Brushes.Black, xxx, yyy)
             fontsize = 9
+            drawFont.Dispose()
             drawFont = New Font(SharedState.InsatuFont, fontsize, System.Drawing.FontStyle.Regular)
             _currentText = Messages.ªΙ()
             pt = aa.MeasureString(_currentText, drawFont, 5000, strFormat9)
@@ -75,8 +77,9 @@ Partial Public Class insatu
             aa.DrawString(_currentText, drawFont, Brushes.Black, xxx, yyy)
             _currentY = _currentY + 10
             aa.DrawLine(P1, SharedState.PLeft, _currentY, SharedState.PLeft + 180, _currentY)
-            ' The pen is shared, so its width must be set before each group of lines. The outer
-            ' frame is drawn at 0.3 and the inner rules at 0.1.
+            ' The pen is shared, so its width must be set before each group of lines. The top and
+            ' bottom rules are drawn at 0.3 and the cell dividers at 0.1. As on the other pages
+            ' with this header, the row has no left edge and its right edge is a thin divider.
             P1.Width = 0.1 '罫線幅設定
             aa.DrawLine(P1, SharedState.PLeft + 110, _currentY - 10, SharedState.PLeft + 110, _currentY)
             aa.DrawLine(P1, SharedState.PLeft + 123, _currentY - 10, SharedState.PLeft + 123, _currentY)
@@ -98,6 +101,7 @@ Partial Public Class insatu
             aa.FillRectangle(brush, pos(1), pos(2), pos(3), pos(4))
             aa.DrawLine(P1, SharedState.PLeft, _currentY, SharedState.PLeft + 180, _currentY)
             fontsize = 16
+            drawFont.Dispose()
             drawFont = New Font(SharedState.InsatuFont, fontsize, System.Drawing.FontStyle.Regular)
             _currentText = Messages.khq()
             pt = aa.MeasureString(_currentText, drawFont, 5000, strFormat9)
@@ -113,6 +117,7 @@ Partial Public Class insatu
         ' Gap between the header and the first table's heading.
         _currentY = _currentY + 6
         fontsize = 10.5
+        drawFont.Dispose()
         drawFont = New Font(SharedState.InsatuFont, fontsize, System.Drawing.FontStyle.Regular)
         _currentText = Messages.khr()
         pt = aa.MeasureString(_currentText, drawFont, 5000, strFormat9)
@@ -121,6 +126,7 @@ Partial Public Class insatu
         yyy = _currentY - pt.Height / 2  '  Y座標
         aa.DrawString(_currentText, drawFont, Brushes.Black, xxx, yyy)
         fontsize = 9
+        drawFont.Dispose()
         drawFont = New Font(SharedState.InsatuFont, fontsize, System.Drawing.FontStyle.Regular)
         _currentText = Messages.iyv()
         ' This text is measured only so pt.Height can vertically centre the next rows; the text
@@ -282,6 +288,7 @@ Partial Public Class insatu
         aa.DrawLine(P1, SharedState.PLeft + 65, _bottomOffset, SharedState.PLeft + 65, _currentY)
         _currentY = _currentY + 5
         fontsize = 10.5
+        drawFont.Dispose()
         drawFont = New Font(SharedState.InsatuFont, fontsize, System.Drawing.FontStyle.Regular)
         _currentText = Messages.kia()
         pt = aa.MeasureString(_currentText, drawFont, 5000, strFormat9)
@@ -289,6 +296,7 @@ Partial Public Class insatu
         yyy = _currentY - pt.Height / 2  '  Y座標
         aa.DrawString(_currentText, drawFont, Brushes.Black, xxx, yyy)
         fontsize = 9
+        drawFont.Dispose()
         drawFont = New Font(SharedState.InsatuFont, fontsize, System.Drawing.FontStyle.Regular)
         _currentText = Messages.iyv()
         pt = aa.MeasureString(_currentText, drawFont, 5000, strFormat9)
@@ -396,6 +404,7 @@ Partial Public Class insatu
         aa.DrawLine(P1, SharedState.PLeft + 65, _bottomOffset, SharedState.PLeft + 65, _currentY)
         _currentY = _currentY + 6
         fontsize = 10.5
+        drawFont.Dispose()
         drawFont = New Font(SharedState.InsatuFont, fontsize, System.Drawing.FontStyle.Regular)
         _currentText = Messages.kif()
         pt = aa.MeasureString(_currentText, drawFont, 5000, strFormat9)
@@ -403,6 +412,7 @@ Partial Public Class insatu
         yyy = _currentY - pt.Height / 2  '  Y座標
         aa.DrawString(_currentText, drawFont, Brushes.Black, xxx, yyy)
         fontsize = 9
+        drawFont.Dispose()
         drawFont = New Font(SharedState.InsatuFont, fontsize, System.Drawing.FontStyle.Regular)
         _currentText = Messages.iyv()
         pt = aa.MeasureString(_currentText, drawFont, 5000, strFormat9)
@@ -609,6 +619,10 @@ Partial Public Class insatu
         aa.DrawLine(P1, SharedState.PLeft + 120, _startY, SharedState.PLeft + 120, _currentY)
 
         ' Without this exit, a successful draw would fall through and also print the watermark.
+        drawFont.Dispose()
+        brush.Dispose()
+        P1.Dispose()
+        strFormat9.Dispose()
         Exit Sub
 ErrHandle:
         ' The watermark is centred on x=105, with no PLeft offset, and on PTop+140 vertically. It
@@ -616,12 +630,17 @@ ErrHandle:
         fontsize = 72
         ' An error raised while this handler is running is not caught by it and goes to the
         ' caller.
+        drawFont.Dispose()
         drawFont = New Font(Messages.ә(), fontsize, System.Drawing.FontStyle.Bold)
         _currentText = Messages.iqx()
         pt = aa.MeasureString(_currentText, drawFont, 5000, strFormat9)
         xxx = 105 - (pt.Width / 2) '  X座標
         yyy = SharedState.PTop + (70 * 2) - (pt.Height / 2) '  Y座標
         aa.DrawString(_currentText, drawFont, Brushes.Silver, xxx, yyy)
+        drawFont.Dispose()
+        brush.Dispose()
+        P1.Dispose()
+        strFormat9.Dispose()
     End Sub
 End Class
 End Namespace
