@@ -47,6 +47,7 @@ Partial Public Class insatu
             g.DrawLine(HaniPen, SharedState.PLeft, _currentY, SharedState.PLeft + 180, _currentY)
 
             fontsize = 12
+            PrintFont.Dispose()
             PrintFont = New Font(SharedState.InsatuFont, fontsize, FontStyle.Regular)    '印刷フォント
             _currentText = Messages.kdd
             ' 5000 is the layout width for measuring. A single line narrower than that measures
@@ -59,6 +60,7 @@ Partial Public Class insatu
             g.DrawString(_currentText, PrintFont, Brushes.Black, printPosisionX, printPosisionY)
 
             fontsize = 9
+            PrintFont.Dispose()
             PrintFont = New Font(SharedState.InsatuFont, fontsize, FontStyle.Regular)    '印刷フォント
             _currentText = Messages.ªΙ
             sizeF1 = g.MeasureString(_currentText, PrintFont, 5000, sformat)
@@ -125,6 +127,7 @@ Partial Public Class insatu
             g.DrawLine(HaniPen, SharedState.PLeft, _currentY, SharedState.PLeft + 180, _currentY)
 
             fontsize = 16
+            PrintFont.Dispose()
             PrintFont = New Font(SharedState.InsatuFont, fontsize, FontStyle.Regular)    '印刷フォント
             _currentText = Messages.kde
             sizeF1 = g.MeasureString(_currentText, PrintFont, 5000, sformat)
@@ -144,6 +147,7 @@ Partial Public Class insatu
         End If
 
         fontsize = 9
+        PrintFont.Dispose()
         PrintFont = New Font(SharedState.InsatuFont, fontsize, FontStyle.Regular)    '印刷フォント
         _currentText = Messages.iyv
         ' Only the height of this measurement is used, to centre the labels of the next row
@@ -2057,6 +2061,10 @@ Partial Public Class insatu
         g.DrawLine(HaniPen, SharedState.PLeft + 25, _currentY - 40, SharedState.PLeft + 25, _currentY)
         ' Without this exit, the normal path would fall into errhandle and print the grey notice
         ' over a finished page.
+        PrintFont.Dispose()
+        HaniPen.Dispose()
+        sb.Dispose()
+        sformat.Dispose()
         Exit Sub
 
 ' Fallback for any error above. An error raised inside this handler is not caught here and passes
@@ -2066,6 +2074,7 @@ errhandle:
         ' 72pt bold is far larger than the 9pt table text. The font name comes from Messages.ә()
         ' rather than SharedState.InsatuFont.
         fontsize = 72
+        PrintFont.Dispose()
         PrintFont = New Font(Messages.ә(), fontsize, FontStyle.Bold)    '印刷フォント
 
         _currentText = Messages.iqx
@@ -2076,6 +2085,10 @@ errhandle:
         printPosisionX = 105 - sizeF1.Width / 2
         printPosisionY = SharedState.PTop + 140 - sizeF1.Height / 2
         g.DrawString(_currentText, PrintFont, Brushes.Silver, printPosisionX, printPosisionY)
+        PrintFont.Dispose()
+        HaniPen.Dispose()
+        sb.Dispose()
+        sformat.Dispose()
 
 
     End Sub
