@@ -57,6 +57,7 @@ Partial Public Class insatu
 
             ' 行の中に文字列を描く
             fmsize = 12
+            FontM.Dispose()
             FontM = New System.Drawing.Font(SharedState.InsatuFont, fmsize, FontStyle.Regular)
 
             _currentText = Messages.ªЭ()
@@ -69,6 +70,7 @@ Partial Public Class insatu
             g.DrawString(_currentText, FontM, Brushes.Black, fputx, fputy)
 
             fmsize = 9
+            FontM.Dispose()
             FontM = New System.Drawing.Font(SharedState.InsatuFont, fmsize, FontStyle.Regular)
 
             _currentText = Messages.ªΙ()
@@ -130,6 +132,7 @@ Partial Public Class insatu
             g.DrawLine(pen1, SharedState.PLeft, _currentY, SharedState.PLeft + 180, _currentY)
 
             fmsize = 16
+            FontM.Dispose()
             FontM = New System.Drawing.Font(SharedState.InsatuFont, fmsize, FontStyle.Regular)
 
             _currentText = Messages.ªЮ()
@@ -151,6 +154,7 @@ Partial Public Class insatu
         End If
 
         fmsize = 9
+        FontM.Dispose()
         FontM = New System.Drawing.Font(SharedState.InsatuFont, fmsize, FontStyle.Regular)
 
         ' Only the height of Messages.iyv is measured. Messages.ªЯ is then placed using that
@@ -194,7 +198,7 @@ Partial Public Class insatu
         fputy = _currentY - f.Height / 2
         g.DrawString(_currentText, FontM, Brushes.Black, fputx, fputy)
 
-        pen1.Width = 0.3
+        pen1.Width = 0.1
 
         _currentY = _currentY + 2.5
         ' _bottomOffset keeps the y of the rule under the column headings. The dividers at 24,
@@ -501,6 +505,7 @@ Partial Public Class insatu
         ' Messages.hqg() when the print font equals Messages.ә, otherwise Messages.idx(). The
         ' print font is put back straight after each mark is drawn, so the labels beside it keep
         ' the normal family.
+        FontM.Dispose()
         If Messages.ә = SharedState.InsatuFont Then
             FontM = New System.Drawing.Font(Messages.hqg(), fmsize, FontStyle.Regular)
         Else
@@ -521,6 +526,7 @@ Partial Public Class insatu
         fputy = _currentY - f.Height / 2
         g.DrawString(_currentText, FontM, Brushes.Black, fputx, fputy)
 
+        FontM.Dispose()
         FontM = New System.Drawing.Font(SharedState.InsatuFont, fmsize, FontStyle.Regular)
 
         ' f still holds the size measured in the alternate mark font, not the restored print font.
@@ -544,6 +550,7 @@ Partial Public Class insatu
 
         _currentY = _currentY + 2.5
 
+        FontM.Dispose()
         If Messages.ә = SharedState.InsatuFont Then
             FontM = New System.Drawing.Font(Messages.hqg(), fmsize, FontStyle.Regular)
         Else
@@ -561,6 +568,7 @@ Partial Public Class insatu
         fputy = _currentY - f.Height / 2
         g.DrawString(_currentText, FontM, Brushes.Black, fputx, fputy)
 
+        FontM.Dispose()
         FontM = New System.Drawing.Font(SharedState.InsatuFont, fmsize, FontStyle.Regular)
 
         _currentText = Messages.ªѕ()
@@ -583,6 +591,7 @@ Partial Public Class insatu
 
         _currentY = _currentY + 2.5
 
+        FontM.Dispose()
         If Messages.ә = SharedState.InsatuFont Then
             FontM = New System.Drawing.Font(Messages.hqg(), fmsize, FontStyle.Regular)
         Else
@@ -600,6 +609,7 @@ Partial Public Class insatu
         fputy = _currentY - f.Height / 2
         g.DrawString(_currentText, FontM, Brushes.Black, fputx, fputy)
 
+        FontM.Dispose()
         FontM = New System.Drawing.Font(SharedState.InsatuFont, fmsize, FontStyle.Regular)
 
         _currentText = Messages.ªњ()
@@ -622,6 +632,7 @@ Partial Public Class insatu
 
         _currentY = _currentY + 2.5
 
+        FontM.Dispose()
         If Messages.ә = SharedState.InsatuFont Then
             FontM = New System.Drawing.Font(Messages.hqg(), fmsize, FontStyle.Regular)
         Else
@@ -639,6 +650,7 @@ Partial Public Class insatu
         fputy = _currentY - f.Height / 2
         g.DrawString(_currentText, FontM, Brushes.Black, fputx, fputy)
 
+        FontM.Dispose()
         FontM = New System.Drawing.Font(SharedState.InsatuFont, fmsize, FontStyle.Regular)
 
         _currentText = Messages.ªњ()
@@ -1717,6 +1729,11 @@ Partial Public Class insatu
 
         g.DrawLine(pen1, SharedState.PLeft + 36, _startY, SharedState.PLeft + 36, _currentY)
 
+        FontM.Dispose()
+        pen1.Dispose()
+        brush1.Dispose()
+        strFormat.Dispose()
+
         ' Without this exit, the normal path would fall into EventExit and print the warning over
         ' every finished page.
         Exit Sub
@@ -1724,6 +1741,7 @@ Partial Public Class insatu
 
 ' This point is reached only through the On Error jump. The normal path leaves at Exit Sub.
 EventExit:
+        FontM.Dispose()
         fmsize = 72
         FontM = New System.Drawing.Font(Messages.ә, fmsize, FontStyle.Bold)
         _currentText = Messages.iqx()
@@ -1736,6 +1754,11 @@ EventExit:
         fputy = SharedState.PTop + 140 - f.Height / 2
 
         g.DrawString(_currentText, FontM, Brushes.Silver, fputx, fputy)
+
+        FontM.Dispose()
+        pen1.Dispose()
+        brush1.Dispose()
+        strFormat.Dispose()
 
     End Sub
 End Class
