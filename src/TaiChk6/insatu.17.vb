@@ -50,6 +50,7 @@ Partial Public Class insatu
         End If
 
         pt = 8
+        drawFont.Dispose()
         If SharedState.InsatuFont = Messages.ә() Then
             drawFont = New Font(Messages.hqg(), pt, FontStyle.Regular)
         Else
@@ -59,6 +60,7 @@ Partial Public Class insatu
         y = SharedState.PTop - 10
         gr.DrawString(_currentText, drawFont, Brushes.Black, x, y)
 
+        drawFont.Dispose()
         drawFont = New Font(SharedState.InsatuFont, pt, FontStyle.Regular)
         ' Only values 0 to 5 set a caption. Any other value leaves _currentText as the version
         ' line, which is then drawn again here.
@@ -79,6 +81,7 @@ Partial Public Class insatu
         x = SharedState.PLeft
         y = SharedState.PTop - 7
         gr.DrawString(_currentText, drawFont, Brushes.Black, x, y)
+        drawFont.Dispose()
 
         ' Five copies of the background text are drawn 50 mm apart, from PTop+40 to PTop+240. They
         ' are centred on x=205 in this layout and on x=105 otherwise. The 5000 width keeps
@@ -132,6 +135,7 @@ Partial Public Class insatu
         End If
 
         pt = 10.5
+        drawFont.Dispose()
         drawFont = New Font(SharedState.InsatuFont, pt, FontStyle.Regular)
         If Checkページ印刷.Checked Then
             ' Plan and hardware sheets jump the count forward, never back. For example,
@@ -180,6 +184,10 @@ Partial Public Class insatu
                 gr.DrawString(_currentText, drawFont, Brushes.Black, x, y)
             End If
         End If
+        drawFont.Dispose()
+        sf.Dispose()
+        BRUSH_BLACK.Dispose()
+        PEN_BLACK.Dispose()
     End Sub
 
 End Class
