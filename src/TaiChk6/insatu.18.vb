@@ -41,6 +41,7 @@ Partial Public Class insatu
             _startY = _currentY
             g.DrawLine(p, SharedState.PLeft, _currentY, SharedState.PLeft + 180, _currentY)
             Font_Size = 12
+            MyFont.Dispose()
             MyFont = New Font(SharedState.InsatuFont, Font_Size, FontStyle.Regular)
             _currentText = Messages.ªΘ()
             ' MeasureString gets a layout width of 5000, far wider than the 180-wide table, so the
@@ -52,6 +53,7 @@ Partial Public Class insatu
             TextY = _currentY + 5 - Kosa.Height / 2
             g.DrawString(_currentText, MyFont, Brushes.Black, Fcc, TextY)
             Font_Size = 9
+            MyFont.Dispose()
             MyFont = New Font(SharedState.InsatuFont, Font_Size, FontStyle.Regular)
             _currentText = Messages.ªΙ()
             Kosa = g.MeasureString(_currentText, MyFont, 5000, sf)
@@ -100,6 +102,7 @@ Partial Public Class insatu
             g.FillRectangle(pB, DaiNai(1), DaiNai(2), DaiNai(3), DaiNai(4))
             g.DrawLine(p, SharedState.PLeft, _currentY, SharedState.PLeft + 180, _currentY)
             Font_Size = 16
+            MyFont.Dispose()
             MyFont = New Font(SharedState.InsatuFont, Font_Size, FontStyle.Regular)
             _currentText = Messages.ªΛ()
             Kosa = g.MeasureString(_currentText, MyFont, 5000, sf)
@@ -114,6 +117,7 @@ Partial Public Class insatu
             g.DrawLine(p, SharedState.PLeft + 180, _startY, SharedState.PLeft + 180, _currentY)
         End If
         Font_Size = 9
+        MyFont.Dispose()
         MyFont = New Font(SharedState.InsatuFont, Font_Size, FontStyle.Regular)
         p.Width = 0.3
         ' Leaves a gap of 4 between the header and the table. _startY is reset so the table frame
@@ -726,6 +730,7 @@ Partial Public Class insatu
             _startY = _currentY
             g.DrawLine(p, SharedState.PLeft, _currentY, SharedState.PLeft + 180, _currentY)
             Font_Size = 12
+            MyFont.Dispose()
             MyFont = New Font(SharedState.InsatuFont, Font_Size, FontStyle.Regular)
             _currentText = Messages.ªЅ()
             Kosa = g.MeasureString(_currentText, MyFont, 5000, sf)
@@ -733,6 +738,7 @@ Partial Public Class insatu
             TextY = _currentY + 5 - Kosa.Height / 2
             g.DrawString(_currentText, MyFont, Brushes.Black, Fcc, TextY)
             Font_Size = 9
+            MyFont.Dispose()
             MyFont = New Font(SharedState.InsatuFont, Font_Size, FontStyle.Regular)
             _currentText = Messages.ªІ()
             Kosa = g.MeasureString(_currentText, MyFont, 5000, sf)
@@ -754,6 +760,7 @@ Partial Public Class insatu
             g.FillRectangle(pB, DaiNai(1), DaiNai(2), DaiNai(3), DaiNai(4))
             g.DrawLine(p, SharedState.PLeft, _currentY, SharedState.PLeft + 180, _currentY)
             Font_Size = 16
+            MyFont.Dispose()
             MyFont = New Font(SharedState.InsatuFont, Font_Size, FontStyle.Regular)
             _currentText = Messages.ªЇ()
             Kosa = g.MeasureString(_currentText, MyFont, 5000, sf)
@@ -766,6 +773,7 @@ Partial Public Class insatu
             g.DrawLine(p, SharedState.PLeft + 180, _startY, SharedState.PLeft + 180, _currentY)
         End If
         Font_Size = 9
+        MyFont.Dispose()
         MyFont = New Font(SharedState.InsatuFont, Font_Size, FontStyle.Regular)
         p.Width = 0.3
         _currentY = _currentY + 4
@@ -1099,6 +1107,10 @@ Partial Public Class insatu
         g.DrawLine(p, SharedState.PLeft + 10, _startY, SharedState.PLeft + 10, _currentY)
         g.DrawLine(p, SharedState.PLeft + 25, _startY, SharedState.PLeft + 25, _currentY)
         g.DrawLine(p, SharedState.PLeft + 35, _startY, SharedState.PLeft + 35, _currentY)
+        MyFont.Dispose()
+        p.Dispose()
+        pB.Dispose()
+        sf.Dispose()
         ' Leaves before the handler label. Without it every successful page would fall through and
         ' also print the failure notice.
         Exit Sub
@@ -1106,6 +1118,7 @@ Partial Public Class insatu
 ' notice uses the font named by Messages.ә rather than InsatuFont.
 subroutineError:
         Font_Size = 72
+        MyFont.Dispose()
         MyFont = New Font(Messages.ә(), Font_Size, FontStyle.Bold)
         _currentText = Messages.iqx()
         Kosa = g.MeasureString(_currentText, MyFont, 5000, sf)
@@ -1113,6 +1126,10 @@ subroutineError:
         Fcc = 105.0! - Kosa.Width / 2
         TextY = SharedState.PTop + 140 - Kosa.Height / 2
         g.DrawString(_currentText, MyFont, Brushes.Silver, Fcc, TextY)
+        MyFont.Dispose()
+        p.Dispose()
+        pB.Dispose()
+        sf.Dispose()
     End Sub
 End Class
 End Namespace
