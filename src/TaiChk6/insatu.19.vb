@@ -60,6 +60,7 @@ Partial Public Class insatu
         End If
 
         FontSize = 8
+        ss.Dispose()
 
         If SharedState.InsatuFont = Messages.ә Then
             ss = New Font(Messages.hqg, FontSize, FontStyle.Regular)
@@ -73,6 +74,7 @@ Partial Public Class insatu
         my = SharedState.PTop - 10
         aa.DrawString(_currentText, ss, Brushes.Black, mx, my)
 
+        ss.Dispose()
         ss = New Font(SharedState.InsatuFont, FontSize, FontStyle.Regular)
 
         ' For values outside 0 to 5 the text still holds the version caption, so it is drawn again
@@ -97,6 +99,7 @@ Partial Public Class insatu
         aa.DrawString(_currentText, ss, Brushes.Black, mx, my)
 
         ' Only 1.4 centres the marks at 205 mm. Every other layout centres them at 105 mm.
+        ss.Dispose()
         If _layoutMode = 1.4 Then
             FontSize = 72
             ss = New Font(Messages.ә, FontSize, FontStyle.Bold)
@@ -152,6 +155,7 @@ Partial Public Class insatu
         End If
 
         FontSize = 10.5
+        ss.Dispose()
         ss = New Font(SharedState.InsatuFont, FontSize, FontStyle.Regular)
         '-----------------------
         '【ページ印刷】
@@ -224,6 +228,10 @@ Partial Public Class insatu
 
             End If
         End If
+        ss.Dispose()
+        sf.Dispose()
+        bb.Dispose()
+        jj.Dispose()
     End Sub
 
 
