@@ -227,7 +227,7 @@ Partial Public Class insatu
                 If YTori = 0 Then
                     YTori = SinData(i, 9)
                 Else
-                    If YTori > SinData(i, 9) Then
+                    If YTori > SinData(i, 9) AndAlso SinData(i, 9) <> 0 Then
                         YTori = SinData(i, 9)
                     End If
                 End If
@@ -251,7 +251,7 @@ Partial Public Class insatu
                 If XTori = 0 Then
                     XTori = SinData(i, 9)
                 Else
-                    If XTori > SinData(i, 9) Then
+                    If XTori > SinData(i, 9) AndAlso SinData(i, 9) <> 0 Then
                         XTori = SinData(i, 9)
                     End If
                 End If
