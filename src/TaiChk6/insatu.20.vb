@@ -46,6 +46,7 @@ Partial Public Class insatu
             g.DrawLine(linePen, SharedState.PLeft, _currentY, SharedState.PLeft + 180, _currentY)
 
             fontSize = 12
+            textFont.Dispose()
             textFont = New System.Drawing.Font(SharedState.InsatuFont, fontSize, FontStyle.Regular)
 
             _currentText = Messages.jzg
@@ -71,6 +72,7 @@ Partial Public Class insatu
             g.DrawLine(linePen, SharedState.PLeft, _currentY, SharedState.PLeft + 180, _currentY)
 
             fontSize = 16
+            textFont.Dispose()
             textFont = New System.Drawing.Font(SharedState.InsatuFont, fontSize, FontStyle.Regular)
 
             _currentText = Messages.jzh
@@ -92,6 +94,7 @@ Partial Public Class insatu
 
         ' The title changed the font size; the caption box below goes back to 9 pt.
         fontSize = 9
+        textFont.Dispose()
         textFont = New System.Drawing.Font(SharedState.InsatuFont, fontSize, FontStyle.Regular)
 
         linePen.Width = 0.3
@@ -213,6 +216,7 @@ Partial Public Class insatu
             g.DrawLine(linePen, SharedState.PLeft, _currentY, SharedState.PLeft + 180, _currentY)
 
             fontSize = 12
+            textFont.Dispose()
             textFont = New System.Drawing.Font(SharedState.InsatuFont, fontSize, FontStyle.Regular)
 
             _currentText = Messages.jzq
@@ -234,6 +238,7 @@ Partial Public Class insatu
             g.DrawLine(linePen, SharedState.PLeft, _currentY, SharedState.PLeft + 180, _currentY)
 
             fontSize = 16
+            textFont.Dispose()
             textFont = New System.Drawing.Font(SharedState.InsatuFont, fontSize, FontStyle.Regular)
 
             _currentText = Messages.jzr
@@ -251,6 +256,7 @@ Partial Public Class insatu
         End If
 
         fontSize = 9
+        textFont.Dispose()
         textFont = New System.Drawing.Font(SharedState.InsatuFont, fontSize, FontStyle.Regular)
 
         ' The section caption sits 7 units below the previous box and 3 units above the table top.
@@ -275,6 +281,7 @@ Partial Public Class insatu
         ' later cells that are not measured, which holds only while every cell uses this same
         ' font.
         fontSize = 8
+        textFont.Dispose()
         textFont = New System.Drawing.Font(SharedState.InsatuFont, fontSize, FontStyle.Regular)
 
 
@@ -1072,6 +1079,7 @@ Partial Public Class insatu
         ' This second table repeats the layout above. Marks come from SyvovanSyosiki(194) to
         ' (198), options from (199) to (222), and remarks from (61).
         fontSize = 9
+        textFont.Dispose()
         textFont = New System.Drawing.Font(SharedState.InsatuFont, fontSize, FontStyle.Regular)
 
         _currentY = _currentY + 7
@@ -1080,6 +1088,7 @@ Partial Public Class insatu
         textX = SharedState.PLeft + 5
         textY = _currentY - textSize.Height / 2
         g.DrawString(_currentText, textFont, Brushes.Black, textX, textY)
+        textFont.Dispose()
 
 
         linePen.Width = 0.3
@@ -1547,6 +1556,7 @@ Partial Public Class insatu
         fontSize = 9
         ' The third table follows the same pattern. Marks come from SyvovanSyosiki(223) to (229),
         ' options from (230) to (251), and remarks from (62).
+        textFont.Dispose()
         textFont = New System.Drawing.Font(SharedState.InsatuFont, fontSize, FontStyle.Regular)
 
 
@@ -1556,6 +1566,7 @@ Partial Public Class insatu
         textX = SharedState.PLeft + 5
         textY = _currentY - textSize.Height / 2
         g.DrawString(_currentText, textFont, Brushes.Black, textX, textY)
+        textFont.Dispose()
 
 
         linePen.Width = 0.3
@@ -2065,6 +2076,11 @@ Partial Public Class insatu
         linePen.Width = 0.1
         g.DrawLine(linePen, SharedState.PLeft + 50, _startY, SharedState.PLeft + 50, _currentY)
 
+        textFont.Dispose()
+        linePen.Dispose()
+        fillBrush.Dispose()
+        strFormat.Dispose()
+
         ' Leaves before the handler; without it every finished page would also receive the notice.
         Exit Sub
 
@@ -2073,6 +2089,7 @@ Partial Public Class insatu
 exit_sub:
         ' 72 pt bold, drawn in silver so the notice stands out from the black report text.
         fontSize = 72
+        textFont.Dispose()
         textFont = New System.Drawing.Font(Messages.ә, fontSize, FontStyle.Bold)
         _currentText = Messages.iqx()
         textSize = g.MeasureString(_currentText, textFont, 5000, strFormat)
@@ -2082,6 +2099,10 @@ exit_sub:
         textX = 105 - textSize.Width / 2
         textY = SharedState.PTop + 140 - textSize.Height / 2
         g.DrawString(_currentText, textFont, Brushes.Silver, textX, textY)
+        textFont.Dispose()
+        linePen.Dispose()
+        fillBrush.Dispose()
+        strFormat.Dispose()
 
     End Sub
 
