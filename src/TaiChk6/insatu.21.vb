@@ -28,6 +28,7 @@ Namespace TaiChk6
             On Error GoTo err_
 
             fs = 9
+            i_Font.Dispose()
             i_Font = New System.Drawing.Font(SharedState.InsatuFont, fs, System.Drawing.FontStyle.Regular)
 
             _currentText = Messages.iyv()
@@ -523,6 +524,7 @@ Namespace TaiChk6
             ' For a single character, the font switches to hqg() when InsatuFont equals ә(),
             ' otherwise to idx(). The base font is recreated right after, so the next text is back
             ' in InsatuFont.
+            i_Font.Dispose()
             If SharedState.InsatuFont = Messages.ә() Then
                 i_Font = New System.Drawing.Font(Messages.hqg(), fs, System.Drawing.FontStyle.Regular)
             Else
@@ -536,6 +538,7 @@ Namespace TaiChk6
             y4 = _currentY - (size.Height / 2)
             g.DrawString(_currentText, i_Font, Brushes.Black, y3, y4)
 
+            i_Font.Dispose()
             i_Font = New System.Drawing.Font(SharedState.InsatuFont, fs, System.Drawing.FontStyle.Regular)
 
             ' These radio checks are separate Ifs. If more than one is checked, the last listed
@@ -581,6 +584,7 @@ Namespace TaiChk6
                 y4 = _currentY - (size.Height / 2)
                 g.DrawString(_currentText, i_Font, Brushes.Black, y3, y4)
 
+                i_Font.Dispose()
                 If SharedState.InsatuFont = Messages.ә() Then
                     i_Font = New System.Drawing.Font(Messages.hqg(), fs, System.Drawing.FontStyle.Regular)
                 Else
@@ -603,6 +607,7 @@ Namespace TaiChk6
                 y4 = _currentY - (size.Height / 2)
                 g.DrawString(_currentText, i_Font, Brushes.Black, y3, y4)
 
+                i_Font.Dispose()
                 i_Font = New System.Drawing.Font(SharedState.InsatuFont, fs, System.Drawing.FontStyle.Regular)
 
                 If SharedState.WFloorUse = 1 Then
@@ -654,6 +659,7 @@ Namespace TaiChk6
 
             ' The alternate font set here stays in force for every string in the following block,
             ' including the descriptive texts, until InsatuFont is restored after it.
+            i_Font.Dispose()
             If SharedState.InsatuFont = Messages.ә() Then
                 i_Font = New System.Drawing.Font(Messages.hqg(), fs, System.Drawing.FontStyle.Regular)
             Else
@@ -783,6 +789,7 @@ Pass__:
             End If
 
             ' Restores InsatuFont after the alternate font that covered the whole block above.
+            i_Font.Dispose()
             i_Font = New System.Drawing.Font(SharedState.InsatuFont, fs, System.Drawing.FontStyle.Regular)
 
             _currentY = _currentY + 3
@@ -933,6 +940,7 @@ Pass__:
             ' Rebuilds the base font so the floor table starts in InsatuFont at 9 points, whatever
             ' font switches came before.
             fs = 9
+            i_Font.Dispose()
             i_Font = New System.Drawing.Font(SharedState.InsatuFont, fs, System.Drawing.FontStyle.Regular)
             '
             ' ここから階に関する事項-----------------------------------------------------
@@ -1318,6 +1326,7 @@ Pass__:
             g.DrawLine(p, CSng(SharedState.PLeft), _currentY, CSng(SharedState.PLeft + 180), _currentY)
 
             fs = 9
+            i_Font.Dispose()
             i_Font = New System.Drawing.Font(SharedState.InsatuFont, fs, System.Drawing.FontStyle.Regular)
 
             ' This row is for TaiShindan 1 only. The rule under it is heavy (0.3) to set it apart,
@@ -1906,7 +1915,7 @@ Pass__:
 
             ' The note sits at PLeft+45, under the first divider, followed by 2 extra units of
             ' spacing. It belongs with the bracketed HituyoQD values added in the rows above.
-            If SharedState.TairyokuKeisan = 1 And (SharedState.HituyoQD(1, 17) > 0 Or SharedState.HituyoQD(1, 18) > 0 Or SharedState.HituyoQD(2, 18) > 0) Then
+            If SharedState.TairyokuKeisan = 1 And (SharedState.HituyoQD(1, 17) > 0 Or SharedState.HituyoQD(2, 17) > 0 Or SharedState.HituyoQD(1, 18) > 0 Or SharedState.HituyoQD(2, 18) > 0 Or SharedState.HituyoQD(3, 18) > 0) Then
 
                 _currentY = _currentY + 3
                 _currentText = Messages.jza()
@@ -1919,6 +1928,9 @@ Pass__:
             ' With both TyokuKoryoMenseki levels at zero there is nothing left to explain, so the
             ' remaining notes are skipped.
             If SharedState.TyokuKoryoMenseki(2) = 0 And SharedState.TyokuKoryoMenseki(3) = 0 Then
+                p.Dispose()
+                SolidBrush1.Dispose()
+                i_Font.Dispose()
                 Exit Sub
             End If
             ' The notes use the same YukamensekiKoryoChk and TairyokuKeisan > 1 condition under
@@ -1969,6 +1981,9 @@ Pass__:
                 End If
             End If
 
+            p.Dispose()
+            SolidBrush1.Dispose()
+            i_Font.Dispose()
             Exit Sub
 
 ' Any runtime error above lands here. Whatever was already drawn stays on the page, and a 72-point
@@ -1976,6 +1991,7 @@ Pass__:
 ' offset by PLeft as the table is.
 err_:
             fs = 72
+            i_Font.Dispose()
             i_Font = New System.Drawing.Font(Messages.ә(), fs, System.Drawing.FontStyle.Bold)
 
             _currentText = Messages.iqx()
@@ -1983,6 +1999,9 @@ err_:
             y3 = 105 - (size.Width / 2)
             y4 = SharedState.PTop + 140 - (size.Height / 2)
             g.DrawString(_currentText, i_Font, Brushes.Silver, y3, y4)
+            p.Dispose()
+            SolidBrush1.Dispose()
+            i_Font.Dispose()
 
         End Sub
 
