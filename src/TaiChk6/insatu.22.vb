@@ -51,6 +51,7 @@ Partial Public Class insatu
             _currentText = _versionPrefix & Messages.ikz & aj & SharedState.VERSIONSUB & Messages.iky
         End If
         ac = 8
+        ab.Dispose()
         If SharedState.InsatuFont = Messages.ә Then
             ab = New Font(Messages.hqg, ac, FontStyle.Regular)
         Else
@@ -62,6 +63,7 @@ Partial Public Class insatu
 
         aa.DrawString(_currentText, ab, Brushes.Black, af, ag)
 
+        ab.Dispose()
         ab = New Font(SharedState.InsatuFont, ac, FontStyle.Regular)
 
         ' A SindanNaiyoChk value outside 0 to 5 leaves the version header in _currentText, and it
@@ -86,6 +88,7 @@ Partial Public Class insatu
         aa.DrawString(_currentText, ab, Brushes.Black, af, ag)
 
 
+        ab.Dispose()
         If _layoutMode = 1.4 Then
 
             ac = 72
@@ -144,6 +147,7 @@ Partial Public Class insatu
         End If
 
         ac = 10.5
+        ab.Dispose()
         ab = New Font(SharedState.InsatuFont, ac, FontStyle.Regular)
 
 
@@ -206,6 +210,10 @@ Partial Public Class insatu
 
 
 
+        ab.Dispose()
+        ad.Dispose()
+        ae.Dispose()
+        ah.Dispose()
     End Sub
 
     Private Sub DrawEmptyPage(ByVal aa As System.Drawing.Graphics)
