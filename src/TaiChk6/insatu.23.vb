@@ -42,6 +42,7 @@ Partial Public Class insatu
         ' The 8-point font replaces the 9-point one before anything is drawn, so every heading and
         ' entry uses 8 point.
         FSize = 8
+        myFont.Dispose()
         myFont = New Font(SharedState.InsatuFont, FSize, FontStyle.Regular)
 
         myPen.Width = 0.5
@@ -194,6 +195,7 @@ Partial Public Class insatu
         aa.DrawLine(myPen, SharedState.PLeft, _currentY, SharedState.PLeft + 180, _currentY)
 
         FSize = 8
+        myFont.Dispose()
         myFont = New Font(SharedState.InsatuFont, FSize, FontStyle.Regular)
         ' Each page holds fifteen entries, and _pageCounter counts from 1, so page 1 draws items 0
         ' to 14 and page 2 draws items 15 to 29. The loop stops early when ListBox4 runs out. An
@@ -594,6 +596,9 @@ Partial Public Class insatu
         aa.DrawLine(myPen, (SharedState.PLeft + 108), _startY, (SharedState.PLeft + 108), _currentY)
         aa.DrawLine(myPen, (SharedState.PLeft + 144), _startY, (SharedState.PLeft + 144), _currentY)
 
+        myFont.Dispose()
+        myPen.Dispose()
+        mySolidBrush.Dispose()
         Exit Sub
 hh:
         ' The notice is placed at fixed coordinates, centred on x = 105 and y = PTop + 140 rather
@@ -601,6 +606,7 @@ hh:
         ' error handler, because the Exit Sub above keeps normal runs out.
         FSize = 72
 
+        myFont.Dispose()
         myFont = New Font(Messages.ә, FSize, FontStyle.Bold)
 
         _currentText = Messages.iqx
@@ -608,6 +614,9 @@ hh:
         at = 105 - (at2 / 2)
         at3 = (SharedState.PTop + 140) - (aa.MeasureString(_currentText, myFont, 5000, myStringAlignment).Height / 2)
         aa.DrawString(_currentText, myFont, Brushes.Silver, at, at3)
+        myFont.Dispose()
+        myPen.Dispose()
+        mySolidBrush.Dispose()
 
     End Sub
 End Class
