@@ -63,6 +63,7 @@ Partial Public Class insatu
 
 
         Font_Size_PDF = 8
+        The_Font.Dispose()
 
         If SharedState.InsatuFont = Messages.ә() Then
             The_Font = New Font(Messages.hqg(), Font_Size_PDF, FontStyle.Regular)
@@ -75,6 +76,7 @@ Partial Public Class insatu
 
         g.DrawString(_currentText, The_Font, Brushes.Black, X, y)
         ' Restore the print font for the second header line.
+        The_Font.Dispose()
         The_Font = New Font(SharedState.InsatuFont, Font_Size_PDF, FontStyle.Regular)
 
 
@@ -102,6 +104,7 @@ Partial Public Class insatu
         If _layoutMode = 1.4 Then
 
             Font_Size_PDF = 72
+            The_Font.Dispose()
             The_Font = New Font(Messages.ә(), Font_Size_PDF, FontStyle.Bold)
 
             _currentText = Messages.ilh()
@@ -138,6 +141,7 @@ Partial Public Class insatu
         Else
 
             Font_Size_PDF = 72
+            The_Font.Dispose()
             The_Font = New Font(Messages.ә(), Font_Size_PDF, FontStyle.Bold)
 
             _currentText = Messages.ili()
@@ -171,6 +175,7 @@ Partial Public Class insatu
         End If
 
         Font_Size_PDF = 10.5
+        The_Font.Dispose()
         The_Font = New Font(SharedState.InsatuFont, Font_Size_PDF, FontStyle.Regular)
         If Checkページ印刷.Checked Then
             ' The number only jumps forward, to the section's count plus one, when that is larger
@@ -222,6 +227,11 @@ Partial Public Class insatu
                 g.DrawString(_currentText, The_Font, Brushes.Black, X2, y2)
             End If
         End If
+
+        The_Font.Dispose()
+        fp.Dispose()
+        pn.Dispose()
+        br.Dispose()
 
     End Sub
 End Class
