@@ -23,6 +23,7 @@ Partial Public Class insatu
 
         ''-----------------------------------------------壁量計算見出し
         文字サイズ = 9
+        フォント.Dispose()
         フォント = New Font(SharedState.InsatuFont, 文字サイズ, FontStyle.Regular)
         罫線.Width = 0.3
         _currentY = _currentY + 12
@@ -185,6 +186,7 @@ Partial Public Class insatu
                 '補正値
                 If SharedState.KabeYoso(i, 12) = 1 Or SharedState.KabeYoso(i, 12) = 2 Or SharedState.KabeYoso(i, 12) = 3 Then
                     文字サイズ = 7
+                    フォント.Dispose()
                     フォント = New Font(SharedState.InsatuFont, 文字サイズ, FontStyle.Regular)
                     If SharedState.KabeYoso(i, 12) = 1 Then
                         _currentText = Messages.jtd()
@@ -274,9 +276,11 @@ Partial Public Class insatu
                         g.DrawString(_currentText, フォント, Brushes.Black, stL, stT) '項目名描画
                     End If
                     文字サイズ = 9
+                    フォント.Dispose()
                     フォント = New Font(SharedState.InsatuFont, 文字サイズ, FontStyle.Regular)
                 Else
                     文字サイズ = 9
+                    フォント.Dispose()
                     フォント = New Font(SharedState.InsatuFont, 文字サイズ, FontStyle.Regular)
                     If Val(SharedState.KabeYoso(i, 4)) > 0 Then
                         _currentText = Format(SharedState.KabeYoso(i, 4), Messages.idb)
@@ -425,11 +429,16 @@ Partial Public Class insatu
         g.DrawLine(罫線, CSng(SharedState.PLeft + 30), _startY, CSng(SharedState.PLeft + 30), _currentY)
         g.DrawLine(罫線, CSng(SharedState.PLeft + 140), _startY, CSng(SharedState.PLeft + 140), _currentY)
         g.DrawLine(罫線, CSng(SharedState.PLeft + 160), _startY, CSng(SharedState.PLeft + 160), _currentY)
+        罫線.Dispose()
+        ブラシ.Dispose()
+        フォント.Dispose()
+        sf.Dispose()
         ' Without this exit, a normal run would fall through into the watermark code.
         Exit Sub
 
 INSATU_ERR:
         文字サイズ = 72
+        フォント.Dispose()
         フォント = New Font(Messages.ә(), 文字サイズ, FontStyle.Bold)
         _currentText = Messages.iqx()
         ff1 = g.MeasureString(_currentText, フォント, 5000, sf)
@@ -438,6 +447,10 @@ INSATU_ERR:
         stL = CSng(105 - (ff1.Width / 2))
         stT = CSng(SharedState.PTop + 140 - (ff1.Height / 2))
         g.DrawString(_currentText, フォント, Brushes.Silver, stL, stT) '項目名描画
+        罫線.Dispose()
+        ブラシ.Dispose()
+        フォント.Dispose()
+        sf.Dispose()
 
     End Sub
 End Class
