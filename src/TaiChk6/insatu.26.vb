@@ -59,6 +59,7 @@ Partial Public Class insatu
             _currentText = _versionPrefix & Messages.ikz() & versionText & SharedState.VERSIONSUB & Messages.iky()
         End If
 
+        drawFont.Dispose()
         fontSize = 8
         If SharedState.InsatuFont = Messages.ә() Then
             drawFont = New Font(Messages.hqg(), fontSize, FontStyle.Regular)
@@ -72,6 +73,7 @@ Partial Public Class insatu
         g.DrawString(_currentText, drawFont, Brushes.Black, x, y)
 
         ' The second header line goes back to InsatuFont but keeps the 8 pt size.
+        drawFont.Dispose()
         drawFont = New Font(SharedState.InsatuFont, fontSize, FontStyle.Regular)
 
         ' For a value outside 0 to 5, _currentText keeps the version line, and that line is drawn
@@ -94,6 +96,7 @@ Partial Public Class insatu
         y = SharedState.PTop - 7
         g.DrawString(_currentText, drawFont, Brushes.Black, x, y)
 
+        drawFont.Dispose()
         ' Five watermark copies are centred on x = 205 or 105, spaced 50 mm apart. With PTop 15,
         ' their centres fall at y = 55, 105, 155, 205 and 255.
         If _layoutMode = 1.4 Then
@@ -150,6 +153,7 @@ Partial Public Class insatu
             g.DrawString(_currentText, drawFont, Brushes.Silver, x, y)
         End If
 
+        drawFont.Dispose()
         fontSize = 10.5
         drawFont = New Font(SharedState.InsatuFont, fontSize, FontStyle.Regular)
 
@@ -208,6 +212,10 @@ Partial Public Class insatu
             End If
         End If
 
+        drawFont.Dispose()
+        blackPen.Dispose()
+        blackBrush.Dispose()
+        format.Dispose()
     End Sub
 
 End Class
