@@ -29,6 +29,7 @@ Namespace TaiChk6
             On Error GoTo err_
 
             fontSize = 9
+            fnt.Dispose()
             fnt = New Font(SharedState.InsatuFont, fontSize, FontStyle.Regular)
             linePen.Width = 0.3
             ' _startY keeps the top of the table for the vertical rules drawn after the loop. On
@@ -154,6 +155,7 @@ Namespace TaiChk6
                     g.DrawString(_currentText, fnt, Brushes.Black, x, y)
                     If SharedState.KabeYoso(idx + 10, 12) = 1 Or SharedState.KabeYoso(idx + 10, 12) = 2 Or SharedState.KabeYoso(idx + 10, 12) = 3 Then
                         fontSize = 7
+                        fnt.Dispose()
                         fnt = New Font(SharedState.InsatuFont, fontSize, FontStyle.Regular)
                         If SharedState.KabeYoso(idx + 10, 12) = 1 Then _currentText = Messages.jtd()
                         If SharedState.KabeYoso(idx + 10, 12) = 2 Then _currentText = Messages.jte()
@@ -202,7 +204,7 @@ Namespace TaiChk6
                             y = CType(_currentY + 1.3 - textSize.Height / 2, Single)
                             g.DrawString(_currentText, fnt, Brushes.Black, x, y)
                         End If
-                        If Val(SharedState.KabeYoso(idx + 10, 9)) > 0 Then
+                        If SharedState.TaiShindan = 2 AndAlso Val(SharedState.KabeYoso(idx + 10, 9)) > 0 Then
                             _currentText = Messages.jql() & SharedState.KabeYoso(idx + 10, 9)
                             _currentText = Space(10 - Len(_currentText)) & _currentText
                             textSize = g.MeasureString(_currentText, fnt, 5000, strFormat)
@@ -236,9 +238,11 @@ Namespace TaiChk6
                         ' The font must go back to 9pt before the third and fourth sub-lines,
                         ' which measure and draw with fnt.
                         fontSize = 9
+                        fnt.Dispose()
                         fnt = New Font(SharedState.InsatuFont, fontSize, FontStyle.Regular)
                     Else
                         fontSize = 9
+                        fnt.Dispose()
                         fnt = New Font(SharedState.InsatuFont, fontSize, FontStyle.Regular)
                         If Val(SharedState.KabeYoso(idx + 10, 4)) > 0 Then
                             _currentText = Format(SharedState.KabeYoso(idx + 10, 4), Messages.idb)
@@ -249,7 +253,7 @@ Namespace TaiChk6
                             g.DrawString(_currentText, fnt, Brushes.Black, x, y)
                         End If
 
-                        If Val(SharedState.KabeYoso(idx + 10, 9)) > 0 Then
+                        If SharedState.TaiShindan = 2 AndAlso Val(SharedState.KabeYoso(idx + 10, 9)) > 0 Then
                             _currentText = SharedState.KabeYoso(idx + 10, 9)
                             _currentText = Space(10 - Len(_currentText)) & _currentText
                             textSize = g.MeasureString(_currentText, fnt, 5000, strFormat)
@@ -328,6 +332,7 @@ Namespace TaiChk6
                         ' in the 140-160 cell. The font is then set back to 9pt.
                         If Val(SharedState.KabeYoso(idx + 10, 18)) > Val(SharedState.KabeYoso(idx + 10, 6)) Then
                             fontSize = 8
+                            fnt.Dispose()
                             fnt = New Font(SharedState.InsatuFont, fontSize, FontStyle.Regular)
                             _currentText = Format(SharedState.KabeYoso(idx + 10, 6), Messages.ieo) + Messages.jql() + Format(SharedState.KabeYoso(idx + 10, 18), Messages.ieo) + Messages.ihu
                             textSize = g.MeasureString(_currentText, fnt, 5000, strFormat)
@@ -335,6 +340,7 @@ Namespace TaiChk6
                             y = CType(_currentY - textSize.Height / 2, Single)
                             g.DrawString(_currentText, fnt, Brushes.Black, x, y)
                             fontSize = 9
+                            fnt.Dispose()
                             fnt = New Font(SharedState.InsatuFont, fontSize, FontStyle.Regular)
                         Else
                             _currentText = Format(SharedState.KabeYoso(idx + 10, 6), Messages.ieo)
@@ -382,17 +388,26 @@ Namespace TaiChk6
             g.DrawLine(linePen, CType(SharedState.PLeft + 30, Single), _startY, SharedState.PLeft + 30, _currentY)
             g.DrawLine(linePen, CType(SharedState.PLeft + 140, Single), _startY, SharedState.PLeft + 140, _currentY)
             g.DrawLine(linePen, CType(SharedState.PLeft + 160, Single), _startY, SharedState.PLeft + 160, _currentY)
+            fnt.Dispose()
+            linePen.Dispose()
+            fillBrush.Dispose()
+            strFormat.Dispose()
             Exit Sub
 err_:
             fontSize = 72
             ' The notice uses the Messages.ә font, not InsatuFont, and its x is fixed at 105
             ' rather than offset from PLeft.
+            fnt.Dispose()
             fnt = New Font(Messages.ә, fontSize, FontStyle.Bold)
             _currentText = Messages.iqx()
             textSize = g.MeasureString(_currentText, fnt, 5000, strFormat)
             x = 105 - textSize.Width / 2
             y = CType(SharedState.PTop + 140 - textSize.Height / 2, Single)
             g.DrawString(_currentText, fnt, Brushes.Silver, x, y)
+            fnt.Dispose()
+            linePen.Dispose()
+            fillBrush.Dispose()
+            strFormat.Dispose()
         End Sub
     End Class
 End Namespace
