@@ -38,6 +38,7 @@ Partial Public Class insatu
         ' jumps to ErrHand.
         On Error GoTo ErrHand
         PrintFont_pp = 9
+        PrintFont_p.Dispose()
         PrintFont_p = New System.Drawing.Font(SharedState.InsatuFont, PrintFont_pp, FontStyle.Regular)
 
         hanpi_p.Width = 0.3
@@ -185,6 +186,7 @@ Partial Public Class insatu
                 If SharedState.KabeYoso(i_p + 20, 12) = 1 Or SharedState.KabeYoso(i_p + 20, 12) = 2 Or SharedState.KabeYoso(i_p + 20, 12) = 3 Then
 
                     PrintFont_pp = 7
+                    PrintFont_p.Dispose()
                     PrintFont_p = New System.Drawing.Font(SharedState.InsatuFont, PrintFont_pp, FontStyle.Regular)
 
 
@@ -276,9 +278,11 @@ Partial Public Class insatu
                         専用Graphics_pv.DrawString(_currentText, PrintFont_p, System.Drawing.Brushes.Black, ST_Center_pH, ST_Center_pV)
                     End If
                     PrintFont_pp = 9
+                    PrintFont_p.Dispose()
                     PrintFont_p = New System.Drawing.Font(SharedState.InsatuFont, PrintFont_pp, FontStyle.Regular)
                 Else
                     PrintFont_pp = 9
+                    PrintFont_p.Dispose()
                     PrintFont_p = New System.Drawing.Font(SharedState.InsatuFont, PrintFont_pp, FontStyle.Regular)
                     If Val(SharedState.KabeYoso(i_p + 20, 4)) > 0 Then
                         _currentText = Format(SharedState.KabeYoso(i_p + 20, 4), Messages.idb()) 'pv直下率'千鳥
@@ -373,6 +377,7 @@ Partial Public Class insatu
                     ' afterwards.
                     If Val(SharedState.KabeYoso(i_p + 20, 18)) > Val(SharedState.KabeYoso(i_p + 20, 6)) Then
                         PrintFont_pp = 8
+                        PrintFont_p.Dispose()
                         PrintFont_p = New System.Drawing.Font(SharedState.InsatuFont, PrintFont_pp, FontStyle.Regular)
 
                         _currentText = Format(SharedState.KabeYoso(i_p + 20, 6), Messages.ieo()) & Messages.jql() & Format(SharedState.KabeYoso(i_p + 20, 18), Messages.ieo()) & Messages.ihu() 'pv直下率
@@ -383,6 +388,7 @@ Partial Public Class insatu
                         専用Graphics_pv.DrawString(_currentText, PrintFont_p, System.Drawing.Brushes.Black, ST_Center_pH, ST_Center_pV)
 
                         PrintFont_pp = 9
+                        PrintFont_p.Dispose()
                         PrintFont_p = New System.Drawing.Font(SharedState.InsatuFont, PrintFont_pp, FontStyle.Regular)
                     Else
                         _currentText = Format(SharedState.KabeYoso(i_p + 20, 6), Messages.ieo()) 'pv直下率
@@ -436,11 +442,16 @@ Partial Public Class insatu
         専用Graphics_pv.DrawLine(hanpi_p, SharedState.PLeft + 140, _startY, SharedState.PLeft + 140, _currentY)
         専用Graphics_pv.DrawLine(hanpi_p, SharedState.PLeft + 160, _startY, SharedState.PLeft + 160, _currentY)
 
+        hanpi_p.Dispose()
+        tinyBrush_p.Dispose()
+        PrintFont_p.Dispose()
+        StFormat_p.Dispose()
         Exit Sub
 ' The notice is drawn over whatever part of the table was already drawn. Its x of 105 does not use
 ' PLeft, so it is a fixed page position.
 ErrHand:
         PrintFont_pp = 72
+        PrintFont_p.Dispose()
         PrintFont_p = New System.Drawing.Font(Messages.ә(), PrintFont_pp, FontStyle.Bold)
         _currentText = Messages.iqx()
         '標準補強端部暫定
@@ -448,6 +459,10 @@ ErrHand:
         ST_Center_pH = 105 - ST_Center_pSize.Width / 2
         ST_Center_pV = SharedState.PTop + 140 - ST_Center_pSize.Height / 2
         専用Graphics_pv.DrawString(_currentText, PrintFont_p, System.Drawing.Brushes.Silver, ST_Center_pH, ST_Center_pV)
+        hanpi_p.Dispose()
+        tinyBrush_p.Dispose()
+        PrintFont_p.Dispose()
+        StFormat_p.Dispose()
     End Sub
 
 End Class
