@@ -78,6 +78,7 @@ Partial Public Class insatu
 
         '上段見出し
         FontHeight = 8
+        MyFont.Dispose()
         MyFont = New Font(SharedState.InsatuFont, FontHeight, System.Drawing.FontStyle.Regular)
         _currentText = _versionPrefix
 
@@ -89,6 +90,7 @@ Partial Public Class insatu
 
         '題
         FontHeight = 10.5
+        MyFont.Dispose()
         MyFont = New Font(SharedState.InsatuFont, FontHeight, System.Drawing.FontStyle.Regular)
         _currentText = Messages.kne
 
@@ -106,12 +108,14 @@ Partial Public Class insatu
         '診断項目
 
         FontHeight = 20
+        MyFont.Dispose()
         MyFont = New Font(SharedState.InsatuFont, FontHeight, System.Drawing.FontStyle.Regular)
 
         ' Report type 3 uses a 14-point line for the kpf text instead of 20; the other types
         ' choose kpg or kph by TaiShindan.
         If SharedState.HokokusyoBango = 3 Then
             FontHeight = 14
+            MyFont.Dispose()
             MyFont = New Font(SharedState.InsatuFont, FontHeight, System.Drawing.FontStyle.Regular)
             _currentText = Messages.kpf()
         Else
@@ -128,6 +132,7 @@ Partial Public Class insatu
         g.DrawString(_currentText, MyFont, Brushes.Black, MyX, MyY)
 
         FontHeight = 10.5
+        MyFont.Dispose()
         MyFont = New Font(SharedState.InsatuFont, FontHeight, System.Drawing.FontStyle.Regular)
         ' Cleared so that a code that matches no branch prints an empty line here instead of the
         ' previous text.
@@ -204,6 +209,7 @@ Partial Public Class insatu
                 _currentText = Messages.knt
             End If
             ' The 14-point font applies only to the verdict; the next block sets 10.5 again.
+            MyFont.Dispose()
             MyFont = New Font(SharedState.InsatuFont, 14, System.Drawing.FontStyle.Regular)
             MySize = g.MeasureString(_currentText, MyFont, 5000, MyStringFormat)
             MyX = SharedState.PLeft + (180 - MySize.Width) \ 2
@@ -214,6 +220,7 @@ Partial Public Class insatu
         Dim FontHeightM As Single
 
         FontHeightM = 10.5
+        MyFont.Dispose()
         MyFont = New Font(SharedState.InsatuFont, FontHeightM, System.Drawing.FontStyle.Regular)
         _currentText = Messages.knu
         MySize = g.MeasureString(_currentText, MyFont, 5000, MyStringFormat)
@@ -222,6 +229,7 @@ Partial Public Class insatu
         g.DrawString(_currentText, MyFont, Brushes.Black, MyX, MyY)
 
         FontHeightM = 12
+        MyFont.Dispose()
         MyFont = New Font(SharedState.InsatuFont, FontHeightM, System.Drawing.FontStyle.Regular)
 
         ' Names under 13 characters print on one line, with the ilb text in a fixed column at 125
@@ -261,6 +269,7 @@ Partial Public Class insatu
 
         '市町村の様式中段
         FontHeightM = 10.5
+        MyFont.Dispose()
         MyFont = New Font(SharedState.InsatuFont, FontHeightM, System.Drawing.FontStyle.Regular)
         _currentText = Messages.knx  '市町村名
         MySize = g.MeasureString(_currentText, MyFont, 5000, MyStringFormat)
@@ -372,10 +381,11 @@ Partial Public Class insatu
         g.DrawLine(pen, MyPoints(1).X, MyPoints(1).Y, MyPoints(2).X, MyPoints(2).Y)
 
         FontHeightM = 10.5
+        MyFont.Dispose()
         MyFont = New Font(SharedState.InsatuFont, FontHeightM, System.Drawing.FontStyle.Regular)
         ' Each filled item moves down 6 mm before it is drawn, and empty items take no space, so
         ' the items after them close up. The order on the page is 1, 2, 6, 3, 7, 4, 5.
-        _currentY = SharedState.PTop + 194
+        _currentY = 194
         If SharedState.Komoku(1) <> "" Then
             _currentY = _currentY + 6
             _currentText = Messages.kdo
@@ -491,9 +501,13 @@ Partial Public Class insatu
             g.DrawString(_currentText, MyFont, Brushes.Black, MyX, MyY)
         End If
 
+        MyFont.Dispose()
+        pen.Dispose()
+        MyStringFormat.Dispose()
         Exit Sub
 PRHN1:
         FontHeight = 72
+        If MyFont IsNot Nothing Then MyFont.Dispose()
         MyFont = New Font(Messages.ә, FontHeight, System.Drawing.FontStyle.Bold)
         _currentText = Messages.iqx
         MySize = g.MeasureString(_currentText, MyFont, 5000, MyStringFormat)
@@ -502,6 +516,9 @@ PRHN1:
         MyX = 105 - (MySize.Width \ 2)
         MyY = SharedState.PTop + 140 - (MySize.Height \ 2)
         g.DrawString(_currentText, MyFont, Brushes.Silver, MyX, MyY)
+        MyFont.Dispose()
+        If pen IsNot Nothing Then pen.Dispose()
+        If MyStringFormat IsNot Nothing Then MyStringFormat.Dispose()
 
     End Sub
 
