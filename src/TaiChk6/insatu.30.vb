@@ -28,6 +28,7 @@ Partial Public Class insatu
 
 
         fontSize = 9
+        textFont.Dispose()
         textFont = New Font(SharedState.InsatuFont, fontSize, FontStyle.Regular)
         linePen.Width = 0.3
         _currentY = _currentY + 12
@@ -161,6 +162,7 @@ Partial Public Class insatu
                 ' leaves the font at 9 points for the sub-lines that follow.
                 If SharedState.KabeYoso(row + 30, 12) = 1 Or SharedState.KabeYoso(row + 30, 12) = 2 Or SharedState.KabeYoso(row + 30, 12) = 3 Then
                     fontSize = 7
+                    textFont.Dispose()
                     textFont = New Font(SharedState.InsatuFont, fontSize, FontStyle.Regular)
 
                     If SharedState.KabeYoso(row + 30, 12) = 1 Then _currentText = Messages.jtd()
@@ -213,7 +215,7 @@ Partial Public Class insatu
                         y = (_currentY + 1.3) - (textSize.Height / 2)
                         g.DrawString(_currentText, textFont, Brushes.Black, x, y)
                     End If
-                    If Val(SharedState.KabeYoso(row + 30, 9)) > 0 Then
+                    If SharedState.TaiShindan = 2 AndAlso Val(SharedState.KabeYoso(row + 30, 9)) > 0 Then
                         _currentText = Messages.jql & SharedState.KabeYoso(row + 30, 9)
                         _currentText = Space(10 - Len(_currentText)) & _currentText
                         textSize = g.MeasureString(_currentText, textFont, 5000, strFmt)
@@ -244,10 +246,12 @@ Partial Public Class insatu
                     End If
 
                     fontSize = 9
+                    textFont.Dispose()
                     textFont = New Font(SharedState.InsatuFont, fontSize, FontStyle.Regular)
 
                 Else
                     fontSize = 9
+                    textFont.Dispose()
                     textFont = New Font(SharedState.InsatuFont, fontSize, FontStyle.Regular)
                     If Val(SharedState.KabeYoso(row + 30, 4)) > 0 Then
                         _currentText = Format(SharedState.KabeYoso(row + 30, 4), Messages.idb)
@@ -258,7 +262,7 @@ Partial Public Class insatu
                         g.DrawString(_currentText, textFont, Brushes.Black, x, y)
                     End If
 
-                    If Val(SharedState.KabeYoso(row + 30, 9)) > 0 Then
+                    If SharedState.TaiShindan = 2 AndAlso Val(SharedState.KabeYoso(row + 30, 9)) > 0 Then
                         _currentText = SharedState.KabeYoso(row + 30, 9)
                         _currentText = Space(10 - Len(_currentText)) & _currentText
                         textSize = g.MeasureString(_currentText, textFont, 5000, strFmt)
@@ -340,6 +344,7 @@ Partial Public Class insatu
                     ' font is set back to 9 points afterwards.
                     If Val(SharedState.KabeYoso(row + 30, 18)) > Val(SharedState.KabeYoso(row + 30, 6)) Then
                         fontSize = 8
+                        textFont.Dispose()
                         textFont = New Font(SharedState.InsatuFont, fontSize, FontStyle.Regular)
                         _currentText = Format(SharedState.KabeYoso(row + 30, 6), Messages.ieo) & Messages.jql & Format(SharedState.KabeYoso(row + 30, 18), Messages.ieo) & Messages.ihu
                         textSize = g.MeasureString(_currentText, textFont, 5000, strFmt)
@@ -347,6 +352,7 @@ Partial Public Class insatu
                         y = (_currentY) - (textSize.Height / 2)
                         g.DrawString(_currentText, textFont, Brushes.Black, x, y)
                         fontSize = 9
+                        textFont.Dispose()
                         textFont = New Font(SharedState.InsatuFont, fontSize, FontStyle.Regular)
                     Else
                         _currentText = Format(SharedState.KabeYoso(row + 30, 6), Messages.ieo)
@@ -399,12 +405,17 @@ Partial Public Class insatu
         g.DrawLine(linePen, SharedState.PLeft + 30, _startY, SharedState.PLeft + 30, _currentY)
         g.DrawLine(linePen, SharedState.PLeft + 140, _startY, SharedState.PLeft + 140, _currentY)
         g.DrawLine(linePen, SharedState.PLeft + 160, _startY, SharedState.PLeft + 160, _currentY)
+        linePen.Dispose()
+        fillBrush.Dispose()
+        textFont.Dispose()
+        strFmt.Dispose()
         Exit Sub
 
 
 exitkGOTO:
 
         fontSize = 72
+        textFont.Dispose()
         textFont = New Font(Messages.nil, fontSize, FontStyle.Bold)
         _currentText = Messages.iqx()
         textSize = g.MeasureString(_currentText, textFont, 5000, strFmt)
@@ -413,6 +424,10 @@ exitkGOTO:
         x = 105 - (textSize.Width / 2)
         y = (SharedState.PTop + 140) - (textSize.Height / 2)
         g.DrawString(_currentText, textFont, Brushes.Silver, x, y)
+        linePen.Dispose()
+        fillBrush.Dispose()
+        textFont.Dispose()
+        strFmt.Dispose()
 
     End Sub
 
