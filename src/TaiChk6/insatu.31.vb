@@ -47,6 +47,7 @@ Partial Public Class insatu
             _currentText = _versionPrefix & Messages.HeaderSeparator() & VERSIONSTR & SharedState.VERSIONSUB & Messages.HeaderSuffix()
         End If
 
+        FONTATTR.Dispose()
         FONTSIZE = 8
         If SharedState.InsatuFont = Messages.EhimeFONT() Then
             FONTATTR = New Font(Messages.EhimeFontname(), FONTSIZE,
@@ -58,6 +59,7 @@ Partial Public Class insatu
         Xd = SharedState.PLeft
         Yd = SharedState.PTop - 10
         gr.DrawString(_currentText, FONTATTR, Brushes.Black, Xd, Yd)
+        FONTATTR.Dispose()
         FONTATTR = New Font(SharedState.InsatuFont, FONTSIZE,
                                        FontStyle.Regular)
 
@@ -81,6 +83,7 @@ Partial Public Class insatu
         gr.DrawString(_currentText, FONTATTR, Brushes.Black, Xd, Yd)
         ' The 1.4 layout centres the watermark on x = 205 instead of 105. Both branches draw five
         ' copies 50 mm apart, from PTop + 40 to PTop + 240.
+        FONTATTR.Dispose()
         If _layoutMode = 1.4 Then
             FONTSIZE = 72
             FONTATTR = New Font(Messages.EhimeFONT(), FONTSIZE,
@@ -128,6 +131,7 @@ Partial Public Class insatu
             Yd = SharedState.PTop + 240 - prccsXY.Height / 2.0F
             gr.DrawString(_currentText, FONTATTR, Brushes.Silver, Xd, Yd)
         End If
+        FONTATTR.Dispose()
         FONTSIZE = 10.5
         FONTATTR = New Font(SharedState.InsatuFont, FONTSIZE,
                                        FontStyle.Regular)
@@ -183,6 +187,10 @@ Partial Public Class insatu
                 gr.DrawString(_currentText, FONTATTR, Brushes.Black, Xd, Yd)
             End If
         End If
+        FONTATTR.Dispose()
+        SF.Dispose()
+        PENR.Dispose()
+        BRS1.Dispose()
     End Sub
 End Class
 End Namespace
