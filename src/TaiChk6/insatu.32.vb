@@ -45,6 +45,7 @@ Partial Public Class insatu
         End If
 
         FontSize = 9
+        Font1.Dispose()
         Font1 = New Font(SharedState.InsatuFont, FontSize, FontStyle.Regular)
 
         _currentText = Messages.iyv
@@ -314,13 +315,14 @@ L900:
 
         ' The second table is printed whether or not the first one was.
         If SharedState.Danper2UMUchk = False Then
-            Exit Sub
+            GoTo L999
         End If
         If _isRightSide = False Then
-            Exit Sub
+            GoTo L999
         End If
 
         FontSize = 9
+        Font1.Dispose()
         Font1 = New Font(SharedState.InsatuFont, FontSize, FontStyle.Regular)
         pout.Width = 0.3
         _currentY = _currentY + 5
@@ -476,12 +478,13 @@ L900:
         ' middle columns.
         g.DrawLine(pout, CSng(SharedState.PLeft + 140), _bottomOffset, CSng(SharedState.PLeft + 140), _currentY)
         g.DrawLine(pout, CSng(SharedState.PLeft + 160), _bottomOffset, CSng(SharedState.PLeft + 160), _currentY)
-        Exit Sub
+        GoTo L999
 Err1:
         ' Warning in a 72-point bold font. It is centred at a fixed x of 105 rather than relative
         ' to PLeft, and 140 below PTop.
         FontSize = 72
 
+        Font1.Dispose()
         Font1 = New Font(Messages.ә, FontSize, FontStyle.Bold)
 
         _currentText = Messages.iqx
@@ -489,6 +492,11 @@ Err1:
         M_Space = g.MeasureString(_currentText, Font1, 5000, sf1)
 
         g.DrawString(_currentText, Font1, Brushes.Silver, CSng(105 - M_Space.Width / 2), CSng(SharedState.PTop + 140 - M_Space.Height / 2))
+L999:
+        Font1.Dispose()
+        brush1.Dispose()
+        sf1.Dispose()
+        pout.Dispose()
 
     End Sub
 
