@@ -70,6 +70,7 @@ Partial Public Class insatu
 		End If
 		
 		'フォントサイズ変更
+		myFont.Dispose()
 		myFontSize = 8
 		If SharedState.InsatuFont = Messages.ә() Then
 			myFont = New Font(Messages.hqg(), myFontSize, FontStyle.Regular)
@@ -80,6 +81,7 @@ Partial Public Class insatu
 		Pline = SharedState.PLeft
 		Ptop = SharedState.PTop - 10
 		g.DrawString(_currentText, myFont, Brushes.Black, Pline, Ptop)
+		myFont.Dispose()
 		' Restores the report font at 8 pt for the title line once the version line is drawn.
 		myFont = New Font(SharedState.InsatuFont, myFontSize, FontStyle.Regular)
 		'バージョン設定表示ここまで
@@ -103,6 +105,7 @@ Partial Public Class insatu
 		Ptop = SharedState.PTop - 7
 		g.DrawString(_currentText, myFont, Brushes.Black, Pline, Ptop)
 		
+		myFont.Dispose()
 		' Only layout 1.4 centres the watermark at 205 mm; any other mode centres it at 105 mm.
 		If _layoutMode = 1.4 Then
 			myFontSize = 72
@@ -173,6 +176,7 @@ Partial Public Class insatu
 			g.DrawString(_currentText, myFont, Brushes.Silver, Pline, Ptop)
 		End If
 		
+		myFont.Dispose()
 		myFontSize = 10.5
 		myFont = New Font(SharedState.InsatuFont, myFontSize, FontStyle.Regular)
 		'頁毎文字列取得
@@ -236,6 +240,10 @@ Partial Public Class insatu
 			End If
 		End If
 		
+		myFont.Dispose()
+		format.Dispose()
+		myBrush.Dispose()
+		p.Dispose()
 	End Sub
 
 	
