@@ -49,6 +49,7 @@ Partial Public Class insatu
         End If
 
         i = 8
+        fo.Dispose()
         If SharedState.InsatuFont = Messages.ә() Then
             fo = New Font(Messages.hqg(), i, FontStyle.Regular)
         Else
@@ -57,6 +58,7 @@ Partial Public Class insatu
         x = CSng(SharedState.PLeft)
         y = CSng(SharedState.PTop - 10)
         g.DrawString(_currentText, fo, Brushes.Black, x, y)
+        fo.Dispose()
         fo = New Font(SharedState.InsatuFont, i, FontStyle.Regular)
         ' Only values 0 to 5 replace _currentText. Any other value leaves the version line in it,
         ' and that line is drawn again 3 mm lower.
@@ -84,6 +86,7 @@ Partial Public Class insatu
             'A3横
             Dim s As SizeF
             i = 72
+            fo.Dispose()
             fo = New Font(Messages.ә(), i, FontStyle.Bold)
             _currentText = Messages.ilh()
             ' The text is measured once and reused. The five copies share one x and sit 50 mm
@@ -112,6 +115,7 @@ Partial Public Class insatu
         Else
             Dim s As SizeF
             i = 72
+            fo.Dispose()
             fo = New Font(Messages.ә(), i, FontStyle.Bold)
             _currentText = Messages.ili()
             s = g.MeasureString(_currentText, fo, 5000, sf)
@@ -137,6 +141,7 @@ Partial Public Class insatu
         End If
 
         i = 10.5!
+        fo.Dispose()
         fo = New Font(SharedState.InsatuFont, i, FontStyle.Regular)
 
         If Checkページ印刷.Checked = True Then
@@ -202,6 +207,10 @@ Partial Public Class insatu
 
         End If
 
+        fo.Dispose()
+        sf.Dispose()
+        br.Dispose()
+        p.Dispose()
     End Sub
 End Class
 End Namespace
