@@ -64,6 +64,7 @@ Partial Public Class insatu
         '基本位置"マスタ登録"^_^ 
 
         size = 8
+        brushcolor.Dispose()
         If SharedState.InsatuFont = Messages.ә() Then
             brushcolor = New Font(Messages.hqg(), size, FontStyle.Regular)
         Else
@@ -73,6 +74,7 @@ Partial Public Class insatu
         py = SharedState.PTop - 10
 
         p.DrawString(_currentText, brushcolor, Brushes.Black, px, py)
+        brushcolor.Dispose()
         ' Back to the print font after the header used its own face.
         brushcolor = New Font(SharedState.InsatuFont, size, FontStyle.Regular)
         ' A value outside 0 to 5 leaves _currentText holding the version header, which is then
@@ -95,6 +97,7 @@ Partial Public Class insatu
 
         p.DrawString(_currentText, brushcolor, Brushes.Black, px, py)
 
+        brushcolor.Dispose()
         ' The watermark is centred at x = 205 for 1.4 and at x = 105 otherwise, five copies 50 mm
         ' apart from PTop + 40 down to PTop + 240.
         If _layoutMode = 1.4 Then
@@ -152,6 +155,7 @@ Partial Public Class insatu
             p.DrawString(_currentText, brushcolor, Brushes.Silver, px, py)
         End If
 
+        brushcolor.Dispose()
         size = 10.5
         brushcolor = New Font(SharedState.InsatuFont, size, FontStyle.Regular)
 
@@ -215,6 +219,10 @@ Partial Public Class insatu
             End If
         End If
 
+        brushcolor.Dispose()
+        pbox.Dispose()
+        pencolor.Dispose()
+        書式.Dispose()
     End Sub
 
 
