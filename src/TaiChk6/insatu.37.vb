@@ -362,9 +362,9 @@ Partial Public Class insatu
                 kijun2 = _currentY + (i - st1 + 1) * 3
                 g.DrawString(_currentText, fnt, Brushes.Black, kijun1, kijun2)
 
-                ' Codes 1 to 40 each select one label. Any other code assigns nothing here, so
-                ' _currentText still holds the padded position text from the previous cell unless
-                ' a later branch replaces it.
+                ' Codes 1 to 40 each select one label. Any other code leaves the label empty
+                ' unless a later branch fills it.
+                _currentText = ""
                 If _sectionIndex = 1 Then
                     If SharedState.KabeSyuturyokuData1X(i, 1) = 1 Then
                         _currentText = Messages.iqy()
@@ -486,10 +486,10 @@ Partial Public Class insatu
                     If SharedState.KabeSyuturyokuData1X(i, 1) = 40 Then
                         _currentText = Messages.ivk()
                     End If
-                    ' Kouryo is not reset per row, and the KabeYoso lookup further down also
-                    ' writes to it. When column 13 is neither 1 nor 2, the suffix appended is
-                    ' whatever an earlier row left in Kouryo.
+                    ' Kouryo is cleared before column 13 picks the suffix. When column 13 is
+                    ' neither 1 nor 2, no suffix is appended.
                     If Val(SharedState.KabeSyuturyokuData1X(i, 12)) > 0 Then
+                        Kouryo = ""
                         If SharedState.KabeSyuturyokuData1X(i, 13) = 1 Then
                             Kouryo = Messages.ixd()
                         End If
@@ -652,6 +652,7 @@ Partial Public Class insatu
                         _currentText = Messages.ivk()
                     End If
                     If Val(SharedState.KabeSyuturyokuData2X(i, 12)) > 0 Then
+                        Kouryo = ""
                         If SharedState.KabeSyuturyokuData2X(i, 13) = 1 Then
                             Kouryo = Messages.ixd()
                         End If
@@ -810,6 +811,7 @@ Partial Public Class insatu
                         _currentText = Messages.ivk()
                     End If
                     If Val(SharedState.KabeSyuturyokuData3X(i, 12)) > 0 Then
+                        Kouryo = ""
                         If SharedState.KabeSyuturyokuData3X(i, 13) = 1 Then
                             Kouryo = Messages.ixd()
                         End If
@@ -1453,8 +1455,8 @@ KANAJUMP7:
                 kijun2 = _currentY + (i - st1 + 1) * 3
                 g.DrawString(_currentText, fnt, Brushes.Black, kijun1, kijun2)
 
-                ' Codes outside 1 to 40 assign nothing here, so the padded position text from the
-                ' previous cell carries over unless a later branch replaces it.
+                ' Codes outside 1 to 40 leave the label empty unless a later branch fills it.
+                _currentText = ""
                 If _sectionIndex = 1 Then
                     If SharedState.KabeSyuturyokuData1Y(i, 1) = 1 Then
                         _currentText = Messages.iqy()
@@ -1576,9 +1578,10 @@ KANAJUMP7:
                     If SharedState.KabeSyuturyokuData1Y(i, 1) = 40 Then
                         _currentText = Messages.ivk()
                     End If
-                    ' Kouryo is shared across rows and with the KabeYoso lookup below. When column
-                    ' 13 is neither 1 nor 2, it appends whatever was left in Kouryo.
+                    ' Kouryo is cleared before column 13 picks the suffix. When column 13 is
+                    ' neither 1 nor 2, no suffix is appended.
                     If Val(SharedState.KabeSyuturyokuData1Y(i, 12)) > 0 Then
+                        Kouryo = ""
                         If SharedState.KabeSyuturyokuData1Y(i, 13) = 1 Then
                             Kouryo = Messages.ixd()
                         End If
@@ -1739,6 +1742,7 @@ KANAJUMP7:
                         _currentText = Messages.ivk()
                     End If
                     If Val(SharedState.KabeSyuturyokuData2Y(i, 12)) > 0 Then
+                        Kouryo = ""
                         If SharedState.KabeSyuturyokuData2Y(i, 13) = 1 Then
                             Kouryo = Messages.ixd()
                         End If
@@ -1897,6 +1901,7 @@ KANAJUMP7:
                         _currentText = Messages.ivk()
                     End If
                     If Val(SharedState.KabeSyuturyokuData3Y(i, 12)) > 0 Then
+                        Kouryo = ""
                         If SharedState.KabeSyuturyokuData3Y(i, 13) = 1 Then
                             Kouryo = Messages.ixd()
                         End If
