@@ -58,6 +58,7 @@ Partial Public Class insatu
         End If
 
         fontSize = 8
+        font.Dispose()
 
         If SharedState.InsatuFont = Messages.ә() Then
             font = New Font(Messages.hqg(), fontSize, FontStyle.Regular)
@@ -72,6 +73,7 @@ Partial Public Class insatu
         g.DrawString(_currentText, font, Brushes.Black, x, y)
 
         'フォントの作成
+        font.Dispose()
         font = New Font(SharedState.InsatuFont, fontSize, FontStyle.Regular)
 
         ' Values outside 0 to 5 leave _currentText unchanged, so the version header string is
@@ -102,6 +104,7 @@ Partial Public Class insatu
 
             'フォントの作成
             fontSize = 72
+            font.Dispose()
             font = New Font(Messages.ә(), fontSize, FontStyle.Bold)
 
             _currentText = Messages.ilh()
@@ -133,6 +136,7 @@ Partial Public Class insatu
 
             'フォントの作成
             fontSize = 72
+            font.Dispose()
             font = New Font(Messages.ә(), fontSize, FontStyle.Bold)
 
             _currentText = Messages.ili()
@@ -163,6 +167,7 @@ Partial Public Class insatu
 
         '印刷文字列を生成
         fontSize = 10.5
+        font.Dispose()
         font = New Font(SharedState.InsatuFont, fontSize, FontStyle.Regular)
 
         If Checkページ印刷.Checked = True Then
@@ -218,6 +223,11 @@ Partial Public Class insatu
                 g.DrawString(_currentText, font, Brushes.Black, x, y)
             End If
         End If
+
+        font.Dispose()
+        blackBrush.Dispose()
+        blackPen.Dispose()
+        format.Dispose()
     End Sub
 End Class
 End Namespace
