@@ -40,6 +40,7 @@ Partial Public Class insatu
             _startY = _currentY
             insatusyori.DrawLine(myPen, SharedState.PLeft, _currentY, SharedState.PLeft + 180, _currentY)
             mySize = 12
+            myFont.Dispose()
             myFont = New Font(SharedState.InsatuFont, mySize, FontStyle.Regular)
             _currentText = Messages.jmc()
             Dim Tsize As SizeF
@@ -70,6 +71,7 @@ Partial Public Class insatu
 
             insatusyori.DrawLine(myPen, SharedState.PLeft, _currentY, SharedState.PLeft + 180, _currentY)
             mySize = 16
+            myFont.Dispose()
             myFont = New Font(SharedState.InsatuFont, mySize, FontStyle.Regular)
             _currentText = Messages.jmd()
             Dim Tsize As SizeF
@@ -91,6 +93,7 @@ Partial Public Class insatu
         '  枠内の文字列
 
         mySize = 9
+        myFont.Dispose()
         myFont = New Font(SharedState.InsatuFont, mySize, FontStyle.Regular)
         myPen.Width = 0.3
         ' A 5 mm gap separates the title from the table. _startY keeps the table's top edge for
@@ -212,6 +215,7 @@ Partial Public Class insatu
         Tsize14 = insatusyori.MeasureString(_currentText, myFont, 5000, drawFormat)
         W = SharedState.PLeft + 142.5 - Tsize14.Width / 2
         H = _currentY - Tsize14.Height / 2
+        insatusyori.DrawString(_currentText, myFont, System.Drawing.Brushes.Black, W, H)
         _currentText = Messages.jex()
         Dim Tsize15 As SizeF
         Tsize15 = insatusyori.MeasureString(_currentText, myFont, 5000, drawFormat)
@@ -749,11 +753,16 @@ Partial Public Class insatu
         _currentY = _currentY + 10
 
         'END_______________________________________________________________________
+        myFont.Dispose()
+        myPen.Dispose()
+        myBrush.Dispose()
+        drawFormat.Dispose()
         Exit Sub
 L0:
         ' Failure path: a 72-point bold warning in Silver, drawn over whatever is already on the
         ' page.
         mySize = 72
+        myFont.Dispose()
         myFont = New Font(Messages.ә(), mySize, FontStyle.Bold)
         _currentText = Messages.iqx()
         Dim Tsize99 As SizeF
@@ -763,6 +772,10 @@ L0:
         W = (210.0 / 2) - (Tsize99.Width / 2)
         H = SharedState.PTop + 140 - (Tsize99.Height / 2)
         insatusyori.DrawString(_currentText, myFont, Brushes.Silver, W, H)
+        myFont.Dispose()
+        myPen.Dispose()
+        myBrush.Dispose()
+        drawFormat.Dispose()
     End Sub
 End Class
 End Namespace
