@@ -56,6 +56,7 @@ Partial Public Class insatu
         'タイトル
 
         fontSize = 8
+        printFont.Dispose()
         If SharedState.InsatuFont = Messages.PopFontName Then
             printFont = New Drawing.Font(Messages.AltTitleFontName, fontSize, FontStyle.Regular)
         Else
@@ -67,6 +68,7 @@ Partial Public Class insatu
 
         g.DrawString(_currentText, printFont, Brushes.Black, posX, posY)
         '上段左
+        printFont.Dispose()
         printFont = New Drawing.Font(SharedState.InsatuFont, fontSize, FontStyle.Regular)
         ' Values outside 0 to 5 leave the title text in place, and it is drawn again on this line.
         If SharedState.SindanNaiyoChk = 0 Then
@@ -92,6 +94,7 @@ Partial Public Class insatu
 
         ' The watermark is centred on x = 205 here and x = 105 otherwise. Five copies run 50 mm
         ' apart, from PTop+40 to PTop+240.
+        printFont.Dispose()
         If _layoutMode = 1.4 Then
 
             fontSize = 72
@@ -144,6 +147,7 @@ Partial Public Class insatu
         End If
 
         fontSize = 10.5
+        printFont.Dispose()
         printFont = New Drawing.Font(SharedState.InsatuFont, fontSize, FontStyle.Regular)
 
         If Checkページ印刷.Checked Then
@@ -199,6 +203,9 @@ Partial Public Class insatu
                 g.DrawString(_currentText, printFont, Brushes.Black, posX, posY)
             End If
         End If
+        printFont.Dispose()
+        blackBrush.Dispose()
+        framePen.Dispose()
     End Sub
 
 
