@@ -32,6 +32,7 @@ Partial Public Class insatu
         _startY = _currentY
         g.DrawLine(linePen, CSng(SharedState.PLeft), CSng(_currentY), CSng(SharedState.PLeft + 181), CSng(_currentY))
         fontSize = 9
+        prnFont.Dispose()
         prnFont = New Font(SharedState.InsatuFont, fontSize, FontStyle.Regular)
         _currentY = _currentY + 3
         ' _sectionIndex must be 1, 2 or 3. Any other value leaves _currentText holding whatever
@@ -203,6 +204,7 @@ Partial Public Class insatu
         ' on the row centre. The 9-point mark sits 1.5 higher, with its bottom 1.5 above the
         ' centre.
         fontSize = 7
+        prnFont.Dispose()
         prnFont = New Font(SharedState.InsatuFont, fontSize, FontStyle.Regular)
         _currentText = Messages.hno()
         textSize = g.MeasureString(_currentText, prnFont, 5000, strFormat)
@@ -215,6 +217,7 @@ Partial Public Class insatu
         ' The font returns to 9 points before the value is measured, so textSize matches the other
         ' rows again.
         fontSize = 9
+        prnFont.Dispose()
         prnFont = New Font(SharedState.InsatuFont, fontSize, FontStyle.Regular)
 
         ' The torsional stiffness shown is the sum of both directions' values, without the
@@ -360,9 +363,13 @@ Partial Public Class insatu
         g.DrawLine(linePen, CSng(SharedState.PLeft), CSng(_startY), CSng(SharedState.PLeft), CSng(_currentY))
         g.DrawLine(linePen, CSng(SharedState.PLeft + 181), CSng(_startY), CSng(SharedState.PLeft + 181), CSng(_currentY))
 
+        prnFont.Dispose()
+        linePen.Dispose()
+        blackBrush.Dispose()
         Exit Sub
 PrnErHandle:
         fontSize = 72
+        prnFont.Dispose()
         prnFont = New Font(Messages.ә(), fontSize, FontStyle.Bold)
         _currentText = Messages.iqx()
         textSize = g.MeasureString(_currentText, prnFont, 5000, strFormat)
@@ -371,6 +378,9 @@ PrnErHandle:
         drawX = 105 - textSize.Width / 2
         drawY = CSng(SharedState.PTop + 140 - textSize.Height / 2)
         g.DrawString(_currentText, prnFont, Brushes.Silver, drawX, drawY)
+        prnFont.Dispose()
+        linePen.Dispose()
+        blackBrush.Dispose()
 
     End Sub
 
