@@ -58,6 +58,7 @@ Partial Public Class insatu
                 _currentText = _versionPrefix & Messages.ikz & wstr & SharedState.VERSIONSUB & Messages.iky
         End If
             sf = 8.0!
+            fnt.Dispose()
             If SharedState.InsatuFont = Messages.ә Then
             fnt = New System.Drawing.Font(Messages.hqg,  _
                                              sf, FontStyle.Regular)
@@ -69,6 +70,7 @@ Partial Public Class insatu
             sy = SharedState.PTop - 10
             .DrawString(_currentText, fnt, System.Drawing.Brushes.Black, sx, sy)
             '------------------- 診断内容 -----------------------------------
+            fnt.Dispose()
             fnt = New Drawing.Font(SharedState.InsatuFont,  _
                                          sf, FontStyle.Regular)
         ' Values outside 0 to 5 leave the title text in place, so the title is printed a second
@@ -91,6 +93,7 @@ Partial Public Class insatu
             .DrawString(_currentText, fnt, System.Drawing.Brushes.Black, sx, sy)
             ' The watermark is printed five times, 50 mm apart from PTop+40 to PTop+240. It is
             ' centred at x = 105 mm, or at 205 mm when the mode equals 1.4.
+            fnt.Dispose()
             If _layoutMode = 1.4 Then
                 sf = 72.0!
                 fnt = New System.Drawing.Font(Messages.ә,  _
@@ -135,6 +138,7 @@ Partial Public Class insatu
                 sy = SharedState.PTop + 240 - Strsize.Height / 2!
                 .DrawString(_currentText, fnt, System.Drawing.Brushes.Silver, sx, sy)
             End If
+            fnt.Dispose()
             sf = 10.5!
             fnt = New System.Drawing.Font(SharedState.InsatuFont,  _
                                              sf, FontStyle.Regular)
@@ -196,6 +200,10 @@ Partial Public Class insatu
                 End If
             End If
         End With
+        fnt.Dispose()
+        StrFormat.Dispose()
+        Pen.Dispose()
+        Brush.Dispose()
     End Sub
 End Class
 End Namespace
