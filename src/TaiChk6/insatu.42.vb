@@ -53,6 +53,7 @@ Partial Public Class insatu
 
         '新EN製図用ヘッダー *******************************************************************
         p = 8
+        fnt.Dispose()
         If SharedState.InsatuFont = Messages.InsatuFont Then
             fnt = New System.Drawing.Font(Messages.GetInsatuFont(), p, System.Drawing.FontStyle.Regular)
         Else
@@ -61,6 +62,7 @@ Partial Public Class insatu
         X1 = PLeft : Y1 = PTop - 10
         grap.DrawString(_currentText, fnt, System.Drawing.Brushes.Black, X1, Y1)
 
+        fnt.Dispose()
         fnt = New System.Drawing.Font(SharedState.InsatuFont, p, System.Drawing.FontStyle.Regular)
         If SindanNaiyoChk = 0 Then
             _currentText = Messages.MsgHeadInsatu5() & EhimeSyosiki(3) & Messages.MsgHeadInsatu6()
@@ -80,6 +82,7 @@ Partial Public Class insatu
         '新EN製図用ヘッダー *******************************************************************
         If _layoutMode = 1.4 Then
             p = 72
+            fnt.Dispose()
             fnt = New System.Drawing.Font(Messages.InsatuFont(), p, System.Drawing.FontStyle.Bold)
             _currentText = Messages.MsgHeadInsatu13()
             ' The 5000 layout width keeps the 72-point stamp on one line for measuring.
@@ -101,6 +104,7 @@ Partial Public Class insatu
             grap.DrawString(_currentText, fnt, System.Drawing.Brushes.Silver, X1, Y1)
         Else
             p = 72
+            fnt.Dispose()
             fnt = New System.Drawing.Font(Messages.InsatuFont(), p, System.Drawing.FontStyle.Bold)
             _currentText = Messages.MsgHeadInsatu14()
             s = grap.MeasureString(_currentText, fnt, 5000, sf)
@@ -122,6 +126,7 @@ Partial Public Class insatu
         End If
 
         p = 10.5
+        fnt.Dispose()
         fnt = New System.Drawing.Font(SharedState.InsatuFont, p, System.Drawing.FontStyle.Regular)
         If Checkページ印刷.Checked Then
             ' A plan or hardware sheet can only raise the counter, never lower it. With
@@ -172,8 +177,14 @@ Partial Public Class insatu
                 Y1 = PTop - 10
                 grap.DrawString(_currentText, fnt, System.Drawing.Brushes.Black, X1, Y1)
             End If
+            fnt.Dispose()
+            Pen1.Dispose()
+            sb.Dispose()
             Exit Sub
         End If
+        fnt.Dispose()
+        Pen1.Dispose()
+        sb.Dispose()
     End Sub
 
 End Class
