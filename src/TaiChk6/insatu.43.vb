@@ -93,6 +93,7 @@ Partial Public Class insatu
             g.DrawLine(K, SharedState.PLeft, _currentY, SharedState.PLeft + 180, _currentY)
 
             fntSize = 12
+            FONT.Dispose()
             FONT = New System.Drawing.Font(SharedState.InsatuFont, fntSize, FontStyle.Regular)
 
             _currentText = Messages.jig
@@ -121,6 +122,7 @@ Partial Public Class insatu
             g.FillRectangle(F, B(1), B(2), B(3), B(4))
             g.DrawLine(K, SharedState.PLeft, _currentY, SharedState.PLeft + 180, _currentY)
             fntSize = 16
+            FONT.Dispose()
             FONT = New System.Drawing.Font(SharedState.InsatuFont, fntSize, FontStyle.Regular)
             _currentText = Messages.inf
             MS = g.MeasureString(_currentText, FONT, 5000, SF)
@@ -140,6 +142,7 @@ Partial Public Class insatu
 
 
         fntSize = 9
+        FONT.Dispose()
         FONT = New System.Drawing.Font(SharedState.InsatuFont, fntSize, FontStyle.Regular)
 
         K.Width = 0.3 '鉛筆の太さを設定
@@ -1117,10 +1120,15 @@ Partial Public Class insatu
         End If
         ' Needed so the normal path does not fall through into ErrorHandler and print the warning
         ' over a finished page.
+        FONT.Dispose()
+        K.Dispose()
+        F.Dispose()
+        SF.Dispose()
         Exit Sub
 
 ErrorHandler:
                 fntSize = 72
+                FONT.Dispose()
                 ' Uses its own font family at 72 pt bold. It does not use the report font, so the
                 ' warning does not depend on SharedState.InsatuFont.
                 FONT = New System.Drawing.Font(Messages.ә, fntSize, FontStyle.Bold)
@@ -1133,6 +1141,10 @@ ErrorHandler:
                 xx = 105 - (MS.Width / 2)
                 yy = SharedState.PTop + 140 - (MS.Height / 2)
                 g.DrawString(_currentText, FONT, Brushes.Silver, xx, yy)
+                FONT.Dispose()
+                K.Dispose()
+                F.Dispose()
+                SF.Dispose()
 
 	End Sub
 #End Region
