@@ -48,6 +48,7 @@ Partial Public Class insatu
         End If
 
         iSize = 8
+        objFont.Dispose()
         If SharedState.InsatuFont = Messages.gMjFont Then
             objFont = New Font(Messages.SP6, iSize, FontStyle.Regular)
         Else
@@ -57,6 +58,7 @@ Partial Public Class insatu
         y = SharedState.PTop - 10
         Dc.DrawString(_currentText, objFont, Brushes.Black, x, y)
 
+        objFont.Dispose()
         objFont = New Font(SharedState.InsatuFont, iSize, FontStyle.Regular)
 
         ' A value outside 0 to 5 leaves _currentText unchanged, so the version line is drawn a
@@ -81,6 +83,7 @@ Partial Public Class insatu
 
         ' In this layout the watermark is centred at x = 205 mm, otherwise at 105 mm. Both draw
         ' five copies, centred 40, 90, 140, 190 and 240 mm below PTop.
+        objFont.Dispose()
         If _layoutMode = 1.4 Then
             iSize = 72
             objFont = New Font(Messages.gMjFont, iSize, FontStyle.Bold)
@@ -124,6 +127,7 @@ Partial Public Class insatu
         End If
 
         iSize = 10.5
+        objFont.Dispose()
         objFont = New Font(SharedState.InsatuFont, iSize, FontStyle.Regular)
 
         If Checkページ印刷.Checked Then
@@ -180,6 +184,9 @@ Partial Public Class insatu
                 Dc.DrawString(_currentText, objFont, Brushes.Black, x, y)
             End If
         End If
+        objFont.Dispose()
+        objPen.Dispose()
+        objBrush.Dispose()
     End Sub
 End Class
 End Namespace
