@@ -53,6 +53,7 @@ Partial Public Class insatu
             '印影欄
             g.DrawLine(pen1, CSng(SharedState.PLeft), _currentY, SharedState.PLeft + 180, _currentY)
             mSize = 12
+            aFont.Dispose()
             aFont = New Font(SharedState.InsatuFont, mSize, FontStyle.Regular)
             _currentText = Messages.jdb()
             '本文
@@ -77,6 +78,7 @@ Partial Public Class insatu
             g.FillRectangle(brush1, s(1), s(2), s(3), s(4))
             g.DrawLine(pen1, CSng(SharedState.PLeft), _currentY, SharedState.PLeft + 180, _currentY)
             mSize = 16
+            aFont.Dispose()
             aFont = New Font(SharedState.InsatuFont, mSize, FontStyle.Regular)
             _currentText = Messages.jdc()
             sz = g.MeasureString(_currentText, aFont, 5000, frmt)
@@ -93,6 +95,7 @@ Partial Public Class insatu
 
         End If
         mSize = 9
+        aFont.Dispose()
         aFont = New Font(SharedState.InsatuFont, mSize, FontStyle.Regular)
         ' Kaidate 0 skips the storey-height table and the floor-area line completely and jumps to
         ' kaidate_s. The next table then starts 10 mm below the title bar.
@@ -468,6 +471,7 @@ kaidate0:
         g.DrawLine(pen1, CSng(SharedState.PLeft), _currentY, SharedState.PLeft + 180, _currentY)
         _currentY = _currentY + 3.5
         mSize = 9
+        aFont.Dispose()
         aFont = New Font(SharedState.InsatuFont, mSize, FontStyle.Regular)
         _currentText = Messages.jdx() '床面積
         sz = g.MeasureString(_currentText, aFont, 5000, frmt)
@@ -1812,6 +1816,10 @@ kaidate_1_s:
             y = _currentY - sz.Height / 2
             g.DrawString(_currentText, aFont, Brushes.Black, x, y)
         End If
+        aFont.Dispose()
+        frmt.Dispose()
+        brush1.Dispose()
+        pen1.Dispose()
         Exit Sub
 
 ' Reached only through the error handler; the normal path leaves at Exit Sub above. An error
@@ -1819,6 +1827,7 @@ kaidate_1_s:
 err_paint:
 
         mSize = 72
+        aFont.Dispose()
         ' Uses its own font family from Messages.ә() at 72 pt bold, not InsatuFont, and is drawn
         ' in silver.
         aFont = New Font(Messages.ә(), mSize, FontStyle.Bold)
@@ -1830,6 +1839,10 @@ err_paint:
         x = 105 - (sz.Width / 2)
         y = SharedState.PTop + 140 - (sz.Height / 2)
         g.DrawString(_currentText, aFont, Brushes.Silver, x, y)
+        aFont.Dispose()
+        frmt.Dispose()
+        brush1.Dispose()
+        pen1.Dispose()
     End Sub
 
 End Class
