@@ -51,6 +51,9 @@ Partial Public Class insatu
         Else
             _currentText = _versionPrefix & Messages.ikz() & VerText & SharedState.VERSIONSUB & Messages.iky()
         End If
+        WrPen.Dispose()
+        WrBrush.Dispose()
+        WrFont.Dispose()
         WrFontsize = 8
         If SharedState.InsatuFont = Messages.ә() Then
             WrFont = New Font(Messages.hqg(), WrFontsize, FontStyle.Regular)
@@ -61,6 +64,7 @@ Partial Public Class insatu
         TopNarabe = SharedState.PTop - 10
         ヘッダー印刷.DrawString(_currentText, WrFont, Brushes.Black, LeftNarabe, TopNarabe)
 
+        WrFont.Dispose()
         WrFont = New Font(SharedState.InsatuFont, WrFontsize, FontStyle.Regular)
         ' Any value other than 0 to 5 leaves _currentText as the version line, so that line is
         ' drawn again here.
@@ -83,6 +87,7 @@ Partial Public Class insatu
 
         ' Layout 1.4 centres the watermark at x 205 and every other layout at x 105. It is stamped
         ' five times, 50 mm apart, from PTop+40 to PTop+240.
+        WrFont.Dispose()
         If _layoutMode = 1.4 Then
             WrFontsize = 72
             WrFont = New Font(Messages.ә(), WrFontsize, FontStyle.Bold)
@@ -127,6 +132,7 @@ Partial Public Class insatu
             ヘッダー印刷.DrawString(_currentText, WrFont, Brushes.Silver, LeftNarabe, TopNarabe)
         End If
 
+        WrFont.Dispose()
         WrFontsize = 10.5
         WrFont = New Font(SharedState.InsatuFont, WrFontsize, FontStyle.Regular)
         If Checkページ印刷.Checked Then
@@ -177,8 +183,10 @@ Partial Public Class insatu
                 TopNarabe = SharedState.PTop - 10
                 ヘッダー印刷.DrawString(_currentText, WrFont, Brushes.Black, LeftNarabe, TopNarabe)
             End If
+            WrFont.Dispose()
             Exit Sub
         End If
+        WrFont.Dispose()
 
     End Sub
 End Class
