@@ -41,6 +41,7 @@ Partial Public Class insatu
             _startY = _currentY
             g.DrawLine(linePen, CSng(SharedState.PLeft), _currentY, CSng(SharedState.PLeft + 180), _currentY)
             fontSize = 12
+            printFont.Dispose()
             printFont = New Font(SharedState.InsatuFont, fontSize, FontStyle.Regular)
             _currentText = Messages.jgm()
             ' The page unit is millimetres, so MeasureString returns the size in millimetres too.
@@ -70,6 +71,7 @@ Partial Public Class insatu
             g.DrawLine(linePen, CSng(SharedState.PLeft), _currentY, CSng(SharedState.PLeft + 180), _currentY)
 
             fontSize = 16
+            printFont.Dispose()
             printFont = New Font(SharedState.InsatuFont, fontSize, FontStyle.Regular)
             _currentText = Messages.jgn()
             textSize = g.MeasureString(_currentText, printFont, 5000, textFormat)
@@ -86,6 +88,7 @@ Partial Public Class insatu
             g.DrawLine(linePen, CSng(SharedState.PLeft + 180), _startY, CSng(SharedState.PLeft + 180), _currentY)
         End If
         fontSize = 9
+        printFont.Dispose()
         printFont = New Font(SharedState.InsatuFont, fontSize, FontStyle.Regular)
         linePen.Width = 0.3
         ' A 5 mm gap separates the header from the first table. _startY is reset here because the
@@ -104,6 +107,7 @@ Partial Public Class insatu
 
         ' The note next to the title uses a smaller 7 pt font and shares the title's row, since
         ' _currentY does not move in between.
+        printFont.Dispose()
         printFont = New Font(SharedState.InsatuFont, 7, FontStyle.Regular)
 
         ' Val reads the leading number of the text box. An empty or non-numeric entry gives 0, and
@@ -138,6 +142,7 @@ Partial Public Class insatu
 
         ' The font goes back to 9 pt before the column headers are measured. Otherwise their
         ' widths, and so their centring, would be computed for 7 pt.
+        printFont.Dispose()
         printFont = New Font(SharedState.InsatuFont, 9, FontStyle.Regular)
 
         _currentY = _currentY + 3.5
@@ -1033,6 +1038,14 @@ Partial Public Class insatu
             y = _currentY - textSize.Height / 2
             g.DrawString(_currentText, printFont, Brushes.Black, x, y)
         End If
+        If Val(SharedState.HituyoQD(0, 6)) > 0 Then
+            _currentText = Format(SharedState.HituyoQD(0, 6), Messages.ieo())
+            _currentText = Space(10 - Len(_currentText)) & _currentText
+            textSize = g.MeasureString(_currentText, printFont, 5000, textFormat)
+            x = SharedState.PLeft + 80 - textSize.Width
+            y = _currentY - textSize.Height / 2
+            g.DrawString(_currentText, printFont, Brushes.Black, x, y)
+        End If
         If Val(SharedState.HituyoQD(0, 2)) > 0 Then
             _currentText = Format(SharedState.HituyoQD(0, 2), Messages.ihk())
             _currentText = Space(10 - Len(_currentText)) & _currentText
@@ -1581,6 +1594,9 @@ Partial Public Class insatu
         g.DrawLine(linePen, CSng(SharedState.PLeft + 138), _bottomOffset, CSng(SharedState.PLeft + 138), _currentY)
         g.DrawLine(linePen, CSng(SharedState.PLeft + 159), _bottomOffset, CSng(SharedState.PLeft + 159), _currentY)
 
+        printFont.Dispose()
+        linePen.Dispose()
+        fillBrush.Dispose()
         ' This is needed so a completed page does not fall through into ErrorHandler and get the
         ' warning printed over it.
         Exit Sub
@@ -1591,6 +1607,7 @@ ErrorHandler:
         ' The warning uses a 72 pt bold font whose family name comes from Messages.ә(), not
         ' SharedState.InsatuFont. It is drawn in silver, so it shows as a large grey mark.
         fontSize = 72
+        printFont.Dispose()
         printFont = New Font(Messages.ә(), fontSize, FontStyle.Bold)
         _currentText = Messages.iqx()
         textSize = g.MeasureString(_currentText, printFont, 5000, textFormat)
@@ -1600,6 +1617,9 @@ ErrorHandler:
         x = 105 - textSize.Width / 2
         y = SharedState.PTop + 140 - textSize.Height / 2
         g.DrawString(_currentText, printFont, Brushes.Silver, x, y)
+        printFont.Dispose()
+        linePen.Dispose()
+        fillBrush.Dispose()
     End Sub
 End Class
 End Namespace
