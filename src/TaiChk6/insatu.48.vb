@@ -15,6 +15,8 @@ Partial Public Class insatu
 
         pn = New Pen(ColorTranslator.FromOle(RGB(0, 0, 0)))
         br = New SolidBrush(ColorTranslator.FromOle(RGB(0, 0, 0)))
+        pn.Dispose()
+        br.Dispose()
         fSize = 9
         t = New Font(SharedState.InsatuFont, fSize, FontStyle.Regular)
 
@@ -51,6 +53,7 @@ Partial Public Class insatu
             _currentText = _versionPrefix & Messages.ikz() & a & SharedState.VERSIONSUB & Messages.iky()
         End If
         fSize = 8
+        t.Dispose()
         If SharedState.InsatuFont = Messages.ә Then
             t = New Font(Messages.hqg, fSize, FontStyle.Regular)
         Else
@@ -62,6 +65,7 @@ Partial Public Class insatu
         Dim posY As Single = CSng(SharedState.PTop - 10)
         Printer.DrawString(_currentText, t, Brushes.Black, posX, posY)
 
+        t.Dispose()
         t = New Font(SharedState.InsatuFont, fSize, FontStyle.Regular)
 
         If SharedState.SindanNaiyoChk = 0 Then
@@ -85,6 +89,7 @@ Partial Public Class insatu
         ' selects the watermark centred on x = 205 mm; every other value centres it on x = 105 mm.
         If _layoutMode = 1.4 Then
             fSize = 72
+            t.Dispose()
             t = New Font(Messages.ә, fSize, FontStyle.Bold)
             _currentText = Messages.ilh()
             ' The text is measured once and then drawn five times, 50 mm apart from PTop + 40 to
@@ -111,6 +116,7 @@ Partial Public Class insatu
             Printer.DrawString(_currentText, t, Brushes.Silver, posX7, posY7)
         Else
             fSize = 72
+            t.Dispose()
             t = New Font(Messages.ә, fSize, FontStyle.Bold)
             _currentText = Messages.ili()
             Dim sizeF1 As SizeF = Printer.MeasureString(_currentText, t, 5000, sf)
@@ -136,6 +142,7 @@ Partial Public Class insatu
         End If
 
         fSize = 10.5
+        t.Dispose()
         t = New Font(SharedState.InsatuFont, fSize, FontStyle.Regular)
 
         If Checkページ印刷.Checked Then
@@ -195,6 +202,7 @@ Partial Public Class insatu
                 End If
             End If
         End If
+        t.Dispose()
     End Sub
 End Class
 End Namespace
