@@ -59,6 +59,7 @@ Partial Public Class insatu
             _startY = _currentY
             gr.DrawLine(pn, SharedState.PLeft, _currentY, SharedState.PLeft + HANIX, _currentY)
             meirin = 12
+            FONT4.Dispose()
             FONT4 = New Font(SharedState.InsatuFont, meirin, FontStyle.Regular)
             _currentText = Messages.jdb()
             ' A layout width of 5000 mm means the text is measured on one line and never wraps.
@@ -90,6 +91,7 @@ Partial Public Class insatu
             '罫線を書く 
             gr.DrawLine(pn, SharedState.PLeft, _currentY, SharedState.PLeft + HANIX, _currentY)
             meirin = 16
+            FONT4.Dispose()
             FONT4 = New Font(SharedState.InsatuFont, meirin, FontStyle.Regular)
             ' Only TairyokuKeisan 1 and 11 choose a title text. For other values the text left in
             ' _currentText is measured and drawn.
@@ -118,6 +120,7 @@ Partial Public Class insatu
         End If
         '罫線を書く 
         meirin = 9
+        FONT4.Dispose()
         FONT4 = New Font(SharedState.InsatuFont, meirin, FontStyle.Regular)
         pn.Width = 0.3
         ' A 10 mm gap separates the title box from the first table; each later table also starts
@@ -2716,6 +2719,10 @@ Partial Public Class insatu
         gr.DrawLine(pn, SharedState.PLeft + 123, _bottomOffset, SharedState.PLeft + 123, _currentY)
         gr.DrawLine(pn, SharedState.PLeft + 142, _bottomOffset, SharedState.PLeft + 142, _currentY)
         gr.DrawLine(pn, SharedState.PLeft + 161, _bottomOffset, SharedState.PLeft + 161, _currentY)
+        FONT4.Dispose()
+        pn.Dispose()
+        myBrush1.Dispose()
+        stF.Dispose()
         ' Exit Sub keeps the normal path from running on into the error notice below.
         Exit Sub
 
@@ -2724,6 +2731,7 @@ Partial Public Class insatu
 ' already drawn.
 ErrPrintKabeInc:
         meirin = 72
+        FONT4.Dispose()
         ' The notice takes its font family from Messages.ә() instead of SharedState.InsatuFont, at
         ' 72 pt bold, and is drawn in silver.
         FONT4 = New Font(Messages.ә(), meirin, FontStyle.Bold)
@@ -2736,6 +2744,10 @@ ErrPrintKabeInc:
         sngY = (SharedState.PTop + 140) - (strSize.Height / 2)
         '文字を描く  
         gr.DrawString(_currentText, FONT4, Brushes.Silver, sngX, sngY)
+        FONT4.Dispose()
+        pn.Dispose()
+        myBrush1.Dispose()
+        stF.Dispose()
 
     End Sub
 #End Region
