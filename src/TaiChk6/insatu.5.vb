@@ -57,6 +57,7 @@ Partial Public Class insatu
 
 
         kp = 8
+        F.Dispose()
         F = New Font(SharedState.InsatuFont, kp, FontStyle.Regular)
         _currentText = _versionPrefix
         ' A layout width of 5000 mm means no realistic text wraps. Every MS on this page is
@@ -68,6 +69,7 @@ Partial Public Class insatu
         aa.DrawString(_currentText, F, Brushes.Black, Mi, Mh)
 
         kp = 10.5
+        F.Dispose()
         F = New Font(SharedState.InsatuFont, kp, FontStyle.Regular)
 
 
@@ -157,6 +159,7 @@ Partial Public Class insatu
         aa.DrawString(_currentText, F, Brushes.Black, Mi, Mh)
 
         kp = 20
+        F.Dispose()
         F = New Font(SharedState.InsatuFont, kp, FontStyle.Regular)
 
         _currentText = Messages.kon
@@ -188,6 +191,7 @@ Partial Public Class insatu
             End If
 
             kp = 14
+            F.Dispose()
             F = New Font(SharedState.InsatuFont, kp, FontStyle.Regular)
             MS = aa.MeasureString(_currentText, F, 5000, stf)
             Mi = SharedState.PLeft + ((180 - MS.Width) / 2)
@@ -196,6 +200,7 @@ Partial Public Class insatu
 
         End If
         kp = 10.5
+        F.Dispose()
         F = New Font(SharedState.InsatuFont, kp, FontStyle.Regular)
 
         _currentText = Messages.knu
@@ -206,6 +211,7 @@ Partial Public Class insatu
 
 
         kp = 12
+        F.Dispose()
         F = New Font(SharedState.InsatuFont, kp, FontStyle.Regular)
 
 
@@ -247,6 +253,7 @@ Partial Public Class insatu
 
 
         kp = 10.5
+        F.Dispose()
         F = New Font(SharedState.InsatuFont, kp, FontStyle.Regular)
 
         _currentText = Messages.koo
@@ -439,6 +446,7 @@ Partial Public Class insatu
 
 
         kp = 10.5
+        F.Dispose()
         F = New Font(SharedState.InsatuFont, kp, FontStyle.Regular)
 
         ' The table starts 151 mm below PTop. From here on, rows are positioned by the running
@@ -508,6 +516,7 @@ Partial Public Class insatu
 
         ' The three checks run in order, so if several match, 472 wins over 471 and 471 wins over
         ' 470.
+        _currentText = String.Empty
         If SharedState.EhimeSyosiki(470) = Messages.jue Then
             _currentText = Messages.kot
         End If
@@ -787,6 +796,7 @@ Partial Public Class insatu
 
         ' Only this value is drawn in a different font: hqg when InsatuFont equals ә, otherwise
         ' idx.
+        F.Dispose()
         If SharedState.InsatuFont = Messages.ә Then
             F = New Font(Messages.hqg, kp, FontStyle.Regular)
         Else
@@ -795,6 +805,7 @@ Partial Public Class insatu
 
 
         ' Only TaiShindan values 1 and 2 set their own text here.
+        _currentText = String.Empty
         If SharedState.TaiShindan = 1 Then
             _currentText = Messages.kpc
         End If
@@ -809,6 +820,7 @@ Partial Public Class insatu
         Mh = _currentY - (MS.Height / 2)
         aa.DrawString(_currentText, F, Brushes.Black, Mi, Mh)
         ' Restores the page font so the signature box label uses InsatuFont again.
+        F.Dispose()
         F = New Font(SharedState.InsatuFont, kp, FontStyle.Regular)
 
 
@@ -858,12 +870,16 @@ Partial Public Class insatu
         myPen.Width = 0.1
         aa.DrawLine(myPen, SharedState.PLeft + 65, _startY, SharedState.PLeft + 65, _currentY)
 
+        F.Dispose()
+        stf.Dispose()
+        myPen.Dispose()
         Exit Sub
 
 ErrorHandle:
         ' A 72 pt bold font in Messages.ә is used here rather than InsatuFont. The notice still
         ' prints if InsatuFont itself caused the error.
         kp = 72
+        If F IsNot Nothing Then F.Dispose()
         F = New Font(Messages.ә, kp, FontStyle.Bold)
         _currentText = Messages.iqx
 
@@ -874,6 +890,9 @@ ErrorHandle:
         Mh = (SharedState.PTop + 140) - (MS.Height / 2)
         ' Silver fill keeps any partly drawn page content readable under the notice.
         aa.DrawString(_currentText, F, Brushes.Silver, Mi, Mh)
+        F.Dispose()
+        If stf IsNot Nothing Then stf.Dispose()
+        If myPen IsNot Nothing Then myPen.Dispose()
 
     End Sub
 
