@@ -63,6 +63,7 @@ Partial Public Class insatu
             _startY = _currentY
             g.DrawLine(linePen, SharedState.PLeft, _currentY, SharedState.PLeft + 180, _currentY)
             fontSize = 12
+            printFont.Dispose()
             printFont = New Font(SharedState.InsatuFont, fontSize, FontStyle.Regular)
             _currentText = Messages.jdb
             Dim sizef As SizeF = g.MeasureString(_currentText, printFont, 5000, sf)
@@ -95,6 +96,7 @@ Partial Public Class insatu
             g.DrawLine(linePen, SharedState.PLeft, _currentY, SharedState.PLeft + 180, _currentY)
 
             fontSize = 16
+            printFont.Dispose()
             printFont = New Font(SharedState.InsatuFont, fontSize, FontStyle.Regular)
             _currentText = Messages.jdc
             Dim sizef As SizeF = g.MeasureString(_currentText, printFont, 5000, sf)
@@ -114,6 +116,7 @@ Partial Public Class insatu
 
         ' Everything from here on is measured and drawn in this 9-point font.
         fontSize = 9
+        printFont.Dispose()
         printFont = New Font(SharedState.InsatuFont, fontSize, FontStyle.Regular)
 
 
@@ -193,7 +196,7 @@ Partial Public Class insatu
 
         _currentText = Messages.jdk
         Dim sizef19 As SizeF = g.MeasureString(_currentText, printFont, 5000, sf)
-        x = SharedState.PLeft + 97.2 - sizef19.Width / 2
+        x = SharedState.PLeft + 97.5 - sizef19.Width / 2
         y = _currentY - sizef19.Height / 2
         g.DrawString(_currentText, printFont, Brushes.Black, x, y)
 
@@ -1545,6 +1548,10 @@ Partial Public Class insatu
         g.DrawLine(linePen, SharedState.PLeft + 140, _bottomOffset, SharedState.PLeft + 140, _currentY)
         g.DrawLine(linePen, SharedState.PLeft + 160, _bottomOffset, SharedState.PLeft + 160, _currentY)
 
+        printFont.Dispose()
+        linePen.Dispose()
+        fillBrush.Dispose()
+        sf.Dispose()
         ' This exit keeps the normal path from running on into the watermark handler below.
         Exit Sub
 
@@ -1553,6 +1560,7 @@ Partial Public Class insatu
 ERR_PRINT_MSG:
 
         fontSize = 72
+        printFont.Dispose()
         ' The font family comes from Messages.ә. The 72-point bold text is drawn with a Silver
         ' brush, so it overlays the partly printed tables instead of blanking them.
         printFont = New Font(Messages.ә, fontSize, FontStyle.Bold)
@@ -1565,6 +1573,10 @@ ERR_PRINT_MSG:
         y = SharedState.PTop + 140 - sizefErr.Height / 2
         '文字の印刷
         g.DrawString(_currentText, printFont, Brushes.Silver, x, y)
+        printFont.Dispose()
+        linePen.Dispose()
+        fillBrush.Dispose()
+        sf.Dispose()
 
 
     End Sub
