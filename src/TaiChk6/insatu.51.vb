@@ -63,6 +63,7 @@ Partial Public Class insatu
 
         文字列サイズ = 8
 
+        文字列フォント.Dispose()
         If SharedState.InsatuFont = Messages.ә() Then
             文字列フォント = New Font(Messages.hqg(), 文字列サイズ, FontStyle.Regular)
         Else
@@ -73,6 +74,7 @@ Partial Public Class insatu
         MozTop = SharedState.PTop - 10
         gr.DrawString(_currentText, 文字列フォント, Brushes.Black, GyouSt, MozTop)
 
+        文字列フォント.Dispose()
         文字列フォント = New Font(SharedState.InsatuFont, 文字列サイズ, FontStyle.Regular)
 
         ' If SindanNaiyoChk is outside 0 to 5, _currentText still holds the version line, and that
@@ -98,6 +100,7 @@ Partial Public Class insatu
         ' _layoutMode is compared as a number, and every value other than 1.4 takes the Else
         ' branch. The two branches differ only in the title text and the horizontal centre (205 or
         ' 105).
+        文字列フォント.Dispose()
         If _layoutMode = 1.4 Then
             文字列サイズ = 72
             文字列フォント = New Font(Messages.ә(), 文字列サイズ, FontStyle.Bold)
@@ -153,6 +156,7 @@ Partial Public Class insatu
 
 
         文字列サイズ = 10.5
+        文字列フォント.Dispose()
 
         文字列フォント = New Font(SharedState.InsatuFont, 文字列サイズ, FontStyle.Regular)
 
@@ -208,6 +212,10 @@ Partial Public Class insatu
             End If
         End If
 
+        文字列フォント.Dispose()
+        文字列ペン.Dispose()
+        文字列ブラシ.Dispose()
+        sf.Dispose()
     End Sub
 End Class
 End Namespace
