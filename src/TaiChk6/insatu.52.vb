@@ -44,6 +44,7 @@ Partial Public Class insatu
             g.DrawLine(nn, StructuralCalc.SharedState.PLeft, _currentY, StructuralCalc.SharedState.PLeft + 180, _currentY)
 
             [not] = 12
+            XLABEL.Dispose()
             XLABEL = New System.Drawing.Font(StructuralCalc.SharedState.InsatuFont, CType([not], Single), System.Drawing.FontStyle.Regular)
             If _sectionIndex = 1 Then _currentText = StructuralCalc.Messages.jax
             If _sectionIndex = 2 Then _currentText = StructuralCalc.Messages.jay
@@ -79,6 +80,7 @@ Partial Public Class insatu
             g.DrawLine(nn, StructuralCalc.SharedState.PLeft, _currentY, StructuralCalc.SharedState.PLeft + 180, _currentY)
 
             [not] = 16
+            XLABEL.Dispose()
             XLABEL = New System.Drawing.Font(StructuralCalc.SharedState.InsatuFont, CType([not], Single), System.Drawing.FontStyle.Regular)
             If _sectionIndex = 1 Then _currentText = StructuralCalc.Messages.jba
             If _sectionIndex = 2 Then _currentText = StructuralCalc.Messages.jbb
@@ -99,6 +101,7 @@ Partial Public Class insatu
 
         ' From here on, the table and the legend are drawn at 9pt, whatever size the title used.
         [not] = 9
+        XLABEL.Dispose()
         XLABEL = New System.Drawing.Font(StructuralCalc.SharedState.InsatuFont, CType([not], Single), System.Drawing.FontStyle.Regular)
 
         _currentY = _currentY + 3
@@ -130,6 +133,7 @@ Partial Public Class insatu
         ' comes 3.5 further down.
         _currentY = _currentY + 3.5
         [not] = 9
+        XLABEL.Dispose()
         XLABEL = New System.Drawing.Font(StructuralCalc.SharedState.InsatuFont, CType([not], Single), System.Drawing.FontStyle.Regular)
 
         If _labelSource = 0 Then _currentText = StructuralCalc.Messages.jbd Else _currentText = StructuralCalc.Messages.jbe
@@ -491,6 +495,10 @@ FJSN:
 NonFJS:
         ' Set on every exit path, including the jump that skips the extra legend rows.
         _lastState = 1
+        XLABEL.Dispose()
+        shosen.Dispose()
+        sb.Dispose()
+        nn.Dispose()
     End Sub
 End Class
 End Namespace
