@@ -71,9 +71,10 @@ Partial Public Class insatu
         System.Threading.Thread.Sleep(100)
         System.Windows.Forms.Application.DoEvents()
         ' When this flag is set, the transform is left applied to g but nothing is drawn.
-        If SharedState.GRIDinsatuCHK = True Then Exit Sub
+        If SharedState.GRIDinsatuCHK = True Then pen1.Dispose() : bsh.Dispose() : fnt.Dispose() : Exit Sub
         ys(1) = _originX
         ys(2) = _originY
+        pen1.Dispose()
         If Checkカラー印刷.Checked = True Then
             pen1 = New Pen(Brushes.Orange)
             pen1.Width = 40
@@ -102,6 +103,7 @@ Partial Public Class insatu
             g.DrawLine(pen1, -ys(1), 0, ys(1), 0)
         End If
 
+        bsh.Dispose()
         If Checkカラー印刷.Checked = True Then
             bsh = New SolidBrush(Color.Red)
         Else
@@ -113,6 +115,7 @@ Partial Public Class insatu
         ' Font sizes are in model units because the transform applies to them. With _scale near
         ' 0.0192, this gives about 883.
         atr = 900 / (1 + _scale)
+        fnt.Dispose()
         If _layoutMode = 1.4 Then
             atr = Fix(atr / 1.4)
         End If
@@ -134,8 +137,10 @@ Partial Public Class insatu
 
         g.ScaleTransform(1, -1)
         ' Coordinate labels are black even for colour prints.
+        bsh.Dispose()
         bsh = New SolidBrush(Color.Black)
         atr = 600 / (1 + _scale)
+        fnt.Dispose()
         If _layoutMode = 1.4 Then
             atr = Fix(atr / 1.4)
         End If
@@ -171,6 +176,7 @@ Partial Public Class insatu
                 GoTo hop1
             End If
             If Checkグリッド印刷.Checked = True Then
+                pen1.Dispose()
                 pen1 = New Pen(Brushes.Black)
                 pen1.DashStyle = System.Drawing.Drawing2D.DashStyle.Dash
                 pen1.Width = 20
@@ -208,6 +214,7 @@ hop1:
                 GoTo hop2
             End If
             If Checkグリッド印刷.Checked = True Then
+                pen1.Dispose()
                 pen1 = New Pen(Brushes.Black)
                 pen1.DashStyle = System.Drawing.Drawing2D.DashStyle.Dash
                 pen1.Width = 20
@@ -219,6 +226,9 @@ hop1:
             End If
 hop2:
         Next
+        pen1.Dispose()
+        bsh.Dispose()
+        fnt.Dispose()
 
     End Sub
 
