@@ -101,6 +101,7 @@ Partial Public Class insatu
 							' Order matters. The white fill covers grid lines underneath, the
 							' hatch goes over the fill, and the border is drawn last so it stays
 							' visible.
+							brush.Dispose()
 							brush = New SolidBrush(Color.White)
 							If SharedState.GRIDinsatuCHK = False Then
 								g.FillRectangle(brush, Rect)
@@ -109,11 +110,14 @@ Partial Public Class insatu
 								' The hatch is applied even when only the grid is printed, in
 								' which case there is no white fill beneath it.
 								If SharedState.CadData(p02, 5) = Messages.BalconyLabel And SharedState.BalconyPrintChk = False Then
+									hatch_brush.Dispose()
 									hatch_brush = New System.Drawing.Drawing2D.HatchBrush(System.Drawing.Drawing2D.HatchStyle.ForwardDiagonal, Color.Black, Color.White)
 									g.FillRectangle(hatch_brush, Rect)
 								End If
 								
+								brush.Dispose()
 								brush = New SolidBrush(ColorTranslator.FromOle(RGB(51, 0, 204)))
+								Pen_Renamed.Dispose()
 								Pen_Renamed = New Pen(ColorTranslator.FromOle(RGB(51, 0, 204))) 'を生成 
 								' The width is in drawing units, so it scales with the page
 								' transform.
@@ -121,11 +125,14 @@ Partial Public Class insatu
 								g.DrawRectangle(Pen_Renamed, Rect)
 							Else
 								If SharedState.CadData(p02, 5) = Messages.BalconyLabel And SharedState.BalconyPrintChk = False Then
+									hatch_brush.Dispose()
 									hatch_brush = New System.Drawing.Drawing2D.HatchBrush(System.Drawing.Drawing2D.HatchStyle.ForwardDiagonal, Color.Black, Color.White)
 									g.FillRectangle(hatch_brush, Rect)
 								End If
 								
+								brush.Dispose()
 								brush = New SolidBrush(Color.Black)
+								Pen_Renamed.Dispose()
 								Pen_Renamed = New Pen(Brushes.Black) 'を生成 
 								Pen_Renamed.Width = 20
 								g.DrawRectangle(Pen_Renamed, Rect)
@@ -141,6 +148,7 @@ Partial Public Class insatu
 							If _layoutMode = 1.4 Then
 								SisesenFnt = Fix(SisesenFnt / 1.4)
 							End If
+							fnt.Dispose()
 							
 							
 							If SharedState.InsatuFont = Messages.MSGOTHIC Then
@@ -216,6 +224,8 @@ Partial Public Class insatu
 							Next 
 							
 							
+							brush.Dispose()
+							Pen_Renamed.Dispose()
 							If Checkカラー印刷.Checked = True Then
 								brush = New SolidBrush(Color.White)
 								Pen_Renamed = New Pen(ColorTranslator.FromOle(RGB(51, 0, 204))) 'を生成 
@@ -238,6 +248,7 @@ Partial Public Class insatu
 							End If
 							
 							If SharedState.CadData(p02, 5) = Messages.BalconyLabel And SharedState.BalconyPrintChk = False Then
+								hatch_brush.Dispose()
 								hatch_brush = New System.Drawing.Drawing2D.HatchBrush(System.Drawing.Drawing2D.HatchStyle.ForwardDiagonal, Color.Black, Color.White)
 								g.FillPolygon(hatch_brush, StIpoint)
 							End If
@@ -246,6 +257,8 @@ Partial Public Class insatu
 							
 							
 							
+							brush.Dispose()
+							Pen_Renamed.Dispose()
 							If Checkカラー印刷.Checked = True Then
 								brush = New SolidBrush(ColorTranslator.FromOle(RGB(51, 0, 204)))
 								Pen_Renamed = New Pen(ColorTranslator.FromOle(RGB(51, 0, 204)))
@@ -261,6 +274,7 @@ Partial Public Class insatu
 							End If
 							
 							
+							fnt.Dispose()
 							If SharedState.InsatuFont = Messages.MSGOTHIC Then
 								fnt = New Font(Messages.MSGothicFnt, SisesenFnt, FontStyle.Regular)
 							Else
@@ -334,6 +348,8 @@ Partial Public Class insatu
 								Cp3(Ct) = Int(Val(_yCoords(Ct)))
 							Next 
 							
+							brush.Dispose()
+							Pen_Renamed.Dispose()
 							If Checkカラー印刷.Checked = True Then
 								brush = New SolidBrush(Color.White)
 								Pen_Renamed = New Pen(ColorTranslator.FromOle(RGB(51, 0, 204))) 'を生成 
@@ -356,6 +372,7 @@ Partial Public Class insatu
 							End If
 							
 							If SharedState.CadData(p02, 5) = Messages.BalconyLabel And SharedState.BalconyPrintChk = False Then
+								hatch_brush.Dispose()
 								hatch_brush = New System.Drawing.Drawing2D.HatchBrush(System.Drawing.Drawing2D.HatchStyle.ForwardDiagonal, Color.Black, Color.White)
 								g.FillPolygon(hatch_brush, StIpoint)
 							End If
@@ -363,6 +380,8 @@ Partial Public Class insatu
 							g.DrawPolygon(Pen_Renamed, StIpoint)
 							
 							
+							brush.Dispose()
+							Pen_Renamed.Dispose()
 							If Checkカラー印刷.Checked = True Then
 								brush = New SolidBrush(ColorTranslator.FromOle(RGB(51, 0, 204)))
 								Pen_Renamed = New Pen(ColorTranslator.FromOle(RGB(51, 0, 204)))
@@ -378,6 +397,7 @@ Partial Public Class insatu
 							End If
 							
 							
+							fnt.Dispose()
 							If SharedState.InsatuFont = Messages.MSGOTHIC Then
 								fnt = New Font(Messages.MSGothicFnt, SisesenFnt, FontStyle.Regular)
 							Else
@@ -404,6 +424,11 @@ Partial Public Class insatu
 			
 		End If
 		
+		Pen_Renamed.Dispose()
+		brush.Dispose()
+		hatch_brush.Dispose()
+		fnt.Dispose()
+		sf.Dispose()
 	End Sub
 	
 End Class
