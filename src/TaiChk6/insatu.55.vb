@@ -83,6 +83,7 @@ Partial Public Class insatu
                             r1.Y = Int(Val((SharedState.WCoordY1)))
                             r1.Width = Int(Math.Abs(Val((SharedState.WCoordX1)) - Val((SharedState.WCoordX2))))
                             r1.Height = Int(Math.Abs(Val((SharedState.WCoordY1)) - Val((SharedState.WCoordY2))))
+                            drawBrush3.Dispose()
                             drawBrush3 = New System.Drawing.SolidBrush(Color.White)
                             ' The white fill is left out while grid printing is on.
                             If SharedState.GRIDinsatuCHK = False Then
@@ -93,21 +94,27 @@ Partial Public Class insatu
                                 ' only while BalconyPrintChk is off. The hatch goes over the white
                                 ' fill and under the outline.
                                 If SharedState.CadData(ma, 5) = Messages.ifj() And SharedState.BalconyPrintChk = False Then
+                                    hatchBrush.Dispose()
                                     hatchBrush = New System.Drawing.Drawing2D.HatchBrush(System.Drawing.Drawing2D.HatchStyle.ForwardDiagonal, System.Drawing.Color.Black, System.Drawing.Color.White)
                                     ig.FillRectangle(hatchBrush, r1)
                                 End If
                                 ' RGB packs red into the low byte, as an OLE colour, which is why
                                 ' it goes through ColorTranslator.FromOle. A pen width of 20 is in
                                 ' the same units as the coordinates.
+                                drawBrush3.Dispose()
+                                drawPen1.Dispose()
                                 drawBrush3 = New System.Drawing.SolidBrush(ColorTranslator.FromOle(RGB(51, 0, 204)))
                                 drawPen1 = New Pen(ColorTranslator.FromOle(RGB(51, 0, 204)))
                                 drawPen1.Width = 20
                                 ig.DrawRectangle(drawPen1, r1)
                             Else
                                 If SharedState.CadData(ma, 5) = Messages.ifj() And SharedState.BalconyPrintChk = False Then
+                                    hatchBrush.Dispose()
                                     hatchBrush = New System.Drawing.Drawing2D.HatchBrush(System.Drawing.Drawing2D.HatchStyle.ForwardDiagonal, System.Drawing.Color.Black, System.Drawing.Color.White)
                                     ig.FillRectangle(hatchBrush, r1)
                                 End If
+                                drawBrush3.Dispose()
+                                drawPen1.Dispose()
                                 drawBrush3 = New System.Drawing.SolidBrush(Color.Black)
                                 drawPen1 = New Pen(System.Drawing.Brushes.Black)
                                 drawPen1.Width = 20
@@ -117,6 +124,7 @@ Partial Public Class insatu
                             ' The name size follows the print scale. _scale = 1 gives 400 and
                             ' _scale = 3 gives 200. In layout 1.4 the size is divided again and
                             ' truncated, so 400 becomes Fix(285.7) = 285.
+                            moji_Font1.Dispose()
                             JiFontSize1 = 800 / (1 + _scale)
                             If _layoutMode = 1.4 Then
                                 JiFontSize1 = Fix(JiFontSize1 / 1.4)
@@ -193,24 +201,28 @@ Partial Public Class insatu
                             DP4(na) = Int(Val(_xCoords(na)))
                             DP5(na) = Int(Val(_yCoords(na)))
                         Next na
+                        drawBrush3.Dispose()
+                        drawPen1.Dispose()
                         If Checkカラー印刷.Checked = True Then
-                            drawBrush3 = New System.Drawing.SolidBrush(Color.White)
+                            drawBrush3 = New System.Drawing.SolidBrush(ColorTranslator.FromOle(RGB(51, 0, 204)))
                             drawPen1 = New Pen(ColorTranslator.FromOle(RGB(51, 0, 204)))
                         Else
-                            drawBrush3 = New System.Drawing.SolidBrush(Color.White)
+                            drawBrush3 = New System.Drawing.SolidBrush(Color.Black)
                             drawPen1 = New Pen(System.Drawing.Brushes.Black)
                         End If
                         drawPen1.Width = 20
                         drawPen1.DashStyle = Drawing2D.DashStyle.Solid
                         Point4 = {New Point(DP4(0), DP5(0)), New Point(DP4(1), DP5(1)), New Point(DP4(2), DP5(2)), New Point(DP4(3), DP5(3))}
                         If SharedState.GRIDinsatuCHK = False Then
-                            ig.FillPolygon(drawBrush3, Point4)
+                            ig.FillPolygon(System.Drawing.Brushes.White, Point4)
                         End If
                         If SharedState.CadData(ma, 5) = Messages.ifj() And SharedState.BalconyPrintChk = False Then
+                            hatchBrush.Dispose()
                             hatchBrush = New System.Drawing.Drawing2D.HatchBrush(System.Drawing.Drawing2D.HatchStyle.ForwardDiagonal, System.Drawing.Color.Black, System.Drawing.Color.White)
                             ig.FillPolygon(hatchBrush, Point4)
                         End If
                         ig.DrawPolygon(drawPen1, Point4)
+                        moji_Font1.Dispose()
                         JiFontSize1 = 800 / (1 + _scale)
                         If _layoutMode = 1.4 Then
                             JiFontSize1 = Fix(JiFontSize1 / 1.4)
@@ -280,24 +292,28 @@ nxtCheck4:
                                 DP4(na) = Int(Val((_xCoords(na))))
                                 DP5(na) = Int(Val((_yCoords(na))))
                             Next na
+                            drawBrush3.Dispose()
+                            drawPen1.Dispose()
                             If Checkカラー印刷.Checked = True Then
-                                drawBrush3 = New System.Drawing.SolidBrush(Color.White)
+                                drawBrush3 = New System.Drawing.SolidBrush(ColorTranslator.FromOle(RGB(51, 0, 204)))
                                 drawPen1 = New Pen(ColorTranslator.FromOle(RGB(51, 0, 204)))
                             Else
-                                drawBrush3 = New System.Drawing.SolidBrush(Color.White)
+                                drawBrush3 = New System.Drawing.SolidBrush(Color.Black)
                                 drawPen1 = New Pen(System.Drawing.Brushes.Black)
                             End If
                             drawPen1.Width = 20
                             drawPen1.DashStyle = Drawing2D.DashStyle.Solid
                             Point4 = {New Point(DP4(0), DP5(0)), New Point(DP4(1), DP5(1)), New Point(DP4(2), DP5(2))}
                             If SharedState.GRIDinsatuCHK = False Then
-                                ig.FillPolygon(drawBrush3, Point4)
+                                ig.FillPolygon(System.Drawing.Brushes.White, Point4)
                             End If
                             If SharedState.CadData(ma, 5) = Messages.ifj() And SharedState.BalconyPrintChk = False Then
+                                hatchBrush.Dispose()
                                 hatchBrush = New System.Drawing.Drawing2D.HatchBrush(System.Drawing.Drawing2D.HatchStyle.ForwardDiagonal, System.Drawing.Color.Black, System.Drawing.Color.White)
                                 ig.FillPolygon(hatchBrush, Point4)
                             End If
                             ig.DrawPolygon(drawPen1, Point4)
+                            moji_Font1.Dispose()
                             JiFontSize1 = 800 / (1 + _scale)
                             If _layoutMode = 1.4 Then
                                 JiFontSize1 = Fix(JiFontSize1 / 1.4)
@@ -326,6 +342,11 @@ nxtCheck4:
             Next n
         End If
 
+        drawPen1.Dispose()
+        drawBrush3.Dispose()
+        hatchBrush.Dispose()
+        moji_Font1.Dispose()
+        sf.Dispose()
     End Sub
 
 End Class
