@@ -92,6 +92,8 @@ Partial Public Class insatu
                                 R.Width = Int(Math.Abs(Val(StructuralCalc.SharedState.WCoordX1) - Val(StructuralCalc.SharedState.WCoordX2)))
                                 R.Height = Int(Math.Abs(Val(StructuralCalc.SharedState.WCoordY1) - Val(StructuralCalc.SharedState.WCoordY2)))
 
+                                myBrush.Dispose()
+                                mypen.Dispose()
                                 If Me.Checkカラー印刷.Checked = True Then
                                     myBrush = New SolidBrush(System.Drawing.ColorTranslator.FromOle(RGB(0, 153, 0)))
                                     mypen = New System.Drawing.Pen(System.Drawing.ColorTranslator.FromOle(RGB(0, 153, 0)))
@@ -165,6 +167,8 @@ Partial Public Class insatu
                                 Ycad(pn2) = Int(Val(_yCoords(pn2)))
 
                             Next
+                            myBrush.Dispose()
+                            mypen.Dispose()
                             If Me.Checkカラー印刷.Checked = True Then
                                 myBrush = New SolidBrush(Color.White)
                                 mypen = New System.Drawing.Pen(System.Drawing.ColorTranslator.FromOle(RGB(0, 153, 0)))
@@ -206,6 +210,9 @@ Partial Public Class insatu
             Next
 
         End If
+
+        myBrush.Dispose()
+        mypen.Dispose()
 
     End Sub
 
