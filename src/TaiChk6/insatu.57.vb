@@ -60,6 +60,7 @@ Namespace TaiChk6
             End If
 
             Fs = 8.0
+            ft.Dispose()
             If SharedState.InsatuFont = Messages.ә() Then
                 ft = New System.Drawing.Font(Messages.hqg(), Fs, System.Drawing.FontStyle.Regular)
             Else
@@ -72,6 +73,7 @@ Namespace TaiChk6
             CY = SharedState.PTop - 10
             g.DrawString(_currentText, ft, System.Drawing.Brushes.Black, CX, CY)
 
+            ft.Dispose()
             ft = New System.Drawing.Font(SharedState.InsatuFont, Fs, System.Drawing.FontStyle.Regular)
             If SharedState.SindanNaiyoChk = 0 Then
                 _currentText = Messages.ila & SharedState.EhimeSyosiki(3) & Messages.ilb
@@ -91,6 +93,7 @@ Namespace TaiChk6
             CY = SharedState.PTop - 7
             g.DrawString(_currentText, ft, System.Drawing.Brushes.Black, CX, CY)
 
+            ft.Dispose()
             ' Layout 1.4 centres the watermark on x = 205 mm. Otherwise it centres on x = 105 mm.
             ' Either way there are five copies 50 mm apart, from PTop + 40 to PTop + 240.
             If _layoutMode = 1.4 Then
@@ -149,6 +152,7 @@ Namespace TaiChk6
 
             '頁用印刷（中央、下、上）----------------------------------------------------------------------
             Fs = 10.5
+            ft.Dispose()
             ft = New System.Drawing.Font(SharedState.InsatuFont, Fs, System.Drawing.FontStyle.Regular)
             If Checkページ印刷.Checked Then
                 ' When the earlier sheets already reach past the current page, numbering jumps to
@@ -208,6 +212,10 @@ Namespace TaiChk6
                     g.DrawString(_currentText, ft, System.Drawing.Brushes.Black, CX, CY)
                 End If
             End If
+            ft.Dispose()
+            sf2.Dispose()
+            br.Dispose()
+            ForeColorPName.Dispose()
         End Sub
 
         Private Sub DrawCadLines(ByVal g As Graphics)
@@ -225,6 +233,7 @@ Namespace TaiChk6
                     Lx(2) = Val(SharedState.CadData(i, 2))
                     Lx(3) = Val(SharedState.CadData(i, 3))
                     Lx(4) = Val(SharedState.CadData(i, 4))
+                    ForeColorPName.Dispose()
                     ForeColorPName = New System.Drawing.Pen( _
                     System.Drawing.Brushes.White)
                     ' The width is in g's current page unit, so after DrawPageText it is 50 mm.
@@ -233,6 +242,7 @@ Namespace TaiChk6
                     g.DrawLine(ForeColorPName, Lx(1), Lx(2), Lx(3), Lx(4))
                 End If
             Next
+            ForeColorPName.Dispose()
         End Sub
 
     End Class
