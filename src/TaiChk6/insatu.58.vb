@@ -30,12 +30,12 @@ Partial Public Class insatu
             _originX = 10000
             _originY = 10000
         Else
-            ' Takes the largest of the four rounded extents minus 9000. For example, 12400 gives
-            ' 3400, which rounds down to 3000, so the half-frame is 14000 and the scale is
-            ' 10000/14000 ≈ 0.714.
-            _drawingContext = Math.Round(SharedState.MaxWidthX1(1)) - 9000
+            ' Takes the largest of the four rounded extents minus 9000, the lower extents X1 and
+            ' Y1 negated first, so -12400 counts as 12400. For example, 12400 gives 3400, which
+            ' rounds down to 3000, so the half-frame is 14000 and the scale is 10000/14000 ≈ 0.714.
+            _drawingContext = -Math.Round(SharedState.MaxWidthX1(1)) - 9000
             If _drawingContext < Math.Round(SharedState.MaxWidthX2(1)) - 9000 Then _drawingContext = Math.Round(SharedState.MaxWidthX2(1)) - 9000
-            If _drawingContext < Math.Round(SharedState.MaxWidthY1(1)) - 9000 Then _drawingContext = Math.Round(SharedState.MaxWidthY1(1)) - 9000
+            If _drawingContext < -Math.Round(SharedState.MaxWidthY1(1)) - 9000 Then _drawingContext = -Math.Round(SharedState.MaxWidthY1(1)) - 9000
             If _drawingContext < Math.Round(SharedState.MaxWidthY2(1)) - 9000 Then _drawingContext = Math.Round(SharedState.MaxWidthY2(1)) - 9000
             _originX = 10000 + (Fix(_drawingContext / 1000) * 1000) + 1000
             _originY = 10000 + (Fix(_drawingContext / 1000) * 1000) + 1000
@@ -169,6 +169,7 @@ Partial Public Class insatu
                 p(3) = a
                 g.DrawLine(pn0, p(3), -p(2), p(3), p(2))
                 g.DrawLine(pn0, -p(3), -p(2), -p(3), p(2))
+                pn0.Dispose()
 
             End If
 120:
@@ -213,6 +214,7 @@ Partial Public Class insatu
                 p(3) = a
                 g.DrawLine(pn0, -p(1), p(3), p(1), p(3))
                 g.DrawLine(pn0, -p(1), -p(3), p(1), -p(3))
+                pn0.Dispose()
 
             End If
 
