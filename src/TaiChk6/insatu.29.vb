@@ -245,7 +245,7 @@ Partial Public Class insatu
                         ST_Center_pV = _currentY + 1.3 - ST_Center_pSize.Height / 2
                         専用Graphics_pv.DrawString(_currentText, PrintFont_p, System.Drawing.Brushes.Black, ST_Center_pH, ST_Center_pV)
                     End If
-                    If Val(SharedState.KabeYoso(i_p + 20, 9)) > 0 Then
+                    If SharedState.TaiShindan = 2 AndAlso Val(SharedState.KabeYoso(i_p + 20, 9)) > 0 Then
                         _currentText = Messages.jql() & SharedState.KabeYoso(i_p + 20, 9) 'pv直下率'千鳥
                         _currentText = Space(10 - Len(_currentText)) + _currentText
                         ST_Center_pSize = 専用Graphics_pv.MeasureString(_currentText, PrintFont_p, 5000, StFormat_p)
@@ -292,7 +292,7 @@ Partial Public Class insatu
                         ST_Center_pV = _currentY - ST_Center_pSize.Height / 2
                         専用Graphics_pv.DrawString(_currentText, PrintFont_p, System.Drawing.Brushes.Black, ST_Center_pH, ST_Center_pV)
                     End If
-                    If Val(SharedState.KabeYoso(i_p + 20, 9)) > 0 Then
+                    If SharedState.TaiShindan = 2 AndAlso Val(SharedState.KabeYoso(i_p + 20, 9)) > 0 Then
                         _currentText = SharedState.KabeYoso(i_p + 20, 9) 'pv直下率'千鳥
                         _currentText = Space(10 - Len(_currentText)) + _currentText
                         ST_Center_pSize = 専用Graphics_pv.MeasureString(_currentText, PrintFont_p, 5000, StFormat_p)
