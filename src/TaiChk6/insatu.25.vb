@@ -244,7 +244,7 @@ Partial Public Class insatu
                         stT = CSng(_currentY + 1.3 - (ff1.Height / 2))
                         g.DrawString(_currentText, フォント, Brushes.Black, stL, stT) '項目名描画
                     End If
-                    If Val(SharedState.KabeYoso(i, 9)) > 0 Then
+                    If SharedState.TaiShindan = 2 AndAlso Val(SharedState.KabeYoso(i, 9)) > 0 Then
                         ' The value in KabeYoso(i, 9) is printed as stored, without Format, unlike
                         ' the length column.
                         _currentText = Messages.jql() & SharedState.KabeYoso(i, 9)
@@ -290,7 +290,7 @@ Partial Public Class insatu
                         stT = CSng(_currentY - (ff1.Height / 2))
                         g.DrawString(_currentText, フォント, Brushes.Black, stL, stT) '項目名描画
                     End If
-                    If Val(SharedState.KabeYoso(i, 9)) > 0 Then
+                    If SharedState.TaiShindan = 2 AndAlso Val(SharedState.KabeYoso(i, 9)) > 0 Then
                         _currentText = SharedState.KabeYoso(i, 9)
                         _currentText = Space(10 - Len(_currentText)) & _currentText
                         ff1 = g.MeasureString(_currentText, フォント, 5000, sf)
