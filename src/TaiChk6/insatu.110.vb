@@ -59,15 +59,15 @@ Partial Public Class insatu
 
                     If Text軸組Ｘ方向Ｙ名.Text = "" Then
 
-                        ' Picks the smallest column-9 value among rows with 2 in column 0 and 2 in
-                        ' column 7. Zero means nothing found yet, so the first match seeds it; for
-                        ' example, matches 3, 1, 5 give 1.
+                        ' Picks the smallest non-zero column-9 value among rows with 2 in column 0
+                        ' and 2 in column 7. Zero means nothing found yet, so the first match seeds
+                        ' it and a zero value never lowers it; for example, matches 3, 0, 1 give 1.
                         SharedState.YTori = 0
                         For i = 1 To SharedState.SinCount
                             If SharedState.SinData(i, 0) = 2 And SharedState.SinData(i, 7) = 2 Then
                                 If SharedState.YTori = 0 Then
                                     SharedState.YTori = SharedState.SinData(i, 9)
-                                ElseIf SharedState.YTori > SharedState.SinData(i, 9) Then
+                                ElseIf SharedState.YTori > SharedState.SinData(i, 9) AndAlso SharedState.SinData(i, 9) <> 0 Then
                                     SharedState.YTori = SharedState.SinData(i, 9)
                                 End If
                             End If
@@ -130,7 +130,7 @@ Partial Public Class insatu
                             If SharedState.SinData(i, 0) = 1 And SharedState.SinData(i, 7) = 2 Then
                                 If SharedState.XTori = 0 Then
                                     SharedState.XTori = SharedState.SinData(i, 9)
-                                ElseIf SharedState.XTori > SharedState.SinData(i, 9) Then
+                                ElseIf SharedState.XTori > SharedState.SinData(i, 9) AndAlso SharedState.SinData(i, 9) <> 0 Then
                                     SharedState.XTori = SharedState.SinData(i, 9)
                                 End If
                             End If
