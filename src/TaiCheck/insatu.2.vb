@@ -410,9 +410,9 @@ Partial Public Class insatu
         sFont為.Dispose()
         sFont為 = New Font(SharedState.InsatuFont, font_s, FontStyle.Regular)
 
-        ' _currentY already includes PTop, and each puy adds PTop again. For example, with PTop 10
-        ' this heading is drawn at 174 mm.
-        _currentY = SharedState.PTop + 154
+        ' _currentY is counted from PTop, which each puy adds. For example, with PTop 10 this
+        ' heading is drawn at 164 mm.
+        _currentY = 154
         _currentText = Messages.kny()
         ss = g.MeasureString(_currentText, sFont為, sPrintSize, fmat)
         pux = SharedState.PLeft + 25
