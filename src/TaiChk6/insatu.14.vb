@@ -618,11 +618,11 @@ Partial Public Class insatu
         ' The +30 and +60 dividers start below the heading.
         aa.DrawLine(P1, SharedState.PLeft + 120, _startY, SharedState.PLeft + 120, _currentY)
 
-        ' Without this exit, a successful draw would fall through and also print the watermark.
         drawFont.Dispose()
         brush.Dispose()
         P1.Dispose()
         strFormat9.Dispose()
+        ' Without this exit, a successful draw would fall through and also print the watermark.
         Exit Sub
 ErrHandle:
         ' The watermark is centred on x=105, with no PLeft offset, and on PTop+140 vertically. It

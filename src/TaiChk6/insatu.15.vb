@@ -2059,12 +2059,12 @@ Partial Public Class insatu
         ' -40 reaches back eight rows to the rule drawn at 1641. It carries the vertical at 25
         ' through the last section, whose other rules start at 25.
         g.DrawLine(HaniPen, SharedState.PLeft + 25, _currentY - 40, SharedState.PLeft + 25, _currentY)
-        ' Without this exit, the normal path would fall into errhandle and print the grey notice
-        ' over a finished page.
         PrintFont.Dispose()
         HaniPen.Dispose()
         sb.Dispose()
         sformat.Dispose()
+        ' Without this exit, the normal path would fall into errhandle and print the grey notice
+        ' over a finished page.
         Exit Sub
 
 ' Fallback for any error above. An error raised inside this handler is not caught here and passes

@@ -1118,12 +1118,12 @@ Partial Public Class insatu
             g.DrawString(_currentText, FONT, Brushes.Black, xx, yy)
 
         End If
-        ' Needed so the normal path does not fall through into ErrorHandler and print the warning
-        ' over a finished page.
         FONT.Dispose()
         K.Dispose()
         F.Dispose()
         SF.Dispose()
+        ' Needed so the normal path does not fall through into ErrorHandler and print the warning
+        ' over a finished page.
         Exit Sub
 
 ErrorHandler:
