@@ -62,6 +62,7 @@ Partial Public Class insatu
         End If
 
         DC = 8
+        fn.Dispose()
         If SharedState.InsatuFont = Messages.ә() Then
             fn = New Font(Messages.hqg, DC, FontStyle.Regular)
         Else
@@ -71,6 +72,7 @@ Partial Public Class insatu
 
         gr.DrawString(_currentText, fn, Brushes.Black, X, Y)
 
+        fn.Dispose()
         fn = New Font(SharedState.InsatuFont, DC, FontStyle.Regular)
         ' Values outside 0 to 5 leave _currentText holding the version text, which is then printed
         ' again 3 mm lower.
@@ -94,6 +96,7 @@ Partial Public Class insatu
         ' on x = 205 mm here and on 105 mm otherwise.
         If _layoutMode = 1.4 Then
             DC = 72
+            fn.Dispose()
             fn = New Font(Messages.ә(), DC, FontStyle.Bold)
             _currentText = Messages.ilh()
             sz = gr.MeasureString(_currentText, fn, 5000, stf)
@@ -114,6 +117,7 @@ Partial Public Class insatu
             gr.DrawString(_currentText, fn, Brushes.Silver, X, Y)
         Else
             DC = 72
+            fn.Dispose()
             fn = New Font(Messages.ә(), DC, FontStyle.Bold)
             _currentText = Messages.ili()
             sz = gr.MeasureString(_currentText, fn, 5000, stf)
@@ -136,6 +140,7 @@ Partial Public Class insatu
 
 
         DC = 10.5
+        fn.Dispose()
         fn = New Font(SharedState.InsatuFont, DC, FontStyle.Regular)
 
         'ページ印刷
@@ -195,6 +200,7 @@ Partial Public Class insatu
             End If
         End If
 
+        p.Dispose() : sb.Dispose() : fn.Dispose() : stf.Dispose()
     End Sub
     Private Sub DrawCenterMarkers(ByVal gr As Graphics)
         Dim p As New Pen(ColorTranslator.FromOle(RGB(0, 0, 0)))
@@ -214,8 +220,10 @@ Partial Public Class insatu
 
         ' No markers are drawn for section 1 or 2 when its Check非木造割増 box is checked.
         If _sectionIndex = 1 And maincad.Check非木造割増1.Checked = True Then
+            p.Dispose() : sb.Dispose() : fn.Dispose() : stf.Dispose()
             Exit Sub
         ElseIf _sectionIndex = 2 And maincad.Check非木造割増2.Checked = True Then
+            p.Dispose() : sb.Dispose() : fn.Dispose() : stf.Dispose()
             Exit Sub
         End If
 
@@ -227,6 +235,7 @@ Partial Public Class insatu
             ' shrink the same way, arms 200 to 140, circle 200 to 140 across, pen 30 to 20.
             DC = Fix(DC / 1.4)
         End If
+        fn.Dispose()
 
         If SharedState.InsatuFont = Messages.ә() Then
             fn = New Font(Messages.hqg, DC, FontStyle.Regular)
@@ -235,6 +244,7 @@ Partial Public Class insatu
         End If
         ' Colour printing draws the first cross-hair red and the second blue; monochrome draws
         ' both black.
+        p.Dispose() : sb.Dispose()
         If Checkカラー印刷.Checked = True Then
             p = New Pen(Brushes.Red)
             sb = New SolidBrush(Color.Red)
@@ -272,6 +282,7 @@ Partial Public Class insatu
 
         gr.ScaleTransform(1, -1)
 
+        p.Dispose() : sb.Dispose()
         If Checkカラー印刷.Checked = True Then
             p = New Pen(Brushes.Blue)
             sb = New SolidBrush(Color.Blue)
@@ -329,6 +340,7 @@ Partial Public Class insatu
             gr.ScaleTransform(1, -1)
         End If
 
+        p.Dispose() : sb.Dispose() : fn.Dispose() : stf.Dispose()
     End Sub
 
 End Class
