@@ -55,6 +55,7 @@ Partial Public Class insatu
 
         '2行目
         fontSize = 8
+        printFont.Dispose()
         'TimesNewRoma = Tahoma = Arial
         If SharedState.InsatuFont = Messages.ә() Then
             printFont = New Font(Messages.hqg(), fontSize, FontStyle.Regular)  'フォント、文字サイスs、スタイル
@@ -65,6 +66,7 @@ Partial Public Class insatu
         posY = SharedState.PTop - 10  'グラフオブジェクトのY位置
         g.DrawString(_currentText, printFont, Brushes.Black, posX, posY)
 
+        printFont.Dispose()
         printFont = New Font(SharedState.InsatuFont, fontSize, FontStyle.Regular)  'フォント、文字サイスs、スタイル
 
         ' Any other value leaves _currentText holding the version line, which is then drawn again
@@ -90,6 +92,7 @@ Partial Public Class insatu
         '********************* 新 *********************************************************
         '表示する文字列を表すグラフィックオブジェクトを作成
 
+        printFont.Dispose()
         If _layoutMode = 1.4 Then
             fontSize = 72
             'TimesNewRoma = Tahoma = Arial
@@ -137,6 +140,7 @@ Partial Public Class insatu
         End If
         '********************* 新 *********************************************************
         fontSize = 10.5  '文字の大きさ
+        printFont.Dispose()
         printFont = New Font(SharedState.InsatuFont, fontSize, FontStyle.Regular)
 
         If Checkページ印刷.Checked Then
@@ -203,6 +207,10 @@ Partial Public Class insatu
             End If
         End If
 
+        printFont.Dispose()
+        textFormat.Dispose()
+        textBrush.Dispose()
+        linePen.Dispose()
     End Sub
 
 End Class
