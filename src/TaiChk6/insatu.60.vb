@@ -52,6 +52,7 @@ Partial Public Class insatu
             _currentText = _versionPrefix & Messages.ikz() & title & SharedState.VERSIONSUB & Messages.iky()
         End If
         fontSize = 8
+        textFont.Dispose()
         If SharedState.InsatuFont = Messages.ә() Then
             textFont = New System.Drawing.Font(Messages.hqg(), fontSize, FontStyle.Regular)
         Else
@@ -61,6 +62,7 @@ Partial Public Class insatu
         y = SharedState.PTop - 10
         g.DrawString(_currentText, textFont, Brushes.Black, x, y)
 
+        textFont.Dispose()
         textFont = New System.Drawing.Font(SharedState.InsatuFont, fontSize, FontStyle.Regular)
 
         If SharedState.SindanNaiyoChk = 0 Then
@@ -83,6 +85,7 @@ Partial Public Class insatu
 
         ' Layout 1.4 centres the watermark at 205 mm instead of 105 mm. The same text is drawn
         ' five times, centred on PTop+40 through PTop+240 in 50 mm steps.
+        textFont.Dispose()
         If _layoutMode = 1.4 Then
             fontSize = 72
             textFont = New System.Drawing.Font(Messages.ә(), fontSize, FontStyle.Bold)
@@ -128,6 +131,7 @@ Partial Public Class insatu
         End If
 
         fontSize = 10.5
+        textFont.Dispose()
         textFont = New System.Drawing.Font(SharedState.InsatuFont, fontSize, FontStyle.Regular)
 
         If Checkページ印刷.Checked = True Then
@@ -188,6 +192,10 @@ Partial Public Class insatu
                 g.DrawString(_currentText, textFont, Brushes.Black, x, y)
             End If
         End If
+        textFont.Dispose()
+        sf.Dispose()
+        brush.Dispose()
+        pen.Dispose()
     End Sub
 End Class
 End Namespace
