@@ -56,6 +56,7 @@ Partial Public Class insatu
         End If
         mSize = 8
 
+        mFont9.Dispose()
         If SharedState.InsatuFont = Messages.ehimehokanyobo一() Then
             mFont9 = New Font(Messages.ehimehokanyobo三(), mSize, FontStyle.Regular)
         Else
@@ -65,6 +66,7 @@ Partial Public Class insatu
         iY = SharedState.PTop - 10
         g.DrawString(_currentText, mFont9, Brushes.Black, iX, iY)
 
+        mFont9.Dispose()
         mFont9 = New Font(SharedState.InsatuFont, mSize, FontStyle.Regular)
 
         ' Any SindanNaiyoChk outside 0 to 5 leaves _currentText holding the version header, which
@@ -133,10 +135,12 @@ Partial Public Class insatu
             iY = SharedState.PTop + 240 - (iSize.Height / 2)
             g.DrawString(_currentText, mFont2, Brushes.Silver, iX, iY)
         End If
+        mFont2.Dispose()
 
         ' 頁印刷
 
         ' フォントの指定
+        mFont9.Dispose()
         mSize = 10.5
         mFont9 = New Font(SharedState.InsatuFont, mSize, FontStyle.Regular)
         If Checkページ印刷.Checked Then
@@ -193,6 +197,9 @@ Partial Public Class insatu
                 g.DrawString(_currentText, mFont9, Brushes.Black, iX, iY)
             End If
         End If
+        mFont9.Dispose()
+        mPen.Dispose()
+        myBrush.Dispose()
     End Sub
 End Class
 End Namespace
