@@ -31,6 +31,7 @@ Partial Public Class insatu
 
             aa.DrawLine(pan, StructuralCalc.SharedState.PLeft, _currentY, StructuralCalc.SharedState.PLeft + 180, _currentY)
             fn_size = 12
+            fnt1.Dispose()
             fnt1 = New Font(StructuralCalc.SharedState.InsatuFont, fn_size, FontStyle.Regular)
             ' _sectionIndex must be 1, 2 or 3. Any other value keeps whatever _currentText held
             ' before.
@@ -57,6 +58,7 @@ Partial Public Class insatu
             aa.DrawLine(pan, StructuralCalc.SharedState.PLeft, _currentY, StructuralCalc.SharedState.PLeft + 180, _currentY)
 
             fn_size = 16
+            fnt1.Dispose()
             fnt1 = New Font(StructuralCalc.SharedState.InsatuFont, fn_size, FontStyle.Regular)
             If _sectionIndex = 1 Then _currentText = StructuralCalc.Messages.jba
             If _sectionIndex = 2 Then _currentText = StructuralCalc.Messages.jbb
@@ -75,6 +77,7 @@ Partial Public Class insatu
 
         fn_size = 9
         ' The title changed the font size, so this resets it to 9 point for the rest of the sheet.
+        fnt1.Dispose()
         fnt1 = New Font(StructuralCalc.SharedState.InsatuFont, fn_size, FontStyle.Regular)
         _currentY = _currentY + 3
         _currentText = StructuralCalc.Messages.iry
@@ -87,6 +90,7 @@ Partial Public Class insatu
 
 
         fn_size = 9
+        fnt1.Dispose()
         fnt1 = New Font(StructuralCalc.SharedState.InsatuFont, fn_size, FontStyle.Regular)
         pan.Width = 0.2
         ' arx and ary are in millimetres. Offsets up to 5 shift the legend left by the offset, and
@@ -134,6 +138,7 @@ Partial Public Class insatu
                 aa.DrawLine(pan, arx, _currentY, arx + 60, _currentY)
                 _currentY = _currentY + 3.5
                 fn_size = 9
+                fnt1.Dispose()
                 fnt1 = New Font(StructuralCalc.SharedState.InsatuFont, fn_size, FontStyle.Regular)
                 If _labelSource = 0 Then _currentText = StructuralCalc.Messages.jbd Else _currentText = StructuralCalc.Messages.jbe
                 fh = aa.MeasureString(_currentText, fnt1, 5000, strFormat)
@@ -489,6 +494,10 @@ Partial Public Class insatu
             End If
         End If
 
+        fnt1.Dispose()
+        strFormat.Dispose()
+        br.Dispose()
+        pan.Dispose()
         ' This is set to 1 even when the legend was skipped.
         _lastState = 1
     End Sub
