@@ -41,6 +41,7 @@ Partial Public Class insatu
             g.DrawLine(pen1, SharedState.PLeft, _currentY, SharedState.PLeft + 180, _currentY)
 
             m = 12
+            ft.Dispose()
             ft = New Font(SharedState.InsatuFont, m, FontStyle.Regular)
             ' When _sectionIndex is not 1, 2 or 3 none of these assign, so the title drawn is
             ' whatever _currentText still holds from earlier drawing.
@@ -73,6 +74,7 @@ Partial Public Class insatu
             '横線
             g.DrawLine(pen1, SharedState.PLeft, _currentY, SharedState.PLeft + 180, _currentY)
             m = 16
+            ft.Dispose()
             ft = New Font(SharedState.InsatuFont, m, FontStyle.Regular)
             If _sectionIndex = 1 Then _currentText = Messages.jas()
             If _sectionIndex = 2 Then _currentText = Messages.qie()
@@ -92,6 +94,7 @@ Partial Public Class insatu
             g.DrawLine(pen1, SharedState.PLeft + 180, _startY, SharedState.PLeft + 180, _currentY)
         End If
 
+        ft.Dispose()
         ft = New Font(SharedState.InsatuFont, 9, FontStyle.Regular)
         _currentY = _currentY + 3
         _currentText = Messages.iry()
@@ -101,6 +104,7 @@ Partial Public Class insatu
         g.DrawString(_currentText, ft, Brushes.Black, pp3, pp1)
 
         'フォント設定
+        ft.Dispose()
         ft = New Font(SharedState.InsatuFont, 9, FontStyle.Regular)
 
         pen1.Width = 0.2
@@ -165,6 +169,10 @@ Partial Public Class insatu
             g.DrawString(_currentText, ft, Brushes.Black, pp3, pp1)
         End If
         _lastState = 2
+        pen1.Dispose()
+        sb.Dispose()
+        sf.Dispose()
+        ft.Dispose()
     End Sub
 
     ''' <summary>
@@ -209,6 +217,7 @@ Partial Public Class insatu
             g.DrawLine(pen1, SharedState.PLeft, _currentY, SharedState.PLeft + 180, _currentY)
 
             m = 12
+            ft.Dispose()
             ft = New Font(SharedState.InsatuFont, m, FontStyle.Regular)
             If _sectionIndex = 1 Then _currentText = Messages.jap()
             If _sectionIndex = 2 Then _currentText = Messages.jaq()
@@ -234,6 +243,7 @@ Partial Public Class insatu
             '横線
             g.DrawLine(pen1, SharedState.PLeft, _currentY, SharedState.PLeft + 180, _currentY)
             m = 16
+            ft.Dispose()
             ft = New Font(SharedState.InsatuFont, m, FontStyle.Regular)
             If _sectionIndex = 1 Then _currentText = Messages.jas()
             If _sectionIndex = 2 Then _currentText = Messages.qie()
@@ -256,6 +266,7 @@ Partial Public Class insatu
 
 
         'フォント設定
+        ft.Dispose()
         ft = New Font(SharedState.InsatuFont, 9, FontStyle.Regular)
 
         _currentY = _currentY + 3
@@ -267,6 +278,7 @@ Partial Public Class insatu
 
 
         'フォント設定
+        ft.Dispose()
         ft = New Font(SharedState.InsatuFont, 9, FontStyle.Regular)
 
         pen1.Width = 0.2
@@ -309,6 +321,10 @@ Partial Public Class insatu
             g.DrawString(_currentText, ft, Brushes.Black, pp3, pp1)
         End If
         _lastState = 2
+        pen1.Dispose()
+        sb.Dispose()
+        sf.Dispose()
+        ft.Dispose()
     End Sub
 End Class
 End Namespace
