@@ -53,6 +53,7 @@ Partial Public Class insatu
         End If
 
         size = 8
+        fonts.Dispose()
         If SharedState.InsatuFont = Messages.ә() Then
             fonts = New Drawing.Font(Messages.hqg, size, System.Drawing.FontStyle.Regular)
         Else
@@ -64,6 +65,7 @@ Partial Public Class insatu
         Y = SharedState.PTop - 10
         g.DrawString(_currentText, fonts, Brushes.Black, X, Y)
 
+        fonts.Dispose()
         fonts = New System.Drawing.Font(SharedState.InsatuFont, size, System.Drawing.FontStyle.Regular)
 
         ' For values outside 0 to 5, _currentText still holds the version text, and that is drawn
@@ -96,6 +98,7 @@ Partial Public Class insatu
         X = SharedState.PLeft
         Y = SharedState.PTop - 7
         g.DrawString(_currentText, fonts, Brushes.Black, X, Y)
+        fonts.Dispose()
 
         ' Five watermark copies are centred on x = 205, or on x = 105 in the other branch. They
         ' are spaced 50 mm apart from PTop+40 to PTop+240.
@@ -150,6 +153,7 @@ Partial Public Class insatu
         End If
 
         size = 10.5
+        fonts.Dispose()
         fonts = New System.Drawing.Font(SharedState.InsatuFont, size, System.Drawing.FontStyle.Regular)
 
         If Checkページ印刷.Checked = True Then
@@ -212,6 +216,10 @@ Partial Public Class insatu
             End If
         End If
 
+        fonts.Dispose()
+        pen.Dispose()
+        sb.Dispose()
+        SF.Dispose()
     End Sub
 
     ''' <summary>
@@ -250,6 +258,7 @@ Partial Public Class insatu
             g.DrawLine(pen, SharedState.PLeft, _currentY, SharedState.PLeft + 180, _currentY)
 
             size = 12
+            fonts.Dispose()
             fonts = New Drawing.Font(SharedState.InsatuFont, size, System.Drawing.FontStyle.Regular)
 
             ' A _sectionIndex other than 1 to 3 leaves the previous text in _currentText.
@@ -289,6 +298,7 @@ Partial Public Class insatu
             g.DrawLine(pen, SharedState.PLeft, _currentY, SharedState.PLeft + 180, _currentY)
 
             size = 16
+            fonts.Dispose()
             fonts = New Drawing.Font(SharedState.InsatuFont, size, System.Drawing.FontStyle.Regular)
 
 
@@ -329,6 +339,7 @@ Partial Public Class insatu
         Next
 
         size = 9
+        fonts.Dispose()
         fonts = New System.Drawing.Font(SharedState.InsatuFont, size, System.Drawing.FontStyle.Regular)
 
         _currentY += 3
@@ -341,6 +352,7 @@ Partial Public Class insatu
         g.DrawString(_currentText, fonts, Brushes.Black, X, Y)
 
         size = 9
+        fonts.Dispose()
         fonts = New System.Drawing.Font(SharedState.InsatuFont, size, System.Drawing.FontStyle.Regular)
 
         pen.Width = 0.2
@@ -373,6 +385,10 @@ Partial Public Class insatu
 
         _lastState = 3
 
+        fonts.Dispose()
+        pen.Dispose()
+        sb.Dispose()
+        SF.Dispose()
     End Sub
 
 End Class
