@@ -39,6 +39,7 @@ Partial Public Class insatu
             e.DrawLine(pp, SharedState.PLeft, _currentY, SharedState.PLeft + 180, _currentY)
 
             g = 12
+            mf.Dispose()
             mf = New Font(SharedState.InsatuFont, g, FontStyle.Regular)
 
             ' When _sectionIndex is not 1, the title drawn is whatever _currentText already holds.
@@ -67,6 +68,7 @@ Partial Public Class insatu
             e.DrawLine(pp, SharedState.PLeft, _currentY, SharedState.PLeft + 180, _currentY)
 
             g = 16
+            mf.Dispose()
             mf = New Font(SharedState.InsatuFont, g, FontStyle.Regular)
             If _sectionIndex = 1 Then _currentText = Messages.jag()
 
@@ -98,6 +100,7 @@ Partial Public Class insatu
         Next
 
         g = 9
+        mf.Dispose()
         mf = New Font(SharedState.InsatuFont, g, FontStyle.Regular)
 
         ' The caption sits centred 3 mm below the band's bottom line.
@@ -113,6 +116,7 @@ Partial Public Class insatu
 
 
         g = 9
+        mf.Dispose()
         mf = New Font(SharedState.InsatuFont, g, FontStyle.Regular)
 
         pp.Width = 0.2
@@ -166,6 +170,10 @@ Partial Public Class insatu
         End If
         ' Set whether or not the note was drawn.
         _lastState = 4
+        mf.Dispose()
+        form1.Dispose()
+        pr.Dispose()
+        pp.Dispose()
 
     End Sub
 
@@ -201,6 +209,7 @@ Partial Public Class insatu
             e.DrawLine(pp, SharedState.PLeft, _currentY, SharedState.PLeft + 180, _currentY)
 
             g = 12
+            mf.Dispose()
             mf = New Font(SharedState.InsatuFont, g, FontStyle.Regular)
 
             If _sectionIndex = 1 Then _currentText = Messages.jaf()
@@ -225,6 +234,7 @@ Partial Public Class insatu
             e.DrawLine(pp, SharedState.PLeft, _currentY, SharedState.PLeft + 180, _currentY)
 
             g = 16
+            mf.Dispose()
             mf = New Font(SharedState.InsatuFont, g, FontStyle.Regular)
             If _sectionIndex = 1 Then _currentText = Messages.jag()
 
@@ -250,6 +260,7 @@ Partial Public Class insatu
         Next
 
         g = 9
+        mf.Dispose()
         mf = New Font(SharedState.InsatuFont, g, FontStyle.Regular)
 
         _currentY = _currentY + 3
@@ -261,6 +272,7 @@ Partial Public Class insatu
         e.DrawString(_currentText, mf, Brushes.Black, pck, pcj)
 
         g = 9
+        mf.Dispose()
         mf = New Font(SharedState.InsatuFont, g, FontStyle.Regular)
 
         pp.Width = 0.2
@@ -286,6 +298,10 @@ Partial Public Class insatu
         End If
 
         _lastState = 4
+        mf.Dispose()
+        form1.Dispose()
+        pr.Dispose()
+        pp.Dispose()
 
     End Sub
 End Class
