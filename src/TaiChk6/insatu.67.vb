@@ -37,6 +37,7 @@ Partial Public Class insatu
             _startY = _currentY
             g.DrawLine(pen, SharedState.PLeft, _currentY, SharedState.PLeft + 180, _currentY)
             fontSize = 12
+            drawFont.Dispose()
             drawFont = New Font(SharedState.InsatuFont, fontSize, FontStyle.Regular)
             ' Only section indexes 1 to 3 set a title. Any other value leaves _currentText as
             ' whatever was last drawn.
@@ -66,6 +67,7 @@ Partial Public Class insatu
             g.FillRectangle(brush, rect(1), rect(2), rect(3), rect(4))
             g.DrawLine(pen, SharedState.PLeft, _currentY, SharedState.PLeft + 180, _currentY)
             fontSize = 16
+            drawFont.Dispose()
             drawFont = New Font(SharedState.InsatuFont, fontSize, FontStyle.Regular)
             If _sectionIndex = 1 Then _currentText = Messages.izt()
             If _sectionIndex = 2 Then _currentText = Messages.izu()
@@ -91,6 +93,7 @@ Partial Public Class insatu
         Next
 
         fontSize = 9
+        drawFont.Dispose()
         drawFont = New Font(SharedState.InsatuFont, fontSize, FontStyle.Regular)
         _currentY += 3
         _currentText = Messages.iry()
@@ -101,6 +104,7 @@ Partial Public Class insatu
         textY = _currentY - textSize.Height / 2
         g.DrawString(_currentText, drawFont, Brushes.Black, textX, textY)
         fontSize = 9
+        drawFont.Dispose()
         drawFont = New Font(SharedState.InsatuFont, fontSize, FontStyle.Regular)
         pen.Width = 0.2
         If _layoutMode = 1 Then
@@ -132,6 +136,7 @@ Partial Public Class insatu
         End If
 
         fontSize = 9
+        drawFont.Dispose()
         drawFont = New Font(SharedState.InsatuFont, fontSize, FontStyle.Regular)
         pen.Width = 0.3
         ' The legend box starts 6 mm below legendY. Each row is 7 mm tall, with 3.5 mm above and
@@ -140,6 +145,7 @@ Partial Public Class insatu
         _startY = _currentY
         g.DrawLine(pen, legendX, _currentY, legendX + 80, _currentY)
         _currentY = _currentY + 3.5
+        pen.Dispose()
         If Checkカラー印刷.Checked Then
             pen = New Pen(System.Drawing.ColorTranslator.FromOle(RGB(255, 0, 0)))
         Else
@@ -158,11 +164,13 @@ Partial Public Class insatu
 
         ' A new black pen replaces the coloured one, so the thin row rules are never drawn in a
         ' sample colour.
+        pen.Dispose()
         pen = New Pen(System.Drawing.ColorTranslator.FromOle(RGB(0, 0, 0)))
         pen.Width = 0.1
         _currentY = _currentY + 3.5
         g.DrawLine(pen, legendX, _currentY, legendX + 80, _currentY)
         _currentY = _currentY + 3.5
+        pen.Dispose()
         If Checkカラー印刷.Checked Then
             pen = New Pen(System.Drawing.ColorTranslator.FromOle(RGB(128, 255, 255)))
         Else
@@ -177,11 +185,13 @@ Partial Public Class insatu
         g.DrawString(_currentText, drawFont, Brushes.Black, textX, textY)
 
 
+        pen.Dispose()
         pen = New Pen(System.Drawing.ColorTranslator.FromOle(RGB(0, 0, 0)))
         pen.Width = 0.1
         _currentY = _currentY + 3.5
         g.DrawLine(pen, legendX, _currentY, legendX + 80, _currentY)
         _currentY = _currentY + 3.5
+        pen.Dispose()
         If Checkカラー印刷.Checked Then
             pen = New Pen(System.Drawing.ColorTranslator.FromOle(RGB(100, 100, 100)))
         Else
@@ -197,6 +207,7 @@ Partial Public Class insatu
         g.DrawString(_currentText, drawFont, Brushes.Black, textX, textY)
 
         _currentY = _currentY + 3.5
+        pen.Dispose()
         pen = New Pen(System.Drawing.ColorTranslator.FromOle(RGB(0, 0, 0)))
         pen.Width = 0.3
         g.DrawLine(pen, legendX, _currentY, legendX + 80, _currentY)
@@ -215,6 +226,10 @@ Partial Public Class insatu
         textY = _currentY - textSize.Height / 2
         g.DrawString(_currentText, drawFont, Brushes.Black, textX, textY)
 
+        pen.Dispose()
+        drawFont.Dispose()
+        brush.Dispose()
+        format.Dispose()
         _lastState = 6
 
     End Sub
