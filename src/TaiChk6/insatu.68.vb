@@ -70,6 +70,7 @@ Partial Public Class insatu
             g.DrawLine(pen, SharedState.PLeft, _currentY, SharedState.PLeft + 180, _currentY)
             'タイトル
             fontSize = 12
+            fnt.Dispose()
             fnt = New System.Drawing.Font(SharedState.InsatuFont, fontSize, FontStyle.Regular)
             ' A section index outside 1 to 3 leaves _currentText at whatever it held before.
             If _sectionIndex = 1 Then _currentText = Messages.ize
@@ -101,6 +102,7 @@ Partial Public Class insatu
             g.DrawLine(pen, SharedState.PLeft, _currentY, SharedState.PLeft + 180, _currentY)
             'タイトル
             fontSize = 16
+            fnt.Dispose()
             fnt = New System.Drawing.Font(SharedState.InsatuFont, fontSize, FontStyle.Regular)
             If _sectionIndex = 1 Then _currentText = Messages.izh
             If _sectionIndex = 2 Then _currentText = Messages.izi
@@ -131,6 +133,7 @@ Partial Public Class insatu
 
 
         fontSize = 9
+        fnt.Dispose()
         fnt = New System.Drawing.Font(SharedState.InsatuFont, fontSize, FontStyle.Regular)
         _currentY = _currentY + 3
         _currentText = Messages.iry()
@@ -142,6 +145,7 @@ Partial Public Class insatu
         g.DrawString(_currentText, fnt, Brushes.Black, x, y)
         '取付位置値
         fontSize = 9
+        fnt.Dispose()
         fnt = New System.Drawing.Font(SharedState.InsatuFont, fontSize, FontStyle.Regular)
 
         pen.Width = 0.2
@@ -178,6 +182,7 @@ Partial Public Class insatu
 
         '結果１
         fontSize = 9
+        fnt.Dispose()
         fnt = New System.Drawing.Font(SharedState.InsatuFont, fontSize, FontStyle.Regular)
 
 
@@ -191,6 +196,7 @@ Partial Public Class insatu
 
         ' In colour the samples are red, green, cyan and grey. In grey printing rows two and three
         ' are both DimGray, so only their labels tell them apart.
+        pen.Dispose()
         If Checkカラー印刷.Checked = True Then
             pen = New System.Drawing.Pen(System.Drawing.ColorTranslator.FromOle(RGB(255, 0, 0)))
         Else
@@ -208,12 +214,14 @@ Partial Public Class insatu
         g.DrawString(_currentText, fnt, Brushes.Black, x, y)
         ' The pen is replaced after each sample so the row dividers come out thin and black
         ' whatever colour the sample used.
+        pen.Dispose()
         pen = New System.Drawing.Pen(System.Drawing.ColorTranslator.FromOle(RGB(0, 0, 0)))
         pen.Width = 0.1
         _currentY = _currentY + 3.5
         g.DrawLine(pen, legendX, _currentY, legendX + 80, _currentY)
         _currentY = _currentY + 3.5
 
+        pen.Dispose()
         If Checkカラー印刷.Checked = True Then
             pen = New System.Drawing.Pen(System.Drawing.ColorTranslator.FromOle(RGB(0, 192, 0)))
         Else
@@ -228,12 +236,14 @@ Partial Public Class insatu
         x = legendX + 25
         y = _currentY - textSize.Height / 2
         g.DrawString(_currentText, fnt, Brushes.Black, x, y)
+        pen.Dispose()
         pen = New System.Drawing.Pen(System.Drawing.ColorTranslator.FromOle(RGB(0, 0, 0)))
         pen.Width = 0.1
         _currentY = _currentY + 3.5
         g.DrawLine(pen, legendX, _currentY, legendX + 80, _currentY)
         _currentY = _currentY + 3.5
 
+        pen.Dispose()
         If Checkカラー印刷.Checked = True Then
             pen = New System.Drawing.Pen(System.Drawing.ColorTranslator.FromOle(RGB(128, 255, 255)))
         Else
@@ -248,12 +258,14 @@ Partial Public Class insatu
         x = legendX + 25
         y = _currentY - textSize.Height / 2
         g.DrawString(_currentText, fnt, Brushes.Black, x, y)
+        pen.Dispose()
         pen = New System.Drawing.Pen(System.Drawing.ColorTranslator.FromOle(RGB(0, 0, 0)))
         pen.Width = 0.1
         _currentY = _currentY + 3.5
         g.DrawLine(pen, legendX, _currentY, legendX + 80, _currentY)
         _currentY = _currentY + 3.5
 
+        pen.Dispose()
         If Checkカラー印刷.Checked = True Then
             pen = New System.Drawing.Pen(System.Drawing.ColorTranslator.FromOle(RGB(100, 100, 100)))
         Else
@@ -271,6 +283,7 @@ Partial Public Class insatu
         _currentY = _currentY + 3.5
 
 
+        pen.Dispose()
         pen = New System.Drawing.Pen(System.Drawing.ColorTranslator.FromOle(RGB(0, 0, 0)))
 
         pen.Width = 0.3
@@ -301,6 +314,10 @@ Partial Public Class insatu
         x = legendX
         y = _currentY - textSize.Height / 2
         g.DrawString(_currentText, fnt, Brushes.Black, x, y)
+        fnt.Dispose()
+        pen.Dispose()
+        brush.Dispose()
+        sf.Dispose()
         _lastState = 7
     End Sub
 End Class
