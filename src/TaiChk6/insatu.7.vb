@@ -58,6 +58,7 @@ Partial Public Class insatu
             _currentText = _versionPrefix & Messages.行政の住所() & 文字 & SharedState.VERSIONSUB & Messages.現在のページ情報のa4縦ページ文字列()
         End If
         日本語フォントの大きさ = 8
+        ページ内容フォント.Dispose()
         If SharedState.InsatuFont = Messages.日本フォント標準() Then
             ページ内容フォント = New Font(Messages.カナフォント名称取得_P1(), 日本語フォントの大きさ, FontStyle.Regular)
         Else
@@ -68,6 +69,7 @@ Partial Public Class insatu
         文字列y = SharedState.PTop - 10
         g.DrawString(_currentText, ページ内容フォント, Brushes.Black, 文字列x, 文字列y)
 
+        ページ内容フォント.Dispose()
         ページ内容フォント = New Font(SharedState.InsatuFont, 日本語フォントの大きさ, FontStyle.Regular)
 
         ' Values outside 0 to 5 leave _currentText unchanged, so the first header line is drawn
@@ -97,6 +99,7 @@ Partial Public Class insatu
         g.DrawString(_currentText, ページ内容フォント, Brushes.Black, 文字列x, 文字列y)
 
 
+        ページ内容フォント.Dispose()
         ' Only layout 1.4 centres the watermark at x = 205. Every other layout centres it at 105.
         If _layoutMode = 1.4 Then
             日本語フォントの大きさ = 72
@@ -162,6 +165,7 @@ Partial Public Class insatu
 
 
         日本語フォントの大きさ = 10.5
+        ページ内容フォント.Dispose()
         ページ内容フォント = New Font(SharedState.InsatuFont, 日本語フォントの大きさ, FontStyle.Regular)
 
         If (Me.Checkページ印刷.Checked = True) Then
@@ -233,6 +237,10 @@ Partial Public Class insatu
 
         End If
 
+        ページ内容フォント.Dispose()
+        myPen.Dispose()
+        mySolidBrush.Dispose()
+        sf.Dispose()
     End Sub
 
 
