@@ -34,6 +34,7 @@ Partial Public Class insatu
             _startY = _currentY
             g.DrawLine(f, SharedState.PLeft, _currentY, SharedState.PLeft + 180, _currentY)
 
+            FontZ.Dispose()
             FontZ = New Font(SharedState.InsatuFont, 12, FontStyle.Regular)
             ' Only values 1 to 3 set the text. Any other value leaves whatever _currentText held
             ' from the last draw.
@@ -63,6 +64,7 @@ Partial Public Class insatu
             g.FillRectangle(b, zz(1), zz(2), zz(3), zz(4))
             g.DrawLine(f, SharedState.PLeft, _currentY, SharedState.PLeft + 180, _currentY)
 
+            FontZ.Dispose()
             FontZ = New Font(SharedState.InsatuFont, 16, FontStyle.Regular)
             If _sectionIndex = 1 Then _currentText = Messages.iys()
             If _sectionIndex = 2 Then _currentText = Messages.iyt()
@@ -83,6 +85,7 @@ Partial Public Class insatu
 
         End If
 
+        FontZ.Dispose()
         FontZ = New Font(SharedState.InsatuFont, 9, FontStyle.Regular)
         ' Both branches leave _currentY at PTop + 10, so the caption's middle sits 3 mm below the
         ' band.
@@ -98,6 +101,7 @@ Partial Public Class insatu
 
         'タイトル
         Dim KX, KY As Object
+        FontZ.Dispose()
         FontZ = New Font(SharedState.InsatuFont, 10.5, FontStyle.Regular)
 
         f.Width = 0.2
@@ -139,6 +143,10 @@ Partial Public Class insatu
         Y = _currentY - aSize.Height / 2
         g.DrawString(_currentText, FontZ, Brushes.Black, X, Y)
 
+        FontZ.Dispose()
+        b.Dispose()
+        f.Dispose()
+        strDwgfrm.Dispose()
     End Sub
     ''' <summary>
     ''' Draws the same heading band as DrawReportPage3 with fixed text, without the caption or
@@ -168,6 +176,7 @@ Partial Public Class insatu
             _startY = _currentY
             g.DrawLine(f, SharedState.PLeft, _currentY, SharedState.PLeft + 180, _currentY)
 
+            FontZ.Dispose()
             FontZ = New Font(SharedState.InsatuFont, 12, FontStyle.Regular)
             _currentText = Messages.iyn()
             Dim SSize = g.MeasureString(_currentText, FontZ, 5000, strDwgfrm)
@@ -190,6 +199,7 @@ Partial Public Class insatu
             g.FillRectangle(b, zz(1), zz(2), zz(3), zz(4))
             g.DrawLine(f, SharedState.PLeft, _currentY, SharedState.PLeft + 180, _currentY)
 
+            FontZ.Dispose()
             FontZ = New Font(SharedState.InsatuFont, 16, FontStyle.Regular)
             _currentText = Messages.iyo()
             Dim SSize = g.MeasureString(_currentText, FontZ, 5000, strDwgfrm)
@@ -204,6 +214,10 @@ Partial Public Class insatu
 
         End If
 
+        FontZ.Dispose()
+        b.Dispose()
+        f.Dispose()
+        strDwgfrm.Dispose()
     End Sub
     ''' <summary>
     ''' Draws the same heading band with its own fixed text, without the caption or label.
@@ -232,6 +246,7 @@ Partial Public Class insatu
             _startY = _currentY
             g.DrawLine(f, SharedState.PLeft, _currentY, SharedState.PLeft + 180, _currentY)
 
+            FontZ.Dispose()
             FontZ = New Font(SharedState.InsatuFont, 12, FontStyle.Regular)
             _currentText = Messages.iyl()
             Dim SSize = g.MeasureString(_currentText, FontZ, 5000, strDwgfrm)
@@ -254,6 +269,7 @@ Partial Public Class insatu
             g.FillRectangle(b, zz(1), zz(2), zz(3), zz(4))
             g.DrawLine(f, SharedState.PLeft, _currentY, SharedState.PLeft + 180, _currentY)
 
+            FontZ.Dispose()
             FontZ = New Font(SharedState.InsatuFont, 16, FontStyle.Regular)
             _currentText = Messages.iym()
             Dim SSize = g.MeasureString(_currentText, FontZ, 5000, strDwgfrm)
@@ -268,6 +284,10 @@ Partial Public Class insatu
 
         End If
 
+        FontZ.Dispose()
+        b.Dispose()
+        f.Dispose()
+        strDwgfrm.Dispose()
     End Sub
 End Class
 End Namespace
