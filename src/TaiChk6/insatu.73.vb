@@ -39,6 +39,7 @@ Partial Public Class insatu
             _startY = _currentY
             dg.DrawLine(pn, CSng(SharedState.PLeft), _currentY, CSng(SharedState.PLeft + 181), _currentY)
             sz = 12
+            zu.Dispose()
             zu = New Font(SharedState.InsatuFont, sz, FontStyle.Regular)
             _currentText = Messages.ixy()
             ss = dg.MeasureString(_currentText, zu, 5000, st) 'テキストの横幅、高さを計測
@@ -63,6 +64,7 @@ Partial Public Class insatu
             dg.FillRectangle(cb, ary(1), ary(2), ary(3), ary(4))
             dg.DrawLine(pn, CSng(SharedState.PLeft), _currentY, CSng(SharedState.PLeft + 181), _currentY)
             sz = 16
+            zu.Dispose()
             zu = New Font(SharedState.InsatuFont, sz, FontStyle.Regular)
             _currentText = Messages.ixz()
             ss = dg.MeasureString(_currentText, zu, 5000, st) 'テキストの横幅、高さを計測
@@ -80,6 +82,7 @@ Partial Public Class insatu
             dg.DrawLine(pn, CSng(SharedState.PLeft + 181), _startY, CSng(SharedState.PLeft + 181), _currentY)
         End If
         sz = 8
+        zu.Dispose()
         zu = New Font(SharedState.InsatuFont, sz, FontStyle.Regular)
 
         ' When TaiShindan is neither 1 nor 2, _currentText keeps the bar title, and that title is
@@ -110,6 +113,10 @@ Partial Public Class insatu
         SY = _currentY + 9 - ss.Height / 2
         _currentText = Messages.iye()
         dg.DrawString(_currentText, zu, Brushes.Black, SX, SY)
+        zu.Dispose()
+        st.Dispose()
+        cb.Dispose()
+        pn.Dispose()
     End Sub
 
     ''' <summary>
@@ -144,6 +151,7 @@ Partial Public Class insatu
             _startY = _currentY
             dg.DrawLine(pn, CSng(SharedState.PLeft), _currentY, CSng(SharedState.PLeft + 181), _currentY)
             sz = 12
+            zu.Dispose()
             zu = New Font(SharedState.InsatuFont, sz, FontStyle.Regular)
             ' When _sectionIndex is not 1 to 3, _currentText keeps whatever it held before.
             If (_sectionIndex = 1) Then
@@ -175,6 +183,7 @@ Partial Public Class insatu
             dg.FillRectangle(cb, ary(1), ary(2), ary(3), ary(4))
             dg.DrawLine(pn, CSng(SharedState.PLeft), _currentY, CSng(SharedState.PLeft + 181), _currentY)
             sz = 16
+            zu.Dispose()
             zu = New Font(SharedState.InsatuFont, sz, FontStyle.Regular)
             If (_sectionIndex = 1) Then
                 _currentText = Messages.ixv()
@@ -196,6 +205,10 @@ Partial Public Class insatu
             dg.DrawLine(pn, CSng(SharedState.PLeft), _startY, CSng(SharedState.PLeft), _currentY)
             dg.DrawLine(pn, CSng(SharedState.PLeft + 181), _startY, CSng(SharedState.PLeft + 181), _currentY)
         End If
+        zu.Dispose()
+        st.Dispose()
+        cb.Dispose()
+        pn.Dispose()
     End Sub
 
     Private Sub DrawTitle(ByVal dg As System.Drawing.Graphics)
@@ -207,6 +220,7 @@ Partial Public Class insatu
         Dim SX, SY As Single
 
         sz = 12 ' 文字のサイズ
+        zu.Dispose()
         zu = New Font(SharedState.InsatuFont, sz, FontStyle.Regular)
         _currentText = Messages.ixr()
         ss = dg.MeasureString(_currentText, zu, 1000, st) 'テキストの横幅、高さを計測
@@ -215,6 +229,8 @@ Partial Public Class insatu
         SX = SharedState.PLeft + ((170 - ss.Width) / 2)
         SY = SharedState.PTop + 2
         dg.DrawString(_currentText, zu, Brushes.Black, SX, SY)
+        zu.Dispose()
+        st.Dispose()
     End Sub
 End Class
 End Namespace
