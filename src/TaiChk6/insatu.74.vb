@@ -81,6 +81,7 @@ Partial Public Class insatu
                                 rect.Height = Int(Math.Abs(Val(SharedState.WCoordY1) - Val(SharedState.WCoordY2)))
                                 ' 四角の壁
                                 '壁を白で塗って消す
+                                fillBrush.Dispose()
                                 fillBrush = New SolidBrush(Color.White)
 
                                 ' The order matters: the white fill wipes what lies beneath, the
@@ -95,20 +96,24 @@ Partial Public Class insatu
                                     ' Hatching needs both the column 5 match and BalconyPrintChk
                                     ' off. It is drawn the same way in colour and in black.
                                     If SharedState.CadData(lineIdx, 5) = Messages.ifj() And Not SharedState.BalconyPrintChk Then
+                                        hatch.Dispose()
                                         hatch = New HatchBrush(HatchStyle.ForwardDiagonal, Color.Black, Color.White)
                                         gr.FillRectangle(hatch, rect)
                                     End If
 
+                                    fillBrush.Dispose() : linePen.Dispose()
                                     fillBrush = New SolidBrush(ColorTranslator.FromOle(RGB(51, 0, 204)))              'カラー印刷用
                                     linePen = New Pen(ColorTranslator.FromOle(RGB(51, 0, 204)))              '青色：線枠あり
                                     linePen.Width = 20
                                     gr.DrawRectangle(linePen, rect)
                                 Else
                                     If SharedState.CadData(lineIdx, 5) = Messages.ifj() And Not SharedState.BalconyPrintChk Then
+                                        hatch.Dispose()
                                         hatch = New HatchBrush(HatchStyle.ForwardDiagonal, Color.Black, Color.White)
                                         gr.FillRectangle(hatch, rect)
                                     End If
 
+                                    fillBrush.Dispose() : linePen.Dispose()
                                     fillBrush = New SolidBrush(Color.Black)          '追加:10/23
                                     linePen = New Pen(Brushes.Black)             '黒色：線枠あり
                                     linePen.Width = 20
@@ -160,6 +165,7 @@ Partial Public Class insatu
                             Next
 
                             '四角系の壁
+                            fillBrush.Dispose() : linePen.Dispose()
                             If Checkカラー印刷.Checked Then
                                 fillBrush = New SolidBrush(Color.White)          '追加:10/23
                                 linePen = New Pen(ColorTranslator.FromOle(RGB(51, 0, 204)))              '青色：線枠あり
@@ -229,6 +235,7 @@ Partial Public Class insatu
                             Next
 
                             '三角形の壁
+                            fillBrush.Dispose() : linePen.Dispose()
                             If Checkカラー印刷.Checked Then
                                 fillBrush = New SolidBrush(Color.White)          '追加:10/23
                                 linePen = New Pen(ColorTranslator.FromOle(RGB(51, 0, 204)))              '青色：線枠あり
@@ -255,6 +262,7 @@ Partial Public Class insatu
                 Next
             Next
         End If
+        fillBrush.Dispose() : linePen.Dispose() : hatch.Dispose()
     End Sub
 End Class
 End Namespace
