@@ -25,6 +25,7 @@ Partial Public Class insatu
         fT = New Font(SharedState.InsatuFont, fs, FontStyle.Regular)
 
         fs = 600
+        fT.Dispose()
         If SharedState.InsatuFont = Messages.GetDefaultFontName() Then
             fT = New Font(Messages.GetMSGOTHICFont(), fs, FontStyle.Regular)
         Else
@@ -33,13 +34,14 @@ Partial Public Class insatu
 
         ' This returns before the diagonal members too, so with no plan lines nothing at all is
         ' drawn.
-        If SharedState.LineCount = 0 Then Exit Sub
+        If SharedState.LineCount = 0 Then fT.Dispose() : pn.Dispose() : Br1.Dispose() : sf.Dispose() : Exit Sub
 
         Dim ii As Integer, i As Integer, j As Integer
         For ii = 1 To SharedState.LineCount
             If SharedState.CadData(ii, 0) = 4 Then '壁行だったら
                 ' Colour comes from code 10 to 20 in column 7. Any other code keeps the pen of the
                 ' previous wall row, or black for the first.
+                Dim prevPn As Pen = pn
                 If Checkカラー印刷.Checked Then     '壁カラー印刷
                     If SharedState.CadData(ii, 7) = 10 Then pn = New Pen(ColorTranslator.FromOle(RGB(255, 153, 204)))
                     If SharedState.CadData(ii, 7) = 11 Then pn = New Pen(ColorTranslator.FromOle(RGB(153, 102, 50)))
@@ -59,6 +61,7 @@ Partial Public Class insatu
                         pn = New Pen(ColorTranslator.FromOle(RGB(128, 128, 128))) 'グレー
                     End If
                 End If
+                If pn IsNot prevPn Then prevPn.Dispose()
                 ' Width is set after the colour choice because every branch above creates a new
                 ' pen.
                 If SharedState.KabeHotomeChk = False Then
@@ -76,6 +79,7 @@ Partial Public Class insatu
                 ga.FillRectangle(Brushes.Black, dd(1) - 80, dd(2) - 80, 160, 160)
                 ga.FillRectangle(Brushes.Black, dd(3) - 80, dd(4) - 80, 160, 160)
             ElseIf SharedState.CadData(ii, 0) = 6 Then '柱情報
+                Br1.Dispose()
                 If Checkカラー印刷.Checked Then
                     Br1 = New SolidBrush(ColorTranslator.FromOle(RGB(0, 153, 153)))
                 Else
@@ -91,6 +95,7 @@ Partial Public Class insatu
         '斜め符号印字
         If SharedState.NanameSinCount > 0 Then
             fs = 1500
+            fT.Dispose()
 
             If SharedState.InsatuFont = Messages.GetDefaultFontName() Then
                 fT = New Font(Messages.GetMSGOTHICFont(), fs, FontStyle.Regular)
@@ -98,6 +103,7 @@ Partial Public Class insatu
                 fT = New Font(Messages.GetOCRBFont(), fs, FontStyle.Regular)
             End If
 
+            pn.Dispose()
             pn = New Pen(ColorTranslator.FromOle(RGB(128, 128, 128))) 'グレー
             pn.Width = 150
 
@@ -111,6 +117,7 @@ Partial Public Class insatu
                 ' The y flip lets the text print upright. The second flip below undoes it, so the
                 ' next member is drawn with the original transform.
                 ga.ScaleTransform(1, -1)    '画面倒立のため正立に戻す 
+                Br1.Dispose()
                 Br1 = New SolidBrush(Color.Black)
                 _currentText = CStr(i)
                 Dim msrSz As SizeF = ga.MeasureString(_currentText, fT, 2000, sf)
@@ -123,6 +130,10 @@ Partial Public Class insatu
                 ga.ScaleTransform(1, -1)    '画面倒立のため正立に戻す 
             Next i
         End If
+        fT.Dispose()
+        pn.Dispose()
+        Br1.Dispose()
+        sf.Dispose()
     End Sub
 
     Private Sub DrawHeaderFooter(ByVal ga As Graphics)
@@ -174,6 +185,7 @@ Partial Public Class insatu
         End If
 
         fs = 8
+        fT.Dispose()
 
         If SharedState.InsatuFont = Messages.GetDefaultFontName() Then
             fT = New Font(Messages.GetMSGOTHICFont(), fs, FontStyle.Regular)
@@ -185,6 +197,7 @@ Partial Public Class insatu
         iy = SharedState.PTop - 10
         ga.DrawString(_currentText, fT, Brushes.Black, ix, iy)
 
+        fT.Dispose()
         fT = New Font(SharedState.InsatuFont, fs, FontStyle.Regular)
 
         ' A value outside 0 to 5 leaves _currentText holding the version line, which is then
@@ -214,6 +227,7 @@ Partial Public Class insatu
         If _layoutMode = 1.4 Then
 
             fs = 72
+            fT.Dispose()
             fT = New Font(Messages.GetDefaultFontName(), fs, FontStyle.Bold)
 
             _currentText = Messages.GetWatermarkWide()
@@ -236,6 +250,7 @@ Partial Public Class insatu
         Else
 
             fs = 72
+            fT.Dispose()
             fT = New Font(Messages.GetDefaultFontName(), fs, FontStyle.Bold)
 
             _currentText = Messages.GetWatermarkNarrow()
@@ -258,6 +273,7 @@ Partial Public Class insatu
         End If
 
         fs = 10.5
+        fT.Dispose()
 
         fT = New Font(SharedState.InsatuFont, fs, FontStyle.Regular)
 
@@ -307,6 +323,10 @@ Partial Public Class insatu
                 ga.DrawString(_currentText, fT, Brushes.Black, ix, iy)
             End If
         End If
+        fT.Dispose()
+        pn.Dispose()
+        Br1.Dispose()
+        sf.Dispose()
     End Sub
 
 
