@@ -51,6 +51,7 @@ Partial Public Class insatu
             _currentText = _versionPrefix & Messages.TitleJoin & S & SharedState.VERSIONSUB & Messages.TitleTail
         End If
         FontSize = 8
+        FontF.Dispose()
         If SharedState.InsatuFont = Messages.DefaultFontName Then
             FontF = New System.Drawing.Font(Messages.HeaderFontName(), FontSize, System.Drawing.FontStyle.Regular)
         Else
@@ -59,6 +60,7 @@ Partial Public Class insatu
         fx = SharedState.PLeft
         fy = SharedState.PTop - 10
         Gr.DrawString(_currentText, FontF, System.Drawing.Brushes.Black, fx, fy)
+        FontF.Dispose()
         FontF = New System.Drawing.Font(SharedState.InsatuFont, FontSize, System.Drawing.FontStyle.Regular)
 
         '愛媛書式に従う
@@ -82,6 +84,7 @@ Partial Public Class insatu
         ' _layoutMode is compared as a number: 1.4 centres the watermark on x = 205 mm, any other
         ' value on x = 105 mm. Five copies are drawn 50 mm apart, from PTop + 40 to PTop + 240.
         ' For example, a text 120 mm wide starts at fx = 205 - 60 = 145.
+        FontF.Dispose()
         If _layoutMode = 1.4 Then
             FontSize = 72
             FontF = New System.Drawing.Font(Messages.DefaultFontName, FontSize, System.Drawing.FontStyle.Bold)
@@ -125,6 +128,7 @@ Partial Public Class insatu
             Gr.DrawString(_currentText, FontF, System.Drawing.Brushes.Silver, fx, fy)
         End If
         FontSize = 10.5
+        FontF.Dispose()
         FontF = New System.Drawing.Font(SharedState.InsatuFont, FontSize, System.Drawing.FontStyle.Regular)
         If Me.Checkページ印刷.Checked = True Then
             If _sheetKind = 31 And Check平面図.Checked = True And (_sheetCounts(5) + 1) > 0 And (_sheetCounts(5) + 1) > _pageNumber Then
@@ -179,6 +183,10 @@ Partial Public Class insatu
                 Gr.DrawString(_currentText, FontF, System.Drawing.Brushes.Black, fx, fy)
             End If
         End If
+        FontF.Dispose()
+        Pen1.Dispose()
+        Brush1.Dispose()
+        Format1.Dispose()
     End Sub
 
     ''' <summary>
@@ -196,7 +204,12 @@ Partial Public Class insatu
         Dim Format1 As New System.Drawing.StringFormat()
         Dim sizeF As System.Drawing.SizeF
         ' Without grid lines nothing is drawn.
-        If SharedState.SinCount = 0 Then Exit Sub
+        If SharedState.SinCount = 0 Then
+            FontF.Dispose()
+            Brush1.Dispose()
+            Format1.Dispose()
+            Exit Sub
+        End If
 
         ' The font size shrinks as the scale grows. For example, _scale 9 gives 900 / 10 = 90, and
         ' layout 1.4 then gives Fix(90 / 1.4) = 64.
@@ -204,6 +217,7 @@ Partial Public Class insatu
         If _layoutMode = 1.4 Then
             FontSize = Fix(FontSize / 1.4)
         End If
+        FontF.Dispose()
         If SharedState.InsatuFont = Messages.DefaultFontName Then
             FontF = New System.Drawing.Font(Messages.HeaderFontName(), FontSize, System.Drawing.FontStyle.Regular)
         Else
@@ -213,6 +227,7 @@ Partial Public Class insatu
             ' Column 0 selects the axis: 1 is X, 2 is Y, and other rows are skipped. In colour
             ' mode, column 7 = 9 prints green and anything else red.
             If SharedState.SinData(Ck, 0) = 1 Then 'X軸
+                Brush1.Dispose()
                 If Checkカラー印刷.Checked = True Then
                     If SharedState.SinData(Ck, 7) = 9 Then
                         Brush1 = New System.Drawing.SolidBrush(System.Drawing.ColorTranslator.FromOle(VB.RGB(0, 125, 0)))
@@ -258,6 +273,7 @@ Partial Public Class insatu
                 Gr.DrawString(_currentText, FontF, Brush1, fx, fy)
                 Gr.ScaleTransform(1, -1)
             ElseIf SharedState.SinData(Ck, 0) = 2 Then 'Y軸
+                Brush1.Dispose()
 
                 If Checkカラー印刷.Checked = True Then
                     If SharedState.SinData(Ck, 7) = 9 Then
@@ -299,6 +315,9 @@ Partial Public Class insatu
                 Gr.ScaleTransform(1, -1)
             End If
         Next Ck
+        FontF.Dispose()
+        Brush1.Dispose()
+        Format1.Dispose()
     End Sub
 
 End Class
