@@ -27,10 +27,14 @@ Partial Class insatu
         ' Markers are drawn only when this flag is set. With no rows the loop is skipped too,
         ' since row data starts at index 1.
         If SharedState.DanperUMUchk = False Then
+            pen1.Dispose()
+            brush1.Dispose()
             Exit Sub
         End If
 
         If SharedState.LineCount = 0 Then
+            pen1.Dispose()
+            brush1.Dispose()
             Exit Sub
         End If
 
@@ -39,6 +43,7 @@ Partial Class insatu
             If SharedState.CadData(i, 8) = _sectionIndex And SharedState.CadData(i, 0) = 200 Then
 
                 If SharedState.CadData(i, 10) = 0 Or SharedState.CadData(i, 10) = 4 Then
+                    brush1.Dispose()
                     If SharedState.CadData(i, 10) = 0 Then
                         brush1 = New System.Drawing.SolidBrush(System.Drawing.Color.White)
                     Else
@@ -70,6 +75,7 @@ Partial Class insatu
 
                 ElseIf SharedState.CadData(i, 10) = 1 Or SharedState.CadData(i, 10) = 5 Then
 
+                    brush1.Dispose()
                     If SharedState.CadData(i, 10) = 1 Then
                         brush1 = New System.Drawing.SolidBrush(System.Drawing.Color.White)
                     Else
@@ -97,6 +103,7 @@ Partial Class insatu
 
                 ElseIf SharedState.CadData(i, 10) = 2 Or SharedState.CadData(i, 10) = 6 Then
 
+                    brush1.Dispose()
                     If SharedState.CadData(i, 10) = 2 Then
                         brush1 = New System.Drawing.SolidBrush(System.Drawing.Color.White)
                     Else
@@ -123,6 +130,7 @@ Partial Class insatu
 
                 ElseIf SharedState.CadData(i, 10) = 3 Or SharedState.CadData(i, 10) = 7 Then
 
+                    brush1.Dispose()
                     If SharedState.CadData(i, 10) = 3 Then
                         brush1 = New System.Drawing.SolidBrush(System.Drawing.Color.White)
                     Else
@@ -150,6 +158,8 @@ Partial Class insatu
                 End If
             End If
         Next
+        pen1.Dispose()
+        brush1.Dispose()
     End Sub
 
 
