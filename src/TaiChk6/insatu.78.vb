@@ -58,6 +58,7 @@ Partial Public Class insatu
             End If
             g.DrawLine(Pen1, SharedState.PLeft, _currentY, SharedState.PLeft + 160, _currentY)
             fh = 12
+            ff.Dispose()
             ff = New Font(SharedState.InsatuFont, fh, FontStyle.Regular)
             ' AxisDisplay 1 takes its label from the Y-side values: YTori, SinData kind 2 and
             ' AxisDirection 2. AxisDisplay 2 takes it from the X side. Any other value leaves
@@ -140,6 +141,7 @@ Partial Public Class insatu
             End If
             ' Only feed setting 0 gets the grey fill, the 16 pt font and the closing box lines
             ' below.
+            ff.Dispose()
             If _cachedFeedSetting = 0 Then
                 Brush6.Color = ColorTranslator.FromOle(RGB(208, 208, 208))
                 gradPoints(1) = SharedState.PLeft
@@ -292,6 +294,7 @@ Partial Public Class insatu
         gradPoints(3) = 7500
 
         ' With colour printing on, only the frame and the centre lines are orange.
+        Pen1.Dispose()
         If Checkカラー印刷.Checked = True Then
             Pen1 = New Pen(Brushes.Orange)
         Else
@@ -310,6 +313,7 @@ Partial Public Class insatu
 
         g.DrawLine(Pen1, -gradPoints(1), 0, gradPoints(1), 0)
         ' The level lines at 500, 3300 and, when Kaidate is 1, 6300 are always black.
+        Pen1.Dispose()
         Pen1 = New Pen(Brushes.Black)
         Pen1.Width = 20
         Pen1.DashStyle = Drawing2D.DashStyle.Dash
@@ -324,6 +328,7 @@ Partial Public Class insatu
 
         ' The font size is in model units and is shrunk by _scale along with everything else.
         fh = 1000
+        ff.Dispose()
         If SharedState.InsatuFont = Messages.ә() Then
             ff = New Font(Messages.hqg(), fh, FontStyle.Regular)
         Else
@@ -331,6 +336,7 @@ Partial Public Class insatu
         End If
         ' Red is used only for the axis label and the zero-line label. The brush is reset to black
         ' before the level labels.
+        Brush6.Dispose()
         If Checkカラー印刷.Checked = True Then
             Brush6 = New SolidBrush(Color.Red)
         Else
@@ -357,6 +363,7 @@ Partial Public Class insatu
         positionX = _originX + 100
         positionY = -size.Height / 2
         g.DrawString(_currentText, ff, Brush6, positionX, positionY)
+        Brush6.Dispose()
         Brush6 = New SolidBrush(Color.Black)
         _currentText = Messages.iwr()
         size = g.MeasureString(_currentText, ff, 2000, stringFormat)
@@ -385,10 +392,12 @@ Partial Public Class insatu
         End If
         ' This restores the y-up model orientation.
         g.ScaleTransform(1, -1)
+        Brush6.Dispose()
         Brush6 = New SolidBrush(Color.Black)
 
         '最大幅頭
         fh = 800
+        ff.Dispose()
         If SharedState.InsatuFont = Messages.ә() Then
             ff = New Font(Messages.hqg(), fh, FontStyle.Regular)
         Else
@@ -425,6 +434,7 @@ Partial Public Class insatu
                     If Checkグリッド印刷.Checked = True Then
                         '罫線
 
+                        Pen1.Dispose()
                         Pen1 = New Pen(Brushes.Black)
                         Pen1.DashStyle = Drawing2D.DashStyle.Dash
                         Pen1.Width = 20
@@ -443,6 +453,9 @@ Partial Public Class insatu
             End If
             fi = fi + 1
         Loop Until fi > 100
+        Pen1.Dispose()
+        Brush6.Dispose()
+        ff.Dispose()
     End Sub
 
 End Class
