@@ -53,6 +53,7 @@ Namespace TaiChk6
 			_currentText = Messages.iwo() & SharedState.NTori & Messages.iwp()
 
 			fon = 12
+			Fonts1.Dispose()
 			Fonts1 = New System.Drawing.Font(SharedState.InsatuFont, fon, System.Drawing.FontStyle.Regular)
 
 			LenString = g1.MeasureString(_currentText, Fonts1, 4000, Format1)
@@ -140,6 +141,7 @@ Namespace TaiChk6
 			drawStartValues(2) = 2000
 			drawStartValues(3) = 7500
 
+			ForePen.Dispose()
 			If Checkカラー印刷.Checked = True Then
 				ForePen = New System.Drawing.Pen(System.Drawing.Brushes.Orange)
 			Else
@@ -159,6 +161,7 @@ Namespace TaiChk6
 			g1.DrawLine(ForePen, 0, -drawStartValues(2), 0, drawStartValues(3))
 			g1.DrawLine(ForePen, -drawStartValues(1), 0, drawStartValues(1), 0)
 
+			ForePen.Dispose()
 			ForePen = New System.Drawing.Pen(System.Drawing.Brushes.Black)
 
 			ForePen.Width = 5
@@ -176,11 +179,13 @@ Namespace TaiChk6
 			g1.ScaleTransform(1, -1)
 
 			fon = 1000
+			Fonts1.Dispose()
 			If SharedState.InsatuFont = Messages.ә() Then
 				Fonts1 = New System.Drawing.Font(Messages.hqg(), fon, System.Drawing.FontStyle.Regular) 'Font 作成
 			Else
 				Fonts1 = New System.Drawing.Font(Messages.idx(), fon, System.Drawing.FontStyle.Regular) 'Font 作成
 			End If
+			ForeBrush.Dispose()
 			If Checkカラー印刷.Checked = True Then
 				ForeBrush = New System.Drawing.SolidBrush(System.Drawing.Color.Red)
 			Else
@@ -209,6 +214,7 @@ Namespace TaiChk6
 
 			g1.DrawString(_currentText, Fonts1, ForeBrush, offsetX, offsetY) 'printstring
 
+			ForeBrush.Dispose()
 			ForeBrush = New System.Drawing.SolidBrush(System.Drawing.Color.Black)
 			_currentText = Messages.iwr()
 			LenString = g1.MeasureString(_currentText, Fonts1, 2000, Format1)
@@ -246,8 +252,10 @@ Namespace TaiChk6
 			' flip.
 			g1.ScaleTransform(1, -1)
 
+			ForeBrush.Dispose()
 			ForeBrush = New System.Drawing.SolidBrush(System.Drawing.Color.Black)
 			fon = 800
+			Fonts1.Dispose()
 			If SharedState.InsatuFont = Messages.ә() Then
 				Fonts1 = New System.Drawing.Font(Messages.hqg(), fon, System.Drawing.FontStyle.Regular) 'Font 作成
 			Else
@@ -286,6 +294,7 @@ Namespace TaiChk6
 					g1.ScaleTransform(1, -1)
 
 					If Checkグリッド印刷.Checked = True Then
+						ForePen.Dispose()
 						ForePen = New System.Drawing.Pen(System.Drawing.Brushes.Black)
 						ForePen.DashStyle = System.Drawing.Drawing2D.DashStyle.Dot
 						ForePen.Width = 5
@@ -303,6 +312,10 @@ Namespace TaiChk6
 				End If
 			Next
 
+			ForePen.Dispose()
+			ForeBrush.Dispose()
+			Fonts1.Dispose()
+			Format1.Dispose()
 		End Sub
 
 	End Class
