@@ -34,7 +34,7 @@ Partial Public Class insatu
             aa.DrawLine(lpn, SharedState.PLeft, _currentY, SharedState.PLeft + 180, _currentY)
 
             iSize = 12
-            mojif = New Font(SharedState.InsatuFont, iSize, FontStyle.Regular)
+            mojif.Dispose() : mojif = New Font(SharedState.InsatuFont, iSize, FontStyle.Regular)
             _currentText = Messages.kme
             ' A layout width of 5000 keeps ordinary header text from wrapping, so the size
             ' returned is for a single line.
@@ -46,7 +46,7 @@ Partial Public Class insatu
             aa.DrawString(_currentText, mojif, Brushes.Black, x, wdth)
 
             iSize = 9
-            mojif = New Font(SharedState.InsatuFont, iSize, FontStyle.Regular)
+            mojif.Dispose() : mojif = New Font(SharedState.InsatuFont, iSize, FontStyle.Regular)
             _currentText = Messages.ªΙ
             Sizeh = aa.MeasureString(_currentText, mojif, 5000, sf)
             ' 116.5 is the middle of the 110 to 123 cell. The value is left-aligned at 125, 2 past
@@ -96,7 +96,7 @@ Partial Public Class insatu
             aa.DrawLine(lpn, SharedState.PLeft, _currentY, SharedState.PLeft + 180, _currentY)
 
             iSize = 16
-            mojif = New Font(SharedState.InsatuFont, iSize, FontStyle.Regular)
+            mojif.Dispose() : mojif = New Font(SharedState.InsatuFont, iSize, FontStyle.Regular)
             _currentText = Messages.kmf
             Sizeh = aa.MeasureString(_currentText, mojif, 5000, sf)
             ' The title is centred in the 180-wide band, so a title 60 wide starts at PLeft + 60.
@@ -122,7 +122,7 @@ Partial Public Class insatu
         ' main screen's labels with Val. Val takes the leading number of the text and gives 0 for
         ' empty or non-numeric text, so a blank label pulls the overall score down to 0. Example:
         ' Kaidate 1, 1階 X/Y 1.20/0.90 and 2階 X/Y 1.10/0.80 give 0.80.
-        If My.Forms.maincad.Check非木造割増1.Checked = False Then
+        If My.Forms.maincad.Check非木造割増1.Checked = False And My.Forms.maincad.Check非木造割増2.Checked = False Then
             minScore = Val(My.Forms.maincad.Label評1階X点.Text)
             If minScore > Val(My.Forms.maincad.Label評1階Y点.Text) Then minScore = Val(My.Forms.maincad.Label評1階Y点.Text)
             ' Kaidate 0 stops after the 1st storey and 1 stops after the 2nd. Any other value also
@@ -133,7 +133,7 @@ Partial Public Class insatu
             If SharedState.Kaidate = 1 Then GoTo L0
             If minScore > Val(My.Forms.maincad.Label評3階X点.Text) Then minScore = Val(My.Forms.maincad.Label評3階X点.Text)
             If minScore > Val(My.Forms.maincad.Label評3階Y点.Text) Then minScore = Val(My.Forms.maincad.Label評3階Y点.Text)
-        ElseIf My.Forms.maincad.Check非木造割増1.Checked = True Then
+        ElseIf My.Forms.maincad.Check非木造割増2.Checked = False Then
             minScore = Val(My.Forms.maincad.Label評2階X点.Text)
             If minScore > Val(My.Forms.maincad.Label評2階Y点.Text) Then minScore = Val(My.Forms.maincad.Label評2階Y点.Text)
             If SharedState.Kaidate = 1 Then GoTo L0
@@ -147,7 +147,7 @@ L0:
         ' The score and the verdict after it share this 14-point bold face. Its family name comes
         ' from Messages rather than SharedState.InsatuFont. mojif is not replaced until the remark
         ' line that follows the score box.
-        mojif = New Font(Messages.ә, 14, FontStyle.Bold)
+        mojif.Dispose() : mojif = New Font(Messages.ә, 14, FontStyle.Bold)
         ' The format pattern comes from Messages. The verdict below is chosen from the unformatted
         ' minScore, not from this printed text.
         _currentText = Format(minScore, Messages.ieo)
@@ -164,7 +164,7 @@ L0:
         If SharedState.HokokusyoBango = 3 Then
             If minScore >= 1 Then
                 _currentText = Messages.kla
-            ElseIf minScore >= 0.7 Then
+            ElseIf minScore >= 0.7F Then
                 _currentText = Messages.klb
             Else
                 _currentText = Messages.klc
@@ -174,7 +174,7 @@ L0:
                 _currentText = Messages.kld
             ElseIf minScore >= 1 Then
                 _currentText = Messages.kle
-            ElseIf minScore >= 0.7 Then
+            ElseIf minScore >= 0.7F Then
                 _currentText = Messages.klf
             Else
                 _currentText = Messages.klg
@@ -198,7 +198,7 @@ L0:
 
         _currentY = _currentY + 4.5
         iSize = 10.5
-        mojif = New Font(SharedState.InsatuFont, iSize, FontStyle.Regular)
+        mojif.Dispose() : mojif = New Font(SharedState.InsatuFont, iSize, FontStyle.Regular)
         _currentText = Messages.kmg
         Sizeh = aa.MeasureString(_currentText, mojif, 5000, sf)
         x = SharedState.PLeft + 5
@@ -220,7 +220,7 @@ L0:
         End If
         ' The size goes back to 9 point for everything that follows.
         iSize = 9
-        mojif = New Font(SharedState.InsatuFont, iSize, FontStyle.Regular)
+        mojif.Dispose() : mojif = New Font(SharedState.InsatuFont, iSize, FontStyle.Regular)
 
         lpn.Width = 0.3
         _currentY = _currentY + 2.5 : _startY = _currentY
@@ -914,7 +914,7 @@ L0:
         End If
 
         iSize = 10.5
-        mojif = New Font(SharedState.InsatuFont, iSize, FontStyle.Regular)
+        mojif.Dispose() : mojif = New Font(SharedState.InsatuFont, iSize, FontStyle.Regular)
         _currentY = _currentY + 4.5
         _currentText = Messages.kmh
         Sizeh = aa.MeasureString(_currentText, mojif, 5000, sf)
@@ -923,7 +923,7 @@ L0:
         aa.DrawString(_currentText, mojif, Brushes.Black, x, wdth)
 
         iSize = 9
-        mojif = New Font(SharedState.InsatuFont, iSize, FontStyle.Regular)
+        mojif.Dispose() : mojif = New Font(SharedState.InsatuFont, iSize, FontStyle.Regular)
 
         lpn.Width = 0.3
         _currentY = _currentY + 2.5 : _startY = _currentY
@@ -1692,6 +1692,7 @@ L0:
         aa.DrawLine(lpn, SharedState.PLeft + 30, _startY, SharedState.PLeft + 30, _currentY)
 
         aa.DrawLine(lpn, SharedState.PLeft + 150, _startY, SharedState.PLeft + 150, _currentY)
+        mojif.Dispose() : lpn.Dispose() : br1.Dispose() : sf.Dispose()
         ' Exit Sub keeps the normal path from falling into the error fallback below.
         Exit Sub
 
@@ -1700,7 +1701,7 @@ L0:
 ' before the error.
 no:
         iSize = 72
-        mojif = New Font(Messages.ә, iSize, FontStyle.Bold)
+        mojif.Dispose() : mojif = New Font(Messages.ә, iSize, FontStyle.Bold)
         _currentText = Messages.iqx
         Sizeh = aa.MeasureString(_currentText, mojif, 5000, sf)
         ' The notice is centred on a width of 210 from the page origin, not on PLeft, and placed
@@ -1708,6 +1709,7 @@ no:
         x = (210 / 2) - (Sizeh.Width / 2)
         wdth = SharedState.PTop + 140 - (Sizeh.Height / 2)
         aa.DrawString(_currentText, mojif, Brushes.Silver, x, wdth)
+        mojif.Dispose() : lpn.Dispose() : br1.Dispose() : sf.Dispose()
 
     End Sub
 End Class
