@@ -103,6 +103,7 @@ Partial Public Class insatu
             ' The font follows the same scale: 9 × 1 / 2 = 4.5 for up to 10 columns, and 9 × 0.875
             ' / 2 ≈ 3.94 beyond that.
             fP! = (9 * _detailState) / 2
+            drawFont.Dispose()
             drawFont = New System.Drawing.Font(SharedState.InsatuFont, fP, System.Drawing.FontStyle.Regular)
         Else
             If SharedState.KenkokuSetugoCount < 11 Then
@@ -123,6 +124,7 @@ Partial Public Class insatu
             ' In the full layout the font is 9 × _detailState, so it stays 9 only for 10 columns
             ' or fewer.
             fP! = 9 * _detailState
+            drawFont.Dispose()
             drawFont = New System.Drawing.Font(SharedState.InsatuFont, fP, System.Drawing.FontStyle.Regular)
         End If
 
@@ -1545,6 +1547,10 @@ Next_Shori:
         End If
 
 Next_Shori2:
+        drawFont.Dispose()
+        strFormat.Dispose()
+        drawBrush.Dispose()
+        myPen.Dispose()
 
     End Sub
 End Class
