@@ -40,6 +40,7 @@ Partial Public Class insatu
         If _cachedFeedSetting = 1 Then
             'パース表示の時
             fontSize = 9 * _detailState / 2 'フォントサイズ(単位mm)
+            printFont.Dispose()
             ' Half scale halves the font. With _detailState 1 the size is 4.5 here against 9 at
             ' full scale.
             printFont = New Font(SharedState.InsatuFont, fontSize, FontStyle.Regular)
@@ -64,6 +65,7 @@ Partial Public Class insatu
             End If
         Else
             fontSize = 9 * _detailState 'フォントサイズ(単位mm)
+            printFont.Dispose()
             printFont = New Font(SharedState.InsatuFont, fontSize, FontStyle.Regular)
             If _leftOffset <= 5 Then
                 SharedState.PLeft = 20 - _leftOffset
@@ -1188,6 +1190,10 @@ Partial Public Class insatu
             g.DrawString(_currentText, printFont, textBrush, x, y)
 
         End If
+        printFont.Dispose()
+        textBrush.Dispose()
+        linePen.Dispose()
+        fmt.Dispose()
     End Sub
 End Class
 End Namespace
