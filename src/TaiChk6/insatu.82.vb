@@ -65,6 +65,7 @@ Partial Public Class insatu
                         (SharedState.CadData(i, 2) >= SharedState.SinData(j, 2) - SharedState.SakuzuGosa And SharedState.CadData(i, 2) <= SharedState.SinData(j, 2) + SharedState.SakuzuGosa) And _
                         (SharedState.CadData(i, 4) >= SharedState.SinData(j, 2) - SharedState.SakuzuGosa And SharedState.CadData(i, 4) <= SharedState.SinData(j, 2) + SharedState.SakuzuGosa) Then
                             '幅を取っている
+                            pen.Dispose()
                             If Checkカラー印刷.Checked = True Then
                                 pen = New Pen(Brushes.Blue)
                             Else
@@ -72,18 +73,18 @@ Partial Public Class insatu
                             End If
                             pen.Width = 20
                             ' The band is widened by 50 on each side of the line. For ends at 1000
-                            ' and 4000, X = 950 and Width = |950 - 4050| = 3100, so the box covers
-                            ' 950 to 4050.
-                            Sura.X = Int(Val(SharedState.CadData(i, 1)) - 50)
+                            ' and 4000, stored in either order, X = 950 and Width = 3000 + 100 =
+                            ' 3100, so the box covers 950 to 4050.
+                            Sura.X = Int(Math.Min(Val(SharedState.CadData(i, 1)), Val(SharedState.CadData(i, 3))) - 50)
                             ' Floor 1 gets two boxes: a thin one at y 400 (height 100) and a
                             ' taller one at y 3000 (height 300).
                             Sura.Y = 400
-                            Sura.Width = Int(Math.Abs(Val(SharedState.CadData(i, 1)) - 50 - (Val(SharedState.CadData(i, 3)) + 50)))
+                            Sura.Width = Int(Math.Abs(Val(SharedState.CadData(i, 1)) - Val(SharedState.CadData(i, 3))) + 100)
                             Sura.Height = 100
                             g.DrawRectangle(pen, Sura)
-                            Sura.X = Int(Val(SharedState.CadData(i, 1)) - 50)
+                            Sura.X = Int(Math.Min(Val(SharedState.CadData(i, 1)), Val(SharedState.CadData(i, 3))) - 50)
                             Sura.Y = 3000
-                            Sura.Width = Int(Math.Abs(Val(SharedState.CadData(i, 1)) - 50 - (Val(SharedState.CadData(i, 3)) + 50)))
+                            Sura.Width = Int(Math.Abs(Val(SharedState.CadData(i, 1)) - Val(SharedState.CadData(i, 3))) + 100)
                             Sura.Height = 300
                             g.DrawRectangle(pen, Sura)
 
@@ -98,6 +99,7 @@ Partial Public Class insatu
             ' Fallback when no drawn line matched: a band taken from XWidth1. It is drawn only
             ' when its two ends differ, so an equal pair draws nothing.
             If SharedState.XWidth1(0) <> SharedState.XWidth1(1) Then
+                pen.Dispose()
                 If Checkカラー印刷.Checked = True Then
                     pen = New Pen(Brushes.Blue)
                 Else
@@ -125,21 +127,22 @@ Partial Public Class insatu
                         (SharedState.CadData(i, 1) >= SharedState.SinData(j, 1) - SharedState.SakuzuGosa And SharedState.CadData(i, 1) <= SharedState.SinData(j, 1) + SharedState.SakuzuGosa) And _
                         (SharedState.CadData(i, 3) >= SharedState.SinData(j, 1) - SharedState.SakuzuGosa And SharedState.CadData(i, 3) <= SharedState.SinData(j, 1) + SharedState.SakuzuGosa) Then
                             '幅を取っている
+                            pen.Dispose()
                             If Checkカラー印刷.Checked = True Then
                                 pen = New Pen(Brushes.Blue)
                             Else
                                 pen = New Pen(Brushes.Black)
                             End If
                             pen.Width = 20
-                            Sura.X = Int(Val(SharedState.CadData(i, 2)) - 50)
+                            Sura.X = Int(Math.Min(Val(SharedState.CadData(i, 2)), Val(SharedState.CadData(i, 4))) - 50)
                             Sura.Y = 400
-                            Sura.Width = Int(Math.Abs(Val(SharedState.CadData(i, 2)) - 50 - (Val(SharedState.CadData(i, 4)) + 50)))
+                            Sura.Width = Int(Math.Abs(Val(SharedState.CadData(i, 2)) - Val(SharedState.CadData(i, 4))) + 100)
                             Sura.Height = 100
                             g.DrawRectangle(pen, Sura)
 
-                            Sura.X = Int(Val(SharedState.CadData(i, 2)) - 50)
+                            Sura.X = Int(Math.Min(Val(SharedState.CadData(i, 2)), Val(SharedState.CadData(i, 4))) - 50)
                             Sura.Y = 3000
-                            Sura.Width = Int(Math.Abs(Val(SharedState.CadData(i, 2)) - 50 - (Val(SharedState.CadData(i, 4)) + 50)))
+                            Sura.Width = Int(Math.Abs(Val(SharedState.CadData(i, 2)) - Val(SharedState.CadData(i, 4))) + 100)
                             Sura.Height = 300
                             g.DrawRectangle(pen, Sura)
                             SharedState.LLength = 1
@@ -149,6 +152,7 @@ Partial Public Class insatu
                 End If
             Next j
             If SharedState.YWidth1(0) <> SharedState.YWidth1(1) Then
+                pen.Dispose()
                 If Checkカラー印刷.Checked = True Then
                     pen = New Pen(Brushes.Blue)
                 Else
@@ -184,6 +188,7 @@ lll0:
                         (SharedState.CadData(i, 2) >= SharedState.SinData(j, 2) - SharedState.SakuzuGosa And SharedState.CadData(i, 2) <= SharedState.SinData(j, 2) + SharedState.SakuzuGosa) And _
                         (SharedState.CadData(i, 4) >= SharedState.SinData(j, 2) - SharedState.SakuzuGosa And SharedState.CadData(i, 4) <= SharedState.SinData(j, 2) + SharedState.SakuzuGosa) Then
                             '幅を取っている
+                            pen.Dispose()
                             If Checkカラー印刷.Checked = True Then
                                 pen = New Pen(Brushes.Blue)
                             Else
@@ -191,9 +196,9 @@ lll0:
                             End If
                             pen.Width = 20
                             SharedState.HariXWidth2 = 1
-                            Sura.X = Int(Val(SharedState.CadData(i, 1)) - 50)
+                            Sura.X = Int(Math.Min(Val(SharedState.CadData(i, 1)), Val(SharedState.CadData(i, 3))) - 50)
                             Sura.Y = 6000
-                            Sura.Width = Int(Math.Abs(Val(SharedState.CadData(i, 1)) - 50 - (Val(SharedState.CadData(i, 3)) + 50)))
+                            Sura.Width = Int(Math.Abs(Val(SharedState.CadData(i, 1)) - Val(SharedState.CadData(i, 3))) + 100)
                             Sura.Height = 300
                             g.DrawRectangle(pen, Sura)
                             SharedState.LLength = 1
@@ -203,6 +208,7 @@ lll0:
                 End If
             Next j
             If SharedState.XWidth2(0) <> SharedState.XWidth2(1) Then
+                pen.Dispose()
                 If Checkカラー印刷.Checked = True Then
                     pen = New Pen(Brushes.Blue)
                 Else
@@ -223,6 +229,7 @@ lll0:
                         (SharedState.CadData(i, 1) >= SharedState.SinData(j, 1) - SharedState.SakuzuGosa And SharedState.CadData(i, 1) <= SharedState.SinData(j, 1) + SharedState.SakuzuGosa) And _
                         (SharedState.CadData(i, 3) >= SharedState.SinData(j, 1) - SharedState.SakuzuGosa And SharedState.CadData(i, 3) <= SharedState.SinData(j, 1) + SharedState.SakuzuGosa) Then
                             '幅を取っている
+                            pen.Dispose()
                             If Checkカラー印刷.Checked = True Then
                                 pen = New Pen(Brushes.Blue)
                             Else
@@ -230,9 +237,9 @@ lll0:
                             End If
                             pen.Width = 20
                             SharedState.HariYWidth2 = 1
-                            Sura.X = Int(Val(SharedState.CadData(i, 2)) - 50)
+                            Sura.X = Int(Math.Min(Val(SharedState.CadData(i, 2)), Val(SharedState.CadData(i, 4))) - 50)
                             Sura.Y = 6000
-                            Sura.Width = Int(Math.Abs(Val(SharedState.CadData(i, 2)) - 50 - (Val(SharedState.CadData(i, 4)) + 50)))
+                            Sura.Width = Int(Math.Abs(Val(SharedState.CadData(i, 2)) - Val(SharedState.CadData(i, 4))) + 100)
                             Sura.Height = 300
                             g.DrawRectangle(pen, Sura)
                             SharedState.LLength = 1
@@ -242,6 +249,7 @@ lll0:
                 End If
             Next j
             If SharedState.YWidth2(0) <> SharedState.YWidth2(1) Then
+                pen.Dispose()
                 If Checkカラー印刷.Checked = True Then
                     pen = New Pen(Brushes.Blue)
                 Else
@@ -267,15 +275,16 @@ lll1:
                         (SharedState.CadData(i, 2) >= SharedState.SinData(j, 2) - SharedState.SakuzuGosa And SharedState.CadData(i, 2) <= SharedState.SinData(j, 2) + SharedState.SakuzuGosa) And _
                         (SharedState.CadData(i, 4) >= SharedState.SinData(j, 2) - SharedState.SakuzuGosa And SharedState.CadData(i, 4) <= SharedState.SinData(j, 2) + SharedState.SakuzuGosa) Then
                             '幅を取っている
+                            pen.Dispose()
                             If Checkカラー印刷.Checked = True Then
                                 pen = New Pen(Brushes.Blue)
                             Else
                                 pen = New Pen(Brushes.Black)
                             End If
                             pen.Width = 20
-                            Sura.X = Int(Val(SharedState.CadData(i, 1)) - 50)
+                            Sura.X = Int(Math.Min(Val(SharedState.CadData(i, 1)), Val(SharedState.CadData(i, 3))) - 50)
                             Sura.Y = 9000
-                            Sura.Width = Int(Math.Abs(Val(SharedState.CadData(i, 1)) - 50 - (Val(SharedState.CadData(i, 3)) + 50)))
+                            Sura.Width = Int(Math.Abs(Val(SharedState.CadData(i, 1)) - Val(SharedState.CadData(i, 3))) + 100)
                             Sura.Height = 300
                             g.DrawRectangle(pen, Sura)
                             SharedState.LLength = 1
@@ -285,6 +294,7 @@ lll1:
                 End If
             Next j
             If SharedState.XWidth3(0) <> SharedState.XWidth3(1) Then
+                pen.Dispose()
                 If Checkカラー印刷.Checked = True Then
                     pen = New Pen(Brushes.Blue)
                 Else
@@ -305,15 +315,16 @@ lll1:
                         (SharedState.CadData(i, 1) >= SharedState.SinData(j, 1) - SharedState.SakuzuGosa And SharedState.CadData(i, 1) <= SharedState.SinData(j, 1) + SharedState.SakuzuGosa) And _
                         (SharedState.CadData(i, 3) >= SharedState.SinData(j, 1) - SharedState.SakuzuGosa And SharedState.CadData(i, 3) <= SharedState.SinData(j, 1) + SharedState.SakuzuGosa) Then
                             '幅を取っている
+                            pen.Dispose()
                             If Checkカラー印刷.Checked = True Then
                                 pen = New Pen(Brushes.Blue)
                             Else
                                 pen = New Pen(Brushes.Black)
                             End If
                             pen.Width = 20
-                            Sura.X = Int(Val(SharedState.CadData(i, 2)) - 50)
+                            Sura.X = Int(Math.Min(Val(SharedState.CadData(i, 2)), Val(SharedState.CadData(i, 4))) - 50)
                             Sura.Y = 9000
-                            Sura.Width = Int(Math.Abs(Val(SharedState.CadData(i, 2)) - 50 - (Val(SharedState.CadData(i, 4)) + 50)))
+                            Sura.Width = Int(Math.Abs(Val(SharedState.CadData(i, 2)) - Val(SharedState.CadData(i, 4))) + 100)
                             Sura.Height = 300
                             g.DrawRectangle(pen, Sura)
                             SharedState.LLength = 1
@@ -323,6 +334,7 @@ lll1:
                 End If
             Next j
             If SharedState.YWidth3(0) <> SharedState.YWidth3(1) Then
+                pen.Dispose()
                 If Checkカラー印刷.Checked = True Then
                     pen = New Pen(Brushes.Blue)
                 Else
@@ -340,6 +352,7 @@ llll:
 oo:
 
         fontSize = 1000
+        printFont.Dispose()
 
         If (SharedState.InsatuFont = Messages.ә) Then
             printFont = New Font(Messages.hqg, fontSize, FontStyle.Regular)
@@ -361,10 +374,11 @@ oo:
                     If Checkカラー印刷.Checked = True Then
                         ' The line type in column 7 picks the label colour: 9 is green and 2 is
                         ' red.
-                        If SharedState.SinData(i, 7) = 9 Then brush = New SolidBrush(ColorTranslator.FromOle(RGB(0, 125, 0)))
-                        If SharedState.SinData(i, 7) = 2 Then brush = New SolidBrush(ColorTranslator.FromOle(RGB(255, 0, 0)))
+                        brush.Color = Color.Black
+                        If SharedState.SinData(i, 7) = 9 Then brush.Color = ColorTranslator.FromOle(RGB(0, 125, 0))
+                        If SharedState.SinData(i, 7) = 2 Then brush.Color = ColorTranslator.FromOle(RGB(255, 0, 0))
                     Else
-                        brush = New SolidBrush(Color.Black)
+                        brush.Color = Color.Black
                     End If
 
                     ' Label source order: the custom-name menu wins, then the default menu, then
@@ -413,10 +427,11 @@ oo:
                     If Checkカラー印刷.Checked = True Then
                         ' The line type in column 7 picks the label colour: 9 is green and 2 is
                         ' red.
-                        If SharedState.SinData(i, 7) = 9 Then brush = New SolidBrush(ColorTranslator.FromOle(RGB(0, 125, 0)))
-                        If SharedState.SinData(i, 7) = 2 Then brush = New SolidBrush(ColorTranslator.FromOle(RGB(255, 0, 0)))
+                        brush.Color = Color.Black
+                        If SharedState.SinData(i, 7) = 9 Then brush.Color = ColorTranslator.FromOle(RGB(0, 125, 0))
+                        If SharedState.SinData(i, 7) = 2 Then brush.Color = ColorTranslator.FromOle(RGB(255, 0, 0))
                     Else
-                        brush = New SolidBrush(Color.Black)
+                        brush.Color = Color.Black
                     End If
 
                     ' Same source order as for the other axis, with YAxisLabel and the
@@ -457,6 +472,9 @@ oo:
         End If
         ' Undoes the mirroring applied before the labels.
         g.ScaleTransform(1, -1)
+        printFont.Dispose()
+        brush.Dispose()
+        pen.Dispose()
 
     End Sub
 
