@@ -29,6 +29,7 @@ Partial Public Class insatu
         z2 = ""
         If SharedState.NanameSinData(SharedState.NTori, 0) = 3 Then
             '輪郭1
+            c.Dispose()
             If Checkカラー印刷.Checked Then
                 c = New Pen(Brushes.Blue)
             Else
@@ -92,6 +93,7 @@ Partial Public Class insatu
 
         ElseIf SharedState.NanameSinData(SharedState.NTori, 0) = 4 Then
             '輪郭1
+            c.Dispose()
             If Checkカラー印刷.Checked Then
                 c = New Pen(Brushes.Blue)
             Else
@@ -151,6 +153,7 @@ Partial Public Class insatu
         If SharedState.Kaidate = 0 Then
         ElseIf SharedState.NanameSinData(SharedState.NTori, 0) = 3 Then
             '輪郭2
+            c.Dispose()
             If Checkカラー印刷.Checked Then
                 c = New Pen(Brushes.Blue)
             Else
@@ -165,6 +168,7 @@ Partial Public Class insatu
             End If
         ElseIf SharedState.NanameSinData(SharedState.NTori, 0) = 4 Then
             '輪郭2
+            c.Dispose()
             If Checkカラー印刷.Checked Then
                 c = New Pen(Brushes.Blue)
             Else
@@ -181,6 +185,7 @@ Partial Public Class insatu
 
         ' The label font is sized 1000 to suit the scaled page units.
         fs = 1000
+        f.Dispose()
         If SharedState.InsatuFont = Messages.ә() Then
             f = New Font(Messages.hqg(), fs, FontStyle.Regular)
         Else
@@ -195,14 +200,17 @@ Partial Public Class insatu
             For i = 1 To SharedState.SinCount
                 If SharedState.SinData(i, 0) = 1 Then
                     '変換軸の時カラー入れる
+                    fc.Dispose()
                     If Checkカラー印刷.Checked Then
                         fc = New SolidBrush(Color.Black)
                         ' Column 7 picks the colour: 9 gives green, 2 gives red, and anything else
                         ' stays black. Monochrome printing is always black.
                         If SharedState.SinData(i, 7) = 9 Then
+                            fc.Dispose()
                             fc = New SolidBrush(ColorTranslator.FromOle(RGB(0, 125, 0)))
                         End If
                         If SharedState.SinData(i, 7) = 2 Then
+                            fc.Dispose()
                             fc = New SolidBrush(ColorTranslator.FromOle(RGB(255, 0, 0)))
                         End If
                     Else
@@ -247,12 +255,15 @@ Partial Public Class insatu
                 ' position.
                 If SharedState.SinData(i, 0) = 2 Then
                     '変換軸の時カラー入れる
+                    fc.Dispose()
                     If Checkカラー印刷.Checked Then
                         fc = New SolidBrush(Color.Black)
                         If SharedState.SinData(i, 7) = 9 Then
+                            fc.Dispose()
                             fc = New SolidBrush(ColorTranslator.FromOle(RGB(0, 125, 0)))
                         End If
                         If SharedState.SinData(i, 7) = 2 Then
+                            fc.Dispose()
                             fc = New SolidBrush(ColorTranslator.FromOle(RGB(255, 0, 0)))
                         End If
                     Else
@@ -288,6 +299,7 @@ Partial Public Class insatu
             Next
         End If
 
+        c.Dispose() : fc.Dispose() : f.Dispose()
         ' Cancels the flip applied before the labels.
         ga.ScaleTransform(1, -1)
         ' Scales by 1/_scale and flips Y again. Each call composes with the current transform, so
