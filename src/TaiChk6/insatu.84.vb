@@ -52,6 +52,7 @@ Partial Public Class insatu
                     If SharedState.CadData(i, 0) = 4 Or SharedState.CadData(i, 0) = 41 Or SharedState.CadData(i, 0) = 6 Then
                         ' Column outlines are blue in colour mode and black otherwise, with a new
                         ' pen made for each wall row.
+                        linePen.Dispose()
                         If Checkカラー印刷.Checked = True Then
                             linePen = New System.Drawing.Pen(Brushes.Blue, 30)
                         Else
@@ -208,10 +209,16 @@ Partial Public Class insatu
                                 Continue For
                             End If
                             ' Light grey panel fill, the same in both print modes.
+                            fillBrush.Dispose()
                             fillBrush = New System.Drawing.SolidBrush(ColorTranslator.FromOle(RGB(208, 208, 208))) '塗りつぶし色
                             ' The fill starts 50 inside each column centre, at the column edges,
                             ' and 50 inside the band. Ends at x 1000 and 2820 on floor 1 give X
                             ' 1050, width 1720, Y 550 and height 2400.
+                            If _feedName > _paperName Then
+                                Dim swapX As Double = _feedName
+                                _feedName = _paperName
+                                _paperName = swapX
+                            End If
                             r.X = Int(_feedName + 50)
                             r.Y = Int(_listItems + 50)
                             r.Width = Int(Math.Abs(_feedName + 50 - (_paperName - 50)))
@@ -467,6 +474,7 @@ Partial Public Class insatu
                         ElseIf (SharedState.CadData(i, 0) = 4 Or SharedState.CadData(i, 0) = 41 Or SharedState.CadData(i, 0) = 6) And _
                             SharedState.CadData(i, 2) >= SharedState.SinData(cnt, 2) - SharedState.SakuzuGosa And _
                             SharedState.CadData(i, 2) <= SharedState.SinData(cnt, 2) + SharedState.SakuzuGosa Then
+                            linePen.Dispose()
                             If Checkカラー印刷.Checked = True Then
                                 linePen = New System.Drawing.Pen(Brushes.Blue, 30)
                             Else
@@ -495,6 +503,7 @@ Partial Public Class insatu
                         ElseIf (SharedState.CadData(i, 0) = 4 Or SharedState.CadData(i, 0) = 41) And _
                             SharedState.CadData(i, 4) >= SharedState.SinData(cnt, 2) - SharedState.SakuzuGosa And _
                             SharedState.CadData(i, 4) <= SharedState.SinData(cnt, 2) + SharedState.SakuzuGosa Then
+                            linePen.Dispose()
                             If Checkカラー印刷.Checked = True Then
                                 linePen = New System.Drawing.Pen(Brushes.Blue, 30)
                             Else
@@ -608,6 +617,7 @@ Partial Public Class insatu
                         ' to 3300. Combinations not listed, including a post on no floor, draw
                         ' nothing.
                         If SharedState.Kaidate = 1 And x = 1 And y = 1 Then
+                            fillBrush.Dispose()
                             If Checkカラー印刷.Checked = True Then
                                 fillBrush = New System.Drawing.SolidBrush(Color.Red)
                             Else
@@ -620,6 +630,7 @@ Partial Public Class insatu
                             g.FillRectangle(fillBrush, r)
 
                         ElseIf SharedState.Kaidate = 1 And x = 0 And y = 1 Then
+                            fillBrush.Dispose()
                             If Checkカラー印刷.Checked = True Then
                                 fillBrush = New System.Drawing.SolidBrush(Color.Red)
                             Else
@@ -631,6 +642,7 @@ Partial Public Class insatu
                             r.Height = 3000
                             g.FillRectangle(fillBrush, r)
                         ElseIf SharedState.Kaidate = 1 And x = 1 And y = 0 Then
+                            fillBrush.Dispose()
                             If Checkカラー印刷.Checked = True Then
                                 fillBrush = New System.Drawing.SolidBrush(Color.Red)
                             Else
@@ -642,6 +654,7 @@ Partial Public Class insatu
                             r.Height = 2800
                             g.FillRectangle(fillBrush, r)
                         ElseIf SharedState.Kaidate = 2 And x = 1 And y = 1 And k = 1 Then
+                            fillBrush.Dispose()
                             If Checkカラー印刷.Checked = True Then
                                 fillBrush = New System.Drawing.SolidBrush(Color.Red)
                             Else
@@ -653,6 +666,7 @@ Partial Public Class insatu
                             r.Height = 8500
                             g.FillRectangle(fillBrush, r)
                         ElseIf SharedState.Kaidate = 2 And x = 0 And y = 1 And k = 1 Then
+                            fillBrush.Dispose()
                             If Checkカラー印刷.Checked = True Then
                                 fillBrush = New System.Drawing.SolidBrush(Color.Red)
                             Else
@@ -664,6 +678,7 @@ Partial Public Class insatu
                             r.Height = 6000
                             g.FillRectangle(fillBrush, r)
                         ElseIf SharedState.Kaidate = 2 And x = 1 And y = 1 And k = 0 Then
+                            fillBrush.Dispose()
                             If Checkカラー印刷.Checked = True Then
                                 fillBrush = New System.Drawing.SolidBrush(Color.Red)
                             Else
@@ -675,6 +690,7 @@ Partial Public Class insatu
                             r.Height = 5500
                             g.FillRectangle(fillBrush, r)
                         ElseIf SharedState.Kaidate = 2 And x = 1 And y = 0 And k = 1 Then
+                            fillBrush.Dispose()
                             If Checkカラー印刷.Checked = True Then
                                 fillBrush = New System.Drawing.SolidBrush(Color.Red)
                             Else
@@ -704,6 +720,7 @@ Partial Public Class insatu
                     If SharedState.CadData(i, 0) = 9 And SharedState.CadData(i, 8) = 1 And _
                         SharedState.CadData(i, 2) >= SharedState.SinData(cnt, 2) - SharedState.SakuzuGosa And _
                         SharedState.CadData(i, 2) <= SharedState.SinData(cnt, 2) + SharedState.SakuzuGosa Then
+                        fillBrush.Dispose()
                         If Checkカラー印刷.Checked = True Then
                             fillBrush = New System.Drawing.SolidBrush(ColorTranslator.FromOle(RGB(51, 0, 204))) '塗りつぶし色
                         Else
@@ -719,6 +736,7 @@ Partial Public Class insatu
                     ElseIf SharedState.CadData(i, 0) = 9 And SharedState.CadData(i, 8) = 2 And _
                         SharedState.CadData(i, 2) >= SharedState.SinData(cnt, 2) - SharedState.SakuzuGosa And _
                         SharedState.CadData(i, 2) <= SharedState.SinData(cnt, 2) + SharedState.SakuzuGosa Then
+                        fillBrush.Dispose()
                         If Checkカラー印刷.Checked = True Then
                             fillBrush = New System.Drawing.SolidBrush(ColorTranslator.FromOle(RGB(51, 0, 204))) '塗りつぶし色
                         Else
@@ -732,6 +750,7 @@ Partial Public Class insatu
                     ElseIf SharedState.CadData(i, 0) = 9 And SharedState.CadData(i, 8) = 3 And _
                         SharedState.CadData(i, 2) >= SharedState.SinData(cnt, 2) - SharedState.SakuzuGosa And _
                         SharedState.CadData(i, 2) <= SharedState.SinData(cnt, 2) + SharedState.SakuzuGosa Then
+                        fillBrush.Dispose()
                         If Checkカラー印刷.Checked = True Then
                             fillBrush = New System.Drawing.SolidBrush(ColorTranslator.FromOle(RGB(51, 0, 204))) '塗りつぶし色
                         Else
@@ -747,6 +766,11 @@ Partial Public Class insatu
             End If
         Next
 
+        linePen.Dispose()
+        fillBrush.Dispose()
+        hatch.Dispose()
+        textFont.Dispose()
+        sf.Dispose()
         ' Multiplies the transform by the inverse of a (_scale, -_scale) scale. It then moves the
         ' origin by half the canvas width and a top offset of 50, 185 or 85 plus PTop, chosen by
         ' _cachedFeedSetting and ResetMarker. Anything drawn on g after this uses that coordinate
