@@ -41,6 +41,7 @@ Partial Public Class insatu
                             SharedState.CadData(j, 1) >= SharedState.SinData(i, 1) - SharedState.SakuzuGosa And SharedState.CadData(j, 1) <= SharedState.SinData(i, 1) + SharedState.SakuzuGosa And
                             SharedState.CadData(j, 3) >= SharedState.SinData(i, 1) - SharedState.SakuzuGosa And SharedState.CadData(j, 3) <= SharedState.SinData(i, 1) + SharedState.SakuzuGosa Then
 
+                            cpen.Dispose()
                             If Checkカラー印刷.Checked Then
                                 cpen = New Pen(Brushes.Blue)
                             Else
@@ -187,6 +188,7 @@ Partial Public Class insatu
                             If SharedState.CadData(_previewIndex, 10) = 0 Then
 
                             Else
+                                br.Dispose()
                                 br = New SolidBrush(ColorTranslator.FromOle(RGB(208, 208, 208)))
                                 ' The fill lies 50 inside each post and each band edge. Example:
                                 ' floor 1, posts at 1000 and 1910, gives x 1050, width 810, y 550,
@@ -446,6 +448,7 @@ Partial Public Class insatu
                             ' which did not match above. This covers a line crossing the axis, and
                             ' also a type 41 or 6 line lying along it. Only one post, at the start
                             ' position CadData(j, 2), is drawn.
+                            cpen.Dispose()
                             If Checkカラー印刷.Checked Then
                                 cpen = New Pen(Brushes.Blue)
                             Else
@@ -477,6 +480,7 @@ Partial Public Class insatu
 
                             ' Handles lines whose end x alone is on the axis. Only types 4 and 41
                             ' qualify, so a type 6 line never gets a post at its end.
+                            cpen.Dispose()
                             If Checkカラー印刷.Checked Then
                                 cpen = New Pen(Brushes.Blue)
                             Else
@@ -572,6 +576,7 @@ bbb:
                         ' 6000, floor 2 alone gives 3000 to 6000, and floor 1 alone gives 500 to
                         ' 3300.
                         If SharedState.Kaidate = 1 And lCnt = 1 And mCnt = 1 Then
+                            br.Dispose()
                             If Checkカラー印刷.Checked Then
                                 br = New SolidBrush(Color.Red)
                             Else
@@ -584,6 +589,7 @@ bbb:
                             p1.Height = 5500
                             g.FillRectangle(br, p1)
                         ElseIf SharedState.Kaidate = 1 And lCnt = 0 And mCnt = 1 Then
+                            br.Dispose()
                             If Checkカラー印刷.Checked Then
                                 br = New SolidBrush(Color.Red)
                             Else
@@ -596,6 +602,7 @@ bbb:
                             p1.Height = 3000
                             g.FillRectangle(br, p1)
                         ElseIf SharedState.Kaidate = 1 And lCnt = 1 And mCnt = 0 Then
+                            br.Dispose()
                             If Checkカラー印刷.Checked Then
                                 br = New SolidBrush(Color.Red)
                             Else
@@ -608,6 +615,7 @@ bbb:
                             p1.Height = 2800
                             g.FillRectangle(br, p1)
                         ElseIf SharedState.Kaidate = 2 And lCnt = 1 And mCnt = 1 And kCnt = 1 Then
+                            br.Dispose()
                             If Checkカラー印刷.Checked Then
                                 br = New SolidBrush(Color.Red)
                             Else
@@ -620,6 +628,7 @@ bbb:
                             p1.Height = 8500
                             g.FillRectangle(br, p1)
                         ElseIf SharedState.Kaidate = 2 And lCnt = 0 And mCnt = 1 And kCnt = 1 Then
+                            br.Dispose()
                             If Checkカラー印刷.Checked Then
                                 br = New SolidBrush(Color.Red)
                             Else
@@ -632,6 +641,7 @@ bbb:
                             p1.Height = 6000
                             g.FillRectangle(br, p1)
                         ElseIf SharedState.Kaidate = 2 And lCnt = 1 And mCnt = 1 And kCnt = 0 Then
+                            br.Dispose()
                             If Checkカラー印刷.Checked Then
                                 br = New SolidBrush(Color.Red)
                             Else
@@ -644,6 +654,7 @@ bbb:
                             p1.Height = 5500
                             g.FillRectangle(br, p1)
                         ElseIf SharedState.Kaidate = 2 And lCnt = 1 And mCnt = 0 And kCnt = 1 Then
+                            br.Dispose()
                             If Checkカラー印刷.Checked Then
                                 br = New SolidBrush(Color.Red)
                             Else
@@ -655,6 +666,45 @@ bbb:
                             p1.Width = 100
                             p1.Height = 2800
                             g.FillRectangle(br, p1)
+                            p1.X = Int(Val(SharedState.CadData(j, 2)) - 50)
+                            p1.Y = 6000
+                            p1.Width = 100
+                            p1.Height = 3000
+                            g.FillRectangle(br, p1)
+                        ElseIf SharedState.Kaidate = 2 And lCnt = 1 And mCnt = 0 And kCnt = 0 Then
+                            br.Dispose()
+                            If Checkカラー印刷.Checked Then
+                                br = New SolidBrush(Color.Red)
+                            Else
+                                br = New SolidBrush(Color.Black)
+                            End If
+                            Dim p1 As Rectangle
+                            p1.X = Int(Val(SharedState.CadData(j, 2)) - 50)
+                            p1.Y = 500
+                            p1.Width = 100
+                            p1.Height = 2800
+                            g.FillRectangle(br, p1)
+                        ElseIf SharedState.Kaidate = 2 And lCnt = 0 And mCnt = 1 And kCnt = 0 Then
+                            br.Dispose()
+                            If Checkカラー印刷.Checked Then
+                                br = New SolidBrush(Color.Red)
+                            Else
+                                br = New SolidBrush(Color.Black)
+                            End If
+                            Dim p1 As Rectangle
+                            p1.X = Int(Val(SharedState.CadData(j, 2)) - 50)
+                            p1.Y = 3000
+                            p1.Width = 100
+                            p1.Height = 3000
+                            g.FillRectangle(br, p1)
+                        ElseIf SharedState.Kaidate = 2 And lCnt = 0 And mCnt = 0 And kCnt = 1 Then
+                            br.Dispose()
+                            If Checkカラー印刷.Checked Then
+                                br = New SolidBrush(Color.Red)
+                            Else
+                                br = New SolidBrush(Color.Black)
+                            End If
+                            Dim p1 As Rectangle
                             p1.X = Int(Val(SharedState.CadData(j, 2)) - 50)
                             p1.Y = 6000
                             p1.Width = 100
@@ -673,6 +723,7 @@ bbb:
             If SharedState.AxisDisplay = 2 And SharedState.SinData(i, 0) = 1 And SharedState.SinData(i, 9) = SharedState.XTori Then
                 For j = 1 To SharedState.LineCount
                     If SharedState.CadData(j, 0) = 9 And SharedState.CadData(j, 8) = 1 And SharedState.CadData(j, 1) >= SharedState.SinData(i, 1) - SharedState.SakuzuGosa And SharedState.CadData(j, 1) <= SharedState.SinData(i, 1) + SharedState.SakuzuGosa Then
+                        br.Dispose()
                         If Checkカラー印刷.Checked Then
                             br = New SolidBrush(ColorTranslator.FromOle(RGB(51, 0, 204)))
                         Else
@@ -685,6 +736,7 @@ bbb:
                         p1.Height = 2500
                         g.FillRectangle(br, p1)
                     ElseIf SharedState.CadData(j, 0) = 9 And SharedState.CadData(j, 8) = 2 And SharedState.CadData(j, 1) >= SharedState.SinData(i, 1) - SharedState.SakuzuGosa And SharedState.CadData(j, 1) <= SharedState.SinData(i, 1) + SharedState.SakuzuGosa Then
+                        br.Dispose()
                         If Checkカラー印刷.Checked Then
                             br = New SolidBrush(ColorTranslator.FromOle(RGB(51, 0, 204)))
                         Else
@@ -697,6 +749,7 @@ bbb:
                         p1.Height = 2700
                         g.FillRectangle(br, p1)
                     ElseIf SharedState.CadData(j, 0) = 9 And SharedState.CadData(j, 8) = 3 And SharedState.CadData(j, 1) >= SharedState.SinData(i, 1) - SharedState.SakuzuGosa And SharedState.CadData(j, 1) <= SharedState.SinData(i, 1) + SharedState.SakuzuGosa Then
+                        br.Dispose()
                         If Checkカラー印刷.Checked Then
                             br = New SolidBrush(ColorTranslator.FromOle(RGB(51, 0, 204)))
                         Else
@@ -712,6 +765,11 @@ bbb:
                 Next
             End If
         Next
+        cpen.Dispose()
+        br.Dispose()
+        hatch.Dispose()
+        printFont.Dispose()
+        sf.Dispose()
         ' Undoes the page scale, including its y flip, so that later sections of the printout draw
         ' in unscaled units.
         g.ScaleTransform(1 / _scale, -1 / _scale)
