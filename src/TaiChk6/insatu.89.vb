@@ -57,6 +57,7 @@ Partial Public Class insatu
                 hp.DrawLine(mpen, SharedState.PLeft, _currentY, SharedState.PLeft + 160, _currentY)
 
                 sz = 12
+                mjUFG.Dispose()
                 mjUFG = New Font(SharedState.InsatuFont, sz, FontStyle.Regular)
 
                 _currentText = Messages.isv()
@@ -88,6 +89,7 @@ Partial Public Class insatu
                 hp.DrawLine(mpen, SharedState.PLeft, _currentY, SharedState.PLeft + 160, _currentY)
 
                 sz = 16
+                mjUFG.Dispose()
                 mjUFG = New Font(SharedState.InsatuFont, sz, FontStyle.Regular)
 
                 _currentText = Messages.isw()
@@ -115,6 +117,7 @@ Partial Public Class insatu
             _currentY = _currentY + 3
 
             sz = 8
+            mjUFG.Dispose()
             mjUFG = New Font(SharedState.InsatuFont, sz, FontStyle.Regular)
 
             _currentText = Messages.isx()
@@ -233,6 +236,7 @@ Partial Public Class insatu
             _currentY = _currentY + 4
 
             sz = 8
+            mjUFG.Dispose()
             mjUFG = New Font(SharedState.InsatuFont, sz, FontStyle.Regular)
 
             ' Messages.ita() appears again here, centred in its own 8-tall box. It was already
@@ -256,6 +260,7 @@ Partial Public Class insatu
                 hp.DrawLine(mpen, SharedState.PLeft, _currentY, SharedState.PLeft + 160, _currentY)
 
                 sz = 12
+                mjUFG.Dispose()
                 mjUFG = New Font(SharedState.InsatuFont, sz, FontStyle.Regular)
 
                 If SharedState.KanaKanriCHK Then
@@ -287,6 +292,7 @@ Partial Public Class insatu
                 hp.DrawLine(mpen, SharedState.PLeft, _currentY, SharedState.PLeft + 160, _currentY)
 
                 sz = 16
+                mjUFG.Dispose()
                 mjUFG = New Font(SharedState.InsatuFont, sz, FontStyle.Regular)
 
                 If SharedState.KanaKanriCHK Then
@@ -323,6 +329,7 @@ Partial Public Class insatu
         _currentY = _currentY + 5
 
         sz = 8
+        mjUFG.Dispose()
         mjUFG = New Font(SharedState.InsatuFont, sz, FontStyle.Regular)
 
         _currentText = Messages.ith()
@@ -979,6 +986,9 @@ Partial Public Class insatu
         hp.DrawLine(mpen, SharedState.PLeft, _startY, SharedState.PLeft, _currentY)
         hp.DrawLine(mpen, SharedState.PLeft + 160, _startY, SharedState.PLeft + 160, _currentY)
 
+        mjUFG.Dispose()
+        mpen.Dispose()
+        mBrush.Dispose()
     End Sub
 
 End Class
