@@ -69,6 +69,7 @@ Partial Public Class insatu
 
         '2018/02/09 v
         fp = 8
+        fePageLine.Dispose()
         If SharedState.InsatuFont = Messages.ә() Then
             fePageLine = New System.Drawing.Font(Messages.hqg(), fp, FontStyle.Regular) 'v.1.1.5
         Else
@@ -80,6 +81,7 @@ Partial Public Class insatu
         pty = SharedState.PTop - 10
         g.DrawString(_currentText, fePageLine, Brushes.Black, ptx, pty)
 
+        fePageLine.Dispose()
         ' Still 8 pt, because fp was not reset.
         fePageLine = New System.Drawing.Font(SharedState.InsatuFont, fp, FontStyle.Regular) 'v.1.1.5
 
@@ -105,6 +107,7 @@ Partial Public Class insatu
 
         '-------------------------------------------------------------------------------0ｑ
         '非耐力透かし入れ
+        fePageLine.Dispose()
         If _layoutMode = 1.4 Then
             fp = 72
             fePageLine = New System.Drawing.Font(Messages.ә(), fp, System.Drawing.FontStyle.Bold)
@@ -169,6 +172,7 @@ Partial Public Class insatu
         '         @Text印刷開始番号
         '2011/11/30 v 印刷開始頁
         fp = 10.5                  '印刷文字サイズ
+        fePageLine.Dispose()
         fePageLine = New System.Drawing.Font(SharedState.InsatuFont, fp, FontStyle.Regular) 'v.1.1.5
 
         If (Checkページ印刷.Checked = True) Then
@@ -236,6 +240,11 @@ Partial Public Class insatu
             End If
         End If
         '2011/11/30 ^
+
+        fePageLine.Dispose()
+        sf.Dispose()
+        sb.Dispose()
+        op.Dispose()
 
     End Sub
 
