@@ -46,6 +46,7 @@ Partial Public Class insatu
             '                     始点                           終点
             g.DrawLine(kPen7, SharedState.PLeft, _currentY, SharedState.PLeft + 180, _currentY)
             fontsize = 12
+            fnt.Dispose()
             fnt = New Font(SharedState.InsatuFont, fontsize, FontStyle.Regular)
             If _sectionIndex = 1 Then
                 buno = Messages.ise
@@ -75,6 +76,7 @@ Partial Public Class insatu
             g.FillRectangle(kBrush, coords(1), coords(2), coords(3), coords(4))
             g.DrawLine(kPen7, SharedState.PLeft, _currentY, SharedState.PLeft + 180, _currentY)
             fontsize = 16
+            fnt.Dispose()
             fnt = New Font(SharedState.InsatuFont, fontsize, FontStyle.Regular)
             If _sectionIndex = 1 Then
                 buno = Messages.isg
@@ -92,6 +94,7 @@ Partial Public Class insatu
             g.DrawLine(kPen7, SharedState.PLeft + 180, _startY, SharedState.PLeft + 180, _currentY)
         End If
         fontsize = 9
+        fnt.Dispose()
         fnt = New Font(SharedState.InsatuFont, fontsize, FontStyle.Regular)
         '数量のマルチ
         _currentY = SharedState.PTop + 6
@@ -276,6 +279,7 @@ kkjp:
         ' For example, a factor of 0.647 gives 9 * 0.647, about 5.8pt.
         fontsize = 9 * _detailState
 
+        fnt.Dispose()
         fnt = New Font(SharedState.InsatuFont, fontsize, FontStyle.Regular)
 
         '通柱の表示
@@ -729,7 +733,7 @@ gyb:
             End If
 
             sio = g.MeasureString(buno, fnt, 3000, br)
-            kq = SharedState.PLeft + ((W2 - _orientation + 1) * 15 * _headerState) - (sio.Width + (15) * _headerState) / 2
+            kq = SharedState.PLeft + ((W2 + 1) * 15 * _headerState) - (sio.Width + (15) * _headerState) / 2
             w3 = _currentY - sio.Height / 2
             g.DrawString(buno, fnt, Brushes.Black, kq, w3)
         Next
@@ -744,7 +748,7 @@ gyb:
             For W2 = 0 To 10
                 buno = SharedState.KanaITIRAN(1, W2)
                 sio = g.MeasureString(buno, fnt, 3000, br)
-                kq = SharedState.PLeft + ((W2 - _orientation + 1) * 15 * _headerState) - (sio.Width + (15) * _headerState) / 2
+                kq = SharedState.PLeft + ((W2 + 1) * 15 * _headerState) - (sio.Width + (15) * _headerState) / 2
                 w3 = _currentY - sio.Height / 2
                 g.DrawString(buno, fnt, Brushes.Black, kq, w3)
             Next
@@ -752,7 +756,7 @@ gyb:
             For W2 = 0 To 10
                 buno = SharedState.KanaITIRAN(2, W2)
                 sio = g.MeasureString(buno, fnt, 3000, br)
-                kq = SharedState.PLeft + ((W2 - _orientation + 1) * 15 * _headerState) - (sio.Width + (15) * _headerState) / 2
+                kq = SharedState.PLeft + ((W2 + 1) * 15 * _headerState) - (sio.Width + (15) * _headerState) / 2
                 w3 = _currentY - sio.Height / 2
                 g.DrawString(buno, fnt, Brushes.Black, kq, w3)
 
@@ -787,12 +791,17 @@ gyb:
         Next
 
         _currentY = _currentY + 3
+        fnt.Dispose()
+        br.Dispose()
+        kPen7.Dispose()
+        kBrush.Dispose()
         Exit Sub
 
 ' Any drawing error ends here with a large silver text centred on x = 105 at PTop + 140. Control
 ' then falls through to the end of the method.
 hyojisonai:
         fontsize = 72
+        fnt.Dispose()
         fnt = New Font(Messages.ә, fontsize, FontStyle.Bold)
         buno = Messages.iqx
         sio = g.MeasureString(buno, fnt, 5000, br)
@@ -801,6 +810,10 @@ hyojisonai:
 
         g.DrawString(buno, fnt, Brushes.Silver, kq, w3)
 nen:
+        fnt.Dispose()
+        br.Dispose()
+        kPen7.Dispose()
+        kBrush.Dispose()
 
     End Sub
 End Class
