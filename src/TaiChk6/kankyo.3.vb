@@ -706,14 +706,16 @@ Partial Public Class kankyo
 
                         If InStr(schk, exeLower) <= 0 Then
                             MessageBox.Show("関連付の設定が変更されています。「設定」してください。", "TaiComPro", MessageBoxButtons.OK, MessageBoxIcon.Information)
+                            Button関連付設定.Enabled = True
 
                         End If
                     Else
                         ' Neither the tail nor the path appears, so the association belongs to
-                        ' another program. Removal stays disabled, and setting it was already
-                        ' disabled above.
+                        ' another program. Removal stays disabled, and setting it is enabled
+                        ' again here.
                         MessageBox.Show("関連付の設定はされていません。「設定」してください。", "TaiComPro", MessageBoxButtons.OK, MessageBoxIcon.Information)
                         Button関連付解除.Enabled = False
+                        Button関連付設定.Enabled = True
                     End If
 
                 End If
