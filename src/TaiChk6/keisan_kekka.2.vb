@@ -320,12 +320,13 @@ Partial Public Class keisan_kekka
                 GroupBox5.Visible = True
                 GroupBox6.Visible = True
                 GroupBox7.Visible = True
+                GroupBox8.Visible = True
             End If
 
             '''''''''''''''''''''''''''''
             'ListView3 筋違変位角計算リストボックス
             '''''''''''''''''''''''''''''
-            ListView3.Items.Clear()
+            ListView3.Clear()
             ' The first column is 1 pixel wide because every row is added with an empty item text;
             ' all visible values live in SubItems.
             ListView3.Columns.Add("", 1, HorizontalAlignment.Left)
@@ -439,7 +440,7 @@ Partial Public Class keisan_kekka
             '''''''''''''''''''''''''''''
             'ListView4 X方向計算判定ListView
             '''''''''''''''''''''''''''''
-            ListView4.Items.Clear()
+            ListView4.Clear()
             ListView4.Columns.Add("", 1, HorizontalAlignment.Left)
             ListView4.Columns.Add("", 145, HorizontalAlignment.Left)
             ListView4.Columns.Add("", 188, HorizontalAlignment.Left)
@@ -473,7 +474,7 @@ Partial Public Class keisan_kekka
             '''''''''''''''''''''''''''''
             'ListView5 Y方向計算判定ListView
             '''''''''''''''''''''''''''''
-            ListView5.Items.Clear()
+            ListView5.Clear()
             ListView5.Columns.Add("", 1, HorizontalAlignment.Left)
             ListView5.Columns.Add("", 145, HorizontalAlignment.Left)
             ListView5.Columns.Add("", 188, HorizontalAlignment.Left)
@@ -497,7 +498,7 @@ Partial Public Class keisan_kekka
             '''''''''''''''''''''''''''''
             'ListView8  X方向計算ListView
             '''''''''''''''''''''''''''''
-            ListView8.Items.Clear()
+            ListView8.Clear()
             ListView8.Columns.Add("", 1, HorizontalAlignment.Left)
             ListView8.Columns.Add("", 55, HorizontalAlignment.Center)
             ListView8.Columns.Add("", 55, HorizontalAlignment.Center)
@@ -542,7 +543,7 @@ Partial Public Class keisan_kekka
             '''''''''''''''''''''''''''''
             'ListView9  Y方向計算ListView
             '''''''''''''''''''''''''''''
-            ListView9.Items.Clear()
+            ListView9.Clear()
             ListView9.Columns.Add("", 1, HorizontalAlignment.Left)
             ListView9.Columns.Add("", 55, HorizontalAlignment.Center)
             ListView9.Columns.Add("", 55, HorizontalAlignment.Center)
