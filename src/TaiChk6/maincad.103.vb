@@ -17,10 +17,10 @@ Partial Public Class maincad
                 te = 0
                 For zc = 0 To ListBox3.Items.Count - 1
 
-                    ' Items hold coordinate*10+500000, so (item-500000)/10 recovers the
-                    ' coordinate: 12.5 is stored as 500125 and -3.2 as 499968. This check keeps
-                    ' each value listed once.
-                    If (((Val(ListBox3.Items(zc).ToString) - 500000) / 10) = (StructuralCalc.SharedState.CadData(tc, 2))) Then
+                    ' Items hold coordinate*10+500000: 12.5 is stored as 500125 and -3.2 as
+                    ' 499968. This check compares an item's text with the value encoded the same
+                    ' way, so each value is listed once.
+                    If ListBox3.Items(zc).ToString = (StructuralCalc.SharedState.CadData(tc, 2) * 10 + 500000).ToString Then
 
                         te = 1
                     End If
@@ -33,7 +33,7 @@ Partial Public Class maincad
                 te = 0
                 For zc = 0 To ListBox3.Items.Count - 1
 
-                    If (((Val(ListBox3.Items(zc).ToString) - 500000) / 10) = (StructuralCalc.SharedState.CadData(tc, 4))) Then
+                    If ListBox3.Items(zc).ToString = (StructuralCalc.SharedState.CadData(tc, 4) * 10 + 500000).ToString Then
 
                         te = 1
                     End If
