@@ -149,12 +149,11 @@ Partial Public Class maincad
                         ElseIf SharedState.CadData(SharedState.LineCount, 12) = 4 Then
                             Dim slope1 As Object = 0
                             Dim slope2 As Object = 0
-                            ' This branch is used only when both rows have column 1 below column
-                            ' 3. Every other case, including one row running each way, goes to the
-                            ' Else branch, whose span tests assume column 3 is below column 1 in
-                            ' both rows.
-                            If SharedState.CadData(SharedState.LineCount, 1) < SharedState.CadData(SharedState.LineCount, 3) _
-                            And SharedState.CadData(INTI, 1) < SharedState.CadData(INTI, 3) Then
+                            ' This branch is used when the old row has column 1 below column 3.
+                            ' Every other case goes to the Else branch, whose span tests for the
+                            ' old row assume column 3 is below column 1; the new line's span is
+                            ' taken in either order.
+                            If SharedState.CadData(INTI, 1) < SharedState.CadData(INTI, 3) Then
                                 slope1 = (SharedState.CadData(SharedState.LineCount, 4) - SharedState.CadData(SharedState.LineCount, 2)) / (SharedState.CadData(SharedState.LineCount, 3) - SharedState.CadData(SharedState.LineCount, 1))
                                 slope2 = (SharedState.CadData(INTI, 4) - SharedState.CadData(INTI, 2)) / (SharedState.CadData(INTI, 3) - SharedState.CadData(INTI, 1))
                                 If (slope1 >= slope2 - 0.1 And slope1 <= slope2 + 0.1) _
@@ -169,10 +168,10 @@ Partial Public Class maincad
                                     And SharedState.CadData(SharedState.LineCount, 4) <= (SharedState.CadData(SharedState.LineCount, 3) - SharedState.CadData(INTI, 1)) * slope2 + SharedState.CadData(INTI, 2) + slablk)) Then
                                         GoTo L2
                                     End If
-                                    If ((SharedState.CadData(INTI, 1) >= SharedState.CadData(SharedState.LineCount, 1) + slablk _
-                                    And SharedState.CadData(INTI, 1) <= SharedState.CadData(SharedState.LineCount, 3) - slablk) _
-                                    And (SharedState.CadData(INTI, 3) >= SharedState.CadData(SharedState.LineCount, 1) + slablk _
-                                    And SharedState.CadData(INTI, 3) <= SharedState.CadData(SharedState.LineCount, 3) - slablk)) _
+                                    If ((SharedState.CadData(INTI, 1) >= Math.Min(SharedState.CadData(SharedState.LineCount, 1), SharedState.CadData(SharedState.LineCount, 3)) + slablk _
+                                    And SharedState.CadData(INTI, 1) <= Math.Max(SharedState.CadData(SharedState.LineCount, 1), SharedState.CadData(SharedState.LineCount, 3)) - slablk) _
+                                    And (SharedState.CadData(INTI, 3) >= Math.Min(SharedState.CadData(SharedState.LineCount, 1), SharedState.CadData(SharedState.LineCount, 3)) + slablk _
+                                    And SharedState.CadData(INTI, 3) <= Math.Max(SharedState.CadData(SharedState.LineCount, 1), SharedState.CadData(SharedState.LineCount, 3)) - slablk)) _
                                     AndAlso ((SharedState.CadData(INTI, 2) >= (SharedState.CadData(INTI, 1) - SharedState.CadData(SharedState.LineCount, 1)) * slope2 + SharedState.CadData(SharedState.LineCount, 2) - slablk _
                                     And SharedState.CadData(INTI, 2) <= (SharedState.CadData(INTI, 1) - SharedState.CadData(SharedState.LineCount, 1)) * slope2 + SharedState.CadData(SharedState.LineCount, 2) + slablk) _
                                     And (SharedState.CadData(INTI, 4) >= (SharedState.CadData(INTI, 3) - SharedState.CadData(SharedState.LineCount, 1)) * slope2 + SharedState.CadData(SharedState.LineCount, 2) - slablk _
@@ -210,10 +209,10 @@ Partial Public Class maincad
                                     And SharedState.CadData(SharedState.LineCount, 2) <= (SharedState.CadData(SharedState.LineCount, 1) - SharedState.CadData(INTI, 3)) * slope2 + SharedState.CadData(INTI, 4) + slablk)) Then
                                         GoTo L2
                                     End If
-                                    If ((SharedState.CadData(INTI, 3) >= SharedState.CadData(SharedState.LineCount, 3) + slablk _
-                                    And SharedState.CadData(INTI, 3) <= SharedState.CadData(SharedState.LineCount, 1) - slablk) _
-                                    And (SharedState.CadData(INTI, 1) >= SharedState.CadData(SharedState.LineCount, 3) + slablk _
-                                    And SharedState.CadData(INTI, 1) <= SharedState.CadData(SharedState.LineCount, 1) - slablk)) _
+                                    If ((SharedState.CadData(INTI, 3) >= Math.Min(SharedState.CadData(SharedState.LineCount, 1), SharedState.CadData(SharedState.LineCount, 3)) + slablk _
+                                    And SharedState.CadData(INTI, 3) <= Math.Max(SharedState.CadData(SharedState.LineCount, 1), SharedState.CadData(SharedState.LineCount, 3)) - slablk) _
+                                    And (SharedState.CadData(INTI, 1) >= Math.Min(SharedState.CadData(SharedState.LineCount, 1), SharedState.CadData(SharedState.LineCount, 3)) + slablk _
+                                    And SharedState.CadData(INTI, 1) <= Math.Max(SharedState.CadData(SharedState.LineCount, 1), SharedState.CadData(SharedState.LineCount, 3)) - slablk)) _
                                     AndAlso ((SharedState.CadData(INTI, 4) >= (SharedState.CadData(INTI, 3) - SharedState.CadData(SharedState.LineCount, 3)) * slope2 + SharedState.CadData(SharedState.LineCount, 4) - slablk _
                                     And SharedState.CadData(INTI, 4) <= (SharedState.CadData(INTI, 3) - SharedState.CadData(SharedState.LineCount, 3)) * slope2 + SharedState.CadData(SharedState.LineCount, 4) + slablk) _
                                     And (SharedState.CadData(INTI, 2) >= (SharedState.CadData(INTI, 1) - SharedState.CadData(SharedState.LineCount, 3)) * slope2 + SharedState.CadData(SharedState.LineCount, 4) - slablk _
