@@ -12,6 +12,7 @@ Partial Public Class maincad
         Dim j As Integer
         Dim sjx As Object
         Dim sjy As Object
+        Dim ilo, ihi, jlo, jhi As Integer
         ' Tolerance in drawing units for every coordinate test below. With cz = 1, y values 99 and
         ' 101 both count as lying on a line at y = 100.
         Dim cz As Integer = 1
@@ -91,23 +92,25 @@ Partial Public Class maincad
                                 End If
                             End If
                         Else
-                            ' In this branch the range tests take column 3 as the smaller x for
-                            ' both lines, and positions are measured from j's point in columns 3
-                            ' and 4.
+                            ' In this branch ilo and jlo pick the column (1 or 3) holding the
+                            ' smaller x of each line, and positions are measured from j's point
+                            ' at its smaller x.
+                            ilo = If(SharedState.CadData(i, 1) < SharedState.CadData(i, 3), 1, 3) : ihi = 4 - ilo
+                            jlo = If(SharedState.CadData(j, 1) < SharedState.CadData(j, 3), 1, 3) : jhi = 4 - jlo
                             sjx = (SharedState.CadData(i, 2) - SharedState.CadData(i, 4)) / (SharedState.CadData(i, 1) - SharedState.CadData(i, 3))
                             sjy = (SharedState.CadData(j, 2) - SharedState.CadData(j, 4)) / (SharedState.CadData(j, 1) - SharedState.CadData(j, 3))
                             If (sjx >= sjy - 0.1 And sjx <= sjy + 0.1) Or (sjx <= sjy - 0.1 And sjx >= sjy + 0.1) Then
-                                If ((SharedState.CadData(i, 3) >= SharedState.CadData(j, 3) + cz) And (SharedState.CadData(i, 3) <= SharedState.CadData(j, 1) - cz)) And ((SharedState.CadData(i, 1) >= SharedState.CadData(j, 3) + cz) And (SharedState.CadData(i, 1) <= SharedState.CadData(j, 1) - cz)) Then
-                                    If (SharedState.CadData(i, 4) >= ((SharedState.CadData(i, 3) - SharedState.CadData(j, 3)) * sjy) + SharedState.CadData(j, 4) - cz And SharedState.CadData(i, 4) <= ((SharedState.CadData(i, 3) - SharedState.CadData(j, 3)) * sjy) + SharedState.CadData(j, 4) + cz) And (SharedState.CadData(i, 2) >= ((SharedState.CadData(i, 1) - SharedState.CadData(j, 3)) * sjy) + SharedState.CadData(j, 4) - cz And SharedState.CadData(i, 2) <= ((SharedState.CadData(i, 1) - SharedState.CadData(j, 3)) * sjy) + SharedState.CadData(j, 4) + cz) Then GoTo NEXT_LINE
+                                If ((SharedState.CadData(i, ilo) >= SharedState.CadData(j, jlo) + cz) And (SharedState.CadData(i, ilo) <= SharedState.CadData(j, jhi) - cz)) And ((SharedState.CadData(i, ihi) >= SharedState.CadData(j, jlo) + cz) And (SharedState.CadData(i, ihi) <= SharedState.CadData(j, jhi) - cz)) Then
+                                    If (SharedState.CadData(i, ilo + 1) >= ((SharedState.CadData(i, ilo) - SharedState.CadData(j, jlo)) * sjy) + SharedState.CadData(j, jlo + 1) - cz And SharedState.CadData(i, ilo + 1) <= ((SharedState.CadData(i, ilo) - SharedState.CadData(j, jlo)) * sjy) + SharedState.CadData(j, jlo + 1) + cz) And (SharedState.CadData(i, ihi + 1) >= ((SharedState.CadData(i, ihi) - SharedState.CadData(j, jlo)) * sjy) + SharedState.CadData(j, jlo + 1) - cz And SharedState.CadData(i, ihi + 1) <= ((SharedState.CadData(i, ihi) - SharedState.CadData(j, jlo)) * sjy) + SharedState.CadData(j, jlo + 1) + cz) Then GoTo NEXT_LINE
                                 End If
-                                If ((SharedState.CadData(j, 3) >= SharedState.CadData(i, 3) + cz) And (SharedState.CadData(j, 3) <= SharedState.CadData(i, 1) - cz)) And ((SharedState.CadData(j, 1) >= SharedState.CadData(i, 3) + cz) And (SharedState.CadData(j, 1) <= SharedState.CadData(i, 1) - cz)) Then
-                                    If (SharedState.CadData(j, 4) >= ((SharedState.CadData(j, 3) - SharedState.CadData(i, 3)) * sjy) + SharedState.CadData(i, 4) - cz And SharedState.CadData(j, 4) <= ((SharedState.CadData(j, 3) - SharedState.CadData(i, 3)) * sjy) + SharedState.CadData(i, 4) + cz) And (SharedState.CadData(j, 2) >= ((SharedState.CadData(j, 1) - SharedState.CadData(i, 3)) * sjy) + SharedState.CadData(i, 4) - cz And SharedState.CadData(j, 2) <= ((SharedState.CadData(j, 1) - SharedState.CadData(i, 3)) * sjy) + SharedState.CadData(i, 4) + cz) Then GoTo NEXT_LINE
+                                If ((SharedState.CadData(j, jlo) >= SharedState.CadData(i, ilo) + cz) And (SharedState.CadData(j, jlo) <= SharedState.CadData(i, ihi) - cz)) And ((SharedState.CadData(j, jhi) >= SharedState.CadData(i, ilo) + cz) And (SharedState.CadData(j, jhi) <= SharedState.CadData(i, ihi) - cz)) Then
+                                    If (SharedState.CadData(j, jlo + 1) >= ((SharedState.CadData(j, jlo) - SharedState.CadData(i, ilo)) * sjy) + SharedState.CadData(i, ilo + 1) - cz And SharedState.CadData(j, jlo + 1) <= ((SharedState.CadData(j, jlo) - SharedState.CadData(i, ilo)) * sjy) + SharedState.CadData(i, ilo + 1) + cz) And (SharedState.CadData(j, jhi + 1) >= ((SharedState.CadData(j, jhi) - SharedState.CadData(i, ilo)) * sjy) + SharedState.CadData(i, ilo + 1) - cz And SharedState.CadData(j, jhi + 1) <= ((SharedState.CadData(j, jhi) - SharedState.CadData(i, ilo)) * sjy) + SharedState.CadData(i, ilo + 1) + cz) Then GoTo NEXT_LINE
                                 End If
-                                If (SharedState.CadData(i, 3) >= SharedState.CadData(j, 3) + cz) And (SharedState.CadData(i, 3) <= SharedState.CadData(j, 1) - cz) Then
-                                    If (SharedState.CadData(i, 4) >= ((SharedState.CadData(i, 3) - SharedState.CadData(j, 3)) * sjy) + SharedState.CadData(j, 4) - cz And SharedState.CadData(i, 4) <= ((SharedState.CadData(i, 3) - SharedState.CadData(j, 3)) * sjy) + SharedState.CadData(j, 4) + cz) Then GoTo NEXT_LINE
+                                If (SharedState.CadData(i, ilo) >= SharedState.CadData(j, jlo) + cz) And (SharedState.CadData(i, ilo) <= SharedState.CadData(j, jhi) - cz) Then
+                                    If (SharedState.CadData(i, ilo + 1) >= ((SharedState.CadData(i, ilo) - SharedState.CadData(j, jlo)) * sjy) + SharedState.CadData(j, jlo + 1) - cz And SharedState.CadData(i, ilo + 1) <= ((SharedState.CadData(i, ilo) - SharedState.CadData(j, jlo)) * sjy) + SharedState.CadData(j, jlo + 1) + cz) Then GoTo NEXT_LINE
                                 End If
-                                If (SharedState.CadData(i, 1) >= SharedState.CadData(j, 3) + cz) And (SharedState.CadData(i, 1) <= SharedState.CadData(j, 1) - cz) Then
-                                    If (SharedState.CadData(i, 2) >= ((SharedState.CadData(i, 1) - SharedState.CadData(j, 3)) * sjy) + SharedState.CadData(j, 4) - cz And SharedState.CadData(i, 2) <= ((SharedState.CadData(i, 1) - SharedState.CadData(j, 3)) * sjy) + SharedState.CadData(j, 4) + cz) Then GoTo NEXT_LINE
+                                If (SharedState.CadData(i, ihi) >= SharedState.CadData(j, jlo) + cz) And (SharedState.CadData(i, ihi) <= SharedState.CadData(j, jhi) - cz) Then
+                                    If (SharedState.CadData(i, ihi + 1) >= ((SharedState.CadData(i, ihi) - SharedState.CadData(j, jlo)) * sjy) + SharedState.CadData(j, jlo + 1) - cz And SharedState.CadData(i, ihi + 1) <= ((SharedState.CadData(i, ihi) - SharedState.CadData(j, jlo)) * sjy) + SharedState.CadData(j, jlo + 1) + cz) Then GoTo NEXT_LINE
                                 End If
                             End If
                         End If
