@@ -177,6 +177,8 @@ Partial Public Class maincad
                 End If
             End If
         Next
+        strFormat.Dispose()
+        t70.Dispose()
     End Sub
 
     ''' <summary>
@@ -308,6 +310,8 @@ Partial Public Class maincad
                 End If
             Next
         End If
+        strFormat.Dispose()
+        Font1.Dispose()
     End Sub
 
 End Class
