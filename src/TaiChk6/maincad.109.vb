@@ -23,7 +23,7 @@ Partial Public Class maincad
         LabelHit = False
 
         'サイン数値表示したデータがあるとき
-        If SharedState.SinCount = 0 Then Exit Sub
+        If SharedState.SinCount = 0 Then labelFont.Dispose() : sf.Dispose() : Exit Sub
         'Sin数値表示
         For Cn = 1 To SharedState.SinCount
             ' JikuName first holds the board width in drawing units, as text; the bounds below
@@ -153,6 +153,8 @@ Partial Public Class maincad
             End If
 
         Next Cn
+        labelFont.Dispose()
+        sf.Dispose()
 
         ' A label hit ends the check here, so DispatchPointStyle and the line tests run only when
         ' no label was hit.
