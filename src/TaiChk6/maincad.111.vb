@@ -17,8 +17,11 @@ Partial Class maincad
 
         ' A Bitmap cannot be created with zero size, so a collapsed picture box keeps its previous
         ' image.
-        If Picture特殊壁.Width < 10 Then Exit Sub
-        If Picture特殊壁.Height < 10 Then Exit Sub
+        If Picture特殊壁.Width < 10 OrElse Picture特殊壁.Height < 10 Then
+            fnt.Dispose()
+            sft.Dispose()
+            Exit Sub
+        End If
 
         '描画先とするImageオブジェクトを作成する
 
@@ -26,9 +29,11 @@ Partial Class maincad
 
 
         'ImageオブジェクトのGraphicsオブジェクトを作成する
+        Dim oldImage As Image = Picture特殊壁.Image
         Picture特殊壁.Image = bmp
-        ' This bitmap stays as the displayed image. Only the Graphics object is disposed at the
-        ' end.
+        If oldImage IsNot Nothing Then oldImage.Dispose()
+        ' This bitmap stays as the displayed image. Only the Graphics object, font and format are
+        ' disposed at the end.
         _graphics = Graphics.FromImage(Picture特殊壁.Image)
 
         '文字列を描画する
@@ -62,6 +67,7 @@ Partial Class maincad
             _graphics.DrawString(str, fnt, Brushes.Black, sx, sy)
 
             ' Names use 10.5 point, while labels, values and notes use 9 point.
+            fnt.Dispose()
             fnt = New Font(Messages.ә, 10.5, FontStyle.Regular)
 
             ' Names are mapped only for item indexes 0 to 39. With 20 rows per page, ItemOffset 0
@@ -203,6 +209,7 @@ Partial Class maincad
 
 
             ' This reset to 9 point has to stay here, because the next block's label reuses fnt.
+            fnt.Dispose()
             fnt = New Font(Messages.ә, 9, FontStyle.Regular)
             ' Mode 1 shows only the header at 584. Any other mode adds headers at 660 and 737.
             If SharedState.TaiShindan = 1 Then
@@ -452,6 +459,8 @@ Partial Class maincad
 
 
         _graphics.Dispose()
+        fnt.Dispose()
+        sft.Dispose()
 
     End Sub
 
