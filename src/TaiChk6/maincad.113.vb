@@ -83,9 +83,6 @@ Partial Public Class maincad
 
         SharedState.EriaSerchChk = False
 
-        '行カウントデータ新規対応
-        SharedState.LineCount = SharedState.LineCount + _pendingLineCount
-
         '配列行数リセット
         _pendingLineCount = 0
 
