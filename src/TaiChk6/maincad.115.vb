@@ -168,7 +168,7 @@ Err2:
             Else
                 ' Fix truncates to two decimals instead of rounding. For example, 1.237 gives
                 ' 123.7, then 123, then 1.23.
-                SharedState.JibanBairitu = Fix(Val(Text軟弱地盤割増.Text) * 100) / 100
+                SharedState.JibanBairitu = CDbl(Fix(CDec(Val(Text軟弱地盤割増.Text)) * 100) / 100)
             End If
             Text軟弱地盤割増.Text = Format(SharedState.JibanBairitu, Messages.ieo())
         Else
@@ -364,7 +364,7 @@ Err2:
                 ' Positive ratios are truncated to two decimals, then written back to their boxes
                 ' in display format. Zero or non-numeric text is left as typed.
                 If Val(SharedState.TokuYukaSiyo(muki, 1)) > 0 Then
-                    SharedState.TokuYukaSiyo(muki, 1) = Fix(Val(SharedState.TokuYukaSiyo(muki, 1)) * 100) / 100
+                    SharedState.TokuYukaSiyo(muki, 1) = CDbl(Fix(CDec(Val(SharedState.TokuYukaSiyo(muki, 1))) * 100) / 100)
                 End If
             Next muki
             If Val(SharedState.TokuYukaSiyo(0, 1)) > 0 Then
