@@ -48,7 +48,10 @@ Partial Public Class maincad
 
         ba = New Bitmap(main_bord.Width, main_bord.Height)
 
+        If _graphics IsNot Nothing Then _graphics.Dispose()
+        Dim oldImage As Image = main_bord.Image
         main_bord.Image = CType(ba, Image)
+        If oldImage IsNot Nothing Then oldImage.Dispose()
         'Graphicsオブジェクトを作成する
         _graphics = Graphics.FromImage(main_bord.Image)
         _graphics.TextRenderingHint = System.Drawing.Text.TextRenderingHint.AntiAliasGridFit
@@ -106,6 +109,10 @@ Partial Public Class maincad
             ' and solid at 1820.
             grid0y = 1
             For jico = 1 To 200
+                Select Case SharedState.GridColor
+                    Case 0, 1, 2, 3
+                        myPen.Dispose()
+                End Select
                 ' If Val(GRID) is 0 (empty or non-numeric text), w stays 0, the exit never fires,
                 ' and all 200 passes redraw the zero line.
                 w = Int(jico * Val(SharedState.GRID))    '描画
@@ -169,6 +176,10 @@ Partial Public Class maincad
 
             grid0y = 1
             For jico = 1 To 200
+                Select Case SharedState.GridColor
+                    Case 0, 1, 2, 3
+                        myPen.Dispose()
+                End Select
                 w = Int(jico * Val(SharedState.GRID))    '描画 
                 If -w < gdy1 And w > gdy2 Then Exit For
 
@@ -226,6 +237,10 @@ Partial Public Class maincad
             ' every 600, with solid ones at 1800 and 3600.
             grid0y = 1
             For jico = 1 To 200
+                Select Case SharedState.GridColor
+                    Case 0, 1, 2, 3
+                        myPen.Dispose()
+                End Select
                 w = Int(jico * Val(SharedState.GRID) * 2 / 3)    '描画
                 If -w < gdx1 And w > gdx2 Then Exit For
 
@@ -280,6 +295,10 @@ Partial Public Class maincad
             Next jico
             grid0y = 1
             For jico = 1 To 200
+                Select Case SharedState.GridColor
+                    Case 0, 1, 2, 3
+                        myPen.Dispose()
+                End Select
                 w = Int(jico * Val(SharedState.GRID) * 2 / 3)    '描画
                 If -w < gdy1 And w > gdy2 Then Exit For
 
@@ -765,6 +784,7 @@ Partial Public Class maincad
                 OA = Fix(OA * 0.04 / SharedState.scaleFactor)
             End If
 
+            fn.Dispose()
             fn = New Font(Messages.LabelFontName(), OA, FontStyle.Regular)
 
             'X軸外側
@@ -790,6 +810,7 @@ Partial Public Class maincad
                     OA = Fix(OA * 0.04 / SharedState.scaleFactor)
                 End If
 
+                fn.Dispose()
                 fn = New Font(Messages.LabelFontName(), OA, FontStyle.Regular)
 
                 ' If Kaisu is not 1 to 3 and _stage is not 4, s still holds the Y axis text, and
@@ -813,6 +834,7 @@ Partial Public Class maincad
                 OA = Fix(OA * 0.04 / SharedState.scaleFactor)
             End If
 
+            fn.Dispose()
             fn = New Font(Messages.LabelFontName(), OA, FontStyle.Regular)
 
             'X軸
@@ -861,6 +883,8 @@ Partial Public Class maincad
                 End If
             Next
 
+            fn.Dispose()
+            sf.Dispose()
             ' This restores the y-up transform on _graphics, which is held in a field and outlives
             ' this call.
             _graphics.ScaleTransform(1, -1)    '文字ひっくり返す
