@@ -193,7 +193,7 @@ Partial Public Class maincad
                     KariTakasen = New System.Drawing.Pen(System.Drawing.ColorTranslator.FromOle(RGB(255, 0, 0)))
                     KariTakasen.Width = CInt(80.0R)
 
-                    If StructuralCalc.SharedState.drawFlag = False Then Exit Sub
+                    If StructuralCalc.SharedState.drawFlag = False Then KariTakasen.Dispose() : Exit Sub
 
                     ' With TakakuCount 5, the count drops to 4, segments 1-2 and 2-3 are redrawn
                     ' in red, and vertex 3 becomes the new start point. At 2 or fewer, recording
@@ -208,6 +208,7 @@ Partial Public Class maincad
                             Tekan(4) = CInt(Int(Val(StructuralCalc.SharedState.TakakuY(i + 1))))
                             _graphics.DrawLine(KariTakasen, Tekan(1), Tekan(2), Tekan(3), Tekan(4))
                         Next i
+                        KariTakasen.Dispose()
                         XStart = StructuralCalc.SharedState.TakakuX(StructuralCalc.SharedState.TakakuCount - 1)
                         YStart = StructuralCalc.SharedState.TakakuY(StructuralCalc.SharedState.TakakuCount - 1)
 
@@ -234,6 +235,7 @@ Partial Public Class maincad
                     Else
                         ' Too few vertices remain for a line, so the whole recording is dropped:
                         ' the count goes to 0, drawFlag to False and Sankaku to 0.
+                        KariTakasen.Dispose()
                         StructuralCalc.SharedState.TakakuCount = 0
                         StructuralCalc.SharedState.drawFlag = False
                         StructuralCalc.SharedState.Sankaku = 0 : _isRecording = False
@@ -359,7 +361,7 @@ Partial Public Class maincad
                     kobetsutakasen = New System.Drawing.Pen(System.Drawing.ColorTranslator.FromOle(RGB(255, 0, 0)))
                     kobetsutakasen.Width = CInt(120.0R)
 
-                    If StructuralCalc.SharedState.drawFlag = False Then Exit Sub
+                    If StructuralCalc.SharedState.drawFlag = False Then kobetsutakasen.Dispose() : Exit Sub
 
                     If StructuralCalc.SharedState.TakakuCount > 2 Then
                         Call GamenSaihyoji()
@@ -371,6 +373,7 @@ Partial Public Class maincad
                             tekan(4) = Int(StructuralCalc.SharedState.TakakuY(i + 1))
                             _graphics.DrawLine(kobetsutakasen, tekan(1), tekan(2), tekan(3), tekan(4))
                         Next i
+                        kobetsutakasen.Dispose()
                         XStart = StructuralCalc.SharedState.TakakuX(StructuralCalc.SharedState.TakakuCount - 1)
                         YStart = StructuralCalc.SharedState.TakakuY(StructuralCalc.SharedState.TakakuCount - 1)
 
@@ -390,12 +393,13 @@ Partial Public Class maincad
 
                         Exit Sub
                     Else
+                        kobetsutakasen.Dispose()
                         StructuralCalc.SharedState.TakakuCount = 0
                         StructuralCalc.SharedState.drawFlag = False
                         StructuralCalc.SharedState.Sankaku = 0 : _isRecording = False
                     End If
                 Else
-                    If StructuralCalc.SharedState.MensekiData(StructuralCalc.SharedState.MensekiCount, 8) = StructuralCalc.SharedState.KobetuMensekiCount Then        '個別面積
+                    If StructuralCalc.SharedState.KobetuMensekiCount > 0 AndAlso StructuralCalc.SharedState.MensekiCount > 0 AndAlso StructuralCalc.SharedState.MensekiData(StructuralCalc.SharedState.MensekiCount - 1, 8) = StructuralCalc.SharedState.KobetuMensekiCount Then        '個別面積
                         ' Clears every row from 0 to MensekiCount - 1 that belongs to the latest
                         ' group, lowers the group number, and then lets CompactAreaRecords run on
                         ' the result.
@@ -409,7 +413,7 @@ Partial Public Class maincad
                         StructuralCalc.SharedState.KobetuMensekiCount = StructuralCalc.SharedState.KobetuMensekiCount - 1
                     End If
                     Call CompactAreaRecords()
-                    If StructuralCalc.SharedState.MensekiData(StructuralCalc.SharedState.MensekiCount, 8) = StructuralCalc.SharedState.KobetuMensekiCount Then
+                    If StructuralCalc.SharedState.KobetuMensekiCount > 0 AndAlso StructuralCalc.SharedState.MensekiCount > 0 AndAlso StructuralCalc.SharedState.MensekiData(StructuralCalc.SharedState.MensekiCount - 1, 8) = StructuralCalc.SharedState.KobetuMensekiCount Then
                     Else
                         戻るToolStripMenuItem.Enabled = False
                         ToolStrip戻る.Enabled = False
