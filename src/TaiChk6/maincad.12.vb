@@ -39,11 +39,12 @@ Partial Public Class maincad
         disX = SharedState.ptStart.X / SharedState.scaleFactor + min_x
         disY = -SharedState.ptStart.Y / SharedState.scaleFactor + max_y
 
-        ' In mode 35 the ptSakuzu offsets are divided by the old scale here. The PageDown, PageUp
+        ' In mode 35, while a shape is drawn and a zoom key is pressed, the ptSakuzu offsets are
+        ' divided by the old scale here. The PageDown, PageUp
         ' and Home branches then multiply them by the new scale, so their length in drawing units
         ' stays fixed across a zoom. SutiNyurokuDataCount 2 touches points 0 and 1, 3 touches
         ' points 0 to 2, and any other value touches points 0 to 3.
-        If SharedState.WorkStyle = 35 Then
+        If SharedState.WorkStyle = 35 AndAlso SharedState.drawFlag = True AndAlso (e.KeyCode = Keys.PageDown OrElse e.KeyCode = Keys.PageUp OrElse e.KeyCode = Keys.Home) Then
             ' 作図データの拡大率を求める
             SharedState.ptSakuzu(0).X = SharedState.ptSakuzu(0).X / SharedState.scaleFactor
             SharedState.ptSakuzu(0).Y = SharedState.ptSakuzu(0).Y / SharedState.scaleFactor
@@ -189,10 +190,10 @@ Partial Public Class maincad
                     ' The scale steps by 0.005 and stays within 0.01 to 0.08. A step that goes out
                     ' of range restores the value saved on entry and returns without a redraw.
                     SharedState.scaleFactor -= 0.005F
-                    If SharedState.scaleFactor < 0.01 Then SharedState.scaleFactor = dblscaleFactor : Exit Sub
+                    If SharedState.scaleFactor < 0.01 Then SharedState.scaleFactor = dblscaleFactor : RestoreSakuzuScale() : Exit Sub
                 Else
                     SharedState.scaleFactor += 0.005F
-                    If SharedState.scaleFactor > 0.08 Then SharedState.scaleFactor = dblscaleFactor : Exit Sub
+                    If SharedState.scaleFactor > 0.08 Then SharedState.scaleFactor = dblscaleFactor : RestoreSakuzuScale() : Exit Sub
                 End If
 
                 ' While a shape is being drawn, its anchors are projected again with the new
@@ -316,10 +317,10 @@ Partial Public Class maincad
             Case Keys.PageUp
                 If SharedState.IdoKakuninCHK = True Then
                     SharedState.scaleFactor += 0.005F
-                    If SharedState.scaleFactor > 0.08 Then SharedState.scaleFactor = dblscaleFactor : Exit Sub
+                    If SharedState.scaleFactor > 0.08 Then SharedState.scaleFactor = dblscaleFactor : RestoreSakuzuScale() : Exit Sub
                 Else
                     SharedState.scaleFactor -= 0.005F
-                    If SharedState.scaleFactor < 0.01 Then SharedState.scaleFactor = dblscaleFactor : Exit Sub
+                    If SharedState.scaleFactor < 0.01 Then SharedState.scaleFactor = dblscaleFactor : RestoreSakuzuScale() : Exit Sub
                 End If
 
                 If SharedState.drawFlag = True Then
@@ -594,6 +595,23 @@ Partial Public Class maincad
 
         Cursor.Current = Cursors.Default
         Exit Sub
+    End Sub
+
+    ' Multiplies the mode 35 offsets back by the restored scale after a zoom step is refused.
+    Private Sub RestoreSakuzuScale()
+        If SharedState.WorkStyle <> 35 OrElse SharedState.drawFlag <> True Then Exit Sub
+        SharedState.ptSakuzu(0).X = SharedState.ptSakuzu(0).X * SharedState.scaleFactor
+        SharedState.ptSakuzu(0).Y = SharedState.ptSakuzu(0).Y * SharedState.scaleFactor
+        SharedState.ptSakuzu(1).X = SharedState.ptSakuzu(1).X * SharedState.scaleFactor
+        SharedState.ptSakuzu(1).Y = SharedState.ptSakuzu(1).Y * SharedState.scaleFactor
+        If SharedState.SutiNyurokuDataCount <> 2 Then
+            SharedState.ptSakuzu(2).X = SharedState.ptSakuzu(2).X * SharedState.scaleFactor
+            SharedState.ptSakuzu(2).Y = SharedState.ptSakuzu(2).Y * SharedState.scaleFactor
+            If SharedState.SutiNyurokuDataCount <> 3 Then
+                SharedState.ptSakuzu(3).X = SharedState.ptSakuzu(3).X * SharedState.scaleFactor
+                SharedState.ptSakuzu(3).Y = SharedState.ptSakuzu(3).Y * SharedState.scaleFactor
+            End If
+        End If
     End Sub
 
 End Class
