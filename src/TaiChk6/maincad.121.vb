@@ -149,6 +149,9 @@ Partial Public Class maincad
         Dim StrSDCT_FileNames As String
         Dim StrSDCT_FileNamel As String
         Dim LOOPI As Integer
+        ' The edit, view and print menus as the page shown before the dialog had them. A refused
+        ' file leaves that page, so they are given back; a loaded file keeps what FileNew sets.
+        Dim menusWere As Boolean() = Nothing
 
         sSPC = 0
 
@@ -167,6 +170,7 @@ Partial Public Class maincad
                 End If
             End If
 
+            menusWere = {編集ToolStripMenuItem.Enabled, 表示ToolStripMenuItem.Enabled, 印刷ToolStripMenuItem.Enabled}
             ファイルToolStripMenuItem.Enabled = False
             読込履歴ToolStripMenuItem.Enabled = False
             編集ToolStripMenuItem.Enabled = False
@@ -353,6 +357,7 @@ Partial Public Class maincad
                 _isCreatingNewFile = True              'ダイアログが複数回実行されないように
                 SharedState.FileNew()
                 _isCreatingNewFile = False              'ダイアログが複数回実行されないように
+                menusWere = Nothing
                 ' The guide-line undo belongs to the plan FileNew replaces.
                 _guideLineUndo = False
                 Me.Text = Messages.lvb
@@ -501,9 +506,15 @@ Btn6_Link4:
             If KOJIFOLDACount > 0 Then
                 読込履歴ToolStripMenuItem.Enabled = True
             End If
+            If menusWere IsNot Nothing Then
+                編集ToolStripMenuItem.Enabled = menusWere(0)
+                表示ToolStripMenuItem.Enabled = menusWere(1)
+                印刷ToolStripMenuItem.Enabled = menusWere(2)
+            End If
             環境設定ToolStripMenuItem.Enabled = True
             ヘルプToolStripMenuItem.Enabled = True
             System.Windows.Forms.Application.DoEvents()
+            Panel入力状態.Enabled = True
             GroupBox1.Enabled = True
             GroupBox2.Enabled = True
             ToolStrip1.Enabled = True
