@@ -112,6 +112,9 @@ End If
         Dim ttFolder As String
         Dim KaFolder As String
         Dim i As Integer
+        ' Keeps the edit, view and print menus' prior states, so a refused file gives them back as
+        ' the page had them.
+        Dim menusWere As Boolean()
 
         strFolder = ""
         ttFolder = ""
@@ -121,6 +124,7 @@ End If
         nagasa = 0
 
         'メニューコントロール
+        menusWere = {編集ToolStripMenuItem.Enabled, 表示ToolStripMenuItem.Enabled, 表示２ToolStripMenuItem.Enabled, 印刷ToolStripMenuItem.Enabled}
         ファイルToolStripMenuItem.Enabled = False
         読込履歴ToolStripMenuItem.Enabled = False
         編集ToolStripMenuItem.Enabled = False
@@ -193,9 +197,13 @@ End If
 
             End While
 
-            ' Only reached when the path held 11 or more separators; the menus are restored at
-            ' q1002, but edit, view and print stay disabled.
+            ' Only reached when the path held 11 or more separators; edit, view and print get
+            ' back their prior states here and the other menus are restored at q1002.
             MessageBox.Show(Messages.ofo(), Messages.imf(), MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
+            編集ToolStripMenuItem.Enabled = menusWere(0)
+            表示ToolStripMenuItem.Enabled = menusWere(1)
+            表示２ToolStripMenuItem.Enabled = menusWere(2)
+            印刷ToolStripMenuItem.Enabled = menusWere(3)
             GoTo q1002
 
 q1003:
