@@ -382,7 +382,7 @@ Partial Public Class maincad
                 PrintLine(_fileNumber, Messages.oci)
                 PrintLine(_fileNumber, SharedState.CadData(J, 4) - SharedState.DxfWidthY(0))
                 PrintLine(_fileNumber, Messages.ocj)
-            ElseIf SharedState.CadData(J, 0) = 8 Then
+            ElseIf SharedState.CadData(J, 8) = fCd And SharedState.CadData(J, 0) = 8 Then
                 PrintLine(_fileNumber, Messages.ocy)
                 PrintLine(_fileNumber, Messages.occ)
                 PrintLine(_fileNumber, Messages.hrd)
