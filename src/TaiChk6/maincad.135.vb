@@ -153,7 +153,7 @@ Partial Public Class maincad
                         ElseIf pointCount = 2 Then
                             pointX(1) = SharedState.CadData(lineIndex, 1)
                             pointY(1) = SharedState.CadData(lineIndex, 2)
-                        Else
+                        ElseIf pointCount = 3 Then
                             If pointCount = 3 Then
                                 pointX(2) = SharedState.CadData(lineIndex, 1)
                                 pointY(2) = SharedState.CadData(lineIndex, 2)
