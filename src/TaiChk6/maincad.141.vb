@@ -12,6 +12,7 @@ Partial Public Class maincad
     ''' </summary>
     Private Sub HandleCanvasMouseDown(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles sub_bord.MouseUp
 
+        If g IsNot Nothing Then g.Dispose()
         g = sub_bord.CreateGraphics
 
         _canvasWidth = sub_bord.Width
