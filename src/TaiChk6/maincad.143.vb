@@ -544,11 +544,13 @@ Partial Public Class maincad
             Radio接合一般3.Visible = False
             Radio接合一般4.Visible = False
             Radio接合一般1.Checked = False
+            Radio接合一般21.Checked = False
             Radio接合一般2.Checked = False
             Radio接合一般3.Checked = False
             Radio接合一般4.Checked = False
 
             Radio接合一般1.BackColor = Color.FromKnownColor(KnownColor.Control)
+            Radio接合一般21.BackColor = Color.FromKnownColor(KnownColor.Control)
             Radio接合一般2.BackColor = Color.FromKnownColor(KnownColor.Control)
             Radio接合一般3.BackColor = Color.FromKnownColor(KnownColor.Control)
             Radio接合一般4.BackColor = Color.FromKnownColor(KnownColor.Control)
