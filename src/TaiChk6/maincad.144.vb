@@ -80,6 +80,10 @@ Partial Public Class maincad
             End If
             Button精密独立柱算定.Enabled = False
             Radio接合金物計算有.Enabled = True
+            Label54.Text = Messages.oau
+            Label55.Text = Messages.oav
+            Label111.Text = Messages.oav
+            Label116.Text = Messages.oaw
             Label精密独立柱損傷.Text = ""
             Label精密独立柱総本数.Text = ""
 
