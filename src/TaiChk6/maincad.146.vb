@@ -39,10 +39,12 @@ Partial Public Class maincad
             Button屋根積雪計算1.Enabled = True : Text屋根仕上重量15.Enabled = True : Label876.Visible = True : LineShape234.Visible = True : LineShape233.Visible = True : Buttonバル積雪計算1.Enabled = True : Textバル積雪荷重1.Enabled = True
             Button屋根積雪計算2.Enabled = True : Text屋根仕上重量25.Enabled = True : Label884.Visible = True : LineShape224.Visible = True : LineShape223.Visible = True : Buttonバル積雪計算2.Enabled = True : Textバル積雪荷重2.Enabled = True
             Button屋根積雪計算3.Enabled = True : Text屋根仕上重量35.Enabled = True : Label698.Visible = True : LineShape247.Visible = True : LineShape248.Visible = True
-            ' When _isCalculating2 is True, neither the warning nor the validation runs.
+            ' When _isCalculating2 is True, neither the warning nor the validation runs. The warning
+            ' shows once, on Radio積雪多雪's own event; the validation runs on both events, as its
+            ' counter expects.
             If _isCalculating2 = False Then
                 If Val(Text補正重量３層.Text) = 0 Then
-                    MessageBox.Show(Messages.oag(), Messages.imf(), MessageBoxButtons.OK, MessageBoxIcon.Exclamation, MessageBoxDefaultButton.Button1)
+                    If ea Is Radio積雪多雪 Then MessageBox.Show(Messages.oag(), Messages.imf(), MessageBoxButtons.OK, MessageBoxIcon.Exclamation, MessageBoxDefaultButton.Button1)
                 Else : ValidateStructureInputs()
                 End If
             End If
