@@ -271,9 +271,11 @@ Partial Public Class maincad
                 If SharedState.KakuMensekiKeisan = True Then
 
                     FirstFloorFaceStraight1Box.Enabled = True
+                    Layer1Direct1Box.Text = ""
+                    Layer1Direct1Box.Enabled = False
                     Layer1Direct2Box.Enabled = True
-                    Layer1Direct3Box.Enabled = True
                     Layer1Direct3Box.Text = ""
+                    Layer1Direct3Box.Enabled = False
                     Layer1Direct4Box.Enabled = True
 
                     '文字クリア
