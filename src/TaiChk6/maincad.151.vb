@@ -325,13 +325,13 @@ Partial Public Class maincad
                         End If
                     Next
                 Case Else
-                    GoTo SkipConversion
+                    Exit Sub
             End Select
             _isCalculating = True
             _isCalculating = False
         End If
-' This step is also reached after Cancel and when there are no lines. The remembered values below
-' are updated in those cases too.
+' This step is also reached when there are no lines. The remembered values below
+' are updated in that case too.
 SkipConversion:
         System.Windows.Forms.Cursor.Current = System.Windows.Forms.Cursors.Default
 
