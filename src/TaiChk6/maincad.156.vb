@@ -53,15 +53,23 @@ Partial Public Class maincad
                             If MessageBox.Show(Messages.DLGT(323), Messages.FUNC吹出(311), MessageBoxButtons.YesNo, MessageBoxIcon.Question, MessageBoxDefaultButton.Button1) = Windows.Forms.DialogResult.No Then Exit Sub
                         End If
                         SharedState.HozonCHK = True
+                        ' The source rows are read into a snapshot first, so overlapping ranges
+                        ' copy the original values.
+                        Dim 複写元(Math.Max(For後 - For初, 0), 17) As Object
+                        For na As Integer = For初 To For後
+                            For nb As Integer = 0 To 17
+                                複写元(na - For初, nb) = SharedState.KabeYoso(na, nb)
+                            Next
+                        Next
                         For na As Integer = For初 To For後
                             For nb As Integer = 0 To 17
                                 ' Each source row na lands at 現在 plus its offset from For初, so the
                                 ' block keeps its order.
-                                SharedState.KabeYoso(na - For初 + 現在, nb) = SharedState.KabeYoso(na, nb)
+                                SharedState.KabeYoso(na - For初 + 現在, nb) = 複写元(na - For初, nb)
                             Next
                             ' Stops once row 39, the last row, is written. Source rows that do not
                             ' fit are dropped, never wrapped.
-                            If na + 現在 = 39 Then
+                            If na - For初 + 現在 = 39 Then
                                 Exit For
                             End If
                         Next
