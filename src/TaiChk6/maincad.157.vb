@@ -120,30 +120,30 @@ Partial Public Class maincad
                 ' If no type matches, columns 19 and 20 keep their previous values. Column 20 is
                 ' always 0 under method 1.
                 If TaiShindan = 1 Then
-                    If InStr(KabeYoso(SelectedRow, 1), nwhKana) > 0 Then '継手高さ
+                    If InStr(KabeYoso(SelectedRow, 1), jth) > 0 Then '継手高さ
                         KabeYoso(SelectedRow, 19) = 2.4
                         KabeYoso(SelectedRow, 20) = 0
-                    ElseIf InStr(KabeYoso(SelectedRow, 1), nwiKana) > 0 Then
+                    ElseIf InStr(KabeYoso(SelectedRow, 1), jti) > 0 Then
                         KabeYoso(SelectedRow, 19) = 2.8
                         KabeYoso(SelectedRow, 20) = 0
-                    ElseIf InStr(KabeYoso(SelectedRow, 1), nwiKana) > 0 Then
+                    ElseIf InStr(KabeYoso(SelectedRow, 1), jtj) > 0 Then
                         KabeYoso(SelectedRow, 19) = 3.5
                         KabeYoso(SelectedRow, 20) = 0
-                    ElseIf InStr(KabeYoso(SelectedRow, 1), nwjKana) > 0 Then
+                    ElseIf InStr(KabeYoso(SelectedRow, 1), jtk) > 0 Then
                         KabeYoso(SelectedRow, 19) = 3.9
                         KabeYoso(SelectedRow, 20) = 0
                     End If
                 ElseIf TaiShindan = 2 Then
-                    If InStr(KabeYoso(SelectedRow, 1), nwhKana) > 0 Then '継手高さ
+                    If InStr(KabeYoso(SelectedRow, 1), jth) > 0 Then '継手高さ
                         KabeYoso(SelectedRow, 19) = 2.4
                         KabeYoso(SelectedRow, 20) = 480
-                    ElseIf InStr(KabeYoso(SelectedRow, 1), nwiKana) > 0 Then
+                    ElseIf InStr(KabeYoso(SelectedRow, 1), jti) > 0 Then
                         KabeYoso(SelectedRow, 19) = 2.8
                         KabeYoso(SelectedRow, 20) = 560
-                    ElseIf InStr(KabeYoso(SelectedRow, 1), nwiKana) > 0 Then
+                    ElseIf InStr(KabeYoso(SelectedRow, 1), jtj) > 0 Then
                         KabeYoso(SelectedRow, 19) = 3.5
                         KabeYoso(SelectedRow, 20) = 680
-                    ElseIf InStr(KabeYoso(SelectedRow, 1), nwjKana) > 0 Then
+                    ElseIf InStr(KabeYoso(SelectedRow, 1), jtk) > 0 Then
                         KabeYoso(SelectedRow, 19) = 3.9
                         KabeYoso(SelectedRow, 20) = 750
                     End If

@@ -439,18 +439,6 @@ Partial Public Class maincad
         Return "imsg2"
     End Function
 
-    Private Function nwhKana() As String
-        Return "nwhKana"
-    End Function
-
-    Private Function nwiKana() As String
-        Return "nwiKana"
-    End Function
-
-    Private Function nwjKana() As String
-        Return "nwjKana"
-    End Function
-
     Private Function kmsg22016() As String
         Return "kmsg22016"
     End Function
