@@ -85,9 +85,9 @@ Partial Public Class maincad
             Loop
             '４　FileCloseステートメントでファイルを閉じる
             FileClose(_fileNumber)
-            ' Assumes at least one line was read. This drops the separator added after the last
+            ' If any line was read, this drops the separator added after the last
             ' line, which the code takes to be two characters long.
-            Text部屋名編集.Text = Strings.Left(Text部屋名編集.Text, Len(Text部屋名編集.Text) - 2)
+            Text部屋名編集.Text = Strings.Left(Text部屋名編集.Text, Math.Max(0, Len(Text部屋名編集.Text) - 2))
         ElseIf cns = 2 Then
             WallSpecMode = 1
             '①分類による登録ファイル選択/
@@ -128,9 +128,9 @@ Partial Public Class maincad
             Loop
             '４　FileCloseステートメントでファイルを閉じる
             FileClose(_fileNumber)
-            ' Same trimming as the first branch: at least one line is assumed, and the last two
+            ' Same trimming as the first branch: if any line was read, the last two
             ' characters are removed.
-            Text部屋名編集.Text = Strings.Left(Text部屋名編集.Text, Len(Text部屋名編集.Text) - 2)
+            Text部屋名編集.Text = Strings.Left(Text部屋名編集.Text, Math.Max(0, Len(Text部屋名編集.Text) - 2))
         ElseIf cns = 3 Then
             WallSpecMode = 2
             '①分類による登録ファイル選択/
@@ -172,9 +172,9 @@ Partial Public Class maincad
             Loop
             '４　FileCloseステートメントでファイルを閉じる
             FileClose(_fileNumber)
-            ' Same trimming as the first branch: at least one line is assumed, and the last two
+            ' Same trimming as the first branch: if any line was read, the last two
             ' characters are removed.
-            Text部屋名編集.Text = Strings.Left(Text部屋名編集.Text, Len(Text部屋名編集.Text) - 2)
+            Text部屋名編集.Text = Strings.Left(Text部屋名編集.Text, Math.Max(0, Len(Text部屋名編集.Text) - 2))
         End If
         ' Drops the first character of the stored name. A name of 10 characters shows as 9.
         Label99.Text = Mid(CurrentFileName, 2)
