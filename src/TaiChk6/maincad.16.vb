@@ -21,6 +21,7 @@ Partial Public Class maincad
     Dim _clickGraphics As System.Drawing.Graphics
 
     Private Sub HandleBoardMouseMove(ByVal eventSender As System.Object, ByVal eventArgs As System.Windows.Forms.MouseEventArgs) Handles main_bord.MouseMove
+        If _clickGraphics IsNot Nothing Then _clickGraphics.Dispose()
         _clickGraphics = main_bord.CreateGraphics
 
         Dim boardWidth As Integer = main_bord.Width
@@ -381,6 +382,7 @@ Partial Public Class maincad
     ''' </summary>
     Private Sub HandleBoardMouseDown(ByVal eventSender As System.Object, ByVal eventArgs As System.Windows.Forms.MouseEventArgs) Handles main_bord.MouseDown
 
+        If Canvas IsNot Nothing Then Canvas.Dispose()
         Canvas = main_bord.CreateGraphics
 
         _scaledWidth = main_bord.Width
