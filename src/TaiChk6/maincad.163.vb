@@ -353,7 +353,7 @@ Partial Public Class maincad
     ''' <summary>
     ''' Applies SharedState.KisoBunRui to the drawn foundation lines and then recalculates. Yes
     ''' overwrites every matching line. No overwrites only lines still holding the last confirmed
-    ''' class. Cancel changes no line. On every path KisoSiyoHenkoChk ends up equal to KisoBunRui.
+    ''' class. Cancel changes no line and keeps KisoSiyoHenkoChk. Every other path sets it to KisoBunRui.
     ''' </summary>
     Private Sub ConfirmFoundationClassChange(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button基礎仕様変換.Click
 
@@ -401,7 +401,7 @@ Partial Public Class maincad
                 ' Cancel, or a closed dialog, skips the recalculation. The cursor was never set to
                 ' wait on this path, so it needs no reset.
                 Case Else
-                    GoTo SkipConversion
+                    Exit Sub
             End Select
             ' The recalculation runs only after Yes or No has changed column 23. It refreshes the
             ' line data, processes the CAD data, updates the wall summary and redraws, in that
@@ -414,7 +414,7 @@ Partial Public Class maincad
             _isCalculating = False
             Cursor.Current = Cursors.Default
         End If
-' Reached from every path, including Cancel and the case with no lines.
+' Reached after Yes, after No, and in the case with no lines, but not after Cancel.
 SkipConversion:
         ' Records the class now selected as the baseline for the next No. If this line were
         ' skipped, a later No would match lines against an older class.
