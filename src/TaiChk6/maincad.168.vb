@@ -531,10 +531,14 @@ Namespace TaiChk6
                     Exit Sub
                 End If
 
-                ' When Check非木造割増1 is checked and Kaisu is 1, no row is added. The code after this
-                ' If still runs.
+                ' When Check非木造割増1 is checked and Kaisu is 1, no row is added and the method
+                ' returns as it does at the row limit.
                 If Check非木造割増1.Checked = True And SharedState.Kaisu = 1 Then
                     MessageBox.Show(Messages.NonWoodFirstFloor(), Messages.WarningTitle(), MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
+                    Panel属性移動.Visible = False
+                    SharedState.drawFlag = False
+                    Call GamenSaihyoji()
+                    Exit Sub
                 Else
 
                     SharedState.LineCount = SharedState.LineCount + 1
