@@ -80,6 +80,8 @@ Partial Public Class maincad
         ' positive, only this block has any effect.
         If Kaidate = 0 Then
             FirstFloorFaceStraight1Box.Enabled = True
+            Layer1Direct1Box.Text = ""
+            Layer1Direct1Box.Enabled = False
             Layer1Direct2Box.Enabled = True
             Layer1Direct3Box.Text = ""
             Layer1Direct3Box.Enabled = False
