@@ -215,6 +215,13 @@ Partial Public Class maincad
                 If Hostname = _fileNames(0) Then
                     If MessageBox.Show(Messages.OwnLockMessage(), Messages.ConfirmTitle(), MessageBoxButtons.YesNo, MessageBoxIcon.Question, MessageBoxDefaultButton.Button2) = System.Windows.Forms.DialogResult.Yes Then
                         If MessageBox.Show(Messages.OwnLockConfirmMessage(), Messages.ConfirmTitle(), MessageBoxButtons.YesNo, MessageBoxIcon.Question, MessageBoxDefaultButton.Button2) = System.Windows.Forms.DialogResult.Yes Then
+                            If HAYAIMONOGATI = True And String.Compare(KanriPCname, YomikomiFileName, True) <> 0 Then
+                                KanriPcKen = Dir(KanriPCname, FileAttribute.Hidden)
+                                If Not KanriPcKen = "" Then
+                                    SetAttr(KanriPCname, 0)
+                                    File.Delete(KanriPCname)
+                                End If
+                            End If
                             HAYAIMONOGATI = True
                             KanriPCname = YomikomiFileName
                         Else
@@ -227,6 +234,13 @@ Partial Public Class maincad
                     ' Opening a file locked by another computer leaves HAYAIMONOGATI False, so
                     ' that computer's lock is never deleted here.
                     If MessageBox.Show(Messages.OtherLockMessagePrefix() & _fileNames(0) & Messages.OtherLockMessageSuffix(), Messages.InfoTitle(), MessageBoxButtons.YesNo, MessageBoxIcon.Question, MessageBoxDefaultButton.Button1) = System.Windows.Forms.DialogResult.Yes Then
+                        If HAYAIMONOGATI = True And String.Compare(KanriPCname, YomikomiFileName, True) <> 0 Then
+                            KanriPcKen = Dir(KanriPCname, FileAttribute.Hidden)
+                            If Not KanriPcKen = "" Then
+                                SetAttr(KanriPCname, 0)
+                                File.Delete(KanriPCname)
+                            End If
+                        End If
                         HAYAIMONOGATI = False
                         KanriPCname = YomikomiFileName
                     Else
