@@ -200,6 +200,7 @@ Partial Public Class insatu
         mFont9.Dispose()
         mPen.Dispose()
         myBrush.Dispose()
+        newStringFormat.Dispose()
     End Sub
 End Class
 End Namespace
