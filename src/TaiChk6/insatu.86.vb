@@ -524,6 +524,7 @@ NanameSinNextLoop:
         drawPen.Dispose()
         hatch.Dispose()
         drawFont.Dispose()
+        sf.Dispose()
 
     End Sub
 
