@@ -456,6 +456,7 @@ Partial Public Class insatu
         Pen1.Dispose()
         Brush6.Dispose()
         ff.Dispose()
+        stringFormat.Dispose()
     End Sub
 
 End Class
