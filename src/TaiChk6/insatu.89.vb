@@ -989,6 +989,7 @@ Partial Public Class insatu
         mjUFG.Dispose()
         mpen.Dispose()
         mBrush.Dispose()
+        sf.Dispose()
     End Sub
 
 End Class
