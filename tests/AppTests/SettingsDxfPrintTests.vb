@@ -42,6 +42,73 @@ Public Class SettingsDxfPrintTests
         Assert.False(Global.My.MyProject.Forms.insatu.Visible)
     End Sub
 
+    ' Job 20, the 総合評価 page as printing draws it (PLeft 15, PTop 10), with the scores the main
+    ' window shows, one unit a pixel: the ink of the score box (25 to 33 below the top) from x0 to
+    ' x1 right of PLeft; the score cell is 0-60 and the verdict cell 60-180.
+    Private Shared Function ScoreBox(scores As String(), x0 As Integer, x1 As Integer) As String
+        Dim main = MainWindow()
+        Dim labels = {main.Label評1階X点, main.Label評1階Y点, main.Label評2階X点, main.Label評2階Y点, main.Label評3階X点, main.Label評3階Y点}
+        For i = 0 To 5 : labels(i).Text = scores(i) : Next
+        Dim left = SharedState.PLeft, top = SharedState.PTop, form = SharedState.HokokusyoBango
+        SharedState.PLeft = 15 : SharedState.PTop = 10 : SharedState.HokokusyoBango = 1
+        Try
+            Using page As New TaiChk6.insatu(), bmp As New Drawing.Bitmap(220, 60), g = Drawing.Graphics.FromImage(bmp)
+                g.Clear(Drawing.Color.White)
+                page.GetType().GetMethod("DrawReportPage", BindingFlags.Instance Or BindingFlags.NonPublic).Invoke(page, {g})
+                Dim ink As New Text.StringBuilder
+                For y = 26 To 32
+                    For x = 16 + x0 To 14 + x1
+                        ink.Append(If(bmp.GetPixel(x, y).GetBrightness() < 0.5, "#", "."))
+                    Next
+                    ink.AppendLine()
+                Next
+                Return ink.ToString()
+            End Using
+        Finally
+            SharedState.PLeft = left : SharedState.PTop = top : SharedState.HokokusyoBango = form
+        End Try
+    End Function
+
+    ' Job 20: an overall score of 0.70 gets the verdict of the band from 0.7 to 1 (as 0.80 does), as
+    ' the main window rates a storey's 0.70.
+    <Fact>
+    Public Sub ReportPageRatesAScoreOf070InItsBand()
+        MainWindow()
+        Dim kaidate = SharedState.Kaidate
+        SharedState.Kaidate = 1
+        Try
+            Dim verdict = ScoreBox({"1.20", "1.10", "0.70", "0.90", "", ""}, 60, 180)
+            Assert.Contains("#", verdict)
+            Assert.NotEqual(ScoreBox({"1.20", "1.10", "0.70", "0.90", "", ""}, 0, 60), ScoreBox({"1.20", "1.10", "0.80", "0.90", "", ""}, 0, 60))
+            Assert.Equal(verdict, ScoreBox({"1.20", "1.10", "0.80", "0.90", "", ""}, 60, 180))
+        Finally
+            SharedState.Kaidate = kaidate
+        End Try
+    End Sub
+
+    ' Job 20: with 非木造割増2 ticked on a three-storey building the page prints storeys 1 and 2 as
+    ' excluded, and their scores don't enter the overall score: only storey 3's (1.20) counts.
+    <Fact>
+    Public Sub ReportPageLeavesTheNonWoodenStoreysOutOfTheOverallScore()
+        Dim main = MainWindow()
+        Dim storeys = {main.Radio平家建, main.Radio２階建, main.Radio３階建}.First(Function(r) r.Checked)
+        main.Radio３階建.Checked = True
+        Answer = DialogResult.OK
+        main.Check非木造割増2.Checked = True
+        Application.DoEvents()
+        Try
+            Dim box = ScoreBox({"0.30", "0.30", "0.50", "0.50", "1.20", "1.30"}, 0, 180)
+            Assert.Contains("#", box)
+            Assert.Equal(box, ScoreBox({"0.30", "0.30", "1.50", "1.50", "1.20", "1.30"}, 0, 180))
+        Finally
+            Answer = DialogResult.Cancel
+            main.Check非木造割増2.Checked = False
+            main.Check非木造割増1.Checked = False
+            storeys.Checked = True
+            Application.DoEvents()
+        End Try
+    End Sub
+
     <Fact>
     Public Sub VersionDialogShowsTheVersion()
         Dim main = MainWindow()
