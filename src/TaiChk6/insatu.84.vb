@@ -614,8 +614,9 @@ Partial Public Class insatu
 
                         ' With Kaidate 1, a post reached on floors 1 and 2 gets one bar from 500
                         ' to 6000. Floor 2 alone gives 3000 to 6000, and floor 1 alone gives 500
-                        ' to 3300. Combinations not listed, including a post on no floor, draw
-                        ' nothing.
+                        ' to 3300. With Kaidate 2, a post reached on one floor only gets the same
+                        ' bar for floor 1 or 2, and 6000 to 9000 for floor 3. A post on no floor
+                        ' draws nothing.
                         If SharedState.Kaidate = 1 And x = 1 And y = 1 Then
                             fillBrush.Dispose()
                             If Checkカラー印刷.Checked = True Then
@@ -701,6 +702,42 @@ Partial Public Class insatu
                             r.Width = 100
                             r.Height = 2800
                             g.FillRectangle(fillBrush, r)
+                            r.X = Int(Val(SharedState.CadData(i, 1)) - 50)
+                            r.Y = 6000
+                            r.Width = 100
+                            r.Height = 3000
+                            g.FillRectangle(fillBrush, r)
+                        ElseIf SharedState.Kaidate = 2 And x = 1 And y = 0 And k = 0 Then
+                            fillBrush.Dispose()
+                            If Checkカラー印刷.Checked = True Then
+                                fillBrush = New System.Drawing.SolidBrush(Color.Red)
+                            Else
+                                fillBrush = New System.Drawing.SolidBrush(Color.Black)
+                            End If
+                            r.X = Int(Val(SharedState.CadData(i, 1)) - 50)
+                            r.Y = 500
+                            r.Width = 100
+                            r.Height = 2800
+                            g.FillRectangle(fillBrush, r)
+                        ElseIf SharedState.Kaidate = 2 And x = 0 And y = 1 And k = 0 Then
+                            fillBrush.Dispose()
+                            If Checkカラー印刷.Checked = True Then
+                                fillBrush = New System.Drawing.SolidBrush(Color.Red)
+                            Else
+                                fillBrush = New System.Drawing.SolidBrush(Color.Black)
+                            End If
+                            r.X = Int(Val(SharedState.CadData(i, 1)) - 50)
+                            r.Y = 3000
+                            r.Width = 100
+                            r.Height = 3000
+                            g.FillRectangle(fillBrush, r)
+                        ElseIf SharedState.Kaidate = 2 And x = 0 And y = 0 And k = 1 Then
+                            fillBrush.Dispose()
+                            If Checkカラー印刷.Checked = True Then
+                                fillBrush = New System.Drawing.SolidBrush(Color.Red)
+                            Else
+                                fillBrush = New System.Drawing.SolidBrush(Color.Black)
+                            End If
                             r.X = Int(Val(SharedState.CadData(i, 1)) - 50)
                             r.Y = 6000
                             r.Width = 100
