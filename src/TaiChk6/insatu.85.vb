@@ -193,6 +193,11 @@ Partial Public Class insatu
                                 ' The fill lies 50 inside each post and each band edge. Example:
                                 ' floor 1, posts at 1000 and 1910, gives x 1050, width 810, y 550,
                                 ' height 2400.
+                                If _feedName > _paperName Then
+                                    Dim swapY As Double = _feedName
+                                    _feedName = _paperName
+                                    _paperName = swapY
+                                End If
                                 p1.X = Int(_feedName + 50)
                                 p1.Y = Int(_listItems + 50)
                                 p1.Width = Int(Math.Abs((_feedName + 50) - (_paperName - 50)))
