@@ -1137,8 +1137,8 @@ Partial Public Class maincad
             '有開口壁率見直し対応
             If SharedState.TaiShindan = 2 Then
 
-                ' Nothing is cleared for three storeys. All floor inputs are enabled with their
-                ' current text.
+                ' No height or load input is cleared for three storeys. All of them are enabled
+                ' with their current text.
                 PreciseSecondFloorHeightBox.Enabled = True
                 PreciseThirdFloorHeightBox.Enabled = True
 
@@ -1174,9 +1174,11 @@ Partial Public Class maincad
                     Layer2Direct3Box.Enabled = True
                     Layer2Direct4Box.Enabled = True
 
-                    Layer3Direct1Box.Enabled = True
+                    Layer3Direct1Box.Text = ""
+                    Layer3Direct1Box.Enabled = False
                     Layer3Direct2Box.Enabled = True
-                    Layer3Direct3Box.Enabled = True
+                    Layer3Direct3Box.Text = ""
+                    Layer3Direct3Box.Enabled = False
                     Layer3Direct4Box.Enabled = True
                 Else
 
