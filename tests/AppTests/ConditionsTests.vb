@@ -351,4 +351,165 @@ Public Class ConditionsTests
         End Try
     End Sub
 
+    ' A new one-storey building with four walls of spec A on storey 1 (rows of type 4), drawn with
+    ' the mouse on the 7280 x 5460 floor.
+    Private Shared Function BuildWalls() As TaiChk6.maincad
+        Dim main = MainWindow()
+        Answer = DialogResult.Yes
+        Raise(main, "NewFileClick", main.ToolStrip新規作成)
+        Answer = DialogResult.OK
+        Raise(main, "UpdateFormForMode", main.ToolStrip１階)
+        Raise(main, "LoadWallSpecPanel", main.Button壁仕様Ａ)
+        main.WallSpecCombo1.Text = "W1,1.0"
+        main.WallSpecCombo2.Text = ""
+        main.WallSpecCombo3.Text = "W3,0.5"
+        Raise(main, "ApplyWallSpecChanges", main.Button壁仕設新設定)
+        main.RadioButtonグリッド.Checked = True
+        main.RadioButton床入力.Checked = True
+        main.RadioButton四角床.Checked = True
+        Click(main, 0, 0) : Click(main, 7280, 5460)
+        main.RadioButton壁入力.Checked = True
+        main.RadioButton壁01.Checked = True
+        Click(main, 0, 0) : Click(main, 3640, 0)
+        Click(main, 0, 0) : Click(main, 0, 2730)
+        Click(main, 7280, 5460) : Click(main, 3640, 5460)
+        Click(main, 7280, 5460) : Click(main, 7280, 2730)
+        Raise(main, "UpdateFormForMode", main.ToolStrip概要)
+        Return main
+    End Function
+
+    Private Shared Function Walls() As List(Of Integer)
+        Return Enumerable.Range(1, SharedState.LineCount).Where(Function(i) SharedState.CadData(i, 0) = 4).ToList()
+    End Function
+
+    ' Job 10: choosing 多雪 with no corrected weight warns once (both radios' events saw 多雪
+    ' checked, so the warning came twice); with a corrected weight whose snow area no longer
+    ' matches, each switch still warns once.
+    <Fact>
+    Public Sub HeavySnowWarnsOncePerSwitch()
+        Dim main = MainWindow()
+        Raise(main, "NewFileClick")
+        Answer = DialogResult.OK
+        Dim height = main.StoryHeightFirstFloorTextBox.Text
+        Try
+            main.Radio積雪一般.Checked = True
+            main.Text補正重量３層.Text = ""
+            Dim count = Messages.Count
+            main.Radio積雪多雪.Checked = True
+            Application.DoEvents()
+            Assert.Equal(1, Messages.Skip(count).Count(Function(m) m = StructuralCalc.Messages.oag()))
+
+            ' A corrected weight (5) kept under a storey above 3.2 m, made for another snow area.
+            main.Radio積雪一般.Checked = True
+            main.StoryHeightFirstFloorTextBox.Text = "3.5"
+            main.Text補正重量３層.Text = "5"
+            SharedState.JuTasetuTiku = 0
+            count = Messages.Count
+            For Each snow In {main.Radio積雪多雪, main.Radio積雪一般, main.Radio積雪多雪}
+                snow.Checked = True
+                Application.DoEvents()
+            Next
+            Assert.Equal(3, Messages.Skip(count).Count(Function(m) m = StructuralCalc.Messages.oho()))
+        Finally
+            main.Text補正重量３層.Text = ""
+            main.Radio積雪一般.Checked = True
+            main.StoryHeightFirstFloorTextBox.Text = height
+            Application.DoEvents()
+        End Try
+    End Sub
+
+    ' Job 10: 在来軸組 chosen after 枠組工法 gives back its own labels (they kept 枠組工法's).
+    <Fact>
+    Public Sub ConventionalFramingRestoresItsLabels()
+        Dim main = MainWindow()
+        Raise(main, "NewFileClick")
+        Try
+            main.Radio枠組工法.Checked = True
+            Application.DoEvents()
+            Assert.Equal(StructuralCalc.Messages.oay(), main.Label54.Text)
+            main.Radio在来軸組.Checked = True
+            Application.DoEvents()
+            Assert.Equal(StructuralCalc.Messages.oau(), main.Label54.Text)
+            Assert.Equal(StructuralCalc.Messages.oav(), main.Label55.Text)
+            Assert.Equal(StructuralCalc.Messages.oav(), main.Label111.Text)
+            Assert.Equal(StructuralCalc.Messages.oaw(), main.Label116.Text)
+        Finally
+            main.Radio在来軸組.Checked = True
+            Application.DoEvents()
+        End Try
+    End Sub
+
+    ' Job 10: under 精密診断 with the per-layer areas typed, the top layer takes only its area
+    ' boxes 2 and 4: going down to one storey clears and disables layer 1's boxes 1 and 3 (box 1
+    ' kept its old entry and stayed enabled).
+    <Fact>
+    Public Sub OneStoreyTakesOnlyTheSecondAndFourthAreaBoxes()
+        Dim main = MainWindow()
+        Raise(main, "NewFileClick")
+        Dim reduction = SharedState.耐力低減計算
+        Try
+            main.Radio精密診断.Checked = True
+            SharedState.KakuMensekiKeisan = True
+            main.Radio２階建.Checked = True
+            Application.DoEvents()
+            Assert.True(main.Layer1Direct1Box.Enabled)
+            main.Layer1Direct1Box.Text = "12"
+            main.Layer1Direct3Box.Text = "13"
+            main.Radio平家建.Checked = True
+            Application.DoEvents()
+            Assert.Equal("", main.Layer1Direct1Box.Text & main.Layer1Direct3Box.Text)
+            Assert.False(main.Layer1Direct1Box.Enabled Or main.Layer1Direct3Box.Enabled)
+            Assert.True(main.Layer1Direct2Box.Enabled And main.Layer1Direct4Box.Enabled)
+        Finally
+            SharedState.KakuMensekiKeisan = False
+            main.Radio平家建.Checked = True
+            main.Radio一般診断.Checked = True
+            SharedState.耐力低減計算 = reduction
+            Application.DoEvents()
+        End Try
+    End Sub
+
+    ' Job 10: 接合係数一括変換 answered Cancel converts nothing and keeps the last applied joint, so a
+    ' later No still converts the walls that hold it (Cancel moved it, and No changed no wall).
+    <Fact>
+    Public Sub JointConversionCancelKeepsTheWallsForALaterNo()
+        Dim main = BuildWalls()
+        Try
+            Answer = DialogResult.Yes
+            Raise(main, "ConfirmAndApplyWallSetup", main.Button接合係数一括変換)
+            Assert.All(Walls(), Sub(i) Assert.Equal(1, CInt(SharedState.CadData(i, 16))))
+            main.Radio接合一般3.PerformClick()
+            Answer = DialogResult.Cancel
+            Raise(main, "ConfirmAndApplyWallSetup", main.Button接合係数一括変換)
+            Assert.All(Walls(), Sub(i) Assert.Equal(1, CInt(SharedState.CadData(i, 16))))
+            Answer = DialogResult.No
+            Raise(main, "ConfirmAndApplyWallSetup", main.Button接合係数一括変換)
+            Assert.All(Walls(), Sub(i) Assert.Equal(3, CInt(SharedState.CadData(i, 16))))
+        Finally
+            main.Radio接合一般1.PerformClick()
+        End Try
+    End Sub
+
+    ' Job 10: 基礎仕様変換 answered Cancel converts nothing and keeps the last applied class, so a
+    ' later No still converts the walls that hold it.
+    <Fact>
+    Public Sub FoundationConversionCancelKeepsTheWallsForALaterNo()
+        Dim main = BuildWalls()
+        Try
+            main.FoundationRebarRadio1.Checked = True
+            Answer = DialogResult.Yes
+            Raise(main, "ConfirmFoundationClassChange", main.Button基礎仕様変換)
+            Assert.All(Walls(), Sub(i) Assert.Equal(1, CInt(SharedState.CadData(i, 23))))
+            main.FoundationPlainRadio2.Checked = True
+            Answer = DialogResult.Cancel
+            Raise(main, "ConfirmFoundationClassChange", main.Button基礎仕様変換)
+            Assert.All(Walls(), Sub(i) Assert.Equal(1, CInt(SharedState.CadData(i, 23))))
+            Answer = DialogResult.No
+            Raise(main, "ConfirmFoundationClassChange", main.Button基礎仕様変換)
+            Assert.All(Walls(), Sub(i) Assert.Equal(3, CInt(SharedState.CadData(i, 23))))
+        Finally
+            main.FoundationRebarRadio1.Checked = True
+        End Try
+    End Sub
+
 End Class
