@@ -469,6 +469,30 @@ Public Class ConditionsTests
         End Try
     End Sub
 
+    ' Job 10: on three storeys the top layer, layer 3, takes only its area boxes 2 and 4 (all four
+    ' were enabled), while layers 1 and 2 take all four.
+    <Fact>
+    Public Sub ThreeStoreysTakeOnlyTheTopLayersSecondAndFourthAreaBoxes()
+        Dim main = MainWindow()
+        Raise(main, "NewFileClick")
+        Dim reduction = SharedState.耐力低減計算
+        Try
+            main.Radio精密診断.Checked = True
+            SharedState.KakuMensekiKeisan = True
+            main.Radio３階建.Checked = True
+            Application.DoEvents()
+            Assert.True(main.Layer1Direct1Box.Enabled And main.Layer2Direct1Box.Enabled And main.Layer2Direct3Box.Enabled)
+            Assert.True(main.Layer3Direct2Box.Enabled And main.Layer3Direct4Box.Enabled)
+            Assert.False(main.Layer3Direct1Box.Enabled Or main.Layer3Direct3Box.Enabled)
+        Finally
+            SharedState.KakuMensekiKeisan = False
+            main.Radio平家建.Checked = True
+            main.Radio一般診断.Checked = True
+            SharedState.耐力低減計算 = reduction
+            Application.DoEvents()
+        End Try
+    End Sub
+
     ' Job 10: 接合係数一括変換 answered Cancel converts nothing and keeps the last applied joint, so a
     ' later No still converts the walls that hold it (Cancel moved it, and No changed no wall).
     <Fact>
