@@ -187,7 +187,7 @@ Partial Public Class insatu
         If SharedState.HokokusyoBango = 3 Then
             If 精密点 >= 1 Then
                 _currentText = Messages.JudgeAtLeast10
-            ElseIf 精密点 >= 0.7 Then
+            ElseIf 精密点 >= 0.7F Then
                 _currentText = Messages.JudgeAtLeast07
             Else
                 _currentText = Messages.JudgeBelow07
@@ -197,7 +197,7 @@ Partial Public Class insatu
                 _currentText = Messages.RankAtLeast15
             ElseIf 精密点 >= 1 Then
                 _currentText = Messages.RankAtLeast10
-            ElseIf 精密点 >= 0.7 Then
+            ElseIf 精密点 >= 0.7F Then
                 _currentText = Messages.RankAtLeast07
             Else
                 _currentText = Messages.RankBelow07
