@@ -640,6 +640,7 @@ SinEnd:
         myPen.Dispose()
         hb1.Dispose()
         myFont.Dispose()
+        drawFormat.Dispose()
 
     End Sub
 
