@@ -112,6 +112,59 @@ Public Class DiagnosisTests
         main.TabControl1.SelectedIndex = 0
     End Sub
 
+    ' Job 9: 仕様複写 of specs 02-03 (2.0 and 3.0) onto S copies both, the block just fitting onto S
+    ' and T; closing the panel leaves the 概要 tab's input palette off as the tab had it.
+    <Fact>
+    Public Sub SpecCopyPanelCopiesABlockEndingOnTheLastSpec()
+        Dim main = BuildHouse()
+        For Each s In {Tuple.Create(main.Button壁仕様Ｂ, "W1,2.0"), Tuple.Create(main.Button壁仕様Ｃ, "W1,3.0")}
+            Raise(main, "LoadWallSpecPanel", s.Item1)
+            main.WallSpecCombo1.Text = s.Item2
+            main.WallSpecCombo2.Text = ""
+            main.WallSpecCombo3.Text = ""
+            Raise(main, "ApplyWallSpecChanges", main.Button壁仕設新設定)
+        Next
+        ShowTabs(main, 1)
+        Assert.False(main.Panel入力状態.Enabled)
+        Raise(main, "InitWallCopyView", main.Button仕様複写)
+        main.Radio壁複仕様02.Checked = True
+        main.Radio壁複先初.Checked = True
+        main.Radio壁複仕様S.Checked = True
+        Assert.Equal({"2", "3", "39"}, {main.Label壁複元初.Text, main.Label壁複元後.Text, main.Label231.Text})
+        Answer = DialogResult.Yes
+        main.Button壁番号複写.PerformClick()
+        Application.DoEvents()
+        Assert.Equal({2.0, 3.0}, {CDbl(SharedState.KabeYoso(38, 6)), CDbl(SharedState.KabeYoso(39, 6))})
+        Assert.True(main.TabControl1.Enabled)
+        Assert.False(main.Panel入力状態.Enabled)
+        main.TabControl1.SelectedIndex = 0
+    End Sub
+
+    ' Job 9: a registration list emptied and saved in its editor opens again, empty.
+    <Fact>
+    Public Sub EmptiedSpecListOpensAgain()
+        Dim main = BuildHouse()
+        ShowTabs(main, 1)
+        Raise(main, "LoadWallSpecPanel", main.Button壁仕様Ａ)
+        Raise(main, "LoadRoomNameEditor", main.Button壁仕設新１１)
+        Dim name = CStr(main.GetType().GetField("CurrentFileName", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).GetValue(main))
+        Try
+            Assert.True(main.Panel部屋名編集.Visible)
+            main.Text部屋名編集.Text = ""
+            Answer = DialogResult.Yes
+            Raise(main, "OnRoomNameOkClick", main.Button部屋名編集設定)
+            Assert.Equal(0L, New IO.FileInfo(SharedState.KihonFolder & name).Length)
+            Raise(main, "LoadRoomNameEditor", main.Button壁仕設新１１)
+            Assert.True(main.Panel部屋名編集.Visible)
+            Assert.Equal("", main.Text部屋名編集.Text)
+            Raise(main, "OnRoomNameOkClick", main.Button部屋名編集戻る)
+            Raise(main, "ApplyWallSpecChanges", main.Button壁仕設新戻る)
+        Finally
+            ShowTabs(main, 1)
+            main.TabControl1.SelectedIndex = 0
+        End Try
+    End Sub
+
     ' Job 9: 壁入替 steps from walls 01-10 to walls 11-20.
     <Fact>
     Public Sub WallSwapShowsTheNextWallSet()
@@ -120,6 +173,39 @@ Public Class DiagnosisTests
         main.壁入替ToolStripMenuItem.PerformClick()
         Assert.False(main.RadioButton壁01.Visible)
         Assert.True(main.RadioButton壁11.Visible)
+    End Sub
+
+    ' Job 12: with 非木造割増 on storey 1, its result hides the groups that storey 2 then shows
+    ' again, and each floor switch rebuilds the lists with the same columns.
+    <Fact>
+    Public Sub ResultsFloorSwitchKeepsGroupsAndColumns()
+        Dim main = BuildHouse()
+        Raise(main, "UpdateFormForMode", main.ToolStrip２階)
+        main.RadioButton床入力.Checked = True
+        main.RadioButton四角床.Checked = True
+        Click(main, 0, 0) : Click(main, 3640, 2730)
+        Raise(main, "UpdateFormForMode", main.ToolStrip１階)
+        Answer = DialogResult.OK
+        main.Check非木造割増1.Checked = True
+        Try
+            Raise(main, "UpdateFormForMode", main.ToolStrip計算結果)
+            Dim kk = Global.My.MyProject.Forms.keisan_kekka
+            Try
+                kk.Radio１階.Checked = True
+                Assert.False(kk.GroupBox8.Visible)
+                Dim lists = {kk.ListView3, kk.ListView4, kk.ListView5, kk.ListView8, kk.ListView9}
+                Dim columns = lists.Select(Function(l) l.Columns.Count).ToArray()
+                kk.Radio２階.Checked = True
+                Assert.True(kk.GroupBox7.Visible And kk.GroupBox8.Visible)
+                kk.Radio１階.Checked = True
+                Assert.Equal(columns, lists.Select(Function(l) l.Columns.Count).ToArray())
+            Finally
+                kk.Close()
+                Application.DoEvents()
+            End Try
+        Finally
+            main.Check非木造割増1.Checked = False
+        End Try
     End Sub
 
     ' Job 11: the drawn floor gives the storey its area and required strength (area x 0.34).

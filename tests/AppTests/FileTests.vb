@@ -213,6 +213,29 @@ Public Class FileTests
         Assert.Equal(StructuralCalc.Messages.UnsupportedFileMessage(), Messages(count))
     End Sub
 
+    ' A dropped building that this computer's own lock holds, taken over with both Yes answers,
+    ' releases the lock this computer took on the building dropped before.
+    <Fact>
+    Public Sub DroppedFileLockedHereReleasesThePreviousLock()
+        Dim m = MainWindow()
+        Dim first = SaveDrawing(m)
+        Dim second = SaveDrawing(m)
+        Run("OnFileDropped", m.Panelドラッグドロップ, Dropped(first))
+        Dim firstLock = IO.Path.ChangeExtension(first, StructuralCalc.Messages.LockFileExtension())
+        Dim secondLock = IO.Path.ChangeExtension(second, StructuralCalc.Messages.LockFileExtension())
+        Assert.True(IO.File.Exists(firstLock))
+        IO.File.WriteAllLines(secondLock, {SharedState.Hostname, "date", "time"})
+        Answer = DialogResult.Yes
+        Try
+            Run("OnFileDropped", m.Panelドラッグドロップ, Dropped(second))
+        Finally
+            Answer = DialogResult.Cancel
+        End Try
+        Assert.Equal(second, SharedState.KOJIFOLDA(0))
+        Assert.False(IO.File.Exists(firstLock))
+        Assert.True(IO.File.Exists(secondLock))
+    End Sub
+
     Private Shared Function Dropped(path As String) As DragEventArgs
         Return New DragEventArgs(New DataObject(DataFormats.FileDrop, {path}), 0, 0, 0, DragDropEffects.Copy, DragDropEffects.Copy)
     End Function
