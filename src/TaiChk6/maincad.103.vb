@@ -57,7 +57,7 @@ Partial Public Class maincad
                     Dim te As Integer
                     te = 0
                     For zc = 0 To ListBox4.Items.Count - 1
-                        If ((Val(ListBox4.Items(zc).ToString) - 500000) / 10) = (StructuralCalc.SharedState.CadData(tc, 1)) Then
+                        If ListBox4.Items(zc).ToString = (StructuralCalc.SharedState.CadData(tc, 1) * 10 + 500000).ToString Then
 
                             te = 1
                         End If
@@ -70,7 +70,7 @@ Partial Public Class maincad
                     Dim te As Integer
                     te = 0
                     For zc = 0 To ListBox4.Items.Count - 1
-                        If ((Val(ListBox4.Items(zc).ToString) - 500000) / 10) = (StructuralCalc.SharedState.CadData(tc, 3)) Then
+                        If ListBox4.Items(zc).ToString = (StructuralCalc.SharedState.CadData(tc, 3) * 10 + 500000).ToString Then
 
                             te = 1
                         End If
