@@ -93,6 +93,9 @@ Partial Public Class maincad
                         ElseIf SharedState.CadData(SharedState.LineCount, 12) = 3 Then ' 斜め線
                             Dim slope1 As Object = 0
                             Dim slope2 As Object = 0
+                            ' lo is the old row's column (1 or 3) holding its smaller x, so a row
+                            ' stored right to left is read in the new line's left-to-right order.
+                            Dim lo As Integer = If(SharedState.CadData(INTI, 1) < SharedState.CadData(INTI, 3), 1, 3)
                             ' Slope is rise over run, columns 4 minus 2 over columns 3 minus 1.
                             ' Both slopes are declared Object, so the arithmetic and comparisons
                             ' below are late bound.
@@ -103,44 +106,44 @@ Partial Public Class maincad
                             ' parallel are always kept.
                             If (slope1 >= slope2 - 0.1 And slope1 <= slope2 + 0.1) _
                             Or (slope1 <= slope2 - 0.1 And slope1 >= slope2 + 0.1) Then
-                                ' Both ends of the new line must lie inside the old line's column
-                                ' 1 to 3 span and within slablk of the old line extended at
+                                ' Both ends of the new line must lie inside the old line's x span
+                                ' and within slablk of the old line extended at
                                 ' slope2. Here the span is narrowed by slablk, whereas modes 1 and
                                 ' 2 widen it.
-                                If ((SharedState.CadData(SharedState.LineCount, 1) >= SharedState.CadData(INTI, 1) + slablk _
-                                And SharedState.CadData(SharedState.LineCount, 1) <= SharedState.CadData(INTI, 3) - slablk) _
-                                And (SharedState.CadData(SharedState.LineCount, 3) >= SharedState.CadData(INTI, 1) + slablk _
-                                And SharedState.CadData(SharedState.LineCount, 3) <= SharedState.CadData(INTI, 3) - slablk)) _
-                                AndAlso ((SharedState.CadData(SharedState.LineCount, 2) >= (SharedState.CadData(SharedState.LineCount, 1) - SharedState.CadData(INTI, 1)) * slope2 + SharedState.CadData(INTI, 2) - slablk _
-                                And SharedState.CadData(SharedState.LineCount, 2) <= (SharedState.CadData(SharedState.LineCount, 1) - SharedState.CadData(INTI, 1)) * slope2 + SharedState.CadData(INTI, 2) + slablk) _
-                                And (SharedState.CadData(SharedState.LineCount, 4) >= (SharedState.CadData(SharedState.LineCount, 3) - SharedState.CadData(INTI, 1)) * slope2 + SharedState.CadData(INTI, 2) - slablk _
-                                And SharedState.CadData(SharedState.LineCount, 4) <= (SharedState.CadData(SharedState.LineCount, 3) - SharedState.CadData(INTI, 1)) * slope2 + SharedState.CadData(INTI, 2) + slablk)) Then
+                                If ((SharedState.CadData(SharedState.LineCount, 1) >= SharedState.CadData(INTI, lo) + slablk _
+                                And SharedState.CadData(SharedState.LineCount, 1) <= SharedState.CadData(INTI, 4 - lo) - slablk) _
+                                And (SharedState.CadData(SharedState.LineCount, 3) >= SharedState.CadData(INTI, lo) + slablk _
+                                And SharedState.CadData(SharedState.LineCount, 3) <= SharedState.CadData(INTI, 4 - lo) - slablk)) _
+                                AndAlso ((SharedState.CadData(SharedState.LineCount, 2) >= (SharedState.CadData(SharedState.LineCount, 1) - SharedState.CadData(INTI, lo)) * slope2 + SharedState.CadData(INTI, lo + 1) - slablk _
+                                And SharedState.CadData(SharedState.LineCount, 2) <= (SharedState.CadData(SharedState.LineCount, 1) - SharedState.CadData(INTI, lo)) * slope2 + SharedState.CadData(INTI, lo + 1) + slablk) _
+                                And (SharedState.CadData(SharedState.LineCount, 4) >= (SharedState.CadData(SharedState.LineCount, 3) - SharedState.CadData(INTI, lo)) * slope2 + SharedState.CadData(INTI, lo + 1) - slablk _
+                                And SharedState.CadData(SharedState.LineCount, 4) <= (SharedState.CadData(SharedState.LineCount, 3) - SharedState.CadData(INTI, lo)) * slope2 + SharedState.CadData(INTI, lo + 1) + slablk)) Then
                                     GoTo L2
                                 End If
                                 ' Reverse containment places the old line inside the new one,
                                 ' using slope2 anchored at the new line's start point.
-                                If ((SharedState.CadData(INTI, 1) >= SharedState.CadData(SharedState.LineCount, 1) + slablk _
-                                And SharedState.CadData(INTI, 1) <= SharedState.CadData(SharedState.LineCount, 3) - slablk) _
-                                And (SharedState.CadData(INTI, 3) >= SharedState.CadData(SharedState.LineCount, 1) + slablk _
-                                And SharedState.CadData(INTI, 3) <= SharedState.CadData(SharedState.LineCount, 3) - slablk)) _
-                                AndAlso ((SharedState.CadData(INTI, 2) >= (SharedState.CadData(INTI, 1) - SharedState.CadData(SharedState.LineCount, 1)) * slope2 + SharedState.CadData(SharedState.LineCount, 2) - slablk _
-                                And SharedState.CadData(INTI, 2) <= (SharedState.CadData(INTI, 1) - SharedState.CadData(SharedState.LineCount, 1)) * slope2 + SharedState.CadData(SharedState.LineCount, 2) + slablk) _
-                                And (SharedState.CadData(INTI, 4) >= (SharedState.CadData(INTI, 3) - SharedState.CadData(SharedState.LineCount, 1)) * slope2 + SharedState.CadData(SharedState.LineCount, 2) - slablk _
-                                And SharedState.CadData(INTI, 4) <= (SharedState.CadData(INTI, 3) - SharedState.CadData(SharedState.LineCount, 1)) * slope2 + SharedState.CadData(SharedState.LineCount, 2) + slablk)) Then
+                                If ((SharedState.CadData(INTI, lo) >= SharedState.CadData(SharedState.LineCount, 1) + slablk _
+                                And SharedState.CadData(INTI, lo) <= SharedState.CadData(SharedState.LineCount, 3) - slablk) _
+                                And (SharedState.CadData(INTI, 4 - lo) >= SharedState.CadData(SharedState.LineCount, 1) + slablk _
+                                And SharedState.CadData(INTI, 4 - lo) <= SharedState.CadData(SharedState.LineCount, 3) - slablk)) _
+                                AndAlso ((SharedState.CadData(INTI, lo + 1) >= (SharedState.CadData(INTI, lo) - SharedState.CadData(SharedState.LineCount, 1)) * slope2 + SharedState.CadData(SharedState.LineCount, 2) - slablk _
+                                And SharedState.CadData(INTI, lo + 1) <= (SharedState.CadData(INTI, lo) - SharedState.CadData(SharedState.LineCount, 1)) * slope2 + SharedState.CadData(SharedState.LineCount, 2) + slablk) _
+                                And (SharedState.CadData(INTI, 5 - lo) >= (SharedState.CadData(INTI, 4 - lo) - SharedState.CadData(SharedState.LineCount, 1)) * slope2 + SharedState.CadData(SharedState.LineCount, 2) - slablk _
+                                And SharedState.CadData(INTI, 5 - lo) <= (SharedState.CadData(INTI, 4 - lo) - SharedState.CadData(SharedState.LineCount, 1)) * slope2 + SharedState.CadData(SharedState.LineCount, 2) + slablk)) Then
                                     GoTo L2
                                 End If
                                 ' This tests only the start of the new line for partial overlap;
                                 ' the next test covers its end point.
-                                If (SharedState.CadData(SharedState.LineCount, 1) >= SharedState.CadData(INTI, 1) + slablk _
-                                And SharedState.CadData(SharedState.LineCount, 1) <= SharedState.CadData(INTI, 3) - slablk) _
-                                AndAlso (SharedState.CadData(SharedState.LineCount, 2) >= (SharedState.CadData(SharedState.LineCount, 1) - SharedState.CadData(INTI, 1)) * slope2 + SharedState.CadData(INTI, 2) - slablk _
-                                And SharedState.CadData(SharedState.LineCount, 2) <= (SharedState.CadData(SharedState.LineCount, 1) - SharedState.CadData(INTI, 1)) * slope2 + SharedState.CadData(INTI, 2) + slablk) Then
+                                If (SharedState.CadData(SharedState.LineCount, 1) >= SharedState.CadData(INTI, lo) + slablk _
+                                And SharedState.CadData(SharedState.LineCount, 1) <= SharedState.CadData(INTI, 4 - lo) - slablk) _
+                                AndAlso (SharedState.CadData(SharedState.LineCount, 2) >= (SharedState.CadData(SharedState.LineCount, 1) - SharedState.CadData(INTI, lo)) * slope2 + SharedState.CadData(INTI, lo + 1) - slablk _
+                                And SharedState.CadData(SharedState.LineCount, 2) <= (SharedState.CadData(SharedState.LineCount, 1) - SharedState.CadData(INTI, lo)) * slope2 + SharedState.CadData(INTI, lo + 1) + slablk) Then
                                     GoTo L0
                                 End If
-                                If (SharedState.CadData(SharedState.LineCount, 3) >= SharedState.CadData(INTI, 1) + slablk _
-                                And SharedState.CadData(SharedState.LineCount, 3) <= SharedState.CadData(INTI, 3) - slablk) _
-                                AndAlso (SharedState.CadData(SharedState.LineCount, 4) >= (SharedState.CadData(SharedState.LineCount, 3) - SharedState.CadData(INTI, 1)) * slope2 + SharedState.CadData(INTI, 2) - slablk _
-                                And SharedState.CadData(SharedState.LineCount, 4) <= (SharedState.CadData(SharedState.LineCount, 3) - SharedState.CadData(INTI, 1)) * slope2 + SharedState.CadData(INTI, 2) + slablk) Then
+                                If (SharedState.CadData(SharedState.LineCount, 3) >= SharedState.CadData(INTI, lo) + slablk _
+                                And SharedState.CadData(SharedState.LineCount, 3) <= SharedState.CadData(INTI, 4 - lo) - slablk) _
+                                AndAlso (SharedState.CadData(SharedState.LineCount, 4) >= (SharedState.CadData(SharedState.LineCount, 3) - SharedState.CadData(INTI, lo)) * slope2 + SharedState.CadData(INTI, lo + 1) - slablk _
+                                And SharedState.CadData(SharedState.LineCount, 4) <= (SharedState.CadData(SharedState.LineCount, 3) - SharedState.CadData(INTI, lo)) * slope2 + SharedState.CadData(INTI, lo + 1) + slablk) Then
                                     GoTo L0
                                 End If
                             End If
