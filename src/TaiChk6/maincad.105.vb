@@ -48,26 +48,29 @@ Partial Public Class maincad
                         If (SharedState.CadData(i, 4) >= SharedState.CadData(j, 2) + cz) And (SharedState.CadData(i, 4) <= SharedState.CadData(j, 4) - cz) Then GoTo NEXT_LINE
                     ElseIf SharedState.CadData(i, 12) = 3 Then
                         sjx = 0 : sjy = 0
-                        ' Direction 3 lines are sloped, and sjx and sjy hold dy/dx for i and j.
+                        ' Direction 3 lines are sloped, and sjx and sjy hold dy/dx for i and j. ilo
+                        ' and jlo pick the column (1 or 3) holding the smaller x of each line.
+                        ilo = If(SharedState.CadData(i, 1) < SharedState.CadData(i, 3), 1, 3) : ihi = 4 - ilo
+                        jlo = If(SharedState.CadData(j, 1) < SharedState.CadData(j, 3), 1, 3) : jhi = 4 - jlo
                         sjx = (SharedState.CadData(i, 4) - SharedState.CadData(i, 2)) / (SharedState.CadData(i, 3) - SharedState.CadData(i, 1))
                         sjy = (SharedState.CadData(j, 4) - SharedState.CadData(j, 2)) / (SharedState.CadData(j, 3) - SharedState.CadData(j, 1))
                         ' Slopes within 0.1 of each other count as parallel, for example 0.5 and
                         ' 0.58.
                         If (sjx >= sjy - 0.1 And sjx <= sjy + 0.1) Or (sjx <= sjy - 0.1 And sjx >= sjy + 0.1) Then
-                            If ((SharedState.CadData(i, 1) >= SharedState.CadData(j, 1) + cz) And (SharedState.CadData(i, 1) <= SharedState.CadData(j, 3) - cz)) And ((SharedState.CadData(i, 3) >= SharedState.CadData(j, 1) + cz) And (SharedState.CadData(i, 3) <= SharedState.CadData(j, 3) - cz)) Then
+                            If ((SharedState.CadData(i, ilo) >= SharedState.CadData(j, jlo) + cz) And (SharedState.CadData(i, ilo) <= SharedState.CadData(j, jhi) - cz)) And ((SharedState.CadData(i, ihi) >= SharedState.CadData(j, jlo) + cz) And (SharedState.CadData(i, ihi) <= SharedState.CadData(j, jhi) - cz)) Then
                                 ' An end of i counts as on j when its y is within cz of j's line
                                 ' at that x. If j starts at (0,0) with slope 0.5, its y at x = 40
                                 ' is 20, so an end with y from 19 to 21 matches.
-                                If (SharedState.CadData(i, 2) >= ((SharedState.CadData(i, 1) - SharedState.CadData(j, 1)) * sjy) + SharedState.CadData(j, 2) - cz And SharedState.CadData(i, 2) <= ((SharedState.CadData(i, 1) - SharedState.CadData(j, 1)) * sjy) + SharedState.CadData(j, 2) + cz) And (SharedState.CadData(i, 4) >= ((SharedState.CadData(i, 3) - SharedState.CadData(j, 1)) * sjy) + SharedState.CadData(j, 2) - cz And SharedState.CadData(i, 4) <= ((SharedState.CadData(i, 3) - SharedState.CadData(j, 1)) * sjy) + SharedState.CadData(j, 2) + cz) Then GoTo NEXT_LINE
+                                If (SharedState.CadData(i, ilo + 1) >= ((SharedState.CadData(i, ilo) - SharedState.CadData(j, jlo)) * sjy) + SharedState.CadData(j, jlo + 1) - cz And SharedState.CadData(i, ilo + 1) <= ((SharedState.CadData(i, ilo) - SharedState.CadData(j, jlo)) * sjy) + SharedState.CadData(j, jlo + 1) + cz) And (SharedState.CadData(i, ihi + 1) >= ((SharedState.CadData(i, ihi) - SharedState.CadData(j, jlo)) * sjy) + SharedState.CadData(j, jlo + 1) - cz And SharedState.CadData(i, ihi + 1) <= ((SharedState.CadData(i, ihi) - SharedState.CadData(j, jlo)) * sjy) + SharedState.CadData(j, jlo + 1) + cz) Then GoTo NEXT_LINE
                             End If
-                            If ((SharedState.CadData(j, 1) >= SharedState.CadData(i, 1) + cz) And (SharedState.CadData(j, 1) <= SharedState.CadData(i, 3) - cz)) And ((SharedState.CadData(j, 3) >= SharedState.CadData(i, 1) + cz) And (SharedState.CadData(j, 3) <= SharedState.CadData(i, 3) - cz)) Then
-                                If (SharedState.CadData(j, 2) >= ((SharedState.CadData(j, 1) - SharedState.CadData(i, 1)) * sjy) + SharedState.CadData(i, 2) - cz And SharedState.CadData(j, 2) <= ((SharedState.CadData(j, 1) - SharedState.CadData(i, 1)) * sjy) + SharedState.CadData(i, 2) + cz) And (SharedState.CadData(j, 4) >= ((SharedState.CadData(j, 3) - SharedState.CadData(i, 1)) * sjy) + SharedState.CadData(i, 2) - cz And SharedState.CadData(j, 4) <= ((SharedState.CadData(j, 3) - SharedState.CadData(i, 1)) * sjy) + SharedState.CadData(i, 2) + cz) Then GoTo NEXT_LINE
+                            If ((SharedState.CadData(j, jlo) >= SharedState.CadData(i, ilo) + cz) And (SharedState.CadData(j, jlo) <= SharedState.CadData(i, ihi) - cz)) And ((SharedState.CadData(j, jhi) >= SharedState.CadData(i, ilo) + cz) And (SharedState.CadData(j, jhi) <= SharedState.CadData(i, ihi) - cz)) Then
+                                If (SharedState.CadData(j, jlo + 1) >= ((SharedState.CadData(j, jlo) - SharedState.CadData(i, ilo)) * sjy) + SharedState.CadData(i, ilo + 1) - cz And SharedState.CadData(j, jlo + 1) <= ((SharedState.CadData(j, jlo) - SharedState.CadData(i, ilo)) * sjy) + SharedState.CadData(i, ilo + 1) + cz) And (SharedState.CadData(j, jhi + 1) >= ((SharedState.CadData(j, jhi) - SharedState.CadData(i, ilo)) * sjy) + SharedState.CadData(i, ilo + 1) - cz And SharedState.CadData(j, jhi + 1) <= ((SharedState.CadData(j, jhi) - SharedState.CadData(i, ilo)) * sjy) + SharedState.CadData(i, ilo + 1) + cz) Then GoTo NEXT_LINE
                             End If
-                            If (SharedState.CadData(i, 1) >= SharedState.CadData(j, 1) + cz) And (SharedState.CadData(i, 1) <= SharedState.CadData(j, 3) - cz) Then
-                                If (SharedState.CadData(i, 2) >= ((SharedState.CadData(i, 1) - SharedState.CadData(j, 1)) * sjy) + SharedState.CadData(j, 2) - cz And SharedState.CadData(i, 2) <= ((SharedState.CadData(i, 1) - SharedState.CadData(j, 1)) * sjy) + SharedState.CadData(j, 2) + cz) Then GoTo NEXT_LINE
+                            If (SharedState.CadData(i, ilo) >= SharedState.CadData(j, jlo) + cz) And (SharedState.CadData(i, ilo) <= SharedState.CadData(j, jhi) - cz) Then
+                                If (SharedState.CadData(i, ilo + 1) >= ((SharedState.CadData(i, ilo) - SharedState.CadData(j, jlo)) * sjy) + SharedState.CadData(j, jlo + 1) - cz And SharedState.CadData(i, ilo + 1) <= ((SharedState.CadData(i, ilo) - SharedState.CadData(j, jlo)) * sjy) + SharedState.CadData(j, jlo + 1) + cz) Then GoTo NEXT_LINE
                             End If
-                            If (SharedState.CadData(i, 3) >= SharedState.CadData(j, 1) + cz) And (SharedState.CadData(i, 3) <= SharedState.CadData(j, 3) - cz) Then
-                                If (SharedState.CadData(i, 4) >= ((SharedState.CadData(i, 3) - SharedState.CadData(j, 1)) * sjy) + SharedState.CadData(j, 2) - cz And SharedState.CadData(i, 4) <= ((SharedState.CadData(i, 3) - SharedState.CadData(j, 1)) * sjy) + SharedState.CadData(j, 2) + cz) Then GoTo NEXT_LINE
+                            If (SharedState.CadData(i, ihi) >= SharedState.CadData(j, jlo) + cz) And (SharedState.CadData(i, ihi) <= SharedState.CadData(j, jhi) - cz) Then
+                                If (SharedState.CadData(i, ihi + 1) >= ((SharedState.CadData(i, ihi) - SharedState.CadData(j, jlo)) * sjy) + SharedState.CadData(j, jlo + 1) - cz And SharedState.CadData(i, ihi + 1) <= ((SharedState.CadData(i, ihi) - SharedState.CadData(j, jlo)) * sjy) + SharedState.CadData(j, jlo + 1) + cz) Then GoTo NEXT_LINE
                             End If
                         End If
                     ElseIf SharedState.CadData(i, 12) = 4 Then
