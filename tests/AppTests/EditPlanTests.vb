@@ -30,6 +30,17 @@ Public Class EditPlanTests
         Drag(main, x, y, x, y)
     End Sub
 
+    ' Takes the wall end at (x, y) with the 三角編集 frame and moves it to (toX, toY), typed in the
+    ' coordinate boxes, with 設定; then goes back to drawing walls.
+    Private Shared Sub MoveEnd(main As TaiChk6.maincad, x As Double, y As Double, toX As Double, toY As Double)
+        main.RadioButton三角編集.Checked = True
+        Drag(main, x - 200, y - 200, x + 200, y + 200)
+        main.Text属性移動Ｘ.Text = "" : main.Text属性移動Ｙ.Text = ""
+        main.Text属性移動座標Ｘ.Text = CStr(toX) : main.Text属性移動座標Ｙ.Text = CStr(toY)
+        Raise(main, "InvokeFrameCheck", main.Button属性移動設定)
+        main.RadioButton壁01.Checked = True
+    End Sub
+
     Private Shared Function Rows() As List(Of Double())
         Dim r As New List(Of Double())
         For i = 1 To SharedState.LineCount
@@ -200,6 +211,47 @@ Public Class EditPlanTests
         Program.Answer = DialogResult.Cancel
         Raise(main, "CheckAndSaveChanges")
         Assert.Equal({2.0, 910, -455, 910, 455}, Rows()(0))
+    End Sub
+
+    ' A sloped wall whose lower end is moved above the other keeps its columns in the old order,
+    ' so it runs right to left. A wall drawn over it (steep) or inside it (shallow) is still
+    ' found as a duplicate and taken back.
+    <Fact>
+    Public Sub WallDrawnOnAMovedSlopedWallIsTakenBack()
+        Dim main = MainWindow()
+        Raise(main, "NewFileClick")
+        Raise(main, "UpdateFormForMode", main.ToolStrip１階)
+        main.RadioButton壁入力.Checked = True
+        main.RadioButton壁01.Checked = True
+        Click(main, 0, 0) : Click(main, 0, 1820)
+        MoveEnd(main, 0, 0, 910, 4550)
+        Click(main, 0, -5460) : Click(main, 3640, -5460)
+        MoveEnd(main, 0, -5460, 10920, -1820)
+        Assert.Equal({({4.0, 910, 4550, 0, 1820}), ({4.0, 10920, -1820, 3640, -5460})}, Rows())
+        Click(main, -910, -910) : Click(main, 1820, 7280)
+        Click(main, 5460, -4550) : Click(main, 9100, -2730)
+        Assert.Equal(2, SharedState.LineCount)
+    End Sub
+
+    ' Job 6: 壁重複整理 removes a wall lying on a sloped wall whose end was moved, so that it runs
+    ' right to left, whichever of the two was drawn first (steep and shallow).
+    <Fact>
+    Public Sub WallOverlapCleanupFindsWallsOnAMovedSlopedWall()
+        Dim main = MainWindow()
+        Raise(main, "NewFileClick")
+        Raise(main, "UpdateFormForMode", main.ToolStrip１階)
+        main.RadioButton壁入力.Checked = True
+        main.RadioButton壁01.Checked = True
+        Click(main, -910, -910) : Click(main, 1820, 7280)
+        Click(main, 0, 0) : Click(main, 0, 1820)
+        MoveEnd(main, 0, 0, 910, 4550)
+        Click(main, 0, -9100) : Click(main, 3640, -9100)
+        Click(main, 5460, -8190) : Click(main, 9100, -6370)
+        MoveEnd(main, 0, -9100, 10920, -5460)
+        Assert.Equal(4, SharedState.LineCount)
+        main.壁重複整理ToolStripMenuItem.PerformClick()
+        Application.DoEvents()
+        Assert.Equal({({4.0, -910, -910, 1820, 7280}), ({4.0, 10920, -5460, 3640, -9100})}, Rows())
     End Sub
 
 End Class

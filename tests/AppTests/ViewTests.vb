@@ -81,4 +81,33 @@ Public Class ViewTests
         Raise(main, "OnGridToggled", main.グリッド表示ToolStripMenuItem)
     End Sub
 
+    ' While a shape set in 数値入力 follows the cursor, an arrow key pans without resizing it, and
+    ' a zoom step refused at the smallest scale leaves it as it was.
+    <Fact>
+    Public Sub KeysKeepTheSizeOfTheNumericShapeBeingPlaced()
+        Dim main = PlanView()
+        Dim keyDown = main.GetType().GetMethod("HandleKeyDown", BindingFlags.Instance Or BindingFlags.NonPublic)
+        main.RadioButton壁入力.Checked = True
+        main.RadioButton数値入力.Checked = True
+        Dim f = Global.My.MyProject.Forms.AttributeEditForm
+        Raise(f, "OnApplyClicked", f.Button設定)
+        SharedState.IdoKakuninCHK = True
+        SharedState.scaleFactor = 0.033 : SharedState.GentenX = 0
+        Dim shape = SharedState.ptSakuzu(1)
+        Assert.NotEqual(0, shape.X)
+        Try
+            keyDown.Invoke(main, {main.main_bord, New KeyEventArgs(Keys.Right)})
+            Assert.Equal(shape, SharedState.ptSakuzu(1))
+            SharedState.scaleFactor = 0.01
+            keyDown.Invoke(main, {main.main_bord, New KeyEventArgs(Keys.PageDown)})
+            Assert.Equal(0.01, SharedState.scaleFactor, 3)
+            Assert.Equal(shape, SharedState.ptSakuzu(1))
+        Finally
+            SharedState.scaleFactor = 0.033 : SharedState.GentenX = 0
+            f = Global.My.MyProject.Forms.AttributeEditForm
+            Raise(f, "OnApplyClicked", f.Button終了)
+            main.RadioButton壁01.Checked = True
+        End Try
+    End Sub
+
 End Class
