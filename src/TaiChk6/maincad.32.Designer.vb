@@ -7625,9 +7625,9 @@ Partial Class maincad
         Me.WallSpecRadio1.Size = New System.Drawing.Size(139, 16)
         Me.WallSpecRadio1.Name = "WallSpecRadio1"
         Me.WallSpecRadio1.Text = "Wall Spec Radio 1"
-        Me.Panel壁仕様変更表.Controls.AddRange(New System.Windows.Forms.Control() {Me.Label263, Me.WallSpecInput40, Me.Button壁仕変戻る, Me.Button壁仕変設定, Me.Button壁仕変クリア, Me.WallSpecInput22, Me.Label262, Me.Label261, Me.WallSpecInput33, Me.WallSpecInput23, Me.WallSpecInput13, Me.Label260, Me.WallSpecInput31, Me.WallSpecInput21, Me.WallSpecInput11, Me.GroupBox40})
+        Me.Panel壁仕様変更表.Controls.AddRange(New System.Windows.Forms.Control() {Me.Label263, Me.WallSpecInput40, Me.Button壁仕変戻る, Me.Button壁仕変設定, Me.Button壁仕変クリア, Me.WallSpecInput22, Me.Label262, Me.Label261, Me.WallSpecInput33, Me.WallSpecInput23, Me.WallSpecInput13, Me.Label260, Me.WallSpecInput31, Me.WallSpecInput21, Me.WallSpecInput11, Me.GroupBox40, Me.WallSpecChangeTextBox41, Me.Label350, Me.WallSpecChangeTextBox43, Me.Button胴縁仕様, Me.GroupBox37})
         Me.Panel壁仕様変更表.Location = New System.Drawing.Point(75, 80)
-        Me.Panel壁仕様変更表.Size = New System.Drawing.Size(700, 133)
+        Me.Panel壁仕様変更表.Size = New System.Drawing.Size(700, 160)
         Me.Panel壁仕様変更表.Name = "Panel壁仕様変更表"
         Me.Panel壁仕様変更表.Visible = False
         Me.Panel壁仕様変更表.Tag = 2
@@ -9664,7 +9664,7 @@ Partial Class maincad
         Me.Text床倍率仕様1.Location = New System.Drawing.Point(82, 68)
         Me.Text床倍率仕様1.Size = New System.Drawing.Size(70, 19)
         Me.Text床倍率仕様1.Name = "Text床倍率仕様1"
-        Me.Panelドラッグドロップ.Controls.AddRange(New System.Windows.Forms.Control() {Me.Label334, Me.ButtonDragDrop, Me.ListBox1, Me.Label350, Me.PictureBox1, Me.PictureBox2, Me.Label304, Me.Label305, Me.Check接合})
+        Me.Panelドラッグドロップ.Controls.AddRange(New System.Windows.Forms.Control() {Me.Label334, Me.ButtonDragDrop, Me.ListBox1, Me.PictureBox1, Me.PictureBox2, Me.Label304, Me.Label305, Me.Check接合})
         Me.Panelドラッグドロップ.Location = New System.Drawing.Point(75, 80)
         Me.Panelドラッグドロップ.Size = New System.Drawing.Size(696, 249)
         Me.Panelドラッグドロップ.Name = "Panelドラッグドロップ"
@@ -9687,7 +9687,7 @@ Partial Class maincad
         Me.WallSettingRadio.Name = "WallSettingRadio"
         Me.WallSettingRadio.Text = "Wall Setting Radio"
         Me.Group接合仕様低減.Controls.Add(Me.WallSettingRadio)
-        Me.Label350.Location = New System.Drawing.Point(379, 6)
+        Me.Label350.Location = New System.Drawing.Point(484, 38)
         Me.Label350.AutoSize = True
         Me.Label350.Size = New System.Drawing.Size(8, 12)
         Me.Label350.Name = "Label350"
@@ -14466,9 +14466,9 @@ Partial Class maincad
         Me.WallSpecNewClearButton.Name = "WallSpecNewClearButton"
         Me.WallSpecNewClearButton.Text = "Wall Spec New Clear Button"
         Me.Panel壁仕様設定新.Controls.Add(Me.WallSpecNewClearButton)
-        Me.GroupBox37.Controls.AddRange(New System.Windows.Forms.Control() {Me.Button他転記1, Me.Button75転記1, Me.Button胴縁計算, Me.Label317, Me.Label修剛4, Me.Label修剛3, Me.Label修耐4, Me.Label修耐3, Me.Label修剛2, Me.Label修剛1, Me.Label修耐2, Me.Label修耐1, Me.Label308, Me.Label307, Me.WallSpecChangeTextBox43, Me.WallSpecChangeTextBox41, Me.Button胴縁仕様, Me.Button他転記2, Me.Button75転記2})
-        Me.GroupBox37.Location = New System.Drawing.Point(75, 80)
-        Me.GroupBox37.Size = New System.Drawing.Size(669, 78)
+        Me.GroupBox37.Controls.AddRange(New System.Windows.Forms.Control() {Me.Button他転記1, Me.Button75転記1, Me.Button胴縁計算, Me.Label317, Me.Label修剛4, Me.Label修剛3, Me.Label修耐4, Me.Label修耐3, Me.Label修剛2, Me.Label修剛1, Me.Label修耐2, Me.Label修耐1, Me.Label308, Me.Label307, Me.Button他転記2, Me.Button75転記2})
+        Me.GroupBox37.Location = New System.Drawing.Point(658, 28)
+        Me.GroupBox37.Size = New System.Drawing.Size(188, 129)
         Me.GroupBox37.Name = "GroupBox37"
         Me.GroupBox37.Visible = False
         Me.Button他転記1.Location = New System.Drawing.Point(6, 18)
@@ -14479,7 +14479,7 @@ Partial Class maincad
         Me.Button75転記1.Size = New System.Drawing.Size(75, 23)
         Me.Button75転記1.Name = "Button75転記1"
         Me.Button75転記1.Text = "75転記1"
-        Me.Button胴縁計算.Location = New System.Drawing.Point(168, 18)
+        Me.Button胴縁計算.Location = New System.Drawing.Point(6, 102)
         Me.Button胴縁計算.Size = New System.Drawing.Size(75, 23)
         Me.Button胴縁計算.Name = "Button胴縁計算"
         Me.Button胴縁計算.Text = "胴縁計算"
@@ -14487,42 +14487,42 @@ Partial Class maincad
         Me.Label317.AutoSize = True
         Me.Label317.Size = New System.Drawing.Size(8, 12)
         Me.Label317.Name = "Label317"
-        Me.Label修剛4.Location = New System.Drawing.Point(263, 18)
+        Me.Label修剛4.Location = New System.Drawing.Point(40, 86)
         Me.Label修剛4.AutoSize = True
         Me.Label修剛4.Size = New System.Drawing.Size(31, 12)
         Me.Label修剛4.Name = "Label修剛4"
         Me.Label修剛4.Text = "修剛4"
-        Me.Label修剛3.Location = New System.Drawing.Point(300, 18)
+        Me.Label修剛3.Location = New System.Drawing.Point(121, 86)
         Me.Label修剛3.AutoSize = True
         Me.Label修剛3.Size = New System.Drawing.Size(31, 12)
         Me.Label修剛3.Name = "Label修剛3"
         Me.Label修剛3.Text = "修剛3"
-        Me.Label修耐4.Location = New System.Drawing.Point(337, 18)
+        Me.Label修耐4.Location = New System.Drawing.Point(6, 86)
         Me.Label修耐4.AutoSize = True
         Me.Label修耐4.Size = New System.Drawing.Size(31, 12)
         Me.Label修耐4.Name = "Label修耐4"
         Me.Label修耐4.Text = "修耐4"
-        Me.Label修耐3.Location = New System.Drawing.Point(374, 18)
+        Me.Label修耐3.Location = New System.Drawing.Point(87, 86)
         Me.Label修耐3.AutoSize = True
         Me.Label修耐3.Size = New System.Drawing.Size(31, 12)
         Me.Label修耐3.Name = "Label修耐3"
         Me.Label修耐3.Text = "修耐3"
-        Me.Label修剛2.Location = New System.Drawing.Point(411, 18)
+        Me.Label修剛2.Location = New System.Drawing.Point(40, 44)
         Me.Label修剛2.AutoSize = True
         Me.Label修剛2.Size = New System.Drawing.Size(31, 12)
         Me.Label修剛2.Name = "Label修剛2"
         Me.Label修剛2.Text = "修剛2"
-        Me.Label修剛1.Location = New System.Drawing.Point(448, 18)
+        Me.Label修剛1.Location = New System.Drawing.Point(121, 44)
         Me.Label修剛1.AutoSize = True
         Me.Label修剛1.Size = New System.Drawing.Size(31, 12)
         Me.Label修剛1.Name = "Label修剛1"
         Me.Label修剛1.Text = "修剛1"
-        Me.Label修耐2.Location = New System.Drawing.Point(485, 18)
+        Me.Label修耐2.Location = New System.Drawing.Point(6, 44)
         Me.Label修耐2.AutoSize = True
         Me.Label修耐2.Size = New System.Drawing.Size(31, 12)
         Me.Label修耐2.Name = "Label修耐2"
         Me.Label修耐2.Text = "修耐2"
-        Me.Label修耐1.Location = New System.Drawing.Point(522, 18)
+        Me.Label修耐1.Location = New System.Drawing.Point(87, 44)
         Me.Label修耐1.AutoSize = True
         Me.Label修耐1.Size = New System.Drawing.Size(31, 12)
         Me.Label修耐1.Name = "Label修耐1"
@@ -14535,22 +14535,22 @@ Partial Class maincad
         Me.Label307.AutoSize = True
         Me.Label307.Size = New System.Drawing.Size(8, 12)
         Me.Label307.Name = "Label307"
-        Me.WallSpecChangeTextBox43.Location = New System.Drawing.Point(587, 18)
+        Me.WallSpecChangeTextBox43.Location = New System.Drawing.Point(498, 35)
         Me.WallSpecChangeTextBox43.Size = New System.Drawing.Size(70, 19)
         Me.WallSpecChangeTextBox43.Name = "WallSpecChangeTextBox43"
-        Me.WallSpecChangeTextBox41.Location = New System.Drawing.Point(6, 47)
+        Me.WallSpecChangeTextBox41.Location = New System.Drawing.Point(306, 35)
         Me.WallSpecChangeTextBox41.Size = New System.Drawing.Size(70, 19)
         Me.WallSpecChangeTextBox41.Name = "WallSpecChangeTextBox41"
         Me.WallSpecChangeTextBox41.Visible = False
-        Me.Button胴縁仕様.Location = New System.Drawing.Point(82, 47)
+        Me.Button胴縁仕様.Location = New System.Drawing.Point(574, 35)
         Me.Button胴縁仕様.Size = New System.Drawing.Size(75, 23)
         Me.Button胴縁仕様.Name = "Button胴縁仕様"
         Me.Button胴縁仕様.Text = "胴縁仕様"
-        Me.Button他転記2.Location = New System.Drawing.Point(163, 47)
+        Me.Button他転記2.Location = New System.Drawing.Point(6, 60)
         Me.Button他転記2.Size = New System.Drawing.Size(75, 23)
         Me.Button他転記2.Name = "Button他転記2"
         Me.Button他転記2.Text = "他転記2"
-        Me.Button75転記2.Location = New System.Drawing.Point(244, 47)
+        Me.Button75転記2.Location = New System.Drawing.Point(87, 60)
         Me.Button75転記2.Size = New System.Drawing.Size(75, 23)
         Me.Button75転記2.Name = "Button75転記2"
         Me.Button75転記2.Text = "75転記2"
@@ -15145,7 +15145,6 @@ Partial Class maincad
         Me.Controls.Add(Me.TabControl1)
         Me.Controls.Add(Me.Panel壁仕様複写)
         Me.Controls.Add(Me.Panel積雪割増)
-        Me.Controls.Add(Me.GroupBox37)
         Me.Controls.Add(Me.ListBox6)
         Me.Controls.Add(Me.ListBox5)
         Me.Controls.Add(Me.StatusStrip1)
