@@ -82,6 +82,37 @@ Public Class DiagnosisTests
         main.TabControl1.SelectedIndex = 0
     End Sub
 
+    ' Job 9 under 精密診断: 壁仕変 shows 胴縁仕様, which opens the group of corrected values worked
+    ' out from the inputs (400 becomes 1/(1/400 + 0.00125) = 266); 胴縁計算 works them out again,
+    ' dropping a row whose input was emptied with its transfer buttons; 転記 copies them back.
+    <Fact>
+    Public Sub PreciseWallSpecChangeOpensTheCorrectionGroup()
+        Dim main = BuildHouse()
+        main.Radio精密診断.Checked = True
+        Try
+            ShowTabs(main, 1)
+            Raise(main, "ShowWallSpec", main.WallCorrectionAButton)
+            Assert.True(main.Button胴縁仕様.Visible)
+            main.WallSpecInput11.Text = "2" : main.WallSpecInput13.Text = "400"
+            main.WallSpecInput31.Text = "2" : main.WallSpecInput33.Text = "400"
+            main.Button胴縁仕様.PerformClick()
+            Assert.True(main.Button75転記1.Visible And main.Button75転記1.Enabled)
+            Assert.Equal("266", main.Label修剛1.Text)
+            main.WallSpecInput11.Text = "" : main.WallSpecInput13.Text = ""
+            main.Button胴縁計算.PerformClick()
+            Assert.Equal("", main.Label修耐1.Text & main.Label修耐2.Text & main.Label修剛1.Text & main.Label修剛2.Text)
+            Assert.False(main.Button75転記1.Enabled Or main.Button他転記1.Enabled)
+            main.Button75転記2.PerformClick()
+            Assert.Equal("266", main.WallSpecInput33.Text)
+            main.Button胴縁仕様.PerformClick()
+            Assert.False(main.GroupBox37.Visible)
+        Finally
+            Raise(main, "SaveWallSpec", main.Button壁仕変戻る)
+            main.Radio一般診断.Checked = True
+            main.TabControl1.SelectedIndex = 0
+        End Try
+    End Sub
+
     ' Job 9: 壁複写 shows the defined specs (01 = A) as sources and copies the chosen one with 複写.
     <Fact>
     Public Sub WallCopyPanelCopiesTheChosenSpec()
