@@ -7625,7 +7625,7 @@ Partial Class maincad
         Me.WallSpecRadio1.Size = New System.Drawing.Size(139, 16)
         Me.WallSpecRadio1.Name = "WallSpecRadio1"
         Me.WallSpecRadio1.Text = "Wall Spec Radio 1"
-        Me.Panel壁仕様変更表.Controls.AddRange(New System.Windows.Forms.Control() {Me.Label263, Me.WallSpecInput40, Me.Button壁仕変戻る, Me.Button壁仕変設定, Me.Button壁仕変クリア, Me.WallSpecInput22, Me.Label262, Me.Label261, Me.WallSpecInput33, Me.WallSpecInput23, Me.WallSpecInput13, Me.Label260, Me.WallSpecInput31, Me.WallSpecInput21, Me.WallSpecInput11, Me.GroupBox40, Me.WallSpecChangeTextBox41, Me.Label350, Me.WallSpecChangeTextBox43, Me.Button胴縁仕様, Me.GroupBox37})
+        Me.Panel壁仕様変更表.Controls.AddRange(New System.Windows.Forms.Control() {Me.Label263, Me.WallSpecInput40, Me.Button壁仕変戻る, Me.Button壁仕変設定, Me.Button壁仕変クリア, Me.WallSpecInput22, Me.Label262, Me.Label261, Me.WallSpecInput33, Me.WallSpecInput23, Me.WallSpecInput13, Me.Label260, Me.WallSpecInput31, Me.WallSpecInput21, Me.WallSpecInput11, Me.GroupBox40, Me.WallSpecChangeTextBox41, Me.Button筋かい耐力計算, Me.Label350, Me.WallSpecChangeTextBox43, Me.Button胴縁仕様, Me.GroupBox37})
         Me.Panel壁仕様変更表.Location = New System.Drawing.Point(75, 80)
         Me.Panel壁仕様変更表.Size = New System.Drawing.Size(700, 160)
         Me.Panel壁仕様変更表.Name = "Panel壁仕様変更表"
@@ -10113,7 +10113,7 @@ Partial Class maincad
         Me.listBox8.Size = New System.Drawing.Size(120, 88)
         Me.listBox8.Name = "listBox8"
         Me.listBox8.Visible = False
-        Me.groupBox34.Controls.AddRange(New System.Windows.Forms.Control() {Me.Text地盤基礎サンプル, Me.Button地盤サンプル保存, Me.label201, Me.Label基礎仕様DF, Me.Button筋かい耐力計算})
+        Me.groupBox34.Controls.AddRange(New System.Windows.Forms.Control() {Me.Text地盤基礎サンプル, Me.Button地盤サンプル保存, Me.label201, Me.Label基礎仕様DF})
         Me.groupBox34.Location = New System.Drawing.Point(6, 515)
         Me.groupBox34.Size = New System.Drawing.Size(364, 76)
         Me.groupBox34.Name = "groupBox34"
@@ -10135,7 +10135,7 @@ Partial Class maincad
         Me.Label基礎仕様DF.Size = New System.Drawing.Size(62, 12)
         Me.Label基礎仕様DF.Name = "Label基礎仕様DF"
         Me.Label基礎仕様DF.Text = "基礎仕様DF"
-        Me.Button筋かい耐力計算.Location = New System.Drawing.Point(6, 47)
+        Me.Button筋かい耐力計算.Location = New System.Drawing.Point(382, 35)
         Me.Button筋かい耐力計算.Size = New System.Drawing.Size(96, 23)
         Me.Button筋かい耐力計算.Name = "Button筋かい耐力計算"
         Me.Button筋かい耐力計算.Text = "筋かい耐力計算"
