@@ -222,9 +222,8 @@ Partial Public Class maincad
 
         WallSpecMode = 100
         Call LoadRoomNameText()
-        ' Drops the last two characters of the loaded text. With fewer than two characters the
-        ' length goes negative, and Strings.Left throws.
-        Text部屋名編集.Text = Strings.Left(Text部屋名編集.Text, Len(Text部屋名編集.Text) - 2)
+        ' Drops the last two characters of the loaded text. An empty file leaves the text empty.
+        Text部屋名編集.Text = Strings.Left(Text部屋名編集.Text, Math.Max(0, Len(Text部屋名編集.Text) - 2))
 
         ' InStr also matches these words inside longer names. Missing entries are appended with
         ' the ・ separator, area first, so an existing entry is never added twice.
