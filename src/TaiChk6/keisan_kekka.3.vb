@@ -18,7 +18,7 @@ Partial Public Class keisan_kekka
     ''' data.
     ''' </summary>
     Private Sub RefreshResults()
-        ListView10.Items.Clear()
+        ListView10.Clear()
         ' The first column holds only the empty item text and is kept 1 pixel wide, so each label
         ' and its value show in the next two columns.
         ListView10.Columns.Add("", 1, HorizontalAlignment.Left)
@@ -40,7 +40,7 @@ Partial Public Class keisan_kekka
         ListView10.Items(3).SubItems.Add(StructuralCalc.Messages.SufficiencyRatioLabel())
         ListView10.Items(3).SubItems.Add(Format(StructuralCalc.SharedState.JusokuRituX(_currentIndex, 1), StructuralCalc.Messages.NumberFormat()))
 
-        ListView11.Items.Clear()
+        ListView11.Clear()
         ListView11.Columns.Add("", 1, HorizontalAlignment.Left)
         ListView11.Columns.Add("", 86, HorizontalAlignment.Left)
         ListView11.Columns.Add("", 70, HorizontalAlignment.Right)
@@ -57,7 +57,7 @@ Partial Public Class keisan_kekka
         ListView11.Items(3).SubItems.Add(StructuralCalc.Messages.SufficiencyRatioLabel())
         ListView11.Items(3).SubItems.Add(Format(StructuralCalc.SharedState.JusokuRituX(_currentIndex, 0), StructuralCalc.Messages.NumberFormat()))
 
-        ListView12.Items.Clear()
+        ListView12.Clear()
         ListView12.Columns.Add("", 1, HorizontalAlignment.Left)
         ListView12.Columns.Add("", 86, HorizontalAlignment.Left)
         ListView12.Columns.Add("", 70, HorizontalAlignment.Right)
@@ -74,7 +74,7 @@ Partial Public Class keisan_kekka
         ListView12.Items(3).SubItems.Add(StructuralCalc.Messages.SufficiencyRatioLabel())
         ListView12.Items(3).SubItems.Add(Format(StructuralCalc.SharedState.JusokuRituY(_currentIndex, 0), StructuralCalc.Messages.NumberFormat()))
 
-        ListView13.Items.Clear()
+        ListView13.Clear()
         ListView13.Columns.Add("", 1, HorizontalAlignment.Left)
         ListView13.Columns.Add("", 86, HorizontalAlignment.Left)
         ListView13.Columns.Add("", 70, HorizontalAlignment.Right)
