@@ -126,8 +126,8 @@ Partial Public Class maincad
                         FileClose(1)
                         SetAttr(SharedState.YomikomiFileName, FileAttribute.Hidden)
                         ' HAYAIMONOGATI true together with KanriPCname records that this instance
-                        ' created the lock. The next open deletes it, at the block above or at the
-                        ' non-locking branch below.
+                        ' created the lock. The next open of another file deletes it, whether or not
+                        ' that file is locked.
                         SharedState.HAYAIMONOGATI = True
                         SharedState.KanriPCname = SharedState.YomikomiFileName
                     Else
@@ -145,6 +145,13 @@ Partial Public Class maincad
                         If SharedState.Hostname = _fileNames(0) Then
                             If MessageBox.Show(Messages.npy(), Messages.ilu(), MessageBoxButtons.YesNo, MessageBoxIcon.Question, MessageBoxDefaultButton.Button2) = DialogResult.Yes Then
                                 If MessageBox.Show(Messages.npz(), Messages.ilu(), MessageBoxButtons.YesNo, MessageBoxIcon.Question, MessageBoxDefaultButton.Button2) = DialogResult.Yes Then
+                                    If SharedState.HAYAIMONOGATI = True And String.Compare(SharedState.KanriPCname, SharedState.YomikomiFileName, True) <> 0 Then
+                                        found = Dir$(SharedState.KanriPCname, FileAttribute.Hidden)
+                                        If found <> "" Then
+                                            SetAttr(SharedState.KanriPCname, FileAttribute.Normal)
+                                            IO.File.Delete(SharedState.KanriPCname)
+                                        End If
+                                    End If
                                     SharedState.HAYAIMONOGATI = True
                                     SharedState.KanriPCname = SharedState.YomikomiFileName
                                 Else
@@ -181,6 +188,13 @@ Partial Public Class maincad
                             ' Another host holds the lock. Opening anyway keeps HAYAIMONOGATI
                             ' false, so the other machine's lock file is never deleted from here.
                             If MessageBox.Show(Messages.nqa() & _fileNames(0) & Messages.nqb(), Messages.imm(), MessageBoxButtons.YesNo, MessageBoxIcon.Question, MessageBoxDefaultButton.Button1) = DialogResult.Yes Then
+                                If SharedState.HAYAIMONOGATI = True And String.Compare(SharedState.KanriPCname, SharedState.YomikomiFileName, True) <> 0 Then
+                                    found = Dir$(SharedState.KanriPCname, FileAttribute.Hidden)
+                                    If found <> "" Then
+                                        SetAttr(SharedState.KanriPCname, FileAttribute.Normal)
+                                        IO.File.Delete(SharedState.KanriPCname)
+                                    End If
+                                End If
                                 SharedState.HAYAIMONOGATI = False
                                 SharedState.KanriPCname = SharedState.YomikomiFileName
                             Else
