@@ -454,9 +454,10 @@ Partial Public Class maincad
                         ' either endpoint.
                         If (Val(SharedState.CadData(w, 0)) = 7) And Val(SharedState.CadData(w, 8)) = 1 And (Val(SharedState.CadData(w, 2)) >= (Val(SharedState.SinData(q, 2)) - SharedState.SakuzuGosa) And Val(SharedState.CadData(w, 2)) <= (Val(SharedState.SinData(q, 2)) + SharedState.SakuzuGosa)) And Val(SharedState.CadData(w, 4) >= (Val(SharedState.SinData(q, 2)) - SharedState.SakuzuGosa) And Val(SharedState.CadData(w, 4)) <= (Val(SharedState.SinData(q, 2)) + SharedState.SakuzuGosa)) Then
                             ' Each rectangle is padded 50 units past both ends. Example: ends at
-                            ' 1000 and 2800 give X = 950 and a width of 1900. Floor 1 is drawn
-                            ' twice: height 100 at Y 400 and height 300 at Y 3000.
-                            rect1.X = Fix(Val(SharedState.CadData(w, 1)) - 50) : rect1.Y = 400 : rect1.Width = Fix(Math.Abs((Val((SharedState.CadData(w, 3))) + 50) - (Val((SharedState.CadData(w, 1)) - 50)))) : rect1.Height = 100
+                            ' 1000 and 2800, stored in either order, give X = 950 and a width of
+                            ' 1900. Floor 1 is drawn twice: height 100 at Y 400 and height 300 at
+                            ' Y 3000.
+                            rect1.X = Fix(Math.Min(Val(SharedState.CadData(w, 1)), Val(SharedState.CadData(w, 3))) - 50) : rect1.Y = 400 : rect1.Width = Fix(Math.Abs((Math.Max(Val(SharedState.CadData(w, 1)), Val(SharedState.CadData(w, 3))) + 50) - (Math.Min(Val(SharedState.CadData(w, 1)), Val(SharedState.CadData(w, 3))) - 50))) : rect1.Height = 100
                             _drawGraphics.DrawRectangle(linepen, rect1)
                             rect1.Y = 3000 : rect1.Height = 300
                             _drawGraphics.DrawRectangle(linepen, rect1)
@@ -494,7 +495,7 @@ Partial Public Class maincad
                     For w = 1 To SharedState.LineCount
                         If (Val(SharedState.CadData(w, 0)) = 7) And Val(SharedState.CadData(w, 8)) = 1 And ((Val(SharedState.CadData(w, 1)) >= (Val(SharedState.SinData(q, 1)) - SharedState.SakuzuGosa)) And (Val(SharedState.CadData(w, 1)) <= (Val(SharedState.SinData(q, 1)) + SharedState.SakuzuGosa))) And ((Val(SharedState.CadData(w, 3)) >= (Val(SharedState.SinData(q, 1)) - SharedState.SakuzuGosa)) And (Val(SharedState.CadData(w, 3)) <= (Val(SharedState.SinData(q, 1)) + SharedState.SakuzuGosa))) Then
 
-                            rect1.X = Fix(Val(SharedState.CadData(w, 2)) - 50) : rect1.Y = 400 : rect1.Width = Fix(Math.Abs((Val(SharedState.CadData(w, 4)) + 50) - (Val(SharedState.CadData(w, 2)) - 50))) : rect1.Height = 100
+                            rect1.X = Fix(Math.Min(Val(SharedState.CadData(w, 2)), Val(SharedState.CadData(w, 4))) - 50) : rect1.Y = 400 : rect1.Width = Fix(Math.Abs((Math.Max(Val(SharedState.CadData(w, 2)), Val(SharedState.CadData(w, 4))) + 50) - (Math.Min(Val(SharedState.CadData(w, 2)), Val(SharedState.CadData(w, 4))) - 50))) : rect1.Height = 100
                             _drawGraphics.DrawRectangle(linepen, rect1)
                             rect1.Y = 3000 : rect1.Height = 300
                             _drawGraphics.DrawRectangle(linepen, rect1)
@@ -537,7 +538,7 @@ FirstLevelDone:
                             If (Val(SharedState.CadData(w, 0)) = 7) And Val(SharedState.CadData(w, 8)) = 2 And ((Val(SharedState.CadData(w, 2)) >= (Val(SharedState.SinData(q, 2)) - SharedState.SakuzuGosa)) And (Val(SharedState.CadData(w, 2)) <= (Val(SharedState.SinData(q, 2)) + SharedState.SakuzuGosa))) And ((Val(SharedState.CadData(w, 4)) >= (Val(SharedState.SinData(q, 2)) - SharedState.SakuzuGosa)) And (Val(SharedState.CadData(w, 4)) <= (Val(SharedState.SinData(q, 2)) + SharedState.SakuzuGosa))) Then
                                 ' Floor 2 is drawn at Y 6000 and floor 3 at Y 9000, both with
                                 ' height 300.
-                                rect1.X = Fix(Val(SharedState.CadData(w, 1)) - 50) : rect1.Y = 6000 : rect1.Width = Fix(Math.Abs((Val(SharedState.CadData(w, 3)) + 50) - (Val(SharedState.CadData(w, 1)) - 50))) : rect1.Height = 300
+                                rect1.X = Fix(Math.Min(Val(SharedState.CadData(w, 1)), Val(SharedState.CadData(w, 3))) - 50) : rect1.Y = 6000 : rect1.Width = Fix(Math.Abs((Math.Max(Val(SharedState.CadData(w, 1)), Val(SharedState.CadData(w, 3))) + 50) - (Math.Min(Val(SharedState.CadData(w, 1)), Val(SharedState.CadData(w, 3))) - 50))) : rect1.Height = 300
                                 _drawGraphics.DrawRectangle(linepen, rect1)
                                 ' This uses the same cap as floor 1: _levelScales and
                                 ' _levelOffsets get indices 1 to 11. Floor 3 records nothing.
@@ -563,7 +564,7 @@ FirstLevelDone:
                     If Val(SharedState.SinData(q, 0)) = 1 And Val(SharedState.SinData(q, 9)) = SharedState.XTori Then
                         For w = 1 To SharedState.LineCount
                             If (Val(SharedState.CadData(w, 0)) = 7) And Val(SharedState.CadData(w, 8)) = 2 And ((Val(SharedState.CadData(w, 1)) >= (Val(SharedState.SinData(q, 1)) - SharedState.SakuzuGosa)) And (Val(SharedState.CadData(w, 1)) <= (Val(SharedState.SinData(q, 1)) + SharedState.SakuzuGosa))) And ((Val(SharedState.CadData(w, 3)) >= (Val(SharedState.SinData(q, 1)) - SharedState.SakuzuGosa)) And (Val(SharedState.CadData(w, 3)) <= (Val(SharedState.SinData(q, 1)) + SharedState.SakuzuGosa))) Then
-                                rect1.X = Fix(Val(SharedState.CadData(w, 2)) - 50) : rect1.Y = 6000 : rect1.Width = Fix(Math.Abs((Val(SharedState.CadData(w, 4)) + 50) - (Val(SharedState.CadData(w, 2)) - 50))) : rect1.Height = 300
+                                rect1.X = Fix(Math.Min(Val(SharedState.CadData(w, 2)), Val(SharedState.CadData(w, 4))) - 50) : rect1.Y = 6000 : rect1.Width = Fix(Math.Abs((Math.Max(Val(SharedState.CadData(w, 2)), Val(SharedState.CadData(w, 4))) + 50) - (Math.Min(Val(SharedState.CadData(w, 2)), Val(SharedState.CadData(w, 4))) - 50))) : rect1.Height = 300
                                 _drawGraphics.DrawRectangle(linepen, rect1)
                                 If esv <= 10 Then
                                     esv = esv + 1
@@ -593,7 +594,7 @@ SecondLevelDone:
                         If Val(SharedState.SinData(q, 0)) = 2 And Val(SharedState.SinData(q, 9)) = SharedState.YTori Then
                             For w = 1 To SharedState.LineCount
                                 If (Val(SharedState.CadData(w, 0)) = 7) And Val(SharedState.CadData(w, 8)) = 3 And ((Val(SharedState.CadData(w, 2)) >= (Val(SharedState.SinData(q, 2)) - SharedState.SakuzuGosa)) And (Val(SharedState.CadData(w, 2)) <= (Val(SharedState.SinData(q, 2)) + SharedState.SakuzuGosa))) And ((Val(SharedState.CadData(w, 4)) >= (Val(SharedState.SinData(q, 2)) - SharedState.SakuzuGosa)) And (Val(SharedState.CadData(w, 4)) <= (Val(SharedState.SinData(q, 2)) + SharedState.SakuzuGosa))) Then
-                                    rect1.X = Fix(Val(SharedState.CadData(w, 1)) - 50) : rect1.Y = 9000 : rect1.Width = Fix(Math.Abs((Val(SharedState.CadData(w, 3)) + 50) - (Val(SharedState.CadData(w, 1)) - 50))) : rect1.Height = 300
+                                    rect1.X = Fix(Math.Min(Val(SharedState.CadData(w, 1)), Val(SharedState.CadData(w, 3))) - 50) : rect1.Y = 9000 : rect1.Width = Fix(Math.Abs((Math.Max(Val(SharedState.CadData(w, 1)), Val(SharedState.CadData(w, 3))) + 50) - (Math.Min(Val(SharedState.CadData(w, 1)), Val(SharedState.CadData(w, 3))) - 50))) : rect1.Height = 300
                                     _drawGraphics.DrawRectangle(linepen, rect1)
                                     SharedState.LLength = 1
                                 End If
@@ -610,7 +611,7 @@ SecondLevelDone:
                         If Val(SharedState.SinData(q, 0)) = 1 And Val(SharedState.SinData(q, 9)) = SharedState.XTori Then
                             For w = 1 To SharedState.LineCount
                                 If (Val(SharedState.CadData(w, 0)) = 7) And Val(SharedState.CadData(w, 8)) = 3 And ((Val(SharedState.CadData(w, 1)) >= (Val(SharedState.SinData(q, 1)) - SharedState.SakuzuGosa)) And (Val(SharedState.CadData(w, 1)) <= (Val(SharedState.SinData(q, 1)) + SharedState.SakuzuGosa))) And ((Val(SharedState.CadData(w, 3)) >= (Val(SharedState.SinData(q, 1)) - SharedState.SakuzuGosa)) And (Val(SharedState.CadData(w, 3)) <= (Val(SharedState.SinData(q, 1)) + SharedState.SakuzuGosa))) Then
-                                    rect1.X = Fix(Val(SharedState.CadData(w, 2)) - 50) : rect1.Y = 9000 : rect1.Width = Fix(Math.Abs((Val(SharedState.CadData(w, 4)) + 50) - (Val(SharedState.CadData(w, 2)) - 50))) : rect1.Height = 300
+                                    rect1.X = Fix(Math.Min(Val(SharedState.CadData(w, 2)), Val(SharedState.CadData(w, 4))) - 50) : rect1.Y = 9000 : rect1.Width = Fix(Math.Abs((Math.Max(Val(SharedState.CadData(w, 2)), Val(SharedState.CadData(w, 4))) + 50) - (Math.Min(Val(SharedState.CadData(w, 2)), Val(SharedState.CadData(w, 4))) - 50))) : rect1.Height = 300
                                     _drawGraphics.DrawRectangle(linepen, rect1)
                                     SharedState.LLength = 1
                                 End If
@@ -737,8 +738,9 @@ ThirdLevelDone:
                             s0 = SharedState.JikuNameHen
                         End If
                     End If
-                    ' A column 7 value of 9 selects green and 2 selects red. Any other value keeps
-                    ' the brush of the previous label, starting from the title's green.
+                    ' A column 7 value of 9 selects green and 2 selects red. Any other value
+                    ' draws the label black.
+                    mybrush.Color = System.Drawing.Color.Black
                     If Val(SharedState.SinData(w, 7)) = 9 Then
                         mybrush = New SolidBrush(System.Drawing.ColorTranslator.FromOle(RGB(0, 125, 0)))
                     End If
@@ -779,6 +781,7 @@ ThirdLevelDone:
                             s0 = SharedState.JikuNameHen
                         End If
                     End If
+                    mybrush.Color = System.Drawing.Color.Black
                     If Val(SharedState.SinData(w, 7)) = 9 Then
                         mybrush = New SolidBrush(System.Drawing.ColorTranslator.FromOle(RGB(0, 125, 0)))
                     End If
