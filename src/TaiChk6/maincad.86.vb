@@ -203,8 +203,8 @@ Partial Public Class maincad
                         JikumeiHenko()
                         sss = JikuNameHen
                     End If
-                    ' The brush changes only for states 9 and 2. Any other state reuses the colour
-                    ' of the previous axis drawn, which starts out green.
+                    ' State 9 gives green and 2 gives red. Any other state draws the label black.
+                    myBrush.Color = Color.Black
                     If Val(SinData(n1, 7)) = 9 Then
                         myBrush = New SolidBrush(ColorTranslator.FromOle(RGB(0, 125, 0)))
                     End If
@@ -244,6 +244,7 @@ Partial Public Class maincad
                         JikumeiHenko()
                         sss = JikuNameHen
                     End If
+                    myBrush.Color = Color.Black
                     If Val(SinData(n1, 7)) = 9 Then
                         myBrush = New SolidBrush(ColorTranslator.FromOle(RGB(0, 125, 0)))
                     End If
