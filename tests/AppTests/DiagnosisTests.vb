@@ -239,6 +239,24 @@ Public Class DiagnosisTests
         End Try
     End Sub
 
+    ' Job 12: each floor switch rebuilds the four wall-ratio lists with their three columns.
+    <Fact>
+    Public Sub ResultsFloorSwitchKeepsWallRatioColumns()
+        Dim main = BuildHouse()
+        Raise(main, "UpdateFormForMode", main.ToolStrip計算結果)
+        Dim kk = Global.My.MyProject.Forms.keisan_kekka
+        Try
+            kk.Radio２階.Checked = True
+            kk.Radio１階.Checked = True
+            For Each l In {kk.ListView10, kk.ListView11, kk.ListView12, kk.ListView13}
+                Assert.Equal(3, l.Columns.Count)
+            Next
+        Finally
+            kk.Close()
+            Application.DoEvents()
+        End Try
+    End Sub
+
     ' Job 11: the drawn floor gives the storey its area and required strength (area x 0.34).
     <Fact>
     Public Sub FloorGivesRequiredStrength()

@@ -236,6 +236,30 @@ Public Class FileTests
         Assert.True(IO.File.Exists(secondLock))
     End Sub
 
+    ' A building opened from the 読込履歴 list that this computer's own lock holds, taken over with
+    ' both Yes answers, releases the lock this computer took on the building opened before.
+    <Fact>
+    Public Sub HistoryFileLockedHereReleasesThePreviousLock()
+        Dim m = MainWindow()
+        Dim first = SaveDrawing(m)
+        Dim second = SaveDrawing(m)
+        Run("OnFileDropped", m.Panelドラッグドロップ, Dropped(first))
+        Dim firstLock = IO.Path.ChangeExtension(first, StructuralCalc.Messages.LockFileExtension())
+        Dim secondLock = IO.Path.ChangeExtension(second, StructuralCalc.Messages.LockFileExtension())
+        Assert.True(IO.File.Exists(firstLock))
+        Assert.Equal(second, SharedState.KOJIFOLDA(1))
+        IO.File.WriteAllLines(secondLock, {SharedState.Hostname, "date", "time"})
+        Answer = DialogResult.Yes
+        Try
+            Run("HandleRecentFileClick", m.readHistory02ToolStripMenuItem, New MouseEventArgs(MouseButtons.Left, 1, 0, 0, 0))
+        Finally
+            Answer = DialogResult.Cancel
+        End Try
+        Assert.Equal(second, SharedState.KOJIFOLDA(0))
+        Assert.False(IO.File.Exists(firstLock))
+        Assert.True(IO.File.Exists(secondLock))
+    End Sub
+
     Private Shared Function Dropped(path As String) As DragEventArgs
         Return New DragEventArgs(New DataObject(DataFormats.FileDrop, {path}), 0, 0, 0, DragDropEffects.Copy, DragDropEffects.Copy)
     End Function

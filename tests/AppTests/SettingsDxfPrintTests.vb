@@ -257,6 +257,30 @@ Public Class SettingsDxfPrintTests
         Assert.True(main.List室名一覧.Visible)
     End Sub
 
+    ' A room-name list emptied and saved in its editor opens again, with only the two entries
+    ' the editor adds.
+    <Fact>
+    Public Sub EmptiedRoomNameListOpensAgain()
+        Dim main = MainWindow()
+        Dim file = SharedState.KihonFolder & "室名一覧.csv"
+        Dim kept = IO.File.ReadAllBytes(file)
+        Try
+            Raise(main, "BeginRoomNameEdit", main.室名リストの修正ToolStripMenuItem)
+            main.Text部屋名編集.Text = ""
+            Answer = DialogResult.Yes
+            Raise(main, "OnRoomNameOkClick", main.Button部屋名編集設定)
+            Answer = DialogResult.Cancel
+            Assert.Equal(0L, New IO.FileInfo(file).Length)
+            Raise(main, "BeginRoomNameEdit", main.室名リストの修正ToolStripMenuItem)
+            Assert.True(main.Panel部屋名編集.Visible)
+            Assert.Equal("・部屋面積・吹き抜け", main.Text部屋名編集.Text)
+        Finally
+            Answer = DialogResult.Cancel
+            IO.File.WriteAllBytes(file, kept)
+            If main.Panel部屋名編集.Visible Then Raise(main, "OnRoomNameOkClick", main.Button部屋名編集戻る)
+        End Try
+    End Sub
+
     <Fact>
     Public Sub DxfFileIsReadUnderThePlan()
         Dim main = MainWindow()
