@@ -150,7 +150,8 @@ Partial Public Class maincad
         Dim StrSDCT_FileNamel As String
         Dim LOOPI As Integer
         ' The edit, view and print menus as the page shown before the dialog had them. A refused
-        ' file leaves that page, so they are given back; a loaded file keeps what FileNew sets.
+        ' file or a cancelled dialog leaves that page, so they are given back; a loaded file keeps
+        ' what FileNew sets.
         Dim menusWere As Boolean() = Nothing
 
         sSPC = 0
@@ -488,7 +489,9 @@ Partial Public Class maincad
                 If KOJIFOLDACount > 0 Then
                     読込履歴ToolStripMenuItem.Enabled = True
                 End If
-                印刷ToolStripMenuItem.Enabled = True
+                編集ToolStripMenuItem.Enabled = menusWere(0)
+                表示ToolStripMenuItem.Enabled = menusWere(1)
+                印刷ToolStripMenuItem.Enabled = menusWere(2)
                 環境設定ToolStripMenuItem.Enabled = True
                 ヘルプToolStripMenuItem.Enabled = True
                 System.Windows.Forms.Application.DoEvents()
