@@ -133,11 +133,13 @@ Partial Public Class maincad
                 _fileNumber = FreeFile()
 
                 FileOpen(_fileNumber, _basePath & Messages.ntb, OpenMode.Binary, OpenAccess.Read)
-                FileGet(_fileNumber, SharedState.CadData, -1)
-
-                Dim iax As Integer() = New Integer(0) {}
-                iax(0) = _fileNumber
-                FileClose(iax)
+                Try
+                    FileGet(_fileNumber, SharedState.CadData, -1)
+                Finally
+                    Dim iax As Integer() = New Integer(0) {}
+                    iax(0) = _fileNumber
+                    FileClose(iax)
+                End Try
 
             End If
         ElseIf _fileIndex = 3 Then
@@ -145,11 +147,13 @@ Partial Public Class maincad
                 _fileNumber = FreeFile()
 
                 FileOpen(_fileNumber, _basePath & Messages.ntc, OpenMode.Binary, OpenAccess.Read)
-                FileGet(_fileNumber, SharedState.CadData, -1)
-
-                Dim iax As Integer() = New Integer(0) {}
-                iax(0) = _fileNumber
-                FileClose(iax)
+                Try
+                    FileGet(_fileNumber, SharedState.CadData, -1)
+                Finally
+                    Dim iax As Integer() = New Integer(0) {}
+                    iax(0) = _fileNumber
+                    FileClose(iax)
+                End Try
 
             End If
         ElseIf _fileIndex = 4 Then
@@ -157,11 +161,13 @@ Partial Public Class maincad
                 _fileNumber = FreeFile()
 
                 FileOpen(_fileNumber, _basePath & Messages.ntd, OpenMode.Binary, OpenAccess.Read)
-                FileGet(_fileNumber, SharedState.CadData, -1)
-
-                Dim iax As Integer() = New Integer(0) {}
-                iax(0) = _fileNumber
-                FileClose(iax)
+                Try
+                    FileGet(_fileNumber, SharedState.CadData, -1)
+                Finally
+                    Dim iax As Integer() = New Integer(0) {}
+                    iax(0) = _fileNumber
+                    FileClose(iax)
+                End Try
 
             End If
         ElseIf _fileIndex = 5 Then
@@ -169,11 +175,13 @@ Partial Public Class maincad
                 _fileNumber = FreeFile()
 
                 FileOpen(_fileNumber, _basePath & Messages.nte, OpenMode.Binary, OpenAccess.Read)
-                FileGet(_fileNumber, SharedState.CadData, -1)
-
-                Dim iax As Integer() = New Integer(0) {}
-                iax(0) = _fileNumber
-                FileClose(iax)
+                Try
+                    FileGet(_fileNumber, SharedState.CadData, -1)
+                Finally
+                    Dim iax As Integer() = New Integer(0) {}
+                    iax(0) = _fileNumber
+                    FileClose(iax)
+                End Try
 
             End If
         ElseIf _fileIndex = 6 Then
@@ -181,11 +189,13 @@ Partial Public Class maincad
                 _fileNumber = FreeFile()
 
                 FileOpen(_fileNumber, _basePath & Messages.ntf, OpenMode.Binary, OpenAccess.Read)
-                FileGet(_fileNumber, SharedState.CadData, -1)
-
-                Dim iax As Integer() = New Integer(0) {}
-                iax(0) = _fileNumber
-                FileClose(iax)
+                Try
+                    FileGet(_fileNumber, SharedState.CadData, -1)
+                Finally
+                    Dim iax As Integer() = New Integer(0) {}
+                    iax(0) = _fileNumber
+                    FileClose(iax)
+                End Try
 
             End If
         ElseIf _fileIndex = 7 Then
@@ -193,11 +203,13 @@ Partial Public Class maincad
                 _fileNumber = FreeFile()
 
                 FileOpen(_fileNumber, _basePath & Messages.ntg, OpenMode.Binary, OpenAccess.Read)
-                FileGet(_fileNumber, SharedState.CadData, -1)
-
-                Dim iax As Integer() = New Integer(0) {}
-                iax(0) = _fileNumber
-                FileClose(iax)
+                Try
+                    FileGet(_fileNumber, SharedState.CadData, -1)
+                Finally
+                    Dim iax As Integer() = New Integer(0) {}
+                    iax(0) = _fileNumber
+                    FileClose(iax)
+                End Try
 
             End If
         ElseIf _fileIndex = 8 Then
@@ -205,11 +217,13 @@ Partial Public Class maincad
                 _fileNumber = FreeFile()
 
                 FileOpen(_fileNumber, _basePath & Messages.nth, OpenMode.Binary, OpenAccess.Read)
-                FileGet(_fileNumber, SharedState.CadData, -1)
-
-                Dim iax As Integer() = New Integer(0) {}
-                iax(0) = _fileNumber
-                FileClose(iax)
+                Try
+                    FileGet(_fileNumber, SharedState.CadData, -1)
+                Finally
+                    Dim iax As Integer() = New Integer(0) {}
+                    iax(0) = _fileNumber
+                    FileClose(iax)
+                End Try
 
             End If
         ElseIf _fileIndex = 9 Then
@@ -217,11 +231,13 @@ Partial Public Class maincad
                 _fileNumber = FreeFile()
 
                 FileOpen(_fileNumber, _basePath & Messages.nti, OpenMode.Binary, OpenAccess.Read)
-                FileGet(_fileNumber, SharedState.CadData, -1)
-
-                Dim iax As Integer() = New Integer(0) {}
-                iax(0) = _fileNumber
-                FileClose(iax)
+                Try
+                    FileGet(_fileNumber, SharedState.CadData, -1)
+                Finally
+                    Dim iax As Integer() = New Integer(0) {}
+                    iax(0) = _fileNumber
+                    FileClose(iax)
+                End Try
 
             End If
         ElseIf _fileIndex = 10 Then
@@ -229,11 +245,13 @@ Partial Public Class maincad
                 _fileNumber = FreeFile()
 
                 FileOpen(_fileNumber, _basePath & Messages.ntj, OpenMode.Binary, OpenAccess.Read)
-                FileGet(_fileNumber, SharedState.CadData, -1)
-
-                Dim iax As Integer() = New Integer(0) {}
-                iax(0) = _fileNumber
-                FileClose(iax)
+                Try
+                    FileGet(_fileNumber, SharedState.CadData, -1)
+                Finally
+                    Dim iax As Integer() = New Integer(0) {}
+                    iax(0) = _fileNumber
+                    FileClose(iax)
+                End Try
 
             End If
         End If
