@@ -82,6 +82,25 @@ Public Class DrawToolsTests
                      Vals(SharedState.MensekiData(r, 0), SharedState.MensekiData(r, 1), SharedState.MensekiData(r, 2), SharedState.MensekiData(r, 4), SharedState.MensekiData(r, 5), SharedState.MensekiData(r, 7), SharedState.MensekiData(r, 8)))
     End Sub
 
+    ' 戻る takes back the area-line polygons, the last group first, and is off once none is left
+    ' (it looked at the empty row past the last one, so nothing was taken back).
+    <Fact>
+    Public Sub UndoTakesBackAreaLinePolygonsGroupByGroup()
+        Dim main = NewPlan()
+        main.RadioButton面積ライン.Checked = True
+        main.RadioButtonバルライン.Checked = True
+        Click(main, 0, 0) : Click(main, 2730, 0) : Click(main, 0, 1820) : Click(main, 0, 0)
+        Click(main, 0, 3640) : Click(main, 2730, 3640) : Click(main, 0, 5460) : Click(main, 0, 3640)
+        Assert.Equal({6, 2}, {SharedState.MensekiCount, SharedState.KobetuMensekiCount})
+        Raise(main, "UndoMenuClick")
+        Assert.Equal({3, 1}, {SharedState.MensekiCount, SharedState.KobetuMensekiCount})
+        Assert.Equal(Vals(1, 2730, 0, 0, 1820), Vals(SharedState.MensekiData(1, 8), SharedState.MensekiData(1, 1), SharedState.MensekiData(1, 2), SharedState.MensekiData(1, 4), SharedState.MensekiData(1, 5)))
+        Assert.True(main.ToolStrip戻る.Enabled)
+        Raise(main, "UndoMenuClick")
+        Assert.Equal(0, SharedState.KobetuMensekiCount)
+        Assert.False(main.ToolStrip戻る.Enabled Or main.戻るToolStripMenuItem.Enabled)
+    End Sub
+
     <Fact>
     Public Sub WallLengthLineIsAddedAsOuterWall()
         Dim main = NewPlan()
