@@ -260,6 +260,31 @@ Public Class FileTests
         Assert.True(IO.File.Exists(secondLock))
     End Sub
 
+    ' The edit, view and print menus as they stand.
+    Private Shared Function MenuStates(m As TaiChk6.maincad) As Boolean()
+        Return {m.編集ToolStripMenuItem.Enabled, m.表示ToolStripMenuItem.Enabled, m.印刷ToolStripMenuItem.Enabled}
+    End Function
+
+    ' A file of another kind chosen with 開く is refused, and the page shown keeps its edit, view
+    ' and print menus and its input panel (they stayed off, or on over the 概要 page).
+    <Fact>
+    Public Sub RefusedOpenKeepsThePageMenus()
+        Dim m = MainWindow()
+        Run("NewFileClick", m.ToolStrip新規作成, EventArgs.Empty)
+        Dim other = TempFile("notes.txt")
+        IO.File.WriteAllText(other, "x")
+        For Each page In {m.ToolStrip概要, m.ToolStrip１階}
+            Run("UpdateFormForMode", page, EventArgs.Empty)
+            Dim before = MenuStates(m)
+            Dim count = Messages.Count
+            AnswerFileDialog(m.OpenFileDialog1, other)
+            Click(m.ToolStrip開く)
+            Assert.True(Messages.Count > count, page.Name)
+            Assert.Equal(before, MenuStates(m))
+            Assert.True(m.Panel入力状態.Enabled And m.ToolStrip1.Enabled And m.TabControl1.Enabled, page.Name)
+        Next
+    End Sub
+
     Private Shared Function Dropped(path As String) As DragEventArgs
         Return New DragEventArgs(New DataObject(DataFormats.FileDrop, {path}), 0, 0, 0, DragDropEffects.Copy, DragDropEffects.Copy)
     End Function
