@@ -285,6 +285,28 @@ Public Class FileTests
         Next
     End Sub
 
+    ' 開く cancelled gives the page shown its edit, view and print menus back as they were.
+    <Fact>
+    Public Sub CancelledOpenKeepsThePageMenus()
+        Dim m = MainWindow()
+        Run("NewFileClick", m.ToolStrip新規作成, EventArgs.Empty)
+        Dim hidden = BindingFlags.Instance Or BindingFlags.NonPublic
+        For Each page In {m.ToolStrip概要, m.ToolStrip１階}
+            Run("UpdateFormForMode", page, EventArgs.Empty)
+            Dim before = MenuStates(m)
+            Dim t As New Timer With {.Interval = 100}
+            AddHandler t.Tick, Sub()
+                                   Dim f = CType(GetType(FileDialog).GetField("form", hidden).GetValue(m.OpenFileDialog1), Form)
+                                   If f Is Nothing OrElse Not f.Visible Then Return
+                                   t.Stop()
+                                   CType(GetType(FileDialog).GetField("cancelButton", hidden).GetValue(m.OpenFileDialog1), Button).PerformClick()
+                               End Sub
+            t.Start()
+            Click(m.ToolStrip開く)
+            Assert.Equal(before, MenuStates(m))
+        Next
+    End Sub
+
     Private Shared Function Dropped(path As String) As DragEventArgs
         Return New DragEventArgs(New DataObject(DataFormats.FileDrop, {path}), 0, 0, 0, DragDropEffects.Copy, DragDropEffects.Copy)
     End Function
