@@ -297,6 +297,26 @@ Public Class SettingsDxfPrintTests
         Assert.True(main.バックデータ表示ToolStripMenuItem.Checked)
     End Sub
 
+    ' Job 22: a drawing file 11 or more folders deep is refused, and the floor page keeps its edit,
+    ' view and print menus as they were (edit and view stayed off).
+    <Fact>
+    Public Sub DeepDxfFileIsRefusedAndThePageKeepsItsMenus()
+        Dim main = MainWindow()
+        Raise(main, "UpdateFormForMode", main.ToolStrip１階)
+        Dim folder = IO.Path.Combine(IO.Path.GetTempPath(), "h22-deep", "a", "b", "c", "d", "e", "f", "g", "h", "i", "j", "k")
+        IO.Directory.CreateDirectory(folder)
+        Dim file = IO.Path.Combine(folder, "in.dxf")
+        IO.File.WriteAllLines(file, {"  0", "EOF"})
+        Dim menus = Function() {main.編集ToolStripMenuItem.Enabled, main.表示ToolStripMenuItem.Enabled, main.表示２ToolStripMenuItem.Enabled, main.印刷ToolStripMenuItem.Enabled}
+        Dim before = menus()
+        Dim count = Messages.Count
+        AnswerFileDialog(main.OpenFileDialog1, file)
+        Raise(main, "OnOriginTimerTick", main.原点左下ToolStripMenuItem)
+        Assert.True(Messages.Count > count)
+        Assert.Equal(before, menus())
+        Assert.True(main.Panel入力状態.Enabled And main.ToolStrip1.Enabled And main.main_bord.Enabled)
+    End Sub
+
     <Fact>
     Public Sub DxfExportOfTheFloorIsReadBack()
         Dim main = MainWindow()
