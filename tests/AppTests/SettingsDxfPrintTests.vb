@@ -362,4 +362,37 @@ Public Class SettingsDxfPrintTests
         End Try
     End Sub
 
+    ' Job 23: the export of a floor draws the columns (通し柱, type 8) standing on that floor, not
+    ' those of the floor above.
+    <Fact>
+    Public Sub DxfExportDrawsTheColumnsOfTheFloorOnly()
+        Dim main = MainWindow()
+        Dim file = IO.Path.Combine(IO.Path.GetTempPath(), "h22-columns.dxf")
+        Answer = DialogResult.Yes
+        Raise(main, "NewFileClick", main.ToolStrip新規作成)
+        Answer = DialogResult.Cancel
+        Try
+            SharedState.AxisDisplay = 0
+            SharedState.Kaisu = 1
+            SharedState.LineCount = 3
+            Dim rows = {({2, 0, 0, 5460, 3640, 1}), ({8, 910, 910, 910, 910, 1}), ({8, 1820, 1820, 1820, 1820, 2})}
+            For r = 1 To 3
+                For c = 0 To 79 : SharedState.CadData(r, c) = 0 : Next
+                For c = 0 To 4 : SharedState.CadData(r, c) = rows(r - 1)(c) : Next
+                SharedState.CadData(r, 8) = rows(r - 1)(5)
+            Next
+            If IO.File.Exists(file) Then IO.File.Delete(file)
+            main.SaveFileDialog1.InitialDirectory = IO.Path.GetTempPath()
+            main.SaveFileDialog1.FileName = IO.Path.ChangeExtension(file, ".ltc")
+            AnswerFileDialog(main.SaveFileDialog1, Nothing)
+            Raise(main, "ExportDxfClick", main.dxfExportCurrentFloorToolStripMenuItem)
+            Assert.Equal(1, IO.File.ReadAllLines(file).Count(Function(l) l = "CIRCLE"))
+        Finally
+            Answer = DialogResult.Yes
+            Raise(main, "NewFileClick", main.ToolStrip新規作成)
+            Answer = DialogResult.Cancel
+            IO.File.Delete(file)
+        End Try
+    End Sub
+
 End Class
