@@ -38,9 +38,10 @@ Partial Public Class maincad
         hh = (-SharedState.ptStart.Y) / SharedState.scaleFactor + haba1
 
 
-        ' The points in mode 35 are divided by the scale before it changes. The zoom branch
-        ' multiplies them by the new scale, so they keep their place in the drawing.
-        If SharedState.WorkStyle = 35 Then
+        ' The points in mode 35 are divided by the scale before it changes, while a shape is drawn
+        ' and the wheel zooms. The zoom branch multiplies them by the new scale, so they keep their
+        ' place in the drawing.
+        If SharedState.WorkStyle = 35 AndAlso SharedState.drawFlag = True AndAlso Control.ModifierKeys <> Keys.Shift AndAlso Control.ModifierKeys <> Keys.Control Then
             SharedState.ptSakuzu(0).X = SharedState.ptSakuzu(0).X / SharedState.scaleFactor
             SharedState.ptSakuzu(0).Y = SharedState.ptSakuzu(0).Y / SharedState.scaleFactor
             SharedState.ptSakuzu(1).X = SharedState.ptSakuzu(1).X / SharedState.scaleFactor
@@ -107,6 +108,7 @@ Partial Public Class maincad
 
                 If SharedState.scaleFactor < 0.01 Then
                     SharedState.scaleFactor = sFact
+                    RestoreSakuzuScale()
                     Exit Sub
                 End If
 
@@ -259,6 +261,7 @@ Partial Public Class maincad
                 ' Zooming in stops at 0.08; the old scale is restored and nothing is redrawn.
                 If SharedState.scaleFactor > 0.08 Then
                     SharedState.scaleFactor = sFact
+                    RestoreSakuzuScale()
                     Exit Sub
                 End If
                 If SharedState.drawFlag Then
