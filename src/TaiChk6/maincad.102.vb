@@ -77,14 +77,28 @@ Namespace TaiChk6
                 For rowY = 0 To ListBox3.Items.Count - 1
 
                     ' Grid values are stored as tenths offset by 500000, e.g. an item "512000"
-                    ' gives (512000 - 500000) / 10 = 1200 and "498500" gives -150.
-                    _filterValue = (Val(ListBox3.Items(rowY).ToString) - 500000) / 10
+                    ' stands for 1200 and "498500" for -150. Undoing that in floating point can
+                    ' miss the stored value in its last bits (0.6000000000000001 comes back as
+                    ' 0.6), so the value is taken from the row that encodes to the item's text,
+                    ' as FillStartPoints compares them.
+                    For lineIndex = 1 To SharedState.LineCount
+                        If SharedState.CadData(lineIndex, 8) = _filterId And (SharedState.CadData(lineIndex, 0) = 2 Or SharedState.CadData(lineIndex, 0) = 5) Then
+                            If ListBox3.Items(rowY).ToString = (SharedState.CadData(lineIndex, 2) * 10 + 500000).ToString Then _filterValue = CDbl(SharedState.CadData(lineIndex, 2))
+                            If ListBox3.Items(rowY).ToString = (SharedState.CadData(lineIndex, 4) * 10 + 500000).ToString Then _filterValue = CDbl(SharedState.CadData(lineIndex, 4))
+                        End If
+                    Next lineIndex
 
                     FillFilteredPoints()
 
                     For rowX = 0 To ListBox4.Items.Count - 1
 
-                        _cornerX = (Val(ListBox4.Items(rowX).ToString) - 500000) / 10
+                        ' Taken from its row in the same way as _filterValue.
+                        For lineIndex = 1 To SharedState.LineCount
+                            If SharedState.CadData(lineIndex, 8) = _filterId And (SharedState.CadData(lineIndex, 0) = 2 Or SharedState.CadData(lineIndex, 0) = 5) Then
+                                If ListBox4.Items(rowX).ToString = (SharedState.CadData(lineIndex, 1) * 10 + 500000).ToString Then _cornerX = SharedState.CadData(lineIndex, 1)
+                                If ListBox4.Items(rowX).ToString = (SharedState.CadData(lineIndex, 3) * 10 + 500000).ToString Then _cornerX = SharedState.CadData(lineIndex, 3)
+                            End If
+                        Next lineIndex
                         cornerCodes = ""
 
                         ' Each grid point is probed 300 units away diagonally: 1 = (-X,-Y), 2 =
