@@ -124,6 +124,34 @@ Public Class ReferenceSheetTests
         Assert.True(main.ToolStrip1.Enabled)
     End Sub
 
+    ' Job 15: 耐力壁配置確認 on a 7280 x 5460 floor with walls along y 0 from x 0 to 3640 and along
+    ' x 0, moved (全ＤＡＴＡ) by 0.2 and then by 0.4 both ways: the sums, such as 0.6000000000000001,
+    ' lose their last bits when read back from the corner lists, yet the corners are still found,
+    ' two without walls and one with a wall one way.
+    <Fact>
+    Public Sub CornersAreFoundAfterTwoOriginMoves()
+        Dim main = NewHouse("W1,1.0", "", "")
+        main.RadioButton床入力.Checked = True
+        main.RadioButton四角床.Checked = True
+        Click(main, 0, 0) : Click(main, 7280, 5460)
+        main.RadioButton壁入力.Checked = True
+        main.RadioButton壁01.Checked = True
+        Click(main, 0, 0) : Click(main, 3640, 0)
+        Click(main, 0, 0) : Click(main, 0, 5460)
+        For Each d In {"0.2", "0.4"}
+            Raise(main, "OpenAttributeEditor", main.全ＤＡＴＡToolStripMenuItem)
+            Dim z = Global.My.MyProject.Forms.zokuseihensyu1
+            z.Text移動Ｘ.Text = d : z.Text移動Ｙ.Text = d
+            Answer = DialogResult.Yes
+            Raise(z, "基準点情報変更_Closed", z.ButtonＯＫ)
+            Answer = DialogResult.OK
+        Next
+        main.耐力壁配置確認ToolStripMenuItem.PerformClick()
+        Application.DoEvents()
+        Assert.Equal({2, 1}, {CInt(SharedState.SumiKadoKasyo0(1)), CInt(SharedState.SumiKadoKasyo1(1))})
+        CloseSheets()
+    End Sub
+
     ' Job 17: 階高変更低減 with storey 1 at 3.6 m. Spec A is 1.0 plus the third brace of the shipped
     ' list (3.0, joint option 4: factor 1), whose name carries the marker (maincad's MSG72) that
     ' makes the whole brace part reducible and the brace-size marker (Messages.ivn) that qdm keeps
