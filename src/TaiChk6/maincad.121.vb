@@ -296,6 +296,13 @@ Partial Public Class maincad
                         If Hostname = _fileNames(0) Then
                             If MessageBox.Show(Messages.npy, Messages.ilu, MessageBoxButtons.YesNo, MessageBoxIcon.Question, MessageBoxDefaultButton.Button2) = Windows.Forms.DialogResult.Yes Then
                                 If MessageBox.Show(Messages.ofu, Messages.ilu, MessageBoxButtons.YesNo, MessageBoxIcon.Question, MessageBoxDefaultButton.Button2) = Windows.Forms.DialogResult.Yes Then
+                                    If HAYAIMONOGATI = True And String.Compare(KanriPCname, YomikomiFileName, True) <> 0 Then
+                                        StrSDCT_FileNamel = Dir(KanriPCname, vbHidden)
+                                        If StrSDCT_FileNamel <> "" Then
+                                            FileSystem.SetAttr(KanriPCname, FileAttribute.Normal)
+                                            IO.File.Delete(KanriPCname)
+                                        End If
+                                    End If
                                     HAYAIMONOGATI = True
                                     KanriPCname = YomikomiFileName
                                 Else
@@ -310,6 +317,13 @@ Partial Public Class maincad
                                 ' False, so a later open never deletes the other PC's key file.
                                 ' This prompt defaults to Yes.
                                 If MessageBox.Show(Messages.nqa() & _fileNames(0) & Messages.ofv, Messages.ilu, MessageBoxButtons.YesNo, MessageBoxIcon.Question, MessageBoxDefaultButton.Button1) = Windows.Forms.DialogResult.Yes Then
+                                    If HAYAIMONOGATI = True And String.Compare(KanriPCname, YomikomiFileName, True) <> 0 Then
+                                        StrSDCT_FileNamel = Dir(KanriPCname, vbHidden)
+                                        If StrSDCT_FileNamel <> "" Then
+                                            FileSystem.SetAttr(KanriPCname, FileAttribute.Normal)
+                                            IO.File.Delete(KanriPCname)
+                                        End If
+                                    End If
                                     HAYAIMONOGATI = False
                                     KanriPCname = YomikomiFileName
                                 Else
