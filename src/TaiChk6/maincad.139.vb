@@ -190,7 +190,7 @@ Partial Public Class maincad
                             SetAttr(SharedState.YomikomiFileName, vbHidden)
 
                             ' From here on this file is the lock this machine holds, and it is
-                            ' deleted when a later save takes a new lock.
+                            ' deleted when a later save takes the lock of another file.
                             SharedState.HAYAIMONOGATI = True
                             SharedState.KanriPCname = SharedState.YomikomiFileName
                         Else
@@ -205,6 +205,13 @@ Partial Public Class maincad
                                 ' lets this machine adopt the existing lock.
                                 If SharedState.Hostname = _fileNames(0) Then
 
+                                    If SharedState.HAYAIMONOGATI = True And String.Compare(SharedState.KanriPCname, SharedState.YomikomiFileName, True) <> 0 Then
+                                        yyy = Dir(SharedState.KanriPCname, vbHidden)
+                                        If yyy <> "" Then
+                                            SetAttr(SharedState.KanriPCname, vbNormal)
+                                            System.IO.File.Delete(SharedState.KanriPCname)
+                                        End If
+                                    End If
                                     SharedState.HAYAIMONOGATI = True
                                     SharedState.KanriPCname = SharedState.YomikomiFileName
                                 Else
