@@ -128,7 +128,7 @@ Partial Public Class maincad
             Else
                 ' Truncated, not rounded, to two decimals: 1.237 gives 1.23. The box is rewritten
                 ' with the stored value.
-                SharedState.JibanBairitu = Fix(Val(Text軟弱地盤割増.Text) * 100) / 100
+                SharedState.JibanBairitu = CDbl(Fix(CDec(Val(Text軟弱地盤割増.Text)) * 100) / 100)
             End If
             Me.Text軟弱地盤割増.Text = Format(SharedState.JibanBairitu, Messages.ieo())
         Else
@@ -367,7 +367,7 @@ Partial Public Class maincad
             ' negative or non-numeric entries stay as typed.
             For i = 0 To 4
                 If Val(SharedState.TokuYukaSiyo(i, 1)) > 0 Then
-                    SharedState.TokuYukaSiyo(i, 1) = Fix(Val(SharedState.TokuYukaSiyo(i, 1)) * 100) / 100
+                    SharedState.TokuYukaSiyo(i, 1) = CDbl(Fix(CDec(Val(SharedState.TokuYukaSiyo(i, 1))) * 100) / 100)
                 End If
             Next
             ' Only positive multipliers are written back formatted; a box holding 0 or text keeps
