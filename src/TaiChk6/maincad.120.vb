@@ -932,7 +932,7 @@ Partial Public Class maincad
             ' Positive values are rounded down to two decimals, for example 1.257 to 1.25. Zero or
             ' negative values leave the text box untouched.
             If Val(TokuYukaSiyo(i, 1)) > 0 Then
-                TokuYukaSiyo(i, 1) = Fix(Val(TokuYukaSiyo(i, 1)) * 100) / 100
+                TokuYukaSiyo(i, 1) = CDbl(Fix(CDec(Val(TokuYukaSiyo(i, 1))) * 100) / 100)
             End If
         Next
         If Val(TokuYukaSiyo(0, 1)) > 0 Then
