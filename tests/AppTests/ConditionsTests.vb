@@ -536,4 +536,33 @@ Public Class ConditionsTests
         End Try
     End Sub
 
+    ' Job 10: a soft-ground factor and a special floor multiplier typed with two decimals, 1.15,
+    ' are taken as typed by the next recalculation (they became 1.14).
+    <Fact>
+    Public Sub TypedTwoDecimalFactorsAreTakenAsTyped()
+        Dim main = MainWindow()
+        Raise(main, "NewFileClick")
+        Dim soil = {main.Radio１種地盤, main.Radio２種地盤, main.Radio３種地盤}.First(Function(r) r.Checked)
+        Try
+            main.Radio精密診断.Checked = True
+            main.Radio３種地盤.Checked = True
+            main.Check軟弱地盤.Checked = True
+            main.Text軟弱地盤割増.Text = "1.15"
+            main.Text床倍率1.Text = "1.15"
+            main.Check偏心充足計算.Checked = Not main.Check偏心充足計算.Checked
+            Application.DoEvents()
+            Assert.Equal(1.15, CDbl(SharedState.JibanBairitu))
+            Assert.Equal("1.15", main.Text軟弱地盤割増.Text)
+            Assert.Equal(1.15, Val(SharedState.TokuYukaSiyo(0, 1)))
+            Assert.Equal("1.15", main.Text床倍率1.Text)
+        Finally
+            main.Check偏心充足計算.Checked = Not main.Check偏心充足計算.Checked
+            main.Text床倍率1.Text = ""
+            main.Check軟弱地盤.Checked = False
+            soil.Checked = True
+            main.Radio一般診断.Checked = True
+            Application.DoEvents()
+        End Try
+    End Sub
+
 End Class

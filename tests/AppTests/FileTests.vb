@@ -260,6 +260,79 @@ Public Class FileTests
         Assert.True(IO.File.Exists(secondLock))
     End Sub
 
+    ' A building chosen with 開く that already has a lock, this computer's own (both Yes answers)
+    ' or another computer's (Yes), releases the lock this computer took on the building opened
+    ' before.
+    <Fact>
+    Public Sub OpenedFileLockedAlreadyReleasesThePreviousLock()
+        Dim m = MainWindow()
+        Dim first = SaveDrawing(m)
+        Dim second = SaveDrawing(m)
+        Dim firstLock = IO.Path.ChangeExtension(first, StructuralCalc.Messages.LockFileExtension())
+        Dim secondLock = IO.Path.ChangeExtension(second, StructuralCalc.Messages.LockFileExtension())
+        For Each owner In {SharedState.Hostname, "other-pc"}
+            AnswerFileDialog(m.OpenFileDialog1, first)
+            Click(m.ToolStrip開く)
+            Assert.True(IO.File.Exists(firstLock))
+            IO.File.WriteAllLines(secondLock, {owner, "date", "time"})
+            Answer = DialogResult.Yes
+            Try
+                AnswerFileDialog(m.OpenFileDialog1, second)
+                Click(m.ToolStrip開く)
+            Finally
+                Answer = DialogResult.Cancel
+            End Try
+            Assert.Equal(second, SharedState.KOJIFOLDA(0))
+            Assert.False(IO.File.Exists(firstLock), owner)
+            Assert.True(IO.File.Exists(secondLock))
+        Next
+    End Sub
+
+    ' 保存 under a name whose lock this computer already holds releases the lock this computer
+    ' took on the building saved before.
+    <Fact>
+    Public Sub SavedOverOwnLockReleasesThePreviousLock()
+        Dim m = MainWindow()
+        Dim first = SaveDrawing(m)
+        Dim firstLock = IO.Path.ChangeExtension(first, StructuralCalc.Messages.LockFileExtension())
+        Assert.True(IO.File.Exists(firstLock))
+        Dim other = TempFile("other.ltc")
+        Dim otherLock = IO.Path.ChangeExtension(other, StructuralCalc.Messages.LockFileExtension())
+        IO.File.WriteAllLines(otherLock, {SharedState.Hostname, "date", "time"})
+        AnswerFileDialog(m.SaveFileDialog1, other)
+        Click(m.ToolStrip保存)
+        Assert.True(IO.File.Exists(other))
+        Assert.False(IO.File.Exists(firstLock))
+        Assert.True(IO.File.Exists(otherLock))
+    End Sub
+
+    ' A special floor multiplier of 1.15 saved with the building comes back as 1.15 when the file
+    ' is opened (it came back as 1.14).
+    <Fact>
+    Public Sub SavedFloorMultiplierOpensAsSaved()
+        Dim m = MainWindow()
+        Run("NewFileClick", m.ToolStrip新規作成, EventArgs.Empty)
+        Try
+            m.Radio精密診断.Checked = True
+            m.Text床倍率1.Text = "1.15"
+            m.Check偏心充足計算.Checked = Not m.Check偏心充足計算.Checked
+            m.Check偏心充足計算.Checked = Not m.Check偏心充足計算.Checked
+            Dim path = TempFile("house.ltc")
+            AnswerFileDialog(m.SaveFileDialog1, path)
+            Click(m.ToolStrip保存)
+            Run("NewFileClick", m.ToolStrip新規作成, EventArgs.Empty)
+            AnswerFileDialog(m.OpenFileDialog1, path)
+            Click(m.ToolStrip開く)
+            Assert.Equal(path, SharedState.KOJIFOLDA(0))
+            Assert.Equal(1.15, Val(SharedState.TokuYukaSiyo(0, 1)))
+            Assert.Equal("1.15", m.Text床倍率1.Text)
+        Finally
+            m.Text床倍率1.Text = ""
+            m.Radio一般診断.Checked = True
+            Application.DoEvents()
+        End Try
+    End Sub
+
     ' The edit, view and print menus as they stand.
     Private Shared Function MenuStates(m As TaiChk6.maincad) As Boolean()
         Return {m.編集ToolStripMenuItem.Enabled, m.表示ToolStripMenuItem.Enabled, m.印刷ToolStripMenuItem.Enabled}
