@@ -82,7 +82,7 @@ Partial Class keisan_kekka
         Me.GroupBox1.BackColor = System.Drawing.SystemColors.Control
         Me.GroupBox1.Controls.Add(Me.ListView3)
         Me.GroupBox1.ForeColor = System.Drawing.Color.Black
-        Me.GroupBox1.Location = New System.Drawing.Point(6, 6)
+        Me.GroupBox1.Location = New System.Drawing.Point(6, 3)
         Me.GroupBox1.Name = "GroupBox1"
         Me.GroupBox1.Size = New System.Drawing.Size(686, 91)
         Me.GroupBox1.TabIndex = 0
@@ -122,9 +122,9 @@ Partial Class keisan_kekka
         Me.GroupBox4.Controls.Add(Me.ListView1)
         Me.GroupBox4.Controls.Add(Me.ShapeContainer1)
         Me.GroupBox4.ForeColor = System.Drawing.Color.Black
-        Me.GroupBox4.Location = New System.Drawing.Point(6, 98)
+        Me.GroupBox4.Location = New System.Drawing.Point(6, 94)
         Me.GroupBox4.Name = "GroupBox4"
-        Me.GroupBox4.Size = New System.Drawing.Size(340, 308)
+        Me.GroupBox4.Size = New System.Drawing.Size(340, 186)
         Me.GroupBox4.TabIndex = 3
         Me.GroupBox4.TabStop = False
         Me.GroupBox4.Text = "入力条件"
@@ -143,7 +143,7 @@ Partial Class keisan_kekka
         '
         Me.Label17.BackColor = System.Drawing.SystemColors.Control
         Me.Label17.Font = New System.Drawing.Font("MS UI Gothic", 9.0!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(128, Byte))
-        Me.Label17.Location = New System.Drawing.Point(251, 200)
+        Me.Label17.Location = New System.Drawing.Point(251, 0)
         Me.Label17.Name = "Label17"
         Me.Label17.Size = New System.Drawing.Size(63, 16)
         Me.Label17.TabIndex = 13
@@ -154,7 +154,7 @@ Partial Class keisan_kekka
         '
         Me.Label16.BackColor = System.Drawing.SystemColors.Control
         Me.Label16.Font = New System.Drawing.Font("MS UI Gothic", 9.0!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(128, Byte))
-        Me.Label16.Location = New System.Drawing.Point(202, 200)
+        Me.Label16.Location = New System.Drawing.Point(202, 0)
         Me.Label16.Name = "Label16"
         Me.Label16.Size = New System.Drawing.Size(48, 16)
         Me.Label16.TabIndex = 12
@@ -165,7 +165,7 @@ Partial Class keisan_kekka
         '
         Me.Label15.AutoSize = True
         Me.Label15.BackColor = System.Drawing.SystemColors.Control
-        Me.Label15.Location = New System.Drawing.Point(160, 200)
+        Me.Label15.Location = New System.Drawing.Point(160, 0)
         Me.Label15.Name = "Label15"
         Me.Label15.Size = New System.Drawing.Size(41, 12)
         Me.Label15.TabIndex = 11
@@ -181,7 +181,7 @@ Partial Class keisan_kekka
         Me.ListView4.Location = New System.Drawing.Point(3, 216)
         Me.ListView4.Name = "ListView4"
         Me.ListView4.Scrollable = False
-        Me.ListView4.Size = New System.Drawing.Size(334, 89)
+        Me.ListView4.Size = New System.Drawing.Size(334, 94)
         Me.ListView4.TabIndex = 10
         Me.ListView4.UseCompatibleStateImageBehavior = False
         Me.ListView4.View = System.Windows.Forms.View.Details
@@ -257,7 +257,7 @@ Partial Class keisan_kekka
         Me.ListView1.HeaderStyle = System.Windows.Forms.ColumnHeaderStyle.None
         Me.ListView1.Location = New System.Drawing.Point(3, 33)
         Me.ListView1.Name = "ListView1"
-        Me.ListView1.Size = New System.Drawing.Size(334, 164)
+        Me.ListView1.Size = New System.Drawing.Size(334, 56)
         Me.ListView1.TabIndex = 0
         Me.ListView1.UseCompatibleStateImageBehavior = False
         Me.ListView1.View = System.Windows.Forms.View.Details
@@ -297,9 +297,9 @@ Partial Class keisan_kekka
         Me.GroupBox5.Controls.Add(Me.ListView2)
         Me.GroupBox5.Controls.Add(Me.ShapeContainer2)
         Me.GroupBox5.ForeColor = System.Drawing.Color.Black
-        Me.GroupBox5.Location = New System.Drawing.Point(352, 98)
+        Me.GroupBox5.Location = New System.Drawing.Point(352, 94)
         Me.GroupBox5.Name = "GroupBox5"
-        Me.GroupBox5.Size = New System.Drawing.Size(340, 308)
+        Me.GroupBox5.Size = New System.Drawing.Size(340, 186)
         Me.GroupBox5.TabIndex = 4
         Me.GroupBox5.TabStop = False
         Me.GroupBox5.Text = "出力結果"
@@ -324,7 +324,7 @@ Partial Class keisan_kekka
         Me.ListView5.Location = New System.Drawing.Point(3, 216)
         Me.ListView5.Name = "ListView5"
         Me.ListView5.Scrollable = False
-        Me.ListView5.Size = New System.Drawing.Size(334, 89)
+        Me.ListView5.Size = New System.Drawing.Size(334, 94)
         Me.ListView5.TabIndex = 15
         Me.ListView5.UseCompatibleStateImageBehavior = False
         Me.ListView5.View = System.Windows.Forms.View.Details
@@ -333,7 +333,7 @@ Partial Class keisan_kekka
         '
         Me.Label20.BackColor = System.Drawing.SystemColors.Control
         Me.Label20.Font = New System.Drawing.Font("MS UI Gothic", 9.0!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(128, Byte))
-        Me.Label20.Location = New System.Drawing.Point(251, 200)
+        Me.Label20.Location = New System.Drawing.Point(251, 0)
         Me.Label20.Name = "Label20"
         Me.Label20.Size = New System.Drawing.Size(63, 16)
         Me.Label20.TabIndex = 14
@@ -344,7 +344,7 @@ Partial Class keisan_kekka
         '
         Me.Label19.BackColor = System.Drawing.SystemColors.Control
         Me.Label19.Font = New System.Drawing.Font("MS UI Gothic", 9.0!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(128, Byte))
-        Me.Label19.Location = New System.Drawing.Point(202, 200)
+        Me.Label19.Location = New System.Drawing.Point(202, 0)
         Me.Label19.Name = "Label19"
         Me.Label19.Size = New System.Drawing.Size(48, 16)
         Me.Label19.TabIndex = 13
@@ -355,7 +355,7 @@ Partial Class keisan_kekka
         '
         Me.Label18.AutoSize = True
         Me.Label18.BackColor = System.Drawing.SystemColors.Control
-        Me.Label18.Location = New System.Drawing.Point(160, 200)
+        Me.Label18.Location = New System.Drawing.Point(160, 0)
         Me.Label18.Name = "Label18"
         Me.Label18.Size = New System.Drawing.Size(41, 12)
         Me.Label18.TabIndex = 12
@@ -432,7 +432,7 @@ Partial Class keisan_kekka
         Me.ListView2.HeaderStyle = System.Windows.Forms.ColumnHeaderStyle.None
         Me.ListView2.Location = New System.Drawing.Point(3, 33)
         Me.ListView2.Name = "ListView2"
-        Me.ListView2.Size = New System.Drawing.Size(334, 164)
+        Me.ListView2.Size = New System.Drawing.Size(334, 56)
         Me.ListView2.TabIndex = 1
         Me.ListView2.UseCompatibleStateImageBehavior = False
         Me.ListView2.View = System.Windows.Forms.View.Details
@@ -460,7 +460,7 @@ Partial Class keisan_kekka
         Me.GroupBox6.BackColor = System.Drawing.SystemColors.Control
         Me.GroupBox6.Controls.Add(Me.ListView8)
         Me.GroupBox6.ForeColor = System.Drawing.Color.Black
-        Me.GroupBox6.Location = New System.Drawing.Point(6, 407)
+        Me.GroupBox6.Location = New System.Drawing.Point(6, 280)
         Me.GroupBox6.Name = "GroupBox6"
         Me.GroupBox6.Size = New System.Drawing.Size(340, 76)
         Me.GroupBox6.TabIndex = 5
@@ -487,7 +487,7 @@ Partial Class keisan_kekka
         Me.GroupBox7.BackColor = System.Drawing.SystemColors.Control
         Me.GroupBox7.Controls.Add(Me.ListView9)
         Me.GroupBox7.ForeColor = System.Drawing.Color.Black
-        Me.GroupBox7.Location = New System.Drawing.Point(352, 407)
+        Me.GroupBox7.Location = New System.Drawing.Point(352, 280)
         Me.GroupBox7.Name = "GroupBox7"
         Me.GroupBox7.Size = New System.Drawing.Size(340, 76)
         Me.GroupBox7.TabIndex = 6
@@ -515,7 +515,7 @@ Partial Class keisan_kekka
         Me.GroupBox8.Controls.Add(Me.GroupBox10)
         Me.GroupBox8.Controls.Add(Me.GroupBox9)
         Me.GroupBox8.ForeColor = System.Drawing.Color.Black
-        Me.GroupBox8.Location = New System.Drawing.Point(6, 482)
+        Me.GroupBox8.Location = New System.Drawing.Point(6, 356)
         Me.GroupBox8.Name = "GroupBox8"
         Me.GroupBox8.Size = New System.Drawing.Size(686, 129)
         Me.GroupBox8.TabIndex = 7
@@ -531,7 +531,7 @@ Partial Class keisan_kekka
         Me.GroupBox10.ForeColor = System.Drawing.Color.Black
         Me.GroupBox10.Location = New System.Drawing.Point(346, 15)
         Me.GroupBox10.Name = "GroupBox10"
-        Me.GroupBox10.Size = New System.Drawing.Size(337, 108)
+        Me.GroupBox10.Size = New System.Drawing.Size(337, 112)
         Me.GroupBox10.TabIndex = 9
         Me.GroupBox10.TabStop = False
         Me.GroupBox10.Text = "Ｖ"
@@ -542,7 +542,7 @@ Partial Class keisan_kekka
         Me.GroupBox14.ForeColor = System.Drawing.Color.Black
         Me.GroupBox14.Location = New System.Drawing.Point(170, 15)
         Me.GroupBox14.Name = "GroupBox14"
-        Me.GroupBox14.Size = New System.Drawing.Size(164, 85)
+        Me.GroupBox14.Size = New System.Drawing.Size(164, 94)
         Me.GroupBox14.TabIndex = 11
         Me.GroupBox14.TabStop = False
         Me.GroupBox14.Text = "上部構造"
@@ -557,7 +557,7 @@ Partial Class keisan_kekka
         Me.ListView13.Location = New System.Drawing.Point(3, 15)
         Me.ListView13.Name = "ListView13"
         Me.ListView13.Scrollable = False
-        Me.ListView13.Size = New System.Drawing.Size(158, 67)
+        Me.ListView13.Size = New System.Drawing.Size(158, 76)
         Me.ListView13.TabIndex = 19
         Me.ListView13.UseCompatibleStateImageBehavior = False
         Me.ListView13.View = System.Windows.Forms.View.Details
@@ -568,7 +568,7 @@ Partial Class keisan_kekka
         Me.GroupBox13.ForeColor = System.Drawing.Color.Black
         Me.GroupBox13.Location = New System.Drawing.Point(3, 15)
         Me.GroupBox13.Name = "GroupBox13"
-        Me.GroupBox13.Size = New System.Drawing.Size(163, 85)
+        Me.GroupBox13.Size = New System.Drawing.Size(163, 94)
         Me.GroupBox13.TabIndex = 10
         Me.GroupBox13.TabStop = False
         Me.GroupBox13.Text = "下部構造"
@@ -583,7 +583,7 @@ Partial Class keisan_kekka
         Me.ListView12.Location = New System.Drawing.Point(3, 15)
         Me.ListView12.Name = "ListView12"
         Me.ListView12.Scrollable = False
-        Me.ListView12.Size = New System.Drawing.Size(157, 67)
+        Me.ListView12.Size = New System.Drawing.Size(157, 76)
         Me.ListView12.TabIndex = 19
         Me.ListView12.UseCompatibleStateImageBehavior = False
         Me.ListView12.View = System.Windows.Forms.View.Details
@@ -596,7 +596,7 @@ Partial Class keisan_kekka
         Me.GroupBox9.ForeColor = System.Drawing.Color.Black
         Me.GroupBox9.Location = New System.Drawing.Point(3, 15)
         Me.GroupBox9.Name = "GroupBox9"
-        Me.GroupBox9.Size = New System.Drawing.Size(337, 108)
+        Me.GroupBox9.Size = New System.Drawing.Size(337, 112)
         Me.GroupBox9.TabIndex = 8
         Me.GroupBox9.TabStop = False
         Me.GroupBox9.Text = "Ｍｂ"
@@ -607,7 +607,7 @@ Partial Class keisan_kekka
         Me.GroupBox12.ForeColor = System.Drawing.Color.Black
         Me.GroupBox12.Location = New System.Drawing.Point(170, 15)
         Me.GroupBox12.Name = "GroupBox12"
-        Me.GroupBox12.Size = New System.Drawing.Size(163, 85)
+        Me.GroupBox12.Size = New System.Drawing.Size(163, 94)
         Me.GroupBox12.TabIndex = 10
         Me.GroupBox12.TabStop = False
         Me.GroupBox12.Text = "上部構造"
@@ -622,7 +622,7 @@ Partial Class keisan_kekka
         Me.ListView11.Location = New System.Drawing.Point(3, 15)
         Me.ListView11.Name = "ListView11"
         Me.ListView11.Scrollable = False
-        Me.ListView11.Size = New System.Drawing.Size(157, 67)
+        Me.ListView11.Size = New System.Drawing.Size(157, 76)
         Me.ListView11.TabIndex = 19
         Me.ListView11.UseCompatibleStateImageBehavior = False
         Me.ListView11.View = System.Windows.Forms.View.Details
@@ -633,7 +633,7 @@ Partial Class keisan_kekka
         Me.GroupBox11.ForeColor = System.Drawing.Color.Black
         Me.GroupBox11.Location = New System.Drawing.Point(3, 15)
         Me.GroupBox11.Name = "GroupBox11"
-        Me.GroupBox11.Size = New System.Drawing.Size(163, 85)
+        Me.GroupBox11.Size = New System.Drawing.Size(163, 94)
         Me.GroupBox11.TabIndex = 9
         Me.GroupBox11.TabStop = False
         Me.GroupBox11.Text = "下部構造"
@@ -648,7 +648,7 @@ Partial Class keisan_kekka
         Me.ListView10.Location = New System.Drawing.Point(3, 15)
         Me.ListView10.Name = "ListView10"
         Me.ListView10.Scrollable = False
-        Me.ListView10.Size = New System.Drawing.Size(157, 67)
+        Me.ListView10.Size = New System.Drawing.Size(157, 76)
         Me.ListView10.TabIndex = 18
         Me.ListView10.UseCompatibleStateImageBehavior = False
         Me.ListView10.View = System.Windows.Forms.View.Details
