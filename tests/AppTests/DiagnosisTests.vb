@@ -257,6 +257,24 @@ Public Class DiagnosisTests
         End Try
     End Sub
 
+    ' Job 12: every group the results window shows lies inside the window Load gives it, and the
+    ' direction and wall-ratio lists show all their rows.
+    <Fact>
+    Public Sub ResultsGroupsFitTheirWindow()
+        Dim main = BuildHouse()
+        Raise(main, "UpdateFormForMode", main.ToolStrip計算結果)
+        Dim kk = Global.My.MyProject.Forms.keisan_kekka
+        Try
+            Assert.True(kk.GroupBox8.Visible)
+            Assert.All(kk.Controls.OfType(Of GroupBox)().Where(Function(g) g.Visible), Sub(g) Assert.True(kk.ClientRectangle.Contains(g.Bounds), g.Name))
+            Assert.All({kk.ListView4, kk.ListView5, kk.ListView10, kk.ListView11, kk.ListView12, kk.ListView13},
+                       Sub(l) Assert.True(l.Items(l.Items.Count - 1).Bounds.Bottom <= l.ClientSize.Height, l.Name))
+        Finally
+            kk.Close()
+            Application.DoEvents()
+        End Try
+    End Sub
+
     ' Job 11: the drawn floor gives the storey its area and required strength (area x 0.34).
     <Fact>
     Public Sub FloorGivesRequiredStrength()
