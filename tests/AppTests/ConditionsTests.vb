@@ -351,29 +351,10 @@ Public Class ConditionsTests
         End Try
     End Sub
 
-    ' A new one-storey building with four walls of spec A on storey 1 (rows of type 4), drawn with
-    ' the mouse on the 7280 x 5460 floor.
+    ' The house of DiagnosisTests (four walls of spec A on storey 1, rows of type 4), with the 概要
+    ' tab shown.
     Private Shared Function BuildWalls() As TaiChk6.maincad
-        Dim main = MainWindow()
-        Answer = DialogResult.Yes
-        Raise(main, "NewFileClick", main.ToolStrip新規作成)
-        Answer = DialogResult.OK
-        Raise(main, "UpdateFormForMode", main.ToolStrip１階)
-        Raise(main, "LoadWallSpecPanel", main.Button壁仕様Ａ)
-        main.WallSpecCombo1.Text = "W1,1.0"
-        main.WallSpecCombo2.Text = ""
-        main.WallSpecCombo3.Text = "W3,0.5"
-        Raise(main, "ApplyWallSpecChanges", main.Button壁仕設新設定)
-        main.RadioButtonグリッド.Checked = True
-        main.RadioButton床入力.Checked = True
-        main.RadioButton四角床.Checked = True
-        Click(main, 0, 0) : Click(main, 7280, 5460)
-        main.RadioButton壁入力.Checked = True
-        main.RadioButton壁01.Checked = True
-        Click(main, 0, 0) : Click(main, 3640, 0)
-        Click(main, 0, 0) : Click(main, 0, 2730)
-        Click(main, 7280, 5460) : Click(main, 3640, 5460)
-        Click(main, 7280, 5460) : Click(main, 7280, 2730)
+        Dim main = DiagnosisTests.BuildHouse()
         Raise(main, "UpdateFormForMode", main.ToolStrip概要)
         Return main
     End Function

@@ -8,7 +8,7 @@ Public Class DiagnosisTests
 
     ' A new two-storey building: wall spec A = 1.0 + 0.5, a 7280 x 5460 floor on storey 1 and four
     ' walls of spec A (two along X of 3640, two along Y of 2730), drawn with the mouse.
-    Private Shared Function BuildHouse() As TaiChk6.maincad
+    Friend Shared Function BuildHouse() As TaiChk6.maincad
         Dim main = MainWindow()
         Answer = DialogResult.Yes
         Raise(main, "NewFileClick", main.ToolStrip新規作成)
