@@ -213,78 +213,39 @@ Public Class FileTests
         Assert.Equal(StructuralCalc.Messages.UnsupportedFileMessage(), Messages(count))
     End Sub
 
-    ' A dropped building that this computer's own lock holds, taken over with both Yes answers,
-    ' releases the lock this computer took on the building dropped before.
-    <Fact>
-    Public Sub DroppedFileLockedHereReleasesThePreviousLock()
-        Dim m = MainWindow()
-        Dim first = SaveDrawing(m)
-        Dim second = SaveDrawing(m)
-        Run("OnFileDropped", m.Panelドラッグドロップ, Dropped(first))
-        Dim firstLock = IO.Path.ChangeExtension(first, StructuralCalc.Messages.LockFileExtension())
-        Dim secondLock = IO.Path.ChangeExtension(second, StructuralCalc.Messages.LockFileExtension())
-        Assert.True(IO.File.Exists(firstLock))
-        IO.File.WriteAllLines(secondLock, {SharedState.Hostname, "date", "time"})
-        Answer = DialogResult.Yes
-        Try
-            Run("OnFileDropped", m.Panelドラッグドロップ, Dropped(second))
-        Finally
-            Answer = DialogResult.Cancel
-        End Try
-        Assert.Equal(second, SharedState.KOJIFOLDA(0))
-        Assert.False(IO.File.Exists(firstLock))
-        Assert.True(IO.File.Exists(secondLock))
-    End Sub
-
-    ' A building opened from the 読込履歴 list that this computer's own lock holds, taken over with
-    ' both Yes answers, releases the lock this computer took on the building opened before.
-    <Fact>
-    Public Sub HistoryFileLockedHereReleasesThePreviousLock()
-        Dim m = MainWindow()
-        Dim first = SaveDrawing(m)
-        Dim second = SaveDrawing(m)
-        Run("OnFileDropped", m.Panelドラッグドロップ, Dropped(first))
-        Dim firstLock = IO.Path.ChangeExtension(first, StructuralCalc.Messages.LockFileExtension())
-        Dim secondLock = IO.Path.ChangeExtension(second, StructuralCalc.Messages.LockFileExtension())
-        Assert.True(IO.File.Exists(firstLock))
-        Assert.Equal(second, SharedState.KOJIFOLDA(1))
-        IO.File.WriteAllLines(secondLock, {SharedState.Hostname, "date", "time"})
-        Answer = DialogResult.Yes
-        Try
-            Run("HandleRecentFileClick", m.readHistory02ToolStripMenuItem, New MouseEventArgs(MouseButtons.Left, 1, 0, 0, 0))
-        Finally
-            Answer = DialogResult.Cancel
-        End Try
-        Assert.Equal(second, SharedState.KOJIFOLDA(0))
-        Assert.False(IO.File.Exists(firstLock))
-        Assert.True(IO.File.Exists(secondLock))
-    End Sub
-
-    ' A building chosen with 開く that already has a lock, this computer's own (both Yes answers)
-    ' or another computer's (Yes), releases the lock this computer took on the building opened
-    ' before.
+    ' A building that already has a lock, this computer's own (both Yes answers) or another
+    ' computer's (Yes), opened by dropping it, from the 読込履歴 list or with 開く, releases the lock
+    ' this computer took on the building opened before.
     <Fact>
     Public Sub OpenedFileLockedAlreadyReleasesThePreviousLock()
         Dim m = MainWindow()
-        Dim first = SaveDrawing(m)
-        Dim second = SaveDrawing(m)
-        Dim firstLock = IO.Path.ChangeExtension(first, StructuralCalc.Messages.LockFileExtension())
-        Dim secondLock = IO.Path.ChangeExtension(second, StructuralCalc.Messages.LockFileExtension())
-        For Each owner In {SharedState.Hostname, "other-pc"}
-            AnswerFileDialog(m.OpenFileDialog1, first)
-            Click(m.ToolStrip開く)
-            Assert.True(IO.File.Exists(firstLock))
-            IO.File.WriteAllLines(secondLock, {owner, "date", "time"})
-            Answer = DialogResult.Yes
-            Try
-                AnswerFileDialog(m.OpenFileDialog1, second)
-                Click(m.ToolStrip開く)
-            Finally
-                Answer = DialogResult.Cancel
-            End Try
-            Assert.Equal(second, SharedState.KOJIFOLDA(0))
-            Assert.False(IO.File.Exists(firstLock), owner)
-            Assert.True(IO.File.Exists(secondLock))
+        Dim opens As New Dictionary(Of String, Action(Of String)) From {
+            {"drop", Sub(path) Run("OnFileDropped", m.Panelドラッグドロップ, Dropped(path))},
+            {"history", Sub(path) Run("HandleRecentFileClick", m.readHistory02ToolStripMenuItem, New MouseEventArgs(MouseButtons.Left, 1, 0, 0, 0))},
+            {"open", Sub(path)
+                         AnswerFileDialog(m.OpenFileDialog1, path)
+                         Click(m.ToolStrip開く)
+                     End Sub}}
+        For Each open In opens
+            For Each owner In {SharedState.Hostname, "other-pc"}
+                Dim first = SaveDrawing(m)
+                Dim second = SaveDrawing(m)
+                Run("OnFileDropped", m.Panelドラッグドロップ, Dropped(first))
+                Dim firstLock = IO.Path.ChangeExtension(first, StructuralCalc.Messages.LockFileExtension())
+                Dim secondLock = IO.Path.ChangeExtension(second, StructuralCalc.Messages.LockFileExtension())
+                Assert.True(IO.File.Exists(firstLock))
+                Assert.Equal(second, SharedState.KOJIFOLDA(1))
+                IO.File.WriteAllLines(secondLock, {owner, "date", "time"})
+                Answer = DialogResult.Yes
+                Try
+                    open.Value.Invoke(second)
+                Finally
+                    Answer = DialogResult.Cancel
+                End Try
+                Assert.Equal(second, SharedState.KOJIFOLDA(0))
+                Assert.False(IO.File.Exists(firstLock), open.Key & " " & owner)
+                Assert.True(IO.File.Exists(secondLock))
+            Next
         Next
     End Sub
 
