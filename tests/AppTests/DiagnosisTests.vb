@@ -239,9 +239,11 @@ Public Class DiagnosisTests
         End Try
     End Sub
 
-    ' Job 12: each floor switch rebuilds the four wall-ratio lists with their three columns.
+    ' Job 12: every group the results window shows lies inside the window Load gives it, and after
+    ' a floor switch there and back the direction and wall-ratio lists show all their rows, the
+    ' four wall-ratio lists with their three columns.
     <Fact>
-    Public Sub ResultsFloorSwitchKeepsWallRatioColumns()
+    Public Sub ResultsGroupsFitTheirWindow()
         Dim main = BuildHouse()
         Raise(main, "UpdateFormForMode", main.ToolStrip計算結果)
         Dim kk = Global.My.MyProject.Forms.keisan_kekka
@@ -251,20 +253,6 @@ Public Class DiagnosisTests
             For Each l In {kk.ListView10, kk.ListView11, kk.ListView12, kk.ListView13}
                 Assert.Equal(3, l.Columns.Count)
             Next
-        Finally
-            kk.Close()
-            Application.DoEvents()
-        End Try
-    End Sub
-
-    ' Job 12: every group the results window shows lies inside the window Load gives it, and the
-    ' direction and wall-ratio lists show all their rows.
-    <Fact>
-    Public Sub ResultsGroupsFitTheirWindow()
-        Dim main = BuildHouse()
-        Raise(main, "UpdateFormForMode", main.ToolStrip計算結果)
-        Dim kk = Global.My.MyProject.Forms.keisan_kekka
-        Try
             Assert.True(kk.GroupBox8.Visible)
             Assert.All(kk.Controls.OfType(Of GroupBox)().Where(Function(g) g.Visible), Sub(g) Assert.True(kk.ClientRectangle.Contains(g.Bounds), g.Name))
             Assert.All({kk.ListView4, kk.ListView5, kk.ListView10, kk.ListView11, kk.ListView12, kk.ListView13},
