@@ -32,12 +32,12 @@ Partial Public Class maincad
                 If SharedState.CadData(i, 8) = SharedState.Kaisu - 1 And SharedState.CadData(i, 0) = 4 And SharedState.CadData(i, 20) = 0 Then
                     If SharedState.CadData(i, 1) = SharedState.CadData(i, 3) Then
                         flbox1.X = CInt(Int(Val(SharedState.CadData(i, 1))) - 75)
-                        flbox1.Y = CInt(Int(Val(SharedState.CadData(i, 2))))
+                        flbox1.Y = CInt(Int(Math.Min(Val(SharedState.CadData(i, 2)), Val(SharedState.CadData(i, 4)))))
                         flbox1.Width = 150
                         flbox1.Height = CInt(Int(Math.Abs(Val(SharedState.CadData(i, 2)) - Val(SharedState.CadData(i, 4)))))
                         _graphics.DrawRectangle(drwpen1, flbox1)
                     ElseIf SharedState.CadData(i, 2) = SharedState.CadData(i, 4) Then
-                        flbox1.X = CInt(Int(Val(SharedState.CadData(i, 1))))
+                        flbox1.X = CInt(Int(Math.Min(Val(SharedState.CadData(i, 1)), Val(SharedState.CadData(i, 3)))))
                         flbox1.Y = CInt(Int(Val(SharedState.CadData(i, 2))) - 75)
                         flbox1.Width = CInt(Int(Math.Abs(Val(SharedState.CadData(i, 1)) - Val(SharedState.CadData(i, 3)))))
                         flbox1.Height = 150
@@ -141,19 +141,21 @@ Partial Public Class maincad
                     ' ProbeBounds(0) was reset to 0 above. If no branch matched, as with a
                     ' diagonal or zero-length wall, TyokkaKabeHantei is never called and the wall
                     ' is drawn red.
+                    drwpen1.Dispose()
                     If SharedState.ProbeBounds(0) = 0 Then
                         drwpen1 = New Pen(Brushes.Red)
                     Else
                         drwpen1 = New Pen(Brushes.Blue)
                     End If
+                    drwpen1.Width = 40
                     If SharedState.CadData(i, 1) = SharedState.CadData(i, 3) Then
                         flbox1.X = CInt(Int(Val(SharedState.CadData(i, 1))) - 75)
-                        flbox1.Y = CInt(Int(Val(SharedState.CadData(i, 2))))
+                        flbox1.Y = CInt(Int(Math.Min(Val(SharedState.CadData(i, 2)), Val(SharedState.CadData(i, 4)))))
                         flbox1.Width = 150
                         flbox1.Height = CInt(Int(Math.Abs(Val(SharedState.CadData(i, 2)) - Val(SharedState.CadData(i, 4)))))
                         _graphics.DrawRectangle(drwpen1, flbox1)
                     ElseIf SharedState.CadData(i, 2) = SharedState.CadData(i, 4) Then
-                        flbox1.X = CInt(Int(Val(SharedState.CadData(i, 1))))
+                        flbox1.X = CInt(Int(Math.Min(Val(SharedState.CadData(i, 1)), Val(SharedState.CadData(i, 3)))))
                         flbox1.Y = CInt(Int(Val(SharedState.CadData(i, 2))) - 75)
                         flbox1.Width = CInt(Int(Math.Abs(Val(SharedState.CadData(i, 1)) - Val(SharedState.CadData(i, 3)))))
                         flbox1.Height = 150
@@ -203,6 +205,7 @@ Partial Public Class maincad
                         SharedState.TyokkaKabeHantei()
                     End If
 
+                    drwpen1.Dispose()
                     If SharedState.ProbeBounds(0) = 0 Then
                         drwpen1 = New Pen(Brushes.Red)
                     Else
@@ -238,6 +241,7 @@ Partial Public Class maincad
                 SharedState.ProbeBounds(3) = 0
                 SharedState.ProbeBounds(4) = 0
                 SharedState.TyokkaHasiraHantei()
+                drwfb.Dispose()
                 If SharedState.ProbeBounds(0) = 0 Then
                     drwfb = New SolidBrush(Color.Red)
                 Else
@@ -258,6 +262,7 @@ Partial Public Class maincad
                 SharedState.ProbeBounds(3) = 0
                 SharedState.ProbeBounds(4) = 0
                 SharedState.TyokkaHasiraHantei()
+                drwfb.Dispose()
                 If SharedState.ProbeBounds(0) = 0 Then
                     drwfb = New SolidBrush(Color.Red)
                 Else
@@ -269,6 +274,8 @@ Partial Public Class maincad
                 _graphics.FillRectangle(drwfb, anc(1) - 100, anc(2) - 100, 200, 200)
             End If
         Next
+        drwfb.Dispose()
+        drwpen1.Dispose()
     End Sub
 End Class
 End Namespace
