@@ -221,6 +221,18 @@ Partial Public Class maincad
                     ElseIf LCase(Strings.Right(filePath, 3)) = Messages.nqd() Then
                     Else
                         MessageBox.Show(Messages.nqe(), Messages.imf(), MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
+                        ファイルToolStripMenuItem.Enabled = True
+                        読込履歴ToolStripMenuItem.Enabled = True
+                        編集ToolStripMenuItem.Enabled = True
+                        表示ToolStripMenuItem.Enabled = True
+                        印刷ToolStripMenuItem.Enabled = True
+                        環境設定ToolStripMenuItem.Enabled = True
+                        ヘルプToolStripMenuItem.Enabled = True
+                        GroupBox1.Enabled = True
+                        GroupBox2.Enabled = True
+                        ToolStrip1.Enabled = True
+                        main_bord.Enabled = True
+                        TabControl1.Enabled = True
                         Exit Sub
                     End If
                     ' An owned lock from the previous project is released and the lock state
@@ -469,6 +481,7 @@ Partial Public Class maincad
         e.DrawBackground()
         Dim textBrush As New SolidBrush(e.ForeColor)
         e.Graphics.DrawString(CType(List室名一覧.Items(e.Index), String), e.Font, textBrush, New RectangleF(e.Bounds.X, e.Bounds.Y, e.Bounds.Width, e.Bounds.Height))
+        textBrush.Dispose()
         e.DrawFocusRectangle()
     End Sub
 
