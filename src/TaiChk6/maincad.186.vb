@@ -146,11 +146,11 @@ Partial Public Class maincad
                 SharedState.構造Ｎ値(1) = 0.0
                 SharedState.構造横架(1) = 2.88
                 SharedState.構造階高(2) = 2.9
-                SharedState.構造横階高(2) = 3.0
+                SharedState.構造横階高(2) = 2.9
                 SharedState.構造Ｎ値(2) = 0.0
                 SharedState.構造横架(2) = 2.795
                 SharedState.構造階高(3) = 2.9
-                SharedState.構造横階高(3) = 3.0
+                SharedState.構造横階高(3) = 2.9
                 SharedState.構造Ｎ値(3) = 0.0
                 SharedState.構造横架(3) = 2.795
             Else
