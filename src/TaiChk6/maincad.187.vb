@@ -63,26 +63,11 @@ Partial Public Class maincad
 
             '構造計算初期設定
             Dim k As Integer
-            ' Slots 0 to 3 are cleared so that values from an earlier, taller building do not
-            ' remain after switching to fewer storeys.
-            For k = 0 To 3 Step 1
-                SharedState.構造階高(k) = 0
-                SharedState.構造横階高(k) = 0
-                SharedState.構造Ｎ値(k) = 0
-                SharedState.構造横架(k) = 0
-            Next
-
-            ' Only slots 1 to 5 are used for joints. Slot 0 is never written here.
-            SharedState.接合部KN(1) = 0
-            SharedState.接合部KN(2) = 0
-            SharedState.接合部KN(3) = 0
-            SharedState.接合部KN(4) = 0
-            SharedState.接合部KN(5) = 0
 
             '階高設定
             If Radio平家建.Checked = True Then
-                ' If a check fails the method exits after the arrays were cleared, so they stay
-                ' zeroed and the panel stays open until valid input is confirmed.
+                ' If a check fails the method exits before the arrays are cleared, so they keep
+                ' their earlier values and the panel stays open until valid input is confirmed.
                 If Val(StoryHeightFirstFloorTextBox.Text) = 0 Or Val(NCorrectionFirstFloorTextBox.Text) = 0 Or Val(BeamSpanFirstFloorTextBox.Text) = 0 Then
                     MessageBox.Show(My.Resources.mesg_T, My.Resources.mesgbox1, MessageBoxButtons.OK, MessageBoxIcon.Exclamation, MessageBoxDefaultButton.Button1)
                     Exit Sub
@@ -98,6 +83,7 @@ Partial Public Class maincad
                     MessageBox.Show(My.Resources.mesg_lc, My.Resources.mesgbox1, MessageBoxButtons.OK, MessageBoxIcon.Exclamation, MessageBoxDefaultButton.Button1)
                     Exit Sub
                 End If
+                ClearStoredFloorValues()
                 SharedState.構造階高(1) = Val(StoryHeightFirstFloorTextBox.Text)
                 SharedState.構造横階高(1) = Val(BeamStoryHeightFirstFloorTextBox.Text)
                 SharedState.構造Ｎ値(1) = Val(NCorrectionFirstFloorTextBox.Text)
@@ -117,6 +103,7 @@ Partial Public Class maincad
                     MessageBox.Show(My.Resources.mesg_lc, My.Resources.mesgbox1, MessageBoxButtons.OK, MessageBoxIcon.Exclamation, MessageBoxDefaultButton.Button1)
                     Exit Sub
                 End If
+                ClearStoredFloorValues()
                 SharedState.構造階高(1) = Val(StoryHeightFirstFloorTextBox.Text)
                 SharedState.構造横階高(1) = Val(BeamStoryHeightFirstFloorTextBox.Text)
                 SharedState.構造Ｎ値(1) = Val(NCorrectionFirstFloorTextBox.Text)
@@ -144,6 +131,7 @@ Partial Public Class maincad
                     Exit Sub
                 End If
 
+                ClearStoredFloorValues()
                 SharedState.構造階高(1) = Val(StoryHeightFirstFloorTextBox.Text)
                 SharedState.構造横階高(1) = Val(BeamStoryHeightFirstFloorTextBox.Text)
                 SharedState.構造Ｎ値(1) = 0
@@ -156,6 +144,8 @@ Partial Public Class maincad
                 SharedState.構造横階高(3) = Val(BeamStoryHeightThirdFloorTextBox.Text)
                 SharedState.構造Ｎ値(3) = 0
                 SharedState.構造横架(3) = Val(Text横架３階.Text)
+            Else
+                ClearStoredFloorValues()
             End If
 
             '接合部設定
@@ -264,6 +254,25 @@ Partial Public Class maincad
             ' The panel is hidden last, after everything it blocked has been enabled again.
             Panel階高設定.Visible = False
         End If
+    End Sub
+
+    Private Sub ClearStoredFloorValues()
+        Dim k As Integer
+        ' Slots 0 to 3 are cleared so that values from an earlier, taller building do not
+        ' remain after switching to fewer storeys.
+        For k = 0 To 3 Step 1
+            SharedState.構造階高(k) = 0
+            SharedState.構造横階高(k) = 0
+            SharedState.構造Ｎ値(k) = 0
+            SharedState.構造横架(k) = 0
+        Next
+
+        ' Only slots 1 to 5 are used for joints. Slot 0 is never written here.
+        SharedState.接合部KN(1) = 0
+        SharedState.接合部KN(2) = 0
+        SharedState.接合部KN(3) = 0
+        SharedState.接合部KN(4) = 0
+        SharedState.接合部KN(5) = 0
     End Sub
 
     ''' <summary>
