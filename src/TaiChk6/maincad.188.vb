@@ -269,8 +269,8 @@ KN２階建以上:
     ''' top storey before formatting.
     ''' </summary>
     Private Sub UpdateHorizontalFrameHeights(sender As Object, e As EventArgs) Handles Button横架材間計算.Click
-        If Val(BeamStoryHeightFirstFloorTextBox.Text) < 2 And Val(BeamStoryHeightFirstFloorTextBox.Text) > 4 _
-                Or Val(BeamStoryHeightSecondFloorTextBox.Text) <= 2 And Val(BeamStoryHeightSecondFloorTextBox.Text) > 4 Then
+        If Val(BeamStoryHeightFirstFloorTextBox.Text) < 2 Or Val(BeamStoryHeightFirstFloorTextBox.Text) > 4 _
+                Or Not Radio平家建.Checked And (Val(BeamStoryHeightSecondFloorTextBox.Text) < 2 Or Val(BeamStoryHeightSecondFloorTextBox.Text) > 4) Then
             MessageBox.Show(Messages.KaidanMsg9(), Messages.CaptionKaidanMsg2(), MessageBoxButtons.OK, MessageBoxIcon.Exclamation, MessageBoxDefaultButton.Button1)
             Exit Sub
         End If
