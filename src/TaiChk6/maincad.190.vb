@@ -15,7 +15,7 @@ Namespace TaiChk6
             Dim FanH As Boolean
             Dim i, j As Integer
             Dim tmoti As Integer = 0
-            Dim upHosei As Integer '階高変更時の補正数値
+            Dim upHosei As Single '階高変更時の補正数値
             Dim RadioHeigen As Single '横架材高さ
             Dim RadioHeigen_down As Single
             Dim up_Heigen As Single
@@ -126,6 +126,23 @@ Namespace TaiChk6
             End If
 
 
+            ' Yes forces the storey box height on every wall of a tall storey. No lets a wall's
+            ' own CadData 39 take precedence. Cancel returns before the tables below are
+            ' cleared, so earlier results stay.
+            If FanH = True Or DataonFH = True Then
+
+                Dim KAJYOU As DialogResult
+                KAJYOU = MessageBox.Show(Msg4RaKoC, msgTitle, MessageBoxButtons.YesNoCancel, MessageBoxIcon.Question, MessageBoxDefaultButton.Button1)
+                Select Case KAJYOU
+                    Case DialogResult.Yes
+                        OptionHoseiChk = True
+                    Case DialogResult.No
+                        OptionHoseiChk = False
+                    Case Else
+                        Exit Sub
+                End Select
+            End If
+
             ' The clearing covers rows 0 to 100 and columns 0 to 35 of all three floor tables. It
             ' runs only after the user has confirmed.
             For i = 0 To 100
@@ -140,23 +157,6 @@ Namespace TaiChk6
             KabeTeigen1Count = 0
             KabeTeigen2Count = 0
             KabeTeigen3Count = 0
-
-            ' Yes forces the storey box height on every wall of a tall storey. No lets a wall's
-            ' own CadData 39 take precedence. Cancel returns after the tables above were already
-            ' cleared and their counters zeroed.
-            If FanH = True Or DataonFH = True Then
-
-                Dim KAJYOU As DialogResult
-                KAJYOU = MessageBox.Show(Msg4RaKoC, msgTitle, MessageBoxButtons.YesNoCancel, MessageBoxIcon.Question, MessageBoxDefaultButton.Button1)
-                Select Case KAJYOU
-                    Case DialogResult.Yes
-                        OptionHoseiChk = True
-                    Case DialogResult.No
-                        OptionHoseiChk = False
-                    Case Else
-                        Exit Sub
-                End Select
-            End If
 
             If LineCount <> 0 Then
                 For i = 1 To LineCount
@@ -435,7 +435,7 @@ continue_next_ztmp:
                                 KabeTeigen1(KabeTeigen1Count, 6) = Fix(Math.Abs(CadData(i, 3) - CadData(i, 1)) + 0.01) / 1000
                             Else
                                 KabeTeigen1(KabeTeigen1Count, 4) = 耐力壁_無し
-                                KabeTeigen1(KabeTeigen1Count, 6) = SumSyahen / 1000
+                                KabeTeigen1(KabeTeigen1Count, 6) = Fix(Math.Sqrt((CadData(i, 3) - CadData(i, 1)) ^ 2 + (CadData(i, 4) - CadData(i, 2)) ^ 2) + 0.01) / 1000
                             End If
 
                             ' Only CadData 9 values 1 to 40 select a base label.
@@ -715,15 +715,15 @@ continue_next_ztmp:
                                 KabeTeigen1(KabeTeigen1Count, 18) = Val(KabeYoso(CadData(i, 9) - 1, 10))
                                 KabeTeigen1(KabeTeigen1Count, 20) = Val(KabeYoso(CadData(i, 9) - 1, 11))
 
-                                ' Column 29 takes the second-stage opening value whenever CadData
-                                ' 35 is positive, otherwise the table value. Column 28 decides by
-                                ' errchk instead.
-                                If Val(CadData(i, 35)) > 0 Then
+                                ' Columns 29 and 33 take the second-stage opening value when
+                                ' errchk shows a reduction on their side, otherwise the table
+                                ' value, as columns 28 and 32 do.
+                                If errchk(0) > 0 Then
                                     KabeTeigen1(KabeTeigen1Count, 29) = KazeWall(0, 1)
                                 Else
                                     KabeTeigen1(KabeTeigen1Count, 29) = Val(KabeYoso(CadData(i, 9) - 1, 8)) '補正上壁
                                 End If
-                                If Val(CadData(i, 36)) > 0 Then
+                                If errchk(1) > 0 Then
                                     KabeTeigen1(KabeTeigen1Count, 33) = KazeWall(1, 1)
                                 Else
                                     KabeTeigen1(KabeTeigen1Count, 33) = Val(KabeYoso(CadData(i, 9) - 1, 10)) '補正下壁
@@ -771,7 +771,7 @@ continue_next_ztmp:
                                 KabeTeigen2(KabeTeigen2Count, 6) = Fix(Math.Abs(CadData(i, 3) - CadData(i, 1)) + 0.01) / 1000
                             Else
                                 KabeTeigen2(KabeTeigen2Count, 4) = 耐力壁_無し
-                                KabeTeigen2(KabeTeigen2Count, 6) = SumSyahen / 1000
+                                KabeTeigen2(KabeTeigen2Count, 6) = Fix(Math.Sqrt((CadData(i, 3) - CadData(i, 1)) ^ 2 + (CadData(i, 4) - CadData(i, 2)) ^ 2) + 0.01) / 1000
                             End If
 
 
@@ -943,9 +943,9 @@ continue_next_ztmp:
                             KabeTeigen2(KabeTeigen2Count, 19) = Val(KabeYoso(CadData(i, 9) - 1, 6))
 
                             If errchk(0) = 0 And errchk(1) = 0 Then
-                                KabeTeigen2(KabeTeigen2Count, 25) = Val(CadData(i, 32))
-                            Else
                                 KabeTeigen2(KabeTeigen2Count, 25) = ("0")
+                            Else
+                                KabeTeigen2(KabeTeigen2Count, 25) = Val(CadData(i, 32))
                             End If
 
                             If errchk(0) = 0 Then
@@ -1019,12 +1019,12 @@ continue_next_ztmp:
                                 KabeTeigen2(KabeTeigen2Count, 18) = Val(KabeYoso(CadData(i, 9) - 1, 10))
                                 KabeTeigen2(KabeTeigen2Count, 20) = Val(KabeYoso(CadData(i, 9) - 1, 11))
 
-                                If Val(CadData(i, 35)) > 0 Then
+                                If errchk(0) > 0 Then
                                     KabeTeigen2(KabeTeigen2Count, 29) = KazeWall(0, 1)
                                 Else
                                     KabeTeigen2(KabeTeigen2Count, 29) = Val(KabeYoso(CadData(i, 9) - 1, 8)) '補正上壁
                                 End If
-                                If Val(CadData(i, 36)) > 0 Then
+                                If errchk(1) > 0 Then
                                     KabeTeigen2(KabeTeigen2Count, 33) = KazeWall(1, 1)
                                 Else
                                     KabeTeigen2(KabeTeigen2Count, 33) = Val(KabeYoso(CadData(i, 9) - 1, 10)) '補正下壁
@@ -1068,7 +1068,7 @@ continue_next_ztmp:
                                 KabeTeigen3(KabeTeigen3Count, 6) = Fix(Math.Abs(CadData(i, 3) - CadData(i, 1)) + 0.01) / 1000
                             Else
                                 KabeTeigen3(KabeTeigen3Count, 4) = 耐力壁_無し
-                                KabeTeigen3(KabeTeigen3Count, 6) = SumSyahen / 1000
+                                KabeTeigen3(KabeTeigen3Count, 6) = Fix(Math.Sqrt((CadData(i, 3) - CadData(i, 1)) ^ 2 + (CadData(i, 4) - CadData(i, 2)) ^ 2) + 0.01) / 1000
                             End If
 
                             If Val(CadData(i, 9)) = 1 Then
@@ -1239,9 +1239,9 @@ continue_next_ztmp:
                             KabeTeigen3(KabeTeigen3Count, 19) = Val(KabeYoso(CadData(i, 9) - 1, 6))
 
                             If errchk(0) = 0 And errchk(1) = 0 Then
-                                KabeTeigen3(KabeTeigen3Count, 25) = Val(CadData(i, 32))
-                            Else
                                 KabeTeigen3(KabeTeigen3Count, 25) = ("0")
+                            Else
+                                KabeTeigen3(KabeTeigen3Count, 25) = Val(CadData(i, 32))
                             End If
 
                             If errchk(0) = 0 Then
@@ -1317,12 +1317,12 @@ continue_next_ztmp:
                                 KabeTeigen3(KabeTeigen3Count, 18) = Val(KabeYoso(CadData(i, 9) - 1, 10))
                                 KabeTeigen3(KabeTeigen3Count, 20) = Val(KabeYoso(CadData(i, 9) - 1, 11))
 
-                                If Val(CadData(i, 35)) > 0 Then
+                                If errchk(0) > 0 Then
                                     KabeTeigen3(KabeTeigen3Count, 29) = KazeWall(0, 1)
                                 Else
                                     KabeTeigen3(KabeTeigen3Count, 29) = Val(KabeYoso(CadData(i, 9) - 1, 8)) '補正上壁
                                 End If
-                                If Val(CadData(i, 36)) > 0 Then
+                                If errchk(1) > 0 Then
                                     KabeTeigen3(KabeTeigen3Count, 33) = KazeWall(1, 1)
                                 Else
                                     KabeTeigen3(KabeTeigen3Count, 33) = Val(KabeYoso(CadData(i, 9) - 1, 10)) '補正下壁
