@@ -197,8 +197,8 @@ Partial Public Class maincad
         Dim l, LL, lll, e As Single
         l = 0 : LL = 0 : lll = 0 : e = 0
         ' Val returns 0 for blank or non-numeric text, so this check also stops on an empty box.
-        ' It keeps the short side out of the divisor at zero.
-        If Val(Text詳細建物短辺長1.Text) = 0 Then
+        ' It keeps the short and long sides out of the divisor at zero.
+        If Val(Text詳細建物短辺長1.Text) = 0 Or Val(Text詳細建物長辺長1.Text) = 0 Then
             MessageBox.Show(Messages.ºж(), Messages.imf(), System.Windows.Forms.MessageBoxButtons.OK, MessageBoxIcon.Warning, MessageBoxDefaultButton.Button1)
             Exit Sub
         End If
@@ -225,7 +225,7 @@ Partial Public Class maincad
         '局所変数の定義
         Dim l, LL, lll, e As Single
         l = 0 : LL = 0 : lll = 0 : e = 0
-        If Val(Text詳細建物短辺長2.Text) = 0 Then
+        If Val(Text詳細建物短辺長2.Text) = 0 Or Val(Text詳細建物長辺長2.Text) = 0 Then
             MessageBox.Show(Messages.ºж(), Messages.imf(), System.Windows.Forms.MessageBoxButtons.OK, MessageBoxIcon.Warning, MessageBoxDefaultButton.Button1)
             Exit Sub
         End If
@@ -234,7 +234,7 @@ Partial Public Class maincad
             Exit Sub
         End If
 
-        ' The long side is read here without a zero check of its own.
+        ' The long side is read here after the zero check above.
         lll = Val(Text詳細建物短辺長2.Text)
         LL = Val(Text詳細建物長辺長2.Text)
         l = Val(Text軒の出2.Text) * 2
@@ -248,7 +248,7 @@ Partial Public Class maincad
         '局所変数の定義
         Dim l, LL, lll, e As Single
         l = 0 : LL = 0 : lll = 0 : e = 0
-        If Val(Text詳細建物短辺長3.Text) = 0 Then
+        If Val(Text詳細建物短辺長3.Text) = 0 Or Val(Text詳細建物長辺長3.Text) = 0 Then
             MessageBox.Show(Messages.ºж(), Messages.imf(), System.Windows.Forms.MessageBoxButtons.OK, MessageBoxIcon.Warning, MessageBoxDefaultButton.Button1)
             Exit Sub
         End If
