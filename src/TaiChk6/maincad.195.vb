@@ -268,7 +268,7 @@ FloorArea:
 			If (lowerCount = 1) And (upperCount = 1) Then
 				GoTo FloorPolygonArea
 			Else
-				If (SharedState.重床面積(1) = 0) And (SharedState.重床面積(2) = 0) Then
+				If (SharedState.重床面積(2) = 0) And (SharedState.重床面積(3) = 0) Then
 					MessageBox.Show(Messages.ºА, Messages.imm, MessageBoxButtons.OK, MessageBoxIcon.Information)
 					Text屋根床面積2.Text = ""
 					Text屋根地震時重量2.Text = ""
