@@ -233,6 +233,7 @@ Partial Public Class maincad
 
         floorHits = 0
         voidHits = 0
+        area = 0
         '床面積の計算
         For floorNo = 1 To SharedState.KobetuMensekiCount
             SharedState.TakakuCount = 1
