@@ -33,7 +33,7 @@ Partial Public Class maincad
         If SharedState.重太陽Ｐ面積(SharedState.Kaidate + 1) = 0 Then
             MessageBox.Show(Messages.OutMsg("００３５"), Messages.OutMsg("Ｇ００１"), MessageBoxButtons.OK, MessageBoxIcon.Information)
             Text太陽Ｐ面積1.Text = ""
-            Text太陽Ｐ重量1.Text = ""
+            Text屋根重量1.Text = ""
             Text屋根地震時重量1.Text = ""
             Text太陽Ｐ重量1.Text = ""
             If Check未計算.Checked Then
