@@ -278,7 +278,7 @@ Partial Public Class maincad
 		End If
 		
 		
-		If Check小屋裏 = 1 And VB.Val(Text小屋裏面積1.Text) = 0 Then
+		If Check小屋裏 = 1 And VB.Val(Text小屋裏面積2.Text) = 0 Then
 			MessageBox.Show(MSG_ID.小屋ﾗｰｸﾞ3数値ｴﾗｰ, MSG_ID.再入力, MessageBoxButtons.OK, MessageBoxIcon.Exclamation, MessageBoxDefaultButton.Button1)
 			Exit Sub
 		End If
@@ -400,6 +400,7 @@ Partial Public Class maincad
 		If Check未計算.Checked = True Then
 			Group外壁重量1.BackColor = System.Drawing.Color.FromArgb(230, 255, 230)
 		End If
+		_isCalculating2 = False
 		
 	End Sub
 End Class
