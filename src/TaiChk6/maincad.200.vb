@@ -51,6 +51,7 @@ Partial Public Class maincad
       If Me.Check未計算.Checked = True Then
         Me.Group外壁重量2.BackColor = Color.FromArgb(230, 255, 230)
       End If
+      _isCalculating2 = False
       Exit Sub
     End If
 
@@ -356,6 +357,7 @@ Partial Public Class maincad
         If Me.Check未計算.Checked = True Then
             Me.Group内壁重量3.BackColor = Color.FromArgb(230, 255, 230)
         End If
+        _isCalculating2 = False
     End Sub
 
   End Class
