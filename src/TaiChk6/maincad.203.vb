@@ -207,7 +207,7 @@ Keisan2:
         If Radio積雪一般.Checked = True Then
             Takakuv1 = (Val(Textバル荷重2.Text) + Val(Textバル地震時積載2.Text) + Val(Textバル断熱荷重2.Text)) * Val(Textバル面積2.Text)
         Else
-            Takakuv1 = (Val(Textバル荷重2.Text) + Val(Textバル地震時積載2.Text) + Val(Textバル断熱荷重2.Text) + Val(Textバル断熱荷重2.Text)) * Val(Textバル面積2.Text)
+            Takakuv1 = (Val(Textバル荷重2.Text) + Val(Textバル地震時積載2.Text) + Val(Textバル断熱荷重2.Text) + Val(Textバル積雪荷重2.Text)) * Val(Textバル面積2.Text)
         End If
         Takakuv1 = Fix(Takakuv1 * 100 + CDbl(0.9)) / CDbl(100)
         Takakuv2 = Fix(Takakuv2 * 100 + CDbl(0.9)) / CDbl(100)
