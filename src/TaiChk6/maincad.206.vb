@@ -559,6 +559,7 @@ IkinaiPass1:
         Label上外壁重量3層.Text = ""
         Label上内壁重量3層.Text = ""
         Label下外壁重量3層.Text = ""
+        Label下外壁重量3層軒上.Text = ""
         Label下内壁重量3層.Text = ""
         Label小計重量3層.Text = ""
         LabelΣＷ3層.Text = ""
@@ -688,6 +689,10 @@ IkinaiPass2:
         ElseIf SharedState.Kaidate = 1 Then
 
             '2階建
+            LabelΣＷ2層.Text = _
+                Format(Val(Label小計重量R層.Text) +
+                        Val(Label小計重量2層.Text), Messages.WeightFormat())
+            LabelΣＷR層.Text = Label小計重量R層.Text
             If Check非木造割増1.Checked = True AndAlso
                     (Val(LabelΣＷR層.Text) * 2 < Val(LabelΣＷ2層.Text)) Then
 
@@ -874,7 +879,7 @@ IkinaiPass2:
                     GoTo IkinaiPass3
 
                 End If
-            ElseIf Check非木造割増2.Checked = True And
+            ElseIf Check非木造割増1.Checked = True And
                    Check非木造割増2.Checked = True Then
 
                 If Val(LabelΣＷR層.Text) * 2 < Val(LabelΣＷ3層.Text) Then
