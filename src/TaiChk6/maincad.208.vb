@@ -43,6 +43,10 @@ Namespace TaiChk6
             ' With no rows there is nothing to draw. The font above is already created at this
             ' point.
             If SharedState.LineCount = 0 Then
+                zz.Dispose()
+                fmt.Dispose()
+                Shb.Dispose()
+                Pen.Dispose()
                 Exit Sub
             End If
 
@@ -80,6 +84,7 @@ Namespace TaiChk6
                         ' Both branches draw the same segment, and only the colour differs: grey
                         ' for ordinary rooms, purple for SpecialRoomName.
                         If sm <> Messages.SpecialRoomName() Then
+                            Pen.Dispose()
                             Pen = New Pen(ColorTranslator.FromOle(RGB(100, 100, 100)))
                             Pen.DashStyle = DashStyle.Solid
                             For k = 1 To 4
@@ -87,6 +92,7 @@ Namespace TaiChk6
                             Next
                             _graphics.DrawLine(Pen, Cad(1), Cad(2), Cad(3), Cad(4))
                         Else
+                            Pen.Dispose()
                             Pen = New Pen(ColorTranslator.FromOle(RGB(153, 0, 204)))
                             Pen.DashStyle = DashStyle.Solid
                             For k = 1 To 4
@@ -98,6 +104,7 @@ Namespace TaiChk6
                 Next
 
                 ' Lower-floor labels use the same purple as the special-room walls.
+                Shb.Dispose()
                 Shb = New SolidBrush(ColorTranslator.FromOle(RGB(153, 0, 204)))
                 If SharedState.Kaku4Count > 0 Then
                     For ck = 1 To SharedState.Kaku4Count
@@ -315,10 +322,12 @@ Namespace TaiChk6
                     ' 15 is 1 and red otherwise.
                     If SharedState.CadData(sk, 8) = Kd AndAlso SharedState.CadData(sk, 0) = 10 Then
                         If SharedState.CadData(sk, 15) = 1 Then
+                            Pen.Dispose()
                             Pen = New Pen(ColorTranslator.FromOle(RGB(4, 124, 32)))
                             Pen.DashStyle = DashStyle.Solid
                             Pen.Width = 40
                         Else
+                            Pen.Dispose()
                             Pen = New Pen(ColorTranslator.FromOle(RGB(255, 0, 0)))
                             Pen.DashStyle = DashStyle.Solid
                             Pen.Width = 40
@@ -385,6 +394,7 @@ Namespace TaiChk6
                                         End If
                                     End If
                                     If cnt = 4 Then
+                                        Shb.Dispose()
                                         If SharedState.CadData(sk, 15) = 1 Then
                                             Shb = New SolidBrush(ColorTranslator.FromOle(RGB(4, 124, 32)))
                                             _labelText2 = Messages.MarkedAreaLabel()
@@ -429,6 +439,7 @@ Namespace TaiChk6
                                         _tileGrid(3, 0) = SharedState.CadData(sk, 1)
                                         _tileGrid(3, 1) = SharedState.CadData(sk, 2)
                                     End If
+                                    Shb.Dispose()
                                     If SharedState.CadData(sk, 15) = 1 Then
                                         Shb = New SolidBrush(ColorTranslator.FromOle(RGB(4, 124, 32)))
                                         _labelText2 = Messages.MarkedAreaLabel()
@@ -457,12 +468,17 @@ Namespace TaiChk6
                 ' On floor 4 only the floor below and its areas are drawn. The current floor's
                 ' walls and names are left out.
                 If SharedState.Kaisu = 4 Then
+                    zz.Dispose()
+                    fmt.Dispose()
+                    Shb.Dispose()
+                    Pen.Dispose()
                     Exit Sub
                 End If
             End If
 
             ' The current floor uses Kaisu directly, not Kd, and is drawn wider (50) than the
             ' marked areas (40).
+            Pen.Dispose()
             Pen = New Pen(ColorTranslator.FromOle(RGB(0, 128, 128)))
             Pen.Width = 50
             Pen.DashStyle = DashStyle.Solid
@@ -483,6 +499,7 @@ Namespace TaiChk6
             Next
 
             ' This must come after the area labels, which left Shb green or red.
+            Shb.Dispose()
             Shb = New SolidBrush(ColorTranslator.FromOle(RGB(0, 128, 128)))
             If SharedState.Kaku4Count > 0 Then
                 For ck = 1 To SharedState.Kaku4Count
@@ -684,6 +701,10 @@ Namespace TaiChk6
                     Next
                 Next
             End If
+            zz.Dispose()
+            fmt.Dispose()
+            Shb.Dispose()
+            Pen.Dispose()
         End Sub
     End Class
 End Namespace
