@@ -15,6 +15,7 @@ Partial Public Class maincad
 
         Pen2.StartCap = Drawing2D.LineCap.Round
         Pen2.EndCap = Drawing2D.LineCap.Round
+        Pen2.Dispose()
 
         ' Side effect: whenever _stage is 4, the shared floor number becomes 4 for every later use
         ' of Kaisu, not just this drawing.
@@ -46,6 +47,7 @@ Partial Public Class maincad
                 Pen2.StartCap = Drawing2D.LineCap.Round
                 Pen2.EndCap = Drawing2D.LineCap.Round
                 _graphics.DrawLine(Pen2, txy(1), txy(2), txy(3), txy(4))
+                Pen2.Dispose()
 line210:
             End If
         Next
@@ -66,6 +68,7 @@ line210:
                     Pen2.StartCap = Drawing2D.LineCap.Round
                     Pen2.EndCap = Drawing2D.LineCap.Round
                     _graphics.DrawLine(Pen2, txy(1), txy(2), txy(3), txy(4))
+                    Pen2.Dispose()
                 End If
             End If
         Next i
@@ -83,6 +86,7 @@ line210:
                     Pen2.StartCap = Drawing2D.LineCap.Round
                     Pen2.EndCap = Drawing2D.LineCap.Round
                     _graphics.DrawLine(Pen2, txy(1), txy(2), txy(3), txy(4))
+                    Pen2.Dispose()
                 End If
             End If
         Next i
@@ -102,6 +106,7 @@ line210:
                     Pen2.StartCap = Drawing2D.LineCap.Round
                     Pen2.EndCap = Drawing2D.LineCap.Round
                     _graphics.DrawLine(Pen2, txy(1), txy(2), txy(3), txy(4))
+                    Pen2.Dispose()
                 End If
             End If
         Next i
@@ -114,6 +119,7 @@ line210:
         Dim txy(4) As Integer
         Dim i As Integer
 
+        Pen2.Dispose()
         If SharedState.KabetyoCount = 0 Then Exit Sub
 
         ' Kind 2 is drawn in this first pass and kind 1 in the next, so kind 1 covers kind 2 where
@@ -136,6 +142,7 @@ line210:
                     Pen2.StartCap = Drawing2D.LineCap.Round
                     Pen2.EndCap = Drawing2D.LineCap.Round
                     _graphics.DrawLine(Pen2, txy(1), txy(2), txy(3), txy(4))
+                    Pen2.Dispose()
                 End If
             End If
         Next i
@@ -158,6 +165,7 @@ line210:
                     Pen2.StartCap = Drawing2D.LineCap.Round
                     Pen2.EndCap = Drawing2D.LineCap.Round
                     _graphics.DrawLine(Pen2, txy(1), txy(2), txy(3), txy(4))
+                    Pen2.Dispose()
                 End If
             End If
         Next i
