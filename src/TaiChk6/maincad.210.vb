@@ -121,6 +121,7 @@ Partial Public Class maincad
             End If
             Label重量３層.Text = ""
             Label重量２層.Text = ""
+            Label３層名.Text = ""
             Label重量１層.Text = ""
             Label補正積雪.Text = ""
             Label補正３層.Text = ""
