@@ -143,7 +143,7 @@ Partial Public Class maincad
             If 構造階高(2) > 3.2 Then
                 If YaneSyurui = 0 Then ' 普通
                     C2 = 0.95
-                    C3 = CSng(Fix(((構造階高(2) / 2.8) - 1) * 100 + 0.5) / 100)
+                    C3 = CSng((構造階高(2) / 2.8) - 1)
                     Label補正２層.Text = Format(Fix(C2 * C3 * 100! + 0.5) / 100#, ieo)
                 ElseIf YaneSyurui = 1 Then ' 軽い屋根
                     C2 = 1.4
