@@ -203,7 +203,7 @@ Partial Public Class maincad
                 '座標減算
                 GentenIDOX = -GentenIDOX
                 GentenIDOY = -GentenIDOY
-                ' GentenIDOALL runs with whatever GenTenIDO_AllCHK holds now. This handler does
+                ' GentenIDOALL runs with whatever GenTenIDO_AllCHK holds now. This case does
                 ' not set it.
                 GentenIDOALL()
                 GamenSaihyoji()
@@ -221,6 +221,7 @@ Partial Public Class maincad
                 '座標減算
                 GentenIDOX = -GentenIDOX
                 GentenIDOY = -GentenIDOY
+                GenTenIDO_AllCHK = True
                 GentenIDOALL()
                 GamenSaihyoji()
                 前に戻す３ToolStripMenuItem.Enabled = False
@@ -467,8 +468,8 @@ Partial Public Class maincad
                 End If
                 If LineCount = 0 Then Exit Sub
                 For K = 0 To LineCount
-                    ' Kind 8 is cleared on every floor because column 8 is not compared with Kaisu
-                    ' here. Every other kind is limited to the current floor.
+                    ' Kind 8, the through column, is drawn and picked on every floor, so it is
+                    ' cleared on every floor. Every other kind is limited to the current floor.
                     If (CadData(K, 0) = 8) Then
                         For m = 0 To 79
                             CadData(K, m) = 0
