@@ -33,6 +33,9 @@ Partial Public Class maincad
         ' removed rows are gone when the screen is drawn.
         ProcessCadData()               'パラメータ反映
         GamenSaihyoji()
+
+        Me.戻るToolStripMenuItem.Enabled = False
+        Me.ToolStrip戻る.Enabled = False
     End Sub
     Private Sub ClearCode7Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles 梁全削除ToolStripMenuItem.Click
         Dim Line, Col As Integer
