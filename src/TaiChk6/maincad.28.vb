@@ -831,9 +831,9 @@ Partial Public Class maincad
                 DfThirdFloorAtriumLabel.BackColor = Color.FromKnownColor(System.Drawing.KnownColor.Control)
 
                 SecondFloorExcludedUpDown.Enabled = True
-                ' This label follows the third-storey spinner's Enabled state. This branch never
-                ' sets that state, so it carries over from whatever ran earlier.
-                DfSecondFloorExcludedLabel.Enabled = (Not ThirdFloorExcludedUpDown.Enabled)
+                ' This label is enabled together with its own storey-2 spinner.
+                DfSecondFloorExcludedLabel.Enabled = True
+                ThirdFloorExcludedUpDown.Enabled = False
                 DfThirdFloorExcludedLabel.Enabled = False
                 SecondFloorExcludedUpDown.BackColor = Color.White
                 DfSecondFloorExcludedLabel.BackColor = Color.FromArgb(CType(CType(255, Byte), Integer), CType(CType(255, Byte), Integer), CType(CType(192, Byte), Integer))
@@ -1676,7 +1676,7 @@ Partial Public Class maincad
                     ThirdFloorExcludedUpDown.Value = SharedState.TyokuKoryoMenseki(3)
                     ThirdFloorApplicationAreaLabel.Text = Format(SharedState.TyokuSinseiMenseki(3), Messages.ieo())
                     DfThirdFloorAreaLabel.Text = Format(SharedState.SumYukaMensekiB(3), Messages.jqt())
-                    DfThirdFloorAtticLabel.Text = Format(SharedState.SumKoyauraMenseki(3), Messages.jqt())
+                    DfThirdFloorAtticLabel.Text = Format(SharedState.SumKoyauraMenseki(3) + SharedState.SumKoyauraSakujoMenseki(3), Messages.jqt())
                     DfThirdFloorAtriumLabel.Text = Format(SharedState.SumHukiMenseki(3), Messages.jqt())
                     DfThirdFloorExcludedLabel.Text = Format(SharedState.SumKoryoMenseki(3), Messages.jqt())
                     LabelＤＦ３階申請床.Text = Format(SharedState.SumSinseiMenseki(3), Messages.jqt())
