@@ -274,6 +274,11 @@ Partial Public Class maincad
         Numeric２階壁率面積左.Minimum = bb(2, 0) - 0.1
         Numeric２階壁率面積右.Minimum = bb(2, 1) - 0.1
 
+        Numeric２階壁率面積上.Maximum = bb(2, 3) + 0.1
+        Numeric２階壁率面積下.Maximum = bb(2, 2) + 0.1
+        Numeric２階壁率面積左.Maximum = bb(2, 0) + 0.1
+        Numeric２階壁率面積右.Maximum = bb(2, 1) + 0.1
+
         Numeric２階壁率面積上.Value = bb(2, 3)
         Numeric２階壁率面積下.Value = bb(2, 2)
         Numeric２階壁率面積左.Value = bb(2, 0)
