@@ -234,9 +234,9 @@ Partial Public Class maincad
                         ThirdFloorAreaUpDown.BackColor = Color.FromArgb(192, 255, 255)
                     End If
                 Case 14
-                    ' Here the store depends on SumKoyauraMenseki(3) alone, while the comparison
-                    ' below adds SumKoyauraSakujoMenseki(3).
-                    If SharedState.SumKoyauraMenseki(3) > 0 Then
+                    ' Here the store depends on SumKoyauraMenseki(3) plus SumKoyauraSakujoMenseki(3),
+                    ' as does the comparison below.
+                    If SharedState.SumKoyauraMenseki(3) + SharedState.SumKoyauraSakujoMenseki(3) > 0 Then
                         SharedState.TyokuKoyaMenseki(3) = ThirdFloorAtticUpDown.Value
                     End If
                     If SharedState.TyokuKoyaMenseki(3) > Fix((SharedState.SumKoyauraMenseki(3) + SharedState.SumKoyauraSakujoMenseki(3)) * 100) / 100 - 0.001 _
