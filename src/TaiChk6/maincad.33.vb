@@ -86,6 +86,7 @@ Partial Public Class maincad
                 GoTo line4
             End If
 line0:      '捕まえた数が2以上の場合の最小値
+            If Me.一般バックデータ表示ToolStripMenuItem.Checked = True Then GoTo line4
             ' The strict comparison keeps the earliest candidate when two are equally near.
             For m = 1 To kt1
                 If m = 1 Then   '最初である場合は、無条件で240以下
@@ -98,9 +99,9 @@ line0:      '捕まえた数が2以上の場合の最小値
                     kt3 = kt2(m, 2)
                 End If
             Next
-            ' ClickX and BaseOffset now hold the picked point, so a scan that follows measures
-            ' from it rather than from the original click. The candidates already in kt2 stay in
-            ' place.
+            ' ClickX and BaseOffset now hold the picked point. With 一般バックデータ表示 checked this
+            ' pick is skipped, and the candidates in kt2 are ranked with those of the drawing-line
+            ' scan, all measured from the original click.
             PointSnapping = True '20181130 点引張り中(壁端表示画面White)
             If Me.一般バックデータ表示ToolStripMenuItem.Checked = True Then
                 GoTo line4
@@ -162,6 +163,7 @@ line0:      '捕まえた数が2以上の場合の最小値
                 GoTo line4
             End If
 Line1:      '捕まえた数が2以上の場合の最小値
+            If Me.一般バックデータ表示ToolStripMenuItem.Checked = True Then GoTo line4
             For m = 1 To kt1
                 If m = 1 Then   '最初である場合は、無条件で240以下
                     ClickX = kt2(m, 0)
@@ -217,6 +219,7 @@ Line1:      '捕まえた数が2以上の場合の最小値
                 GoTo line4
             End If
 Line2:      '捕まえた数が2以上の場合の最小値
+            If Me.一般バックデータ表示ToolStripMenuItem.Checked = True Then GoTo line4
             For m = 1 To kt1
                 If m = 1 Then   '最初である場合は、無条件で240以下
                     ClickX = kt2(m, 0)
@@ -235,18 +238,19 @@ Line2:      '捕まえた数が2以上の場合の最小値
                 Exit Sub
             End If
         Else
-            ' A floor value outside 1 to 3 with back data shown ends in the beep, and the drawing
-            ' lines are not searched.
-            GoTo line11
+            ' A floor value outside 1 to 3 has no back data. With 一般バックデータ表示 checked the
+            ' drawing lines are searched; otherwise the click beeps.
+            If Me.一般バックデータ表示ToolStripMenuItem.Checked = False Then GoTo line11
+            GoTo line4
         End If
 
         '下階一般表示 2017.11.28   ●が・に対応に
 
 line3:  If Me.一般表示ToolStripMenuItem.Checked = True Then
-' The back-data branches jump here, past the 一般表示 test. With no drawing lines the method returns
-' without beeping and without searching the pending lines, and a snap already made by the
-' back-data scan stays in place.
-line4:      If SharedState.LineCount = 0 Then Exit Sub
+' The back-data branches jump here, past the 一般表示 test. With no drawing lines the scan is
+' skipped and control goes to Line6, so caught candidates are still ranked and the pending lines
+' still searched.
+line4:      If SharedState.LineCount = 0 Then GoTo Line6
             For i = 1 To SharedState.LineCount ' 行数
                 ' Type 1 rows are skipped in every screen unless 補助線表示 is checked.
                 If Me.補助線表示ToolStripMenuItem.Checked = False And SharedState.CadData(i, 0) = 1 Then Continue For
@@ -575,8 +579,7 @@ Line10: '捕まえた数が2以上の場合の最小値
         ' Leaving here skips the beep that follows.
         Exit Sub
 
-' Every path that catches nothing lands here, except the early return when there are no drawing
-' lines.
+' Every path that catches nothing lands here.
 Line11: Console.Beep()
 Line12: '点引張り終わり
     End Sub
