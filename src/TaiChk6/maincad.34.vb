@@ -154,7 +154,7 @@ Partial Public Class maincad
         p1 = 0.000001
         If SharedState.LineCount > 0 Then
             For cadcnt = 1 To SharedState.LineCount Step 1
-                For c2 = 1 To 8 Step 1
+                For c2 = 0 To 8 Step 1
                     workcad(cadcnt, c2) = SharedState.CadData(cadcnt, c2)
                 Next c2
             Next cadcnt
@@ -162,7 +162,7 @@ Partial Public Class maincad
 
         If _pendingLineCount <> 0 Then
             For cadcnt = 1 To _pendingLineCount Step 1
-                For c2 = 1 To 8 Step 1
+                For c2 = 0 To 8 Step 1
                     ' Pending lines are placed after the committed lines, so both sets are
                     ' included in the intersection test.
                     workcad(SharedState.LineCount + cadcnt, c2) = SavedCadData(cadcnt, c2)
