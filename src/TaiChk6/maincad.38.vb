@@ -226,15 +226,18 @@ Partial Public Class maincad
                     ' 5 draw on Canvas. Any other style draws nothing but still counts as a hit.
                     If SharedState.WorkStyle = 1 Then
 
+                        MyBrush1.Dispose()
                         MyBrush1 = New SolidBrush(System.Drawing.Color.White)
 
                         _graphics.FillRectangle(MyBrush1, MyRectangle)
 
                     ElseIf SharedState.WorkStyle = 6 Then
 
+                        MyBrush1.Dispose()
                         MyBrush1 = New SolidBrush(System.Drawing.ColorTranslator.FromOle(RGB(255, 204, 255)))     'ピンク
                         _graphics.FillRectangle(MyBrush1, MyRectangle)
 
+                        myPen11.Dispose()
                         myPen11 = New Pen(ColorTranslator.FromOle(RGB(255, 0, 255)))     '赤紫
 
                         _graphics.DrawRectangle(myPen11, MyRectangle)
@@ -246,6 +249,7 @@ Partial Public Class maincad
                             ' transform, so the two calls must stay paired.
                             _graphics.ScaleTransform(1, -1)
 
+                            MyBrush1.Dispose()
                             MyBrush1 = New SolidBrush(ColorTranslator.FromOle(RGB(255, 0, 255)))     '赤紫
 
                             sizeF = _graphics.MeasureString(_labelText2, ff1, 3000, sf)
@@ -261,6 +265,7 @@ Partial Public Class maincad
 
                             _graphics.ScaleTransform(1, -1)
 
+                            MyBrush1.Dispose()
                             MyBrush1 = New SolidBrush(ColorTranslator.FromOle(RGB(255, 0, 255)))     '赤紫
                             ' The prefix is added to _labelText2 itself, so the stored text keeps
                             ' it after this call.
@@ -274,9 +279,11 @@ Partial Public Class maincad
 
                     ElseIf SharedState.WorkStyle = 4 Or SharedState.WorkStyle = 5 Then
 
+                        MyBrush1.Dispose()
                         MyBrush1 = New SolidBrush(System.Drawing.ColorTranslator.FromOle(RGB(255, 204, 255)))     'ピンク
                         Canvas.FillRectangle(MyBrush1, MyRectangle)
 
+                        myPen11.Dispose()
                         myPen11 = New Pen(ColorTranslator.FromOle(RGB(255, 0, 255)))     '赤紫
 
                         Canvas.DrawRectangle(myPen11, MyRectangle)
@@ -285,6 +292,7 @@ Partial Public Class maincad
 
                             Canvas.ScaleTransform(1, -1)
 
+                            MyBrush1.Dispose()
                             MyBrush1 = New SolidBrush(ColorTranslator.FromOle(RGB(255, 0, 255)))     '赤紫
 
                             sizeF = Canvas.MeasureString(_labelText2, ff1, 3000, sf)
@@ -298,6 +306,7 @@ Partial Public Class maincad
 
                             Canvas.ScaleTransform(1, -1)
 
+                            MyBrush1.Dispose()
                             MyBrush1 = New SolidBrush(ColorTranslator.FromOle(RGB(255, 0, 255)))     '赤紫
                             _labelText2 = "Ｗ＝" + _labelText2
                             sizeF = Canvas.MeasureString(_labelText2, ff1, 3000, sf)
@@ -312,6 +321,9 @@ Partial Public Class maincad
                     ' The hit is recorded and the scan stops, so only one opening is processed per
                     ' click.
                     _pendingLineCount = 4
+                    ff1.Dispose()
+                    MyBrush1.Dispose()
+                    myPen11.Dispose()
                     Exit Sub
 
                 End If
@@ -321,6 +333,9 @@ Partial Public Class maincad
 
         SharedState.SentakuKaku4Count = 0
         _pendingLineCount = 0
+        ff1.Dispose()
+        MyBrush1.Dispose()
+        myPen11.Dispose()
 
     End Sub
 #End Region
