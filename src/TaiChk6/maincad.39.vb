@@ -295,14 +295,14 @@ next_loop1:
 next_loop:
                 Next
             End If
-            ' Miss path. The selection number and pending count are cleared, but SentakuZumiChk
-            ' keeps its previous value.
+            ' Miss path. The selection number and pending count are cleared, and SentakuZumiChk
+            ' is set to False below.
             SharedState.SentakuKaku3Count = 0
 
             _pendingLineCount = 0
 
 
-            Exit Sub
+            GoTo setto1
 setto1:
 
             If _pendingLineCount = 3 Then
