@@ -31,11 +31,11 @@ Partial Public Class maincad
         Dim xp(5) As Single, yp(5) As Single
 
         ' The label is 250 at a scale of 0.04 or less and shrinks in inverse proportion above it.
-        ' A scale of 0.08 gives 125 and 0.1 gives 100. Above a scale of 10 the size truncates to
-        ' 0, which the Font constructor rejects.
+        ' A scale of 0.08 gives 125 and 0.1 gives 100. Above a scale of 10 the size is held at 1
+        ' rather than truncating to 0.
         fontSize = 250
         If SharedState.scaleFactor > 0.04 Then
-            fontSize = CInt(Fix(fontSize * 0.04 / SharedState.scaleFactor))
+            fontSize = Max(1, CInt(Fix(fontSize * 0.04 / SharedState.scaleFactor)))
         End If
         HyoujiMoji = New Font(Messages.FontFamilyName(), fontSize, FontStyle.Regular)
         sf = New StringFormat()
@@ -217,8 +217,8 @@ Partial Public Class maincad
                                                     If roomKind = 2 Then
                                                         pts = New Point() {New Point(CInt(xp(0)), CInt(yp(0))), New Point(CInt(xp(1)), CInt(yp(1))), New Point(CInt(xp(2)), CInt(yp(2))), New Point(CInt(xp(3)), CInt(yp(3)))}
                                                         If SharedState.WorkStyle = 4 Or SharedState.WorkStyle = 5 Or SharedState.WorkStyle = 6 Then
-                                                            solidpen = New Pen(ColorTranslator.FromOle(RGB(255, 0, 255)))
-                                                            tujie = New SolidBrush(ColorTranslator.FromOle(RGB(255, 204, 255)))
+                                                            solidpen.Color = ColorTranslator.FromOle(RGB(255, 0, 255))
+                                                            tujie.Color = ColorTranslator.FromOle(RGB(255, 204, 255))
                                                             _graphics.FillPolygon(tujie, pts, FillMode.Winding)
                                                             _graphics.DrawPolygon(solidpen, pts)
                                                             If 部屋名表示ToolStripMenuItem.Checked AndAlso SharedState.SitumeiHyoji <> 1 AndAlso _labelText2 <> Messages.NoRoomNameText() Then
@@ -227,7 +227,7 @@ Partial Public Class maincad
                                                                 ' second flip restores the transform, since two
                                                                 ' flips cancel.
                                                                 _graphics.ScaleTransform(1, -1)
-                                                                tujie = New SolidBrush(ColorTranslator.FromOle(RGB(255, 0, 255)))
+                                                                tujie.Color = ColorTranslator.FromOle(RGB(255, 0, 255))
                                                                 textSize = Canvas.MeasureString(SharedState.Situmei, HyoujiMoji, 3000, sf)
                                                                 ' The centre is the midpoint of diagonal corners 0
                                                                 ' and 2. Corners (0,0) and (4000,3000) put the label
@@ -242,22 +242,22 @@ Partial Public Class maincad
                                                             If 床入力時塗床表示ToolStripMenuItem.Checked Then
                                                                 If SharedState.WorkSentakuSyile = 0 Then
                                                                     If SharedState.FloorAttribute = 1 Then
-                                                                        tujie = New SolidBrush(ColorTranslator.FromOle(RGB(215, 215, 255)))
+                                                                        tujie.Color = ColorTranslator.FromOle(RGB(215, 215, 255))
                                                                     ElseIf SharedState.FloorAttribute = 2 Then
-                                                                        tujie = New SolidBrush(ColorTranslator.FromOle(RGB(235, 235, 235)))
+                                                                        tujie.Color = ColorTranslator.FromOle(RGB(235, 235, 235))
                                                                     Else
-                                                                        tujie = New SolidBrush(ColorTranslator.FromOle(RGB(245, 255, 255)))
+                                                                        tujie.Color = ColorTranslator.FromOle(RGB(245, 255, 255))
                                                                     End If
                                                                 ElseIf SharedState.WorkSentakuSyile = 10 Then
-                                                                    tujie = New SolidBrush(ColorTranslator.FromOle(RGB(255, 255, 235)))
+                                                                    tujie.Color = ColorTranslator.FromOle(RGB(255, 255, 235))
                                                                 End If
                                                                 _graphics.FillPolygon(tujie, pts, FillMode.Winding)
                                                             End If
-                                                            solidpen = New Pen(ColorTranslator.FromOle(RGB(51, 0, 204)))
+                                                            solidpen.Color = ColorTranslator.FromOle(RGB(51, 0, 204))
                                                             _graphics.DrawPolygon(solidpen, pts)
                                                             If 部屋名表示ToolStripMenuItem.Checked AndAlso SharedState.SitumeiHyoji <> 1 AndAlso _labelText2 <> Messages.NoRoomNameText() Then
                                                                 _graphics.ScaleTransform(1, -1)
-                                                                tujie = New SolidBrush(ColorTranslator.FromOle(RGB(51, 0, 204)))
+                                                                tujie.Color = ColorTranslator.FromOle(RGB(51, 0, 204))
                                                                 textSize = _graphics.MeasureString(SharedState.Situmei, HyoujiMoji, 3000, sf)
                                                                 textX = (xp(0) + xp(2)) / 2 - textSize.Width / 2
                                                                 textY = -((yp(0) + yp(2)) / 2) - textSize.Height / 2
@@ -268,30 +268,30 @@ Partial Public Class maincad
                                                     ElseIf roomKind = 10 Then
                                                         pts = New Point() {New Point(CInt(xp(0)), CInt(yp(0))), New Point(CInt(xp(1)), CInt(yp(1))), New Point(CInt(xp(2)), CInt(yp(2))), New Point(CInt(xp(3)), CInt(yp(3)))}
                                                         If SharedState.WorkStyle = 4 Or SharedState.WorkStyle = 5 Or SharedState.WorkStyle = 6 Then
-                                                            solidpen = New Pen(ColorTranslator.FromOle(RGB(255, 0, 255)))
-                                                            tujie = New SolidBrush(ColorTranslator.FromOle(RGB(255, 204, 255)))
+                                                            solidpen.Color = ColorTranslator.FromOle(RGB(255, 0, 255))
+                                                            tujie.Color = ColorTranslator.FromOle(RGB(255, 204, 255))
                                                             _graphics.FillPolygon(tujie, pts, FillMode.Winding)
                                                             _graphics.DrawPolygon(solidpen, pts)
                                                         Else
                                                             If 床入力時塗床表示ToolStripMenuItem.Checked Then
                                                                 If SharedState.WorkSentakuSyile = 0 Then
                                                                     If SharedState.FloorAttribute = 1 Then
-                                                                        tujie = New SolidBrush(ColorTranslator.FromOle(RGB(215, 215, 255)))
+                                                                        tujie.Color = ColorTranslator.FromOle(RGB(215, 215, 255))
                                                                     ElseIf SharedState.FloorAttribute = 2 Then
-                                                                        tujie = New SolidBrush(ColorTranslator.FromOle(RGB(235, 235, 235)))
+                                                                        tujie.Color = ColorTranslator.FromOle(RGB(235, 235, 235))
                                                                     Else
-                                                                        tujie = New SolidBrush(ColorTranslator.FromOle(RGB(245, 255, 255)))
+                                                                        tujie.Color = ColorTranslator.FromOle(RGB(245, 255, 255))
                                                                     End If
                                                                 ElseIf SharedState.WorkSentakuSyile = 10 Then
-                                                                    tujie = New SolidBrush(ColorTranslator.FromOle(RGB(255, 255, 235)))
+                                                                    tujie.Color = ColorTranslator.FromOle(RGB(255, 255, 235))
                                                                 End If
                                                                 _graphics.FillPolygon(tujie, pts, FillMode.Winding)
                                                             End If
-                                                            solidpen = New Pen(ColorTranslator.FromOle(RGB(51, 0, 204)))
+                                                            solidpen.Color = ColorTranslator.FromOle(RGB(51, 0, 204))
                                                             _graphics.DrawPolygon(solidpen, pts)
                                                         End If
                                                         _graphics.ScaleTransform(1, -1)
-                                                        tujie = New SolidBrush(ColorTranslator.FromOle(RGB(255, 0, 255)))
+                                                        tujie.Color = ColorTranslator.FromOle(RGB(255, 0, 255))
                                                         ' The prefix is written back into
                                                         ' SharedState.Situmei, so later readers see the
                                                         ' prefixed number. Room numbers are labelled without
@@ -307,6 +307,10 @@ Partial Public Class maincad
                                                 ' On a hit, Exit Sub skips the reset below, so
                                                 ' SentakuKaku4Count and the lifted rows stay in
                                                 ' effect and the pending count is 4.
+                                                HyoujiMoji.Dispose()
+                                                sf.Dispose()
+                                                solidpen.Dispose()
+                                                tujie.Dispose()
                                                 _pendingLineCount = 4
                                                 Exit Sub
                                             Else
@@ -329,6 +333,10 @@ Partial Public Class maincad
         ' 0.
         SharedState.SentakuKaku4Count = 0
         _pendingLineCount = 0
+        HyoujiMoji.Dispose()
+        sf.Dispose()
+        solidpen.Dispose()
+        tujie.Dispose()
     End Sub
 
 End Class
