@@ -97,9 +97,13 @@ Partial Public Class maincad
                 _hitIndex = 0
 
                 ' Only the first matching point is selected.
+                wC.Dispose()
+                Tep.Dispose()
                 Exit Sub
             End If
         Next Index
+        wC.Dispose()
+        Tep.Dispose()
     End Sub
     Private Sub DrawSelectedShapes()
         Dim Index As Integer
@@ -119,12 +123,15 @@ Partial Public Class maincad
                 X(1) = Int(Val(SharedState.CadData(Index, 1)))
                 X(2) = Int(Val(SharedState.CadData(Index, 2)))
                 If SharedState.TaiShindanKOHO = 2 Then
+                    wC.Dispose()
                     wC = New System.Drawing.SolidBrush(System.Drawing.ColorTranslator.FromOle(VB.RGB(255, 255, 0)))
                     _graphics.FillRectangle(wC, X(1) - 100, X(2) - 100, 200, 200)
+                    Tep.Dispose()
                     Tep = New System.Drawing.Pen(System.Drawing.ColorTranslator.FromOle(VB.RGB(0, 0, 0)))
                     Tep.Width = 60
                     _graphics.DrawRectangle(Tep, X(1) - 100, X(2) - 100, 200, 200)
                 Else
+                    wC.Dispose()
                     wC = New System.Drawing.SolidBrush(System.Drawing.ColorTranslator.FromOle(VB.RGB(0, 153, 153)))
                     _graphics.FillRectangle(wC, X(1) - 80, X(2) - 80, 160, 160)
                 End If
@@ -133,10 +140,13 @@ Partial Public Class maincad
                 SharedState.CadData(Index, 7) = 18
                 X(1) = Int(Val(SharedState.CadData(Index, 1)))
                 X(2) = Int(Val(SharedState.CadData(Index, 2)))
+                wC.Dispose()
                 wC = New System.Drawing.SolidBrush(System.Drawing.ColorTranslator.FromOle(VB.RGB(0, 0, 255)))
                 _graphics.FillEllipse(wC, X(1) - 100, X(2) - 100, 200, 200)
             End If
         Next Index
+        wC.Dispose()
+        Tep.Dispose()
     End Sub
     Private Sub HandleSelectionClick()
         Dim Index As Integer
