@@ -293,6 +293,7 @@ Partial Public Class maincad
                                 If 床入力時塗床表示ToolStripMenuItem.Checked = True Then
                                     ' Column 15 selects the fill: 1 is light blue, 2 is grey, and
                                     ' anything else gets the default pale cyan.
+                                    DWG_pen.Dispose()
                                     If SharedState.CadData(i, 15) = 1 Then
                                         DWG_pen = New System.Drawing.SolidBrush(ColorTranslator.FromOle(VB.RGB(215, 215, 255)))
                                     ElseIf SharedState.CadData(i, 15) = 2 Then
@@ -302,6 +303,7 @@ Partial Public Class maincad
                                     End If
                                     _graphics.FillRectangle(DWG_pen, rect)
                                 End If
+                                DWG_pen1.Dispose()
                                 DWG_pen1 = New System.Drawing.Pen(ColorTranslator.FromOle(VB.RGB(51, 0, 204))) '青色のブラシを作成
                                 '四角ポリラインの枠を表示
                                 _graphics.DrawRectangle(DWG_pen1, rect)
@@ -314,6 +316,7 @@ Partial Public Class maincad
                                         ' to match. The second ScaleTransform must follow
                                         ' DrawString so later drawing is not mirrored.
                                         _graphics.ScaleTransform(1, -1)
+                                        DWG_pen.Dispose()
                                         DWG_pen = New System.Drawing.SolidBrush(ColorTranslator.FromOle(VB.RGB(51, 0, 204))) '青色のブラシを作成
                                         xx(1) = Int((Val(SharedState.WCoordX1) + Val(SharedState.WCoordX2)) / 2)
                                         xx(2) = Int((Val(SharedState.WCoordY1) + Val(SharedState.WCoordY2)) / 2)
@@ -337,6 +340,10 @@ Partial Public Class maincad
                 Next
             Next
         End If
+        DWG_pen.Dispose()
+        DWG_pen1.Dispose()
+        roomFont.Dispose()
+        fmt.Dispose()
 
     End Sub
 #End Region
