@@ -58,6 +58,8 @@ Partial Public Class maincad
                         ' Column 7 equal to 5 marks a special group, drawn in magenta. All other
                         ' groups are blue. The brush chosen here is also the one used for the
                         ' group's label.
+                        pn.Dispose()
+                        br.Dispose()
                         If Val(SharedState.CadData(LC1, 7)) = 5 Then
                             pn = New System.Drawing.Pen(System.Drawing.ColorTranslator.FromOle(RGB(255, 0, 255)))
                             br = New System.Drawing.SolidBrush(System.Drawing.ColorTranslator.FromOle(RGB(255, 0, 255)))
@@ -200,6 +202,7 @@ Partial Public Class maincad
                     ' at the y1 line below: it lands on the same world point. The second
                     ' ScaleTransform call undoes the flip, so the two calls must stay paired.
                     _graphics.ScaleTransform(1, -1)
+                    wFont.Dispose()
 
                     wFSize = 500
                     If SharedState.scaleFactor > 0.04 Then
@@ -239,6 +242,8 @@ Partial Public Class maincad
 
 
                         ' The colour is always magenta here, whatever the first pass chose.
+                        pn.Dispose()
+                        br.Dispose()
                         pn = New System.Drawing.Pen(System.Drawing.ColorTranslator.FromOle(RGB(255, 0, 255)))
                         br = New System.Drawing.SolidBrush(System.Drawing.ColorTranslator.FromOle(RGB(255, 0, 255)))
                         pn.Width = 80
@@ -361,6 +366,7 @@ Partial Public Class maincad
                     ' The flip must be paired with the ScaleTransform call after DrawString,
                     ' exactly as in the first pass.
                     _graphics.ScaleTransform(1, -1)
+                    wFont.Dispose()
 
                     wFSize = 500
                     If SharedState.scaleFactor > 0.04 Then
@@ -379,6 +385,10 @@ Partial Public Class maincad
                 End If
             Next LC2
         End If
+        wFont.Dispose()
+        stFormat.Dispose()
+        pn.Dispose()
+        br.Dispose()
     End Sub
 
 End Class
