@@ -34,6 +34,7 @@ Partial Public Class maincad
             Next i
         End If
 
+        myPen.Dispose()
     End Sub
     ''' <summary>
     ''' Same selection as DrawThickRedLines, but with a 40-wide, very pale cyan pen.
@@ -57,6 +58,7 @@ Partial Public Class maincad
             Next i
         End If
 
+        myPen.Dispose()
     End Sub
 
     ''' <summary>
@@ -84,6 +86,7 @@ Partial Public Class maincad
             Next i
         End If
 
+        myPen.Dispose()
     End Sub
     ''' <summary>
     ''' Draws pile lines in white for one floor. That floor is the one above or below Kaisu in stage
@@ -125,6 +128,7 @@ Partial Public Class maincad
             Next i
         End If
 
+        myPen.Dispose()
     End Sub
 
     ''' <summary>
@@ -185,6 +189,10 @@ Partial Public Class maincad
 
             Next i
         End If
+        wf.Dispose()
+        strFormat.Dispose()
+        myPen.Dispose()
+        myBrush.Dispose()
     End Sub
 
     Private Sub ReservedDrawStep()
@@ -294,12 +302,14 @@ Partial Public Class maincad
                                 ' With the menu item checked the box is filled pale. Otherwise a
                                 ' dashed red X joins its opposite corners.
                                 If 床入力時塗床表示ToolStripMenuItem.Checked Then
+                                    myBrush.Dispose()
                                     myBrush = New SolidBrush(ColorTranslator.FromOle(RGB(245, 255, 255))) '色の作成
                                     _graphics.FillRectangle(myBrush, mrct)
 
                                 Else
 
 
+                                    myPen.Dispose()
                                     myPen = New Pen(ColorTranslator.FromOle(RGB(255, 0, 0))) '色の作成
                                     myPen.DashStyle = Drawing2D.DashStyle.Dash
 
@@ -308,6 +318,7 @@ Partial Public Class maincad
                                     _graphics.DrawLine(myPen, p(1), p(4), p(3), p(2))
                                 End If
 
+                                myPen.Dispose()
                                 myPen = New Pen(ColorTranslator.FromOle(RGB(255, 0, 0))) '色の作成
                                 myPen.Width = 30
                                 ' The red outline is drawn in both cases, on top of the fill.
@@ -316,6 +327,7 @@ Partial Public Class maincad
                                 '文字
                                 _graphics.ScaleTransform(1, -1)
 
+                                myBrush.Dispose()
                                 myBrush = New SolidBrush(ColorTranslator.FromOle(RGB(255, 0, 0))) '色の作成
                                 _labelText2 = Messages.okz() & _labelText2
                                 '値オブジェクト
@@ -336,6 +348,10 @@ Partial Public Class maincad
             Next i
 
         End If
+        wf.Dispose()
+        strFormat.Dispose()
+        myPen.Dispose()
+        myBrush.Dispose()
         Exit Sub
     End Sub
 
@@ -367,6 +383,7 @@ Partial Public Class maincad
 
                         If (Val(SharedState.CadData(i, 0)) = 2 Or _
                            Val(SharedState.CadData(i, 0)) = 5) And eblk <> Messages.ifj() Then
+                            myPen.Dispose()
                             myPen = New Pen(ColorTranslator.FromOle(RGB(51, 0, 204))) '色の作成
                             myPen.DashStyle = Drawing2D.DashStyle.Solid '実線
                             '補助線
@@ -376,6 +393,7 @@ Partial Public Class maincad
                             _graphics.DrawLine(myPen, p(1), p(2), p(3), p(4))
                         ElseIf (Val(SharedState.CadData(i, 0)) = 2 Or _
                              Val(SharedState.CadData(i, 0)) = 5) And eblk = Messages.ifj() Then
+                            myPen.Dispose()
                             myPen = New Pen(ColorTranslator.FromOle(RGB(100, 100, 100))) '色の作成
                             myPen.DashStyle = Drawing2D.DashStyle.Dot
                             '補助線
@@ -386,6 +404,7 @@ Partial Public Class maincad
                         End If
                     ElseIf Val(SharedState.CadData(i, 0)) = 2 Or _
                            Val(SharedState.CadData(i, 0)) = 5 Then
+                        myPen.Dispose()
                         myPen = New Pen(ColorTranslator.FromOle(RGB(51, 0, 204))) '色の作成
                         myPen.DashStyle = Drawing2D.DashStyle.Solid '実線
                         '補助線
@@ -397,6 +416,7 @@ Partial Public Class maincad
                 End If
             Next i
         End If
+        myPen.Dispose()
     End Sub
 
 
@@ -413,6 +433,7 @@ Partial Public Class maincad
         p = New Integer() {0, 0, 0, 0, 0}
         ' From the second floor up there is no upper-floor reference to show.
         If SharedState.Kaisu >= 2 Then
+            myPen.Dispose()
             Exit Sub
         End If
         If SharedState.LineCount <> 0 Then
@@ -431,6 +452,7 @@ Partial Public Class maincad
             Next i
         End If
 
+        myPen.Dispose()
     End Sub
 
 
