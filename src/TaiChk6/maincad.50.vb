@@ -62,6 +62,8 @@ Partial Public Class maincad
                         If SharedState.scaleFactor > 0.04 Then
                             ps = Fix(ps * 0.04 / SharedState.scaleFactor)
                         End If
+                        If ps < 1 Then ps = 1
+                        drawFont.Dispose()
                         drawFont = New Font(Messages.hqg, ps, FontStyle.Regular)
                         wrk9 = SharedState.DxfData1(i, 6)
                         For c = 1 To 2
@@ -109,6 +111,8 @@ Partial Public Class maincad
                         If SharedState.scaleFactor > 0.04 Then
                             ps = Fix(ps * 0.04 / SharedState.scaleFactor)
                         End If
+                        If ps < 1 Then ps = 1
+                        drawFont.Dispose()
                         drawFont = New Font(Messages.hqg, ps, FontStyle.Regular)
                         wrk9 = SharedState.DxfData2(i, 6)
                         For c = 1 To 2
@@ -149,6 +153,8 @@ Partial Public Class maincad
                         If SharedState.scaleFactor > 0.04 Then
                             ps = Fix(ps * 0.04 / SharedState.scaleFactor)
                         End If
+                        If ps < 1 Then ps = 1
+                        drawFont.Dispose()
                         drawFont = New Font(Messages.hqg, ps, FontStyle.Regular)
                         wrk9 = SharedState.DxfData3(i, 6)
                         For c = 1 To 2
@@ -165,6 +171,10 @@ Partial Public Class maincad
                 Next i
             End If
         End If
+        drawFont.Dispose()
+        strFormat.Dispose()
+        drawBrush.Dispose()
+        drawPen.Dispose()
 
     End Sub
 End Class
