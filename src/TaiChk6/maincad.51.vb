@@ -28,6 +28,7 @@ Partial Public Class maincad
             fontSIZE = Fix(fontSIZE * 0.04 / SharedState.scaleFactor)   'フォントのサイズを設定する
         End If
         myfont = New Font(Messages.hqg(), fontSIZE, FontStyle.Regular)
+        Try
 
 
         ' Only the floor below or above is drawn as background; if no button is checked, DspKaisu
@@ -75,12 +76,14 @@ Partial Public Class maincad
                         ' calls must stay paired or every later entity is drawn mirrored.
                         _graphics.ScaleTransform(1, -1)
                         ' Text height comes from column 3 and is scaled like the default size;
-                        ' Font needs a size above zero, so a height that truncates to 0 makes the
-                        ' constructor throw.
+                        ' Font needs a size above zero, so a height that truncates below 1 is
+                        ' raised to 1.
                         fontSIZE = Int(Val(SharedState.DxfData1(i, 3)))  'フォントのサイズを設定する
                         If SharedState.scaleFactor > 0.04 Then
                             fontSIZE = Fix(fontSIZE * 0.04 / SharedState.scaleFactor)   'フォントのサイズを設定する
                         End If
+                        If fontSIZE < 1 Then fontSIZE = 1
+                        myfont.Dispose()
                         myfont = New Font(Messages.hqg(), fontSIZE, FontStyle.Regular)
                         moji = SharedState.DxfData1(i, 6)
                         For j = 1 To 2
@@ -123,6 +126,8 @@ Partial Public Class maincad
                         If SharedState.scaleFactor > 0.04 Then
                             fontSIZE = Fix(fontSIZE * 0.04 / SharedState.scaleFactor)   'フォントのサイズを設定する
                         End If
+                        If fontSIZE < 1 Then fontSIZE = 1
+                        myfont.Dispose()
                         myfont = New Font(Messages.hqg(), fontSIZE, FontStyle.Regular)
                         moji = SharedState.DxfData2(i, 6)
                         For j = 1 To 2
@@ -162,6 +167,8 @@ Partial Public Class maincad
                         If SharedState.scaleFactor > 0.04 Then
                             fontSIZE = Fix(fontSIZE * 0.04 / SharedState.scaleFactor)   'フォントのサイズを設定する
                         End If
+                        If fontSIZE < 1 Then fontSIZE = 1
+                        myfont.Dispose()
                         myfont = New Font(Messages.hqg(), fontSIZE, FontStyle.Regular)
                         moji = SharedState.DxfData3(i, 6)
                         For j = 1 To 2
@@ -176,6 +183,12 @@ Partial Public Class maincad
                 Next
             End If
         End If
+        Finally
+            myfont.Dispose()
+            ssf.Dispose()
+            textBrush.Dispose()
+            penColor.Dispose()
+        End Try
     End Sub
 
     ''' <summary>
@@ -204,6 +217,7 @@ Partial Public Class maincad
                 End If
             Next
         End If
+        pen.Dispose()
     End Sub
 End Class
 End Namespace
