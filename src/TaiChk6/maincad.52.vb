@@ -171,6 +171,9 @@ Partial Public Class maincad
                 Next
             End If
         End If
+        mstr.Dispose()
+        mj.Dispose()
+        Brs.Dispose()
     End Sub
 End Class
 End Namespace
