@@ -107,7 +107,7 @@ Partial Class maincad
                     ' A segment wider than tall gets its label above the midpoint; a steeper one
                     ' gets it to the left.
                     If Math.Abs(Val(SharedState.CadData(_rowIndex, 1)) - Val(SharedState.CadData(_rowIndex, 3))) >= Math.Abs(Val(SharedState.CadData(_rowIndex, 2)) - Val(SharedState.CadData(_rowIndex, 4))) Then
-                        If SharedState.CadData(_rowIndex, 2) < SharedState.CadData(_rowIndex, 4) Then
+                        If Val(SharedState.CadData(_rowIndex, 2)) < Val(SharedState.CadData(_rowIndex, 4)) Then
                             sx = (Val(SharedState.CadData(_rowIndex, 1)) + Val(SharedState.CadData(_rowIndex, 3))) / 2 - (sbr.Width)
                             sy = -(Val(SharedState.CadData(_rowIndex, 2)) + Val(SharedState.CadData(_rowIndex, 4))) / 2 - 30 - sbr.Height
                             _graphics.DrawString(Kmes, KSFont, sba, sx, sy)
@@ -128,6 +128,9 @@ Partial Class maincad
             ' was for the next element; every branch in between must leave it otherwise unchanged.
             _graphics.ScaleTransform(1.0F, -1.0F)
         End If
+        KSFont.Dispose()
+        stf.Dispose()
+        sba.Dispose()
 
     End Sub
 
@@ -158,7 +161,11 @@ Partial Class maincad
 
         '柱核作図
         '************************************
-        If SharedState.LineCount = 0 Then Exit Sub
+        If SharedState.LineCount = 0 Then
+            penCAD_KABE.Dispose()
+            sbr.Dispose()
+            Exit Sub
+        End If
 
         For i = 1 To SharedState.LineCount
             main_bord.ForeColor = SharedState.KabeColorNO(3)
@@ -172,13 +179,13 @@ Partial Class maincad
                     If Val(SharedState.CadData(i, 1)) = Val(SharedState.CadData(i, 3)) Then	'Ｘの値が等しい時
                         ' A 150-wide rectangle centred on the column's x.
                         sp.X = Int(Val(SharedState.CadData(i, 1))) - 75
-                        sp.Y = Int(Val(SharedState.CadData(i, 2)))
+                        sp.Y = Int(Math.Min(Val(SharedState.CadData(i, 2)), Val(SharedState.CadData(i, 4))))
                         sp.Width = 150
                         sp.Height = Int(Math.Abs(Val(SharedState.CadData(i, 2)) - Val(SharedState.CadData(i, 4))))
                         _graphics.DrawRectangle(penCAD_KABE, sp)
 
                     ElseIf Val(SharedState.CadData(i, 2)) = Val(SharedState.CadData(i, 4)) Then	'Ｙの値が等しい時
-                        sp.X = Int(Val(SharedState.CadData(i, 1)))
+                        sp.X = Int(Math.Min(Val(SharedState.CadData(i, 1)), Val(SharedState.CadData(i, 3))))
                         sp.Y = Int(Val(SharedState.CadData(i, 2))) - 75
                         sp.Width = Int(Math.Abs(Val(SharedState.CadData(i, 1)) - Val(SharedState.CadData(i, 3))))
                         sp.Height = 150
@@ -244,6 +251,8 @@ Partial Class maincad
                 End If
             End If
         Next i
+        penCAD_KABE.Dispose()
+        sbr.Dispose()
     End Sub
 
 End Class
