@@ -18,7 +18,7 @@ Partial Public Class maincad
 
 
         '■■■■■■■柱表記■■■■■■■
-        If StructuralCalc.SharedState.LineCount = 0 Then Exit Sub
+        If StructuralCalc.SharedState.LineCount = 0 Then pen1.Dispose() : myBrush1.Dispose() : Exit Sub
         ' Records are numbered from 1 to LineCount.
         For I = 1 To StructuralCalc.SharedState.LineCount
             If Val(StructuralCalc.SharedState.CadData(I, 8)) = StructuralCalc.SharedState.Kaisu And (Val(StructuralCalc.SharedState.CadData(I, 0)) = 74 Or Val(StructuralCalc.SharedState.CadData(I, 0)) = 75) Then
@@ -29,12 +29,12 @@ Partial Public Class maincad
                 ' length.
                 If Val(StructuralCalc.SharedState.CadData(I, 1)) = Val(StructuralCalc.SharedState.CadData(I, 3)) Then
                     rect1.X = Int(Val(StructuralCalc.SharedState.CadData(I, 1))) - 75
-                    rect1.Y = Int(Val(StructuralCalc.SharedState.CadData(I, 2)))
+                    rect1.Y = Int(Math.Min(Val(StructuralCalc.SharedState.CadData(I, 2)), Val(StructuralCalc.SharedState.CadData(I, 4))))
                     rect1.Width = 150
                     rect1.Height = Int(Math.Abs(Val(StructuralCalc.SharedState.CadData(I, 2)) - Val(StructuralCalc.SharedState.CadData(I, 4))))
                     _graphics.DrawRectangle(pen1, rect1)
                 ElseIf Val(StructuralCalc.SharedState.CadData(I, 2)) = Val(StructuralCalc.SharedState.CadData(I, 4)) Then
-                    rect1.X = Int(Val(StructuralCalc.SharedState.CadData(I, 1)))
+                    rect1.X = Int(Math.Min(Val(StructuralCalc.SharedState.CadData(I, 1)), Val(StructuralCalc.SharedState.CadData(I, 3))))
                     rect1.Y = Int(Val(StructuralCalc.SharedState.CadData(I, 2))) - 75
                     rect1.Width = Int(Math.Abs(Val(StructuralCalc.SharedState.CadData(I, 1)) - Val(StructuralCalc.SharedState.CadData(I, 3))))
                     rect1.Height = 150
@@ -71,12 +71,12 @@ Partial Public Class maincad
                     pen1.Width = 40
                     If Val(StructuralCalc.SharedState.CadData(I, 1)) = Val(StructuralCalc.SharedState.CadData(I, 3)) Then
                         rect1.X = Int(Val(StructuralCalc.SharedState.CadData(I, 1))) - 75
-                        rect1.Y = Int(Val(StructuralCalc.SharedState.CadData(I, 2)))
+                        rect1.Y = Int(Math.Min(Val(StructuralCalc.SharedState.CadData(I, 2)), Val(StructuralCalc.SharedState.CadData(I, 4))))
                         rect1.Width = 150
                         rect1.Height = Int(Math.Abs(Val(StructuralCalc.SharedState.CadData(I, 2)) - Val(StructuralCalc.SharedState.CadData(I, 4))))
                         _graphics.DrawRectangle(pen1, rect1)
                     ElseIf Val(StructuralCalc.SharedState.CadData(I, 2)) = Val(StructuralCalc.SharedState.CadData(I, 4)) Then
-                        rect1.X = Int(Val(StructuralCalc.SharedState.CadData(I, 1)))
+                        rect1.X = Int(Math.Min(Val(StructuralCalc.SharedState.CadData(I, 1)), Val(StructuralCalc.SharedState.CadData(I, 3))))
                         rect1.Y = Int(Val(StructuralCalc.SharedState.CadData(I, 2))) - 75
                         rect1.Width = Int(Math.Abs(Val(StructuralCalc.SharedState.CadData(I, 1)) - Val(StructuralCalc.SharedState.CadData(I, 3))))
                         rect1.Height = 150
@@ -114,12 +114,12 @@ Partial Public Class maincad
                         ' The outline is 130 wide here, and the slanted offset below uses 65 to
                         ' match.
                         rect1.X = Int(Val(StructuralCalc.SharedState.CadData(I, 1))) - 65
-                        rect1.Y = Int(Val(StructuralCalc.SharedState.CadData(I, 2)))
+                        rect1.Y = Int(Math.Min(Val(StructuralCalc.SharedState.CadData(I, 2)), Val(StructuralCalc.SharedState.CadData(I, 4))))
                         rect1.Width = 130
                         rect1.Height = Int(Math.Abs(Val(StructuralCalc.SharedState.CadData(I, 2)) - Val(StructuralCalc.SharedState.CadData(I, 4))))
                         _graphics.DrawRectangle(pen1, rect1)
                     ElseIf Val(StructuralCalc.SharedState.CadData(I, 2)) = Val(StructuralCalc.SharedState.CadData(I, 4)) Then
-                        rect1.X = Int(Val(StructuralCalc.SharedState.CadData(I, 1)))
+                        rect1.X = Int(Math.Min(Val(StructuralCalc.SharedState.CadData(I, 1)), Val(StructuralCalc.SharedState.CadData(I, 3))))
                         rect1.Y = Int(Val(StructuralCalc.SharedState.CadData(I, 2))) - 65
                         rect1.Width = Int(Math.Abs(Val(StructuralCalc.SharedState.CadData(I, 1)) - Val(StructuralCalc.SharedState.CadData(I, 3))))
                         rect1.Height = 130
@@ -179,6 +179,8 @@ Partial Public Class maincad
 ' The label sits just before Next, so jumping here skips the current record only.
 taishinKensaku:
         Next I
+        pen1.Dispose()
+        myBrush1.Dispose()
     End Sub
 
 End Class
