@@ -29,6 +29,9 @@ Partial Public Class maincad
         If RadioButton下階.Checked = True Then
             s = SharedState.Kaisu - 1
         ElseIf RadioButton当階.Checked = True Then
+            myPen1.Dispose()
+            myPen2.Dispose()
+            myBrush3.Dispose()
             Exit Sub
         ElseIf RadioButton上階.Checked = True Then
             s = SharedState.Kaisu + 1
@@ -72,12 +75,12 @@ Partial Public Class maincad
                     ' handles horizontal ones, and only slanted ones need the offset maths.
                     If Val(SharedState.CadData(n, 1)) = Val(SharedState.CadData(n, 3)) Then
                         myRectangle.X = Int(Val(SharedState.CadData(n, 1))) - 75
-                        myRectangle.Y = Int(Val(SharedState.CadData(n, 2)))
+                        myRectangle.Y = Int(Math.Min(Val(SharedState.CadData(n, 2)), Val(SharedState.CadData(n, 4))))
                         myRectangle.Width = 150
                         myRectangle.Height = Int(Math.Abs(Val(SharedState.CadData(n, 2)) - Val(SharedState.CadData(n, 4))))
                         _graphics.DrawRectangle(myPen1, myRectangle)
                     ElseIf Val(SharedState.CadData(n, 2)) = Val(SharedState.CadData(n, 4)) Then
-                        myRectangle.X = Int(Val(SharedState.CadData(n, 1)))
+                        myRectangle.X = Int(Math.Min(Val(SharedState.CadData(n, 1)), Val(SharedState.CadData(n, 3))))
                         myRectangle.Y = Int(Val(SharedState.CadData(n, 2))) - 75
                         myRectangle.Width = Int(Math.Abs(Val(SharedState.CadData(n, 1)) - Val(SharedState.CadData(n, 3))))
                         myRectangle.Height = 150
@@ -117,12 +120,12 @@ Partial Public Class maincad
                         myPen1.Width = 40
                         If Val(SharedState.CadData(n, 1)) = Val(SharedState.CadData(n, 3)) Then
                             myRectangle.X = Int(Val(SharedState.CadData(n, 1))) - 75
-                            myRectangle.Y = Int(Val(SharedState.CadData(n, 2)))
+                            myRectangle.Y = Int(Math.Min(Val(SharedState.CadData(n, 2)), Val(SharedState.CadData(n, 4))))
                             myRectangle.Width = 150
                             myRectangle.Height = Int(Math.Abs(Val(SharedState.CadData(n, 2)) - Val(SharedState.CadData(n, 4))))
                             _graphics.DrawRectangle(myPen1, myRectangle)
                         ElseIf Val(SharedState.CadData(n, 2)) = Val(SharedState.CadData(n, 4)) Then
-                            myRectangle.X = Int(Val(SharedState.CadData(n, 1)))
+                            myRectangle.X = Int(Math.Min(Val(SharedState.CadData(n, 1)), Val(SharedState.CadData(n, 3))))
                             myRectangle.Y = Int(Val(SharedState.CadData(n, 2))) - 75
                             myRectangle.Width = Int(Math.Abs(Val(SharedState.CadData(n, 1)) - Val(SharedState.CadData(n, 3))))
                             myRectangle.Height = 150
@@ -159,12 +162,12 @@ Partial Public Class maincad
                             myPen1.Width = 20
                             If Val(SharedState.CadData(n, 1)) = Val(SharedState.CadData(n, 3)) Then
                                 myRectangle.X = Int(Val(SharedState.CadData(n, 1))) - 65
-                                myRectangle.Y = Int(Val(SharedState.CadData(n, 2)))
+                                myRectangle.Y = Int(Math.Min(Val(SharedState.CadData(n, 2)), Val(SharedState.CadData(n, 4))))
                                 myRectangle.Width = 130
                                 myRectangle.Height = Int(Math.Abs(Val(SharedState.CadData(n, 2)) - Val(SharedState.CadData(n, 4))))
                                 _graphics.DrawRectangle(myPen1, myRectangle)
                             ElseIf Val(SharedState.CadData(n, 2)) = Val(SharedState.CadData(n, 4)) Then
-                                myRectangle.X = Int(Val(SharedState.CadData(n, 1)))
+                                myRectangle.X = Int(Math.Min(Val(SharedState.CadData(n, 1)), Val(SharedState.CadData(n, 3))))
                                 myRectangle.Y = Int(Val(SharedState.CadData(n, 2))) - 65
                                 myRectangle.Width = Int(Math.Abs(Val(SharedState.CadData(n, 1)) - Val(SharedState.CadData(n, 3))))
                                 myRectangle.Height = 130
@@ -218,6 +221,9 @@ Partial Public Class maincad
                 End If
             Next
         End If
+        myPen1.Dispose()
+        myPen2.Dispose()
+        myBrush3.Dispose()
     End Sub
 
 End Class
