@@ -43,11 +43,19 @@ Partial Public Class maincad
 
         If SharedState.SetugoKekkaKeisanCHK = True Then
         Else
+            _MyBrush.Dispose()
+            _MyPen.Dispose()
+            LFont.Dispose()
+            FMT.Dispose()
             Exit Sub
         End If
 
 
         If SharedState.KanaHyojiCHK = 3 Then
+            _MyBrush.Dispose()
+            _MyPen.Dispose()
+            LFont.Dispose()
+            FMT.Dispose()
             Exit Sub
         End If
 
@@ -57,6 +65,8 @@ Partial Public Class maincad
 
             For J = 0 To SharedState.SetugoTenY - 1
 
+                _MyBrush.Dispose()
+                LFont.Dispose()
                 _MyBrush = New System.Drawing.SolidBrush(System.Drawing.ColorTranslator.FromOle(RGB(255, 0, 0)))
                 LFont = New Font(Messages.hqg(), LFontSize, FontStyle.Regular)
 
@@ -185,6 +195,8 @@ Partial Public Class maincad
                 _graphics.DrawString(PS, LFont, _MyBrush, PX, PY)
                 _graphics.ScaleTransform(1, -1)
 
+                _MyBrush.Dispose()
+                LFont.Dispose()
                 _MyBrush = New System.Drawing.SolidBrush(System.Drawing.ColorTranslator.FromOle(RGB(255, 0, 0)))
                 LFont = New Font(Messages.hqg(), LFontSize, FontStyle.Regular)
 
@@ -244,6 +256,8 @@ Label2:
 
                 ' Pen and brush are reset for each joint, so the red highlight below never carries
                 ' over to the next one.
+                _MyPen.Dispose()
+                _MyBrush.Dispose()
                 _MyPen = New System.Drawing.Pen(System.Drawing.ColorTranslator.FromOle(RGB(0, 0, 0)))
                 _MyBrush = New System.Drawing.SolidBrush(System.Drawing.ColorTranslator.FromOle(RGB(128, 128, 128)))
 
@@ -276,6 +290,8 @@ Label2:
                         ' A joint with an empty result text is highlighted red on pink. This
                         ' happens only on the first floor.
                         If SharedState.Table3Result1(I + 2, J + 2) = "" Then
+                            _MyPen.Dispose()
+                            _MyBrush.Dispose()
                             _MyPen = New System.Drawing.Pen(System.Drawing.ColorTranslator.FromOle(RGB(255, 0, 0)))
                             _MyBrush = New System.Drawing.SolidBrush(System.Drawing.ColorTranslator.FromOle(RGB(255, 204, 255)))
                         End If
@@ -327,6 +343,11 @@ Label1:
             Next J
         Next I
 
+        _MyBrush.Dispose()
+        _MyPen.Dispose()
+        LFont.Dispose()
+        FMT.Dispose()
+
     End Sub
 
     ''' <summary>
@@ -368,17 +389,23 @@ Label1:
                 ' Items with 5 in column 7 are filled pink with a magenta outline; all others get
                 ' an outline only.
                 If Val(SharedState.CadData(G, 7)) = 5 Then
+                    _MyBrush.Dispose()
                     _MyBrush = New System.Drawing.SolidBrush(System.Drawing.ColorTranslator.FromOle(RGB(255, 204, 255)))
                     _graphics.FillRectangle(_MyBrush, myRect)
+                    _MyPen.Dispose()
                     _MyPen = New System.Drawing.Pen(System.Drawing.ColorTranslator.FromOle(RGB(255, 0, 255)))
                     _graphics.DrawRectangle(_MyPen, myRect)
                 Else
+                    _MyPen.Dispose()
                     _MyPen = New System.Drawing.Pen(System.Drawing.ColorTranslator.FromOle(RGB(204, 0, 255)))
                     _graphics.DrawRectangle(_MyPen, myRect)
                 End If
             End If
 
         Next G
+
+        _MyBrush.Dispose()
+        _MyPen.Dispose()
 
     End Sub
 
