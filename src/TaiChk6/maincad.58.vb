@@ -10,12 +10,16 @@ Partial Public Class maincad
         Dim Row As Integer
         Dim pens As New Pen(ColorTranslator.FromOle(RGB(51, 0, 204)))
 
-        If StructuralCalc.SharedState.LineCount = 0 Then Exit Sub
+        If StructuralCalc.SharedState.LineCount = 0 Then
+            pens.Dispose()
+            Exit Sub
+        End If
 
         For Row = 1 To StructuralCalc.SharedState.LineCount '件数
             ' Only rows for the current floor (column 8 equal to Kaisu) with kind 12 are drawn. A
             ' column 7 value of 25 selects orange, and anything else selects magenta.
             If Val(StructuralCalc.SharedState.CadData(Row, 8)) = StructuralCalc.SharedState.Kaisu And Val(StructuralCalc.SharedState.CadData(Row, 0)) = 12 Then
+                pens.Dispose()
                 If Val(StructuralCalc.SharedState.CadData(Row, 7)) = 25 Then
                     pens = New Pen(ColorTranslator.FromOle(RGB(255, 153, 0)))
                 Else
@@ -53,6 +57,7 @@ Partial Public Class maincad
             End If
 
         Next
+        pens.Dispose()
     End Sub
 
     Private Sub ExitIfExpired()
