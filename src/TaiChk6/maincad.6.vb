@@ -133,6 +133,7 @@ Label_viewNO:
 
         Panel計測.Visible = False
         ToolStripSeparator14.Visible = False  'ｾﾊﾟﾚｰﾀｰ９
+        ToolStripSeparator33.Visible = False  'ｾﾊﾟﾚｰﾀｰ7
 
         四角床全削除ToolStripMenuItem.Visible = False
         三角床全削除ToolStripMenuItem.Visible = False
