@@ -402,7 +402,7 @@ NextLine:
 
         KabeCount = k
 
-        If WorkSentakuSyile = 0 And WorkSentakuSyile = 6 AndAlso (WorkStyle = 4 Or WorkStyle = 5) Then
+        If (WorkSentakuSyile = 0 Or WorkSentakuSyile = 6) AndAlso (WorkStyle = 4 Or WorkStyle = 5) Then
         Else
             j = 0
             For i = 1 To LineCount
