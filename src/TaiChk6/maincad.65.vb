@@ -34,12 +34,13 @@ Namespace TaiChk6
 
             linePen = New System.Drawing.Pen(System.Drawing.ColorTranslator.FromOle(RGB(51, 0, 204)))
             textBrush = New System.Drawing.SolidBrush(System.Drawing.ColorTranslator.FromOle(RGB(245, 255, 255)))
+            Try
             ' The default text colour is near-white. Modes 1, 3 and 4 draw black and mode 0 draws
             ' grey; any other value keeps the near-white default.
             If SharedState.WorkSentakuSyile = 1 Or SharedState.WorkSentakuSyile = 3 Or SharedState.WorkSentakuSyile = 4 Then
-                textBrush = New System.Drawing.SolidBrush(Color.Black)
+                textBrush.Color = Color.Black
             ElseIf SharedState.WorkSentakuSyile = 0 Then
-                textBrush = New System.Drawing.SolidBrush(System.Drawing.ColorTranslator.FromOle(RGB(100, 100, 100)))
+                textBrush.Color = System.Drawing.ColorTranslator.FromOle(RGB(100, 100, 100))
             End If
 
             '建具ボックス
@@ -153,22 +154,22 @@ Namespace TaiChk6
                             If (SharedState.WallUsageDisplay = 0 Or SharedState.WallUsageDisplay = 3) Then
                                 '文字表示が「記号」か「定型化係数」の時、「構造」の項目に何も無いか対象区分と一致
                                 If Val(Val(SharedState.CadData(_rowIndex, 23))) = 0 Or Val(SharedState.CadData(_rowIndex, 23)) = SharedState.KisoBunRui Then
-                                    textBrush = New System.Drawing.SolidBrush(Color.Black)
+                                    textBrush.Color = Color.Black
                                 Else
-                                    textBrush = New System.Drawing.SolidBrush(Color.Red)
+                                    textBrush.Color = Color.Red
                                 End If
                             Else
-                                textBrush = New System.Drawing.SolidBrush(Color.Black)
+                                textBrush.Color = Color.Black
                             End If
                         Else
-                            textBrush = New System.Drawing.SolidBrush(Color.Black)
+                            textBrush.Color = Color.Black
                         End If
                     Else
-                        textBrush = New System.Drawing.SolidBrush(System.Drawing.ColorTranslator.FromOle(RGB(128, 128, 128)))
+                        textBrush.Color = System.Drawing.ColorTranslator.FromOle(RGB(128, 128, 128))
                     End If
 
                 Else
-                    textBrush = New System.Drawing.SolidBrush(System.Drawing.ColorTranslator.FromOle(RGB(128, 128, 128)))
+                    textBrush.Color = System.Drawing.ColorTranslator.FromOle(RGB(128, 128, 128))
                 End If
 
                 ' When none of the three wall-spec menu items is checked, the label comes from
@@ -589,7 +590,7 @@ Namespace TaiChk6
                 ' Mode 8 opening labels switch to grey 100, replacing the colour picked earlier.
                 If SharedState.WallUsageDisplay = 8 Then
                     If Val(SharedState.CadData(_rowIndex, 20)) > 0 Then
-                        textBrush = New System.Drawing.SolidBrush(System.Drawing.ColorTranslator.FromOle(RGB(100, 100, 100)))
+                        textBrush.Color = System.Drawing.ColorTranslator.FromOle(RGB(100, 100, 100))
                     End If
                 End If
 
@@ -706,6 +707,7 @@ Namespace TaiChk6
                     End If
 
                 ElseIf Val(SharedState.CadData(_rowIndex, 12)) = 3 Then
+                    Textframe = _graphics.MeasureString(STR0, FNT, 3000, Format1)
                     '上下入れ換え(base内図面)
                     If Val(SharedState.CadData(_rowIndex, 2)) < Val(SharedState.CadData(_rowIndex, 4)) Then
                         Tx = (Val(SharedState.CadData(_rowIndex, 1)) + Val(SharedState.CadData(_rowIndex, 3))) / 2 - Textframe.Width
@@ -719,6 +721,7 @@ Namespace TaiChk6
                     End If
 
                 ElseIf Val(SharedState.CadData(_rowIndex, 12)) = 4 Then
+                    Textframe = _graphics.MeasureString(STR0, FNT, 3000, Format1)
                     '点左上、下入れ換え
                     Tx = (Val(SharedState.CadData(_rowIndex, 1)) + Val(SharedState.CadData(_rowIndex, 3))) / 2 - 50 - Textframe.Width
                     Ty = -(Val(SharedState.CadData(_rowIndex, 2)) + Val(SharedState.CadData(_rowIndex, 4))) / 2 - 30 - Textframe.Height / 2
@@ -735,7 +738,11 @@ Namespace TaiChk6
                 End If
                 _graphics.ScaleTransform(1, -1)
             End If
+            Finally
             FNT.Dispose()
+            linePen.Dispose()
+            textBrush.Dispose()
+            End Try
         End Sub
     End Class
 End Namespace
