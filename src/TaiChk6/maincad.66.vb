@@ -43,6 +43,7 @@ Partial Public Class maincad
 
         d = New System.Drawing.Pen(System.Drawing.ColorTranslator.FromOle(RGB(255, 00, 255)))
         b = New System.Drawing.SolidBrush(System.Drawing.ColorTranslator.FromOle(RGB(255, 00, 255)))
+        Try
 
         Dim sizz2 As System.Drawing.SizeF
         Dim mojiretu As String = ""
@@ -607,6 +608,12 @@ Partial Public Class maincad
             Canvas.DrawString(mojiretu, fnt, b, x, y)
         End If
         Canvas.ScaleTransform(1, -1)
+        Finally
+            fnt.Dispose()
+            b.Dispose()
+            d.Dispose()
+            F2.Dispose()
+        End Try
     End Sub
 
 End Class
