@@ -251,11 +251,11 @@ Partial Public Class maincad
                 SharedState.HituyoTK(5) = Fix(((1.03 + 0.1 / SharedState.RoofFactor1 + 0.08 / SharedState.RoofFactor2) * 100 + 0.5)) / 100
                 SharedState.HituyoTK(6) = Fix(((1.23 + 0.1 / SharedState.RoofFactor1 + 0.23 / SharedState.RoofFactor2) * 100 + 0.5)) / 100
                 If SharedState.YaneSyurui = 1 Then
-                    ' For roof type 1 in three-storey houses these values round half up, while the
-                    ' other roof types round up.
-                    SharedState.HituyoTAK(3) = Fix(0.4 * SharedState.HituyoTK(6) * SharedState.床面必耐係数(3) * 100 + 0.5) / 100
-                    SharedState.HituyoTAK(2) = Fix(0.92 * SharedState.HituyoTK(4) * SharedState.床面必耐係数(2) * SharedState.HituyoTK(5) * 100 + 0.5) / 100
-                    SharedState.HituyoTAK(1) = Fix(1.44 * SharedState.HituyoTK(3) * SharedState.床面必耐係数(1) * 100 + 0.5) / 100
+                    ' For roof type 1 in three-storey houses these values round up, as with the
+                    ' other roof types.
+                    SharedState.HituyoTAK(3) = Fix(0.4 * SharedState.HituyoTK(6) * SharedState.床面必耐係数(3) * 100 + 0.9) / 100
+                    SharedState.HituyoTAK(2) = Fix(0.92 * SharedState.HituyoTK(4) * SharedState.床面必耐係数(2) * SharedState.HituyoTK(5) * 100 + 0.9) / 100
+                    SharedState.HituyoTAK(1) = Fix(1.44 * SharedState.HituyoTK(3) * SharedState.床面必耐係数(1) * 100 + 0.9) / 100
                 Else
                     SharedState.HituyoTAK(3) = Fix(0.28 * SharedState.HituyoTK(6) * SharedState.床面必耐係数(3) * 100 + 0.9) / 100
                     SharedState.HituyoTAK(2) = Fix(0.72 * SharedState.HituyoTK(4) * SharedState.床面必耐係数(2) * SharedState.HituyoTK(5) * 100 + 0.9) / 100
