@@ -43,10 +43,10 @@ Partial Public Class maincad
                     Select Case SharedState.CadData(i, 8)
                         Case 1
                             If SharedState.KabeMaisuDataY(1) = 200 Then
-                                ' When floor 1's Y table is full (200 rows), Continue For ends the
-                                ' whole iteration, so this same line's X-direction check further
-                                ' down is skipped as well.
-                                Continue For
+                                ' When floor 1's Y table is full (200 rows), Exit Select skips only
+                                ' this Y row, so this same line's X-direction check further down
+                                ' still runs.
+                                Exit Select
                             Else
                                 ' The counter is raised before it is used, so rows run from 1 to
                                 ' 200 and row 0 is never written.
@@ -171,10 +171,10 @@ Partial Public Class maincad
                         ' Floor 2 follows the same layout and rules as floor 1, using index 2 of
                         ' every counter, table and accumulator.
                         Case 2
-                            ' As on floor 1, a full table ends the iteration and skips this line's
-                            ' X-direction check.
+                            ' As on floor 1, a full table skips only this Y row and keeps this
+                            ' line's X-direction check.
                             If SharedState.KabeMaisuDataY(2) = 200 Then
-                                Continue For
+                                Exit Select
                             Else
                                 SharedState.KabeMaisuDataY(2) = SharedState.KabeMaisuDataY(2) + 1
 
@@ -249,10 +249,10 @@ Partial Public Class maincad
                         ' Floor 3 follows the same layout and rules as floor 1, using index 3 of
                         ' every counter, table and accumulator.
                         Case 3
-                            ' As on floor 1, a full table ends the iteration and skips this line's
-                            ' X-direction check.
+                            ' As on floor 1, a full table skips only this Y row and keeps this
+                            ' line's X-direction check.
                             If SharedState.KabeMaisuDataY(3) = 200 Then
-                                Continue For
+                                Exit Select
                             Else
                                 SharedState.KabeMaisuDataY(3) = SharedState.KabeMaisuDataY(3) + 1
 
@@ -343,7 +343,7 @@ Partial Public Class maincad
                     Select Case SharedState.CadData(i, 8)
                         Case 1
                             ' Once 200 X rows are used for floor 1, further X lines for it record
-                            ' nothing and add nothing to the totals; unlike the Y side, the
+                            ' nothing and add nothing to the totals; as on the Y side, the
                             ' iteration simply runs to its end.
                             If SharedState.KabeMaisuDataX(1) = 200 Then
                             Else
