@@ -34,6 +34,7 @@ Partial Public Class maincad
                 _graphics.DrawLine(linePen, coords(1), coords(2), coords(3), coords(4))
             Next i
         End If
+        linePen.Dispose()
     End Sub
 
     ''' <summary>
@@ -50,6 +51,7 @@ Partial Public Class maincad
         coords(3) = Int(PointXs(1))
         coords(4) = Int(PointYs(1))
         _graphics.DrawLine(linePen, coords(1), coords(2), coords(3), coords(4))
+        linePen.Dispose()
     End Sub
 
     ''' <summary>
@@ -91,6 +93,7 @@ Partial Public Class maincad
 
         linePen = New Pen(ColorTranslator.FromOle(RGB(51, 0, 204)))
         fillBrush = New SolidBrush(ColorTranslator.FromOle(RGB(245, 255, 255)))
+        Try
 
         _pointXs(0) = Val(PointXs(0))
         _pointYs(0) = Val(PointYs(0))
@@ -117,7 +120,9 @@ Partial Public Class maincad
             SharedState.WorkStyle = 6 Or _
             SharedState.WorkStyle = 110 Then
 
+            linePen.Dispose()
             linePen = New Pen(ColorTranslator.FromOle(RGB(255, 0, 255)))
+            fillBrush.Dispose()
             fillBrush = New SolidBrush(ColorTranslator.FromOle(RGB(255, 204, 255)))
             _graphics.FillPolygon(fillBrush, points, Drawing2D.FillMode.Winding)
             _graphics.DrawPolygon(linePen, points)
@@ -129,6 +134,7 @@ Partial Public Class maincad
             ' Flipping y keeps the text upright. The y coordinate is negated below to land on the
             ' same spot, and the second flip restores the transform.
             _graphics.ScaleTransform(1, -1)
+            fillBrush.Dispose()
             fillBrush = New SolidBrush(ColorTranslator.FromOle(RGB(255, 0, 255)))
             ' Centroid of the three vertices. For example, (0,0), (900,0), (0,600) gives
             ' (300,200). The text is then offset by half its measured size to centre it there.
@@ -147,6 +153,7 @@ Partial Public Class maincad
             ' The colour is chosen only when WorkSentakuSyile is 0. Otherwise the pale default
             ' brush set above is used for the fill.
             If SharedState.WorkSentakuSyile = 0 Then
+                fillBrush.Dispose()
                 If SharedState.FloorAttribute = 1 Then
                     fillBrush = New SolidBrush(ColorTranslator.FromOle(RGB(215, 215, 255)))
                 ElseIf SharedState.FloorAttribute = 2 Then
@@ -159,12 +166,14 @@ Partial Public Class maincad
 
         End If
 
+        linePen.Dispose()
         linePen = New Pen(ColorTranslator.FromOle(RGB(51, 0, 204)))
         _graphics.DrawPolygon(linePen, points)
         If 部屋名表示ToolStripMenuItem.Checked = False Then Exit Sub
         If SharedState.SitumeiHyoji = 1 Then Exit Sub
         If _labelText2 = Messages.П() Then Exit Sub
         _graphics.ScaleTransform(1, -1)
+        fillBrush.Dispose()
         fillBrush = New SolidBrush(ColorTranslator.FromOle(RGB(51, 0, 204)))
         xs(0) = Int((Val(xs(0)) + Val(xs(1)) + Val(xs(2))) / 3)
         ys(0) = Int((Val(ys(0)) + Val(ys(1)) + Val(ys(2))) / 3)
@@ -173,6 +182,12 @@ Partial Public Class maincad
         textY = -ys(0) - Math.Round(textSize.Height / 2, 0)
         _graphics.DrawString(SharedState.Situmei2, labelFont, fillBrush, textX, textY)
         _graphics.ScaleTransform(1, -1)
+        Finally
+            labelFont.Dispose()
+            textFormat.Dispose()
+            linePen.Dispose()
+            fillBrush.Dispose()
+        End Try
     End Sub
 
     ''' <summary>
@@ -233,6 +248,7 @@ Partial Public Class maincad
 
             Next i
         End If
+        linePen.Dispose()
 
     End Sub
 
@@ -282,6 +298,7 @@ Partial Public Class maincad
 
         linePen = New Pen(ColorTranslator.FromOle(RGB(51, 0, 204)))
         fillBrush = New SolidBrush(ColorTranslator.FromOle(RGB(245, 255, 255)))
+        Try
 
         If SharedState.LineCount = 0 Then Exit Sub
         If SharedState.Kaku3Count = 0 Then Exit Sub
@@ -348,6 +365,7 @@ Partial Public Class maincad
 
                     If 床入力時塗床表示ToolStripMenuItem.Checked Then
                         ' The fill colour comes from column 15 of the third matching line.
+                        fillBrush.Dispose()
                         If SharedState.CadData(lineNo, 15) = 1 Then
                             fillBrush = New SolidBrush(ColorTranslator.FromOle(RGB(215, 215, 255)))
                         ElseIf SharedState.CadData(lineNo, 15) = 2 Then
@@ -370,6 +388,7 @@ Partial Public Class maincad
                     If SharedState.SitumeiHyoji = 1 Then Exit For
                     If _labelText2 = Messages.П() Then Exit For
                     _graphics.ScaleTransform(1, -1)
+                    fillBrush.Dispose()
                     fillBrush = New SolidBrush(ColorTranslator.FromOle(RGB(51, 0, 204)))
                     xs(0) = Int((Val(_pointXs(0)) + Val(_pointXs(1)) + Val(_pointXs(2))) / 3)
                     ys(0) = Int((Val(_pointYs(0)) + Val(_pointYs(1)) + Val(_pointYs(2))) / 3)
@@ -384,6 +403,12 @@ Partial Public Class maincad
                 End If
             Next lineNo
         Next triangleNo
+        Finally
+            labelFont.Dispose()
+            textFormat.Dispose()
+            linePen.Dispose()
+            fillBrush.Dispose()
+        End Try
     End Sub
 
 End Class
