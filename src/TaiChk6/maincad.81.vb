@@ -61,6 +61,7 @@ Partial Public Class maincad
         ReDim ys(0 To 3)
 
 
+        Try
         ' Leaves before any loop when there are no lines or no rectangles.
         If SharedState.LineCount = 0 Or SharedState.Kaku4Count = 0 Then Exit Sub
         For rectNo = 1 To SharedState.Kaku4Count
@@ -127,6 +128,7 @@ Partial Public Class maincad
 
                         If 床入力時塗床表示ToolStripMenuItem.Checked = True Then
                             ' Fill colour comes from column 15 of the fourth corner row only.
+                            fillBrush.Dispose()
                             If Val(SharedState.CadData(lineNo, 15)) = 1 Then
                                 fillBrush = New System.Drawing.SolidBrush(System.Drawing.ColorTranslator.FromOle(RGB(215, 215, 255)))
                             ElseIf Val(SharedState.CadData(lineNo, 15)) = 2 Then
@@ -153,6 +155,7 @@ Partial Public Class maincad
                                     ' stay paired, or everything drawn later stays flipped.
                                     _graphics.ScaleTransform(1, -1)
 
+                                    fillBrush.Dispose()
                                     fillBrush = New System.Drawing.SolidBrush(System.Drawing.ColorTranslator.FromOle(RGB(51, 0, 204)))
 
                                     ' Midpoint of corners 1 and 3, the diagonal, provided the rows
@@ -180,6 +183,12 @@ Partial Public Class maincad
                 End If
             Next lineNo
         Next rectNo
+        Finally
+            fillBrush.Dispose()
+            outlinePen.Dispose()
+            labelFont.Dispose()
+            textFormat.Dispose()
+        End Try
     End Sub
 
     ''' <summary>
@@ -227,6 +236,7 @@ Partial Public Class maincad
         ReDim ys(0 To 4)
 
 
+        Try
         If SharedState.LineCount = 0 Or SharedState.Kaku4Count = 0 Then Exit Sub
         For rectNo = 1 To SharedState.Kaku4Count
             cornerCount = 0
@@ -275,18 +285,21 @@ Partial Public Class maincad
                         polygon = points
 
                         If 床入力時塗床表示ToolStripMenuItem.Checked = True Then
+                            fillBrush.Dispose()
                             fillBrush = New System.Drawing.SolidBrush(System.Drawing.ColorTranslator.FromOle(RGB(245, 255, 255)))
 
                             _graphics.FillPolygon(CType(fillBrush, SolidBrush), polygon, System.Drawing.Drawing2D.FillMode.Winding)
                         End If
 
                         ' Replaces the blue pen for every rectangle drawn here.
+                        outlinePen.Dispose()
                         outlinePen = New System.Drawing.Pen(System.Drawing.ColorTranslator.FromOle(RGB(255, 0, 0)))
                         _graphics.DrawPolygon(outlinePen, polygon)
 
                         ' Same paired flip as in DrawRoomLabels.
                         _graphics.ScaleTransform(1, -1)
 
+                        fillBrush.Dispose()
                         fillBrush = New System.Drawing.SolidBrush(System.Drawing.ColorTranslator.FromOle(RGB(255, 0, 0)))
 
                         xs(0) = Int((Val(_tileGrid(0, 0)) + Val(_tileGrid(2, 0))) / 2)
@@ -308,6 +321,12 @@ Partial Public Class maincad
                 End If
             Next lineNo
         Next rectNo
+        Finally
+            fillBrush.Dispose()
+            outlinePen.Dispose()
+            labelFont.Dispose()
+            textFormat.Dispose()
+        End Try
 
     End Sub
 
