@@ -80,18 +80,22 @@ Partial Public Class maincad
 
                 ' Column 7 is the line status: 9 draws green and 2 draws red.
                 If Val(SharedState.SinData(ix, 7)) = 9 Then
+                    linePen.Dispose()
                     linePen = New System.Drawing.Pen(System.Drawing.ColorTranslator.FromOle(RGB(0, 125, 0)))
                 End If
 
                 If Val(SharedState.SinData(ix, 7)) = 9 Then
+                    labelBrush.Dispose()
                     labelBrush = New System.Drawing.SolidBrush(System.Drawing.ColorTranslator.FromOle(RGB(0, 125, 0)))
                 End If
 
                 If Val(SharedState.SinData(ix, 7)) = 2 Then
+                    linePen.Dispose()
                     linePen = New System.Drawing.Pen(System.Drawing.ColorTranslator.FromOle(RGB(255, 0, 0)))
                 End If
 
                 If Val(SharedState.SinData(ix, 7)) = 2 Then
+                    labelBrush.Dispose()
                     labelBrush = New System.Drawing.SolidBrush(System.Drawing.ColorTranslator.FromOle(RGB(255, 0, 0)))
                 End If
 
@@ -188,6 +192,8 @@ Partial Public Class maincad
             ' SinWorkLine is a SinData row index, like ix. This runs after the loop so the magenta
             ' copy covers the same line drawn in its status colour.
             If SharedState.WorkSentakuSyile = 2 And SharedState.WorkStyle = 6 And SharedState.SinWorkLine > 0 Then
+                linePen.Dispose()
+                labelBrush.Dispose()
                 linePen = New System.Drawing.Pen(System.Drawing.ColorTranslator.FromOle(RGB(255, 0, 255)))
                 labelBrush = New System.Drawing.SolidBrush(System.Drawing.ColorTranslator.FromOle(RGB(255, 0, 255)))
 
@@ -261,6 +267,11 @@ Partial Public Class maincad
 
         End If
 
+        labelFont.Dispose()
+        textFormat.Dispose()
+        linePen.Dispose()
+        labelBrush.Dispose()
+
     End Sub
 
     ''' <summary>
@@ -319,9 +330,11 @@ Partial Public Class maincad
             For ix = 1 To SharedState.SinCount
 
                 If Val(SharedState.SinData(ix, 7)) = 9 Then
+                    labelBrush.Dispose()
                     labelBrush = New System.Drawing.SolidBrush(System.Drawing.ColorTranslator.FromOle(RGB(0, 125, 0)))
                 End If
                 If Val(SharedState.SinData(ix, 7)) = 2 Then
+                    labelBrush.Dispose()
                     labelBrush = New System.Drawing.SolidBrush(System.Drawing.ColorTranslator.FromOle(RGB(255, 0, 0)))
                 End If
 
@@ -385,6 +398,9 @@ Partial Public Class maincad
             Next ix
 
         End If
+        labelFont.Dispose()
+        textFormat.Dispose()
+        labelBrush.Dispose()
     End Sub
 
 End Class
