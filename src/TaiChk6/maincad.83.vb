@@ -75,6 +75,8 @@ Partial Public Class maincad
 
 
         For cnt = 1 To SharedState.SinCount
+            F1Pen.Dispose()
+            F2Brush.Dispose()
             ' SinData column 0 selects the direction: 1 is a vertical line at x = column 1, and 2
             ' is a horizontal line at y = column 2. Any other value draws nothing for the entry.
             If Val(SharedState.SinData(cnt, 0)) = 1 Then 'X軸方向の寸法データであるときの処理
@@ -230,6 +232,7 @@ Partial Public Class maincad
 
                     End If
                     _graphics.ScaleTransform(1, -1)
+                    F2Brush.Dispose()
                     F2Brush = New SolidBrush(ColorTranslator.FromOle(RGB(255, 0, 0)))
 
                     StrPos = _graphics.MeasureString(StrPosY, FFont, 4000, MStrFormat)
@@ -377,6 +380,7 @@ Partial Public Class maincad
                     End If
 
                     _graphics.ScaleTransform(1, -1)
+                    F2Brush.Dispose()
                     F2Brush = New SolidBrush(ColorTranslator.FromOle(RGB(255, 0, 0)))
 
                     StrPos = _graphics.MeasureString(StrPosY, FFont, 4000, MStrFormat)
@@ -395,6 +399,10 @@ SiaL1:
 
 Next cnt
         End If
+        F1Pen.Dispose()
+        F2Brush.Dispose()
+        FFont.Dispose()
+        MStrFormat.Dispose()
             ' Runs even when SinCount is 0.
             If SharedState.PointStyle = 2 Then
                 Call ComputeIntersections()
