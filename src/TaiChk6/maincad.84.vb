@@ -66,10 +66,9 @@ Partial Public Class maincad
                                 Exit For
                             End If
                         End If
-                        ' The first diagonal whose extended line passes within tolerance ends the
-                        ' search, whether or not the span test above matched. Later diagonals are
-                        ' not tried.
-                        Exit Do
+                        ' A diagonal whose extended line passes within tolerance but whose span
+                        ' test did not match is passed over, and later diagonals are still tried.
+                        Continue For
                     End If
                 Next
                 If _hitIndex <> 0 Then
@@ -165,8 +164,8 @@ Partial Public Class maincad
                     End If
                 End If
                 ' This is reached when the click is near this line's extension but outside its
-                ' span. Nothing is deleted and later lines are not tried.
-                Exit Sub
+                ' span. Nothing is deleted for this line and later lines are still tried.
+                Continue For
             End If
         Next
 
@@ -286,9 +285,8 @@ Partial Public Class maincad
                         End If
                     End If
                 End If
-                ' A near line outside its span ends the routine with SinWorkLine at 0. There is no
-                ' beep, and SentakuZumiChk is left unchanged.
-                Exit Sub
+                ' A near line outside its span is passed over, and later lines are still tried.
+                Continue For
             End If
         Next
 
@@ -358,8 +356,11 @@ Partial Public Class maincad
         If sub_bord.Height < 10 Then
             Exit Sub
         End If
+        Dim oldImage As Image = sub_bord.Image
         Dim wkBmp As New Bitmap(sub_bord.Width, sub_bord.Height)
         sub_bord.Image = wkBmp
+        If _drawGraphics IsNot Nothing Then _drawGraphics.Dispose()
+        If oldImage IsNot Nothing Then oldImage.Dispose()
         _drawGraphics = Graphics.FromImage(sub_bord.Image)
         _drawGraphics.TextRenderingHint = Drawing.Text.TextRenderingHint.AntiAliasGridFit
         _canvasWidth = sub_bord.Width
@@ -399,6 +400,7 @@ Partial Public Class maincad
         ' Dashed lines are skipped when scaleFactor is below 0.025.
         toggle = 1
         For i = 1 To 200
+            Dim prevPen As Pen = wkPen
             ' Val returns 0 for a GRID that is not numeric, which puts every line on zero and runs
             ' all 200 steps.
             gx = CInt(Int(i * Val(SharedState.GRID)))
@@ -432,6 +434,7 @@ Partial Public Class maincad
                             wkPen = New Pen(ColorTranslator.FromOle(RGB(122, 122, 122)))
                     End Select
                 End If
+                If wkPen IsNot prevPen Then prevPen.Dispose()
                 wkPen.DashStyle = Drawing2D.DashStyle.Solid
             Else
                 toggle = 0
@@ -445,6 +448,7 @@ Partial Public Class maincad
                     Case 3
                         wkPen = New Pen(ColorTranslator.FromOle(RGB(122, 122, 122)))
                 End Select
+                If wkPen IsNot prevPen Then prevPen.Dispose()
                 wkPen.DashStyle = Drawing2D.DashStyle.Dash
                 If SharedState.scaleFactor < 0.025 Then
                     Continue For
@@ -525,6 +529,7 @@ Partial Public Class maincad
         If SharedState.scaleFactor > 0.04 Then
             fontSize = CInt(Fix(fontSize * 0.04 / SharedState.scaleFactor))
         End If
+        wkFont.Dispose()
         wkFont = New Font(Messages.LabelFontName(), fontSize, FontStyle.Regular)
         If yMin + frameW < 0 And yMax - bandH > 0 Then
             wkStr = Messages.ZeroLevelLabel()
@@ -537,6 +542,7 @@ Partial Public Class maincad
         End If
         If Not SharedState.DxfDisplayChk Then
             If xMin + frameW < 0 And xMax - bandH > 0 Then
+                wkStr = ""
                 If SharedState.AxisDisplay = 2 Or (SharedState.AxisDisplay = 3 And SharedState.NanameSinData(SharedState.NTori, 0) = 4) Then
                     wkStr = Messages.SecondAxisCaption()
                 ElseIf SharedState.AxisDisplay = 1 Or (SharedState.AxisDisplay = 3 And SharedState.NanameSinData(SharedState.NTori, 0) = 3) Then
@@ -594,6 +600,7 @@ Partial Public Class maincad
         If SharedState.scaleFactor > 0.04 Then
             fontSize = CInt(Fix(fontSize * 0.04 / SharedState.scaleFactor))
         End If
+        wkFont.Dispose()
         wkFont = New Font(Messages.LabelFontName(), fontSize, FontStyle.Regular)
         ' Coordinate labels fall on every second grid line, which are the solid ones, and are
         ' centred on them in the bottom strip.
@@ -620,6 +627,7 @@ Partial Public Class maincad
         ' This undoes the flip made for text. _drawGraphics keeps its transform, so later drawing
         ' would otherwise come out upside down.
         _drawGraphics.ScaleTransform(1, -1)
+        wkFont.Dispose()
     End Sub
 End Class
 End Namespace
