@@ -33,6 +33,7 @@ Partial Public Class maincad
         End If
         zFont = New System.Drawing.Font(Messages.FontName(), fntSize, FontStyle.Regular)
         stringFormat = New System.Drawing.StringFormat
+        Try
 
         For fo1 As Integer = 1 To 4
             xp(fo1) = Int(Val(SavedCadData(_hitSegmentIndex, fo1)))
@@ -112,6 +113,14 @@ Partial Public Class maincad
         _drawGraphics.ScaleTransform(1.0, -1.0)
 
         Exit Sub
+        Finally
+            zFont.Dispose()
+            stringFormat.Dispose()
+            zpen.Dispose()
+            zBrush.Dispose()
+            ptn1.Dispose()
+            ptn2.Dispose()
+        End Try
 
     End Sub
     Private Sub OnReservedEvent()
