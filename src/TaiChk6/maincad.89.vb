@@ -73,6 +73,7 @@ Partial Public Class maincad
         ' though nothing is drawn on it.
         If SharedState.Kaidate = 2 Then
             ShigutiMainBord.Visible = False
+            teki2bs.Dispose()
             Exit Sub
         End If
         uFont = New System.Drawing.Font(Messages.ә(), 9, FontStyle.Regular)
@@ -80,13 +81,21 @@ Partial Public Class maincad
         sf = New StringFormat
         ' New Bitmap throws for a zero or negative size, so the drawing is abandoned instead.
         If ShigutiSubBord.Width < 10 Then
+            teki2bs.Dispose()
+            uFont.Dispose()
+            sf.Dispose()
             Exit Sub
         End If
         If ShigutiSubBord.Height < 10 Then
+            teki2bs.Dispose()
+            uFont.Dispose()
+            sf.Dispose()
             Exit Sub
         End If
         Bmp = New Bitmap(ShigutiSubBord.Width, ShigutiSubBord.Height)
+        Dim oldImage As Image = ShigutiSubBord.Image
         ShigutiSubBord.Image = Bmp
+        If oldImage IsNot Nothing Then oldImage.Dispose()
         ' exo draws into the bitmap just assigned as the board's image, so everything below lands
         ' in that image.
         exo = Graphics.FromImage(ShigutiSubBord.Image)
@@ -403,10 +412,14 @@ Partial Public Class maincad
         exo.DrawLine(Pens.Black, 10, k0x2, 100 + (SharedState.KenkokuSetugoCount * 45), k0x2)
 
         k0x2 = k0x2 + 10
-        ' The title switches here only for AxisDisplay 1 and 2; AxisDisplay 3 always gets iwh().
-        If ((SharedState.AxisDisplay = 1) And (SharedState.XWidth2(0) = SharedState.XWidth2(1))) And (SharedState.HariXWidth2 = 0) Then
+        ' The title switches with the same single-table tests as the neighbouring rows.
+        If ((((SharedState.AxisDisplay = 1) And (SharedState.HariXWidth2 = 0)) Or ((SharedState.AxisDisplay = 3) And _
+                (SharedState.NanameSinData(SharedState.NTori, 0) = 3))) And _
+            (SharedState.XWidth2(0) = SharedState.XWidth2(1))) Then
             str1 = Messages.ivt()
-        ElseIf ((SharedState.AxisDisplay = 2) And (SharedState.YWidth2(0) = SharedState.YWidth2(1))) And (SharedState.HariYWidth2 = 0) Then
+        ElseIf (((SharedState.AxisDisplay = 2) And (SharedState.HariYWidth2 = 0)) Or _
+                ((SharedState.AxisDisplay = 3) And (SharedState.NanameSinData(SharedState.NTori, 0) = 4))) And _
+                (SharedState.YWidth2(0) = SharedState.YWidth2(1)) Then
             str1 = Messages.ivt()
         Else
             str1 = Messages.iwh()
@@ -822,7 +835,8 @@ Partial Public Class maincad
             End If
         End If
         ' Single-table layouts, including AxisDisplay 3 on an axis whose widths match, get the
-        ' isq() note when the check box is on. It is drawn 10 pixels below the bottom rule.
+        ' isq() note when the check box is on. It is drawn 10 pixels below the bottom rule, or 20
+        ' below it when the factor note above was drawn.
         If (((SharedState.AxisDisplay = 1) And (SharedState.XWidth2(0) = SharedState.XWidth2(1))) And (SharedState.HariXWidth2 = 0)) Or _
                 ((SharedState.AxisDisplay = 2) And (SharedState.YWidth2(0) = SharedState.YWidth2(1))) And (SharedState.HariYWidth2 = 0) Or _
                 (SharedState.AxisDisplay = 3) And (((SharedState.NanameSinData(SharedState.NTori, 0) = 3) And _
@@ -832,12 +846,11 @@ Partial Public Class maincad
                 str1 = Messages.isq()
                 textSize = exo.MeasureString(str1, uFont, 1000, sf)
                 strPosX = 17
-                If SharedState.構造Ｎ値(1) = 1.0 Then
+                If (Not SharedState.KenkokuTakaChk1) Or SharedState.構造Ｎ値(1) = 1.0 Then
                     strPosY = k0x2 + 10
                 Else
                     strPosY = k0x2 + 20
                 End If
-                strPosY = k0x2 + 10
                 exo.DrawString(str1, uFont, Brushes.Black, strPosX, strPosY)
             End If
         End If
@@ -846,11 +859,19 @@ Partial Public Class maincad
         If (((SharedState.AxisDisplay = 1) And (SharedState.HariXWidth2 = 0)) Or _
                 ((SharedState.AxisDisplay = 3) And (SharedState.NanameSinData(SharedState.NTori, 0) = 3))) _
                 And (SharedState.XWidth2(0) = SharedState.XWidth2(1)) Then
+            exo.Dispose()
+            teki2bs.Dispose()
+            uFont.Dispose()
+            sf.Dispose()
             Exit Sub
         End If
         If (((SharedState.AxisDisplay = 2) And (SharedState.HariYWidth2 = 0)) Or _
                 ((SharedState.AxisDisplay = 3) And (SharedState.NanameSinData(SharedState.NTori, 0) = 4))) _
                 And (SharedState.YWidth2(0) = SharedState.YWidth2(1)) Then
+            exo.Dispose()
+            teki2bs.Dispose()
+            uFont.Dispose()
+            sf.Dispose()
             Exit Sub
         End If
         ' pHighy is set when any column is flagged in field 19 of KenkokuSetugo1. It decides which
@@ -1304,6 +1325,10 @@ Partial Public Class maincad
                 exo.DrawString(str1, uFont, Brushes.Black, strPosX, strPosY)
             End If
         End If
+        exo.Dispose()
+        teki2bs.Dispose()
+        uFont.Dispose()
+        sf.Dispose()
 
     End Sub
 
