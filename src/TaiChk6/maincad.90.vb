@@ -12,6 +12,7 @@ Partial Public Class maincad
         ' Red by default; the blue pen replaces it when FloorDisplayChk is set.
         Dim pn As New System.Drawing.Pen(System.Drawing.ColorTranslator.FromOle(RGB(255, 0, 0)))
         If StructuralCalc.SharedState.FloorDisplayChk = True Then
+            pn.Dispose()
             pn = New System.Drawing.Pen(System.Drawing.ColorTranslator.FromOle(RGB(0, 0, 255)))
         End If
         ' The width is set after the colour choice so it applies to whichever pen is kept.
@@ -22,6 +23,7 @@ Partial Public Class maincad
         posy(0) = (Val(StructuralCalc.SharedState.SujikaiZusi(2)) + Val(StructuralCalc.SharedState.SujikaiZusi(4))) / 2
         ' Circle of diameter 150 centred on the midpoint.
         _graphics.DrawEllipse(pn, pos(0) - 75, posy(0) - 75, 150, 150)
+        pn.Dispose()
 
     End Sub
 
@@ -44,6 +46,7 @@ Partial Public Class maincad
         Dim yy(4) As Integer
         Dim zx(4) As Integer
         If StructuralCalc.SharedState.FloorDisplayChk = True Then
+            pn.Dispose()
             pn = New System.Drawing.Pen(System.Drawing.ColorTranslator.FromOle(RGB(0, 0, 255)))
         End If
         pn.Width = 20
@@ -123,7 +126,7 @@ Partial Public Class maincad
             _graphics.DrawLine(pn, xx(2), yy(2), xx(3), yy(3))
             _graphics.DrawLine(pn, xx(1), yy(1), xx(4), yy(4))
 
-        ElseIf StructuralCalc.SharedState.SujikaiZusi(6) = 3 Then
+        ElseIf Val(StructuralCalc.SharedState.SujikaiZusi(6)) = 3 Then
             '大　下
 
 
@@ -171,6 +174,7 @@ Partial Public Class maincad
             _graphics.DrawLine(pn, xx(1), yy(1), xx(4), yy(4))
 
         End If
+        pn.Dispose()
 
 
     End Sub
