@@ -83,6 +83,7 @@ Partial Public Class maincad
             _graphics.DrawLine(eurzxpen, eurzx2(0), eurzy2(0), eurzx2(2), eurzy2(2))
             _graphics.DrawLine(eurzxpen, eurzx2(1), eurzy2(1), eurzx2(2), eurzy2(2))
         End If
+        eurzxpen.Dispose()
 
     End Sub
     ''' <summary>
@@ -150,6 +151,7 @@ Partial Public Class maincad
             _graphics.DrawLine(eurzxpen, eurzx2(0), eurzy2(0), eurzx2(4), eurzy2(4))
             _graphics.DrawLine(eurzxpen, eurzx2(3), eurzy2(3), eurzx2(4), eurzy2(4))
         End If
+        eurzxpen.Dispose()
     End Sub
 End Class
 End Namespace
