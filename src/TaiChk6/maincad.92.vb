@@ -104,6 +104,7 @@ Partial Public Class maincad
             _graphics.DrawLine(P1, X(1), Y(1), X(2), Y(2))
             _graphics.DrawLine(P1, X(3), Y(3), X(4), Y(4))
         End If
+        P1.Dispose()
     End Sub
 
 End Class
