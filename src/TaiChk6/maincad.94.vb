@@ -18,15 +18,15 @@ Partial Public Class maincad
         Dim L As Integer '汎用ｶｳﾝﾀ
         Dim Nx1 As Object
 
-        Dim Kabes As Integer
-        Dim Kabee As Integer
-        Dim Kabes2 As Integer
-        Dim Kabee2 As Integer
+        Dim Kabes As Double
+        Dim Kabee As Double
+        Dim Kabes2 As Double
+        Dim Kabee2 As Double
 
-        Dim Kabesx As Integer
-        Dim Kabeex As Integer
-        Dim Kabesy As Integer
-        Dim Kabeey As Integer
+        Dim Kabesx As Double
+        Dim Kabeex As Double
+        Dim Kabesy As Double
+        Dim Kabeey As Double
 
         Dim Kosuu As Integer
         Dim Koteisu As Integer
@@ -135,16 +135,16 @@ Partial Public Class maincad
                             FirstX = Fix((ClickX + SharedState.WWCoordX1) * 10) / 10
                             ThirdX = Fix((ClickX + SharedState.WWCoordX2) * 10) / 10
                         Else
-                            ThirdX = Fix((ClickX + SharedState.WWCoordX2) * 10) / 10
-                            FirstX = Fix((ClickX + SharedState.WWCoordX1) * 10) / 10
+                            ThirdX = Fix((ClickX + SharedState.WWCoordX1) * 10) / 10
+                            FirstX = Fix((ClickX + SharedState.WWCoordX2) * 10) / 10
                         End If
 
                         If BaseOffset + SharedState.WWCoordY1 < BaseOffset + SharedState.WWCoordY2 Then
                             FirstY = Fix((BaseOffset + SharedState.WWCoordY1) * 10) / 10
                             ThirdY = Fix((BaseOffset + SharedState.WWCoordY2) * 10) / 10
                         Else
-                            ThirdY = Fix((BaseOffset + SharedState.WWCoordY2) * 10) / 10
-                            FirstY = Fix((BaseOffset + SharedState.WWCoordY1) * 10) / 10
+                            ThirdY = Fix((BaseOffset + SharedState.WWCoordY1) * 10) / 10
+                            FirstY = Fix((BaseOffset + SharedState.WWCoordY2) * 10) / 10
                         End If
                     End If
 
