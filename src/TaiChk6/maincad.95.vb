@@ -87,8 +87,8 @@ Partial Public Class maincad
 
                             If SharedState.WorkStyle = 3 Then
                                 ' The comparisons are strict, so a corner on the rectangle border
-                                ' does not count. If FirstX is above ThirdX, no corner can match.
-                                If edgeX1 > FirstX And edgeX1 < ThirdX And edgeY1 > FirstY And edgeY1 < ThirdY Then
+                                ' does not count. The rectangle corners may come in either order.
+                                If edgeX1 > Math.Min(FirstX, ThirdX) And edgeX1 < Math.Max(FirstX, ThirdX) And edgeY1 > Math.Min(FirstY, ThirdY) And edgeY1 < Math.Max(FirstY, ThirdY) Then
                                     SharedState.FloorDuplicatePresent = True
                                     GoTo CheckDone
                                 End If
@@ -134,6 +134,7 @@ Partial Public Class maincad
                                 End If
                             End If
 
+                            If hitCount = 1 And hitXs(0) = _pointXs(4) And hitYs(0) = _pointYs(4) Then GoTo NextEdge
                             hitXs(hitCount) = _pointXs(4)
                             hitYs(hitCount) = _pointYs(4)
                             hitCount += 1
