@@ -80,12 +80,13 @@ Partial Public Class maincad
                     crossY(0) = 0
                     crossX(1) = 0
                     crossY(1) = 0
-                    ' This tests the edges from corner 0 to 1, 1 to 2 and 2 to 3.
+                    ' This tests the edges from corner 0 to 1, 1 to 2 and 2 back to 0. Slot 3 is no corner:
+                    ' the callers fill only corners 0 to 2 of the new triangle.
                     For j = 0 To 2
                         x3 = _pointXs(j)
                         y3 = _pointYs(j)
-                        x4 = _pointXs(j + 1)
-                        y4 = _pointYs(j + 1)
+                        x4 = _pointXs((j + 1) Mod 3)
+                        y4 = _pointYs((j + 1) Mod 3)
                         dx2 = x4 - x3
                         dy2 = y4 - y3
                         a2 = -dy2
@@ -99,20 +100,20 @@ Partial Public Class maincad
                         ' 12.3 and -12.37 gives -12.3.
                         _pointXs(4) = Fix((b1 * c2 - b2 * c1) / det * 10) / 10
                         _pointYs(4) = Fix((a2 * c1 - a1 * c2) / det * 10) / 10
-                        If _pointXs(j) = _pointXs(j + 1) Then
+                        If _pointXs(j) = _pointXs((j + 1) Mod 3) Then
                             ' The bounds are inclusive when the edge runs toward larger values and
                             ' strict when it runs toward smaller ones.
-                            If ((_pointYs(j) <= _pointYs(j + 1)) And (_pointYs(j) <= _pointYs(4)) And (_pointYs(4) <= _pointYs(j + 1))) Then GoTo L27
-                            If ((_pointYs(j) > _pointYs(j + 1)) And (_pointYs(j) > _pointYs(4)) And (_pointYs(4) > _pointYs(j + 1))) Then GoTo L27
+                            If ((_pointYs(j) <= _pointYs((j + 1) Mod 3)) And (_pointYs(j) <= _pointYs(4)) And (_pointYs(4) <= _pointYs((j + 1) Mod 3))) Then GoTo L27
+                            If ((_pointYs(j) > _pointYs((j + 1) Mod 3)) And (_pointYs(j) > _pointYs(4)) And (_pointYs(4) > _pointYs((j + 1) Mod 3))) Then GoTo L27
                             GoTo L28
-                        ElseIf ((_pointXs(j) <= _pointXs(j + 1)) And (_pointXs(j) <= _pointXs(4)) And (_pointXs(4) <= _pointXs(j + 1))) Then
-                            If ((_pointYs(j) <= _pointYs(j + 1)) And (_pointYs(j) <= _pointYs(4)) And (_pointYs(4) <= _pointYs(j + 1))) Then GoTo L27
-                            If ((_pointYs(j) > _pointYs(j + 1)) And (_pointYs(j) > _pointYs(4)) And (_pointYs(4) > _pointYs(j + 1))) Then GoTo L27
+                        ElseIf ((_pointXs(j) <= _pointXs((j + 1) Mod 3)) And (_pointXs(j) <= _pointXs(4)) And (_pointXs(4) <= _pointXs((j + 1) Mod 3))) Then
+                            If ((_pointYs(j) <= _pointYs((j + 1) Mod 3)) And (_pointYs(j) <= _pointYs(4)) And (_pointYs(4) <= _pointYs((j + 1) Mod 3))) Then GoTo L27
+                            If ((_pointYs(j) > _pointYs((j + 1) Mod 3)) And (_pointYs(j) > _pointYs(4)) And (_pointYs(4) > _pointYs((j + 1) Mod 3))) Then GoTo L27
                             GoTo L28
                         Else
-                            If Not ((_pointXs(j) > _pointXs(j + 1)) And (_pointXs(j) > _pointXs(4)) And (_pointXs(4) > _pointXs(j + 1))) Then GoTo L28
-                            If ((_pointYs(j) <= _pointYs(j + 1)) And (_pointYs(j) <= _pointYs(4)) And (_pointYs(4) <= _pointYs(j + 1))) Then GoTo L27
-                            If ((_pointYs(j) > _pointYs(j + 1)) And (_pointYs(j) > _pointYs(4)) And (_pointYs(4) > _pointYs(j + 1))) Then GoTo L27
+                            If Not ((_pointXs(j) > _pointXs((j + 1) Mod 3)) And (_pointXs(j) > _pointXs(4)) And (_pointXs(4) > _pointXs((j + 1) Mod 3))) Then GoTo L28
+                            If ((_pointYs(j) <= _pointYs((j + 1) Mod 3)) And (_pointYs(j) <= _pointYs(4)) And (_pointYs(4) <= _pointYs((j + 1) Mod 3))) Then GoTo L27
+                            If ((_pointYs(j) > _pointYs((j + 1) Mod 3)) And (_pointYs(j) > _pointYs(4)) And (_pointYs(4) > _pointYs((j + 1) Mod 3))) Then GoTo L27
                             GoTo L28
                         End If
 L27:
