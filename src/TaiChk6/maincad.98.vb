@@ -124,13 +124,12 @@ Partial Public Class maincad
                                         End If
 
                                         '交点
-                                        _pointXs(4) = Fix((b1 * c2 - b2 * c1) / sk * 10) / 10
-                                        ' Both crossing coordinates are truncated toward zero to
-                                        ' one decimal, e.g. 12.37 gives 12.3 and -12.37 gives
-                                        ' -12.3. The range tests below compare the truncated
-                                        ' point. Slot 4 of both arrays is scratch space, so they
-                                        ' need at least five elements.
-                                        _pointYs(4) = Fix((a2 * c1 - a1 * c2) / sk * 10) / 10
+                                        _pointXs(4) = (b1 * c2 - b2 * c1) / sk
+                                        ' Both crossing coordinates are kept at full precision.
+                                        ' The range tests below compare that point. Slot 4 of both
+                                        ' arrays is scratch space, so they need at least five
+                                        ' elements.
+                                        _pointYs(4) = (a2 * c1 - a1 * c2) / sk
 
 
                                         '判定
@@ -171,6 +170,8 @@ Partial Public Class maincad
                                         ' no hit.
                                         GoTo CHK4
 DOUBLE0:
+                                        ' A vertex on the line that the previous edge rose into, not leftward, was already counted there.
+                                        If At = 1 AndAlso j2 > 0 AndAlso y1 = _pointYs(j2) AndAlso _pointYs(j2 - 1) < _pointYs(j2) AndAlso _pointXs(j2 - 1) <= _pointXs(j2) Then GoTo CHK4
                                         F_Mensyu(At) = _pointXs(4)
                                         S_Mensyu(At) = _pointYs(4)
                                         At = At + 1
@@ -272,8 +273,8 @@ CHK4:
                                         End If
 
                                         '交点
-                                        _pointXs(4) = Fix((b1 * c2 - b2 * c1) / sk * 10) / 10
-                                        _pointYs(4) = Fix((a2 * c1 - a1 * c2) / sk * 10) / 10
+                                        _pointXs(4) = (b1 * c2 - b2 * c1) / sk
+                                        _pointYs(4) = (a2 * c1 - a1 * c2) / sk
 
 
                                         '判定
@@ -304,6 +305,8 @@ CHK4:
                                         End If
                                         GoTo CHK5
 DOUBLE1:
+                                        ' A vertex on the line that the previous edge rose into, not leftward, was already counted there.
+                                        If At = 1 AndAlso j2 > 0 AndAlso y1 = _pointYs(j2) AndAlso _pointYs(j2 - 1) < _pointYs(j2) AndAlso _pointXs(j2 - 1) <= _pointXs(j2) Then GoTo CHK5
                                         F_Mensyu(At) = _pointXs(4)
                                         S_Mensyu(At) = _pointYs(4)
                                         At = At + 1
