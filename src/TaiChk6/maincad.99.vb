@@ -39,7 +39,7 @@ Partial Public Class maincad
             squareLimit = StructuralCalc.SharedState.Kaku4Count
         End If
 
-        If StructuralCalc.SharedState.Kaku4Count > 2 Then   '角材データが4方向以上あれば
+        If StructuralCalc.SharedState.Kaku4Count > 1 Then   '角材データが4方向以上あれば
             For kaku4cnt = 1 To squareLimit
 
                 ' A group with fewer than four matching rows never reaches the test.
