@@ -518,6 +518,7 @@ Partial Public Class maincad
                 End If
 PP:
                 MessageBox.Show(Messages.WallSpecMissingMessage, Messages.UnsetWallKeyword, MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
+                GoTo PPP
 QQ:
                 MessageBox.Show(Messages.WallSpecIncompleteMessage, Messages.UnsetWallKeyword, MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
 PPP:
@@ -785,12 +786,6 @@ abc:            ListBox7.Visible = False
 
                 CheckCornerPillars()
                 Cursor.Current = Cursors.WaitCursor
-                ToolStripＸ方向軸組.Checked = True
-                ToolStripＸ方向軸組.Image = My.Resources.Xjiku2
-                ' _axisFrameMode records the X view so that a failed Y or diagonal switch can
-                ' recheck this button.
-                _axisFrameMode = 1
-                SharedState.AxisDisplay = 1
                 ' Each axis view keeps its own reminder counter, Kaisu31, Kaisu32 or Kaisu33, with
                 ' the same limit of five as the calculation view. Exiting on the sixth visit skips
                 ' the shared axis setup below.
@@ -803,6 +798,12 @@ abc:            ListBox7.Visible = False
                         Exit Sub
                     End If
                 End If
+                ToolStripＸ方向軸組.Checked = True
+                ToolStripＸ方向軸組.Image = My.Resources.Xjiku2
+                ' _axisFrameMode records the X view so that a failed Y or diagonal switch can
+                ' recheck this button.
+                _axisFrameMode = 1
+                SharedState.AxisDisplay = 1
             Case 21 'Ｙ方向
                 ' This is the same minimum search as the X view, but over rows with column 0 = 1,
                 ' and the result goes into XTori.
@@ -855,10 +856,6 @@ bcd:            ListBox7.Visible = False
                 End If
                 CheckCornerPillars()
                 Cursor.Current = Cursors.WaitCursor
-                YAxisFrameButton.Checked = True
-                YAxisFrameButton.Image = My.Resources.Yjiku2
-                _axisFrameMode = 2
-                SharedState.AxisDisplay = 2
                 If SharedState.HozonCHK Then
                     SharedState.Kaisu32 = SharedState.Kaisu32 + 1
                     If SharedState.Kaisu32 < 6 Then
@@ -868,6 +865,10 @@ bcd:            ListBox7.Visible = False
                         Exit Sub
                     End If
                 End If
+                YAxisFrameButton.Checked = True
+                YAxisFrameButton.Image = My.Resources.Yjiku2
+                _axisFrameMode = 2
+                SharedState.AxisDisplay = 2
             Case 22 '斜め
                 If SharedState.LineCount <> 0 Then
                     ' A diagonal view needs at least one diagonal axis, and then always starts at
@@ -911,9 +912,6 @@ cde:            ListBox7.Visible = False
                 End If
                 CheckCornerPillars()
                 Cursor.Current = Cursors.WaitCursor
-                ToolStrip斜め軸組.Checked = True
-                ToolStrip斜め軸組.Image = My.Resources.Njiku2
-                SharedState.AxisDisplay = 3
                 If SharedState.HozonCHK Then
                     SharedState.Kaisu33 = SharedState.Kaisu33 + 1
                     If SharedState.Kaisu33 < 6 Then
@@ -923,6 +921,10 @@ cde:            ListBox7.Visible = False
                         Exit Sub
                     End If
                 End If
+                ToolStrip斜め軸組.Checked = True
+                ToolStrip斜め軸組.Image = My.Resources.Njiku2
+                SharedState.AxisDisplay = 3
+                _axisFrameMode = 3
                 ' The sub-panel button stays disabled for the diagonal view, because the shared
                 ' setup re-enables it only for AxisDisplay 1 or 2.
                 Panel筋かい表.Visible = False
