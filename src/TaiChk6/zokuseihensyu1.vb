@@ -159,6 +159,7 @@ Public Class zokuseihensyu1
             If e.KeyChar = Messages.MinusKey Then
             ElseIf e.KeyChar = Messages.PlusKey Then
             ElseIf e.KeyChar = Messages.Piriod Then
+            ElseIf e.KeyChar = ControlChars.Back Then
             Else
                 'それ以外の場合無効
                 e.Handled = True
