@@ -627,6 +627,7 @@ SecondLevelDone:
             End If
         End If
 ThirdLevelDone:
+        linepen.Dispose()
 
 
         s0 = ""
@@ -709,6 +710,7 @@ ThirdLevelDone:
         _drawGraphics.ScaleTransform(1, -1)
         ' Int truncates, so any scaleFactor above 10 gives size 0, which Font rejects.
         b0 = Int(10 / SharedState.scaleFactor)
+        l_font.Dispose()
         l_font = New System.Drawing.Font(Messages.hqg(), b0, FontStyle.Bold)
 
 
@@ -742,10 +744,10 @@ ThirdLevelDone:
                     ' draws the label black.
                     mybrush.Color = System.Drawing.Color.Black
                     If Val(SharedState.SinData(w, 7)) = 9 Then
-                        mybrush = New SolidBrush(System.Drawing.ColorTranslator.FromOle(RGB(0, 125, 0)))
+                        mybrush.Color = System.Drawing.ColorTranslator.FromOle(RGB(0, 125, 0))
                     End If
                     If Val(SharedState.SinData(w, 7)) = 2 Then
-                        mybrush = New SolidBrush(System.Drawing.ColorTranslator.FromOle(RGB(255, 0, 0)))
+                        mybrush.Color = System.Drawing.ColorTranslator.FromOle(RGB(255, 0, 0))
                     End If
                     _drawGraphics.ScaleTransform(1, -1)
                     sz = _drawGraphics.MeasureString(s0, l_font, 5000, strFormat)
@@ -783,10 +785,10 @@ ThirdLevelDone:
                     End If
                     mybrush.Color = System.Drawing.Color.Black
                     If Val(SharedState.SinData(w, 7)) = 9 Then
-                        mybrush = New SolidBrush(System.Drawing.ColorTranslator.FromOle(RGB(0, 125, 0)))
+                        mybrush.Color = System.Drawing.ColorTranslator.FromOle(RGB(0, 125, 0))
                     End If
                     If Val(SharedState.SinData(w, 7)) = 2 Then
-                        mybrush = New SolidBrush(System.Drawing.ColorTranslator.FromOle(RGB(255, 0, 0)))
+                        mybrush.Color = System.Drawing.ColorTranslator.FromOle(RGB(255, 0, 0))
                     End If
                     _drawGraphics.ScaleTransform(1, -1)
                     sz = _drawGraphics.MeasureString(s0, l_font, 5000, strFormat)
@@ -797,6 +799,9 @@ ThirdLevelDone:
                 End If
             Next
         End If
+        mybrush.Dispose()
+        l_font.Dispose()
+        strFormat.Dispose()
     End Sub
 End Class
 End Namespace
