@@ -177,6 +177,7 @@ Partial Public Class maincad
         _drawGraphics.ScaleTransform(1, -1)
 
         famm = CInt(Int(10 / scaleFactor))
+        myFont.Dispose()
         myFont = New Font(Messages.hqg(), famm, FontStyle.Bold)
         Dim n1 As Integer
         If NanameSinData(NTori, 0) = 3 Then
@@ -206,10 +207,10 @@ Partial Public Class maincad
                     ' State 9 gives green and 2 gives red. Any other state draws the label black.
                     myBrush.Color = Color.Black
                     If Val(SinData(n1, 7)) = 9 Then
-                        myBrush = New SolidBrush(ColorTranslator.FromOle(RGB(0, 125, 0)))
+                        myBrush.Color = ColorTranslator.FromOle(RGB(0, 125, 0))
                     End If
                     If Val(SinData(n1, 7)) = 2 Then
-                        myBrush = New SolidBrush(ColorTranslator.FromOle(RGB(255, 0, 0)))
+                        myBrush.Color = ColorTranslator.FromOle(RGB(255, 0, 0))
                     End If
                     _drawGraphics.ScaleTransform(1, -1)
                     ' MeasureString runs while the transform is flipped, so the width matches the
@@ -246,10 +247,10 @@ Partial Public Class maincad
                     End If
                     myBrush.Color = Color.Black
                     If Val(SinData(n1, 7)) = 9 Then
-                        myBrush = New SolidBrush(ColorTranslator.FromOle(RGB(0, 125, 0)))
+                        myBrush.Color = ColorTranslator.FromOle(RGB(0, 125, 0))
                     End If
                     If Val(SinData(n1, 7)) = 2 Then
-                        myBrush = New SolidBrush(ColorTranslator.FromOle(RGB(255, 0, 0)))
+                        myBrush.Color = ColorTranslator.FromOle(RGB(255, 0, 0))
                     End If
                     _drawGraphics.ScaleTransform(1, -1)
                     sizef = _drawGraphics.MeasureString(sss, myFont, 5000, sf)
@@ -262,6 +263,10 @@ Partial Public Class maincad
             Next n1
         End If
 
+        myBrush.Dispose()
+        myFont.Dispose()
+        sf.Dispose()
+        pen36.Dispose()
     End Sub
 
 End Class
