@@ -298,6 +298,7 @@ FloorPolygonArea:
 		
 		' Outlines are built and closed the same way as for the roof. area sums this floor's
 		' groups and upperArea sums the floor above's groups.
+		area = 0
 		If floorNo = 1 Then
 			MessageBox.Show(Messages.ºБ, Messages.imm, MessageBoxButtons.OK, MessageBoxIcon.Information, MessageBoxDefaultButton.Button1)
 			lowerCount = 0
