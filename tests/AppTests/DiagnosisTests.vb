@@ -383,6 +383,71 @@ Public Class DiagnosisTests
         Assert.True(SharedState.HituyoTairyoku(2) > first)
     End Sub
 
+    ' Job 11 in 精算 mode, two storeys with 非木造割増 and a lower storey more than twice as heavy
+    ' as the top (roof 50, lower outer wall 200 halved to 100): the lower storey's weight is
+    ' capped at twice the top's, 100, and shown beside it.
+    <Fact>
+    Public Sub NonWoodLowerStoreyWeightIsCappedAtTwiceTheTop()
+        Dim main = BuildHouse()
+        SharedState.TaiShindan = 2 : SharedState.TairyokuKeisan = 11
+        Answer = DialogResult.OK
+        Try
+            main.Check非木造割増1.Checked = True
+            main.Text混構造住宅高.Text = "0.5"
+            main.Text標準せん断力係数.Text = "0.2" : main.Text調整係数.Text = "1" : main.Text建物地震地域係数.Text = "1"
+            main.Text建物最高高.Text = "7" : main.Text建物軒高.Text = "6"
+            main.Text屋根地震時重量1.Text = "50" : main.Text外壁重量2.Text = "200"
+            Raise(main, "CalculateSeismicLoads", main.Button必要壁量計算)
+            Assert.Equal(50.0, Val(main.Label小計重量R層.Text))
+            Assert.Equal(150.0, Val(main.LabelΣＷ2層.Text))
+            Assert.Equal(100.0, Val(main.SeismicWeightRoofRcLabel.Text))
+            Assert.Equal(0.5, Val(main.LabelαR層.Text))
+        Finally
+            main.Check非木造割増1.Checked = False
+            Application.DoEvents()
+        End Try
+    End Sub
+
+    ' Job 11: the second balcony's seismic weight under 多雪 adds the snow load once to its loads
+    ' (1 + 0.6 + 0.2 + 0.5) x 10 = 23, not the insulation load twice.
+    <Fact>
+    Public Sub BalconyWeightUnderHeavySnowTakesTheSnowLoad()
+        Dim main = BuildHouse()
+        Answer = DialogResult.OK
+        Dim boxes = {main.Textバル荷重2, main.Textバル地震時積載2, main.Textバル断熱荷重2, main.Textバル積雪荷重2, main.Textバル面積2}
+        Dim kept = boxes.Select(Function(b) b.Text).ToList()
+        Dim typed = {"1", "0.6", "0.2", "0.5", "10"}
+        Try
+            main.Radio積雪多雪.Checked = True
+            For i = 0 To 4 : boxes(i).Text = typed(i) : Next
+            Raise(main, "CalculateSeismicWeight2", main.Buttonバル床重量計算2)
+            Assert.Equal(23.0, Val(main.Textバル地震時重量2.Text))
+        Finally
+            For i = 0 To 4 : boxes(i).Text = kept(i) : Next
+            main.Radio積雪一般.Checked = True
+            Application.DoEvents()
+        End Try
+    End Sub
+
+    ' Job 11, simple weight correction of a three-storey house with a normal roof: a 3.6 m middle
+    ' storey gets 0.95 x (3.6 / 2.8 - 1) = 0.2714, so 0.27, like the other storeys (not 0.95 x
+    ' 0.29 from a ratio rounded first).
+    <Fact>
+    Public Sub TallMiddleStoreyCorrectionUsesTheUnroundedRatio()
+        Dim main = MainWindow()
+        Dim kaidate = SharedState.Kaidate, roof = SharedState.YaneSyurui
+        Dim heights = SharedState.構造階高.ToArray()
+        Try
+            SharedState.Kaidate = 2 : SharedState.YaneSyurui = 0
+            SharedState.構造階高(1) = 2.8 : SharedState.構造階高(2) = 3.6 : SharedState.構造階高(3) = 2.8
+            Raise(main, "UpdateLoadLabels", main.Button簡易重量補正計算)
+            Assert.Equal(0.27, Val(main.Label補正２層.Text))
+        Finally
+            SharedState.Kaidate = kaidate : SharedState.YaneSyurui = roof
+            For i = 0 To 3 : SharedState.構造階高(i) = heights(i) : Next
+        End Try
+    End Sub
+
     ' Job 11: with no area outline drawn, the lower roof's area is storey 1's drawn floor less
     ' storey 2's (39.75 - 0).
     <Fact>
