@@ -448,6 +448,28 @@ Public Class DiagnosisTests
         End Try
     End Sub
 
+    ' Job 11: the eaves factor of the top roof is (6 + 1) x (8 + 1) / (6 x 8) = 1.3125, so 1.32; with
+    ' the long side left blank the button warns and writes no factor.
+    <Fact>
+    Public Sub EavesFactorNeedsBothSides()
+        Dim main = MainWindow()
+        Answer = DialogResult.OK
+        Dim boxes = {main.Text詳細建物短辺長1, main.Text詳細建物長辺長1, main.Text軒の出1, main.Text軒の出係数1}
+        Dim kept = boxes.Select(Function(b) b.Text).ToList()
+        Try
+            main.Text詳細建物短辺長1.Text = "6" : main.Text詳細建物長辺長1.Text = "8" : main.Text軒の出1.Text = "0.5"
+            Raise(main, "CalcEavesCoefficient1", main.Button詳細建物辺長計算1)
+            Assert.Equal(1.32, Val(main.Text軒の出係数1.Text))
+            main.Text詳細建物長辺長1.Text = "" : main.Text軒の出係数1.Text = ""
+            Dim count = Messages.Count
+            Raise(main, "CalcEavesCoefficient1", main.Button詳細建物辺長計算1)
+            Assert.Equal("", main.Text軒の出係数1.Text)
+            Assert.Equal(count + 1, Messages.Count)
+        Finally
+            For i = 0 To 3 : boxes(i).Text = kept(i) : Next
+        End Try
+    End Sub
+
     ' Job 11: with no area outline drawn, the lower roof's area is storey 1's drawn floor less
     ' storey 2's (39.75 - 0).
     <Fact>
