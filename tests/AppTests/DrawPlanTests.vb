@@ -234,4 +234,30 @@ Public Class DrawPlanTests
         End Try
     End Sub
 
+    ' 交点 snaps to the crossings of the drawn lines; guide lines hidden by 補助線表示 give none.
+    <Fact>
+    Public Sub CrossingSnapSkipsHiddenGuideLines()
+        Dim main = NewPlan()
+        main.RadioButton床入力.Checked = True
+        main.RadioButtonグリッド.Checked = True
+        main.RadioButton補助線.Checked = True
+        Click(main, -1820, 0) : Click(main, 1820, 0)
+        Click(main, -1820, 2730) : Click(main, 1820, 2730)
+        Click(main, 0, -910) : Click(main, 0, 3640)
+        Try
+            main.RadioButton交点.Checked = True
+            Click(main, 30, 30) : Click(main, 30, 2760)
+            Assert.Equal({1.0, 0, 0, 0, 2730}, Row(4))
+            main.補助線表示ToolStripMenuItem.Checked = False
+            main.RadioButton交点.Checked = False
+            main.RadioButton交点.Checked = True
+            Click(main, 30, 30) : Click(main, 30, 2760)
+            Assert.Equal(5, SharedState.LineCount)
+            Assert.NotEqual({0.0, 0}, {SharedState.CadData(5, 1), SharedState.CadData(5, 2)}.Select(Function(o) CDbl(o)).ToArray())
+        Finally
+            main.補助線表示ToolStripMenuItem.Checked = True
+            main.RadioButtonグリッド.Checked = True
+        End Try
+    End Sub
+
 End Class
