@@ -417,6 +417,7 @@ Partial Public Class maincad
                         ' to be positive, while the markers below need only one of them.
                         If 許容偏心距離表示ToolStripMenuItem.Checked = True _
                         And _shadowItems(SharedState.Kaisu) > 0 And _highlightItems(SharedState.Kaisu) > 0 Then
+                            myPen.Dispose()
                             myPen = New Pen(ColorTranslator.FromOle(RGB(102, 153, 102)))
                             ' Int rounds toward minus infinity, so -2.5 becomes -3.
                             jx(1) = Int(SharedState.JusinX(SharedState.Kaisu))
@@ -458,6 +459,7 @@ Partial Public Class maincad
 
                         If 許容偏心距離表示ToolStripMenuItem.Checked = True _
                      And SharedState.SumKabeRyoX(SharedState.Kaisu) > 0 And SharedState.SumKabeRyoY(SharedState.Kaisu) > 0 Then
+                            myPen.Dispose()
                             myPen = New Pen(ColorTranslator.FromOle(RGB(102, 153, 102)))
                             jx(1) = Int(SharedState.JusinX(SharedState.Kaisu))
                             jx(2) = Int(SharedState.JusinY(SharedState.Kaisu))
@@ -606,6 +608,7 @@ Partial Public Class maincad
             ' drawn 50 model units wide. Otherwise a dotted square of half-side DisplayCoords is
             ' drawn around the origin.
             If SharedState.KyokaiData(1, 0) = 1000 Then
+                myPen.Dispose()
                 myPen = New Pen(Color.Red)
                 myPen.DashStyle = Drawing2D.DashStyle.Solid
                 myPen.Width = 50
@@ -617,6 +620,7 @@ Partial Public Class maincad
                     _graphics.DrawLine(myPen, jx(1), jx(2), jx(3), jx(4))
                 Next
             Else
+                myPen.Dispose()
                 myPen = New Pen(Color.Red)
                 myPen.DashStyle = Drawing2D.DashStyle.Dot
                 jx(1) = Int(SharedState.DisplayCoords)
@@ -656,6 +660,7 @@ Partial Public Class maincad
             ' The rectangle is drawn only when all four edges are nonzero, so an edge lying
             ' exactly on an axis hides the whole rectangle.
             If tg2(0) <> 0 And tg2(1) <> 0 And tg2(2) <> 0 And tg2(3) <> 0 Then
+                myPen.Dispose()
                 myPen = New Pen(Color.Purple)
                 myPen.DashStyle = Drawing2D.DashStyle.Dot
                 For i = 1 To 4
@@ -685,6 +690,7 @@ Partial Public Class maincad
                         If SharedState.CadData(i, 8) = SharedState.Kaisu And SharedState.CadData(i, 0) = 1 Then
                             If (SharedState.WorkSentakuSyile = 0 Or SharedState.WorkSentakuSyile = 1 Or SharedState.WorkSentakuSyile = 12) And SharedState.WorkStyle = 6 _
                             And SharedState.CadData(i, 7) = 5 Then
+                                myPen.Dispose()
                                 myPen = New Pen(ColorTranslator.FromOle(RGB(255, 0, 255)))
                                 myPen.Width = 80
                             Else
@@ -692,6 +698,7 @@ Partial Public Class maincad
                                 ' 6, so a value of 5 survives only while drawn in modes 0, 1 or 12
                                 ' with WorkStyle 6.
                                 SharedState.CadData(i, 7) = 6
+                                myPen.Dispose()
                                 myPen = New Pen(ColorTranslator.FromOle(RGB(51, 153, 255)))
                             End If
 
@@ -707,6 +714,7 @@ Partial Public Class maincad
 
                         SharedState.CadData(i, 7) = 3
 
+                        myPen.Dispose()
                         myPen = New Pen(ColorTranslator.FromOle(RGB(100, 100, 100)))
                         For j = 1 To 4
                             jx(j) = Int(Val(SharedState.CadData(i, j)))
@@ -891,6 +899,7 @@ Partial Public Class maincad
         End If
 
 
+        myPen.Dispose()
     End Sub
 
 
