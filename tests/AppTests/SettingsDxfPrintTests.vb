@@ -297,6 +297,36 @@ Public Class SettingsDxfPrintTests
         Assert.True(main.バックデータ表示ToolStripMenuItem.Checked)
     End Sub
 
+    ' A drawing in metres has text lower than one unit. The plan draws it at the smallest size,
+    ' on its own floor and as the floor below of the next one.
+    <Fact>
+    Public Sub DxfTextLowerThanAUnitIsDrawnUnderThePlan()
+        Dim main = MainWindow()
+        Dim file = IO.Path.Combine(IO.Path.GetTempPath(), "h22-text.dxf")
+        IO.File.WriteAllLines(file, {"  0", "SECTION", "  2", "ENTITIES", "  0", "LINE", "  8", "0", " 10", "0.0", " 20", "0.0", " 11", "5.5", " 21", "0.0",
+                                     "  0", "TEXT", "  8", "0", " 10", "1.0", " 20", "1.0", " 40", "0.3", "  1", "LDK", "  0", "ENDSEC", "  0", "EOF"})
+        SharedState.AxisDisplay = 0
+        SharedState.Kaisu = 1
+        Dim mode = SharedState.WorkSentakuSyile
+        Try
+            AnswerFileDialog(main.OpenFileDialog1, file)
+            Raise(main, "OnOriginTimerTick", main.原点左下ToolStripMenuItem)
+            Assert.Equal(2, SharedState.DxfData1count)
+            Assert.Equal(3.0, CDbl(SharedState.DxfData1(2, 0)))
+            Dim redraw = Sub() main.GetType().GetMethod("GamenSaihyoji").Invoke(main, Nothing)
+            SharedState.WorkSentakuSyile = 1
+            redraw()
+            SharedState.Kaisu = 2
+            main.RadioButton下階.Checked = True
+            redraw()
+        Finally
+            SharedState.Kaisu = 1
+            SharedState.WorkSentakuSyile = mode
+            main.RadioButton当階.Checked = True
+            IO.File.Delete(file)
+        End Try
+    End Sub
+
     ' Job 22: a drawing file 11 or more folders deep is refused, and the floor page keeps its edit,
     ' view and print menus as they were (edit and view stayed off).
     <Fact>
