@@ -79,14 +79,14 @@ Partial Public Class maincad
 
                     If Val(CadData(NO, 1)) = Val(CadData(NO, 3)) Then
                         Rectan.X = Int(Val(CadData(NO, 1)) - 75)
-                        Rectan.Y = Int(Val(CadData(NO, 2)))
+                        Rectan.Y = Int(Math.Min(Val(CadData(NO, 2)), Val(CadData(NO, 4))))
                         Rectan.Width = 150
                         Rectan.Height = Int(Math.Abs(Val(CadData(NO, 2)) - Val(CadData(NO, 4))))
 
                         _graphics.DrawRectangle(P_Pen00, Rectan)
 
                     ElseIf Val(CadData(NO, 2)) = Val(CadData(NO, 4)) Then
-                        Rectan.X = Int(Val(CadData(NO, 1)))
+                        Rectan.X = Int(Math.Min(Val(CadData(NO, 1)), Val(CadData(NO, 3))))
                         Rectan.Y = Int(Val(CadData(NO, 2)) - 75)
                         Rectan.Width = Int(Math.Abs(Val(CadData(NO, 1)) - Val(CadData(NO, 3))))
                         Rectan.Height = 150
@@ -209,7 +209,7 @@ Partial Public Class maincad
                                 ' grows downward from the first point. It therefore covers the
                                 ' wall when point 1 is the upper end.
                                 Rectan.X = Int(Val(CadData(NO, 1)) - 75)
-                                Rectan.Y = Int(Val(CadData(NO, 2)))
+                                Rectan.Y = Int(Math.Min(Val(CadData(NO, 2)), Val(CadData(NO, 4))))
                                 Rectan.Width = 150
                                 Rectan.Height = Int(Math.Abs(Val(CadData(NO, 2)) - Val(CadData(NO, 4))))
 
@@ -218,7 +218,7 @@ Partial Public Class maincad
                             ElseIf Val(CadData(NO, 2)) = Val(CadData(NO, 4)) Then
                                 ' The rectangle grows to the right from the first point, so it
                                 ' covers the wall when point 1 is the left end.
-                                Rectan.X = Int(Val(CadData(NO, 1)))
+                                Rectan.X = Int(Math.Min(Val(CadData(NO, 1)), Val(CadData(NO, 3))))
                                 Rectan.Y = Int(Val(CadData(NO, 2)) - 75)
                                 Rectan.Width = Int(Math.Abs(Val(CadData(NO, 1)) - Val(CadData(NO, 3))))
                                 Rectan.Height = 150
@@ -444,14 +444,14 @@ Partial Public Class maincad
                             P_Pen00.Width = 80
                             If Val(CadData(NO, 1)) = Val(CadData(NO, 3)) Then
                                 Rectan.X = Int(Val(CadData(NO, 1)) - 75)
-                                Rectan.Y = Int(Val(CadData(NO, 2)))
+                                Rectan.Y = Int(Math.Min(Val(CadData(NO, 2)), Val(CadData(NO, 4))))
                                 Rectan.Width = 150
                                 Rectan.Height = Int(Math.Abs(Val(CadData(NO, 2)) - Val(CadData(NO, 4))))
 
                                 _graphics.DrawRectangle(P_Pen00, Rectan)
 
                             ElseIf Val(CadData(NO, 2)) = Val(CadData(NO, 4)) Then
-                                Rectan.X = Int(Val(CadData(NO, 1)))
+                                Rectan.X = Int(Math.Min(Val(CadData(NO, 1)), Val(CadData(NO, 3))))
                                 Rectan.Y = Int(Val(CadData(NO, 2)) - 75)
                                 Rectan.Width = Int(Math.Abs(Val(CadData(NO, 1)) - Val(CadData(NO, 3))))
                                 Rectan.Height = 150
@@ -684,14 +684,14 @@ Partial Public Class maincad
                                 ' As above, the rectangle is centred on the wall (±60) and grows
                                 ' from point 1.
                                 Rectan.X = Int(Val(CadData(NO, 1)) - 60)
-                                Rectan.Y = Int(Val(CadData(NO, 2)))
+                                Rectan.Y = Int(Math.Min(Val(CadData(NO, 2)), Val(CadData(NO, 4))))
                                 Rectan.Width = 120
                                 Rectan.Height = Int(Math.Abs(Val(CadData(NO, 2)) - Val(CadData(NO, 4))))
 
                                 _graphics.DrawRectangle(P_Pen00, Rectan)
 
                             ElseIf Val(CadData(NO, 2)) = Val(CadData(NO, 4)) Then
-                                Rectan.X = Int(Val(CadData(NO, 1)))
+                                Rectan.X = Int(Math.Min(Val(CadData(NO, 1)), Val(CadData(NO, 3))))
                                 Rectan.Y = Int(Val(CadData(NO, 2)) - 60)
                                 Rectan.Width = Int(Math.Abs(Val(CadData(NO, 1)) - Val(CadData(NO, 3))))
                                 Rectan.Height = 120
@@ -829,14 +829,14 @@ GoNext:
                     P_Pen00.Width = 20
                     If Val(CadData(NO, 1)) = Val(CadData(NO, 3)) Then
                         Rectan.X = Int(Val(CadData(NO, 1)) - 65)
-                        Rectan.Y = Int(Val(CadData(NO, 2)))
+                        Rectan.Y = Int(Math.Min(Val(CadData(NO, 2)), Val(CadData(NO, 4))))
                         Rectan.Width = 130
                         Rectan.Height = Int(Math.Abs(Val(CadData(NO, 2)) - Val(CadData(NO, 4))))
 
                         _graphics.DrawRectangle(P_Pen00, Rectan)
 
                     ElseIf Val(CadData(NO, 2)) = Val(CadData(NO, 4)) Then
-                        Rectan.X = Int(Val(CadData(NO, 1)))
+                        Rectan.X = Int(Math.Min(Val(CadData(NO, 1)), Val(CadData(NO, 3))))
                         Rectan.Y = Int(Val(CadData(NO, 2)) - 65)
                         Rectan.Width = Int(Math.Abs(Val(CadData(NO, 1)) - Val(CadData(NO, 3))))
                         Rectan.Height = 130
