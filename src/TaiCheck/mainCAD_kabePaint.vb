@@ -255,12 +255,12 @@ Partial Public Class maincad
                     drawPen.Width = 40
                     If Val(SharedState.CadData(_rowIndex, 1)) = Val(SharedState.CadData(_rowIndex, 3)) Then
                         RC.X = Int(Val(SharedState.CadData(_rowIndex, 1))) - 75
-                        RC.Y = Int(Val(SharedState.CadData(_rowIndex, 2)))
+                        RC.Y = Int(Math.Min(Val(SharedState.CadData(_rowIndex, 2)), Val(SharedState.CadData(_rowIndex, 4))))
                         RC.Width = 150
                         RC.Height = Int(Math.Abs(Val(SharedState.CadData(_rowIndex, 2)) - Val(SharedState.CadData(_rowIndex, 4))))
                         _graphics.DrawRectangle(drawPen, RC)
                     ElseIf Val(SharedState.CadData(_rowIndex, 2)) = Val(SharedState.CadData(_rowIndex, 4)) Then
-                        RC.X = Int(Val(SharedState.CadData(_rowIndex, 1)))
+                        RC.X = Int(Math.Min(Val(SharedState.CadData(_rowIndex, 1)), Val(SharedState.CadData(_rowIndex, 3))))
                         RC.Y = Int(Val(SharedState.CadData(_rowIndex, 2))) - 75
                         RC.Width = Int(Math.Abs(Val(SharedState.CadData(_rowIndex, 1)) - Val(SharedState.CadData(_rowIndex, 3))))
                         RC.Height = 150
