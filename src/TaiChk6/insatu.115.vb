@@ -74,12 +74,12 @@ Partial Public Class insatu
           If SharedState.CadData(i, 1) = SharedState.CadData(i, 3) Then   '座標が同じの場合
             ' The band is 150 wide, 75 either side of the centre line.
             rect.X = Val(SharedState.CadData(i, 1)) - 75
-            rect.Y = Val(SharedState.CadData(i, 2))
+            rect.Y = Math.Min(Val(SharedState.CadData(i, 2)), Val(SharedState.CadData(i, 4)))
             rect.Width = 150
             rect.Height = Int(Math.Abs(Val(SharedState.CadData(i, 2)) - Val(SharedState.CadData(i, 4))))
             g.DrawRectangle(pen, rect)
           ElseIf SharedState.CadData(i, 2) = SharedState.CadData(i, 4) Then  '座標が同じの場合
-            rect.X = Val(SharedState.CadData(i, 1))
+            rect.X = Math.Min(Val(SharedState.CadData(i, 1)), Val(SharedState.CadData(i, 3)))
             rect.Y = Val(SharedState.CadData(i, 2)) - 75
             rect.Width = Int(Math.Abs(Val(SharedState.CadData(i, 1)) - Val(SharedState.CadData(i, 3))))
             rect.Height = 150
@@ -255,12 +255,12 @@ Partial Public Class insatu
           pen.Width = 40   '太線
           If SharedState.CadData(i, 1) = SharedState.CadData(i, 3) Then   '座標が同じの場合
             rect.X = Val(SharedState.CadData(i, 1)) - 75
-            rect.Y = Val(SharedState.CadData(i, 2))
+            rect.Y = Math.Min(Val(SharedState.CadData(i, 2)), Val(SharedState.CadData(i, 4)))
             rect.Width = 150
             rect.Height = Int(Math.Abs(Val(SharedState.CadData(i, 2)) - Val(SharedState.CadData(i, 4))))
             g.DrawRectangle(pen, rect)
           ElseIf SharedState.CadData(i, 2) = SharedState.CadData(i, 4) Then  '座標が同じの場合
-            rect.X = Val(SharedState.CadData(i, 1))
+            rect.X = Math.Min(Val(SharedState.CadData(i, 1)), Val(SharedState.CadData(i, 3)))
             rect.Y = Val(SharedState.CadData(i, 2)) - 75
             rect.Width = Int(Math.Abs(Val(SharedState.CadData(i, 1)) - Val(SharedState.CadData(i, 3))))
             rect.Height = 150
