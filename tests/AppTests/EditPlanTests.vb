@@ -179,8 +179,8 @@ Public Class EditPlanTests
         Dim main = TwoWalls()
         Raise(main, "OpenAttributeEditor", main.全ＤＡＴＡToolStripMenuItem)
         Dim z = Global.My.MyProject.Forms.zokuseihensyu1
-        ' Digits, minus, plus and point reach the boxes; other keys are swallowed.
-        For Each c In "9-+.a"
+        ' Digits, minus, plus, point and Backspace reach the boxes; other keys are swallowed.
+        For Each c In "9-+." & ControlChars.Back & "a"
             Dim k As New KeyPressEventArgs(c)
             z.GetType().GetMethod("zokuseikihon_KeyPress", BindingFlags.Instance Or BindingFlags.NonPublic).Invoke(z, {z.Text移動Ｘ, k})
             Assert.Equal(c = "a"c, k.Handled)
