@@ -276,6 +276,42 @@ Public Class ReferenceSheetTests
         CloseSheets()
     End Sub
 
+    ' Job 18 on a diagonal axis, as a file that holds one gives it: a one-storey plan with a wall
+    ' from (0, 0) to (3640, 1820) and the diagonal axis along it. 斜め軸組 draws a single table, so
+    ' its fourth row (rules at y 81 and 101, text centred on 91 from x 17) carries the
+    ' single-table label ivt(), as the X and Y frames do, and not the two-table label iwh().
+    <Fact>
+    Public Sub DiagonalFrameLabelsItsSingleTable()
+        Dim main = NewHouse("W1,1.0", "", "")
+        main.RadioButton壁入力.Checked = True
+        main.RadioButton壁01.Checked = True
+        Click(main, 0, 0) : Click(main, 3640, 1820)
+        Dim axis = {3.0, 0, 0, 3640, 1820}
+        For c = 0 To 4
+            SharedState.NanameSinData(1, c) = axis(c)
+        Next
+        SharedState.NanameSinCount = 1
+        Try
+            Raise(main, "UpdateFormForMode", main.ToolStrip斜め軸組)
+            Assert.Equal(3, SharedState.AxisDisplay)
+            Dim shown = CType(main.ShigutiSubBord.Image, Drawing.Bitmap)
+            Dim expected As New Drawing.Bitmap(shown.Width, shown.Height)
+            Using g = Drawing.Graphics.FromImage(expected), font As New Drawing.Font(StructuralCalc.Messages.ә(), 9, Drawing.FontStyle.Regular), sf As New Drawing.StringFormat
+                g.TextRenderingHint = Drawing.Text.TextRenderingHint.AntiAliasGridFit
+                Dim size = g.MeasureString(StructuralCalc.Messages.ivt(), font, 1000, sf)
+                g.DrawString(StructuralCalc.Messages.ivt(), font, Drawing.Brushes.Black, 17, 91 - Int(size.Height / 2))
+            End Using
+            For y = 82 To 100
+                For x = 11 To 99
+                    Assert.Equal(expected.GetPixel(x, y), shown.GetPixel(x, y))
+                Next
+            Next
+        Finally
+            Raise(main, "UpdateFormForMode", main.ToolStrip１階)
+            SharedState.NanameSinCount = 0
+        End Try
+    End Sub
+
     ' Job 7 on the joint tables: 原点移動 of all the data (全ＤＡＴＡ, on storey 2) by 910, -455
     ' moves the axes of the storey-1 and storey-2 tables once each.
     <Fact>
