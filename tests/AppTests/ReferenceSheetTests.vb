@@ -243,6 +243,26 @@ Public Class ReferenceSheetTests
         End Try
     End Sub
 
+    ' Job 18 with the plan unsaved: each frame view reminds five times, and the sixth visit is
+    ' refused. The floor view then stays, so neither the view code nor the button says X or Y.
+    <Fact>
+    Public Sub SixthUnsavedFrameVisitLeavesTheFloorView()
+        Dim main = DiagnosisTests.BuildHouse()
+        Answer = DialogResult.Yes
+        Raise(main, "RebuildSinDataClick", main.通り芯一括作成ToolStripMenuItem)
+        Answer = DialogResult.OK
+        For Each view In {main.ToolStripＸ方向軸組, main.YAxisFrameButton}
+            For visit = 1 To 6
+                Raise(main, "UpdateFormForMode", main.ToolStrip１階)
+                Raise(main, "UpdateFormForMode", view)
+            Next
+            Assert.Equal("SaveRequiredMessage", Messages.Last())
+            Assert.Equal(0, SharedState.AxisDisplay)
+            Assert.False(view.Checked)
+        Next
+        Raise(main, "UpdateFormForMode", main.ToolStrip１階)
+    End Sub
+
     ' Storey 2 of a two-storey house: a 3640 x 2730 floor, walls of spec A along y 0 (x 0 to 1820)
     ' and along x 0, the grid axes built from them, and 接合金物一覧 opened.
     Private Shared Function StoreyTwoJointHouse() As TaiChk6.maincad
