@@ -188,6 +188,39 @@ Public Class ReferenceSheetTests
         CloseSheets()
     End Sub
 
+    ' The same on storey 2 under 精密診断, with spec A's second-stage part 300 and a wall drawn
+    ' diagonally from (0, 0) to (455, 910), 1017 long (3.5 x 1.017 / 3.6 = 0.98), whose outer
+    ' face covers its whole clear height (2.795 of 2.795): the face reduces nothing, so the row
+    ' keeps the length in metres, no clear height, and the table's 300 as the second-stage face.
+    <Fact>
+    Public Sub StoreyHeightListOfStorey2KeepsTheDiagonalWallAndItsFullFace()
+        Dim braces = IO.File.ReadAllLines(IO.Path.Combine(IO.Path.GetDirectoryName(GetType(TaiChk6.maincad).Assembly.Location), "nwb"))
+        Dim main = NewHouse("W1,1.0", "", "")
+        SharedState.TaiShindan = 2
+        Raise(main, "LoadWallSpecPanel", main.Button壁仕様Ａ)
+        main.WallSpecCombo1.Text = "W1,1.0,300"
+        main.WallSpecCombo2.Text = braces(2)
+        main.WallSettingRadio.Checked = True
+        Raise(main, "ApplyWallSpecChanges", main.Button壁仕設新設定)
+        Raise(main, "ShowWallSpec", main.WallCorrectionAButton)
+        Raise(main, "SaveWallSpec", main.Button壁仕変設定)
+        main.Radio２階建.Checked = True
+        Raise(main, "UpdateFormForMode", main.ToolStrip２階)
+        main.RadioButton壁入力.Checked = True
+        main.RadioButton壁01.Checked = True
+        Click(main, 0, 0) : Click(main, 455, 910)
+        main.BeamStoryHeightSecondFloorTextBox.Text = "3.6"
+        SharedState.CadData(1, 32) = 2.795 : SharedState.CadData(1, 35) = 2.795
+        Answer = DialogResult.Yes
+        main.階高変更低減ToolStripMenuItem.PerformClick()
+        Application.DoEvents()
+        Answer = DialogResult.OK
+        Assert.Equal(1, SharedState.KabeTeigen2Count)
+        ' Columns 6, 8, 25 and 29 of the row: length, ratio, clear height, second-stage face.
+        Assert.Equal({1.017, 0.98, 0, 300}, {Val(SharedState.KabeTeigen2(1, 6)), Val(SharedState.KabeTeigen2(1, 8)), Val(SharedState.KabeTeigen2(1, 25)), Val(SharedState.KabeTeigen2(1, 29))})
+        CloseSheets()
+    End Sub
+
     ' Job 18: on storey 2 of a two-storey house, a 3640 x 2730 floor, walls of spec A (10.0) along
     ' y 0 from x 0 to 1820 and along x 0, a column at (3640, 0), and the grid axes built from the
     ' walls. The X frame of axis 1 (y 0) has joints at x 0, 1820 and 3640: the wall rates 10 x
