@@ -218,6 +218,33 @@ Public Class SettingsDxfPrintTests
         End Try
     End Sub
 
+    ' 階高設定 with a storey height out of range (5 m) is refused, and the way back then leaves the
+    ' heights and joint values stored before as they were.
+    <Fact>
+    Public Sub RefusedStoreyHeightsKeepTheStoredOnes()
+        Dim main = MainWindow()
+        main.Radio平家建.Checked = True
+        Raise(main, "RefreshFloorHeights", main.Button階高呼出)
+        Try
+            main.StoryHeightFirstFloorTextBox.Text = "2.8"
+            main.BeamStoryHeightFirstFloorTextBox.Text = "2.8"
+            main.NCorrectionFirstFloorTextBox.Text = "1"
+            main.BeamSpanFirstFloorTextBox.Text = "2.7"
+            main.JointRank1TextBox.Text = "0.7"
+            Answer = DialogResult.Yes
+            main.Button階高設定.PerformClick()
+            Raise(main, "RefreshFloorHeights", main.Button階高呼出)
+            main.StoryHeightFirstFloorTextBox.Text = "5"
+            main.Button階高設定.PerformClick()
+            Assert.True(main.Panel階高設定.Visible)
+            main.Button階高設定戻る.PerformClick()
+            Assert.Equal({2.8F, 2.7F, 0.7F}, {CSng(SharedState.構造階高(1)), CSng(SharedState.構造横架(1)), CSng(SharedState.接合部KN(1))})
+        Finally
+            Answer = DialogResult.Cancel
+            If Not main.TabControl1.Enabled Then Raise(main, "EnableMainControls")
+        End Try
+    End Sub
+
     <Fact>
     Public Sub DeletingTheSettingsRemovesTheFile()
         Dim main = MainWindow()
