@@ -245,6 +245,27 @@ Public Class SettingsDxfPrintTests
         End Try
     End Sub
 
+    ' 横架材間計算 on a one-storey house takes 0.105 off the beam-to-beam height (2.8 gives 2.695)
+    ' whatever the second-storey box holds, and a height over 4 m is refused and writes nothing.
+    <Fact>
+    Public Sub BeamSpanButtonRefusesAHeightOutOfRange()
+        Dim main = MainWindow()
+        main.Radio平家建.Checked = True
+        Raise(main, "RefreshFloorHeights", main.Button階高呼出)
+        Try
+            main.BeamStoryHeightFirstFloorTextBox.Text = "2.8"
+            main.BeamStoryHeightSecondFloorTextBox.Text = ""
+            main.BeamSpanFirstFloorTextBox.Text = ""
+            main.Button横架材間計算.PerformClick()
+            Assert.Equal(2.695, Val(main.BeamSpanFirstFloorTextBox.Text))
+            main.BeamStoryHeightFirstFloorTextBox.Text = "4.5"
+            main.Button横架材間計算.PerformClick()
+            Assert.Equal(2.695, Val(main.BeamSpanFirstFloorTextBox.Text))
+        Finally
+            main.Button階高設定戻る.PerformClick()
+        End Try
+    End Sub
+
     <Fact>
     Public Sub DeletingTheSettingsRemovesTheFile()
         Dim main = MainWindow()
