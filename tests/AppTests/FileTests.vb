@@ -183,6 +183,21 @@ Public Class FileTests
         Assert.DoesNotContain(path, SharedState.KOJIFOLDA)
     End Sub
 
+    ' A history entry of another kind is refused, and the window's menus, toolbar and tabs are
+    ' given back.
+    <Fact>
+    Public Sub HistoryEntryOfOtherKindIsRefusedAndTheWindowFreed()
+        Dim m = MainWindow()
+        Run("NewFileClick", m.ToolStrip新規作成, EventArgs.Empty)
+        Dim other = TempFile("notes.txt")
+        IO.File.WriteAllText(other, "x")
+        SharedState.KOJIFOLDA(0) = other
+        Dim count = Messages.Count
+        Run("HandleRecentFileClick", m.readHistory01ToolStripMenuItem, New MouseEventArgs(MouseButtons.Left, 1, 0, 0, 0))
+        Assert.True(Messages.Count > count)
+        Assert.True(m.ファイルToolStripMenuItem.Enabled And m.ToolStrip1.Enabled And m.TabControl1.Enabled And m.main_bord.Enabled)
+    End Sub
+
     ' A building file dropped on the drag-and-drop panel is opened and the panel closes.
     <Fact>
     Public Sub DroppedFileOpensTheBuilding()
