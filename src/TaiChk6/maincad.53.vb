@@ -206,8 +206,8 @@ Partial Public Class maincad
                             P_Pen00.Width = 40
                             If Val(CadData(NO, 1)) = Val(CadData(NO, 3)) Then
                                 ' The rectangle is centred on the wall line (x - 75, 150 wide) and
-                                ' grows downward from the first point. It therefore covers the
-                                ' wall when point 1 is the upper end.
+                                ' runs from the lower y to the upper one, so it covers the wall
+                                ' whichever end is stored first.
                                 Rectan.X = Int(Val(CadData(NO, 1)) - 75)
                                 Rectan.Y = Int(Math.Min(Val(CadData(NO, 2)), Val(CadData(NO, 4))))
                                 Rectan.Width = 150
@@ -216,8 +216,8 @@ Partial Public Class maincad
                                 _graphics.DrawRectangle(P_Pen00, Rectan)
 
                             ElseIf Val(CadData(NO, 2)) = Val(CadData(NO, 4)) Then
-                                ' The rectangle grows to the right from the first point, so it
-                                ' covers the wall when point 1 is the left end.
+                                ' The rectangle runs from the smaller x to the larger one, so it
+                                ' covers the wall whichever end is stored first.
                                 Rectan.X = Int(Math.Min(Val(CadData(NO, 1)), Val(CadData(NO, 3))))
                                 Rectan.Y = Int(Val(CadData(NO, 2)) - 75)
                                 Rectan.Width = Int(Math.Abs(Val(CadData(NO, 1)) - Val(CadData(NO, 3))))
@@ -681,8 +681,8 @@ Partial Public Class maincad
                             ' above. The latter keep the last pen that was set.
                             P_Pen00.Width = 40
                             If Val(CadData(NO, 1)) = Val(CadData(NO, 3)) Then
-                                ' As above, the rectangle is centred on the wall (±60) and grows
-                                ' from point 1.
+                                ' As above, the rectangle is centred on the wall (±60) and runs
+                                ' from the smaller end.
                                 Rectan.X = Int(Val(CadData(NO, 1)) - 60)
                                 Rectan.Y = Int(Math.Min(Val(CadData(NO, 2)), Val(CadData(NO, 4))))
                                 Rectan.Width = 120
