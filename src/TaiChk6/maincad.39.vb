@@ -302,7 +302,6 @@ next_loop:
             _pendingLineCount = 0
 
 
-            GoTo setto1
 setto1:
 
             If _pendingLineCount = 3 Then
