@@ -18,7 +18,11 @@ Partial Public Class maincad
 
 
         '■■■■■■■柱表記■■■■■■■
-        If StructuralCalc.SharedState.LineCount = 0 Then pen1.Dispose() : myBrush1.Dispose() : Exit Sub
+        If StructuralCalc.SharedState.LineCount = 0 Then
+            pen1.Dispose()
+            myBrush1.Dispose()
+            Exit Sub
+        End If
         ' Records are numbered from 1 to LineCount.
         For I = 1 To StructuralCalc.SharedState.LineCount
             If Val(StructuralCalc.SharedState.CadData(I, 8)) = StructuralCalc.SharedState.Kaisu And (Val(StructuralCalc.SharedState.CadData(I, 0)) = 74 Or Val(StructuralCalc.SharedState.CadData(I, 0)) = 75) Then

@@ -80,8 +80,8 @@ Partial Public Class maincad
                     crossY(0) = 0
                     crossX(1) = 0
                     crossY(1) = 0
-                    ' This tests the edges from corner 0 to 1, 1 to 2 and 2 back to 0. Slot 3 is no corner:
-                    ' the callers fill only corners 0 to 2 of the new triangle.
+                    ' This tests the edges from corner 0 to 1, 1 to 2 and 2 back to 0. Slot 3 is no
+                    ' corner: the callers fill only corners 0 to 2 of the new triangle.
                     For j = 0 To 2
                         x3 = _pointXs(j)
                         y3 = _pointYs(j)
