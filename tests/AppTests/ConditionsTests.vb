@@ -421,10 +421,11 @@ Public Class ConditionsTests
     End Sub
 
     ' Job 10: under 精密診断 with the per-layer areas typed, the top layer takes only its area
-    ' boxes 2 and 4: going down to one storey clears and disables layer 1's boxes 1 and 3 (box 1
-    ' kept its old entry and stayed enabled).
+    ' boxes 2 and 4. Going down to one storey clears and disables layer 1's boxes 1 and 3 (box 1
+    ' kept its old entry and stayed enabled); on three storeys layer 3 takes only boxes 2 and 4
+    ' (all four were enabled), while layers 1 and 2 take all four.
     <Fact>
-    Public Sub OneStoreyTakesOnlyTheSecondAndFourthAreaBoxes()
+    Public Sub TopLayerTakesOnlyItsSecondAndFourthAreaBoxes()
         Dim main = MainWindow()
         Raise(main, "NewFileClick")
         Dim reduction = SharedState.耐力低減計算
@@ -441,25 +442,6 @@ Public Class ConditionsTests
             Assert.Equal("", main.Layer1Direct1Box.Text & main.Layer1Direct3Box.Text)
             Assert.False(main.Layer1Direct1Box.Enabled Or main.Layer1Direct3Box.Enabled)
             Assert.True(main.Layer1Direct2Box.Enabled And main.Layer1Direct4Box.Enabled)
-        Finally
-            SharedState.KakuMensekiKeisan = False
-            main.Radio平家建.Checked = True
-            main.Radio一般診断.Checked = True
-            SharedState.耐力低減計算 = reduction
-            Application.DoEvents()
-        End Try
-    End Sub
-
-    ' Job 10: on three storeys the top layer, layer 3, takes only its area boxes 2 and 4 (all four
-    ' were enabled), while layers 1 and 2 take all four.
-    <Fact>
-    Public Sub ThreeStoreysTakeOnlyTheTopLayersSecondAndFourthAreaBoxes()
-        Dim main = MainWindow()
-        Raise(main, "NewFileClick")
-        Dim reduction = SharedState.耐力低減計算
-        Try
-            main.Radio精密診断.Checked = True
-            SharedState.KakuMensekiKeisan = True
             main.Radio３階建.Checked = True
             Application.DoEvents()
             Assert.True(main.Layer1Direct1Box.Enabled And main.Layer2Direct1Box.Enabled And main.Layer2Direct3Box.Enabled)
