@@ -40,10 +40,10 @@ Partial Public Class maincad
         disY = -SharedState.ptStart.Y / SharedState.scaleFactor + max_y
 
         ' In mode 35, while a shape is drawn and a zoom key is pressed, the ptSakuzu offsets are
-        ' divided by the old scale here. The PageDown, PageUp
-        ' and Home branches then multiply them by the new scale, so their length in drawing units
-        ' stays fixed across a zoom. SutiNyurokuDataCount 2 touches points 0 and 1, 3 touches
-        ' points 0 to 2, and any other value touches points 0 to 3.
+        ' divided by the old scale here. The PageDown, PageUp and Home branches then multiply them
+        ' by the new scale, so their length in drawing units stays fixed across a zoom.
+        ' SutiNyurokuDataCount 2 touches points 0 and 1, 3 touches points 0 to 2, and any other
+        ' value touches points 0 to 3.
         If SharedState.WorkStyle = 35 AndAlso SharedState.drawFlag = True AndAlso (e.KeyCode = Keys.PageDown OrElse e.KeyCode = Keys.PageUp OrElse e.KeyCode = Keys.Home) Then
             ' 作図データの拡大率を求める
             SharedState.ptSakuzu(0).X = SharedState.ptSakuzu(0).X / SharedState.scaleFactor
