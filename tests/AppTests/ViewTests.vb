@@ -104,6 +104,8 @@ Public Class ViewTests
             Assert.Equal(shape, SharedState.ptSakuzu(1))
         Finally
             SharedState.scaleFactor = 0.033 : SharedState.GentenX = 0
+            ' The shape is placed, which brings the editor back, and its 終了 gives the tools back.
+            Click(main, 0, 0)
             f = Global.My.MyProject.Forms.AttributeEditForm
             Raise(f, "OnApplyClicked", f.Button終了)
             main.RadioButton壁01.Checked = True
@@ -127,6 +129,8 @@ Public Class ViewTests
             Assert.Equal(shape, SharedState.ptSakuzu(1))
         Finally
             SharedState.scaleFactor = 0.033 : SharedState.GentenX = 0
+            ' The shape is placed, which brings the editor back, and its 終了 gives the tools back.
+            Click(main, 0, 0)
             f = Global.My.MyProject.Forms.AttributeEditForm
             Raise(f, "OnApplyClicked", f.Button終了)
             main.RadioButton壁01.Checked = True
