@@ -122,14 +122,14 @@ Partial Public Class maincad
                                 End If
                                 ' Reverse containment places the old line inside the new one,
                                 ' using slope2 anchored at the new line's start point.
-                                If ((SharedState.CadData(INTI, lo) >= SharedState.CadData(SharedState.LineCount, 1) + slablk _
-                                And SharedState.CadData(INTI, lo) <= SharedState.CadData(SharedState.LineCount, 3) - slablk) _
-                                And (SharedState.CadData(INTI, 4 - lo) >= SharedState.CadData(SharedState.LineCount, 1) + slablk _
-                                And SharedState.CadData(INTI, 4 - lo) <= SharedState.CadData(SharedState.LineCount, 3) - slablk)) _
-                                AndAlso ((SharedState.CadData(INTI, lo + 1) >= (SharedState.CadData(INTI, lo) - SharedState.CadData(SharedState.LineCount, 1)) * slope2 + SharedState.CadData(SharedState.LineCount, 2) - slablk _
-                                And SharedState.CadData(INTI, lo + 1) <= (SharedState.CadData(INTI, lo) - SharedState.CadData(SharedState.LineCount, 1)) * slope2 + SharedState.CadData(SharedState.LineCount, 2) + slablk) _
-                                And (SharedState.CadData(INTI, 5 - lo) >= (SharedState.CadData(INTI, 4 - lo) - SharedState.CadData(SharedState.LineCount, 1)) * slope2 + SharedState.CadData(SharedState.LineCount, 2) - slablk _
-                                And SharedState.CadData(INTI, 5 - lo) <= (SharedState.CadData(INTI, 4 - lo) - SharedState.CadData(SharedState.LineCount, 1)) * slope2 + SharedState.CadData(SharedState.LineCount, 2) + slablk)) Then
+                                If ((SharedState.CadData(INTI, 1) >= SharedState.CadData(SharedState.LineCount, 1) + slablk _
+                                And SharedState.CadData(INTI, 1) <= SharedState.CadData(SharedState.LineCount, 3) - slablk) _
+                                And (SharedState.CadData(INTI, 3) >= SharedState.CadData(SharedState.LineCount, 1) + slablk _
+                                And SharedState.CadData(INTI, 3) <= SharedState.CadData(SharedState.LineCount, 3) - slablk)) _
+                                AndAlso ((SharedState.CadData(INTI, 2) >= (SharedState.CadData(INTI, 1) - SharedState.CadData(SharedState.LineCount, 1)) * slope2 + SharedState.CadData(SharedState.LineCount, 2) - slablk _
+                                And SharedState.CadData(INTI, 2) <= (SharedState.CadData(INTI, 1) - SharedState.CadData(SharedState.LineCount, 1)) * slope2 + SharedState.CadData(SharedState.LineCount, 2) + slablk) _
+                                And (SharedState.CadData(INTI, 4) >= (SharedState.CadData(INTI, 3) - SharedState.CadData(SharedState.LineCount, 1)) * slope2 + SharedState.CadData(SharedState.LineCount, 2) - slablk _
+                                And SharedState.CadData(INTI, 4) <= (SharedState.CadData(INTI, 3) - SharedState.CadData(SharedState.LineCount, 1)) * slope2 + SharedState.CadData(SharedState.LineCount, 2) + slablk)) Then
                                     GoTo L2
                                 End If
                                 ' This tests only the start of the new line for partial overlap;
