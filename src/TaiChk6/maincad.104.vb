@@ -107,9 +107,8 @@ Partial Public Class maincad
                             If (slope1 >= slope2 - 0.1 And slope1 <= slope2 + 0.1) _
                             Or (slope1 <= slope2 - 0.1 And slope1 >= slope2 + 0.1) Then
                                 ' Both ends of the new line must lie inside the old line's x span
-                                ' and within slablk of the old line extended at
-                                ' slope2. Here the span is narrowed by slablk, whereas modes 1 and
-                                ' 2 widen it.
+                                ' and within slablk of the old line extended at slope2. Here the
+                                ' span is narrowed by slablk, whereas modes 1 and 2 widen it.
                                 If ((SharedState.CadData(SharedState.LineCount, 1) >= SharedState.CadData(INTI, lo) + slablk _
                                 And SharedState.CadData(SharedState.LineCount, 1) <= SharedState.CadData(INTI, 4 - lo) - slablk) _
                                 And (SharedState.CadData(SharedState.LineCount, 3) >= SharedState.CadData(INTI, lo) + slablk _
