@@ -151,6 +151,8 @@ Partial Public Class maincad
                         ElseIf SharedState.CadData(SharedState.LineCount, 12) = 4 Then
                             Dim slope1 As Object = 0
                             Dim slope2 As Object = 0
+                            ' newLo is the new row's column (1 or 3) holding its smaller x.
+                            Dim newLo As Integer = If(SharedState.CadData(SharedState.LineCount, 1) < SharedState.CadData(SharedState.LineCount, 3), 1, 3)
                             ' This branch is used when the old row has column 1 below column 3.
                             ' Every other case goes to the Else branch, whose span tests for the
                             ' old row assume column 3 is below column 1; the new line's span is
@@ -170,10 +172,10 @@ Partial Public Class maincad
                                     And SharedState.CadData(SharedState.LineCount, 4) <= (SharedState.CadData(SharedState.LineCount, 3) - SharedState.CadData(INTI, 1)) * slope2 + SharedState.CadData(INTI, 2) + slablk)) Then
                                         GoTo L2
                                     End If
-                                    If ((SharedState.CadData(INTI, 1) >= Math.Min(SharedState.CadData(SharedState.LineCount, 1), SharedState.CadData(SharedState.LineCount, 3)) + slablk _
-                                    And SharedState.CadData(INTI, 1) <= Math.Max(SharedState.CadData(SharedState.LineCount, 1), SharedState.CadData(SharedState.LineCount, 3)) - slablk) _
-                                    And (SharedState.CadData(INTI, 3) >= Math.Min(SharedState.CadData(SharedState.LineCount, 1), SharedState.CadData(SharedState.LineCount, 3)) + slablk _
-                                    And SharedState.CadData(INTI, 3) <= Math.Max(SharedState.CadData(SharedState.LineCount, 1), SharedState.CadData(SharedState.LineCount, 3)) - slablk)) _
+                                    If ((SharedState.CadData(INTI, 1) >= SharedState.CadData(SharedState.LineCount, newLo) + slablk _
+                                    And SharedState.CadData(INTI, 1) <= SharedState.CadData(SharedState.LineCount, 4 - newLo) - slablk) _
+                                    And (SharedState.CadData(INTI, 3) >= SharedState.CadData(SharedState.LineCount, newLo) + slablk _
+                                    And SharedState.CadData(INTI, 3) <= SharedState.CadData(SharedState.LineCount, 4 - newLo) - slablk)) _
                                     AndAlso ((SharedState.CadData(INTI, 2) >= (SharedState.CadData(INTI, 1) - SharedState.CadData(SharedState.LineCount, 1)) * slope2 + SharedState.CadData(SharedState.LineCount, 2) - slablk _
                                     And SharedState.CadData(INTI, 2) <= (SharedState.CadData(INTI, 1) - SharedState.CadData(SharedState.LineCount, 1)) * slope2 + SharedState.CadData(SharedState.LineCount, 2) + slablk) _
                                     And (SharedState.CadData(INTI, 4) >= (SharedState.CadData(INTI, 3) - SharedState.CadData(SharedState.LineCount, 1)) * slope2 + SharedState.CadData(SharedState.LineCount, 2) - slablk _
@@ -211,10 +213,10 @@ Partial Public Class maincad
                                     And SharedState.CadData(SharedState.LineCount, 2) <= (SharedState.CadData(SharedState.LineCount, 1) - SharedState.CadData(INTI, 3)) * slope2 + SharedState.CadData(INTI, 4) + slablk)) Then
                                         GoTo L2
                                     End If
-                                    If ((SharedState.CadData(INTI, 3) >= Math.Min(SharedState.CadData(SharedState.LineCount, 1), SharedState.CadData(SharedState.LineCount, 3)) + slablk _
-                                    And SharedState.CadData(INTI, 3) <= Math.Max(SharedState.CadData(SharedState.LineCount, 1), SharedState.CadData(SharedState.LineCount, 3)) - slablk) _
-                                    And (SharedState.CadData(INTI, 1) >= Math.Min(SharedState.CadData(SharedState.LineCount, 1), SharedState.CadData(SharedState.LineCount, 3)) + slablk _
-                                    And SharedState.CadData(INTI, 1) <= Math.Max(SharedState.CadData(SharedState.LineCount, 1), SharedState.CadData(SharedState.LineCount, 3)) - slablk)) _
+                                    If ((SharedState.CadData(INTI, 3) >= SharedState.CadData(SharedState.LineCount, newLo) + slablk _
+                                    And SharedState.CadData(INTI, 3) <= SharedState.CadData(SharedState.LineCount, 4 - newLo) - slablk) _
+                                    And (SharedState.CadData(INTI, 1) >= SharedState.CadData(SharedState.LineCount, newLo) + slablk _
+                                    And SharedState.CadData(INTI, 1) <= SharedState.CadData(SharedState.LineCount, 4 - newLo) - slablk)) _
                                     AndAlso ((SharedState.CadData(INTI, 4) >= (SharedState.CadData(INTI, 3) - SharedState.CadData(SharedState.LineCount, 3)) * slope2 + SharedState.CadData(SharedState.LineCount, 4) - slablk _
                                     And SharedState.CadData(INTI, 4) <= (SharedState.CadData(INTI, 3) - SharedState.CadData(SharedState.LineCount, 3)) * slope2 + SharedState.CadData(SharedState.LineCount, 4) + slablk) _
                                     And (SharedState.CadData(INTI, 2) >= (SharedState.CadData(INTI, 1) - SharedState.CadData(SharedState.LineCount, 3)) * slope2 + SharedState.CadData(SharedState.LineCount, 4) - slablk _
