@@ -154,10 +154,8 @@ Partial Public Class maincad
                             pointX(1) = SharedState.CadData(lineIndex, 1)
                             pointY(1) = SharedState.CadData(lineIndex, 2)
                         ElseIf pointCount = 3 Then
-                            If pointCount = 3 Then
-                                pointX(2) = SharedState.CadData(lineIndex, 1)
-                                pointY(2) = SharedState.CadData(lineIndex, 2)
-                            End If
+                            pointX(2) = SharedState.CadData(lineIndex, 1)
+                            pointY(2) = SharedState.CadData(lineIndex, 2)
                             labelString = SharedState.CadData(lineIndex, 5)
                             SharedState.SitumeiHyoji = SharedState.CadData(lineIndex, 14)
                             If SharedState.SitumeiHyoji = 1 Then Continue For
