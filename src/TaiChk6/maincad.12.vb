@@ -599,7 +599,7 @@ Partial Public Class maincad
 
     ' Multiplies the mode 35 offsets back by the restored scale after a zoom step is refused.
     Private Sub RestoreSakuzuScale()
-        If SharedState.WorkStyle <> 35 OrElse SharedState.drawFlag <> True Then Exit Sub
+        If SharedState.WorkStyle <> 35 OrElse SharedState.drawFlag = False Then Exit Sub
         SharedState.ptSakuzu(0).X = SharedState.ptSakuzu(0).X * SharedState.scaleFactor
         SharedState.ptSakuzu(0).Y = SharedState.ptSakuzu(0).Y * SharedState.scaleFactor
         SharedState.ptSakuzu(1).X = SharedState.ptSakuzu(1).X * SharedState.scaleFactor
