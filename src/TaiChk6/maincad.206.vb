@@ -689,6 +689,8 @@ IkinaiPass2:
         ElseIf SharedState.Kaidate = 1 Then
 
             '2階建
+            ' In a two-storey building the bottom cumulative weight is the roof subtotal plus the
+            ' 2層 subtotal.
             LabelΣＷ2層.Text = _
                 Format(Val(Label小計重量R層.Text) +
                         Val(Label小計重量2層.Text), Messages.WeightFormat())
@@ -750,13 +752,6 @@ IkinaiPass2:
                 SeismicWeight3StoryRcLabel.Text = ""
                 GroupBox94.Width = 435
                 GroupBox90.Width = 435
-
-                ' In a two-storey building the bottom cumulative weight is the roof subtotal plus
-                ' the 2層 subtotal.
-                LabelΣＷ2層.Text = _
-                    Format(Val(Label小計重量R層.Text) +
-                            Val(Label小計重量2層.Text), Messages.WeightFormat())
-                LabelΣＷR層.Text = Label小計重量R層.Text
 
                 Σ２層Ｗ = Val(LabelΣＷ2層.Text)
                 ΣR層Ｗ = Val(LabelΣＷR層.Text)
