@@ -81,10 +81,10 @@ Namespace TaiChk6
                         If Val(SharedState.CadData(sk, 5)) = 0 Then
                             sm = CStr(SharedState.CadData(sk, 5))
                         End If
+                        Pen.Dispose()
                         ' Both branches draw the same segment, and only the colour differs: grey
                         ' for ordinary rooms, purple for SpecialRoomName.
                         If sm <> Messages.SpecialRoomName() Then
-                            Pen.Dispose()
                             Pen = New Pen(ColorTranslator.FromOle(RGB(100, 100, 100)))
                             Pen.DashStyle = DashStyle.Solid
                             For k = 1 To 4
@@ -92,7 +92,6 @@ Namespace TaiChk6
                             Next
                             _graphics.DrawLine(Pen, Cad(1), Cad(2), Cad(3), Cad(4))
                         Else
-                            Pen.Dispose()
                             Pen = New Pen(ColorTranslator.FromOle(RGB(153, 0, 204)))
                             Pen.DashStyle = DashStyle.Solid
                             For k = 1 To 4
@@ -321,13 +320,12 @@ Namespace TaiChk6
                     ' Kind 10 rows are the marked areas. They are drawn 40 wide, green when column
                     ' 15 is 1 and red otherwise.
                     If SharedState.CadData(sk, 8) = Kd AndAlso SharedState.CadData(sk, 0) = 10 Then
+                        Pen.Dispose()
                         If SharedState.CadData(sk, 15) = 1 Then
-                            Pen.Dispose()
                             Pen = New Pen(ColorTranslator.FromOle(RGB(4, 124, 32)))
                             Pen.DashStyle = DashStyle.Solid
                             Pen.Width = 40
                         Else
-                            Pen.Dispose()
                             Pen = New Pen(ColorTranslator.FromOle(RGB(255, 0, 0)))
                             Pen.DashStyle = DashStyle.Solid
                             Pen.Width = 40
