@@ -240,6 +240,8 @@ Partial Public Class maincad
     '目的      :大壁等の暫定壁仕様の内容の胴縁
     '===============================================================
     Private Sub RefreshWallRepairValues(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles Button胴縁計算.Click
+        ' Like opening the panel, this recalculation first clears labels and disables buttons. A
+        ' row whose input is zero or less shows no results.
         Label修耐1.Text = ""
         Label修耐2.Text = ""
         Label修耐3.Text = ""
@@ -254,8 +256,6 @@ Partial Public Class maincad
         Button他転記2.Enabled = False
         '75回収　修正耐力
         If Val(WallSpecInput11.Text) > 0 Then
-            ' Like opening the panel, this recalculation first clears labels and disables
-            ' buttons. A row whose input is zero or less shows no results.
             If Val(WallSpecInput11.Text) <= 2 Then
                 Label修耐1.Text = Format(Val(WallSpecInput11.Text), StructuralCalc.Messages.ieo())
                 Label修耐2.Text = Format(Val(WallSpecInput11.Text) * 3 / 4, StructuralCalc.Messages.ieo())
