@@ -104,7 +104,6 @@ Partial Public Class maincad
         '直交壁の描画
         For i = 1 To SharedState.LineCount
             If SharedState.TaiShindanKOHO = 3 Then
-                drwpen1.Width = 40
                 ' Walls on the current floor are judged one by one. The result in ProbeBounds(0)
                 ' picks red or blue.
                 If SharedState.CadData(i, 8) = SharedState.Kaisu And SharedState.CadData(i, 0) = 4 And SharedState.CadData(i, 20) = 0 Then
