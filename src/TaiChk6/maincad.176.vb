@@ -224,7 +224,11 @@ Partial Public Class maincad
         Next
 
         ' The detailed check method draws no columns, only wall outlines.
-        If SharedState.TaiShindanKOHO = 3 Then Exit Sub
+        If SharedState.TaiShindanKOHO = 3 Then
+            drwfb.Dispose()
+            drwpen1.Dispose()
+            Exit Sub
+        End If
         '柱の描画
         For i = 1 To SharedState.LineCount
             ' The start point of a wall, or a lone column of type 6, is judged as a point. Type 4
