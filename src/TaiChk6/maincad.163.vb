@@ -353,7 +353,8 @@ Partial Public Class maincad
     ''' <summary>
     ''' Applies SharedState.KisoBunRui to the drawn foundation lines and then recalculates. Yes
     ''' overwrites every matching line. No overwrites only lines still holding the last confirmed
-    ''' class. Cancel changes no line and keeps KisoSiyoHenkoChk. Every other path sets it to KisoBunRui.
+    ''' class. Cancel changes no line and keeps KisoSiyoHenkoChk. Every other path sets it to
+    ''' KisoBunRui.
     ''' </summary>
     Private Sub ConfirmFoundationClassChange(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button基礎仕様変換.Click
 
