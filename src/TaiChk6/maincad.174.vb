@@ -115,15 +115,15 @@ Partial Public Class maincad
 
                 FileOpen(_fileNumber, _basePath & Messages.nta, OpenMode.Binary, OpenAccess.Read)
                 Try
-                    ' A record number of -1 reads from the current position, which is the start of the
-                    ' file just opened. The stored layout must match CadData's current structure for
-                    ' the read to line up.
+                    ' A record number of -1 reads from the current position, which is the start of
+                    ' the file just opened. The stored layout must match CadData's current structure
+                    ' for the read to line up.
                     FileGet(_fileNumber, SharedState.CadData, -1)
                 Finally
                     Dim iax As Integer() = New Integer(0) {}
                     iax(0) = _fileNumber
-                    ' FileClose takes a list of file numbers, so a one-element array closes only this
-                    ' file and leaves others open.
+                    ' FileClose takes a list of file numbers, so a one-element array closes only
+                    ' this file and leaves others open.
                     FileClose(iax)
                 End Try
 
