@@ -61,7 +61,6 @@ Partial Public Class maincad
             Label３層名.Text = ""
             Label補正積雪.Text = ""
 
-            '構造計算初期設定
             Dim k As Integer
 
             '階高設定
@@ -257,6 +256,7 @@ Partial Public Class maincad
     End Sub
 
     Private Sub ClearStoredFloorValues()
+        '構造計算初期設定
         Dim k As Integer
         ' Slots 0 to 3 are cleared so that values from an earlier, taller building do not
         ' remain after switching to fewer storeys.
