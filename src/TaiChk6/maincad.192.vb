@@ -234,7 +234,6 @@ Partial Public Class maincad
             Exit Sub
         End If
 
-        ' The long side is read here after the zero check above.
         lll = Val(Text詳細建物短辺長2.Text)
         LL = Val(Text詳細建物長辺長2.Text)
         l = Val(Text軒の出2.Text) * 2
