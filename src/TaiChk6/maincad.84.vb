@@ -66,9 +66,6 @@ Partial Public Class maincad
                                 Exit For
                             End If
                         End If
-                        ' A diagonal whose extended line passes within tolerance but whose span
-                        ' test did not match is passed over, and later diagonals are still tried.
-                        Continue For
                     End If
                 Next
                 If _hitIndex <> 0 Then
@@ -163,9 +160,6 @@ Partial Public Class maincad
                         End If
                     End If
                 End If
-                ' This is reached when the click is near this line's extension but outside its
-                ' span. Nothing is deleted for this line and later lines are still tried.
-                Continue For
             End If
         Next
 
@@ -285,8 +279,6 @@ Partial Public Class maincad
                         End If
                     End If
                 End If
-                ' A near line outside its span is passed over, and later lines are still tried.
-                Continue For
             End If
         Next
 
