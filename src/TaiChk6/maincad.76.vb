@@ -42,11 +42,10 @@ Partial Public Class maincad
                     ' although the helper above has already run and WRekaNo is already set.
                     Select Case SharedState.CadData(i, 8)
                         Case 1
+                            ' When floor 1's Y table is full (200 rows), this Y row records
+                            ' nothing, and this same line's X-direction check further down still
+                            ' runs.
                             If SharedState.KabeMaisuDataY(1) = 200 Then
-                                ' When floor 1's Y table is full (200 rows), Exit Select skips only
-                                ' this Y row, so this same line's X-direction check further down
-                                ' still runs.
-                                Exit Select
                             Else
                                 ' The counter is raised before it is used, so rows run from 1 to
                                 ' 200 and row 0 is never written.
@@ -174,7 +173,6 @@ Partial Public Class maincad
                             ' As on floor 1, a full table skips only this Y row and keeps this
                             ' line's X-direction check.
                             If SharedState.KabeMaisuDataY(2) = 200 Then
-                                Exit Select
                             Else
                                 SharedState.KabeMaisuDataY(2) = SharedState.KabeMaisuDataY(2) + 1
 
@@ -252,7 +250,6 @@ Partial Public Class maincad
                             ' As on floor 1, a full table skips only this Y row and keeps this
                             ' line's X-direction check.
                             If SharedState.KabeMaisuDataY(3) = 200 Then
-                                Exit Select
                             Else
                                 SharedState.KabeMaisuDataY(3) = SharedState.KabeMaisuDataY(3) + 1
 
