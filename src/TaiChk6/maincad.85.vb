@@ -457,7 +457,7 @@ Partial Public Class maincad
                             ' 1000 and 2800, stored in either order, give X = 950 and a width of
                             ' 1900. Floor 1 is drawn twice: height 100 at Y 400 and height 300 at
                             ' Y 3000.
-                            rect1.X = Fix(Math.Min(Val(SharedState.CadData(w, 1)), Val(SharedState.CadData(w, 3))) - 50) : rect1.Y = 400 : rect1.Width = Fix(Math.Abs((Math.Max(Val(SharedState.CadData(w, 1)), Val(SharedState.CadData(w, 3))) + 50) - (Math.Min(Val(SharedState.CadData(w, 1)), Val(SharedState.CadData(w, 3))) - 50))) : rect1.Height = 100
+                            rect1.X = Fix(Math.Min(Val(SharedState.CadData(w, 1)), Val(SharedState.CadData(w, 3))) - 50) : rect1.Y = 400 : rect1.Width = Fix((Math.Max(Val(SharedState.CadData(w, 1)), Val(SharedState.CadData(w, 3))) + 50) - (Math.Min(Val(SharedState.CadData(w, 1)), Val(SharedState.CadData(w, 3))) - 50)) : rect1.Height = 100
                             _drawGraphics.DrawRectangle(linepen, rect1)
                             rect1.Y = 3000 : rect1.Height = 300
                             _drawGraphics.DrawRectangle(linepen, rect1)
@@ -495,7 +495,7 @@ Partial Public Class maincad
                     For w = 1 To SharedState.LineCount
                         If (Val(SharedState.CadData(w, 0)) = 7) And Val(SharedState.CadData(w, 8)) = 1 And ((Val(SharedState.CadData(w, 1)) >= (Val(SharedState.SinData(q, 1)) - SharedState.SakuzuGosa)) And (Val(SharedState.CadData(w, 1)) <= (Val(SharedState.SinData(q, 1)) + SharedState.SakuzuGosa))) And ((Val(SharedState.CadData(w, 3)) >= (Val(SharedState.SinData(q, 1)) - SharedState.SakuzuGosa)) And (Val(SharedState.CadData(w, 3)) <= (Val(SharedState.SinData(q, 1)) + SharedState.SakuzuGosa))) Then
 
-                            rect1.X = Fix(Math.Min(Val(SharedState.CadData(w, 2)), Val(SharedState.CadData(w, 4))) - 50) : rect1.Y = 400 : rect1.Width = Fix(Math.Abs((Math.Max(Val(SharedState.CadData(w, 2)), Val(SharedState.CadData(w, 4))) + 50) - (Math.Min(Val(SharedState.CadData(w, 2)), Val(SharedState.CadData(w, 4))) - 50))) : rect1.Height = 100
+                            rect1.X = Fix(Math.Min(Val(SharedState.CadData(w, 2)), Val(SharedState.CadData(w, 4))) - 50) : rect1.Y = 400 : rect1.Width = Fix((Math.Max(Val(SharedState.CadData(w, 2)), Val(SharedState.CadData(w, 4))) + 50) - (Math.Min(Val(SharedState.CadData(w, 2)), Val(SharedState.CadData(w, 4))) - 50)) : rect1.Height = 100
                             _drawGraphics.DrawRectangle(linepen, rect1)
                             rect1.Y = 3000 : rect1.Height = 300
                             _drawGraphics.DrawRectangle(linepen, rect1)
@@ -538,7 +538,7 @@ FirstLevelDone:
                             If (Val(SharedState.CadData(w, 0)) = 7) And Val(SharedState.CadData(w, 8)) = 2 And ((Val(SharedState.CadData(w, 2)) >= (Val(SharedState.SinData(q, 2)) - SharedState.SakuzuGosa)) And (Val(SharedState.CadData(w, 2)) <= (Val(SharedState.SinData(q, 2)) + SharedState.SakuzuGosa))) And ((Val(SharedState.CadData(w, 4)) >= (Val(SharedState.SinData(q, 2)) - SharedState.SakuzuGosa)) And (Val(SharedState.CadData(w, 4)) <= (Val(SharedState.SinData(q, 2)) + SharedState.SakuzuGosa))) Then
                                 ' Floor 2 is drawn at Y 6000 and floor 3 at Y 9000, both with
                                 ' height 300.
-                                rect1.X = Fix(Math.Min(Val(SharedState.CadData(w, 1)), Val(SharedState.CadData(w, 3))) - 50) : rect1.Y = 6000 : rect1.Width = Fix(Math.Abs((Math.Max(Val(SharedState.CadData(w, 1)), Val(SharedState.CadData(w, 3))) + 50) - (Math.Min(Val(SharedState.CadData(w, 1)), Val(SharedState.CadData(w, 3))) - 50))) : rect1.Height = 300
+                                rect1.X = Fix(Math.Min(Val(SharedState.CadData(w, 1)), Val(SharedState.CadData(w, 3))) - 50) : rect1.Y = 6000 : rect1.Width = Fix((Math.Max(Val(SharedState.CadData(w, 1)), Val(SharedState.CadData(w, 3))) + 50) - (Math.Min(Val(SharedState.CadData(w, 1)), Val(SharedState.CadData(w, 3))) - 50)) : rect1.Height = 300
                                 _drawGraphics.DrawRectangle(linepen, rect1)
                                 ' This uses the same cap as floor 1: _levelScales and
                                 ' _levelOffsets get indices 1 to 11. Floor 3 records nothing.
@@ -564,7 +564,7 @@ FirstLevelDone:
                     If Val(SharedState.SinData(q, 0)) = 1 And Val(SharedState.SinData(q, 9)) = SharedState.XTori Then
                         For w = 1 To SharedState.LineCount
                             If (Val(SharedState.CadData(w, 0)) = 7) And Val(SharedState.CadData(w, 8)) = 2 And ((Val(SharedState.CadData(w, 1)) >= (Val(SharedState.SinData(q, 1)) - SharedState.SakuzuGosa)) And (Val(SharedState.CadData(w, 1)) <= (Val(SharedState.SinData(q, 1)) + SharedState.SakuzuGosa))) And ((Val(SharedState.CadData(w, 3)) >= (Val(SharedState.SinData(q, 1)) - SharedState.SakuzuGosa)) And (Val(SharedState.CadData(w, 3)) <= (Val(SharedState.SinData(q, 1)) + SharedState.SakuzuGosa))) Then
-                                rect1.X = Fix(Math.Min(Val(SharedState.CadData(w, 2)), Val(SharedState.CadData(w, 4))) - 50) : rect1.Y = 6000 : rect1.Width = Fix(Math.Abs((Math.Max(Val(SharedState.CadData(w, 2)), Val(SharedState.CadData(w, 4))) + 50) - (Math.Min(Val(SharedState.CadData(w, 2)), Val(SharedState.CadData(w, 4))) - 50))) : rect1.Height = 300
+                                rect1.X = Fix(Math.Min(Val(SharedState.CadData(w, 2)), Val(SharedState.CadData(w, 4))) - 50) : rect1.Y = 6000 : rect1.Width = Fix((Math.Max(Val(SharedState.CadData(w, 2)), Val(SharedState.CadData(w, 4))) + 50) - (Math.Min(Val(SharedState.CadData(w, 2)), Val(SharedState.CadData(w, 4))) - 50)) : rect1.Height = 300
                                 _drawGraphics.DrawRectangle(linepen, rect1)
                                 If esv <= 10 Then
                                     esv = esv + 1
@@ -594,7 +594,7 @@ SecondLevelDone:
                         If Val(SharedState.SinData(q, 0)) = 2 And Val(SharedState.SinData(q, 9)) = SharedState.YTori Then
                             For w = 1 To SharedState.LineCount
                                 If (Val(SharedState.CadData(w, 0)) = 7) And Val(SharedState.CadData(w, 8)) = 3 And ((Val(SharedState.CadData(w, 2)) >= (Val(SharedState.SinData(q, 2)) - SharedState.SakuzuGosa)) And (Val(SharedState.CadData(w, 2)) <= (Val(SharedState.SinData(q, 2)) + SharedState.SakuzuGosa))) And ((Val(SharedState.CadData(w, 4)) >= (Val(SharedState.SinData(q, 2)) - SharedState.SakuzuGosa)) And (Val(SharedState.CadData(w, 4)) <= (Val(SharedState.SinData(q, 2)) + SharedState.SakuzuGosa))) Then
-                                    rect1.X = Fix(Math.Min(Val(SharedState.CadData(w, 1)), Val(SharedState.CadData(w, 3))) - 50) : rect1.Y = 9000 : rect1.Width = Fix(Math.Abs((Math.Max(Val(SharedState.CadData(w, 1)), Val(SharedState.CadData(w, 3))) + 50) - (Math.Min(Val(SharedState.CadData(w, 1)), Val(SharedState.CadData(w, 3))) - 50))) : rect1.Height = 300
+                                    rect1.X = Fix(Math.Min(Val(SharedState.CadData(w, 1)), Val(SharedState.CadData(w, 3))) - 50) : rect1.Y = 9000 : rect1.Width = Fix((Math.Max(Val(SharedState.CadData(w, 1)), Val(SharedState.CadData(w, 3))) + 50) - (Math.Min(Val(SharedState.CadData(w, 1)), Val(SharedState.CadData(w, 3))) - 50)) : rect1.Height = 300
                                     _drawGraphics.DrawRectangle(linepen, rect1)
                                     SharedState.LLength = 1
                                 End If
@@ -611,7 +611,7 @@ SecondLevelDone:
                         If Val(SharedState.SinData(q, 0)) = 1 And Val(SharedState.SinData(q, 9)) = SharedState.XTori Then
                             For w = 1 To SharedState.LineCount
                                 If (Val(SharedState.CadData(w, 0)) = 7) And Val(SharedState.CadData(w, 8)) = 3 And ((Val(SharedState.CadData(w, 1)) >= (Val(SharedState.SinData(q, 1)) - SharedState.SakuzuGosa)) And (Val(SharedState.CadData(w, 1)) <= (Val(SharedState.SinData(q, 1)) + SharedState.SakuzuGosa))) And ((Val(SharedState.CadData(w, 3)) >= (Val(SharedState.SinData(q, 1)) - SharedState.SakuzuGosa)) And (Val(SharedState.CadData(w, 3)) <= (Val(SharedState.SinData(q, 1)) + SharedState.SakuzuGosa))) Then
-                                    rect1.X = Fix(Math.Min(Val(SharedState.CadData(w, 2)), Val(SharedState.CadData(w, 4))) - 50) : rect1.Y = 9000 : rect1.Width = Fix(Math.Abs((Math.Max(Val(SharedState.CadData(w, 2)), Val(SharedState.CadData(w, 4))) + 50) - (Math.Min(Val(SharedState.CadData(w, 2)), Val(SharedState.CadData(w, 4))) - 50))) : rect1.Height = 300
+                                    rect1.X = Fix(Math.Min(Val(SharedState.CadData(w, 2)), Val(SharedState.CadData(w, 4))) - 50) : rect1.Y = 9000 : rect1.Width = Fix((Math.Max(Val(SharedState.CadData(w, 2)), Val(SharedState.CadData(w, 4))) + 50) - (Math.Min(Val(SharedState.CadData(w, 2)), Val(SharedState.CadData(w, 4))) - 50)) : rect1.Height = 300
                                     _drawGraphics.DrawRectangle(linepen, rect1)
                                     SharedState.LLength = 1
                                 End If
