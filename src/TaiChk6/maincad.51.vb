@@ -28,7 +28,6 @@ Partial Public Class maincad
             fontSIZE = Fix(fontSIZE * 0.04 / SharedState.scaleFactor)   'フォントのサイズを設定する
         End If
         myfont = New Font(Messages.hqg(), fontSIZE, FontStyle.Regular)
-        Try
 
 
         ' Only the floor below or above is drawn as background; if no button is checked, DspKaisu
@@ -36,6 +35,10 @@ Partial Public Class maincad
         If Me.RadioButton下階.Checked = True Then
             DspKaisu = SharedState.Kaisu - 1
         ElseIf Me.RadioButton当階.Checked = True Then
+            myfont.Dispose()
+            ssf.Dispose()
+            textBrush.Dispose()
+            penColor.Dispose()
             Exit Sub
         ElseIf Me.RadioButton上階.Checked = True Then
             DspKaisu = SharedState.Kaisu + 1
@@ -183,12 +186,10 @@ Partial Public Class maincad
                 Next
             End If
         End If
-        Finally
-            myfont.Dispose()
-            ssf.Dispose()
-            textBrush.Dispose()
-            penColor.Dispose()
-        End Try
+        myfont.Dispose()
+        ssf.Dispose()
+        textBrush.Dispose()
+        penColor.Dispose()
     End Sub
 
     ''' <summary>
