@@ -739,9 +739,9 @@ Namespace TaiChk6
                 _graphics.ScaleTransform(1, -1)
             End If
             Finally
-            FNT.Dispose()
-            linePen.Dispose()
-            textBrush.Dispose()
+                FNT.Dispose()
+                linePen.Dispose()
+                textBrush.Dispose()
             End Try
         End Sub
     End Class
