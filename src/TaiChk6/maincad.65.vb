@@ -740,6 +740,7 @@ Namespace TaiChk6
             End If
             Finally
                 FNT.Dispose()
+                Format1.Dispose()
                 linePen.Dispose()
                 textBrush.Dispose()
             End Try
