@@ -122,8 +122,8 @@ Partial Public Class maincad
                 SharedState.CadData(Index, 7) = 26
                 X(1) = Int(Val(SharedState.CadData(Index, 1)))
                 X(2) = Int(Val(SharedState.CadData(Index, 2)))
+                wC.Dispose()
                 If SharedState.TaiShindanKOHO = 2 Then
-                    wC.Dispose()
                     wC = New System.Drawing.SolidBrush(System.Drawing.ColorTranslator.FromOle(VB.RGB(255, 255, 0)))
                     _graphics.FillRectangle(wC, X(1) - 100, X(2) - 100, 200, 200)
                     Tep.Dispose()
@@ -131,7 +131,6 @@ Partial Public Class maincad
                     Tep.Width = 60
                     _graphics.DrawRectangle(Tep, X(1) - 100, X(2) - 100, 200, 200)
                 Else
-                    wC.Dispose()
                     wC = New System.Drawing.SolidBrush(System.Drawing.ColorTranslator.FromOle(VB.RGB(0, 153, 153)))
                     _graphics.FillRectangle(wC, X(1) - 80, X(2) - 80, 160, 160)
                 End If
