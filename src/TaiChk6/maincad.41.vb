@@ -307,11 +307,11 @@ Partial Public Class maincad
                                                 ' On a hit, Exit Sub skips the reset below, so
                                                 ' SentakuKaku4Count and the lifted rows stay in
                                                 ' effect and the pending count is 4.
+                                                _pendingLineCount = 4
                                                 HyoujiMoji.Dispose()
                                                 sf.Dispose()
                                                 solidpen.Dispose()
                                                 tujie.Dispose()
-                                                _pendingLineCount = 4
                                                 Exit Sub
                                             Else
                                                 ' Exit For leaves the For j loop, not the Do loop,

@@ -96,9 +96,9 @@ Partial Public Class maincad
                 SharedState.SentakuZumiChk = True
                 _hitIndex = 0
 
-                ' Only the first matching point is selected.
                 wC.Dispose()
                 Tep.Dispose()
+                ' Only the first matching point is selected.
                 Exit Sub
             End If
         Next Index
