@@ -86,6 +86,8 @@ Partial Public Class maincad
                 GoTo line4
             End If
 line0:      '捕まえた数が2以上の場合の最小値
+            ' With 一般バックデータ表示 checked this pick is skipped, and the candidates in kt2 are
+            ' ranked with those of the drawing-line scan, all measured from the original click.
             If Me.一般バックデータ表示ToolStripMenuItem.Checked = True Then GoTo line4
             ' The strict comparison keeps the earliest candidate when two are equally near.
             For m = 1 To kt1
@@ -99,9 +101,7 @@ line0:      '捕まえた数が2以上の場合の最小値
                     kt3 = kt2(m, 2)
                 End If
             Next
-            ' ClickX and BaseOffset now hold the picked point. With 一般バックデータ表示 checked this
-            ' pick is skipped, and the candidates in kt2 are ranked with those of the drawing-line
-            ' scan, all measured from the original click.
+            ' ClickX and BaseOffset now hold the picked point.
             PointSnapping = True '20181130 点引張り中(壁端表示画面White)
             If Me.一般バックデータ表示ToolStripMenuItem.Checked = True Then
                 GoTo line4
