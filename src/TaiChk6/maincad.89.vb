@@ -413,13 +413,13 @@ Partial Public Class maincad
 
         k0x2 = k0x2 + 10
         ' The title switches with the same single-table tests as the neighbouring rows.
-        If ((((SharedState.AxisDisplay = 1) And (SharedState.HariXWidth2 = 0)) Or ((SharedState.AxisDisplay = 3) And _
-                (SharedState.NanameSinData(SharedState.NTori, 0) = 3))) And _
-            (SharedState.XWidth2(0) = SharedState.XWidth2(1))) Then
+        If (((SharedState.AxisDisplay = 1) And (SharedState.HariXWidth2 = 0)) Or _
+                ((SharedState.AxisDisplay = 3) And (SharedState.NanameSinData(SharedState.NTori, 0) = 3))) _
+                And (SharedState.XWidth2(0) = SharedState.XWidth2(1)) Then
             str1 = Messages.ivt()
         ElseIf (((SharedState.AxisDisplay = 2) And (SharedState.HariYWidth2 = 0)) Or _
-                ((SharedState.AxisDisplay = 3) And (SharedState.NanameSinData(SharedState.NTori, 0) = 4))) And _
-                (SharedState.YWidth2(0) = SharedState.YWidth2(1)) Then
+                ((SharedState.AxisDisplay = 3) And (SharedState.NanameSinData(SharedState.NTori, 0) = 4))) _
+                And (SharedState.YWidth2(0) = SharedState.YWidth2(1)) Then
             str1 = Messages.ivt()
         Else
             str1 = Messages.iwh()
