@@ -170,8 +170,8 @@ Partial Public Class maincad
                                         ' no hit.
                                         GoTo CHK4
 DOUBLE0:
-                                        ' A vertex on the line that the previous edge rose into, not leftward,
-                                        ' was already counted there.
+                                        ' A vertex on the line that the previous edge rose into,
+                                        ' not leftward, was already counted there.
                                         If At = 1 AndAlso j2 > 0 AndAlso y1 = _pointYs(j2) AndAlso _pointYs(j2 - 1) < _pointYs(j2) AndAlso _pointXs(j2 - 1) <= _pointXs(j2) Then GoTo CHK4
                                         F_Mensyu(At) = _pointXs(4)
                                         S_Mensyu(At) = _pointYs(4)
@@ -306,8 +306,8 @@ CHK4:
                                         End If
                                         GoTo CHK5
 DOUBLE1:
-                                        ' A vertex on the line that the previous edge rose into, not leftward,
-                                        ' was already counted there.
+                                        ' A vertex on the line that the previous edge rose into,
+                                        ' not leftward, was already counted there.
                                         If At = 1 AndAlso j2 > 0 AndAlso y1 = _pointYs(j2) AndAlso _pointYs(j2 - 1) < _pointYs(j2) AndAlso _pointXs(j2 - 1) <= _pointXs(j2) Then GoTo CHK5
                                         F_Mensyu(At) = _pointXs(4)
                                         S_Mensyu(At) = _pointYs(4)
