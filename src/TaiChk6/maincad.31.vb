@@ -234,8 +234,6 @@ Partial Public Class maincad
                         ThirdFloorAreaUpDown.BackColor = Color.FromArgb(192, 255, 255)
                     End If
                 Case 14
-                    ' Here the store depends on SumKoyauraMenseki(3) plus SumKoyauraSakujoMenseki(3),
-                    ' as does the comparison below.
                     If SharedState.SumKoyauraMenseki(3) + SharedState.SumKoyauraSakujoMenseki(3) > 0 Then
                         SharedState.TyokuKoyaMenseki(3) = ThirdFloorAtticUpDown.Value
                     End If
