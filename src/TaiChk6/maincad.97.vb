@@ -83,10 +83,11 @@ Partial Public Class maincad
                     ' This tests the edges from corner 0 to 1, 1 to 2 and 2 back to 0. Slot 3 is no
                     ' corner: the callers fill only corners 0 to 2 of the new triangle.
                     For j = 0 To 2
+                        Dim nextCorner As Integer = (j + 1) Mod 3
                         x3 = _pointXs(j)
                         y3 = _pointYs(j)
-                        x4 = _pointXs((j + 1) Mod 3)
-                        y4 = _pointYs((j + 1) Mod 3)
+                        x4 = _pointXs(nextCorner)
+                        y4 = _pointYs(nextCorner)
                         dx2 = x4 - x3
                         dy2 = y4 - y3
                         a2 = -dy2
@@ -100,20 +101,20 @@ Partial Public Class maincad
                         ' 12.3 and -12.37 gives -12.3.
                         _pointXs(4) = Fix((b1 * c2 - b2 * c1) / det * 10) / 10
                         _pointYs(4) = Fix((a2 * c1 - a1 * c2) / det * 10) / 10
-                        If _pointXs(j) = _pointXs((j + 1) Mod 3) Then
+                        If _pointXs(j) = _pointXs(nextCorner) Then
                             ' The bounds are inclusive when the edge runs toward larger values and
                             ' strict when it runs toward smaller ones.
-                            If ((_pointYs(j) <= _pointYs((j + 1) Mod 3)) And (_pointYs(j) <= _pointYs(4)) And (_pointYs(4) <= _pointYs((j + 1) Mod 3))) Then GoTo L27
-                            If ((_pointYs(j) > _pointYs((j + 1) Mod 3)) And (_pointYs(j) > _pointYs(4)) And (_pointYs(4) > _pointYs((j + 1) Mod 3))) Then GoTo L27
+                            If ((_pointYs(j) <= _pointYs(nextCorner)) And (_pointYs(j) <= _pointYs(4)) And (_pointYs(4) <= _pointYs(nextCorner))) Then GoTo L27
+                            If ((_pointYs(j) > _pointYs(nextCorner)) And (_pointYs(j) > _pointYs(4)) And (_pointYs(4) > _pointYs(nextCorner))) Then GoTo L27
                             GoTo L28
-                        ElseIf ((_pointXs(j) <= _pointXs((j + 1) Mod 3)) And (_pointXs(j) <= _pointXs(4)) And (_pointXs(4) <= _pointXs((j + 1) Mod 3))) Then
-                            If ((_pointYs(j) <= _pointYs((j + 1) Mod 3)) And (_pointYs(j) <= _pointYs(4)) And (_pointYs(4) <= _pointYs((j + 1) Mod 3))) Then GoTo L27
-                            If ((_pointYs(j) > _pointYs((j + 1) Mod 3)) And (_pointYs(j) > _pointYs(4)) And (_pointYs(4) > _pointYs((j + 1) Mod 3))) Then GoTo L27
+                        ElseIf ((_pointXs(j) <= _pointXs(nextCorner)) And (_pointXs(j) <= _pointXs(4)) And (_pointXs(4) <= _pointXs(nextCorner))) Then
+                            If ((_pointYs(j) <= _pointYs(nextCorner)) And (_pointYs(j) <= _pointYs(4)) And (_pointYs(4) <= _pointYs(nextCorner))) Then GoTo L27
+                            If ((_pointYs(j) > _pointYs(nextCorner)) And (_pointYs(j) > _pointYs(4)) And (_pointYs(4) > _pointYs(nextCorner))) Then GoTo L27
                             GoTo L28
                         Else
-                            If Not ((_pointXs(j) > _pointXs((j + 1) Mod 3)) And (_pointXs(j) > _pointXs(4)) And (_pointXs(4) > _pointXs((j + 1) Mod 3))) Then GoTo L28
-                            If ((_pointYs(j) <= _pointYs((j + 1) Mod 3)) And (_pointYs(j) <= _pointYs(4)) And (_pointYs(4) <= _pointYs((j + 1) Mod 3))) Then GoTo L27
-                            If ((_pointYs(j) > _pointYs((j + 1) Mod 3)) And (_pointYs(j) > _pointYs(4)) And (_pointYs(4) > _pointYs((j + 1) Mod 3))) Then GoTo L27
+                            If Not ((_pointXs(j) > _pointXs(nextCorner)) And (_pointXs(j) > _pointXs(4)) And (_pointXs(4) > _pointXs(nextCorner))) Then GoTo L28
+                            If ((_pointYs(j) <= _pointYs(nextCorner)) And (_pointYs(j) <= _pointYs(4)) And (_pointYs(4) <= _pointYs(nextCorner))) Then GoTo L27
+                            If ((_pointYs(j) > _pointYs(nextCorner)) And (_pointYs(j) > _pointYs(4)) And (_pointYs(4) > _pointYs(nextCorner))) Then GoTo L27
                             GoTo L28
                         End If
 L27:
