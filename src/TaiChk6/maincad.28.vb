@@ -831,7 +831,6 @@ Partial Public Class maincad
                 DfThirdFloorAtriumLabel.BackColor = Color.FromKnownColor(System.Drawing.KnownColor.Control)
 
                 SecondFloorExcludedUpDown.Enabled = True
-                ' This label is enabled together with its own storey-2 spinner.
                 DfSecondFloorExcludedLabel.Enabled = True
                 ThirdFloorExcludedUpDown.Enabled = False
                 DfThirdFloorExcludedLabel.Enabled = False
