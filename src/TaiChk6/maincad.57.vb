@@ -362,7 +362,11 @@ Label1:
 
         _MyBrush = New System.Drawing.SolidBrush(System.Drawing.ColorTranslator.FromOle(RGB(245, 255, 255)))
 
-        If SharedState.LineCount = 0 Then Exit Sub
+        If SharedState.LineCount = 0 Then
+            _MyBrush.Dispose()
+            _MyPen.Dispose()
+            Exit Sub
+        End If
 
         For G = 1 To SharedState.LineCount
 
