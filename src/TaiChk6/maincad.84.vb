@@ -454,6 +454,7 @@ Partial Public Class maincad
             End If
         Next
 
+        Dim lastGridPen As Pen = wkPen
         Select Case SharedState.GridColor
             Case 0
                 wkPen = New Pen(ColorTranslator.FromOle(RGB(230, 230, 230)))
@@ -464,6 +465,7 @@ Partial Public Class maincad
             Case 3
                 wkPen = New Pen(ColorTranslator.FromOle(RGB(122, 122, 122)))
         End Select
+        If wkPen IsNot lastGridPen Then lastGridPen.Dispose()
         wkPen.DashStyle = Drawing2D.DashStyle.Dash
         ' Floor-level lines sit at 500 and 3300 world units. A line at 6300 is added when Kaidate
         ' is not 0, and one at 9300 when Kaidate is neither 0 nor 1.
@@ -620,6 +622,8 @@ Partial Public Class maincad
         ' would otherwise come out upside down.
         _drawGraphics.ScaleTransform(1, -1)
         wkFont.Dispose()
+        wkPen.Dispose()
+        wkFormat.Dispose()
     End Sub
 End Class
 End Namespace
