@@ -322,6 +322,7 @@ Partial Public Class maincad
                     ' click.
                     _pendingLineCount = 4
                     ff1.Dispose()
+                    sf.Dispose()
                     MyBrush1.Dispose()
                     myPen11.Dispose()
                     Exit Sub
@@ -334,6 +335,7 @@ Partial Public Class maincad
         SharedState.SentakuKaku4Count = 0
         _pendingLineCount = 0
         ff1.Dispose()
+        sf.Dispose()
         MyBrush1.Dispose()
         myPen11.Dispose()
 
