@@ -82,9 +82,9 @@ Public Class ViewTests
     End Sub
 
     ' While a shape set in 数値入力 follows the cursor, an arrow key pans without resizing it, and
-    ' a zoom step refused at the smallest scale leaves it as it was.
+    ' a zoom step refused at the smallest scale, by key or by wheel, leaves it as it was.
     <Fact>
-    Public Sub KeysKeepTheSizeOfTheNumericShapeBeingPlaced()
+    Public Sub KeysAndWheelKeepTheSizeOfTheNumericShapeBeingPlaced()
         Dim main = PlanView()
         Dim keyDown = main.GetType().GetMethod("HandleKeyDown", BindingFlags.Instance Or BindingFlags.NonPublic)
         main.RadioButton壁入力.Checked = True
@@ -102,28 +102,6 @@ Public Class ViewTests
             keyDown.Invoke(main, {main.main_bord, New KeyEventArgs(Keys.PageDown)})
             Assert.Equal(0.01, SharedState.scaleFactor, 3)
             Assert.Equal(shape, SharedState.ptSakuzu(1))
-        Finally
-            SharedState.scaleFactor = 0.033 : SharedState.GentenX = 0
-            ' The shape is placed, which brings the editor back, and its 終了 gives the tools back.
-            Click(main, 0, 0)
-            f = Global.My.MyProject.Forms.AttributeEditForm
-            Raise(f, "OnApplyClicked", f.Button終了)
-            main.RadioButton壁01.Checked = True
-        End Try
-    End Sub
-
-    ' Likewise a wheel step refused at the smallest scale leaves the shape being placed as it was.
-    <Fact>
-    Public Sub WheelKeepsTheSizeOfTheNumericShapeBeingPlaced()
-        Dim main = PlanView()
-        main.RadioButton壁入力.Checked = True
-        main.RadioButton数値入力.Checked = True
-        Dim f = Global.My.MyProject.Forms.AttributeEditForm
-        Raise(f, "OnApplyClicked", f.Button設定)
-        SharedState.scaleFactor = 0.01 : SharedState.GentenX = 0
-        Dim shape = SharedState.ptSakuzu(1)
-        Assert.NotEqual(0, shape.X)
-        Try
             main.GetType().GetMethod("main_bord_MouseWheel", BindingFlags.Instance Or BindingFlags.NonPublic).Invoke(main, {main.main_bord, New MouseEventArgs(MouseButtons.None, 0, 100, 100, -120)})
             Assert.Equal(0.01, SharedState.scaleFactor, 3)
             Assert.Equal(shape, SharedState.ptSakuzu(1))
