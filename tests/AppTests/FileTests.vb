@@ -314,10 +314,11 @@ Public Class FileTests
         Return {m.編集ToolStripMenuItem.Enabled, m.表示ToolStripMenuItem.Enabled, m.印刷ToolStripMenuItem.Enabled}
     End Function
 
-    ' A file of another kind chosen with 開く is refused, and the page shown keeps its edit, view
-    ' and print menus and its input panel (they stayed off, or on over the 概要 page).
+    ' A file of another kind chosen with 開く is refused, and 開く cancelled opens nothing: each time
+    ' the page shown keeps its edit, view and print menus, and after the refusal its input panel
+    ' (they stayed off, or on over the 概要 page).
     <Fact>
-    Public Sub RefusedOpenKeepsThePageMenus()
+    Public Sub RefusedOrCancelledOpenKeepsThePageMenus()
         Dim m = MainWindow()
         Run("NewFileClick", m.ToolStrip新規作成, EventArgs.Empty)
         Dim other = TempFile("notes.txt")
@@ -331,24 +332,12 @@ Public Class FileTests
             Assert.True(Messages.Count > count, page.Name)
             Assert.Equal(before, MenuStates(m))
             Assert.True(m.Panel入力状態.Enabled And m.ToolStrip1.Enabled And m.TabControl1.Enabled, page.Name)
-        Next
-    End Sub
-
-    ' 開く cancelled gives the page shown its edit, view and print menus back as they were.
-    <Fact>
-    Public Sub CancelledOpenKeepsThePageMenus()
-        Dim m = MainWindow()
-        Run("NewFileClick", m.ToolStrip新規作成, EventArgs.Empty)
-        Dim hidden = BindingFlags.Instance Or BindingFlags.NonPublic
-        For Each page In {m.ToolStrip概要, m.ToolStrip１階}
-            Run("UpdateFormForMode", page, EventArgs.Empty)
-            Dim before = MenuStates(m)
             Dim t As New Timer With {.Interval = 100}
             AddHandler t.Tick, Sub()
-                                   Dim f = CType(GetType(FileDialog).GetField("form", hidden).GetValue(m.OpenFileDialog1), Form)
+                                   Dim f = CType(GetType(FileDialog).GetField("form", Hidden).GetValue(m.OpenFileDialog1), Form)
                                    If f Is Nothing OrElse Not f.Visible Then Return
                                    t.Stop()
-                                   CType(GetType(FileDialog).GetField("cancelButton", hidden).GetValue(m.OpenFileDialog1), Button).PerformClick()
+                                   CType(GetType(FileDialog).GetField("cancelButton", Hidden).GetValue(m.OpenFileDialog1), Button).PerformClick()
                                End Sub
             t.Start()
             Click(m.ToolStrip開く)
