@@ -69,8 +69,11 @@ Public Class DrawToolsTests
         End Try
     End Sub
 
+    ' An area-line polygon becomes an area group of its kind. 戻る takes back the polygons, the last
+    ' group first, and is off once none is left (it looked at the empty row past the last one, so
+    ' nothing was taken back).
     <Fact>
-    Public Sub AreaLinePolygonBecomesAnAreaGroupOfItsKind()
+    Public Sub AreaLinePolygonBecomesAnAreaGroupThatUndoTakesBack()
         Dim main = NewPlan()
         main.RadioButton面積ライン.Checked = True
         main.RadioButtonバルライン.Checked = True
@@ -80,16 +83,6 @@ Public Class DrawToolsTests
         Dim r = before + 1
         Assert.Equal({1.0, 2730, 0, 0, 1820, 2, SharedState.KobetuMensekiCount},
                      Vals(SharedState.MensekiData(r, 0), SharedState.MensekiData(r, 1), SharedState.MensekiData(r, 2), SharedState.MensekiData(r, 4), SharedState.MensekiData(r, 5), SharedState.MensekiData(r, 7), SharedState.MensekiData(r, 8)))
-    End Sub
-
-    ' 戻る takes back the area-line polygons, the last group first, and is off once none is left
-    ' (it looked at the empty row past the last one, so nothing was taken back).
-    <Fact>
-    Public Sub UndoTakesBackAreaLinePolygonsGroupByGroup()
-        Dim main = NewPlan()
-        main.RadioButton面積ライン.Checked = True
-        main.RadioButtonバルライン.Checked = True
-        Click(main, 0, 0) : Click(main, 2730, 0) : Click(main, 0, 1820) : Click(main, 0, 0)
         Click(main, 0, 3640) : Click(main, 2730, 3640) : Click(main, 0, 5460) : Click(main, 0, 3640)
         Assert.Equal({6, 2}, {SharedState.MensekiCount, SharedState.KobetuMensekiCount})
         Raise(main, "UndoMenuClick")
