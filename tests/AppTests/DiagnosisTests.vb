@@ -239,30 +239,6 @@ Public Class DiagnosisTests
         End Try
     End Sub
 
-    ' Job 12: every group the results window shows lies inside the window Load gives it, and after
-    ' a floor switch there and back the direction and wall-ratio lists show all their rows, the
-    ' four wall-ratio lists with their three columns.
-    <Fact>
-    Public Sub ResultsGroupsFitTheirWindow()
-        Dim main = BuildHouse()
-        Raise(main, "UpdateFormForMode", main.ToolStrip計算結果)
-        Dim kk = Global.My.MyProject.Forms.keisan_kekka
-        Try
-            kk.Radio２階.Checked = True
-            kk.Radio１階.Checked = True
-            For Each l In {kk.ListView10, kk.ListView11, kk.ListView12, kk.ListView13}
-                Assert.Equal(3, l.Columns.Count)
-            Next
-            Assert.True(kk.GroupBox8.Visible)
-            Assert.All(kk.Controls.OfType(Of GroupBox)().Where(Function(g) g.Visible), Sub(g) Assert.True(kk.ClientRectangle.Contains(g.Bounds), g.Name))
-            Assert.All({kk.ListView4, kk.ListView5, kk.ListView10, kk.ListView11, kk.ListView12, kk.ListView13},
-                       Sub(l) Assert.True(l.Items(l.Items.Count - 1).Bounds.Bottom <= l.ClientSize.Height, l.Name))
-        Finally
-            kk.Close()
-            Application.DoEvents()
-        End Try
-    End Sub
-
     ' Job 11: the drawn floor gives the storey its area and required strength (area x 0.34).
     <Fact>
     Public Sub FloorGivesRequiredStrength()
@@ -340,6 +316,18 @@ Public Class DiagnosisTests
             ' 10.92 / 13.52 = 0.80, in the band from 0.7 to 1.
             Assert.Equal("0.80", main.Label評点表X.Text)
             Assert.Equal(Drawing.Color.FromArgb(255, 192, 128), main.Label評点表X.ForeColor)
+            ' After a floor switch there and back, every group shown lies inside the window Load
+            ' gives it, and the direction and wall-ratio lists show all their rows, the four
+            ' wall-ratio lists with their three columns.
+            kk.Radio２階.Checked = True
+            kk.Radio１階.Checked = True
+            For Each l In {kk.ListView10, kk.ListView11, kk.ListView12, kk.ListView13}
+                Assert.Equal(3, l.Columns.Count)
+            Next
+            Assert.True(kk.GroupBox8.Visible)
+            Assert.All(kk.Controls.OfType(Of GroupBox)().Where(Function(g) g.Visible), Sub(g) Assert.True(kk.ClientRectangle.Contains(g.Bounds), g.Name))
+            Assert.All({kk.ListView4, kk.ListView5, kk.ListView10, kk.ListView11, kk.ListView12, kk.ListView13},
+                       Sub(l) Assert.True(l.Items(l.Items.Count - 1).Bounds.Bottom <= l.ClientSize.Height, l.Name))
         Finally
             kk.Close()
             Application.DoEvents()
