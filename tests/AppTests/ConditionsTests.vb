@@ -8,16 +8,6 @@ Public Class ConditionsTests
         Answer = DialogResult.Cancel
     End Sub
 
-    ' Job 10: a new building starts with 積雪一般, and 積雪多雪 can still be chosen to type the depth.
-    <Fact>
-    Public Sub HeavySnowCanBeChosenOnANewBuilding()
-        Dim main = MainWindow()
-        Raise(main, "NewFileClick")
-        Assert.True(main.Radio積雪多雪.Enabled)
-        main.Radio積雪多雪.Checked = True
-        Assert.True(main.Text最深積雪量.Enabled)
-    End Sub
-
     ' Job 10: 設計者選択 opens the designer form; a designer registered there and chosen fills the
     ' 概要 tab, is written with the building by 保存 and comes back when the file is opened.
     <Fact>
@@ -363,9 +353,10 @@ Public Class ConditionsTests
         Return Enumerable.Range(1, SharedState.LineCount).Where(Function(i) SharedState.CadData(i, 0) = 4).ToList()
     End Function
 
-    ' Job 10: choosing 多雪 with no corrected weight warns once (both radios' events saw 多雪
-    ' checked, so the warning came twice); with a corrected weight whose snow area no longer
-    ' matches, each switch still warns once.
+    ' Job 10: a new building starts with 積雪一般, and 積雪多雪 can still be chosen to type the depth;
+    ' choosing it with no corrected weight warns once (both radios' events saw 多雪 checked, so the
+    ' warning came twice); with a corrected weight whose snow area no longer matches, each switch
+    ' still warns once.
     <Fact>
     Public Sub HeavySnowWarnsOncePerSwitch()
         Dim main = MainWindow()
@@ -376,8 +367,10 @@ Public Class ConditionsTests
             main.Radio積雪一般.Checked = True
             main.Text補正重量３層.Text = ""
             Dim count = Messages.Count
+            Assert.True(main.Radio積雪多雪.Enabled)
             main.Radio積雪多雪.Checked = True
             Application.DoEvents()
+            Assert.True(main.Text最深積雪量.Enabled)
             Assert.Equal(1, Messages.Skip(count).Count(Function(m) m = StructuralCalc.Messages.oag()))
 
             ' A corrected weight (5) kept under a storey above 3.2 m, made for another snow area.
