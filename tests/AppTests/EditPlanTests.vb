@@ -218,9 +218,7 @@ Public Class EditPlanTests
     ' found as a duplicate and taken back.
     <Fact>
     Public Sub WallDrawnOnAMovedSlopedWallIsTakenBack()
-        Dim main = MainWindow()
-        Raise(main, "NewFileClick")
-        Raise(main, "UpdateFormForMode", main.ToolStrip１階)
+        Dim main = NewPlan()
         main.RadioButton壁入力.Checked = True
         main.RadioButton壁01.Checked = True
         Click(main, 0, 0) : Click(main, 0, 1820)
@@ -237,9 +235,7 @@ Public Class EditPlanTests
     ' right to left, whichever of the two was drawn first (steep and shallow).
     <Fact>
     Public Sub WallOverlapCleanupFindsWallsOnAMovedSlopedWall()
-        Dim main = MainWindow()
-        Raise(main, "NewFileClick")
-        Raise(main, "UpdateFormForMode", main.ToolStrip１階)
+        Dim main = NewPlan()
         main.RadioButton壁入力.Checked = True
         main.RadioButton壁01.Checked = True
         Click(main, -910, -910) : Click(main, 1820, 7280)
