@@ -361,12 +361,11 @@ Public Class SettingsDxfPrintTests
             Raise(main, "OnOriginTimerTick", main.原点左下ToolStripMenuItem)
             Assert.Equal(2, SharedState.DxfData1count)
             Assert.Equal(3.0, CDbl(SharedState.DxfData1(2, 0)))
-            Dim redraw = Sub() main.GetType().GetMethod("GamenSaihyoji").Invoke(main, Nothing)
             SharedState.WorkSentakuSyile = 1
-            redraw()
+            main.GamenSaihyoji()
             SharedState.Kaisu = 2
             main.RadioButton下階.Checked = True
-            redraw()
+            main.GamenSaihyoji()
         Finally
             SharedState.Kaisu = 1
             SharedState.WorkSentakuSyile = mode
