@@ -289,7 +289,7 @@ Public Class ReferenceSheetTests
                 Raise(main, "UpdateFormForMode", main.ToolStrip１階)
                 Raise(main, "UpdateFormForMode", view)
             Next
-            Assert.Equal("SaveRequiredMessage", Messages.Last())
+            Assert.Equal(StructuralCalc.Messages.SaveRequiredMessage(), Messages.Last())
             Assert.Equal(0, SharedState.AxisDisplay)
             Assert.False(view.Checked)
         Next
