@@ -34,7 +34,13 @@ Partial Public Class insatu
 
         ' This returns before the diagonal members too, so with no plan lines nothing at all is
         ' drawn.
-        If SharedState.LineCount = 0 Then fT.Dispose() : pn.Dispose() : Br1.Dispose() : sf.Dispose() : Exit Sub
+        If SharedState.LineCount = 0 Then
+            fT.Dispose()
+            pn.Dispose()
+            Br1.Dispose()
+            sf.Dispose()
+            Exit Sub
+        End If
 
         Dim ii As Integer, i As Integer, j As Integer
         For ii = 1 To SharedState.LineCount
