@@ -615,8 +615,8 @@ Partial Public Class insatu
                         ' With Kaidate 1, a post reached on floors 1 and 2 gets one bar from 500
                         ' to 6000. Floor 2 alone gives 3000 to 6000, and floor 1 alone gives 500
                         ' to 3300. With Kaidate 2, a post reached on one floor only gets the same
-                        ' bar for floor 1 or 2, and 6000 to 9000 for floor 3. A post on no floor
-                        ' draws nothing.
+                        ' bar for floor 1 or 2, and 6000 to 9000 for floor 3. Kaidate 0, or a post
+                        ' on no floor, draws nothing.
                         If SharedState.Kaidate = 1 And x = 1 And y = 1 Then
                             fillBrush.Dispose()
                             If Checkカラー印刷.Checked = True Then
