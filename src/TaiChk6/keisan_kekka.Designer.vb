@@ -178,7 +178,7 @@ Partial Class keisan_kekka
         Me.ListView4.Font = New System.Drawing.Font("MS UI Gothic", 9.0!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(128, Byte))
         Me.ListView4.GridLines = True
         Me.ListView4.HeaderStyle = System.Windows.Forms.ColumnHeaderStyle.None
-        Me.ListView4.Location = New System.Drawing.Point(3, 216)
+        Me.ListView4.Location = New System.Drawing.Point(3, 89)
         Me.ListView4.Name = "ListView4"
         Me.ListView4.Scrollable = False
         Me.ListView4.Size = New System.Drawing.Size(334, 94)
@@ -321,7 +321,7 @@ Partial Class keisan_kekka
         Me.ListView5.Font = New System.Drawing.Font("MS UI Gothic", 9.0!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(128, Byte))
         Me.ListView5.GridLines = True
         Me.ListView5.HeaderStyle = System.Windows.Forms.ColumnHeaderStyle.None
-        Me.ListView5.Location = New System.Drawing.Point(3, 216)
+        Me.ListView5.Location = New System.Drawing.Point(3, 89)
         Me.ListView5.Name = "ListView5"
         Me.ListView5.Scrollable = False
         Me.ListView5.Size = New System.Drawing.Size(334, 94)
