@@ -475,6 +475,7 @@ oo:
         printFont.Dispose()
         brush.Dispose()
         pen.Dispose()
+        M.Dispose()
 
     End Sub
 
