@@ -299,7 +299,7 @@ Partial Public Class insatu
             Next
         End If
 
-        c.Dispose() : fc.Dispose() : f.Dispose()
+        c.Dispose() : fc.Dispose() : f.Dispose() : sg.Dispose()
         ' Cancels the flip applied before the labels.
         ga.ScaleTransform(1, -1)
         ' Scales by 1/_scale and flips Y again. Each call composes with the current transform, so
