@@ -66,7 +66,7 @@ Partial Public Class AttributeEditForm
     ''' <summary>
     ''' Unchecking clears the floor height so a hidden value is not kept.
     ''' </summary>
-    Private Sub __ne5579172a569782858bedbd8(ByVal aa As Object, ByVal ab As EventArgs) Handles Check横架材上端上端.CheckedChanged
+    Private Sub OnBeamTopToTopCheckedChanged(ByVal aa As Object, ByVal ab As EventArgs) Handles Check横架材上端上端.CheckedChanged
         If Check横架材上端上端.Checked Then
             Text階高変更.Enabled = True
             Button横架材上端上端.Enabled = True

@@ -95,7 +95,7 @@ Partial Public Class maincad
         Text外壁重量1.Text = ""
         If Check未計算.Checked = True Then Group外壁重量1.BackColor = Color.FromArgb(230, 255, 230)
     End Sub
-    Private Sub __nf8b4a9ceea31fcbba3d4bfff(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Radio外壁仕上20.CheckedChanged, Radio外壁仕上23.CheckedChanged, Radio外壁仕上22.CheckedChanged, Radio外壁仕上21.CheckedChanged
+    Private Sub UpdateOuterWallFinish2Weight(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Radio外壁仕上20.CheckedChanged, Radio外壁仕上23.CheckedChanged, Radio外壁仕上22.CheckedChanged, Radio外壁仕上21.CheckedChanged
         If Radio外壁仕上21.Checked = True Then
             Text外壁仕上重量21.Text = Format(StructuralCalc.SharedState.ChitairyokuKankyo(40), StructuralCalc.Messages.ieo())
             Text外壁仕上重量22.Text = Format(StructuralCalc.SharedState.ChitairyokuKankyo(41), StructuralCalc.Messages.ieo())
@@ -118,7 +118,7 @@ Partial Public Class maincad
         Text外壁重量2.Text = ""
         If Check未計算.Checked = True Then Group外壁重量2.BackColor = Color.FromArgb(230, 255, 230)
     End Sub
-    Private Sub __n4692941ddce2a77124dc8e66(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Radio外壁仕上30.CheckedChanged, Radio外壁仕上33.CheckedChanged, Radio外壁仕上32.CheckedChanged, Radio外壁仕上31.CheckedChanged
+    Private Sub UpdateOuterWallFinish3Weight(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Radio外壁仕上30.CheckedChanged, Radio外壁仕上33.CheckedChanged, Radio外壁仕上32.CheckedChanged, Radio外壁仕上31.CheckedChanged
         If Radio外壁仕上31.Checked = True Then
             Text外壁仕上重量31.Text = Format(StructuralCalc.SharedState.ChitairyokuKankyo(40), StructuralCalc.Messages.ieo())
             Text外壁仕上重量32.Text = Format(StructuralCalc.SharedState.ChitairyokuKankyo(41), StructuralCalc.Messages.ieo())
