@@ -5,7 +5,7 @@ Namespace TaiChk6
 Partial Public Class AttributeEditForm
     Inherits System.Windows.Forms.Form
 
-    Private Sub OnConfirmWallHeightUpdateClick(ByVal aa As Object, ByVal ab As EventArgs) Handles Buttonデフォルト横架材間複写.Click
+    Private Sub OnConfirmWallHeightUpdateClick(ByVal sender As Object, ByVal e As EventArgs) Handles Buttonデフォルト横架材間複写.Click
         ' Yes copies the default inner height for the current floor. No derives it from the
         ' entered floor height. Cancel changes nothing.
         Select Case MessageBox.Show(Messages.Ｈ259(), Messages.Ｈ15E(), MessageBoxButtons.YesNoCancel, MessageBoxIcon.Question, MessageBoxDefaultButton.Button1)
@@ -48,7 +48,7 @@ Partial Public Class AttributeEditForm
     ''' While the inner-height field is disabled, only the floor height is copied, and a different
     ''' confirmation message is shown.
     ''' </summary>
-    Private Sub OnSyncFloorHeightFromStructureClick(ByVal aa As Object, ByVal ab As EventArgs) Handles Buttonデフォルト横架上上複写.Click
+    Private Sub OnSyncFloorHeightFromStructureClick(ByVal sender As Object, ByVal e As EventArgs) Handles Buttonデフォルト横架上上複写.Click
         If Text壁内法高.Enabled = True Then
             If MessageBox.Show(Messages.Ｈ25C(), Messages.Ｈ15E(), MessageBoxButtons.YesNo, MessageBoxIcon.Question, MessageBoxDefaultButton.Button1) = System.Windows.Forms.DialogResult.Yes Then
                 Text階高変更.Text = Format(SharedState.構造横階高(SharedState.Kaisu), Messages.Ｈ15D)
@@ -66,7 +66,7 @@ Partial Public Class AttributeEditForm
     ''' <summary>
     ''' Unchecking clears the floor height so a hidden value is not kept.
     ''' </summary>
-    Private Sub OnBeamTopToTopCheckedChanged(ByVal aa As Object, ByVal ab As EventArgs) Handles Check横架材上端上端.CheckedChanged
+    Private Sub OnBeamTopToTopCheckedChanged(ByVal sender As Object, ByVal e As EventArgs) Handles Check横架材上端上端.CheckedChanged
         If Check横架材上端上端.Checked Then
             Text階高変更.Enabled = True
             Button横架材上端上端.Enabled = True
@@ -81,16 +81,16 @@ Partial Public Class AttributeEditForm
         End If
     End Sub
 
-    Private Sub OnShowHelpNoteOneClick(ByVal aa As Object, ByVal ab As EventArgs) Handles Button横架材上端上端.Click
+    Private Sub OnShowHelpNoteOneClick(ByVal sender As Object, ByVal e As EventArgs) Handles Button横架材上端上端.Click
         MessageBox.Show(Messages.Ｈ25E(), Messages.Ｈ25F(), MessageBoxButtons.OK, MessageBoxIcon.Asterisk, MessageBoxDefaultButton.Button1)
     End Sub
 
-    Private Sub OnShowHelpNoteTwoClick(ByVal aa As Object, ByVal ab As EventArgs) Handles Button柱頭柱脚接合部説明.Click
+    Private Sub OnShowHelpNoteTwoClick(ByVal sender As Object, ByVal e As EventArgs) Handles Button柱頭柱脚接合部説明.Click
         MessageBox.Show(Messages.Ｈ260(), Messages.Ｈ261(), MessageBoxButtons.OK, MessageBoxIcon.Asterisk, MessageBoxDefaultButton.Button1)
     End Sub
 
 
-    Private Sub OnOpeningReductionCheckedChanged(ByVal aa As Object, ByVal ab As EventArgs) Handles Check開口低減方法.CheckedChanged
+    Private Sub OnOpeningReductionCheckedChanged(ByVal sender As Object, ByVal e As EventArgs) Handles Check開口低減方法.CheckedChanged
         If Check開口低減方法.Checked = True Then
             ' When checked, a W2KaikoBetu value other than 1 or 2 leaves every control as it was.
             If SharedState.W2KaikoBetu = 1 Then
@@ -125,7 +125,7 @@ Partial Public Class AttributeEditForm
         RefreshWallList()
     End Sub
 
-    Private Sub OnDeteriorationCheckedChanged(ByVal aa As Object, ByVal ab As EventArgs) Handles Check劣化程度.CheckedChanged
+    Private Sub OnDeteriorationCheckedChanged(ByVal sender As Object, ByVal e As EventArgs) Handles Check劣化程度.CheckedChanged
         If Check劣化程度.Checked = True Then
             Radio劣変1.Enabled = True
             Radio劣変2.Enabled = True
@@ -158,11 +158,11 @@ Partial Public Class AttributeEditForm
         End If
     End Sub
 
-    Private Sub OnDeteriorationRepairChanged(ByVal aa As Object, ByVal ab As EventArgs) Handles Radio劣変3.CheckedChanged, Radio劣変2.CheckedChanged, Radio劣変1.CheckedChanged
+    Private Sub OnDeteriorationRepairChanged(ByVal sender As Object, ByVal e As EventArgs) Handles Radio劣変3.CheckedChanged, Radio劣変2.CheckedChanged, Radio劣変1.CheckedChanged
         ' This handler is shared by all three radios. It runs on both checking and unchecking, so
         ' W2RekaNo is the read value plus one from whichever radio fired last.
-        SharedState.W2RekaNo = CallByName(aa, Messages.Ｈ20C(), CallType.Get) + 1
-        If CallByName(aa, Messages.Ｈ20C(), CallType.Get) = 0 Then
+        SharedState.W2RekaNo = CallByName(sender, Messages.Ｈ20C(), CallType.Get) + 1
+        If CallByName(sender, Messages.Ｈ20C(), CallType.Get) = 0 Then
             If Group劣化程度.Enabled Then
                 Check劣変改修.Enabled = True
             Else
@@ -174,7 +174,7 @@ Partial Public Class AttributeEditForm
         End If
     End Sub
 
-    Private Sub OpenReferenceDrawing(ByVal aa As Object, ByVal ab As System.EventArgs) Handles Button建告1460呼出.Click
+    Private Sub OpenReferenceDrawing(ByVal sender As Object, ByVal e As System.EventArgs) Handles Button建告1460呼出.Click
         ' Show is modeless, so this form and the main CAD form are disabled to keep input on the
         ' reference drawing.
         Me.Enabled = False

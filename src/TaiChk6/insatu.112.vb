@@ -10,7 +10,7 @@ Partial Public Class insatu
     ''' enabled. Check平面接合 serves as the group's state: if it is unchecked the group is switched on,
     ''' otherwise every box is cleared.
     ''' </summary>
-    Private Sub SyncPlaneChecks(ByVal aa As Object, ByVal ab As System.EventArgs) Handles Button1.Click
+    Private Sub SyncPlaneChecks(ByVal sender As Object, ByVal e As System.EventArgs) Handles Button1.Click
         ' With TaiShindan = 1 this branch never touches Check平面劣化 or Check面積壁長ライン図, so they keep
         ' whatever state they had.
         If TaiShindan = 1 Then
@@ -66,7 +66,7 @@ Partial Public Class insatu
     ''' Selecting all checks only the frame-elevation boxes that are enabled. Clearing unchecks
     ''' every box whether enabled or not.
     ''' </summary>
-    Private Sub OnAllPagesCheckChanged(ByVal aa As Object, ByVal ab As System.EventArgs) Handles Check全頁選択.CheckedChanged
+    Private Sub OnAllPagesCheckChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles Check全頁選択.CheckedChanged
         If Check全頁選択.Checked Then
             '全頁選択
             Check全頁選択.Text = Messages.ilk()
@@ -127,13 +127,13 @@ Partial Public Class insatu
 
 
 
-    Private Sub OnCloseClick(ByVal aa As Object, ByVal ab As System.EventArgs) Handles Buttonキャンセル.Click
+    Private Sub OnCloseClick(ByVal sender As Object, ByVal e As System.EventArgs) Handles Buttonキャンセル.Click
 
         Me.Close()
 
     End Sub
 
-    Private Sub OnPlaceholderClick(ByVal aa As Object, ByVal ab As System.EventArgs) Handles PrintPreviewDialog1.Load
+    Private Sub OnPlaceholderClick(ByVal sender As Object, ByVal e As System.EventArgs) Handles PrintPreviewDialog1.Load
 
     End Sub
 
@@ -142,7 +142,7 @@ Partial Public Class insatu
     ''' the start number is reset to 1. Unchecking also clears the page option, so an earlier choice
     ''' is not restored.
     ''' </summary>
-    Private Sub OnTocPrintChanged(ByVal aa As Object, ByVal ab As System.EventArgs) Handles Check目次印刷.CheckedChanged
+    Private Sub OnTocPrintChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles Check目次印刷.CheckedChanged
         '目次を印刷する場合、ページを選択して印刷するを無効にする
         If Check目次印刷.Checked = True Then
             Checkページ印刷.Checked = True
@@ -230,7 +230,7 @@ Partial Public Class insatu
     ''' both windows stay in step. This covers the checkbox, its color, the menu item and the
     ''' summary checkbox.
     ''' </summary>
-    Private Sub OnJointCheckChanged(ByVal aa As Object, ByVal ab As System.EventArgs) Handles Check接合.CheckedChanged
+    Private Sub OnJointCheckChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles Check接合.CheckedChanged
         If Check接合.Checked Then
             Check接合.BackColor = Color.FromArgb(CType(192, Integer), CType(255, Integer), CType(255, Integer))
             maincad.Check接合.Checked = True
@@ -255,7 +255,7 @@ Partial Public Class insatu
     ''' While Check直下率 is on, both page groups are disabled and the all-pages option is set to none.
     ''' The A3 plan page is unchecked, and the A3 preview button is the only preview enabled.
     ''' </summary>
-    Private Sub OnDirectBearingChanged(ByVal aa As Object, ByVal ab As System.EventArgs) Handles Check直下率.CheckedChanged
+    Private Sub OnDirectBearingChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles Check直下率.CheckedChanged
 
         If Check直下率.Checked = True Then
             Radio全頁印刷無.Checked = True

@@ -44,11 +44,11 @@ Partial Public Class maincad
         End Select
     End Sub
 
-    Private Sub HandleMouseWheelZoom(ByVal ea As Object, ByVal eb As System.Windows.Forms.MouseEventArgs) Handles sub_bord.MouseWheel
+    Private Sub HandleMouseWheelZoom(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles sub_bord.MouseWheel
         Dim tmpscale As Double = SharedState.scaleFactor
         ' Ctrl pans X, Shift pans Y and no modifier zooms; the modifier must match exactly, so
         ' Shift+Ctrl zooms.
-        If eb.Delta < 0 Then
+        If e.Delta < 0 Then
             If Control.ModifierKeys = Keys.Shift Then
                 SharedState.GentenY -= 0.1
                 ' A pan step is undone if the board edge would pass ±60000. Example: height 600 at

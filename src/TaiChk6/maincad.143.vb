@@ -9,12 +9,12 @@ Partial Public Class maincad
     Dim _tabHelper As StructuralCalc.SharedState.TabPageVisibility
 
     '///// 共通
-    Private Sub HandleEmptyEvent(ByVal ea As System.Object, ByVal eb As System.EventArgs) Handles Button制震金具表示.Click
+    Private Sub HandleEmptyEvent(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button制震金具表示.Click
 
     End Sub
 
     '/////// 診断法選択
-    Private Sub ApplyDiagnosisMode(ByVal ea As System.Object, ByVal eb As System.EventArgs) Handles Radio精密診断.CheckedChanged, Radio一般診断.CheckedChanged
+    Private Sub ApplyDiagnosisMode(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Radio精密診断.CheckedChanged, Radio一般診断.CheckedChanged
 
         ' Both radio buttons raise CheckedChanged on one switch, one for being checked and one for
         ' being unchecked, and both calls see the same final state. So each branch runs for both

@@ -7,7 +7,7 @@ Partial Public Class maincad
     ''' <summary>
     ''' Also runs for the button being cleared. If neither button is checked, only HozonCHK changes.
     ''' </summary>
-    Private Sub OnSnowTypeChanged(ByVal ea As System.Object, ByVal eb As System.EventArgs) Handles Radio積雪多雪.CheckedChanged, Radio積雪一般.CheckedChanged
+    Private Sub OnSnowTypeChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Radio積雪多雪.CheckedChanged, Radio積雪一般.CheckedChanged
         SharedState.HozonCHK = True
         If Radio積雪一般.Checked = True Then
             Radio積雪一般.BackColor = Color.FromArgb(192, 255, 255) : Radio積雪多雪.BackColor = Color.FromKnownColor(KnownColor.Control) : SharedState.TasetuTiku = 1
@@ -44,18 +44,18 @@ Partial Public Class maincad
             ' counter expects.
             If _isCalculating2 = False Then
                 If Val(Text補正重量３層.Text) = 0 Then
-                    If ea Is Radio積雪多雪 Then MessageBox.Show(Messages.oag(), Messages.imf(), MessageBoxButtons.OK, MessageBoxIcon.Exclamation, MessageBoxDefaultButton.Button1)
+                    If sender Is Radio積雪多雪 Then MessageBox.Show(Messages.oag(), Messages.imf(), MessageBoxButtons.OK, MessageBoxIcon.Exclamation, MessageBoxDefaultButton.Button1)
                 Else : ValidateStructureInputs()
                 End If
             End If
         End If
     End Sub
-    Private Sub OnNumericKeyPress2(ByVal ea As System.Object, ByVal eb As System.Windows.Forms.KeyPressEventArgs) Handles Text１間寸法.KeyPress, Text最深積雪量.KeyPress, Text形状割増１階.KeyPress, Text形状割増２階.KeyPress, Text形状割増３階.KeyPress, Text軟弱地盤割増.KeyPress
+    Private Sub OnNumericKeyPress2(ByVal sender As System.Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles Text１間寸法.KeyPress, Text最深積雪量.KeyPress, Text形状割増１階.KeyPress, Text形状割増２階.KeyPress, Text形状割増３階.KeyPress, Text軟弱地盤割増.KeyPress
         SharedState.HozonCHK = True
         ' Keys outside the range from П to hrp are swallowed unless they equal ilm or iln.
-        If eb.KeyChar < Messages.П() Or eb.KeyChar > Messages.hrp() Then If eb.KeyChar <> Messages.ilm() And eb.KeyChar <> Messages.iln() Then eb.Handled = True
+        If e.KeyChar < Messages.П() Or e.KeyChar > Messages.hrp() Then If e.KeyChar <> Messages.ilm() And e.KeyChar <> Messages.iln() Then e.Handled = True
     End Sub
-    Private Sub OnBuildingTypeChanged(ByVal ea As System.Object, ByVal eb As System.EventArgs) Handles Radio非常に重い建物.CheckedChanged, Radio重い建物.CheckedChanged, Radio軽い建物.CheckedChanged
+    Private Sub OnBuildingTypeChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Radio非常に重い建物.CheckedChanged, Radio重い建物.CheckedChanged, Radio軽い建物.CheckedChanged
         SharedState.HozonCHK = True
         If Radio軽い建物.Checked = True Then
             Radio軽い建物.BackColor = Color.FromArgb(192, 255, 255) : Radio重い建物.BackColor = Color.FromKnownColor(KnownColor.Control) : Radio非常に重い建物.BackColor = Color.FromKnownColor(KnownColor.Control)

@@ -13,7 +13,7 @@ Partial Public Class maincad
     ''' The branch is chosen by which radio is checked now, not by the sender. If none is checked,
     ''' only the flag and coefficient resets at the top and the recalculation at the bottom run.
     ''' </summary>
-    Private Sub ApplyBuildingStoreyLayout(ByVal ea As Object, ByVal eb As System.EventArgs) Handles Radio３階建.CheckedChanged, Radio２階建.CheckedChanged, Radio平家建.CheckedChanged
+    Private Sub ApplyBuildingStoreyLayout(ByVal sender As Object, ByVal e As System.EventArgs) Handles Radio３階建.CheckedChanged, Radio２階建.CheckedChanged, Radio平家建.CheckedChanged
         ' Set on every call before any branch runs, including the call made for the radio being
         ' unchecked.
         SharedState.HozonCHK = True

@@ -7,7 +7,7 @@ Partial Public Class maincad
     '**********************************************************************************コンボボックス, ラジオボタン
     '----------------------------------------------------------------------------基準法施行令82条
     '耐力計算方法
-    Private Sub RadioModeChanged(ByVal ea As Object, ByVal eb As System.EventArgs) Handles Radio必耐略算偏心2.CheckedChanged, Radio必耐精算重量.CheckedChanged, Radio必耐基準施行.CheckedChanged
+    Private Sub RadioModeChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles Radio必耐略算偏心2.CheckedChanged, Radio必耐精算重量.CheckedChanged, Radio必耐基準施行.CheckedChanged
         ' Both line options start disabled for every mode. Only the 精算重量 branch turns them back
         ' on, so they can be chosen in that mode alone.
         RadioButton面積ライン.Enabled = False

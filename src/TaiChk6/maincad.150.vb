@@ -7,7 +7,7 @@ Partial Public Class maincad
     ''' late-bound through the sender. A Tag other than 1, 2 or 3 matches no case, so only the
     ''' storey-height fields get cleared.
     ''' </summary>
-    Private Sub OnLoadCaseSelected(ByVal ea As System.Object, ByVal eb As System.EventArgs) Handles Button精密荷非常重.Click, Button精密荷重い.Click, Button精密荷軽い.Click
+    Private Sub OnLoadCaseSelected(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button精密荷非常重.Click, Button精密荷重い.Click, Button精密荷軽い.Click
         ' The height fields are cleared before the Tag is checked, so every click empties them,
         ' even one that loads no values.
         Text階高割増3.Text = ""
@@ -17,7 +17,7 @@ Partial Public Class maincad
         PreciseSecondFloorHeightBox.Text = ""
         PreciseFirstFloorHeightBox.Text = ""
 
-        Select Case ea.tag
+        Select Case sender.tag
             Case 1
                 LoadCase = 0
                 Label精密設定荷.Text = StructuralCalc.Messages.jde()

@@ -86,7 +86,7 @@ Partial Public Class maincad
     ''' Asks about unsaved changes (default No), then shows the drop panel and disables every other
     ''' control, so only the panel takes input.
     ''' </summary>
-    Private Sub OnOpenRequested(ByVal ea As Object, ByVal eb As EventArgs) Handles ToolStripヘルプ.Click
+    Private Sub OnOpenRequested(ByVal sender As Object, ByVal e As EventArgs) Handles ToolStripヘルプ.Click
         If HozonCHK = True Then
             If MessageBox.Show(Messages.UnsavedChangesMessage(), Messages.UnsavedChangesTitle(), MessageBoxButtons.YesNo, MessageBoxIcon.Question, MessageBoxDefaultButton.Button2) = System.Windows.Forms.DialogResult.No Then
                 Exit Sub
@@ -112,7 +112,7 @@ Partial Public Class maincad
     ''' <summary>
     ''' Undoes OnOpenRequested without loading anything.
     ''' </summary>
-    Private Sub OnLoadCompleted(ByVal ea As Object, ByVal eb As EventArgs) Handles Panelドラッグドロップ.DoubleClick, ButtonDragDrop.Click
+    Private Sub OnLoadCompleted(ByVal sender As Object, ByVal e As EventArgs) Handles Panelドラッグドロップ.DoubleClick, ButtonDragDrop.Click
         Panelドラッグドロップ.Visible = False
 
         ファイルToolStripMenuItem.Enabled = True
@@ -132,7 +132,7 @@ Partial Public Class maincad
     End Sub
 
 
-    Private Sub OnFileDropped(ByVal ea As Object, ByVal eb As DragEventArgs) Handles Panelドラッグドロップ.DragDrop
+    Private Sub OnFileDropped(ByVal sender As Object, ByVal e As DragEventArgs) Handles Panelドラッグドロップ.DragDrop
 
         Dim strFiles() As String
 
@@ -145,7 +145,7 @@ Partial Public Class maincad
         ListBox1.Items.Clear()
 
         'ファイル名を全て取得する
-        strFiles = CType(eb.Data.GetData(DataFormats.FileDrop, False), String())
+        strFiles = CType(e.Data.GetData(DataFormats.FileDrop, False), String())
 
         'ListBox1に表示する
         ListBox1.Items.AddRange(strFiles)
@@ -451,22 +451,22 @@ Partial Public Class maincad
     End Sub
 
 
-    Private Sub OnDragEnterFile(ByVal ea As Object, ByVal eb As DragEventArgs) Handles Panelドラッグドロップ.DragEnter
+    Private Sub OnDragEnterFile(ByVal sender As Object, ByVal e As DragEventArgs) Handles Panelドラッグドロップ.DragEnter
         ' Only file drops are accepted; other data shows no drop effect.
-        If eb.Data.GetDataPresent(DataFormats.FileDrop) Then
-            eb.Effect = DragDropEffects.Copy
+        If e.Data.GetDataPresent(DataFormats.FileDrop) Then
+            e.Effect = DragDropEffects.Copy
         Else
-            eb.Effect = DragDropEffects.None
+            e.Effect = DragDropEffects.None
         End If
 
     End Sub
 
 
-    Private Sub OnMouseDownIdle(ByVal ea As Object, ByVal eb As System.Windows.Forms.MouseEventArgs) Handles Panelドラッグドロップ.MouseMove
+    Private Sub OnMouseDownIdle(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles Panelドラッグドロップ.MouseMove
     End Sub
 
 
-    Private Sub OnMouseUpReset(ByVal ea As Object, ByVal eb As MouseEventArgs) Handles Panelドラッグドロップ.MouseUp
+    Private Sub OnMouseUpReset(ByVal sender As Object, ByVal e As MouseEventArgs) Handles Panelドラッグドロップ.MouseUp
         'Point変数をクリアする
         _lastClickPoint = Point.Empty
     End Sub

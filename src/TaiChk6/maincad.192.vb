@@ -12,7 +12,7 @@ Partial Public Class maincad
 #End Region
 
     '荷重条件表示
-    Private Sub UpdateRoofFinishWeight1(ByVal ea As System.Object, ByVal eb As System.EventArgs) Handles _
+    Private Sub UpdateRoofFinishWeight1(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles _
  Radio屋根仕上10.CheckedChanged, Radio屋根仕上14.CheckedChanged, Radio屋根仕上13.CheckedChanged, Radio屋根仕上12.CheckedChanged, Radio屋根仕上11.CheckedChanged
         ' While _isCalculating2 is set, a radio change leaves every field untouched.
         If _isCalculating2 Then
@@ -54,7 +54,7 @@ Partial Public Class maincad
     End Sub
 
     '荷重条件表示
-    Private Sub UpdateRoofFinishWeight2(ByVal ea As System.Object, ByVal eb As System.EventArgs) Handles _
+    Private Sub UpdateRoofFinishWeight2(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles _
  Radio屋根仕上20.CheckedChanged, Radio屋根仕上24.CheckedChanged, Radio屋根仕上23.CheckedChanged, Radio屋根仕上22.CheckedChanged, Radio屋根仕上21.CheckedChanged
         Text屋根仕上20.Text = ""
         Text屋根仕上20.Visible = False
@@ -88,7 +88,7 @@ Partial Public Class maincad
     End Sub
 
     '荷重条件表示
-    Private Sub UpdateRoofFinishWeight3(ByVal ea As System.Object, ByVal eb As System.EventArgs) Handles _
+    Private Sub UpdateRoofFinishWeight3(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles _
  Radio屋根仕上30.CheckedChanged, Radio屋根仕上34.CheckedChanged, Radio屋根仕上33.CheckedChanged, Radio屋根仕上32.CheckedChanged, Radio屋根仕上31.CheckedChanged
         If Radio屋根仕上31.Checked Then
             Text屋根仕上重量31.Text = Format(SharedState.ChitairyokuKankyo(10), Messages.ieo())
@@ -116,7 +116,7 @@ Partial Public Class maincad
         If Check未計算.Checked = True Then : Group屋根重量3.BackColor = Color.FromArgb(230, 255, 230) : End If
     End Sub
 
-    Private Sub UpdateRoofSlope1(ByVal ea As System.Object, ByVal eb As System.EventArgs) Handles _
+    Private Sub UpdateRoofSlope1(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles _
      Radio屋根勾配10.CheckedChanged, Radio屋根勾配11.CheckedChanged
         ' The first option puts the fixed coefficient text in the box and hides the pitch input.
         ' The second blanks the coefficient until the pitch button computes it.
@@ -142,7 +142,7 @@ Partial Public Class maincad
         End If
     End Sub
 
-    Private Sub UpdateRoofSlope2(ByVal ea As System.Object, ByVal eb As System.EventArgs) Handles _
+    Private Sub UpdateRoofSlope2(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles _
      Radio屋根勾配20.CheckedChanged, Radio屋根勾配21.CheckedChanged
         If Radio屋根勾配20.Checked Then
             Text屋根勾配係数2.Text = Messages.ioz()
@@ -167,7 +167,7 @@ Partial Public Class maincad
         End If
     End Sub
 
-    Private Sub UpdateRoofSlope3(ByVal ea As System.Object, ByVal eb As System.EventArgs) Handles _
+    Private Sub UpdateRoofSlope3(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles _
      Radio屋根勾配30.CheckedChanged, Radio屋根勾配31.CheckedChanged
         If Radio屋根勾配30.Checked Then
             Text屋根勾配係数3.Text = Messages.ioz()
@@ -264,7 +264,7 @@ Partial Public Class maincad
         Text軒の出係数3.Text = Format(e, Messages.ieo())
     End Sub
 
-    Private Sub UpdateBuildingSides1(ByVal ea As System.Object, ByVal eb As System.EventArgs) Handles _
+    Private Sub UpdateBuildingSides1(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles _
      Radio軒の出10.CheckedChanged, Radio軒の出11.CheckedChanged
         Dim f, g, h, I As Single
         Dim la, lb As Single
@@ -359,7 +359,7 @@ Partial Public Class maincad
         If Check未計算.Checked = True Then : Group屋根重量1.BackColor = Color.FromArgb(230, 255, 230) : GroupBox64.BackColor = Color.FromArgb(230, 255, 230) : End If
     End Sub
 
-    Private Sub UpdateBuildingSides2(ByVal ea As System.Object, ByVal eb As System.EventArgs) Handles _
+    Private Sub UpdateBuildingSides2(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles _
      Radio軒の出20.CheckedChanged, Radio軒の出21.CheckedChanged
         Dim f, g, h, I As Single
         Dim la, lb As Single

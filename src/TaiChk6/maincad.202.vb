@@ -12,7 +12,7 @@ Partial Public Class maincad
     Inherits Form
 
 #Region "床面積計算2"
-    Private Sub CalculateFloorArea2(ByVal ea As Object, ByVal eb As System.EventArgs) Handles Button床面積計算2.Click
+    Private Sub CalculateFloorArea2(ByVal sender As Object, ByVal e As System.EventArgs) Handles Button床面積計算2.Click
         Dim i, ii, j, k As Integer
         Dim w0, w1, W2, ws As Double
         Dim B2 As Integer
@@ -158,7 +158,7 @@ Line0:
 #End Region
     '------------------------------------------------------------------------------------------
 #Region "床重量計算１"
-    Private Sub CalculateFloor1SeismicWeight(ByVal ea As Object, ByVal eb As System.EventArgs) Handles Button床重量計算1.Click
+    Private Sub CalculateFloor1SeismicWeight(ByVal sender As Object, ByVal e As System.EventArgs) Handles Button床重量計算1.Click
         Dim w1 As Single
         Dim w2 As Single
         w1 = 0
@@ -193,7 +193,7 @@ Line0:
 #End Region
     '床重量計算２----------------------------------------------------------------------
 #Region "床重量計算２"
-    Private Sub CalculateFloor2SeismicWeight(ByVal ea As Object, ByVal eb As System.EventArgs) Handles Button床重量計算2.Click
+    Private Sub CalculateFloor2SeismicWeight(ByVal sender As Object, ByVal e As System.EventArgs) Handles Button床重量計算2.Click
         Dim w1 As Single
         Dim w2 As Single
         w1 = 0
@@ -219,7 +219,7 @@ Line0:
     End Sub
 #End Region
 #Region "バルコニー面積計算1"
-    Private Sub CalculateBalconyArea1(ByVal ea As Object, ByVal eb As System.EventArgs) Handles Buttonバル床面積計算1.Click
+    Private Sub CalculateBalconyArea1(ByVal sender As Object, ByVal e As System.EventArgs) Handles Buttonバル床面積計算1.Click
         Dim i, ii, k As Integer
         Dim w0, w1 As Double
         Dim B2 As Integer

@@ -12,7 +12,7 @@ Partial Public Class maincad
     ''' fields, 1 fills ３層 and ２層, and 2 fills all three. Any other value changes only the snow
     ''' label and the Ju copies.
     ''' </summary>
-    Private Sub UpdateLoadLabels(ByVal ea As System.Object, ByVal eb As System.EventArgs) Handles Button簡易重量補正計算.Click
+    Private Sub UpdateLoadLabels(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button簡易重量補正計算.Click
         Dim C2 As Single, C3 As Single
         Dim i As Integer = 0
 
@@ -208,7 +208,7 @@ Partial Public Class maincad
     ''' Both outcomes of the prompt enable the finishing weight and opening area fields. Unchecking
     ''' disables them, clears them and resets the opening ratio.
     ''' </summary>
-    Private Sub OnOpeningCheck1Changed(ByVal ea As System.Object, ByVal eb As System.EventArgs) Handles Check開口部加算1.CheckedChanged
+    Private Sub OnOpeningCheck1Changed(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Check開口部加算1.CheckedChanged
         ' The colour is set before the _isCalculating2 check, so it follows the box even when the
         ' code changes it.
         If Check開口部加算1.Checked = True Then
@@ -250,7 +250,7 @@ Partial Public Class maincad
     ''' <summary>
     ''' Same steps as the first box, applied to the storey 2 controls.
     ''' </summary>
-    Private Sub OnOpeningCheck2Changed(ByVal ea As System.Object, ByVal eb As System.EventArgs) Handles Check開口部加算2.CheckedChanged
+    Private Sub OnOpeningCheck2Changed(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Check開口部加算2.CheckedChanged
         If Check開口部加算2.Checked = True Then
             Check開口部加算2.BackColor = Color.FromArgb(&HC0, &HFF, &HFF)
         Else
@@ -287,7 +287,7 @@ Partial Public Class maincad
     ''' <summary>
     ''' Same steps as the first box, applied to the storey 3 controls.
     ''' </summary>
-    Private Sub OnOpeningCheck3Changed(ByVal ea As System.Object, ByVal eb As System.EventArgs) Handles Check開口部加算3.CheckedChanged
+    Private Sub OnOpeningCheck3Changed(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Check開口部加算3.CheckedChanged
         If Check開口部加算3.Checked = True Then
             Check開口部加算3.BackColor = Color.FromArgb(&HC0, &HFF, &HFF)
         Else
@@ -325,7 +325,7 @@ Partial Public Class maincad
 ''' Shows column 1 of KabeYoso rows 0 to 3 in four dialogs. Each dialog is modal, so they appear one
 ''' after another.
 ''' </summary>
-Private Sub ShowWallElementMessages(ByVal ea As System.Object, ByVal eb As System.EventArgs) Handles Button1.Click
+Private Sub ShowWallElementMessages(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button1.Click
     Dim i1 As Integer = 0, i2 As Integer = 0
     Dim i3 As Integer = 0, i4 As Integer = 0
     Dim i5 As Integer = 0, i6 As Integer = 0

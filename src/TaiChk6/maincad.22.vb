@@ -117,7 +117,7 @@ ERR2:
     End Sub
 
     '原点位置
-    Private Sub OnOriginRadioChanged(ByVal ea As Object, ByVal eb As EventArgs) Handles Radio原点右下.CheckedChanged, Radio原点左下.CheckedChanged, Radio原点右上.CheckedChanged, Radio原点左上.CheckedChanged
+    Private Sub OnOriginRadioChanged(ByVal sender As Object, ByVal e As EventArgs) Handles Radio原点右下.CheckedChanged, Radio原点左下.CheckedChanged, Radio原点右上.CheckedChanged, Radio原点左上.CheckedChanged
 
         ' CheckedChanged fires on the button losing the check as well as the one gaining it. So
         ' one switch runs this handler, with its data match and redraw, twice. Both runs see the
@@ -154,7 +154,7 @@ ERR2:
         Cursor.Current = Cursors.Default
     End Sub
 
-    Private Sub OnDesignerSelectClick(ByVal ea As Object, ByVal eb As EventArgs) Handles Button設計者選択.Click
+    Private Sub OnDesignerSelectClick(ByVal sender As Object, ByVal e As EventArgs) Handles Button設計者選択.Click
         ' Show is modeless, so the toolbar and tabs are disabled to block input on this form while
         ' the selection form is open. Nothing in this method enables them again.
         ToolStrip1.Enabled = False
