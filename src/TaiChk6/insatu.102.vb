@@ -242,10 +242,10 @@ Partial Public Class insatu
             ' There are 11 columns, each 12 wide, for a total of 132. Text is centred at X2 + 6 +
             ' index * 12.
             For index = 0 To 10
-                x1(1) = X2 + index * CInt(12)
+                x1(1) = X2 + index * 12
                 x1(2) = Y2
-                x1(3) = X2 + index * CInt(12)
-                x1(4) = Y2 + CInt(7) * 2
+                x1(3) = X2 + index * 12
+                x1(4) = Y2 + 7 * 2
                 oGraphics.DrawLine(PenKei, x1(1), x1(2), x1(3), x1(4))
 
                 _currentText = SharedState.KanaITIRAN(0, index)
@@ -276,7 +276,7 @@ Partial Public Class insatu
             x1(1) = X2 + 132
             x1(2) = Y2
             x1(3) = X2 + 132
-            x1(4) = Y2 + CInt(7) * 2
+            x1(4) = Y2 + 7 * 2
             oGraphics.DrawLine(PenKei, x1(1), x1(2), x1(3), x1(4))
 
         End If

@@ -244,8 +244,8 @@ Partial Public Class insatu
             mojiBrush.Color = ColorTranslator.FromOle(RGB(208, 208, 208))
             SingleArray(1) = CSng(PLeft)
             SingleArray(2) = CSng(_currentY)
-            SingleArray(3) = CSng(180)
-            SingleArray(4) = CSng(10)
+            SingleArray(3) = 180
+            SingleArray(4) = 10
             ' Filling before the rules keeps the grey from covering them.
             g.FillRectangle(mojiBrush, SingleArray(1), SingleArray(2), SingleArray(3), SingleArray(4))
             g.DrawLine(mojipen, CSng(PLeft), _currentY, CSng(PLeft + 180), _currentY)
@@ -330,8 +330,8 @@ Partial Public Class insatu
             mojiBrush.Color = ColorTranslator.FromOle(RGB(208, 208, 208))
             SingleArray(1) = CSng(PLeft)
             SingleArray(2) = CSng(_currentY)
-            SingleArray(3) = CSng(180)
-            SingleArray(4) = CSng(10)
+            SingleArray(3) = 180
+            SingleArray(4) = 10
             g.FillRectangle(mojiBrush, SingleArray(1), SingleArray(2), SingleArray(3), SingleArray(4))
             g.DrawLine(mojipen, CSng(PLeft), _currentY, CSng(PLeft + 180), _currentY)
             fontSize = 16

@@ -45,7 +45,7 @@ Partial Public Class maincad
             Mensekiv = SharedState.重ＢＡＬ面積(1)
             ' Rounds up to hundredths unless the part below a hundredth is under 0.001. Example:
             ' 1.234 gives 124.3, which becomes 1.24, but 1.2305 gives 123.95, which becomes 1.23.
-            Mensekiv = Fix(Mensekiv * CDbl(100) + CDbl(0.9)) / CDbl(100)
+            Mensekiv = Fix(Mensekiv * 100 + 0.9) / 100
             Textバル面積2.Text = Format(Mensekiv, Messages.f_Keta())
 
         End If
@@ -136,8 +136,8 @@ Keisan2:
         ' The loop sums twice the polygon area, so dividing by 2 gives the area and the remaining
         ' 1,000,000 scales the squared coordinate units. Example: a 1000 by 1000 square gives
         ' 2,000,000, which becomes 1.00.
-        Mensekiv = Mensekiv / CDbl(2000000)
-        Mensekiv = Fix(Mensekiv * CDbl(100) + CDbl(0.9)) / CDbl(100)
+        Mensekiv = Mensekiv / 2000000
+        Mensekiv = Fix(Mensekiv * 100 + 0.9) / 100
         Textバル面積2.Text = Format(Mensekiv, Messages.f_Keta())
         Textバル地震時重量2.Text = ""
         Textバル採用重量2.Text = ""
@@ -167,8 +167,8 @@ Keisan2:
             Takakuv1 = (Val(Textバル荷重1.Text) + Val(Textバル積載1.Text) + Val(Textバル断熱荷重1.Text) + Val(Textバル積雪荷重1.Text)) * Val(Textバル面積1.Text)
         End If
 
-        Takakuv1 = Fix(Takakuv1 * 100 + CDbl(0.9)) / CDbl(100)
-        Takakuv2 = Fix(Takakuv2 * 100 + CDbl(0.9)) / CDbl(100)
+        Takakuv1 = Fix(Takakuv1 * 100 + 0.9) / 100
+        Takakuv2 = Fix(Takakuv2 * 100 + 0.9) / 100
 
         If Radio積雪一般.Checked = True Then
             Takakuv1 = (Val(Textバル荷重1.Text) + Val(Textバル地震時積載1.Text) + Val(Textバル断熱荷重1.Text)) * Val(Textバル面積1.Text)
@@ -176,8 +176,8 @@ Keisan2:
             Takakuv1 = (Val(Textバル荷重1.Text) + Val(Textバル地震時積載1.Text) + Val(Textバル断熱荷重1.Text) + Val(Textバル積雪荷重1.Text)) * Val(Textバル面積1.Text)
         End If
 
-        Takakuv1 = Fix(Takakuv1 * 100 + CDbl(0.9)) / CDbl(100)
-        Takakuv2 = Fix(Takakuv2 * 100 + CDbl(0.9)) / CDbl(100)
+        Takakuv1 = Fix(Takakuv1 * 100 + 0.9) / 100
+        Takakuv2 = Fix(Takakuv2 * 100 + 0.9) / 100
         '値を文字列に代入
         Textバル地震時重量1.Text = Format(Takakuv1, Messages.f_Keta())
         ' The uncalculated colour is removed only for a positive weight, so a zero result stays
@@ -202,15 +202,15 @@ Keisan2:
         Else
             Takakuv1 = (Val(Textバル荷重2.Text) + Val(Textバル積載2.Text) + Val(Textバル断熱荷重2.Text) + Val(Textバル断熱荷重2.Text)) * Val(Textバル面積2.Text)
         End If
-        Takakuv1 = Fix(Takakuv1 * 100 + CDbl(0.9)) / CDbl(100)
-        Takakuv2 = Fix(Takakuv2 * 100 + CDbl(0.9)) / CDbl(100)
+        Takakuv1 = Fix(Takakuv1 * 100 + 0.9) / 100
+        Takakuv2 = Fix(Takakuv2 * 100 + 0.9) / 100
         If Radio積雪一般.Checked = True Then
             Takakuv1 = (Val(Textバル荷重2.Text) + Val(Textバル地震時積載2.Text) + Val(Textバル断熱荷重2.Text)) * Val(Textバル面積2.Text)
         Else
             Takakuv1 = (Val(Textバル荷重2.Text) + Val(Textバル地震時積載2.Text) + Val(Textバル断熱荷重2.Text) + Val(Textバル積雪荷重2.Text)) * Val(Textバル面積2.Text)
         End If
-        Takakuv1 = Fix(Takakuv1 * 100 + CDbl(0.9)) / CDbl(100)
-        Takakuv2 = Fix(Takakuv2 * 100 + CDbl(0.9)) / CDbl(100)
+        Takakuv1 = Fix(Takakuv1 * 100 + 0.9) / 100
+        Takakuv2 = Fix(Takakuv2 * 100 + 0.9) / 100
         '値を文字列に代入
         Textバル地震時重量2.Text = Format(Takakuv1, Messages.f_Keta())
         If Val(Textバル地震時重量2.Text) > 0 Then
