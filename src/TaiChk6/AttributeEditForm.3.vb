@@ -12,7 +12,7 @@ Partial Public Class AttributeEditForm
     ''' Mode 2 matches only when WorkStyle is also 6. Any other WorkSentakuSyile value, or mode 2
     ''' with another WorkStyle, gets only the common setup.
     ''' </summary>
-    Private Sub OnFormLoad2(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
+    Private Sub OnFormLoad(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
         SharedState.ZokuseiHensyuFormChk = True
         ' Stops the main window's Timer2. Nothing in this method turns it back on.
         My.Forms.maincad.Timer2.Enabled = False
