@@ -711,7 +711,7 @@ Namespace StructuralCalc
             Return "ijn"
         End Function
 
-        ' the region factor 0.8 (JisinTiikiKeisu = 0.8, maincad.145); also the DXF text width factor (_labelText = 0.8)
+        ' the region factor 0.8 (JisinTiikiKeisu = 0.8, maincad.CalcConditionRadios); also the DXF text width factor (_labelText = 0.8)
         Public Function jvu() As String
             Return "0.8"
         End Function
@@ -789,7 +789,7 @@ Namespace StructuralCalc
             Return "5"
         End Function
 
-        ' soft-ground factor written into the box beside JibanBairitu = 1.5 (maincad.145)
+        ' soft-ground factor written into the box beside JibanBairitu = 1.5 (maincad.CalcConditionRadios)
         Public Function nuc() As String
             Return "1.5"
         End Function
@@ -868,7 +868,7 @@ Namespace StructuralCalc
             Return "TEXT"
         End Function
 
-        ' file name, same file as the literal in maincad.5
+        ' file name, same file as the literal in maincad.HandleFormLoad
         Public Function RoomNameFile() As String
             Return "室名一覧.csv"
         End Function
@@ -1234,7 +1234,7 @@ Namespace StructuralCalc
             Return "hwy"
         End Function
 
-        ' adjustment factor written into Text調整係数 beside Kouzoutai = 1.5 (maincad.145)
+        ' adjustment factor written into Text調整係数 beside Kouzoutai = 1.5 (maincad.CalcConditionRadios)
         Public Function iph() As String
             Return "1.50"
         End Function
@@ -1259,7 +1259,7 @@ Namespace StructuralCalc
             Return "ins"
         End Function
 
-        ' base weight written beside YaneJuryo = 2 (maincad.210)
+        ' base weight written beside YaneJuryo = 2 (maincad.SimpleWeightPanel)
         Public Function iox() As String
             Return "2.00"
         End Function
@@ -1553,7 +1553,7 @@ Namespace StructuralCalc
             Return "UncheckedMark"
         End Function
 
-        ' The deterioration factor floor 0.7 that maincad.162 shows below 0.7 and reads back with Val.
+        ' The deterioration factor floor 0.7 that maincad.DeteriorationChecklist shows below 0.7 and reads back with Val.
         Public Function ipc() As String
             Return "0.70"
         End Function
@@ -2038,12 +2038,12 @@ Namespace StructuralCalc
             Return "INF1"
         End Function
 
-        ' default storey height written into the boxes beside 構造階高(1) = 3.0 (maincad.120, maincad.186)
+        ' default storey height written into the boxes beside 構造階高(1) = 3.0 (maincad.LoadBuildingFile, maincad.GuideLineAndHeightModes)
         Public Function 階高1_平屋用() As String
             Return "3.0"
         End Function
 
-        ' default storey height written into the boxes beside 構造階高(2) = 2.9 (maincad.120, maincad.186)
+        ' default storey height written into the boxes beside 構造階高(2) = 2.9 (maincad.LoadBuildingFile, maincad.GuideLineAndHeightModes)
         Public Function 階高２_２階以上() As String
             Return "2.9"
         End Function
@@ -2057,27 +2057,27 @@ Namespace StructuralCalc
             Return "noo"
         End Function
 
-        ' base weight written beside YaneJuryo = 1.43 (maincad.210)
+        ' base weight written beside YaneJuryo = 1.43 (maincad.SimpleWeightPanel)
         Public Function nog() As String
             Return "1.43"
         End Function
 
-        ' base weight written beside YaneJuryo = 3.23 (maincad.210)
+        ' base weight written beside YaneJuryo = 3.23 (maincad.SimpleWeightPanel)
         Public Function noh() As String
             Return "3.23"
         End Function
 
-        ' base weight written beside FloorLoad = 2.16 (maincad.210)
+        ' base weight written beside FloorLoad = 2.16 (maincad.SimpleWeightPanel)
         Public Function noi() As String
             Return "2.16"
         End Function
 
-        ' base weight written beside FloorLoad = 2.61 (maincad.210)
+        ' base weight written beside FloorLoad = 2.61 (maincad.SimpleWeightPanel)
         Public Function noj() As String
             Return "2.61"
         End Function
 
-        ' base weight written beside FloorLoad = 2.86 (maincad.210)
+        ' base weight written beside FloorLoad = 2.86 (maincad.SimpleWeightPanel)
         Public Function nok() As String
             Return "2.86"
         End Function
@@ -2306,7 +2306,7 @@ Namespace StructuralCalc
             Return "LabelFontName"
         End Function
 
-        ' project file extension, same as the literal in maincad.5 (Right(x, 4))
+        ' project file extension, same as the literal in maincad.HandleFormLoad (Right(x, 4))
         Public Function npw() As String
             Return ".ltc"
         End Function
@@ -2387,7 +2387,7 @@ Namespace StructuralCalc
             Return "0.00"
         End Function
 
-        ' adjustment factor written into Text調整係数 beside Kouzoutai = 1 (maincad.145)
+        ' adjustment factor written into Text調整係数 beside Kouzoutai = 1 (maincad.CalcConditionRadios)
         Public Function ipl() As String
             Return "1.00"
         End Function
@@ -2658,17 +2658,17 @@ Namespace StructuralCalc
             Return "jjx"
         End Function
 
-        ' the region factor 1.2 written beside JisinTiikiKeisu = 1.2 (maincad.145)
+        ' the region factor 1.2 written beside JisinTiikiKeisu = 1.2 (maincad.CalcConditionRadios)
         Public Function jvr() As String
             Return "1.2"
         End Function
 
-        ' the region factor 0.9 written beside JisinTiikiKeisu = 0.9 (maincad.145)
+        ' the region factor 0.9 written beside JisinTiikiKeisu = 0.9 (maincad.CalcConditionRadios)
         Public Function jvt() As String
             Return "0.9"
         End Function
 
-        ' the region factor 0.7 written beside JisinTiikiKeisu = 0.7 (maincad.145)
+        ' the region factor 0.7 written beside JisinTiikiKeisu = 0.7 (maincad.CalcConditionRadios)
         Public Function jvv() As String
             Return "0.7"
         End Function
@@ -2838,7 +2838,7 @@ Namespace StructuralCalc
             Return "nvz"
         End Function
 
-        ' DXF dash length; also the upper clamp of the snow depth (SekisetuHukasa = 2.5, maincad.114/115)
+        ' DXF dash length; also the upper clamp of the snow depth (SekisetuHukasa = 2.5, maincad.qdm/115)
         Public Function oeh() As String
             Return "2.5"
         End Function
@@ -3666,7 +3666,7 @@ Namespace StructuralCalc
             Return "平屋_未設定"
         End Function
 
-        ' default N value written into the boxes beside 構造Ｎ値 = 1.0 (maincad.186)
+        ' default N value written into the boxes beside 構造Ｎ値 = 1.0 (maincad.GuideLineAndHeightModes)
         Public Function 初期_N値() As String
             Return "1.0"
         End Function
@@ -3676,7 +3676,7 @@ Namespace StructuralCalc
             Return "0.0"
         End Function
 
-        ' default beam span written into the boxes beside 構造横架(2) = 2.795 (maincad.120, maincad.186)
+        ' default beam span written into the boxes beside 構造横架(2) = 2.795 (maincad.LoadBuildingFile, maincad.GuideLineAndHeightModes)
         Public Function 横架材2_２階用() As String
             Return "2.795"
         End Function
@@ -3722,7 +3722,7 @@ Namespace StructuralCalc
             Return "事前調査データ.xls"
         End Function
 
-        ' Rt written beside 振動特性係数Ｒｔ = 1 (maincad.206), read back with Val (maincad.70)
+        ' Rt written beside 振動特性係数Ｒｔ = 1 (maincad.CalculateSeismicLoads), read back with Val (maincad.CalculateFloorLoads)
         Public Function UnitRtText() As String
             Return "1.00"
         End Function
@@ -5931,7 +5931,7 @@ Namespace StructuralCalc
             Return "ofo"
         End Function
 
-        ' lock file extension, same as the literal in maincad.5
+        ' lock file extension, same as the literal in maincad.HandleFormLoad
         Public Function npx() As String
             Return ".zaj"
         End Function
@@ -6074,7 +6074,7 @@ Namespace StructuralCalc
             Return "oaj"
         End Function
 
-        ' adjustment factor written into Text調整係数 beside Kouzoutai = 1.25 (maincad.145)
+        ' adjustment factor written into Text調整係数 beside Kouzoutai = 1.25 (maincad.CalcConditionRadios)
         Public Function mdm() As String
             Return "1.25"
         End Function
@@ -6330,17 +6330,17 @@ Namespace StructuralCalc
             Return "ShortFileExtension"
         End Function
 
-        ' sample file name, same as the literal list in maincad.5
+        ' sample file name, same as the literal list in maincad.HandleFormLoad
         Public Function SampleFileName1() As String
             Return "九州テストA棟新"
         End Function
 
-        ' sample file name, same as the literal list in maincad.5
+        ' sample file name, same as the literal list in maincad.HandleFormLoad
         Public Function SampleFileName2() As String
             Return "サンプルデータ1"
         End Function
 
-        ' sample file name, same as the literal list in maincad.5
+        ' sample file name, same as the literal list in maincad.HandleFormLoad
         Public Function SampleFileName3() As String
             Return "サンプルデータ2"
         End Function
@@ -6449,7 +6449,7 @@ Namespace StructuralCalc
             Return "階高_平屋入力時"
         End Function
 
-        ' default beam span written into the box beside 構造横架(1) = 2.88 (maincad.120, maincad.186)
+        ' default beam span written into the box beside 構造横架(1) = 2.88 (maincad.LoadBuildingFile, maincad.GuideLineAndHeightModes)
         Public Function 横架材1_２階用() As String
             Return "2.88"
         End Function
@@ -13665,7 +13665,7 @@ Namespace StructuralCalc
             Return "DefaultFormTitle"
         End Function
 
-        ' sample file name, same as the literal list in maincad.5
+        ' sample file name, same as the literal list in maincad.HandleFormLoad
         Public Function SampleFileName4() As String
             Return "田中様b棟"
         End Function
@@ -13882,7 +13882,7 @@ Namespace StructuralCalc
             Return "補助線連結_案内"
         End Function
 
-        ' default beam span written into the box beside 構造横架(1) = 2.895 (maincad.120, maincad.186)
+        ' default beam span written into the box beside 構造横架(1) = 2.895 (maincad.LoadBuildingFile, maincad.GuideLineAndHeightModes)
         Public Function 横架材1_平屋用() As String
             Return "2.895"
         End Function

@@ -2,7 +2,7 @@ Namespace TaiChk6
 Partial Public Class AttributeEditForm
     Inherits System.Windows.Forms.Form
 
-    ' Values from the comments beside the tests in AttributeEditForm.8.vb.
+    ' Values from the comments beside the tests in AttributeEditForm.ReferenceAndMaterialHandlers.vb.
     Private Enum TypeKijunten
         CenterCenter = 0
         CenterUpper = 1

@@ -40,7 +40,7 @@ Partial Public Class maincad
         End Get
     End Property
 
-    ' Bounds are stored only for this window state (TaiCheck/maincad.vb, FormClosing).
+    ' Bounds are stored only for this window state (maincad.MainFormEvents.vb, FormClosing).
     Private Const MainWindowNM As Integer = FormWindowState.Normal
     ' Follows each line that LoadRoomNameText appends to the multi-line box.
     Private Const RC_CODE As String = vbCrLf
@@ -85,7 +85,7 @@ Partial Public Class maincad
         Return "\"
     End Function
 
-    ' The one-character separator of the wall-spec list lines (the -1/+1 offsets in maincad.153 need one).
+    ' The one-character separator of the wall-spec list lines (the -1/+1 offsets in maincad.ApplyWallSpecChanges need one).
     Private Function MSG62() As String
         Return ","
     End Function
@@ -1223,8 +1223,8 @@ Partial Public Class maincad
         Public Const Tmsg_02423 As String = "Tmsg_02423"
     End Class
 
-    ' maincad.165: the format of the snow addition cut to two decimals, and the numbers written
-    ' into the boxes beside SekisetuTaniJ's default 3 (maincad.204) and SekisetuJisin = 0.35.
+    ' maincad.WallRadioSetHandlers: the format of the snow addition cut to two decimals, and the numbers written
+    ' into the boxes beside SekisetuTaniJ's default 3 (maincad.WeightDefaultsAndRoofSlope) and SekisetuJisin = 0.35.
     Private Class 積雪
         Public Const Tmsg_01358 As String = "0.00"
         Public Const Tmsg_01359 As String = "Tmsg_01359"

@@ -3,15 +3,15 @@
 Namespace StructuralCalc
 Partial Module SharedState
 
-    ' The Ehime survey sheet's text slots (EhimeSyosiki): SankozuSansyo.4 writes them under
-    ' this name and TaiCheck/SankozuSansyo.vb reads them back under that one.
+    ' The Ehime survey sheet's text slots (EhimeSyosiki): SankozuSansyo.CopySurveyFieldsToRecord writes them under
+    ' this name and SankozuSansyo.PopulateSurveyControls.vb reads them back under that one.
     Public ReadOnly Property SyvovanSyosiki As Object()
         Get
             Return EhimeSyosiki
         End Get
     End Property
 
-    ' One decimal, as 壁仕変設定 rounds these KabeYoso columns when it stores them (maincad.157.vb).
+    ' One decimal, as 壁仕変設定 rounds these KabeYoso columns when it stores them (maincad.SaveWallSpec.vb).
     Public TaniFormat As String = "0.0"
     ' Base64 of its own name; DecodeFirstStoredText decodes it.
     Public acettaa As String = "YWNldHRhYQ=="

@@ -1,4 +1,0 @@
-Namespace TaiChk6
-Partial Public Class maincad
-End Class
-End Namespace
