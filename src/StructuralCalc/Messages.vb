@@ -2838,7 +2838,7 @@ Namespace StructuralCalc
             Return "nvz"
         End Function
 
-        ' DXF dash length; also the upper clamp of the snow depth (SekisetuHukasa = 2.5, maincad.qdm/115)
+        ' DXF dash length; also the upper clamp of the snow depth (SekisetuHukasa = 2.5, maincad.ApplyFormInputs and maincad.SetOutputText)
         Public Function oeh() As String
             Return "2.5"
         End Function

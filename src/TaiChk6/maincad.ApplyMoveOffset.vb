@@ -736,7 +736,7 @@ Namespace TaiChk6
                 ' the table after removal.
                 RemoveOverlappingLine()
                 Call GamenSaihyoji()
-                pxk()
+                CalculateWallDiagnosis()
 
                 ToolStrip戻る.Enabled = True
                 戻るToolStripMenuItem.Enabled = True

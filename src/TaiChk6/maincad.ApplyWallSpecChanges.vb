@@ -425,7 +425,7 @@ PASS34:
                     Next i
                 End If
                 ' Walls already drawn with this spec take its new strength (CadData columns 14, 15, ...).
-                _isCalculating = True : qdm() : _isCalculating = False
+                _isCalculating = True : ApplyFormInputs() : _isCalculating = False
 
             ' Back discards the dialog input and only unlocks the screen.
             Case Is = 2 '戻る

@@ -128,7 +128,7 @@ Partial Public Class maincad
                 End If
                 Call ProcessCadData()
                 ' The floor area and its centre follow a floor taken back, as after drawing it.
-                Call pxd()
+                Call CalculateFloorDiagnosis()
             ElseIf (StructuralCalc.SharedState.WorkStyle >= 8 And StructuralCalc.SharedState.WorkStyle <= 17) Or (StructuralCalc.SharedState.WorkStyle >= 38 And StructuralCalc.SharedState.WorkStyle <= 47) Or (StructuralCalc.SharedState.WorkStyle >= 49 And StructuralCalc.SharedState.WorkStyle <= 68) Then        '開口・階段・穴・アール・カスタム名称付き開口
                 ' Here only a last row of type 4 or 41 is cleared. Otherwise nothing changes and
                 ' ProcessCadData is skipped, though the final redraw still runs.
@@ -142,7 +142,7 @@ Partial Public Class maincad
                     End If
                     Call ProcessCadData()
                     ' The wall amounts and the eccentricity follow a wall taken back, as after drawing it.
-                    Call pxk()
+                    Call CalculateWallDiagnosis()
                 End If
             ElseIf StructuralCalc.SharedState.WorkStyle = 4 Then             '壁
                 ' ProcessCadData runs before the shift, and the shift is applied to the rows it

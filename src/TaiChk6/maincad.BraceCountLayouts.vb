@@ -489,11 +489,11 @@ Partial Public Class maincad
         Cursor.Current = Cursors.WaitCursor
 
         _isCalculating = True
-        qdm()
+        ApplyFormInputs()
         ProcessCadData()
 
-        pxd()
-        pxk()
+        CalculateFloorDiagnosis()
+        CalculateWallDiagnosis()
 
         _isCalculating = False
         ' The pending-change flag is cleared only after the full refresh has run.

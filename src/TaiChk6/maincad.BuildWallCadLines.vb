@@ -516,7 +516,7 @@ Loop6:
 DrawEnd:
                 GamenSaihyoji()
                 SharedState.HozonCHK = True
-                pxd()
+                CalculateFloorDiagnosis()
                 If SharedState.WorkSentakuSyile = 0 Then
                     Label壁量Ｘ.Text = Format(SharedState.SumYukaMenseki(SharedState.Kaisu), Messages.ieo())
                 ElseIf SharedState.WorkSentakuSyile = 6 Then
@@ -608,7 +608,7 @@ DrawEnd:
 
                 Call RemoveOverlappingLine()
 
-                Call pxk()
+                Call CalculateWallDiagnosis()
                 SharedState.HozonCHK = True
                 GamenSaihyoji()
             End If

@@ -114,11 +114,11 @@ Partial Public Class maincad
 
         ' These steps run in this fixed order, with _isCalculating set to True for the whole
         ' chain.
-        Call qdm()
+        Call ApplyFormInputs()
         Call ProcessCadData()
         Call CheckAndReport()
-        Call pxd()
-        Call pxk()
+        Call CalculateFloorDiagnosis()
+        Call CalculateWallDiagnosis()
 
         _isCalculating = False
         System.Windows.Forms.Cursor.Current = System.Windows.Forms.Cursors.Default

@@ -1043,10 +1043,10 @@ IkinaiPass3:
         If 検討階 = 1 Then
 
             ' _isCalculating is set for the duration of the five dependent reruns and cleared
-            ' after them. pxd counts the floor areas anew and runs CalculateShearCapacity on them
+            ' after them. CalculateFloorDiagnosis counts the floor areas anew and runs CalculateShearCapacity on them
             ' (緒凝床面積, ComputeFloorCenters), then, in 精算 mode, CalculateFloorLoads again.
             _isCalculating = True
-            pxd()
+            CalculateFloorDiagnosis()
             ProcessCadData()
             CheckAndReport()
             ComputeWallAmounts()

@@ -361,10 +361,10 @@ Partial Public Class maincad
         ' locked.
         If _calculationLocked Then Exit Sub
         _isCalculating = True
-        qdm()
+        ApplyFormInputs()
         ProcessCadData()
-        pxd()
-        pxk()
+        CalculateFloorDiagnosis()
+        CalculateWallDiagnosis()
         _isCalculating = False
     End Sub
 

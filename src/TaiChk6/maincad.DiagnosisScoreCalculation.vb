@@ -5,7 +5,7 @@ Partial Public Class maincad
     ''' <summary>
     ''' Floor side of the diagnosis: floor areas, extents, required strength and centres of mass.
     ''' </summary>
-    Private Sub pxd()
+    Private Sub CalculateFloorDiagnosis()
         Call 緒凝床面積()
         If SharedState.TairyokuKeisan = 1 Or SharedState.TairyokuKeisan = 11 Then
             Call ComputeCenterOfMass()
@@ -15,7 +15,7 @@ Partial Public Class maincad
     ''' <summary>
     ''' Wall side of the diagnosis: wall tables and totals, then the judgement.
     ''' </summary>
-    Private Sub pxk()
+    Private Sub CalculateWallDiagnosis()
         Call ComputeWallAmounts()
         Call CheckRequiredWallLines()
     End Sub
@@ -24,8 +24,8 @@ Partial Public Class maincad
     ''' The whole score calculation: floors first, then walls and judgement.
     ''' </summary>
     Private Sub 評点算定1()
-        Call pxd()
-        Call pxk()
+        Call CalculateFloorDiagnosis()
+        Call CalculateWallDiagnosis()
     End Sub
 
     ''' <summary>

@@ -408,7 +408,7 @@ Partial Public Class maincad
             ' line data, processes the CAD data, updates the wall summary and redraws, in that
             ' order.
             _isCalculating = True
-            qdm()
+            ApplyFormInputs()
             ProcessCadData()
             評点算定1()
             GamenSaihyoji()

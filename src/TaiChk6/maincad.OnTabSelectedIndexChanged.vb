@@ -237,7 +237,7 @@ Partial Public Class maincad
             '応力度検討-----------------------------------
         ElseIf TabControl1.SelectedIndex = 4 Then
 
-            Call pxd()
+            Call CalculateFloorDiagnosis()
             Call UpdateAreaInputs()
             ' Both branches clear the same check and the same 4 x 4 maximum table.
             If SharedState.TaiShindan = 1 Then

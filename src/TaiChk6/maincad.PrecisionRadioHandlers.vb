@@ -191,8 +191,8 @@ Partial Public Class maincad
                 ' was No.
                 HozonCHK = True
                 Call ProcessCadData()
-                Call pxd()
-                Call pxk()
+                Call CalculateFloorDiagnosis()
+                Call CalculateWallDiagnosis()
                 Call GamenSaihyoji() '画面書き直し
             Case 2
                 WallUsageDisplay = 6
@@ -230,8 +230,8 @@ Partial Public Class maincad
 
                 HozonCHK = True
                 Call ProcessCadData()
-                Call pxd()
-                Call pxk()
+                Call CalculateFloorDiagnosis()
+                Call CalculateWallDiagnosis()
                 Call GamenSaihyoji() '画面書き直し
         End Select
         戻るToolStripMenuItem.Enabled = False

@@ -253,7 +253,7 @@ MessageBoxDefaultButton.Button2) = System.Windows.Forms.DialogResult.No Then Exi
         ' The factor is read back from the label text, so it follows whatever that label finally
         ' shows.
         WWWRekaTeigen = Val(Label劣化計算値.Text)
-        pxk()
+        CalculateWallDiagnosis()
         _isCalculating = False
         Cursor.Current = System.Windows.Forms.Cursors.Default
     End Sub

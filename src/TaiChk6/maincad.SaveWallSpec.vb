@@ -216,7 +216,7 @@ Partial Public Class maincad
                     Next
                 End If
                 ' Walls already drawn with this spec take its new strength (CadData columns 14, 15, ...).
-                _isCalculating = True : qdm() : _isCalculating = False
+                _isCalculating = True : ApplyFormInputs() : _isCalculating = False
             Case 2 'クリア処理
                 ' Any answer other than Yes leaves every input unchanged.
                 If MessageBox.Show(KeyWordCHK(7), ilumsg, MessageBoxButtons.YesNo, MessageBoxIcon.Question, MessageBoxDefaultButton.Button1) <> Windows.Forms.DialogResult.Yes Then Exit Sub

@@ -78,7 +78,7 @@ Partial Public Class maincad
 
                 DrawDiagnosisSheet()
                 ' Walls already drawn with a copied-over spec take its new strength.
-                _isCalculating = True : qdm() : _isCalculating = False
+                _isCalculating = True : ApplyFormInputs() : _isCalculating = False
 
             ' Back does no copying and only falls through to the UI restore below.
             Case 2

@@ -15,7 +15,7 @@ Partial Public Class maincad
             ' In a single-line If, every colon-separated statement after Then is conditional, so
             ' the flag, the recalculation chain and the clears all run only when TaiShindan is 2
             ' and SekisetuTuika is positive.
-            If SharedState.TaiShindan = 2 And SharedState.SekisetuTuika > 0 Then SharedState.SekisetuTuika = 0 : Text積雪割増.Text = "" : _isCalculating = True : qdm() : ProcessCadData() : pxd() : pxk() : _isCalculating = False
+            If SharedState.TaiShindan = 2 And SharedState.SekisetuTuika > 0 Then SharedState.SekisetuTuika = 0 : Text積雪割増.Text = "" : _isCalculating = True : ApplyFormInputs() : ProcessCadData() : CalculateFloorDiagnosis() : CalculateWallDiagnosis() : _isCalculating = False
             Button屋根積雪計算1.Enabled = False : Text屋根仕上重量15.Enabled = False : Label876.Visible = False : LineShape234.Visible = False : LineShape233.Visible = False : Buttonバル積雪計算1.Enabled = False : Textバル積雪荷重1.Enabled = False
             Button屋根積雪計算2.Enabled = False : Text屋根仕上重量25.Enabled = False : Label884.Visible = False : LineShape224.Visible = False : LineShape223.Visible = False : Buttonバル積雪計算2.Enabled = False : Textバル積雪荷重2.Enabled = False
             Button屋根積雪計算3.Enabled = False : Text屋根仕上重量35.Enabled = False : Label698.Visible = False : LineShape247.Visible = False : LineShape248.Visible = False

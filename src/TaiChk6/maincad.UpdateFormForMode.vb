@@ -540,9 +540,9 @@ PPP:
                 Application.DoEvents()
                 ' What was typed on 概要 (the snow depth) is read, and the storeys' required strength
                 ' worked out with it before the walls are summed, as each option change does.
-                _isCalculating = True : qdm() : _isCalculating = False
+                _isCalculating = True : ApplyFormInputs() : _isCalculating = False
                 ProcessCadData()
-                pxd()
+                CalculateFloorDiagnosis()
                 ProgressBar進捗.Value = 10 '*** 2009.11.16 追加
                 ProgressBar進捗.Value = 20
                 ComputeWallAmounts()

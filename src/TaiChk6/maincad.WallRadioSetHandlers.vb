@@ -83,11 +83,11 @@ Partial Public Class maincad
             Check劣化補強後09.ForeColor = Color.Black
         End If
         System.Windows.Forms.Cursor.Current = Cursors.WaitCursor
-        ' _isCalculating is True while pxk runs.
+        ' _isCalculating is True while CalculateWallDiagnosis runs.
         _isCalculating = True
         ' The label value is stored whether or not the box is checked.
         SharedState.WWWRekaTeigen = Val(Label劣化計算値.Text)
-        pxk()
+        CalculateWallDiagnosis()
         _isCalculating = False
         System.Windows.Forms.Cursor.Current = Cursors.Default
     End Sub

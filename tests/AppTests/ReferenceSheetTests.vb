@@ -154,7 +154,7 @@ Public Class ReferenceSheetTests
 
     ' Job 17: 階高変更低減 with storey 1 at 3.6 m. Spec A is 1.0 plus the third brace of the shipped
     ' list (3.0, joint option 4: factor 1), whose name carries the marker (maincad's MSG72) that
-    ' makes the whole brace part reducible and the brace-size marker (Messages.ivn) that qdm keeps
+    ' makes the whole brace part reducible and the brace-size marker (Messages.ivn) that ApplyFormInputs keeps
     ' that part by; 壁仕変 keeps it.
     ' The 910 wall is short for the height (3.5 x 0.91 / 3.6 = 0.88): its 3.0 becomes 2.6 and its
     ' strength 4.0 becomes 3.6. The 3640 wall keeps its strength and gets no row.

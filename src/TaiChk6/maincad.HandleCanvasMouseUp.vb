@@ -10,7 +10,7 @@ Partial Public Class maincad
     ''' Runs on mouse-up over sub_bord. The transform below mirrors the drawing one, so the click
     ''' can be mapped into drawing units.
     ''' </summary>
-    Private Sub HandleCanvasMouseDown(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles sub_bord.MouseUp
+    Private Sub HandleCanvasMouseUp(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles sub_bord.MouseUp
 
         If g IsNot Nothing Then g.Dispose()
         g = sub_bord.CreateGraphics

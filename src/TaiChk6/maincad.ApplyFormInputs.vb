@@ -9,7 +9,7 @@ Partial Public Class maincad
     ''' writes corrected values back to their boxes. It then refreshes the floor specs and the wall
     ''' lines in CadData.
     ''' </summary>
-    Private Sub qdm()
+    Private Sub ApplyFormInputs()
         Dim i, j As Integer
         Dim YosunX(1, 1) As Double
         Dim ed As Double 'puとして入力されるから、これで割った後×100で小数点１位パーセントに直す
