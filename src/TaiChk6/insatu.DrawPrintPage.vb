@@ -1013,13 +1013,13 @@ NItoukei_2:
         ' Only NItoukei_2 records the section start; the two pages after it belong to the same
         ' section.
         If _sheetCounts(1) = 0 Then _sheetCounts(1) = _pageNumber - 1
-        DrawReport4(e.Graphics)
+        DrawPrecisionEvaluationPage(e.Graphics)
         SubStepIndex = 2
         e.HasMorePages = True
         Exit Sub
 NItoukei_3:
         DrawPrintPage5(e.Graphics)
-        DrawReport5(e.Graphics)
+        DrawGroundFoundationPage(e.Graphics)
         SubStepIndex = 3
         e.HasMorePages = True
         Exit Sub
@@ -1052,7 +1052,7 @@ AtoB_shindan_A:
         '建物概要調査Ａ
         DrawPage12(e.Graphics)
         If _sheetCounts(2) = 0 Then _sheetCounts(2) = _pageNumber - 1
-        DrawReport(e.Graphics)
+        DrawBuildingSurveySheetA(e.Graphics)
         ' With sheet B ticked, the next call prints it as SubStepIndex 2 of the same section.
         If Check建物概要調査Ｂ.Checked = False Then
             If Check聞取調査.Checked = False And Check伝統老朽度.Checked = False And _
@@ -1089,7 +1089,7 @@ AtoB_shindan_B:
         ' The section start is recorded here only when sheet A is unticked; otherwise sheet A has
         ' already recorded it.
         If Check建物概要調査Ａ.Checked = False And _sheetCounts(2) = 0 Then _sheetCounts(2) = _pageNumber - 1
-        DrawReport6(e.Graphics)
+        DrawBuildingSurveySheetB(e.Graphics)
         If Check聞取調査.Checked = False And Check伝統老朽度.Checked = False And _
                             Check平面図.Checked = False And Check水平構面.Checked = False And Check建物概要.Checked = False And Check壁仕様一覧.Checked = False And _
                             Check床面積.Checked = False And Check耐力要素.Checked = False And Check劣化度低減.Checked = False And Check必要保有耐力.Checked = False And _
@@ -1143,7 +1143,7 @@ Rokyudo:
         '伝統老朽度
         DrawPage16(e.Graphics)
         If _sheetCounts(4) = 0 Then _sheetCounts(4) = _pageNumber - 1
-        DrawReport7(e.Graphics)
+        DrawTraditionalAgingSheet(e.Graphics)
         ' With A3 plans, the plan section always runs from kind 6 (see Kasyonaisiyou6), so the
         ' plan box itself is left out of the test below.
         If Check平面図Ａ３.Checked = True Then
@@ -1496,7 +1496,7 @@ Heimen_kabe_daka:
 Heimen_LGS_10m:
         '平面外内壁高
         DrawPrintPage(e.Graphics)
-        DrawReport9(e.Graphics)
+        DrawOuterInnerWallPlanHeading(e.Graphics)
         DrawPlot(e.Graphics)
         PaintDrawing2(e.Graphics)
         DrawCadLines(e.Graphics)
@@ -1751,7 +1751,7 @@ Kabe1_sita:
         DrawPageHeader(e.Graphics)
         If _sheetCounts(8) = 0 Then _sheetCounts(8) = _pageNumber - 1
         DrawReportBox(e.Graphics)
-        DrawReport8(e.Graphics)
+        DrawWallSpec1LowerTable(e.Graphics)
         If Check壁仕様２.Checked = True Then
             For i = 20 To 29
                 If SharedState.KabeYoso(i, 6) > 0 Then
@@ -1907,7 +1907,7 @@ Yuka:
         ' Yuka prints the floor named by _documentData, which counts down from Kaidate + 1 to 1.
         _sectionIndex = _documentData
         DrawTitleBlock4(e.Graphics)
-        DrawReport2(e.Graphics)
+        DrawFloorAreaTable(e.Graphics)
         ' When the tables fit one sheet, the page for the top floor also draws the floor below it,
         ' and the countdown skips that floor. With Kaidate 2 on one sheet, page 1 shows floors 3
         ' and 2 and page 2 shows floor 1. On two sheets this takes three pages; with Kaidate 1 it
@@ -1915,11 +1915,11 @@ Yuka:
         If SharedState.Kaidate = 1 And _sectionIndex = 2 And _sheetCount = 1 Then
             _documentData = 1
             _sectionIndex = 1
-            DrawReport2(e.Graphics)
+            DrawFloorAreaTable(e.Graphics)
         ElseIf SharedState.Kaidate = 2 And _sectionIndex = 3 And _sheetCount = 1 Then
             _documentData = 2
             _sectionIndex = 2
-            DrawReport2(e.Graphics)
+            DrawFloorAreaTable(e.Graphics)
         End If
         ' Floor 1 is always the last page of this section. Leaving the section clears
         ' SetugoCalcDone, so the next section can use it as its own first-entry flag.
@@ -2354,7 +2354,7 @@ Tairyoku3_tuzuki:
         Exit Sub
 Tairyoku4:
         DrawPage9(e.Graphics)
-        DrawReport3(e.Graphics)
+        DrawWallAmountTable(e.Graphics)
         If Check劣化度低減.Checked = False And Check必要保有耐力.Checked = False And _
             Check注意事項.Checked = False And Check軸組Ｘ方向.Checked = False And Check軸組Ｙ方向.Checked = False And Check軸組斜め方向.Checked = False And _
             CheckＮ値一覧.Checked = False And Check補足説明.Checked = False And Check目次印刷.Checked = False Then
@@ -3285,7 +3285,7 @@ Hosoku:
         DrawPageContents(e.Graphics)
         ' 補足説明 is section 19 and is recorded as _sheetCounts(18).
         If _sheetCounts(18) = 0 Then _sheetCounts(18) = _pageNumber - 1
-        DrawReport10(e.Graphics)
+        DrawSupplementaryPage(e.Graphics)
         If Check目次印刷.Checked = False Then
             ColumnIndex = 100
             _sheetKind = 100
@@ -3342,8 +3342,8 @@ Mokuji_A3zu:
 
 Chokkaritu:
         '直下率
-        DrawReport11(e.Graphics)
-        DrawReport12(e.Graphics)
+        DrawDirectSupportFrame(e.Graphics)
+        DrawDirectSupportTable(e.Graphics)
         DrawPlot(e.Graphics)
         PaintDrawing2(e.Graphics)
         DrawCadLines(e.Graphics)

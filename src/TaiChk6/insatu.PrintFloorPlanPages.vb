@@ -112,7 +112,7 @@ A1:
 
 PL1:
             DrawMainPage(e.Graphics)
-            DrawReport13(e.Graphics)    '枠
+            DrawA3PlanHeading(e.Graphics)    '枠
             DrawPrintLayout(e.Graphics)
             PaintDrawing2(e.Graphics) '枠
 
@@ -442,7 +442,7 @@ PL6:
 
         ' With the wall ratio option checked, only this sheet is printed. It uses one page per
         ' _sectionIndex up to Kaidate + 1 and never touches the sheet state above.
-        DrawReport11(e.Graphics)
+        DrawDirectSupportFrame(e.Graphics)
         DrawDiagram(e.Graphics)
         DrawPrintLayout(e.Graphics)
         PaintDrawing2(e.Graphics) '枠

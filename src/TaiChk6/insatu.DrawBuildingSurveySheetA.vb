@@ -13,7 +13,7 @@ Partial Public Class insatu
     ''' runtime error jumps to errhandle, which keeps what was already drawn and prints a large grey
     ''' notice over it.
     ''' </summary>
-    Private Sub DrawReport(ByVal g As Graphics)
+    Private Sub DrawBuildingSurveySheetA(ByVal g As Graphics)
 
         ' RGB builds an OLE colour value, which ColorTranslator.FromOle converts. Both the pen and
         ' the brush start black.

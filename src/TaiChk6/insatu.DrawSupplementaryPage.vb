@@ -11,7 +11,7 @@ Partial Public Class insatu
     ''' method. On return, _currentY is at the notes box's bottom rule, and _startY and
     ''' _bottomOffset hold that box's top and title-rule positions.
     ''' </summary>
-    Private Sub DrawReport10(ByVal hp As Graphics)
+    Private Sub DrawSupplementaryPage(ByVal hp As Graphics)
         Dim Cn() As Single
         Dim mjUFG As Font
         Dim sz As Single

@@ -11,7 +11,7 @@ Partial Public Class insatu
     ''' are absolute millimetres from the page origin. The method leaves _currentY below the last
     ''' note and _startY at the legend's top rule.
     ''' </summary>
-    Private Sub DrawReport9(ByVal g As System.Drawing.Graphics)
+    Private Sub DrawOuterInnerWallPlanHeading(ByVal g As System.Drawing.Graphics)
 
         Dim rectValues As Single()
         Dim objA As Object()

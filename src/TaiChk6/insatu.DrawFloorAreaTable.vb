@@ -12,7 +12,7 @@ Partial Public Class insatu
     ''' header and total lines subtract half the measured height to centre on _currentY, while table
     ''' rows are placed by their top.
     ''' </summary>
-    Private Sub DrawReport2(ByVal g As Graphics)
+    Private Sub DrawFloorAreaTable(ByVal g As Graphics)
         Dim columnWidths() As Single
         Dim printFont As Font
         Dim i As Integer

@@ -10,7 +10,7 @@ Namespace TaiChk6
         ''' filled only when TaiShindan = 2. Values are right-aligned 7 units inside their cell, at
         ''' 153 and 173.
         ''' </summary>
-        Private Sub DrawReport8(ByVal g As Graphics)
+        Private Sub DrawWallSpec1LowerTable(ByVal g As Graphics)
 
             Dim fnt As Font
             Dim idx As Integer

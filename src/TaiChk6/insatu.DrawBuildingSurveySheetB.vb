@@ -10,7 +10,7 @@ Partial Public Class insatu
     ''' _bottomOffset, _blockStartY and _columnWidth record the y positions from which the vertical
     ''' dividers are drawn later.
     ''' </summary>
-    Private Sub DrawReport6(ByVal g As System.Drawing.Graphics)
+    Private Sub DrawBuildingSurveySheetB(ByVal g As System.Drawing.Graphics)
         ' One pen draws every rule. Its Width switches between 0.3 for borders and section rules
         ' and 0.1 for inner rules. Each setting stays until the next change, so moving a rule
         ' across a change also changes its thickness.

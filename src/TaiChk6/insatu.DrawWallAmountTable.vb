@@ -10,7 +10,7 @@ Partial Public Class insatu
     ''' overwrites _currentY, _startY and _bottomOffset. Errors raised before the On Error line,
     ''' such as from creating the first font, go to the caller and not to the warning path.
     ''' </summary>
-    Private Sub DrawReport3(ByVal insatusyori As Graphics)
+    Private Sub DrawWallAmountTable(ByVal insatusyori As Graphics)
         '---------------------------------------------------------------------------
         '   表の印刷    いわゆるプリントスクリーン方式の印刷
         '---------------------------------------------------------------------------

@@ -10,7 +10,7 @@ Partial Public Class insatu
     ''' every hard-coded x offset together. Any exception after the error trap jumps to exit_sub,
     ''' and nothing already drawn is undone.
     ''' </summary>
-    Private Sub DrawReport7(ByVal g As Graphics)
+    Private Sub DrawTraditionalAgingSheet(ByVal g As Graphics)
 
         Dim rectValues() As Single
         Dim textFont As System.Drawing.Font

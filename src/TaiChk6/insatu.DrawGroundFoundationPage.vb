@@ -10,7 +10,7 @@ Partial Public Class insatu
     ''' _startY and _bottomOffset until each frame's verticals are drawn. Marks are read from the
     ''' checkboxes and radio buttons on maincad and from SharedState.JibanSyurui.
     ''' </summary>
-    Private Sub DrawReport5(ByVal g As Graphics)
+    Private Sub DrawGroundFoundationPage(ByVal g As Graphics)
         Dim myfont As Font, hpos As Integer, fontSize As Single
         Dim fillBrush As SolidBrush
         Dim linePen As Pen = New Pen(ColorTranslator.FromOle(RGB(0, 0, 0)))

@@ -5,7 +5,7 @@ Namespace TaiChk6
 Partial Public Class insatu
     Inherits System.Windows.Forms.Form
 
-    Private Sub DrawReport11(ByVal g As Graphics)
+    Private Sub DrawDirectSupportFrame(ByVal g As Graphics)
         Dim font1 As System.Drawing.Font
         Dim fontsize As Single
         Dim blacksb1 As SolidBrush

@@ -9,7 +9,7 @@ Partial Public Class insatu
     ''' depends on _layoutMode, DanperUMUchk and _leftOffset. It reads _sectionIndex as a 1-based
     ''' section number and leaves _currentY at the centre of the last table row.
     ''' </summary>
-    Private Sub DrawReport12(ByVal Gps As Graphics)
+    Private Sub DrawDirectSupportTable(ByVal Gps As Graphics)
         Dim PW As Object
         Dim PW2 As Object
         Dim HFont As Font
