@@ -8,7 +8,7 @@ Partial Public Class insatu
     ''' Draws the section heading band, the right-aligned caption under it, and a label whose
     ''' position depends on _layoutMode, dampers and _leftOffset.
     ''' </summary>
-    Private Sub DrawReportPage3(ByVal g As Graphics)
+    Private Sub DrawDiaphragmPlanHeading(ByVal g As Graphics)
 
         'ここでグラフィックを描く
         Dim b As New System.Drawing.SolidBrush(ColorTranslator.FromOle(RGB(0, 0, 0)))
@@ -149,7 +149,7 @@ Partial Public Class insatu
         strDwgfrm.Dispose()
     End Sub
     ''' <summary>
-    ''' Draws the same heading band as DrawReportPage3 with fixed text, without the caption or
+    ''' Draws the same heading band as DrawDiaphragmPlanHeading with fixed text, without the caption or
     ''' label.
     ''' </summary>
     Private Sub DrawTitleBlock3(ByVal g As Graphics)

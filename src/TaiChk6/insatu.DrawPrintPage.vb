@@ -959,7 +959,7 @@ Hyousi_2nobori:
         Exit Sub
 Hyousi_mokuji:
         '目次
-        DrawReportPage5(e.Graphics)
+        DrawContentsPage(e.Graphics)
         If Check総合評価.Checked = False And Check建物概要調査.Checked = False And Check聞取調査.Checked = False And Check伝統老朽度.Checked = False And _
                        Check平面図.Checked = False And Check水平構面.Checked = False And Check建物概要.Checked = False And Check壁仕様一覧.Checked = False And _
                        Check床面積.Checked = False And Check耐力要素.Checked = False And Check劣化度低減.Checked = False And Check必要保有耐力.Checked = False And _
@@ -985,7 +985,7 @@ IKkatu_2:
         '総合評価
         DrawHeader(e.Graphics)
         If _sheetCounts(1) = 0 Then _sheetCounts(1) = _pageNumber - 1
-        DrawReportPage(e.Graphics)
+        DrawOverallEvaluationPage(e.Graphics)
         If Check建物概要調査.Checked = False And Check聞取調査.Checked = False And Check伝統老朽度.Checked = False And _
                        Check平面図.Checked = False And Check水平構面.Checked = False And Check建物概要.Checked = False And Check壁仕様一覧.Checked = False And _
                        Check床面積.Checked = False And Check耐力要素.Checked = False And Check劣化度低減.Checked = False And Check必要保有耐力.Checked = False And _
@@ -1247,7 +1247,7 @@ Heimen_1:
 Heimen_kaisyu:
         '平面改修
         DrawMainPage(e.Graphics)
-        DrawReportPageOne(e.Graphics)
+        DrawRetrofitPlanHeading(e.Graphics)
         DrawPlot(e.Graphics)
         PaintDrawing2(e.Graphics)
         DrawCadLines(e.Graphics)
@@ -1612,7 +1612,7 @@ Suihei_1:
         '水平構面
         DrawPage5(e.Graphics)
         If _sheetCounts(6) = 0 Then _sheetCounts(6) = _pageNumber - 1
-        DrawReportPage3(e.Graphics)
+        DrawDiaphragmPlanHeading(e.Graphics)
         DrawPlot(e.Graphics)
         DrawPolygons(e.Graphics)
         DrawLines(e.Graphics)
@@ -1803,7 +1803,7 @@ Kabe2_ue:
         ' already recorded it.
         If Check壁仕様１.Checked = False And _sheetCounts(8) = 0 Then _sheetCounts(8) = _pageNumber - 1
         DrawReportBox(e.Graphics)
-        DrawReportPage2(e.Graphics)
+        DrawWallSpec2UpperTable(e.Graphics)
         If Check壁仕様２.Checked = True Then
             For i = 30 To 39
                 If SharedState.KabeYoso(i, 6) > 0 Then
@@ -3324,7 +3324,7 @@ Hosoku:
         End If
         Exit Sub
 Mokuji_A3zu:
-        DrawReportPage4(e.Graphics)
+        DrawRecordedContentsPage(e.Graphics)
         ColumnIndex = 100
         _sheetKind = 100
         PartIndex = 100

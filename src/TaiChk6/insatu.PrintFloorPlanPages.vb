@@ -179,7 +179,7 @@ PL1:
 
 PL2:
             DrawPage7(e.Graphics)  ' 改修工事の項目が選択の場合の表
-            DrawReportPageTwo(e.Graphics)
+            DrawA3RetrofitPlanHeading(e.Graphics)
 
             DrawPrintLayout(e.Graphics)
 

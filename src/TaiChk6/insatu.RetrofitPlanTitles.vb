@@ -9,7 +9,7 @@ Partial Public Class insatu
     ''' non-wooden check for this section is on, three note lines. Leaves _currentY at the last text
     ''' line and sets _lastState to 2.
     ''' </summary>
-    Private Sub DrawReportPageOne(ByVal g As Graphics)
+    Private Sub DrawRetrofitPlanHeading(ByVal g As Graphics)
         'ペン設定
         Dim pen1 As New Pen(ColorTranslator.FromOle(RGB(0, 0, 0)))
         Dim sb As New SolidBrush(ColorTranslator.FromOle(RGB(0, 0, 0)))
@@ -176,10 +176,10 @@ Partial Public Class insatu
     End Sub
 
     ''' <summary>
-    ''' Same band and right-aligned line as DrawReportPageOne, but the notes ignore _layoutMode and
+    ''' Same band and right-aligned line as DrawRetrofitPlanHeading, but the notes ignore _layoutMode and
     ''' always take their x from 305 minus the clamped offset.
     ''' </summary>
-    Private Sub DrawReportPageTwo(ByVal g As Graphics)
+    Private Sub DrawA3RetrofitPlanHeading(ByVal g As Graphics)
         Dim array(4) As Single
         Dim carray(1), carray2(1)
 

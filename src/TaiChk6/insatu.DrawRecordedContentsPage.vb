@@ -9,7 +9,7 @@ Partial Public Class insatu
     ''' centred title sits at PTop, then one 10 mm row is drawn per selected section, with its label
     ''' at PLeft + 40 and its page count right-aligned at PLeft + 150.
     ''' </summary>
-    Private Sub DrawReportPage4(ByVal gr As Graphics)
+    Private Sub DrawRecordedContentsPage(ByVal gr As Graphics)
 
         Dim p As New Pen(ColorTranslator.FromOle(RGB(0, 0, 0)))  '黒ペン作成
         Dim brush As New SolidBrush(ColorTranslator.FromOle(RGB(0, 0, 0)))  '黒ブラシ作成

@@ -13,7 +13,7 @@ Namespace TaiChk6
 Partial Public Class insatu
     Inherits Form
 
-    Private Sub DrawReportPage2(ByVal 専用Graphics_pv As System.Drawing.Graphics)
+    Private Sub DrawWallSpec2UpperTable(ByVal 専用Graphics_pv As System.Drawing.Graphics)
 
         Dim hanpi_p As Pen
         Dim tinyBrush_p As SolidBrush
