@@ -1635,7 +1635,7 @@ Suihei_1:
 Suihei_2:
         DrawPage4(e.Graphics)
         DrawTitleBlock3(e.Graphics)
-        DrawSheet7(e.Graphics)
+        DrawDiaphragmSpecTable(e.Graphics)
         If Check建物概要.Checked = False And Check壁仕様一覧.Checked = False And _
                            Check床面積.Checked = False And Check耐力要素.Checked = False And Check劣化度低減.Checked = False And Check必要保有耐力.Checked = False And _
                            Check注意事項.Checked = False And Check軸組Ｘ方向.Checked = False And Check軸組Ｙ方向.Checked = False And Check軸組斜め方向.Checked = False And _
@@ -1662,7 +1662,7 @@ Tatemono:
         DrawPrintPage2(e.Graphics)
         If _sheetCounts(7) = 0 Then _sheetCounts(7) = _pageNumber - 1
         DrawSubtitleBlock(e.Graphics)
-        DrawSheet(e.Graphics)
+        DrawBuildingOutlineTables(e.Graphics)
         If Check壁仕様一覧.Checked = False And _
                       Check床面積.Checked = False And Check耐力要素.Checked = False And Check劣化度低減.Checked = False And Check必要保有耐力.Checked = False And _
                       Check注意事項.Checked = False And Check軸組Ｘ方向.Checked = False And Check軸組Ｙ方向.Checked = False And Check軸組斜め方向.Checked = False And _
@@ -1689,7 +1689,7 @@ Kabe1_ue:
         PaintPrintPage(e.Graphics)
         If _sheetCounts(8) = 0 Then _sheetCounts(8) = _pageNumber - 1
         DrawReportBox(e.Graphics)
-        DrawSheet4(e.Graphics)
+        DrawWallSpec1UpperTable(e.Graphics)
         ' After the upper half, the next page is chosen by scanning the remaining blocks directly.
         ' The order is the lower half of sheet 1, then the sheet 2 blocks when 壁仕様２ is ticked,
         ' then the damper page.
@@ -1846,7 +1846,7 @@ Kabe2_sita:
         DrawPageText(e.Graphics)
         If Check壁仕様１.Checked = False And _sheetCounts(8) = 0 Then _sheetCounts(8) = _pageNumber - 1
         DrawReportBox(e.Graphics)
-        DrawSheet5(e.Graphics)
+        DrawWallSpec2LowerTable(e.Graphics)
         If SharedState.DanperUMUchk = False And SharedState.Danper2UMUchk = False Then
         Else
             If _isLeftSide = True Or _isRightSide = True Then
@@ -2215,7 +2215,7 @@ Tairyoku3:
         DrawSummaryBlock(e.Graphics)
         PrintWallReport(e.Graphics)
         If _sheetCount = 1 Then
-            DrawSheet2(e.Graphics)
+            DrawEccentricityTable(e.Graphics)
             If _isAlternate = False And _sectionIndex = SharedState.Kaidate + 1 Then
                 If Check劣化度低減.Checked = False And Check必要保有耐力.Checked = False And _
                        Check注意事項.Checked = False And Check軸組Ｘ方向.Checked = False And Check軸組Ｙ方向.Checked = False And Check軸組斜め方向.Checked = False And _
@@ -2289,7 +2289,7 @@ Tairyoku3_tuzuki:
         PrintPageHeader(e.Graphics)
         _isPrinting = True
         DrawSummaryBlock(e.Graphics)
-        DrawSheet2(e.Graphics)
+        DrawEccentricityTable(e.Graphics)
         If _isAlternate = False And _sectionIndex = SharedState.Kaidate + 1 Then
             If Check劣化度低減.Checked = False And Check必要保有耐力.Checked = False And _
                 Check注意事項.Checked = False And Check軸組Ｘ方向.Checked = False And Check軸組Ｙ方向.Checked = False And Check軸組斜め方向.Checked = False And _
@@ -2410,7 +2410,7 @@ Rekka:
         '劣化度低減
         DrawPageFooter2(e.Graphics)
         If _sheetCounts(11) = 0 Then _sheetCounts(11) = _pageNumber - 1
-        DrawSheet3(e.Graphics)
+        DrawDeteriorationTable(e.Graphics)
         If Check必要保有耐力.Checked = False And Check注意事項.Checked = False And _
                Check軸組Ｘ方向.Checked = False And Check軸組Ｙ方向.Checked = False And _
                Check軸組斜め方向.Checked = False And CheckＮ値一覧.Checked = False And _
@@ -3100,7 +3100,7 @@ Kanamono_A_kara:
         '金物一覧表
         DrawPageHeader2(e.Graphics)
         If _sheetCounts(17) = 0 Then _sheetCounts(17) = _pageNumber - 1
-        DrawSheet6(e.Graphics)
+        DrawHardwareListTable(e.Graphics)
         ' BatchIndex 1 keeps the current floor for another list page.
         If BatchIndex = 1 Then
             e.HasMorePages = True

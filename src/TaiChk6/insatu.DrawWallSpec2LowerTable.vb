@@ -12,7 +12,7 @@ Partial Public Class insatu
     ''' there. Columns run 0–15 for the row label, 15–30 for the item label, 30–140 for text,
     ''' 140–160 for the value and 160–180 for the detailed-mode value.
     ''' </summary>
-    Private Sub DrawSheet5(ByVal g As Graphics)
+    Private Sub DrawWallSpec2LowerTable(ByVal g As Graphics)
         Dim linePen As Pen = New Pen(ColorTranslator.FromOle(RGB(0, 0, 0)))
         Dim fillBrush As SolidBrush = New SolidBrush(ColorTranslator.FromOle(RGB(0, 0, 0)))
         Dim fontSize As Single = 9

@@ -7,7 +7,7 @@ Partial Public Class insatu
     '************************************************************************************
     '*  「壁量計算」印刷                                                                *
     '************************************************************************************
-    Private Sub DrawSheet4(ByVal g As Graphics)
+    Private Sub DrawWallSpec1UpperTable(ByVal g As Graphics)
 
         Dim 罫線 As New Pen(ColorTranslator.FromOle(RGB(0, 0, 0)))
         Dim ブラシ As New SolidBrush(ColorTranslator.FromOle(RGB(0, 0, 0))) '文字色設定 黒

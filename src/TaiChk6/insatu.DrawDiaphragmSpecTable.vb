@@ -8,7 +8,7 @@ Partial Public Class insatu
     ''' StructuralCalc.Messages. The method writes _currentY, _startY, _bottomOffset and
     ''' _currentText.
     ''' </summary>
-    Private Sub DrawSheet7(ByVal g As Graphics)
+    Private Sub DrawDiaphragmSpecTable(ByVal g As Graphics)
 
         Dim halfRow As Single
         Dim printFont As Font

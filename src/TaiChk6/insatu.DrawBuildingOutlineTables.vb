@@ -11,7 +11,7 @@ Namespace TaiChk6
         ''' width. The method reads SharedState and the maincad controls directly, so both must hold
         ''' the current check data.
         ''' </summary>
-        Private Sub DrawSheet(ByVal g As Graphics)
+        Private Sub DrawBuildingOutlineTables(ByVal g As Graphics)
 
             Dim p As New System.Drawing.Pen(System.Drawing.ColorTranslator.FromOle(RGB(0, 0, 0)))
             Dim SolidBrush1 As New System.Drawing.SolidBrush(System.Drawing.ColorTranslator.FromOle(RGB(0, 0, 0)))

@@ -10,7 +10,7 @@ Partial Public Class insatu
     ''' column plus up to 25 data columns per pass. Columns beyond 25 are split into two halves. The
     ''' hardware count table may follow. Layout width is 180 for the title and 165 for the tables.
     ''' </summary>
-    Private Sub DrawSheet6(ByVal g As System.Drawing.Graphics)
+    Private Sub DrawHardwareListTable(ByVal g As System.Drawing.Graphics)
         Dim coords() As Single
         Dim kp, kr, ks As Integer
         Dim W2, W4, T6, TL As Integer

@@ -6,14 +6,14 @@ Imports StructuralCalc
 Namespace TaiChk6
 Partial Public Class insatu
     Inherits System.Windows.Forms.Form
-#Region "DrawSheet3"
+#Region "DrawDeteriorationTable"
 	''' <summary>
 	''' Draws the ageing and deterioration table in millimetres from PTop/PLeft, 180 mm wide.
 	''' _currentY is the running cursor. _startY, _bottomOffset and _blockStartY hold the tops of
 	''' the vertical lines, which are drawn only after the rows they span have been laid out, so
 	''' these must be set before the rows advance the cursor.
 	''' </summary>
-	Private Sub DrawSheet3(ByVal g As System.Drawing.Graphics)
+	Private Sub DrawDeteriorationTable(ByVal g As System.Drawing.Graphics)
         Dim B() As Single
         Dim FONT As Font
         Dim F As SolidBrush
