@@ -904,7 +904,7 @@ Hyousi1:
         Exit Sub
 Hyousi2:
         '印鑑省略あり
-        DrawPrintPage3(e.Graphics)
+        DrawSealOmittedCover(e.Graphics)
         If Check総合評価.Checked = False And Check建物概要調査.Checked = False And Check聞取調査.Checked = False And Check伝統老朽度.Checked = False And _
                        Check平面図.Checked = False And Check水平構面.Checked = False And Check建物概要.Checked = False And Check壁仕様一覧.Checked = False And _
                        Check床面積.Checked = False And Check耐力要素.Checked = False And Check劣化度低減.Checked = False And Check必要保有耐力.Checked = False And _
@@ -1018,7 +1018,7 @@ NItoukei_2:
         e.HasMorePages = True
         Exit Sub
 NItoukei_3:
-        DrawPrintPage5(e.Graphics)
+        DrawGroundFoundationFrame(e.Graphics)
         DrawGroundFoundationPage(e.Graphics)
         SubStepIndex = 3
         e.HasMorePages = True
@@ -1390,7 +1390,7 @@ Heimen_kiso:
         Exit Sub
 Heimen_rekka:
         '平面劣化
-        DrawPrintPage(e.Graphics)
+        DrawPlanPageFrame(e.Graphics)
         DrawSectionHeader(e.Graphics)
         DrawPlot(e.Graphics)
         PaintDrawing2(e.Graphics)
@@ -1438,8 +1438,8 @@ Heimen_rekka:
         Exit Sub
 Heimen_kabe_daka:
         '平面壁高さ
-        DrawPrintPage(e.Graphics)
-        DrawPrintPage4(e.Graphics)
+        DrawPlanPageFrame(e.Graphics)
+        DrawWallHeightPlanHeading(e.Graphics)
         DrawPlot(e.Graphics)
         PaintDrawing2(e.Graphics)
         DrawCadLines(e.Graphics)
@@ -1495,7 +1495,7 @@ Heimen_kabe_daka:
         Exit Sub
 Heimen_LGS_10m:
         '平面外内壁高
-        DrawPrintPage(e.Graphics)
+        DrawPlanPageFrame(e.Graphics)
         DrawOuterInnerWallPlanHeading(e.Graphics)
         DrawPlot(e.Graphics)
         PaintDrawing2(e.Graphics)
@@ -1548,7 +1548,7 @@ Heimen_LGS_10m:
 Heimen_line:
         '面積壁長ライン図
         If PartIndex = 1 Then
-            DrawPrintPage(e.Graphics)
+            DrawPlanPageFrame(e.Graphics)
             DrawPrintSheet2(e.Graphics)
             DrawPlot2(e.Graphics)
             DrawFloorPlan(e.Graphics)
@@ -1576,7 +1576,7 @@ Heimen_line:
         If PartIndex <> 2 Then
             Exit Sub
         End If
-        DrawPrintPage(e.Graphics)
+        DrawPlanPageFrame(e.Graphics)
         DrawPrintSheet2(e.Graphics)
         DrawPlot2(e.Graphics)
         DrawFloorPlan(e.Graphics)
@@ -1659,7 +1659,7 @@ Suihei_2:
         Exit Sub
 Tatemono:
         '建物概要
-        DrawPrintPage2(e.Graphics)
+        DrawBuildingOutlineFrame(e.Graphics)
         If _sheetCounts(7) = 0 Then _sheetCounts(7) = _pageNumber - 1
         DrawSubtitleBlock(e.Graphics)
         DrawBuildingOutlineTables(e.Graphics)
@@ -2676,7 +2676,7 @@ JikuX_loop:
         SharedState.AxisDisplay = 1
         DrawPrintLayout2(e.Graphics)
         DrawPrintLayout3(e.Graphics)
-        DrawPrintPage6(e.Graphics)
+        DrawXAxisFrameWalls(e.Graphics)
         BuildJointTable()
         CalculateAllMatches()
         ' KenkokuSetugoCount is read after BuildJointTable and CalculateAllMatches and then
@@ -3198,7 +3198,7 @@ Kanamono_Aduke:
         IsDrawingFrame = True
         DrawPage18(e.Graphics)
         If _sheetCounts(17) = 0 Then _sheetCounts(17) = _pageNumber - 1
-        DrawPrintPage7(e.Graphics)
+        DrawHardwarePlanHeading(e.Graphics)
         DrawPlot(e.Graphics)
         PaintRoomShapes(e.Graphics)
         DrawCadLines(e.Graphics)

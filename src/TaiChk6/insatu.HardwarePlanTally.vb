@@ -88,7 +88,7 @@ Partial Public Class insatu
 
     End Sub
 
-    Private Sub DrawPrintPage7(ByVal oGraphics As Drawing.Graphics)
+    Private Sub DrawHardwarePlanHeading(ByVal oGraphics As Drawing.Graphics)
 
         Dim PenKei As New Pen(ColorTranslator.FromOle(RGB(0, 0, 0)))
         Dim Brh As New SolidBrush(ColorTranslator.FromOle(RGB(0, 0, 0)))

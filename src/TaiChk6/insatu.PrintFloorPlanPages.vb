@@ -294,7 +294,7 @@ PL3:
             End If
 
 PL4:
-            DrawPrintPage(e.Graphics)  '平面図基礎の図の印刷
+            DrawPlanPageFrame(e.Graphics)  '平面図基礎の図の印刷
             ' The foundation sheet is a single page. _sectionIndex is forced to 1 for the rest of
             ' this page's drawing, and the floor count is not checked before moving on.
             _sectionIndex = 1
@@ -401,7 +401,7 @@ PL5:
 PL6:
             IsDrawingFrame = True
             DrawPage4(e.Graphics)
-            DrawPrintPage7(e.Graphics)
+            DrawHardwarePlanHeading(e.Graphics)
             DrawPrintLayout(e.Graphics)
 
             PaintRoomShapes(e.Graphics)

@@ -14,7 +14,7 @@ Partial Public Class insatu
     '''表紙、目次　印刷用
     ''''''''''''''''''''''''''''''''''''''''
 
-    Private Sub DrawPrintPage2(ByVal ev As System.Drawing.Graphics)
+    Private Sub DrawBuildingOutlineFrame(ByVal ev As System.Drawing.Graphics)
         ' Draws the header, the scope notice, the watermark and the optional page number on one
         ' page, and moves _pageNumber on.
         Dim pn As New Pen(ColorTranslator.FromOle(RGB(&H0, &H0, &H0)))

@@ -9,7 +9,7 @@ Partial Public Class insatu
     ''' Every position is in millimetres from PLeft/PTop. This also sets those shared margins and
     ''' advances _pageNumber, so call it exactly once per printed page.
     ''' </summary>
-    Private Sub DrawPrintPage(ByVal g As System.Drawing.Graphics)
+    Private Sub DrawPlanPageFrame(ByVal g As System.Drawing.Graphics)
         Dim myPen As New System.Drawing.Pen(System.Drawing.ColorTranslator.FromOle(RGB(0, 0, 0))) '黒色
         Dim myBrush As New System.Drawing.SolidBrush(System.Drawing.ColorTranslator.FromOle(RGB(0, 0, 0))) '黒色
 

@@ -5,7 +5,7 @@ Partial Public Class insatu
     Inherits System.Windows.Forms.Form
 
 
-    Private Sub DrawPrintPage4(ByVal g As Graphics)
+    Private Sub DrawWallHeightPlanHeading(ByVal g As Graphics)
         Dim rect(4) As Single
         Dim work1(1), work2(1)
         Dim drawFont As Font

@@ -7,7 +7,7 @@ Partial Public Class insatu
     ''' <summary>
     ''' 指定頁出力
     ''' </summary>
-    Private Sub DrawPrintPage5(ByVal grap As System.Drawing.Graphics)
+    Private Sub DrawGroundFoundationFrame(ByVal grap As System.Drawing.Graphics)
         Dim Pen1 As New System.Drawing.Pen(System.Drawing.ColorTranslator.FromOle(RGB(0, 0, 0)))
         Dim sb As New System.Drawing.SolidBrush(System.Drawing.ColorTranslator.FromOle(RGB(0, 0, 0)))
         Dim p As Single = 9

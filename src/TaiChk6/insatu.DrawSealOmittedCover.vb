@@ -11,7 +11,7 @@ Partial Public Class insatu
     ''' runtime error jumps to ErrorHandle. Whatever was already drawn stays on the page, and the
     ''' notice is drawn over it.
     ''' </summary>
-    Private Sub DrawPrintPage3(ByVal aa As System.Drawing.Graphics)
+    Private Sub DrawSealOmittedCover(ByVal aa As System.Drawing.Graphics)
         ' Without the Exit Sub before ErrorHandle, a successful run would fall through and also
         ' print the notice.
         On Error GoTo ErrorHandle

@@ -10,7 +10,7 @@ Partial Public Class insatu
     ''' 2 at 3300 to 6000 and floor 3 at 6300 to 9000. The transform of g is changed at the end and
     ''' not put back.
     ''' </summary>
-    Private Sub DrawPrintPage6(ByVal g As Graphics)
+    Private Sub DrawXAxisFrameWalls(ByVal g As Graphics)
         Dim linePen As New System.Drawing.Pen(ColorTranslator.FromOle(RGB(0, 0, 0))) '輪郭線
         Dim fillBrush As New System.Drawing.SolidBrush(ColorTranslator.FromOle(RGB(0, 0, 0))) '塗りつぶし色
         Dim hatch As New System.Drawing.Drawing2D.HatchBrush(System.Drawing.Drawing2D.HatchStyle.ForwardDiagonal, _
