@@ -11,7 +11,7 @@ Partial Public Class insatu
     Private Sub Reset()
     End Sub
 
-    Private Sub DrawPrintLayout(g As Graphics)
+    Private Sub DrawA3PlanGrid(g As Graphics)
         Dim ax, az As Integer, zz As Single
         Dim dxm99 As Object
         Dim pen1 As Pen = New Pen(ColorTranslator.FromOle(RGB(0, 0, 0)))

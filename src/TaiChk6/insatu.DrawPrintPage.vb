@@ -1549,7 +1549,7 @@ Heimen_line:
         '面積壁長ライン図
         If PartIndex = 1 Then
             DrawPlanPageFrame(e.Graphics)
-            DrawPrintSheet2(e.Graphics)
+            DrawLineDiagramHeading(e.Graphics)
             DrawPlot2(e.Graphics)
             DrawFloorPlan(e.Graphics)
             RestoreTransform(e.Graphics)
@@ -1577,7 +1577,7 @@ Heimen_line:
             Exit Sub
         End If
         DrawPlanPageFrame(e.Graphics)
-        DrawPrintSheet2(e.Graphics)
+        DrawLineDiagramHeading(e.Graphics)
         DrawPlot2(e.Graphics)
         DrawFloorPlan(e.Graphics)
         RestoreTransform(e.Graphics)
@@ -2560,7 +2560,7 @@ Hituyo2_1:
 Hituyo2_2:
         DrawPageContent(e.Graphics)
         If _sheetCounts(12) = 0 Then _sheetCounts(12) = _pageNumber - 1
-        DrawPrintSheet(e.Graphics)
+        DrawRequiredCapacityTables(e.Graphics)
         If Check注意事項.Checked = False And _
                    Check軸組Ｘ方向.Checked = False And Check軸組Ｙ方向.Checked = False And _
                    Check軸組斜め方向.Checked = False And CheckＮ値一覧.Checked = False And _
@@ -2674,8 +2674,8 @@ JikuX:
 ' JikuX_hozon.
 JikuX_loop:
         SharedState.AxisDisplay = 1
-        DrawPrintLayout2(e.Graphics)
-        DrawPrintLayout3(e.Graphics)
+        DrawAxisFrameGrid(e.Graphics)
+        DrawAxisFrameBeams(e.Graphics)
         DrawXAxisFrameWalls(e.Graphics)
         BuildJointTable()
         CalculateAllMatches()
@@ -2831,9 +2831,9 @@ JikuY:
         If _sheetCounts(15) = 0 Then _sheetCounts(15) = _pageNumber - 1
 JikuY_loop:
         SharedState.AxisDisplay = 2
-        DrawPrintLayout2(e.Graphics)
-        DrawPrintLayout3(e.Graphics)
-        DrawPrintContent2(e.Graphics)
+        DrawAxisFrameGrid(e.Graphics)
+        DrawAxisFrameBeams(e.Graphics)
+        DrawYAxisFrameWalls(e.Graphics)
         BuildJointTable()
         CalculateAllMatches()
         _paperSize = SharedState.KenkokuSetugoCount
@@ -2978,7 +2978,7 @@ JikuN:
         DrawPageHeader3(e.Graphics)
 JikuN_loop:
         SharedState.AxisDisplay = 3
-        DrawPrintContent(e.Graphics)
+        DrawDiagonalAxisFrameGrid(e.Graphics)
         ' Column 0 of the current diagonal row selects the drawing. 3 uses DrawCadPage and the X
         ' widths in the test below; 4 uses DrawCadData and the Y widths.
         If SharedState.NanameSinData(SharedState.NTori, 0) = 3 Then
@@ -2988,7 +2988,7 @@ JikuN_loop:
             DrawCadData(e.Graphics)
         End If
         RebuildKenkokuTables()
-        DrawPrintLayout4(e.Graphics)
+        DrawDiagonalAxisFrameBeams(e.Graphics)
         CalculateAllMatches()
         _paperSize = SharedState.KenkokuSetugoCount
         If _paperSize > 50 Then _paperSize = 50

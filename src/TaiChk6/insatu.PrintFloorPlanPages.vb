@@ -113,7 +113,7 @@ A1:
 PL1:
             DrawMainPage(e.Graphics)
             DrawA3PlanHeading(e.Graphics)    '枠
-            DrawPrintLayout(e.Graphics)
+            DrawA3PlanGrid(e.Graphics)
             PaintDrawing2(e.Graphics) '枠
 
             DrawCadLines(e.Graphics)    '枠内タイトル
@@ -181,7 +181,7 @@ PL2:
             DrawPage7(e.Graphics)  ' 改修工事の項目が選択の場合の表
             DrawA3RetrofitPlanHeading(e.Graphics)
 
-            DrawPrintLayout(e.Graphics)
+            DrawA3PlanGrid(e.Graphics)
 
             PaintDrawing2(e.Graphics) '枠
 
@@ -240,7 +240,7 @@ PL3:
             DrawPage6(e.Graphics)
             DrawTitleBlock2(e.Graphics)
 
-            DrawPrintLayout(e.Graphics)
+            DrawA3PlanGrid(e.Graphics)
 
             PaintDrawing2(e.Graphics) '枠
 
@@ -299,7 +299,7 @@ PL4:
             ' this page's drawing, and the floor count is not checked before moving on.
             _sectionIndex = 1
             DrawLayoutSimple(e.Graphics)  '平面図基礎の金物一覧表
-            DrawPrintLayout(e.Graphics)
+            DrawA3PlanGrid(e.Graphics)
 
             PaintDrawing2(e.Graphics) '枠
 
@@ -350,7 +350,7 @@ PL4:
 PL5:
             DrawPage5(e.Graphics)
             DrawSectionTable(e.Graphics)
-            DrawPrintLayout(e.Graphics)
+            DrawA3PlanGrid(e.Graphics)
 
             PaintDrawing2(e.Graphics) '枠
 
@@ -402,7 +402,7 @@ PL6:
             IsDrawingFrame = True
             DrawPage4(e.Graphics)
             DrawHardwarePlanHeading(e.Graphics)
-            DrawPrintLayout(e.Graphics)
+            DrawA3PlanGrid(e.Graphics)
 
             PaintRoomShapes(e.Graphics)
 
@@ -444,7 +444,7 @@ PL6:
         ' _sectionIndex up to Kaidate + 1 and never touches the sheet state above.
         DrawDirectSupportFrame(e.Graphics)
         DrawDiagram(e.Graphics)
-        DrawPrintLayout(e.Graphics)
+        DrawA3PlanGrid(e.Graphics)
         PaintDrawing2(e.Graphics) '枠
         DrawCadLines(e.Graphics)    '枠内タイトル
         DrawCadLines2(e.Graphics)

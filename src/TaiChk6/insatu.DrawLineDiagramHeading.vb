@@ -10,7 +10,7 @@ Partial Public Class insatu
     ''' gives the area table and PartIndex 2 the wall-length table; any other PartIndex gets only
     ''' the heading.
     ''' </summary>
-    Private Sub DrawPrintSheet2(ByVal e As System.Drawing.Graphics)
+    Private Sub DrawLineDiagramHeading(ByVal e As System.Drawing.Graphics)
 
         ' kk is set only by the CadData scans for sections 2 and 4, and it gates the ifa/ifb row.
         Dim kk As Boolean = False

@@ -14,7 +14,7 @@ Partial Public Class insatu
     ''' where that table's column dividers start. Every position is an offset from SharedState.PLeft
     ''' and SharedState.PTop.
     ''' </summary>
-    Private Sub DrawPrintSheet(ByVal gr As System.Drawing.Graphics)
+    Private Sub DrawRequiredCapacityTables(ByVal gr As System.Drawing.Graphics)
         Dim p4 As Single()
         Dim FONT4 As Font
         Dim meirin As Single

@@ -5,7 +5,7 @@ Namespace TaiChk6
 	Partial Public Class insatu
 		Inherits System.Windows.Forms.Form
 
-		Private Sub DrawPrintContent(ByVal g1 As System.Drawing.Graphics)
+		Private Sub DrawDiagonalAxisFrameGrid(ByVal g1 As System.Drawing.Graphics)
 
 			Dim drawStartValues() As Single
 			Dim ForePen As New System.Drawing.Pen(System.Drawing.ColorTranslator.FromOle(RGB(0, 0, 0)))

@@ -10,7 +10,7 @@ Partial Public Class insatu
     ''' frame. The translate and scale stay applied to g after return, because the inner flips
     ''' cancel in pairs.
     ''' </summary>
-    Private Sub DrawPrintLayout2(ByVal g As Graphics)
+    Private Sub DrawAxisFrameGrid(ByVal g As Graphics)
         Dim gradPoints As Single()
         Dim ff As Font
         Dim fh As Single

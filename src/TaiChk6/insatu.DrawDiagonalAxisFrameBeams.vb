@@ -9,7 +9,7 @@ Partial Public Class insatu
     ''' 0) of 3 uses the X widths and X axes, and 4 uses the Y widths and Y axes. Any other value
     ''' draws nothing, but the closing transform calls still run.
     ''' </summary>
-    Private Sub DrawPrintLayout4(ByVal ga As Graphics)
+    Private Sub DrawDiagonalAxisFrameBeams(ByVal ga As Graphics)
         '製品　寸法線
         Dim c As Pen = New Pen(ColorTranslator.FromOle(RGB(0, 0, 0)))
         Dim fc As New SolidBrush(ColorTranslator.FromOle(RGB(0, 0, 0)))

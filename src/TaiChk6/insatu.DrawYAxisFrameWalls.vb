@@ -4,7 +4,7 @@ Namespace TaiChk6
 Partial Public Class insatu
     Inherits Form
 
-    Private Sub DrawPrintContent2(ByVal g As System.Drawing.Graphics)
+    Private Sub DrawYAxisFrameWalls(ByVal g As System.Drawing.Graphics)
         Dim cpen As New Pen(ColorTranslator.FromOle(RGB(0, 0, 0)))
         Dim br As New SolidBrush(ColorTranslator.FromOle(RGB(0, 0, 0)))
         Dim hatch As New Drawing.Drawing2D.HatchBrush(Drawing.Drawing2D.HatchStyle.ForwardDiagonal, Color.Black, Color.White)

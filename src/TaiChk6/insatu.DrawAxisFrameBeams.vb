@@ -10,7 +10,7 @@ Partial Public Class insatu
     ''' y 400 and 3000, floor 2 at 6000 and floor 3 at 9000. Kaidate decides how many floors are
     ''' drawn.
     ''' </summary>
-    Private Sub DrawPrintLayout3(ByVal g As System.Drawing.Graphics)
+    Private Sub DrawAxisFrameBeams(ByVal g As System.Drawing.Graphics)
 
         Dim values(4) As Single
         Dim printFont As Font
