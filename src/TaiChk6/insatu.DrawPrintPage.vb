@@ -2965,7 +2965,7 @@ JikuN:
             If _sheetCounts(16) = 0 Then _sheetCounts(16) = _pageNumber - 1
             DrawTitle(e.Graphics)
             DrawPlot(e.Graphics)
-            DrawCadShapes2(e.Graphics)
+            DrawAllFloorRoomShapes(e.Graphics)
             DrawPlan(e.Graphics)
             If SharedState.KanaKeisanCHK = 1 Then
                 DrawAxisLabels(e.Graphics)
@@ -3347,7 +3347,7 @@ Chokkaritu:
         DrawPlot(e.Graphics)
         PaintDrawing2(e.Graphics)
         DrawCadLines(e.Graphics)
-        DrawCadLines2(e.Graphics)
+        DrawDirectSupportPlan(e.Graphics)
         If SharedState.KanaKeisanCHK = 1 Then
             DrawAxisLabels(e.Graphics)
         End If

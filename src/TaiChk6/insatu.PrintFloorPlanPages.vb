@@ -447,7 +447,7 @@ PL6:
         DrawA3PlanGrid(e.Graphics)
         PaintDrawing2(e.Graphics) '枠
         DrawCadLines(e.Graphics)    '枠内タイトル
-        DrawCadLines2(e.Graphics)
+        DrawDirectSupportPlan(e.Graphics)
         CenterView(e.Graphics)   '通し番号
 
         ' The final wall ratio page leaves _sectionIndex at Kaidate + 1.

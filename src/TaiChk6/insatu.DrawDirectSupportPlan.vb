@@ -10,7 +10,7 @@ Partial Public Class insatu
   ''' walls and columns in red or blue by their judgement. TaiShindanKOHO = 3 draws walls as hollow
   ''' bands and skips columns and markers.
   ''' </summary>
-  Private Sub DrawCadLines2(ByVal g As Drawing.Graphics)
+  Private Sub DrawDirectSupportPlan(ByVal g As Drawing.Graphics)
 
     Dim rect As Rectangle   '長方形
 

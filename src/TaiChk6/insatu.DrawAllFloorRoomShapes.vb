@@ -5,7 +5,7 @@ Namespace TaiChk6
 Partial Public Class insatu
     Inherits Form
 
-    Private Sub DrawCadShapes2(ByVal gr As Graphics)
+    Private Sub DrawAllFloorRoomShapes(ByVal gr As Graphics)
         Dim xs() As Single                  '座標値の型をDouble型からSingle型に変換して座標位置を格納するための入れものの配列（Single型の一次元配列）
         Dim ys() As Single                  '座標値の型をDouble型からSingle型に変換して座標位置を格納するための入れものの配列（Single型の一次元配列）
         Dim hatch As HatchBrush                        '斜線用
