@@ -4,7 +4,7 @@ Namespace TaiChk6
 Partial Public Class insatu
     Inherits System.Windows.Forms.Form
 
-    Private Sub DrawHeader(ByVal gr As System.Drawing.Graphics)
+    Private Sub DrawGeneralEvaluationPage(ByVal gr As System.Drawing.Graphics)
         Dim fnt As Font
         Dim fontSize As Single
         Dim brush As SolidBrush

@@ -4,7 +4,7 @@ Namespace TaiChk6
 Partial Public Class insatu
     Inherits System.Windows.Forms.Form
 
-    Private Sub DrawPageFooter(aaes As Graphics)
+    Private Sub DrawPreciseEvaluationPage(aaes As Graphics)
         Dim p1 As New Pen(ColorTranslator.FromOle(RGB(0, 0, 0)))
         Dim Bbrush As New SolidBrush(ColorTranslator.FromOle(RGB(0, 0, 0)))
         Dim bFont As Font

@@ -871,7 +871,7 @@ Kasyonaisiyou20:
         GoTo SAIDO
 
 Hyousi1:
-        PrintPage2(e.Graphics)
+        DrawCoverPage(e.Graphics)
         ' After the cover, the job ends at once when no other section and no contents page is
         ' ticked. Each later page handler repeats this test using only the sections that follow
         ' it.
@@ -983,7 +983,7 @@ Hyousi_mokuji:
         Exit Sub
 IKkatu_2:
         '総合評価
-        DrawHeader(e.Graphics)
+        DrawGeneralEvaluationPage(e.Graphics)
         If _sheetCounts(1) = 0 Then _sheetCounts(1) = _pageNumber - 1
         DrawOverallEvaluationPage(e.Graphics)
         If Check建物概要調査.Checked = False And Check聞取調査.Checked = False And Check伝統老朽度.Checked = False And _
@@ -1009,7 +1009,7 @@ IKkatu_2:
         e.HasMorePages = True
         Exit Sub
 NItoukei_2:
-        DrawPageFooter(e.Graphics)
+        DrawPreciseEvaluationPage(e.Graphics)
         ' Only NItoukei_2 records the section start; the two pages after it belong to the same
         ' section.
         If _sheetCounts(1) = 0 Then _sheetCounts(1) = _pageNumber - 1
@@ -1024,8 +1024,8 @@ NItoukei_3:
         e.HasMorePages = True
         Exit Sub
 NItoukei_4:
-        DrawPage19(e.Graphics)
-        DrawEvaluationSheet3(e.Graphics)
+        DrawPreciseScorePage(e.Graphics)
+        DrawPreciseScoreTable(e.Graphics)
         If Check建物概要調査.Checked = False And Check聞取調査.Checked = False And Check伝統老朽度.Checked = False And _
                       Check平面図.Checked = False And Check水平構面.Checked = False And Check建物概要.Checked = False And Check壁仕様一覧.Checked = False And _
                       Check床面積.Checked = False And Check耐力要素.Checked = False And Check劣化度低減.Checked = False And Check必要保有耐力.Checked = False And _

@@ -76,7 +76,7 @@ Partial Public Class insatu
     ''' Draws the third evaluation sheet of the precise diagnosis: for each floor and direction the
     ''' values maincad shows on its result panel (Qw, Qd, Fs, Fep, Fef, score and judgement).
     ''' </summary>
-    Private Sub DrawEvaluationSheet3(ByVal g As Graphics)
+    Private Sub DrawPreciseScoreTable(ByVal g As Graphics)
         Dim linePen As New Pen(ColorTranslator.FromOle(RGB(0, 0, 0)))
         Dim fnt As New Font(SharedState.InsatuFont, 9, FontStyle.Regular)
         Dim items() As String = {"Qw", "Qd", "Fs", "Fep", "Fef", "点", "判定"}

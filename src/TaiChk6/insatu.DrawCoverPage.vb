@@ -5,7 +5,7 @@ Partial Public Class insatu
     Inherits System.Windows.Forms.Form
 
     '表紙
-    Private Sub PrintPage2(ByVal g As Drawing.Graphics)
+    Private Sub DrawCoverPage(ByVal g As Drawing.Graphics)
 
         ' Draws the cover page. Any runtime error jumps to PRHN1, which keeps what was already
         ' drawn and overprints a large silver message. The Exit Sub before the label keeps a

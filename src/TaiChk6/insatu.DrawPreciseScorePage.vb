@@ -16,7 +16,7 @@ Partial Public Class insatu
 
 
     '**** ページヘッダー印刷
-    Private Sub DrawPage19(ByVal g As System.Drawing.Graphics)
+    Private Sub DrawPreciseScorePage(ByVal g As System.Drawing.Graphics)
         Dim fnt As Font
         Dim brs As SolidBrush
         Dim rPrn As SizeF
