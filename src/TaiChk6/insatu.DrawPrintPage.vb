@@ -1050,7 +1050,7 @@ NItoukei_4:
         Exit Sub
 AtoB_shindan_A:
         '建物概要調査Ａ
-        DrawPage12(e.Graphics)
+        DrawOutlineSurveyAPage(e.Graphics)
         If _sheetCounts(2) = 0 Then _sheetCounts(2) = _pageNumber - 1
         DrawBuildingSurveySheetA(e.Graphics)
         ' With sheet B ticked, the next call prints it as SubStepIndex 2 of the same section.
@@ -1085,7 +1085,7 @@ AtoB_shindan_A:
         Exit Sub
 AtoB_shindan_B:
         '建物概要調査Ｂ
-        DrawPage17(e.Graphics)
+        DrawOutlineSurveyBPage(e.Graphics)
         ' The section start is recorded here only when sheet A is unticked; otherwise sheet A has
         ' already recorded it.
         If Check建物概要調査Ａ.Checked = False And _sheetCounts(2) = 0 Then _sheetCounts(2) = _pageNumber - 1
@@ -1114,7 +1114,7 @@ AtoB_shindan_B:
         Exit Sub
 Kikitori:
         '聞取調査票
-        DrawPage15(e.Graphics)
+        DrawInterviewPage(e.Graphics)
         If _sheetCounts(3) = 0 Then _sheetCounts(3) = _pageNumber - 1
         DrawForm(e.Graphics)
         If Check伝統老朽度.Checked = False And _
@@ -1141,7 +1141,7 @@ Kikitori:
         Exit Sub
 Rokyudo:
         '伝統老朽度
-        DrawPage16(e.Graphics)
+        DrawTraditionalAgeingPage(e.Graphics)
         If _sheetCounts(4) = 0 Then _sheetCounts(4) = _pageNumber - 1
         DrawTraditionalAgingSheet(e.Graphics)
         ' With A3 plans, the plan section always runs from kind 6 (see Kasyonaisiyou6), so the

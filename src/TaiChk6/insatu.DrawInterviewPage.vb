@@ -9,7 +9,7 @@ Namespace TaiChk6
 Partial Public Class insatu
     Inherits System.Windows.Forms.Form
 
-    Private Sub DrawPage15(ByVal aa As Graphics)
+    Private Sub DrawInterviewPage(ByVal aa As Graphics)
         Dim printFont As System.Drawing.Font
         Dim Pitch As Single
         Dim MyBrush As SolidBrush
