@@ -225,7 +225,7 @@ Partial Public Class insatu
     ''' <summary>
     ''' Draws the section title band. It leaves _currentY 3 mm below it and _startY at its top.
     ''' </summary>
-    Private Sub DrawTitleBlock2(ByVal g As Graphics)
+    Private Sub DrawA3JointPlanTitle(ByVal g As Graphics)
         Dim kosuu(1) As Object
         Dim hantei(1) As Object
 

@@ -1196,7 +1196,7 @@ Heimen_1:
         If _sheetCounts(5) = 0 Then _sheetCounts(5) = _pageNumber - 1
         DrawDiagramSheet(e.Graphics)
         DrawPlot(e.Graphics)
-        PaintDrawing2(e.Graphics)
+        PaintRoomShapesWithNames(e.Graphics)
         DrawCadLines(e.Graphics)
         DrawCadShapes(e.Graphics)
         DrawCenterMarkers(e.Graphics)
@@ -1246,10 +1246,10 @@ Heimen_1:
         Exit Sub
 Heimen_kaisyu:
         '平面改修
-        DrawMainPage(e.Graphics)
+        DrawRetrofitOrA3PlanPage(e.Graphics)
         DrawRetrofitPlanHeading(e.Graphics)
         DrawPlot(e.Graphics)
-        PaintDrawing2(e.Graphics)
+        PaintRoomShapesWithNames(e.Graphics)
         DrawCadLines(e.Graphics)
         DrawCadShapes(e.Graphics)
         DrawCenterMarkers(e.Graphics)
@@ -1296,9 +1296,9 @@ Heimen_kaisyu:
 Heimen_setugo:
         '平面接合
         DrawJointPlanPage(e.Graphics)
-        DrawTitleBlock(e.Graphics)
+        DrawJointPlanTitle(e.Graphics)
         DrawPlot(e.Graphics)
-        PaintDrawing2(e.Graphics)
+        PaintRoomShapesWithNames(e.Graphics)
         DrawCadLines(e.Graphics)
         DrawCadShapes(e.Graphics)
         DrawCenterMarkers(e.Graphics)
@@ -1350,7 +1350,7 @@ Heimen_kiso:
         _sectionIndex = 1
         DrawLayoutWithDanper(e.Graphics)
         DrawPlot(e.Graphics)
-        PaintDrawing2(e.Graphics)
+        PaintRoomShapesWithNames(e.Graphics)
         DrawCadLines(e.Graphics)
         DrawCadShapes(e.Graphics)
         DrawCenterMarkers(e.Graphics)
@@ -1393,7 +1393,7 @@ Heimen_rekka:
         DrawPlanPageFrame(e.Graphics)
         DrawSectionHeader(e.Graphics)
         DrawPlot(e.Graphics)
-        PaintDrawing2(e.Graphics)
+        PaintRoomShapesWithNames(e.Graphics)
         DrawCadLines(e.Graphics)
         DrawCadShapes(e.Graphics)
         DrawCenterMarkers(e.Graphics)
@@ -1441,7 +1441,7 @@ Heimen_kabe_daka:
         DrawPlanPageFrame(e.Graphics)
         DrawWallHeightPlanHeading(e.Graphics)
         DrawPlot(e.Graphics)
-        PaintDrawing2(e.Graphics)
+        PaintRoomShapesWithNames(e.Graphics)
         DrawCadLines(e.Graphics)
         DrawCadShapes(e.Graphics)
         DrawCenterMarkers(e.Graphics)
@@ -1498,7 +1498,7 @@ Heimen_LGS_10m:
         DrawPlanPageFrame(e.Graphics)
         DrawOuterInnerWallPlanHeading(e.Graphics)
         DrawPlot(e.Graphics)
-        PaintDrawing2(e.Graphics)
+        PaintRoomShapesWithNames(e.Graphics)
         DrawCadLines(e.Graphics)
         DrawCadShapes(e.Graphics)
         DrawCenterMarkers(e.Graphics)
@@ -1550,7 +1550,7 @@ Heimen_line:
         If PartIndex = 1 Then
             DrawPlanPageFrame(e.Graphics)
             DrawLineDiagramHeading(e.Graphics)
-            DrawPlot2(e.Graphics)
+            DrawLineDiagramGrid(e.Graphics)
             DrawFloorPlan(e.Graphics)
             RestoreTransform(e.Graphics)
             If _sectionIndex = SharedState.Kaidate + 1 Then
@@ -1578,7 +1578,7 @@ Heimen_line:
         End If
         DrawPlanPageFrame(e.Graphics)
         DrawLineDiagramHeading(e.Graphics)
-        DrawPlot2(e.Graphics)
+        DrawLineDiagramGrid(e.Graphics)
         DrawFloorPlan(e.Graphics)
         RestoreTransform(e.Graphics)
         If _sectionIndex = SharedState.Kaidate + 1 Then
@@ -3345,7 +3345,7 @@ Chokkaritu:
         DrawDirectSupportFrame(e.Graphics)
         DrawDirectSupportTable(e.Graphics)
         DrawPlot(e.Graphics)
-        PaintDrawing2(e.Graphics)
+        PaintRoomShapesWithNames(e.Graphics)
         DrawCadLines(e.Graphics)
         DrawDirectSupportPlan(e.Graphics)
         If SharedState.KanaKeisanCHK = 1 Then

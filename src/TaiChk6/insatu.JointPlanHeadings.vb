@@ -183,7 +183,7 @@ Partial Class insatu
     ''' Draws the section title band for _sectionIndex 1 to 3, and the structural note below it when
     ''' it applies. It leaves _currentY under the drawn content and sets _lastState to 3.
     ''' </summary>
-    Private Sub DrawTitleBlock(ByVal g As Graphics)
+    Private Sub DrawJointPlanTitle(ByVal g As Graphics)
         Dim rect() As Single
         Dim work1(1) As Object
         Dim work2(1) As Object

@@ -17,7 +17,7 @@ Partial Public Class insatu
     '   引数　：　aa  手続き
     '   戻り値　：　なし
     '=========================================================
-    Private Sub DrawPlot2(ByVal aa As Graphics)
+    Private Sub DrawLineDiagramGrid(ByVal aa As Graphics)
         Dim gx() As Single     '　グリッド座標
         Dim gg As Integer        '  目盛り数値の表示切替
         Dim gs As Font      ' object font

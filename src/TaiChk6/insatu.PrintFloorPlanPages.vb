@@ -111,10 +111,10 @@ A1:
             End Select
 
 PL1:
-            DrawMainPage(e.Graphics)
+            DrawRetrofitOrA3PlanPage(e.Graphics)
             DrawA3PlanHeading(e.Graphics)    '枠
             DrawA3PlanGrid(e.Graphics)
-            PaintDrawing2(e.Graphics) '枠
+            PaintRoomShapesWithNames(e.Graphics) '枠
 
             DrawCadLines(e.Graphics)    '枠内タイトル
             DrawCadShapes(e.Graphics)    '枠内上段の住所名前印字部・ＳＰ２が条件に入る
@@ -178,12 +178,12 @@ PL1:
             End If
 
 PL2:
-            DrawPage7(e.Graphics)  ' 改修工事の項目が選択の場合の表
+            DrawA3RetrofitPlanPage(e.Graphics)  ' 改修工事の項目が選択の場合の表
             DrawA3RetrofitPlanHeading(e.Graphics)
 
             DrawA3PlanGrid(e.Graphics)
 
-            PaintDrawing2(e.Graphics) '枠
+            PaintRoomShapesWithNames(e.Graphics) '枠
 
             DrawCadLines(e.Graphics)    '枠内タイトル
             DrawCadShapes(e.Graphics)    '枠内上段の住所名前印字部・ＳＰ２が条件に入る
@@ -237,12 +237,12 @@ PL2:
             End If
 
 PL3:
-            DrawPage6(e.Graphics)
-            DrawTitleBlock2(e.Graphics)
+            DrawA3JointPlanPage(e.Graphics)
+            DrawA3JointPlanTitle(e.Graphics)
 
             DrawA3PlanGrid(e.Graphics)
 
-            PaintDrawing2(e.Graphics) '枠
+            PaintRoomShapesWithNames(e.Graphics) '枠
 
             DrawCadLines(e.Graphics)    '枠内タイトル
             DrawCadShapes(e.Graphics)    '枠内上段の住所名前印字部・ＳＰ２が条件に入る
@@ -301,7 +301,7 @@ PL4:
             DrawLayoutSimple(e.Graphics)  '平面図基礎の金物一覧表
             DrawA3PlanGrid(e.Graphics)
 
-            PaintDrawing2(e.Graphics) '枠
+            PaintRoomShapesWithNames(e.Graphics) '枠
 
             DrawCadLines(e.Graphics)    '枠内タイトル
             DrawCadShapes(e.Graphics)    '枠内上段の住所名前印字部・ＳＰ２が条件に入る
@@ -352,7 +352,7 @@ PL5:
             DrawSectionTable(e.Graphics)
             DrawA3PlanGrid(e.Graphics)
 
-            PaintDrawing2(e.Graphics) '枠
+            PaintRoomShapesWithNames(e.Graphics) '枠
 
             DrawCadLines(e.Graphics)    '枠内タイトル
             DrawCadShapes(e.Graphics)    '枠内上段の住所名前印字部・ＳＰ２が条件に入る
@@ -445,7 +445,7 @@ PL6:
         DrawDirectSupportFrame(e.Graphics)
         DrawDiagram(e.Graphics)
         DrawA3PlanGrid(e.Graphics)
-        PaintDrawing2(e.Graphics) '枠
+        PaintRoomShapesWithNames(e.Graphics) '枠
         DrawCadLines(e.Graphics)    '枠内タイトル
         DrawDirectSupportPlan(e.Graphics)
         CenterView(e.Graphics)   '通し番号

@@ -6,7 +6,7 @@ Namespace TaiChk6
 
 
 #Region "印刷"
-        Private Sub DrawPage6(ByVal g As Graphics)
+        Private Sub DrawA3JointPlanPage(ByVal g As Graphics)
             Dim ALLFont As Font             ' 文字フォント
             Dim ALLSize As Single           ' 文字サイズ
 

@@ -3,7 +3,7 @@ Namespace TaiChk6
 Partial Public Class insatu
     Inherits System.Windows.Forms.Form
 
-    Private Sub DrawPage7(ByVal gr As Graphics)
+    Private Sub DrawA3RetrofitPlanPage(ByVal gr As Graphics)
         Dim FONTATTR As System.Drawing.Font
         Dim FONTSIZE As Single
         Dim BRS1 As SolidBrush

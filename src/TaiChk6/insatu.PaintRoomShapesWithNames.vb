@@ -6,7 +6,7 @@ Namespace TaiChk6
 Partial Public Class insatu
 	Inherits System.Windows.Forms.Form
 	
-	Private Sub PaintDrawing2(ByVal g As Graphics)
+	Private Sub PaintRoomShapesWithNames(ByVal g As Graphics)
 		
 		Dim p02, p03 As Integer
 		Dim Cp3() As Single
