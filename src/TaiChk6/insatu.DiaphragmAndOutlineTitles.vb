@@ -152,7 +152,7 @@ Partial Public Class insatu
     ''' Draws the same heading band as DrawDiaphragmPlanHeading with fixed text, without the caption or
     ''' label.
     ''' </summary>
-    Private Sub DrawTitleBlock3(ByVal g As Graphics)
+    Private Sub DrawDiaphragmListTitle(ByVal g As Graphics)
 
         'ここでグラフィックを描く
         Dim b As New System.Drawing.SolidBrush(ColorTranslator.FromOle(RGB(0, 0, 0)))

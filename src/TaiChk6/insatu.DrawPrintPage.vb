@@ -1610,7 +1610,7 @@ Heimen_line:
         Exit Sub
 Suihei_1:
         '水平構面
-        DrawPage5(e.Graphics)
+        DrawDiaphragmOrA3DeteriorationPage(e.Graphics)
         If _sheetCounts(6) = 0 Then _sheetCounts(6) = _pageNumber - 1
         DrawDiaphragmPlanHeading(e.Graphics)
         DrawPlot(e.Graphics)
@@ -1633,8 +1633,8 @@ Suihei_1:
         e.HasMorePages = True
         Exit Sub
 Suihei_2:
-        DrawPage4(e.Graphics)
-        DrawTitleBlock3(e.Graphics)
+        DrawDiaphragmListOrA3HardwarePage(e.Graphics)
+        DrawDiaphragmListTitle(e.Graphics)
         DrawDiaphragmSpecTable(e.Graphics)
         If Check建物概要.Checked = False And Check壁仕様一覧.Checked = False And _
                            Check床面積.Checked = False And Check耐力要素.Checked = False And Check劣化度低減.Checked = False And Check必要保有耐力.Checked = False And _

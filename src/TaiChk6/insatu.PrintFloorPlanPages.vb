@@ -348,7 +348,7 @@ PL4:
             End If
 
 PL5:
-            DrawPage5(e.Graphics)
+            DrawDiaphragmOrA3DeteriorationPage(e.Graphics)
             DrawSectionTable(e.Graphics)
             DrawA3PlanGrid(e.Graphics)
 
@@ -400,7 +400,7 @@ PL5:
 
 PL6:
             IsDrawingFrame = True
-            DrawPage4(e.Graphics)
+            DrawDiaphragmListOrA3HardwarePage(e.Graphics)
             DrawHardwarePlanHeading(e.Graphics)
             DrawA3PlanGrid(e.Graphics)
 
