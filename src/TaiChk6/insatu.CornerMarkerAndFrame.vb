@@ -7,7 +7,7 @@ Partial Public Class insatu
     '============================================================================
     '頁数を印刷
     '============================================================================
-    Private Sub DrawPageHeader(ByVal g As System.Drawing.Graphics)
+    Private Sub DrawWallSpec1LowerOrA3PlanPage(ByVal g As System.Drawing.Graphics)
 
         Dim objPen As New Pen(ColorTranslator.FromOle(RGB(0, 0, 0)))
         Dim objBrush As New SolidBrush(ColorTranslator.FromOle(RGB(0, 0, 0)))

@@ -1748,7 +1748,7 @@ Kabe1_ue:
         Exit Sub
 Kabe1_sita:
         '壁仕様一覧 1ページ目 下段
-        DrawPageHeader(e.Graphics)
+        DrawWallSpec1LowerOrA3PlanPage(e.Graphics)
         If _sheetCounts(8) = 0 Then _sheetCounts(8) = _pageNumber - 1
         DrawReportBox(e.Graphics)
         DrawWallSpec1LowerTable(e.Graphics)
@@ -1798,7 +1798,7 @@ Kabe1_sita:
         Exit Sub
 Kabe2_ue:
         '壁仕様一覧 2ページ目以降 上段
-        DrawPage2(e.Graphics)
+        DrawWallSpec2UpperPage(e.Graphics)
         ' Sheet 2 records the section start only when sheet 1 is unticked; otherwise sheet 1 has
         ' already recorded it.
         If Check壁仕様１.Checked = False And _sheetCounts(8) = 0 Then _sheetCounts(8) = _pageNumber - 1
@@ -1843,7 +1843,7 @@ Kabe2_ue:
         Exit Sub
 Kabe2_sita:
         '壁仕様一覧 2ページ目以降 下段
-        DrawPageText(e.Graphics)
+        DrawWallSpec2LowerPage(e.Graphics)
         If Check壁仕様１.Checked = False And _sheetCounts(8) = 0 Then _sheetCounts(8) = _pageNumber - 1
         DrawReportBox(e.Graphics)
         DrawWallSpec2LowerTable(e.Graphics)

@@ -8,7 +8,7 @@ Namespace TaiChk6
         '------------------------------------------------------------------------
         'タイトル
         '------------------------------------------------------------------------
-        Private Sub DrawPageText(ByVal g As Graphics)
+        Private Sub DrawWallSpec2LowerPage(ByVal g As Graphics)
 
             Dim ft As System.Drawing.Font
             Dim Fs As Single
@@ -236,7 +236,7 @@ Namespace TaiChk6
                     ForeColorPName.Dispose()
                     ForeColorPName = New System.Drawing.Pen( _
                     System.Drawing.Brushes.White)
-                    ' The width is in g's current page unit, so after DrawPageText it is 50 mm.
+                    ' The width is in g's current page unit, so after DrawWallSpec2LowerPage it is 50 mm.
                     ForeColorPName.Width = 50.0
                     ForeColorPName.DashStyle = DashStyle.Solid
                     g.DrawLine(ForeColorPName, Lx(1), Lx(2), Lx(3), Lx(4))

@@ -120,7 +120,7 @@ PL1:
             DrawCadShapes(e.Graphics)    '枠内上段の住所名前印字部・ＳＰ２が条件に入る
             DrawCenterMarkers(e.Graphics)     'ページ数
             DrawCircleMarkers(e.Graphics)    '住所名前印字部・ＳＰ２(改修後)が条件に入る
-            DrawPageHeader(e.Graphics)
+            DrawWallSpec1LowerOrA3PlanPage(e.Graphics)
             If SharedState.KanaKeisanCHK = 1 Then
                 DrawAxisLabels(e.Graphics)
             End If
@@ -189,7 +189,7 @@ PL2:
             DrawCadShapes(e.Graphics)    '枠内上段の住所名前印字部・ＳＰ２が条件に入る
             DrawCenterMarkers(e.Graphics)     'ページ数
             DrawCircleMarkers(e.Graphics)    '住所名前印字部・ＳＰ２(改修後)が条件に入る
-            DrawPageHeader(e.Graphics)
+            DrawWallSpec1LowerOrA3PlanPage(e.Graphics)
 
             If SharedState.KanaKeisanCHK = 1 Then
                 DrawAxisLabels(e.Graphics)
@@ -248,7 +248,7 @@ PL3:
             DrawCadShapes(e.Graphics)    '枠内上段の住所名前印字部・ＳＰ２が条件に入る
             DrawCenterMarkers(e.Graphics)     'ページ数
             DrawCircleMarkers(e.Graphics)    '住所名前印字部・ＳＰ２(改修後)が条件に入る
-            DrawPageHeader(e.Graphics)
+            DrawWallSpec1LowerOrA3PlanPage(e.Graphics)
             If SharedState.KanaKeisanCHK = 1 Then
                 DrawAxisLabels(e.Graphics)
             End If
@@ -307,7 +307,7 @@ PL4:
             DrawCadShapes(e.Graphics)    '枠内上段の住所名前印字部・ＳＰ２が条件に入る
             DrawCenterMarkers(e.Graphics)     'ページ数
             DrawCircleMarkers(e.Graphics)    '住所名前印字部・ＳＰ２(改修後)が条件に入る
-            DrawPageHeader(e.Graphics)
+            DrawWallSpec1LowerOrA3PlanPage(e.Graphics)
 
             If SharedState.KanaKeisanCHK = 1 Then
                 DrawAxisLabels(e.Graphics)
@@ -358,7 +358,7 @@ PL5:
             DrawCadShapes(e.Graphics)    '枠内上段の住所名前印字部・ＳＰ２が条件に入る
             DrawCenterMarkers(e.Graphics)     'ページ数
             DrawCircleMarkers(e.Graphics)    '住所名前印字部・ＳＰ２(改修後)が条件に入る
-            DrawPageHeader(e.Graphics)
+            DrawWallSpec1LowerOrA3PlanPage(e.Graphics)
 
             If SharedState.KanaKeisanCHK = 1 Then
                 DrawAxisLabels(e.Graphics)
@@ -408,7 +408,7 @@ PL6:
 
             DrawCadLines(e.Graphics)    '枠内タイトル
             DrawCells(e.Graphics)
-            DrawPageHeader(e.Graphics)
+            DrawWallSpec1LowerOrA3PlanPage(e.Graphics)
 
             If SharedState.KanaKeisanCHK = 1 Then
                 DrawAxisLabels(e.Graphics)

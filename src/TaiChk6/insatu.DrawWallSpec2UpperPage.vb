@@ -4,7 +4,7 @@ Namespace TaiChk6
 Partial Public Class insatu
     Inherits System.Windows.Forms.Form
 
-    Private Sub DrawPage2(ByVal gr As System.Drawing.Graphics)
+    Private Sub DrawWallSpec2UpperPage(ByVal gr As System.Drawing.Graphics)
         Dim BRUSH_BLACK As New System.Drawing.SolidBrush(System.Drawing.ColorTranslator.FromOle(RGB(0, 0, 0)))
         Dim PEN_BLACK As New System.Drawing.Pen(System.Drawing.ColorTranslator.FromOle(RGB(0, 0, 0)))
         Dim drawFont                             As System.Drawing.Font
