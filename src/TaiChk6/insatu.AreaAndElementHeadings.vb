@@ -6,7 +6,7 @@ Partial Public Class insatu
     Inherits System.Windows.Forms.Form
 
     '------------------------------------------------------------------------------------------
-    Private Sub DrawTitleBlock4(ByVal g As System.Drawing.Graphics)
+    Private Sub DrawFloorAreaTitle(ByVal g As System.Drawing.Graphics)
         Dim ppendashi As New System.Drawing.Pen(System.Drawing.ColorTranslator.FromOle(VB.RGB(0, 0, 0))) 'PenShapeの設定。実線を指定
         Dim Brush As New System.Drawing.SolidBrush(System.Drawing.ColorTranslator.FromOle(VB.RGB(0, 0, 0)))
         Dim fontsize As Single = 9
@@ -254,7 +254,7 @@ Partial Public Class insatu
         ReDim mypoint(4)
         g.PageUnit = GraphicsUnit.Millimeter
 
-        ' Same layout as DrawTitleBlock4 but 181 mm wide, so its edges do not line up with that
+        ' Same layout as DrawFloorAreaTitle but 181 mm wide, so its edges do not line up with that
         ' block.
         If SharedState.HokokusyoBango = 2 Then
             ppendashi.Width = 0.3 '実線太さの設定

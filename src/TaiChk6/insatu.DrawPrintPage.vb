@@ -1902,11 +1902,11 @@ Kabe_danper:
         Exit Sub
 Yuka:
         '床面積
-        DrawPage11(e.Graphics)
+        DrawFloorAreaPage(e.Graphics)
         If _sheetCounts(9) = 0 Then _sheetCounts(9) = _pageNumber - 1
         ' Yuka prints the floor named by _documentData, which counts down from Kaidate + 1 to 1.
         _sectionIndex = _documentData
-        DrawTitleBlock4(e.Graphics)
+        DrawFloorAreaTitle(e.Graphics)
         DrawFloorAreaTable(e.Graphics)
         ' When the tables fit one sheet, the page for the top floor also draws the floor below it,
         ' and the countdown skips that floor. With Kaidate 2 on one sheet, page 1 shows floors 3
@@ -1953,14 +1953,14 @@ Yuka:
         Exit Sub
 Tairyoku1:
         '耐力要素 １次診断
-        DrawPage22(e.Graphics)
+        DrawGeneralWallElementPage(e.Graphics)
         If _sheetCounts(10) = 0 Then _sheetCounts(10) = _pageNumber - 1
         DrawSummaryBlock(e.Graphics)
         DrawWallElementTable(e.Graphics)
         ' Only _sheetCount 1 finishes a table. Any other value returns with more pages, and on the
         ' next call the dispatcher picks the follow-on page from _sheetCount.
         If _sheetCount = 1 Then
-            DrawPage8(e.Graphics)
+            DrawGeneralEccentricityTable(e.Graphics)
             ' The last table of the section is the Y table of the top floor.
             If _isAlternate = False And _sectionIndex = SharedState.Kaidate + 1 Then
                 If SharedState.TairyokuKeisan = 3 Then
@@ -2034,10 +2034,10 @@ Tairyoku1:
         e.HasMorePages = True
         Exit Sub
 Tairyoku1_tuzuki:
-        DrawPage22(e.Graphics)
+        DrawGeneralWallElementPage(e.Graphics)
         _isPrinting = True
         DrawSummaryBlock(e.Graphics)
-        DrawPage8(e.Graphics)
+        DrawGeneralEccentricityTable(e.Graphics)
         ' The follow-on page ends a table the same way Tairyoku1 does.
         If _isAlternate = False And _sectionIndex = SharedState.Kaidate + 1 Then
             If SharedState.TairyokuKeisan = 3 Then
@@ -2104,7 +2104,7 @@ Tairyoku1_tuzuki:
         e.HasMorePages = True
         Exit Sub
 Tairyoku_ListBox4:
-        DrawPage21(e.Graphics)
+        DrawWallReductionListPage(e.Graphics)
         ' This page records the section start when the list pages are on, which puts them first.
         ' Tairyoku2 records it only when they are off.
         If SharedState.KabeSujiHoseiChk = True Then
@@ -2122,12 +2122,12 @@ Tairyoku_ListBox4:
         Exit Sub
 Tairyoku2:
         '耐力要素 ２次診断
-        DrawPage20(e.Graphics)
+        DrawPreciseWallElementPage(e.Graphics)
         If SharedState.KabeSujiHoseiChk = False Then
             If _sheetCounts(10) = 0 Then _sheetCounts(10) = _pageNumber - 1
         End If
         DrawSummaryBlock(e.Graphics)
-        DrawWallElementTable2(e.Graphics)
+        DrawPreciseWallElementTable(e.Graphics)
         If _sheetCount = 1 Then
             ' Section end: the Y table of the top floor with no overflow pending.
             If _isAlternate = False And _sectionIndex = SharedState.Kaidate + 1 Then
@@ -2211,11 +2211,11 @@ Tairyoku2:
         e.HasMorePages = True
         Exit Sub
 Tairyoku3:
-        DrawPage3(e.Graphics)
+        DrawPreciseWallTablePage(e.Graphics)
         DrawSummaryBlock(e.Graphics)
         PrintWallReport(e.Graphics)
         If _sheetCount = 1 Then
-            DrawEccentricityTable(e.Graphics)
+            DrawPreciseEccentricityTable(e.Graphics)
             If _isAlternate = False And _sectionIndex = SharedState.Kaidate + 1 Then
                 If Check劣化度低減.Checked = False And Check必要保有耐力.Checked = False And _
                        Check注意事項.Checked = False And Check軸組Ｘ方向.Checked = False And Check軸組Ｙ方向.Checked = False And Check軸組斜め方向.Checked = False And _
@@ -2289,7 +2289,7 @@ Tairyoku3_tuzuki:
         PrintPageHeader(e.Graphics)
         _isPrinting = True
         DrawSummaryBlock(e.Graphics)
-        DrawEccentricityTable(e.Graphics)
+        DrawPreciseEccentricityTable(e.Graphics)
         If _isAlternate = False And _sectionIndex = SharedState.Kaidate + 1 Then
             If Check劣化度低減.Checked = False And Check必要保有耐力.Checked = False And _
                 Check注意事項.Checked = False And Check軸組Ｘ方向.Checked = False And Check軸組Ｙ方向.Checked = False And Check軸組斜め方向.Checked = False And _
@@ -2353,7 +2353,7 @@ Tairyoku3_tuzuki:
         e.HasMorePages = True
         Exit Sub
 Tairyoku4:
-        DrawPage9(e.Graphics)
+        DrawPreciseWallAmountPage(e.Graphics)
         DrawWallAmountTable(e.Graphics)
         If Check劣化度低減.Checked = False And Check必要保有耐力.Checked = False And _
             Check注意事項.Checked = False And Check軸組Ｘ方向.Checked = False And Check軸組Ｙ方向.Checked = False And Check軸組斜め方向.Checked = False And _

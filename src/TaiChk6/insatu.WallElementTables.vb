@@ -15,7 +15,7 @@ Partial Public Class insatu
     ''' The same table for the second diagnosis, with columns 20 and 21. At most 24 rows fit; the
     ''' rest follow on the Tairyoku3 pages.
     ''' </summary>
-    Private Sub DrawWallElementTable2(ByVal g As Graphics)
+    Private Sub DrawPreciseWallElementTable(ByVal g As Graphics)
         DrawWallElementRows(g, 20, 24)
     End Sub
 

@@ -4,7 +4,7 @@ Namespace TaiChk6
 Partial Public Class insatu
     Inherits System.Windows.Forms.Form
 
-    Private Sub DrawPage11(ByVal g As Graphics)
+    Private Sub DrawFloorAreaPage(ByVal g As Graphics)
         '印刷内容
         Dim printFont As Font
         Dim fontSize As Single

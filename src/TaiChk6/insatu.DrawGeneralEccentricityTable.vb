@@ -10,7 +10,7 @@ Partial Public Class insatu
     ''' (_isAlternate), starting below _currentY. Every x position is measured from
     ''' SharedState.PLeft across a fixed width of 181.
     ''' </summary>
-    Private Sub DrawPage8(ByVal g As Graphics)
+    Private Sub DrawGeneralEccentricityTable(ByVal g As Graphics)
         Dim prnFont As Font
         Dim fontSize As Single 'フォントサイズ
         Dim linePen As New Pen(ColorTranslator.FromOle(RGB(0, 0, 0)))

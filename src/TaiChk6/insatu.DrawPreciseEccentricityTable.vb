@@ -16,7 +16,7 @@ Partial Public Class insatu
     ''' _isAlternate. It starts at _currentY and leaves _currentY on the table's bottom border for
     ''' whatever is drawn next.
     ''' </summary>
-    Private Sub DrawEccentricityTable(ByVal g As Graphics)
+    Private Sub DrawPreciseEccentricityTable(ByVal g As Graphics)
 
         Dim Pen1 As New Pen(ColorTranslator.FromOle(RGB(0, 0, 0)))
         Dim Brush1 As New SolidBrush(ColorTranslator.FromOle(RGB(0, 0, 0)))

@@ -8,7 +8,7 @@ Partial Public Class insatu
     ''' Draws the header lines, the watermark and the optional page number onto one page. All
     ''' coordinates below are in millimetres because PageUnit is set first.
     ''' </summary>
-    Private Sub DrawPage21(ByVal ヘッダー印刷 As System.Drawing.Graphics)
+    Private Sub DrawWallReductionListPage(ByVal ヘッダー印刷 As System.Drawing.Graphics)
 
         Dim WrFont As Font
         Dim WrFontsize As Single

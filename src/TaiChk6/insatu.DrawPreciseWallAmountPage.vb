@@ -7,10 +7,10 @@ Partial Public Class insatu
     '印刷
 
     ''' <summary>
-    ''' Draws page 9's header, the repeated grey title and the optional page number. All positions
+    ''' Draws the page's header, the repeated grey title and the optional page number. All positions
     ''' are in millimetres from the page origin.
     ''' </summary>
-    Private Sub DrawPage9(ByVal gr As System.Drawing.Graphics)
+    Private Sub DrawPreciseWallAmountPage(ByVal gr As System.Drawing.Graphics)
 
         Dim 文字列フォント As Font
         Dim 文字列ペン As System.Drawing.Pen

@@ -4,7 +4,7 @@ Namespace TaiChk6
 Partial Public Class insatu
     Inherits System.Windows.Forms.Form
 
-    Private Sub DrawPage20(ByVal Dc As Graphics)
+    Private Sub DrawPreciseWallElementPage(ByVal Dc As Graphics)
 
         'ページ数印刷
         Dim objPen = New Pen(System.Drawing.ColorTranslator.FromOle(RGB(0, 0, 0)))

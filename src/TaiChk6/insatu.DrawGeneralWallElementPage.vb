@@ -7,7 +7,7 @@ Namespace TaiChk6
 Partial Public Class insatu
 	Inherits System.Windows.Forms.Form
 
-	Private Sub DrawPage22(ByVal Printer As Graphics)
+	Private Sub DrawGeneralWallElementPage(ByVal Printer As Graphics)
 		Dim pn As Pen
 		Dim t As Font
 		Dim fSize As Single
