@@ -70,7 +70,7 @@ Partial Public Class insatu
         Brush.Dispose()
         sformat.Dispose()
     End Sub
-    Private Sub DrawPageFooter2(ByVal g As System.Drawing.Graphics)
+    Private Sub DrawDeteriorationPage(ByVal g As System.Drawing.Graphics)
         Dim ppendashi As New System.Drawing.Pen(System.Drawing.ColorTranslator.FromOle(VB.RGB(0, 0, 0))) 'PenShapeの設定。実線を指定
         Dim Brush As New System.Drawing.SolidBrush(System.Drawing.ColorTranslator.FromOle(VB.RGB(0, 0, 0)))
         Dim fontsize As Single = 9

@@ -2408,7 +2408,7 @@ Tairyoku4:
         Exit Sub
 Rekka:
         '劣化度低減
-        DrawPageFooter2(e.Graphics)
+        DrawDeteriorationPage(e.Graphics)
         If _sheetCounts(11) = 0 Then _sheetCounts(11) = _pageNumber - 1
         DrawDeteriorationTable(e.Graphics)
         If Check必要保有耐力.Checked = False And Check注意事項.Checked = False And _
@@ -2464,7 +2464,7 @@ Rekka:
         Exit Sub
 Hituyo1:
         '必要保有耐力 １次診断
-        DrawPage14(e.Graphics)
+        DrawGeneralRequiredStrengthPage(e.Graphics)
         If _sheetCounts(12) = 0 Then _sheetCounts(12) = _pageNumber - 1
         DrawSectionDiagram(e.Graphics)
         If Check注意事項.Checked = False And _
@@ -2520,7 +2520,7 @@ Hituyo1:
         Exit Sub
 Hituyo2_1:
         '必要保有耐力 ２次診断
-        DrawPage13(e.Graphics)
+        DrawPreciseRequiredStrengthPage(e.Graphics)
         If SharedState.TairyokuKeisan = 1 AndAlso _sheetCounts(12) = 0 Then
             _sheetCounts(12) = _pageNumber - 1
         End If
@@ -2616,7 +2616,7 @@ Tyuui:
         '注意事項
         DrawPage(e.Graphics)
         If _sheetCounts(13) = 0 Then _sheetCounts(13) = _pageNumber - 1
-        DrawPage23(e.Graphics)
+        DrawNotesSheet(e.Graphics)
         If Check軸組Ｘ方向.Checked = False And Check軸組Ｙ方向.Checked = False And _
                    Check軸組斜め方向.Checked = False And CheckＮ値一覧.Checked = False And _
                    Check補足説明.Checked = False And Check目次印刷.Checked = False Then

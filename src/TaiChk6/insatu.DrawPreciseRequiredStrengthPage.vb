@@ -7,7 +7,7 @@ Namespace TaiChk6
 Partial Public Class insatu
     Inherits System.Windows.Forms.Form
 
-    Private Sub DrawPage13(ByVal p As Graphics)
+    Private Sub DrawPreciseRequiredStrengthPage(ByVal p As Graphics)
         Dim 書式 As SolidBrush
         Dim brushcolor As Font
         Dim pencolor As Pen

@@ -7,7 +7,7 @@ Partial Public Class insatu
     '印刷する文字列を格納
 
     'ヘッダー・透かし・ページ番号印刷
-    Private Sub DrawPage14(ByVal g As Graphics)
+    Private Sub DrawGeneralRequiredStrengthPage(ByVal g As Graphics)
 
         '文字列の描画に使用する変数
         Dim font As Font

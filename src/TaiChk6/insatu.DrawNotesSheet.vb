@@ -12,7 +12,7 @@ Partial Public Class insatu
     ''' HokokusyoBango, and the body frame follows it. On return, _currentY is left on the frame's
     ''' bottom rule.
     ''' </summary>
-    Private Sub DrawPage23(ByVal g As Graphics)
+    Private Sub DrawNotesSheet(ByVal g As Graphics)
 
         Dim penW1 As New Pen(ColorTranslator.FromOle(RGB(0, 0, 0)))   '--- (補助線(罫線)用) ---
         Dim br1 As New SolidBrush(ColorTranslator.FromOle(RGB(0, 0, 0)))
