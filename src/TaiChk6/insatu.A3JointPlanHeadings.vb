@@ -5,7 +5,7 @@ Namespace TaiChk6
 Partial Public Class insatu
     Inherits System.Windows.Forms.Form
 
-    Private Sub DrawPageHeader3(ByVal g As Graphics)
+    Private Sub DrawDiagonalAxisFramePage(ByVal g As Graphics)
 
         Dim pen As New Pen(System.Drawing.ColorTranslator.FromOle(RGB(0, 0, 0)))
         Dim sb As New SolidBrush(ColorTranslator.FromOle(RGB(0, 0, 0)))

@@ -8,7 +8,7 @@ Partial Public Class insatu
     Inherits System.Windows.Forms.Form
 #Region "フィールド"
 #End Region
-    Private Sub DrawDiagonalAxisPage(ByVal gr As Graphics)
+    Private Sub DrawDiagonalAxisPlanPage(ByVal gr As Graphics)
         Dim p As New Pen(ColorTranslator.FromOle(RGB(0, 0, 0)))
         Dim sb As New SolidBrush(ColorTranslator.FromOle(RGB(0, 0, 0)))
         '倍率設定

@@ -2668,7 +2668,7 @@ Tyuui:
         Exit Sub
 JikuX:
         '軸組図Ｘ方向
-        DrawPage10(e.Graphics)
+        DrawXAxisFramePage(e.Graphics)
         If _sheetCounts(14) = 0 Then _sheetCounts(14) = _pageNumber - 1
 ' JikuX_loop can be re-entered in the same call to draw a second frame on the same page; see
 ' JikuX_hozon.
@@ -2961,7 +2961,7 @@ JikuY_end:
 JikuN:
         '軸組図斜め方向
         If SubStepIndex = 1 Then
-            DrawDiagonalAxisPage(e.Graphics)
+            DrawDiagonalAxisPlanPage(e.Graphics)
             If _sheetCounts(16) = 0 Then _sheetCounts(16) = _pageNumber - 1
             DrawTitle(e.Graphics)
             DrawPlot(e.Graphics)
@@ -2975,7 +2975,7 @@ JikuN:
             e.HasMorePages = True
             Exit Sub
         End If
-        DrawPageHeader3(e.Graphics)
+        DrawDiagonalAxisFramePage(e.Graphics)
 JikuN_loop:
         SharedState.AxisDisplay = 3
         DrawDiagonalAxisFrameGrid(e.Graphics)
@@ -3098,7 +3098,7 @@ JikuN_end:
         Exit Sub
 Kanamono_A_kara:
         '金物一覧表
-        DrawPageHeader2(e.Graphics)
+        DrawHardwareListPage(e.Graphics)
         If _sheetCounts(17) = 0 Then _sheetCounts(17) = _pageNumber - 1
         DrawHardwareListTable(e.Graphics)
         ' BatchIndex 1 keeps the current floor for another list page.
@@ -3196,7 +3196,7 @@ Kanamono_A_kara:
 Kanamono_Aduke:
         '平面図金物
         IsDrawingFrame = True
-        DrawPage18(e.Graphics)
+        DrawHardwarePlanPage(e.Graphics)
         If _sheetCounts(17) = 0 Then _sheetCounts(17) = _pageNumber - 1
         DrawHardwarePlanHeading(e.Graphics)
         DrawPlot(e.Graphics)

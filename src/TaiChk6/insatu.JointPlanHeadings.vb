@@ -9,7 +9,7 @@ Partial Class insatu
     ''' Draws the version and diagnosis lines above PTop, five watermark copies, and the page number
     ''' when page printing is on. It also advances _pageNumber.
     ''' </summary>
-    Private Sub DrawPageHeader2(ByVal g As Graphics)
+    Private Sub DrawHardwareListPage(ByVal g As Graphics)
         Dim printFont As Font
         Dim fontSize As Single
         Dim printBrush As SolidBrush

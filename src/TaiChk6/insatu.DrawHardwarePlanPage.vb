@@ -10,7 +10,7 @@ Namespace TaiChk6
 Partial Public Class insatu
 	Inherits System.Windows.Forms.Form
 	
-	Private Sub DrawPage18(ByVal g As System.Drawing.Graphics)
+	Private Sub DrawHardwarePlanPage(ByVal g As System.Drawing.Graphics)
 		
 		Dim textFont As Font
 		Dim fontSize As Single

@@ -4,7 +4,7 @@ Namespace TaiChk6
 Partial Public Class insatu
     Inherits System.Windows.Forms.Form
 
-    Private Sub DrawPage10(ByVal aa As System.Drawing.Graphics)
+    Private Sub DrawXAxisFramePage(ByVal aa As System.Drawing.Graphics)
         Dim ab As System.Drawing.Font 'フォントの定義
         Dim ac As Single 'フォントサイズ
         Dim ad As System.Drawing.SolidBrush
