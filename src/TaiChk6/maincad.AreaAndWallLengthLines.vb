@@ -113,7 +113,7 @@ line210:
 
     End Sub
 
-    Private Sub DrawWallLines2()
+    Private Sub DrawWallLengthLines()
 
         Dim Pen2 As New Pen(Drawing.ColorTranslator.FromOle(Microsoft.VisualBasic.RGB(0, 0, 255)))
         Dim txy(4) As Integer

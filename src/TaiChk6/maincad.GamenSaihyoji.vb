@@ -379,8 +379,8 @@ Partial Public Class maincad
                         DrawCadLines()
                     End If
 
-                    DrawRoomNames2() : DrawLinesForSelectedFloor()
-                    DrawCadShapes2()
+                    DrawRoomNamesForSelectedFloor() : DrawLinesForSelectedFloor()
+                    DrawWallsOverLowerFloor()
                 Else
                     If 一般バックデータ表示ToolStripMenuItem.Checked = True Then
                         DrawEntities() : DrawDxfEntities()
@@ -391,7 +391,7 @@ Partial Public Class maincad
                             DrawCadLines()
                         End If
 
-                        DrawRoomNames2()
+                        DrawRoomNamesForSelectedFloor()
                         ' Stage 2 while unflipped skips the selected-floor lines and the
                         ' highlight.
                         If _currentStage = 2 And _flipped = False Then
@@ -496,17 +496,17 @@ Partial Public Class maincad
                 If 一般バックデータ表示ToolStripMenuItem.Checked = True Then
                     DrawEntities() : DrawDxfEntities()
                 Else
-                    DrawCadLines3()
+                    DrawLowerFloorLines()
                 End If
                 DrawRoomOutlines()
                 DrawRoomLabels() : DrawFloorPolygons() : DrawPaleLines()
                 DrawCurrentFloorHighlight()
-                ' With the matching 非木造割増 box checked on floor 1 or 2, DrawCadLines2 is skipped.
+                ' With the matching 非木造割増 box checked on floor 1 or 2, DrawFramingMembers is skipped.
                 If Check非木造割増1.Checked = True And SharedState.Kaisu = 1 Then
                 ElseIf Check非木造割増2.Checked = True And SharedState.Kaisu = 2 Then
                 Else
                     If 床小屋裏床剛性入力時柱壁表示ToolStripMenuItem.Checked = True Then
-                        DrawCadLines2() '土台小梁同種
+                        DrawFramingMembers() '土台小梁同種
                     End If
                 End If
                 If _flipped = True Then
@@ -537,7 +537,7 @@ Partial Public Class maincad
             DrawWhiteLines()
             DrawRoomNames()
             DrawCurrentFloorHighlight()
-            DrawCadLines2()
+            DrawFramingMembers()
 
             If SharedState.KanaKeisanCHK = 1 Then
                 DrawScaleOverlay()
@@ -560,7 +560,7 @@ Partial Public Class maincad
             DrawFloorOutlines()
 
             If 床小屋裏床剛性入力時柱壁表示ToolStripMenuItem.Checked = True Then
-                DrawCadLines2() '土台小梁同種
+                DrawFramingMembers() '土台小梁同種
             End If
             If _flipped = True Then
             End If
@@ -569,7 +569,7 @@ Partial Public Class maincad
         ElseIf SharedState.WorkSentakuSyile = 7 Then
             DrawCadLines()
             DrawRoomNames()
-            DrawCadLines2()
+            DrawFramingMembers()
 
             If SharedState.KanaKeisanCHK = 1 Then
                 DrawAxisLabels()
@@ -577,11 +577,11 @@ Partial Public Class maincad
             DrawThickRedLines()
 
         ElseIf SharedState.WorkSentakuSyile = 11 Then
-            If 床剛性範囲下地塗ToolStripMenuItem.Checked = True Then DrawFloorPolygons2()
+            If 床剛性範囲下地塗ToolStripMenuItem.Checked = True Then FillFloorRigidityAreas()
 
             DrawCadLines() : DrawWhiteLines()
             If 床小屋裏床剛性入力時柱壁表示ToolStripMenuItem.Checked = True Then
-                DrawCadLines2()
+                DrawFramingMembers()
             Else
                 DrawGreenGuideLines() '横架材
             End If
@@ -599,7 +599,7 @@ Partial Public Class maincad
 
         ElseIf SharedState.WorkSentakuSyile = 13 Then
             DrawRoomLayout()
-            DrawWallLines2() 'バルコニー
+            DrawWallLengthLines() 'バルコニー
         End If
 
         If 表示座標範囲線表示ToolStripMenuItem.Checked = True Then

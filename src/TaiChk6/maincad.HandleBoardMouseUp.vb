@@ -319,7 +319,7 @@ Partial Public Class maincad
         End If
         For i As Integer = 1 To SharedState.TakakuCount - 2
             If SharedState.WorkSentakuSyile = 11 Then
-                ' Kept in drawing order: DrawFloorPolygons2 takes columns 1, 2 of each row as a vertex.
+                ' Kept in drawing order: FillFloorRigidityAreas takes columns 1, 2 of each row as a vertex.
                 SharedState.LineCount = SharedState.LineCount + 1
                 SharedState.CadData(SharedState.LineCount, 0) = 13
                 SharedState.CadData(SharedState.LineCount, 1) = Int(SharedState.TakakuX(i) * 10 + 0.1) / 10

@@ -185,7 +185,7 @@ Partial Public Class maincad
     ''' Draws nothing: it hit-tests the point (ClickX, BaseOffset) against each axis label and
     ''' toggles that axis's column 7.
     ''' </summary>
-    Private Sub DrawAxisLabels2()
+    Private Sub ToggleClickedAxisLabel()
         Dim juten(4) As Integer
         Dim maxX As Integer
         Dim minY As Integer

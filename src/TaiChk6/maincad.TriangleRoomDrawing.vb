@@ -194,7 +194,7 @@ Partial Public Class maincad
     ''' Draws the floor below (Kaisu - 1) in grey, only while on floor 2 or 3, and only for line
     ''' types 2 and 5.
     ''' </summary>
-    Private Sub DrawCadLines3()
+    Private Sub DrawLowerFloorLines()
         Dim coords() As Integer
         Dim i As Integer
         Dim lineLabel As String

@@ -8,7 +8,7 @@ Partial Public Class maincad
     ''' Draws one floor: grey walls and columns from the floor below, then the current floor's walls
     ''' and columns coloured by judgement. Method 3 draws wall outlines instead.
     ''' </summary>
-    Private Sub DrawCadShapes2()
+    Private Sub DrawWallsOverLowerFloor()
 
         Dim flbox1 As Rectangle
         ' anc(1) to anc(4) hold the endpoint coordinates and anc(5) to anc(6) the perpendicular

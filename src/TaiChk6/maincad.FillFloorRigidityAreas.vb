@@ -8,7 +8,7 @@ Partial Public Class maincad
     ''' they appear in CadData. It fills the outline they form only when there are 3 to 30 vertices;
     ''' groups with fewer or more are left unfilled.
     ''' </summary>
-    Private Sub DrawFloorPolygons2()
+    Private Sub FillFloorRigidityAreas()
         ' Row 0 and column 0 are never used: vertices go to rows 1..30, and x and y go to columns
         ' 1 and 2. The array is untyped, so each element is an Object and the Point conversions
         ' below are late-bound. It is not cleared between groups. Only rows 1..n are read, and all

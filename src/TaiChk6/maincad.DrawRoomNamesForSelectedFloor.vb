@@ -5,7 +5,7 @@ Partial Public Class maincad
     ' CAD用変数
 
     ' 部屋名描画処理（自社）
-    Private Sub DrawRoomNames2()
+    Private Sub DrawRoomNamesForSelectedFloor()
         Dim rm(4) As Integer
         Dim i, j, cnt As Integer
         Dim str As String = ""

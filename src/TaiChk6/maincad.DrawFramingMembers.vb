@@ -7,7 +7,7 @@ Partial Public Class maincad
     ''' Redraws the records of the current floor (Kaisu). Column 0 is the element type, 1 to 4 are
     ''' the end points, 8 is the floor. Returns at once when there are no records.
     ''' </summary>
-    Private Sub DrawCadLines2()
+    Private Sub DrawFramingMembers()
         Dim pen1 As Pen = New System.Drawing.Pen(ColorTranslator.FromOle(RGB(100, 100, 100)))
         Dim myBrush1 As SolidBrush = New SolidBrush(ColorTranslator.FromOle(RGB(100, 100, 100)))
         Dim rect1 As Rectangle
