@@ -11,7 +11,7 @@ Partial Public Class maincad
     ''' Restores the main menus and panels after the calculation-change panel, mirroring what the
     ''' lock step disabled.
     ''' </summary>
-    Private Sub EnableMainControls2(ByVal sender As Object, ByVal e As System.EventArgs) Handles Button計内変戻る.Click
+    Private Sub HideCalcChangePanel(ByVal sender As Object, ByVal e As System.EventArgs) Handles Button計内変戻る.Click
         Dim Msg8 As String = ""
 
         ファイルToolStripMenuItem.Enabled = True

@@ -171,7 +171,7 @@ ERR2:
     ''' KankyoSettei. Indexes not assigned here, such as 5 to 8, 11 to 18 and 21, keep whatever
     ''' value they already had.
     ''' </summary>
-    Private Sub LoadEnvironmentSettings2()
+    Private Sub SetDefaultEnvironmentSettings()
         ' 環境設定
 
         'リンク１

@@ -63,7 +63,7 @@ Partial Public Class maincad
         End If
 
         If Dir(KihonFolder & "事前調査表.csv") = "" Then
-            Call LoadEnvironmentSettings2()
+            Call SetDefaultEnvironmentSettings()
         Else
             Call LoadEnvironmentSettings()
         End If

@@ -50,7 +50,7 @@ Partial Public Class maincad
             End If
         End If
     End Sub
-    Private Sub OnNumericKeyPress2(ByVal sender As System.Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles Text１間寸法.KeyPress, Text最深積雪量.KeyPress, Text形状割増１階.KeyPress, Text形状割増２階.KeyPress, Text形状割増３階.KeyPress, Text軟弱地盤割増.KeyPress
+    Private Sub OnConditionNumberKeyPress(ByVal sender As System.Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles Text１間寸法.KeyPress, Text最深積雪量.KeyPress, Text形状割増１階.KeyPress, Text形状割増２階.KeyPress, Text形状割増３階.KeyPress, Text軟弱地盤割増.KeyPress
         SharedState.HozonCHK = True
         ' Keys outside the range from П to hrp are swallowed unless they equal ilm or iln.
         If e.KeyChar < Messages.П() Or e.KeyChar > Messages.hrp() Then If e.KeyChar <> Messages.ilm() And e.KeyChar <> Messages.iln() Then e.Handled = True
