@@ -62,7 +62,7 @@ Partial Public Class maincad
         System.Windows.Forms.Cursor.Current = Cursors.WaitCursor
 
         ' JTCHK is set when any of KabeYoso rows 0 to 19 has a positive column 6. It later decides
-        ' whether PrintInspectionSheet runs.
+        ' whether WriteWallSpecPage1 runs.
         For I = 0 To 19
             If SharedState.KabeYoso(I, 6) > 0 Then
                 JTCHK = True
@@ -70,7 +70,7 @@ Partial Public Class maincad
             End If
         Next
 
-        ' The same test over rows 20 to 39 sets JTCHK2, which decides whether PrintReport2 runs.
+        ' The same test over rows 20 to 39 sets JTCHK2, which decides whether WriteWallSpecPage2 runs.
         For I = 20 To 39
             If SharedState.KabeYoso(I, 6) > 0 Then
                 JTCHK2 = True
@@ -625,7 +625,7 @@ Partial Public Class maincad
                         ' Outside mode 3, these two routines run once per segment, after its
                         ' lines. The horizontal and diagonal cases call the same pair.
                         ProcessCadRow()
-                        WriteCadRecord2()
+                        WriteWallRatioLabel()
 
                     End If
 
@@ -753,7 +753,7 @@ Partial Public Class maincad
 
                     Else
                         ProcessCadRow()
-                        WriteCadRecord2()
+                        WriteWallRatioLabel()
                     End If
 
                 Else
@@ -868,7 +868,7 @@ Partial Public Class maincad
                         PrintLine(_fileNumber, Messages.ocj)
                     Else
                         ProcessCadRow()
-                        WriteCadRecord2()
+                        WriteWallRatioLabel()
                     End If
                 End If
                 ' Runs for every type 4 row on this floor, whichever shape branch was taken and in
@@ -1435,14 +1435,14 @@ Partial Public Class maincad
             ' _baseValue is raised by 20000 between the two sheets. Each sheet after the first
             ' starts with _baseX at 30000.
             If JTCHK = True And JTCHK2 = True Then
-                PrintInspectionSheet()
+                WriteWallSpecPage1()
                 _baseValue = _baseValue + 20000
                 _baseX = 30000
-                PrintReport2()
+                WriteWallSpecPage2()
             ElseIf JTCHK = True Then
-                PrintInspectionSheet()
+                WriteWallSpecPage1()
             ElseIf JTCHK2 = True Then
-                PrintReport2()
+                WriteWallSpecPage2()
             End If
             ' When neither damper flag is set, only DANPER2 is skipped. The jump lands before
             ' WriteKaku4Records, which runs for every floor. _baseValue is raised by 20000

@@ -8,7 +8,7 @@ Partial Public Class maincad
     ''' Writes one text label for row _rowIndex of CadData to open file _fileNumber, and writes
     ''' nothing unless SetugoKekkaKeisanCHK is set and column 20 is zero.
     ''' </summary>
-    Private Sub WriteCadRecord2()
+    Private Sub WriteWallRatioLabel()
         Dim labelText$
         labelText = ""
         If SharedState.SetugoKekkaKeisanCHK = False Then Exit Sub

@@ -4,7 +4,7 @@ Namespace TaiChk6
 Partial Public Class maincad
     Inherits Form
 
-    Private Sub PrintReport2()
+    Private Sub WriteWallSpecPage2()
         ' Larr counts rows 0 to 19 and reads KabeYoso rows 20 to 39.
         Dim Larr As Integer = 0
         Dim buff As String = ""

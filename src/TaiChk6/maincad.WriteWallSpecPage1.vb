@@ -12,7 +12,7 @@ Partial Public Class maincad
 
     '''''''''''''''''''''''''''''''''''''''''' CAD連続データ出力処理 Ver4
 
-    Private Sub PrintInspectionSheet()
+    Private Sub WriteWallSpecPage1()
         Dim ii As Integer
         Dim jj As Integer
         Dim kk As Integer
