@@ -8,7 +8,7 @@ Partial Public Class maincad
 
 
     '参照書
-    Private Sub ShowSankozuReference2(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles 床剛性一覧表ToolStripMenuItem.Click
+    Private Sub ShowFloorRigidityTable(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles 床剛性一覧表ToolStripMenuItem.Click
         ' Opens the reference window only when SankoFormChk is False.
         If SharedState.SankoFormChk = False Then
             SharedState.ReferenceDrawing = 100

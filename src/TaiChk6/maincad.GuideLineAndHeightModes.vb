@@ -9,7 +9,7 @@ Partial Public Class maincad
     ''' of _clickCount differ, so both lists have to be edited together, and with the list
     ''' PickGuideLine gives back.
     ''' </summary>
-    Private Sub LockMenusAndSetStage1(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles 補助線延長ToolStripMenuItem.Click
+    Private Sub BeginGuideLineExtend(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles 補助線延長ToolStripMenuItem.Click
         ' This must run before the guidance message is written below, or the earlier text is lost.
         _previousStatusText = ToolStripStatusLabel1.Text '元
         ToolStripStatusLabel1.Text = Messages.補助線延長_案内()
@@ -31,7 +31,7 @@ Partial Public Class maincad
         ToolStrip戻る.Enabled = False
         _clickCount = 1
     End Sub
-    Private Sub LockMenusAndSetStage2(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles 補助線連結ToolStripMenuItem.Click
+    Private Sub BeginGuideLineJoin(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles 補助線連結ToolStripMenuItem.Click
         _previousStatusText = ToolStripStatusLabel1.Text '元
         ToolStripStatusLabel1.Text = Messages.補助線連結_案内()
         ファイルToolStripMenuItem.Enabled = False

@@ -468,7 +468,7 @@ Partial Public Class maincad
     ''' 補助線延長 (_clickCount 1) and 補助線連結 (2): the first click picks the guide line to change
     ''' (FindNearestIntersection finds only guide lines then), the second the line it reaches to.
     ''' 延長 moves the first line's end nearer the crossing of the two lines onto it; 連結 does so
-    ''' for both lines. Then the controls LockMenusAndSetStage1/2 locked are given back, and
+    ''' for both lines. Then the controls BeginGuideLineExtend/Join locked are given back, and
     ''' 戻る reloads the plan saved before the change.
     ''' </summary>
     Private Sub PickGuideLine(ByVal offsetX As Integer, ByVal offsetY As Integer)

@@ -418,7 +418,7 @@ Public Class ReferenceSheetTests
     Public Sub FloorRigidityTableOpensOnce()
         Dim main = DrawnHouse()
         Assert.Same(main.表示ToolStripMenuItem, main.床剛性一覧表ToolStripMenuItem.OwnerItem)
-        Raise(main, "ShowSankozuReference2")
+        Raise(main, "ShowFloorRigidityTable")
         Application.DoEvents()
         Dim f = Sheet()
         Assert.True(f.Controls.Find("Group水平構面仕様", True)(0).Visible)
@@ -426,7 +426,7 @@ Public Class ReferenceSheetTests
         Dim rows = list.Items.Count
         Assert.True(rows > 0)
         Assert.True(SharedState.SankoFormChk)
-        Raise(main, "ShowSankozuReference2")
+        Raise(main, "ShowFloorRigidityTable")
         Application.DoEvents()
         Assert.Equal(rows, list.Items.Count)
         CloseSheets()
