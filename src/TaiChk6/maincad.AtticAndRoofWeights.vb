@@ -333,7 +333,7 @@ Partial Public Class maincad
 		GroupBox67.BackColor = System.Drawing.Color.FromKnownColor(System.Drawing.KnownColor.Control)
 	End Sub
 	
-	Private Sub CalculateWallLength1(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles Button外壁長計算1.Click
+	Private Sub CalculateExteriorWallLength1(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles Button外壁長計算1.Click
 		Dim i As Integer
 		Dim j As Integer
 		Dim TempX As Single

@@ -7,7 +7,7 @@ Partial Public Class maincad
     '再計算中は「True」とする
 
     '外壁(１面目)の面積を計算する
-    Private Sub CalculateExteriorWall1(sender As Object, e As EventArgs) Handles Button外壁面積計算1.Click
+    Private Sub CalculateExteriorWallArea1(sender As Object, e As EventArgs) Handles Button外壁面積計算1.Click
         ' Works out the opening area and the remaining wall area of exterior face 1 from wall
         ' length, opening ratio and the story height chosen by SharedState.Kaidate. Each area is
         ' Fix(x * 100 + 0.9) / 100, which rounds up to 0.01 unless the part past the second
@@ -76,7 +76,7 @@ Partial Public Class maincad
     End Sub
 
     '外壁(２面目)の面積を計算する
-    Private Sub CalculateExteriorWall2(sender As Object, e As EventArgs) Handles Button外壁面積計算2.Click
+    Private Sub CalculateExteriorWallArea2(sender As Object, e As EventArgs) Handles Button外壁面積計算2.Click
         ' Same steps as face 1 with the face-2 boxes. Here Kaidate 1 takes the first-floor height
         ' and Kaidate 2 the second. For Kaidate 0 the height stays 0 and both areas are 0.
         Dim kaiokukei As Single = 0.0     '開口部面積
@@ -123,7 +123,7 @@ Partial Public Class maincad
     End Sub
 
     '外壁(３面目)の面積を計算する
-    Private Sub CalculateExteriorWall3(sender As Object, e As EventArgs) Handles Button外壁面積計算3.Click
+    Private Sub CalculateExteriorWallArea3(sender As Object, e As EventArgs) Handles Button外壁面積計算3.Click
         ' Face 3 gets a height only when Kaidate is 2, and then it uses the first-floor height.
         ' Otherwise both areas are 0.
         Dim kaiokukei As Single = 0.0     '開口部面積
@@ -164,7 +164,7 @@ Partial Public Class maincad
     End Sub
 
     '内壁(１面目)の面積を計算する
-    Private Sub CalculateInteriorWall1(sender As Object, e As EventArgs) Handles Button内壁面積計算1.Click
+    Private Sub CalculateInteriorWallArea1(sender As Object, e As EventArgs) Handles Button内壁面積計算1.Click
         ' Interior face 1 has no opening box. Only the wall part, length times (1 minus ratio)
         ' times height, is kept, rounded like the exterior areas. Heights follow the same Kaidate
         ' mapping as exterior face 1.
@@ -204,7 +204,7 @@ Partial Public Class maincad
     End Sub
 
     '内壁(２面目)の面積を計算する
-    Private Sub CalculateInteriorWall2(sender As Object, e As EventArgs) Handles Button内壁面積計算2.Click
+    Private Sub CalculateInteriorWallArea2(sender As Object, e As EventArgs) Handles Button内壁面積計算2.Click
         ' Interior face 2 uses the first-floor height when Kaidate is 1 and the second-floor
         ' height when it is 2. Otherwise the area is 0.
         Dim kaiokuhiganbui As Single = 0.0     '開口部非含部面積
@@ -236,7 +236,7 @@ Partial Public Class maincad
     End Sub
 
     '内壁(３面目)の面積を計算する
-    Private Sub CalculateInteriorWall3(sender As Object, e As EventArgs) Handles Button内壁面積計算3.Click
+    Private Sub CalculateInteriorWallArea3(sender As Object, e As EventArgs) Handles Button内壁面積計算3.Click
         ' Interior face 3 uses the first-floor height only when Kaidate is 2. Otherwise the area
         ' is 0.
         Dim kaiokuhiganbui As Single = 0.0     '開口部非含部面積

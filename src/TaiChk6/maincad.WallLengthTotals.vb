@@ -8,7 +8,7 @@ Partial Public Class maincad
   ''' Totals the outer-wall lines (column 7 = 1) of floor 1 or 2, chosen by Kaidate, and shows the
   ''' total in metres in the ...2 fields.
   ''' </summary>
-  Private Sub CalculateOuterWall2(sender As System.Object, e As System.EventArgs) Handles Button外壁長計算2.Click
+  Private Sub CalculateExteriorWallLength2(sender As System.Object, e As System.EventArgs) Handles Button外壁長計算2.Click
     Dim i As Integer = 0
     Dim len As Single
     Dim len2 As Single
@@ -93,9 +93,9 @@ Partial Public Class maincad
   End Sub
 
   ''' <summary>
-  ''' Same as CalculateOuterWall2, but the floor is always 1 and the results go to the ...3 fields.
+  ''' Same as CalculateExteriorWallLength2, but the floor is always 1 and the results go to the ...3 fields.
   ''' </summary>
-  Private Sub CalculateOuterWall3(sender As System.Object, e As System.EventArgs) Handles Button外壁長計算3.Click
+  Private Sub CalculateExteriorWallLength3(sender As System.Object, e As System.EventArgs) Handles Button外壁長計算3.Click
     Dim i As Integer = 0
     Dim len As Single
     Dim len2 As Single
@@ -158,7 +158,7 @@ Partial Public Class maincad
     ''' Totals the inner-wall lines (column 7 = 2) of floor Kaidate + 1, so Kaidate 2 selects floor
     ''' 3. Results go to the ...1 fields.
     ''' </summary>
-    Private Sub CalculateInnerWall1(sender As Object, e As System.EventArgs) Handles Button内壁長計算1.Click
+    Private Sub CalculateInteriorWallLength1(sender As Object, e As System.EventArgs) Handles Button内壁長計算1.Click
         Dim i As Integer = 0
         Dim len As Single
         Dim len2 As Single
@@ -225,10 +225,10 @@ Partial Public Class maincad
     End Sub
 
     ''' <summary>
-    ''' Totals the inner-wall lines of floor 1 or 2, chosen by Kaidate as in CalculateOuterWall2,
+    ''' Totals the inner-wall lines of floor 1 or 2, chosen by Kaidate as in CalculateExteriorWallLength2,
     ''' into the ...2 fields.
     ''' </summary>
-    Private Sub CalculateInnerWall2(sender As Object, e As System.EventArgs) Handles Button内壁長計算2.Click
+    Private Sub CalculateInteriorWallLength2(sender As Object, e As System.EventArgs) Handles Button内壁長計算2.Click
         Dim i As Integer = 0
         Dim len As Single
         Dim len2 As Single
@@ -299,7 +299,7 @@ Partial Public Class maincad
     ''' <summary>
     ''' Totals the inner-wall lines of floor 1 into the ...3 fields.
     ''' </summary>
-    Private Sub CalculateInnerWall3(sender As Object, e As System.EventArgs) Handles Button内壁長計算3.Click
+    Private Sub CalculateInteriorWallLength3(sender As Object, e As System.EventArgs) Handles Button内壁長計算3.Click
         Dim i As Integer = 0
         Dim len As Single
         Dim len2 As Single
