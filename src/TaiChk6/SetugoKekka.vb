@@ -82,19 +82,19 @@ Partial Public Class SetugoKekka
                 ' DoEvents lets the progress label and bar repaint between the calculation steps.
                 Application.DoEvents()
 
-                MatchSetugoResults()
+                CalculateYGridJoints()
                 maincad.Label進捗.Text = 補正中()
                 maincad.ProgressBar進捗.Value = 40
 
                 Application.DoEvents()
 
-                ComputeMatchResults()
+                CalculateXGridJoints()
                 maincad.Label進捗.Text = 壁長さ中メッセージ()
                 maincad.ProgressBar進捗.Value = 60
 
                 Application.DoEvents()
 
-                CalculateMatchResults()
+                CalculateDiagonalGridJoints()
                 maincad.Label進捗.Text = 軸組み中メッセージ()
                 maincad.ProgressBar進捗.Value = 80
 

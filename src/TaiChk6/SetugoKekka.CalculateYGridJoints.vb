@@ -5,7 +5,7 @@ Namespace TaiChk6
 Partial Public Class SetugoKekka
     Inherits System.Windows.Forms.Form
 
-    Private Sub MatchSetugoResults()
+    Private Sub CalculateYGridJoints()
         Dim LoopCount As Integer
         Dim gcnt1 As Integer
         Dim gcnt2 As Integer
@@ -86,7 +86,7 @@ OOK:
 
             ' Line 1
 
-            Call BuildJointTable()
+            Call BuildYGridJointTable()
             ' Line 1作成終了
 
             Call RunJoinCalculation()

@@ -10,7 +10,7 @@ Partial Public Class SetugoKekka
     ''' overwritten in place and never cleared here, so values from an earlier run stay where no
     ''' member matches.
     ''' </summary>
-    Private Sub BuildJointTable()
+    Private Sub BuildYGridJointTable()
 
 
         Dim i, j, k, x As Integer

@@ -9,7 +9,7 @@ Partial Public Class SetugoKekka
     ''' goes to row i + 1. The tables are not cleared here, so a column with no match keeps what it
     ''' held before. When several elements match, the last one in CadData order wins.
     ''' </summary>
-    Private Sub BuildSetugoTable()
+    Private Sub BuildXGridJointTable()
 
         ' Axis rows are read from index 1, so SinData row 0 is never used as an axis.
         Dim s As Integer = 1

@@ -13,7 +13,7 @@ Partial Public Class SetugoKekka
     ''' second pass fills KenkokuSetugo1 (side 1) and KenkokuSetugo2 (side 2) per joint, from the
     ''' lines that touch it.
     ''' </summary>
-    Private Sub BuildJointTable2()
+    Private Sub BuildDiagonalGridJointTable()
         Dim MemoKA As Single = 0, MemoKB As Single = 0
         Dim MemoKC As Integer = 0
         Dim i As Integer, J As Integer

@@ -13,7 +13,7 @@ Partial Public Class SetugoKekka
 	''' its governing value, the value's source and a specification code. Afterwards, cells where
 	''' direction 2 governs are marked.
 	''' </summary>
-	Private Sub CalculateMatchResults()
+	Private Sub CalculateDiagonalGridJoints()
 		
 		Dim J, K As Integer
         Dim N As Integer
@@ -56,7 +56,7 @@ Partial Public Class SetugoKekka
 			' The calls below take no arguments, so the current plane reaches them only through
 			' NTori.
 			SharedState.NTori = N
-			Call BuildJointTable2()
+			Call BuildDiagonalGridJointTable()
 			
 			Call RunJoinCalculation()
 			

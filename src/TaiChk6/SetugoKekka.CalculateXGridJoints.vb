@@ -4,7 +4,7 @@ Namespace TaiChk6
 Partial Public Class SetugoKekka
     Inherits System.Windows.Forms.Form
 
-    Private Sub ComputeMatchResults()
+    Private Sub CalculateXGridJoints()
         '*****地震の設計*****
         Dim i, j, SinCount As Integer
         Dim HFlg As Integer
@@ -39,7 +39,7 @@ Partial Public Class SetugoKekka
                 Next
             Next
             SharedState.WidthSantei() '幅員状況を調べる
-            BuildSetugoTable() '健全性照査結果から最小をCHECK6照査結果へセットCHECK6照査結果の初期化も
+            BuildXGridJointTable() '健全性照査結果から最小をCHECK6照査結果へセットCHECK6照査結果の初期化も
             RunJoinCalculation() '最小の杭幅員にて重複部判定
 
             Dim Maxi As Object
