@@ -51,7 +51,7 @@ Public Class sekeisya
         Else
             'ファイルから事務所データを読み込む
             Deletechk = False
-            FileRead2()
+            ReadOfficeFile()
             If Deletechk = True Then    'フラグ
                 GoTo Label0    'ファイル情報が異常な場合は未登録として表示
             End If
@@ -109,7 +109,7 @@ Label1:
     End Sub
 
     '設計事務所データ読込()
-    Private Sub FileRead2()
+    Private Sub ReadOfficeFile()
         'エラー処理
         On Error GoTo Errsyori1
         Dim FNo As Integer
@@ -169,7 +169,7 @@ Errsyori1:
     End Sub
 
     '前頁、次頁へ
-    Private Sub Button前頁_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button前頁.Click, Button次頁.Click
+    Private Sub ChangePage(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button前頁.Click, Button次頁.Click
         If SekeiNO = 0 Then
             Exit Sub
         Else
@@ -269,7 +269,7 @@ Errsyori1:
         End If
 
         FileNO = FreeFile()
-        ' The whole 1001-element array is written in one FilePut. FileRead2 reads it back with one
+        ' The whole 1001-element array is written in one FilePut. ReadOfficeFile reads it back with one
         ' FileGet into an array of the same size and order. Changing SekeiWW's size or the
         ' row*10+field layout changes how existing files are read.
         FileOpen(FileNO, OldFN, OpenMode.Binary, OpenAccess.Write)
@@ -442,7 +442,7 @@ Errsyori1:
         End If
     End Sub
 
-    Private Sub Text郵便番号_Enter(ByVal sender As Object, ByVal e As System.EventArgs) Handles Text郵便番号.Enter, Text住所１.Enter, Text住所２.Enter, Text事務所登録.Enter, Text事務所名１.Enter, Text事務所名２.Enter, Text資格.Enter, Text氏名.Enter, Text電話番号.Enter
+    Private Sub SelectAllOnEnter(ByVal sender As Object, ByVal e As System.EventArgs) Handles Text郵便番号.Enter, Text住所１.Enter, Text住所２.Enter, Text事務所登録.Enter, Text事務所名１.Enter, Text事務所名２.Enter, Text資格.Enter, Text氏名.Enter, Text電話番号.Enter
         ' The Tag values "1" to "9" set in the designer choose the box. They are strings compared
         ' with integers, so renumbering a Tag breaks this dispatch.
         If sender.Tag = 1 Then
@@ -471,7 +471,7 @@ Errsyori1:
             Changechk = True
         End If
     End Sub
-    Private Sub SEL(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles Text郵便番号.MouseDown, Text住所１.MouseDown, Text住所２.MouseDown, Text事務所登録.MouseDown, Text事務所名１.MouseDown, Text事務所名２.MouseDown, Text資格.MouseDown, Text氏名.MouseDown, Text電話番号.MouseDown
+    Private Sub SelectAllOnFocusClick(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles Text郵便番号.MouseDown, Text住所１.MouseDown, Text住所２.MouseDown, Text事務所登録.MouseDown, Text事務所名１.MouseDown, Text事務所名２.MouseDown, Text資格.MouseDown, Text氏名.MouseDown, Text電話番号.MouseDown
         ' This runs only for the click that gave the box focus. Later clicks position the caret
         ' normally.
         If Changechk = True Then
