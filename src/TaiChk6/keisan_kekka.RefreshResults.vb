@@ -145,11 +145,11 @@ Partial Public Class keisan_kekka
     ''' <summary>
     ''' Hovering gives the list focus, so it accepts keyboard input without a click.
     ''' </summary>
-    Private Sub SelectListView1(f As Object, g As EventArgs) Handles ListView1.MouseEnter
+    Private Sub SelectListView1(sender As Object, e As EventArgs) Handles ListView1.MouseEnter
         ListView1.Select()
     End Sub
 
-    Private Sub SelectListView2(f As Object, g As EventArgs) Handles ListView2.MouseEnter
+    Private Sub SelectListView2(sender As Object, e As EventArgs) Handles ListView2.MouseEnter
         ListView2.Select()
     End Sub
 

@@ -174,7 +174,7 @@ Partial Public Class keisan_kekka
         Cursor.Current = Cursors.Default
     End Sub
 
-    Private Sub keisan_kekka_FormClosing(f As Object, g As FormClosingEventArgs) Handles Me.FormClosing
+    Private Sub keisan_kekka_FormClosing(sender As Object, e As FormClosingEventArgs) Handles Me.FormClosing
         Dim rr As String = ""
 
         maincad.ファイルToolStripMenuItem.Enabled = True
