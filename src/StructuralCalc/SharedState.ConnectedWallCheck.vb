@@ -81,7 +81,7 @@ Partial Module SharedState
 
     End Sub
 
-    Public Sub KabeSeiri1()
+    Public Sub ClassifyWallDirections()
         If LineCount = 0 Then Exit Sub
 
         Dim i As Integer

@@ -7,7 +7,7 @@ Partial Module SharedState
     ''' Checks every pair of wall lines for overlaps. The first overlap found shows one warning and
     ''' ends the whole check, so later overlaps are never reported.
     ''' </summary>
-    Sub KabeSeiri3()
+    Sub CheckWallOverlaps()
         If LineCount < 2 Then
             Exit Sub
         End If
