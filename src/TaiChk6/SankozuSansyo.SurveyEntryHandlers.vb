@@ -135,9 +135,9 @@ Partial Public Class SankozuSansyo
         End If
     End Sub
 
-    Private Sub SaveEnvironmentSettings(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button診断技術者登録.Click
+    Private Sub SaveTechnicianEntries(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button診断技術者登録.Click
 
-        ' Slots 480 to 498 of KankyoSettei hold this section. LoadEnvironmentSettings reads the
+        ' Slots 480 to 498 of KankyoSettei hold this section. LoadTechnicianEntries reads the
         ' same indexes, so both methods must change together.
         StructuralCalc.SharedState.KankyoSettei(480) = Text診断技術者１.Text
         StructuralCalc.SharedState.KankyoSettei(481) = Text診断技術者２.Text
@@ -170,7 +170,7 @@ Partial Public Class SankozuSansyo
 
     End Sub
 
-    Private Sub LoadEnvironmentSettings(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button診断技術者読込.Click
+    Private Sub LoadTechnicianEntries(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button診断技術者読込.Click
 
         Text診断技術者１.Text = StructuralCalc.SharedState.KankyoSettei(480)
         Text診断技術者２.Text = StructuralCalc.SharedState.KankyoSettei(481)

@@ -10,7 +10,7 @@ Partial Public Class maincad
     ''' rewrites the whole settings file. Nothing is stored if any check fails or the user answers
     ''' No.
     ''' </summary>
-    Private Sub SaveEnvironmentSettings(sender As Object, e As EventArgs) Handles Button階高登録.Click
+    Private Sub SaveStoreyHeightDefaults(sender As Object, e As EventArgs) Handles Button階高登録.Click
         Dim ans As DialogResult
         ans = MessageBox.Show(Messages.KaidanMsg(), Messages.CaptionKaidanMsg(), MessageBoxButtons.YesNo, MessageBoxIcon.Question, MessageBoxDefaultButton.Button1)
         If ans = Windows.Forms.DialogResult.Yes Then
@@ -138,7 +138,7 @@ Partial Public Class maincad
     ''' Fills the boxes from the slots for the selected storey count and reloads the joint ranks
     ''' into 接合部KN.
     ''' </summary>
-    Private Sub LoadEnvironmentSettings(sender As Object, e As EventArgs) Handles Button階高登録呼出.Click
+    Private Sub LoadStoreyHeightDefaults(sender As Object, e As EventArgs) Handles Button階高登録呼出.Click
         If Radio平家建.Checked = True Then
             ' A zero in the group's first slot means that group was never saved, since saving
             ' rejects a zero there. Returning here also leaves the joint-rank boxes unchanged.

@@ -50,7 +50,7 @@ Partial Public Class maincad
         Return "室名一覧.csv"
     End Function
 
-    ' The settings file that SaveEnvironmentSettings writes with FilePut(KankyoSettei).
+    ' The settings file that SaveStoreyHeightDefaults writes with FilePut(KankyoSettei).
     Private Function TekuWinFileName() As String
         Return Messages.EnvironmentSettingFN()
     End Function

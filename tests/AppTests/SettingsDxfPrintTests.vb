@@ -180,14 +180,14 @@ Public Class SettingsDxfPrintTests
         main.BeamSpanFirstFloorTextBox.Text = "2.895"
         Answer = DialogResult.Yes
         Try
-            Raise(main, "SaveEnvironmentSettings", main.Button階高登録)
+            Raise(main, "SaveStoreyHeightDefaults", main.Button階高登録)
         Finally
             Answer = DialogResult.Cancel
         End Try
         SharedState.KankyoSettei(325) = ""
         Invoke(main, "LoadEnvironmentSettings")
         main.StoryHeightFirstFloorTextBox.Text = ""
-        Invoke(main, "LoadEnvironmentSettings", main.Button階高登録呼出, EventArgs.Empty)
+        Invoke(main, "LoadStoreyHeightDefaults", main.Button階高登録呼出, EventArgs.Empty)
         Assert.Equal("2.850", main.StoryHeightFirstFloorTextBox.Text)
         Assert.Equal("2.895", main.BeamSpanFirstFloorTextBox.Text)
     End Sub
