@@ -546,7 +546,7 @@ SkipConversion:
         UpdateColumnCounts()
     End Sub
 
-    Private Sub OnEmptyClicked(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Radioその他耐力算定2.CheckedChanged, Radioその他耐力算定1.CheckedChanged
+    Private Sub OnOtherStrengthRadioChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Radioその他耐力算定2.CheckedChanged, Radioその他耐力算定1.CheckedChanged
 
     End Sub
 

@@ -195,7 +195,7 @@ Okline:
         End If
     End Sub
 
-    Private Sub OnOriginTimerTick(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles 原点中央ToolStripMenuItem.Click, 原点左上ToolStripMenuItem.Click, 原点右上ToolStripMenuItem.Click, 原点左下ToolStripMenuItem.Click, 原点右下ToolStripMenuItem.Click
+    Private Sub OnOriginMenuClick(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles 原点中央ToolStripMenuItem.Click, 原点左上ToolStripMenuItem.Click, 原点右上ToolStripMenuItem.Click, 原点左下ToolStripMenuItem.Click, 原点右下ToolStripMenuItem.Click
         ' Autosave is held off while the DXF reloads with the origin from the menu item's Tag. It
         ' resumes only if JidoHozonChk is set.
         Timer2.Enabled = False

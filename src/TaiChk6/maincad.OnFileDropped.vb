@@ -112,7 +112,7 @@ Partial Public Class maincad
     ''' <summary>
     ''' Undoes OnOpenRequested without loading anything.
     ''' </summary>
-    Private Sub OnLoadCompleted(ByVal sender As Object, ByVal e As EventArgs) Handles Panelドラッグドロップ.DoubleClick, ButtonDragDrop.Click
+    Private Sub CloseDropPanel(ByVal sender As Object, ByVal e As EventArgs) Handles Panelドラッグドロップ.DoubleClick, ButtonDragDrop.Click
         Panelドラッグドロップ.Visible = False
 
         ファイルToolStripMenuItem.Enabled = True
@@ -432,7 +432,7 @@ Partial Public Class maincad
 
 
         ファイルToolStripMenuItem.Enabled = True
-        ' Unlike OnLoadCompleted, the edit, view and print menus are not re-enabled here. The
+        ' Unlike CloseDropPanel, the edit, view and print menus are not re-enabled here. The
         ' history menu is enabled only when KOJIFOLDACount is above 0.
         If KOJIFOLDACount > 0 Then
             読込履歴ToolStripMenuItem.Enabled = True
@@ -462,7 +462,7 @@ Partial Public Class maincad
     End Sub
 
 
-    Private Sub OnMouseDownIdle(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles Panelドラッグドロップ.MouseMove
+    Private Sub OnDropPanelMouseMove(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles Panelドラッグドロップ.MouseMove
     End Sub
 
 

@@ -156,7 +156,7 @@ MessageBoxDefaultButton.Button2) = System.Windows.Forms.DialogResult.No Then Exi
     End Sub
 #End Region
 #Region "  図面回転 "
-    Private Sub ApplyPropertyMoveClick(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Text属性移動Ｘ.TextChanged, Text属性移動Ｙ.TextChanged
+    Private Sub OnMoveOffsetTextChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Text属性移動Ｘ.TextChanged, Text属性移動Ｙ.TextChanged
         Dim kaku As Single = 0
         ' Zoom levels 1 to 5 map to factors 1 to 1.75 in steps of 0.25, then 2. Any other level
         ' leaves kaku at 0 and puts the point at the origin.

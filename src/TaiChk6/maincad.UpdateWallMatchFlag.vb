@@ -387,7 +387,7 @@ Partial Public Class maincad
     End Sub
 
 
-    Private Sub RecalculateOnClick(sender As Object, e As System.EventArgs) Handles Check偏心充足計算.CheckedChanged
+    Private Sub OnEccentricityCheckChanged(sender As Object, e As System.EventArgs) Handles Check偏心充足計算.CheckedChanged
 
         RefreshAll()
 

@@ -41,7 +41,7 @@ Public Class DiagnosisTests
         Next
         Raise(main, "UpdateFormForMode", main.ToolStrip概要)
         main.TabControl1.SelectedIndex = index
-        Raise(main, "OnTabSelectedIndexChanged", main.TabControl1)
+        Raise(main, "OnTabControlClick", main.TabControl1)
     End Sub
 
     Private Shared Function Rows(lv As ListView) As List(Of String)
@@ -118,7 +118,7 @@ Public Class DiagnosisTests
     Public Sub WallCopyPanelCopiesTheChosenSpec()
         Dim main = BuildHouse()
         ShowTabs(main, 1)
-        Raise(main, "OnMainFormLoad", main.Button壁複写Ｂ)
+        Raise(main, "BeginWallSpecCopy", main.Button壁複写Ｂ)
         Assert.True(main.Radio壁複仕様01.Visible And main.Radio壁複仕様01.Enabled)
         main.Radio壁複仕様01.Checked = True
         Answer = DialogResult.Yes

@@ -338,7 +338,7 @@ Public Class SettingsDxfPrintTests
         SharedState.AxisDisplay = 0
         SharedState.Kaisu = 1
         AnswerFileDialog(main.OpenFileDialog1, file)
-        Raise(main, "OnOriginTimerTick", main.原点左下ToolStripMenuItem)
+        Raise(main, "OnOriginMenuClick", main.原点左下ToolStripMenuItem)
         Assert.Equal(2, SharedState.DxfData1count)
         Assert.Equal(3640.5, Math.Abs(SharedState.DxfData1(1, 3) - SharedState.DxfData1(1, 1)))
         Assert.Equal(2730.0, Math.Abs(SharedState.DxfData1(2, 4) - SharedState.DxfData1(2, 2)))
@@ -358,7 +358,7 @@ Public Class SettingsDxfPrintTests
         Dim mode = SharedState.WorkSentakuSyile
         Try
             AnswerFileDialog(main.OpenFileDialog1, file)
-            Raise(main, "OnOriginTimerTick", main.原点左下ToolStripMenuItem)
+            Raise(main, "OnOriginMenuClick", main.原点左下ToolStripMenuItem)
             Assert.Equal(2, SharedState.DxfData1count)
             Assert.Equal(3.0, CDbl(SharedState.DxfData1(2, 0)))
             SharedState.WorkSentakuSyile = 1
@@ -388,7 +388,7 @@ Public Class SettingsDxfPrintTests
         Dim before = menus()
         Dim count = Messages.Count
         AnswerFileDialog(main.OpenFileDialog1, file)
-        Raise(main, "OnOriginTimerTick", main.原点左下ToolStripMenuItem)
+        Raise(main, "OnOriginMenuClick", main.原点左下ToolStripMenuItem)
         Assert.True(Messages.Count > count)
         Assert.Equal(before, menus())
         Assert.True(main.Panel入力状態.Enabled And main.ToolStrip1.Enabled And main.main_bord.Enabled)
@@ -428,7 +428,7 @@ Public Class SettingsDxfPrintTests
             Next
             Assert.Equal({"SECTION", "HEADER", "TABLES", "ENTITIES", "EOF"}, dxf.Where(Function(l, i) i Mod 2 = 1 AndAlso {"SECTION", "HEADER", "TABLES", "ENTITIES", "EOF"}.Contains(l)).Distinct())
             AnswerFileDialog(main.OpenFileDialog1, file)
-            Raise(main, "OnOriginTimerTick", main.原点左下ToolStripMenuItem)
+            Raise(main, "OnOriginMenuClick", main.原点左下ToolStripMenuItem)
             Assert.Equal(1, SharedState.DxfData1count)
             Assert.Equal(5460.0, Math.Abs(SharedState.DxfData1(1, 3) - SharedState.DxfData1(1, 1)))
             Assert.Equal(3640.0, Math.Abs(SharedState.DxfData1(1, 4) - SharedState.DxfData1(1, 2)))

@@ -114,7 +114,7 @@ Partial Public Class maincad
 
 #Region "壁仕様設定画面_入力"
     '壁仕設新設定画面_入力
-    Private Sub OnTabSelectedIndexChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles TabControl1.Click
+    Private Sub OnTabControlClick(ByVal sender As Object, ByVal e As System.EventArgs) Handles TabControl1.Click
         ' Tab indexes point to different pages depending on TaiShindan. For example, the
         ' foundation page is index 3 when TaiShindan is 1 and index 2 when it is 2. This runs on a
         ' click of the tab control, not on a change of selection.

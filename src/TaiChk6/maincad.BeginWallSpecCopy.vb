@@ -3,12 +3,12 @@ Partial Public Class maincad
     Inherits System.Windows.Forms.Form
 
     ''' <summary>
-    ''' Runs when any of the twenty copy buttons Ａ to Ｔ is clicked, not on form load. The clicked
+    ''' Runs when any of the twenty copy buttons Ａ to Ｔ is clicked. The clicked
     ''' button names the copy source. The method locks the menus and input areas and offers all 40
     ''' KabeYoso rows as targets, enabling only rows that are defined and are not the source.
     ''' Nothing in this method enables the locked controls again.
     ''' </summary>
-    Private Sub OnMainFormLoad(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button壁複写Ａ.Click, Button壁複写Ｂ.Click, Button壁複写Ｃ.Click, Button壁複写Ｄ.Click, Button壁複写Ｅ.Click, Button壁複写Ｆ.Click, Button壁複写Ｇ.Click, Button壁複写Ｈ.Click, Button壁複写Ｉ.Click, Button壁複写Ｊ.Click, Button壁複写Ｋ.Click, Button壁複写Ｌ.Click, Button壁複写Ｍ.Click, Button壁複写Ｎ.Click, Button壁複写Ｏ.Click, Button壁複写Ｐ.Click, Button壁複写Ｑ.Click, Button壁複写Ｒ.Click, Button壁複写Ｓ.Click, Button壁複写Ｔ.Click
+    Private Sub BeginWallSpecCopy(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button壁複写Ａ.Click, Button壁複写Ｂ.Click, Button壁複写Ｃ.Click, Button壁複写Ｄ.Click, Button壁複写Ｅ.Click, Button壁複写Ｆ.Click, Button壁複写Ｇ.Click, Button壁複写Ｈ.Click, Button壁複写Ｉ.Click, Button壁複写Ｊ.Click, Button壁複写Ｋ.Click, Button壁複写Ｌ.Click, Button壁複写Ｍ.Click, Button壁複写Ｎ.Click, Button壁複写Ｏ.Click, Button壁複写Ｐ.Click, Button壁複写Ｑ.Click, Button壁複写Ｒ.Click, Button壁複写Ｓ.Click, Button壁複写Ｔ.Click
 
         ' IsCopyMode is cleared at every opening, before any target has been chosen.
         IsCopyMode = False
