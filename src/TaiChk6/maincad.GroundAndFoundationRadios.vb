@@ -9,7 +9,7 @@ Partial Public Class maincad
     ''' the whole group's colour and mark from the current Checked states, not from sender, so
     ''' repeated calls give the same result.
     ''' </summary>
-    Private Sub Radio地盤悪い３_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles GroundBadRadio3.CheckedChanged, GroundBadRadio2.CheckedChanged, GroundBadRadio1.CheckedChanged, Radio地盤普通.CheckedChanged, Radio地盤良い.CheckedChanged, GroundQualityGoodRadio.CheckedChanged
+    Private Sub OnGroundRadioChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles GroundBadRadio3.CheckedChanged, GroundBadRadio2.CheckedChanged, GroundBadRadio1.CheckedChanged, Radio地盤普通.CheckedChanged, Radio地盤良い.CheckedChanged, GroundQualityGoodRadio.CheckedChanged
         ' Only one radio in the group is checked, so at most one branch runs. If none is checked,
         ' the group is left as it is.
         If Radio地盤良い.Checked Then
@@ -425,7 +425,7 @@ SkipConversion:
     ''' Each detailed-inspection checkbox owns the note field next to it. The field can be edited
     ''' only while the box is checked.
     ''' </summary>
-    Private Sub Check精密地盤７_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles PrecisionGroundCheck7.CheckedChanged
+    Private Sub OnPrecisionGroundCheckChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles PrecisionGroundCheck7.CheckedChanged
         If PrecisionGroundCheck7.Checked Then
             Text精密地盤所見.Enabled = True
         Else

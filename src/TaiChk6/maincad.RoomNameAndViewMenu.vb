@@ -519,7 +519,7 @@ KABESIYO_END:
         End If
     End Sub
 
-    Private Sub Ta壁端柱ToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles 壁仕様精密窓掃出ToolStripMenuItem.Click, 壁倍率ToolStripMenuItem.Click, 壁算定ToolStripMenuItem.Click, 壁基準ToolStripMenuItem.Click, 壁仕様ToolStripMenuItem.Click, _
+    Private Sub OnWallLabelMenuClick(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles 壁仕様精密窓掃出ToolStripMenuItem.Click, 壁倍率ToolStripMenuItem.Click, 壁算定ToolStripMenuItem.Click, 壁基準ToolStripMenuItem.Click, 壁仕様ToolStripMenuItem.Click, _
                                                                                                    壁仕様接合ToolStripMenuItem.Click, Ta壁端柱ToolStripMenuItem.Click
         '壁仕様接合ToolStripMenuItem
         '壁仕様ToolStripMenuItem
