@@ -7,7 +7,7 @@ Partial Public Class maincad
     ''' X, and the base lies DxfSankakuTakasa to the left, so the triangle points toward +X. Y comes
     ''' only from CadData column 2; column 4 is never read.
     ''' </summary>
-    Private Sub PrintDimensionsA()
+    Private Sub WriteBraceTriangleHorizontal()
         Dim centerX As Object
         ' Example: columns 1 and 3 of 0 and 1000 give 500. With height 100, base 80 and a zero
         ' origin, the apex is (500, y) and the base runs from (400, y-40) to (400, y+40).
@@ -76,7 +76,7 @@ Partial Public Class maincad
     ''' the base lies DxfSankakuTakasa above it, so the triangle points toward -Y. X comes only from
     ''' CadData column 1; column 3 is never read.
     ''' </summary>
-    Private Sub PrintDimensionsB()
+    Private Sub WriteMirroredBraceTriangleVertical()
         Dim centerY As Object
         centerY = (StructuralCalc.SharedState.CadData(_rowIndex, 2) + StructuralCalc.SharedState.CadData(_rowIndex, 4)) / 2
         PrintLine(_fileNumber, StructuralCalc.Messages.ocb())

@@ -59,7 +59,7 @@ Partial Public Class maincad
             If Val(SharedState.CadData(_rowIndex, 20)) = 0 Then
                 ' Column 9 holds a 1-based element number, so 1 is subtracted to index KabeYoso.
                 If SharedState.KabeYoso(Val(SharedState.CadData(_rowIndex, 9)) - 1, 14) = 1 Then    '横幅指定のみ
-                    PrintSingleWall() '2017/04/01
+                    WriteCenterCircle() '2017/04/01
                 ElseIf SharedState.KabeYoso(Val(SharedState.CadData(_rowIndex, 9)) - 1, 14) = 2 Then    '縦幅指定のみ
                     'どっちが縦か判定する
                     If SharedState.CadData(_rowIndex, 1) = SharedState.CadData(_rowIndex, 3) Then
@@ -67,12 +67,12 @@ Partial Public Class maincad
                         ' Equal X at both ends (columns 1 and 3) means the wall runs along Y.
                         ' Equal Y (columns 2 and 4) means it runs along X. Any other row is
                         ' angled.
-                        PrintDoubleWall() '2017/04/01
+                        WriteCenterCross() '2017/04/01
                     ElseIf SharedState.CadData(_rowIndex, 2) = SharedState.CadData(_rowIndex, 4) Then
 
-                        PrintDoubleWall() '2017/04/01
+                        WriteCenterCross() '2017/04/01
                     Else
-                        PrintAngledWall() '2017/04/01
+                        WriteAngledCenterCross() '2017/04/01
                     End If
 
                 End If
@@ -89,17 +89,17 @@ Partial Public Class maincad
 
                     If SharedState.KabeYoso(Val(SharedState.CadData(_rowIndex, 9)) - 1, 14) = 1 Then
 
-                        PrintSingleWall() '2017/04/01
+                        WriteCenterCircle() '2017/04/01
                     ElseIf SharedState.KabeYoso(Val(SharedState.CadData(_rowIndex, 9)) - 1, 14) = 2 Then
 
                         If SharedState.CadData(_rowIndex, 1) = SharedState.CadData(_rowIndex, 3) Then
 
-                            PrintDoubleWall() '2017/04/01
+                            WriteCenterCross() '2017/04/01
                         ElseIf SharedState.CadData(_rowIndex, 2) = SharedState.CadData(_rowIndex, 4) Then
 
-                            PrintDoubleWall() '2017/04/01
+                            WriteCenterCross() '2017/04/01
                         Else
-                            PrintAngledWall() '2017/04/01
+                            WriteAngledCenterCross() '2017/04/01
                         End If
 
                     End If
@@ -110,34 +110,34 @@ Partial Public Class maincad
                     ' other code writes nothing.
                     If SharedState.CadData(_rowIndex, 1) = SharedState.CadData(_rowIndex, 3) Then
 
-                        PrintDimensions() '2017/04/01
+                        WriteBraceTriangleVertical() '2017/04/01
                     ElseIf SharedState.CadData(_rowIndex, 2) = SharedState.CadData(_rowIndex, 4) Then
 
-                        PrintDimensionsA() '2017/04/01
+                        WriteBraceTriangleHorizontal() '2017/04/01
                     Else
-                        WriteTriangleReport() '2017/04/01
+                        WriteBraceTriangleSlanted() '2017/04/01
                     End If
 
                 ElseIf SharedState.CadData(_rowIndex, 13) = 2 Or SharedState.CadData(_rowIndex, 13) = 5 Or SharedState.CadData(_rowIndex, 13) = 8 Then
                     If SharedState.CadData(_rowIndex, 1) = SharedState.CadData(_rowIndex, 3) Then
 
-                        PrintDimensionsB() '2017/04/01
+                        WriteMirroredBraceTriangleVertical() '2017/04/01
                     ElseIf SharedState.CadData(_rowIndex, 2) = SharedState.CadData(_rowIndex, 4) Then
 
-                        WriteReport() '2017/04/01
+                        WriteMirroredBraceTriangleHorizontal() '2017/04/01
                     Else
-                        PrintTriangleVertices() '2017/04/01
+                        WriteMirroredBraceTriangleSlanted() '2017/04/01
                     End If
 
                 ElseIf SharedState.CadData(_rowIndex, 13) = 3 Or SharedState.CadData(_rowIndex, 13) = 6 Or SharedState.CadData(_rowIndex, 13) = 9 Then
                     If SharedState.CadData(_rowIndex, 1) = SharedState.CadData(_rowIndex, 3) Then
 
-                        PrintCadReport() '2017/04/01
+                        WriteDoubleBraceTrianglesVertical() '2017/04/01
                     ElseIf SharedState.CadData(_rowIndex, 2) = SharedState.CadData(_rowIndex, 4) Then
 
-                        PrintReport() '2017/04/01
+                        WriteDoubleBraceTrianglesHorizontal() '2017/04/01
                     Else
-                        PrintTriangleCoordinates() '2017/04/01
+                        WriteDoubleBraceTrianglesSlanted() '2017/04/01
                     End If
 
                 End If
@@ -149,7 +149,7 @@ Partial Public Class maincad
 
     End Sub
 
-    Private Sub PrintSingleWall()
+    Private Sub WriteCenterCircle()
         Dim X1, Y1 As Object
 
         ' The entry sits at the wall midpoint. For example, ends (0,0) and (910,0) give X1 = 455,
@@ -178,7 +178,7 @@ Partial Public Class maincad
     ''' <summary>
     ''' Writes two crossing lines centred on the wall midpoint, each spanning 200 units in X and Y.
     ''' </summary>
-    Private Sub PrintDoubleWall()
+    Private Sub WriteCenterCross()
         Dim X1, Y1 As Object
 
         X1 = (SharedState.CadData(_rowIndex, 1) + SharedState.CadData(_rowIndex, 3)) / 2

@@ -11,7 +11,7 @@ Partial Public Class maincad
     ''' and offsets 0 give (500,200)-(480,170), (500,200)-(520,170) and (480,170)-(520,170), then
     ''' the same lines mirrored to Y 230.
     ''' </summary>
-    Private Sub PrintCadReport()
+    Private Sub WriteDoubleBraceTrianglesVertical()
         Dim middleY As Object = (SharedState.CadData(_rowIndex, 2) + SharedState.CadData(_rowIndex, 4)) / 2
         '↑補正を使用するTATEKNの上下片の中間寸法を保持
         PrintLine(_fileNumber, Messages.ocb())

@@ -9,7 +9,7 @@ Partial Public Class maincad
     ''' base centred one height away along the element, one on each side. The lines run 0-1, 0-2,
     ''' 1-2, then 0-3, 0-4, 3-4.
     ''' </summary>
-    Private Sub PrintTriangleCoordinates()
+    Private Sub WriteDoubleBraceTrianglesSlanted()
         Dim z As Object
         Dim a As Object
         Dim b As Object

@@ -13,7 +13,7 @@ Partial Public Class maincad
     ''' Writes the marker as three line records to the file open as _fileNumber. That file must
     ''' already be open for output, and _rowIndex must select the element row.
     ''' </summary>
-    Private Sub WriteReport()
+    Private Sub WriteMirroredBraceTriangleHorizontal()
         Dim d1 As Object
 
         ' The apex X is the midpoint of columns 1 and 3, so 100 and 300 give 200. Y comes from

@@ -9,7 +9,7 @@ Partial Public Class maincad
     '-------------------------------------------------------------------------------
     '　以下２つは60°の場合の1/2　ダイアグラム表示関連
     '-------------------------------------------------------------------------------
-    Private Sub PrintAngledWall()
+    Private Sub WriteAngledCenterCross()
         ' Writes an X-shaped cross centred on the midpoint of the selected line as two line
         ' entities. Columns 1-2 and 3-4 hold the start and end points, and column 12 selects the
         ' mode.
@@ -97,7 +97,7 @@ Partial Public Class maincad
     ''' the line's start X and midpoint Y, and the base lies DxfSankakuTakasa below it. For example,
     ''' a base of 200 and a height of 150 put the corners at X-100 and X+100, 150 below the apex.
     ''' </summary>
-    Private Sub PrintDimensions()
+    Private Sub WriteBraceTriangleVertical()
         Dim dy As Object
         dy = (SharedState.CadData(_rowIndex, 2) + SharedState.CadData(_rowIndex, 4)) / 2
         PrintLine(_fileNumber, Messages.ocb)

@@ -8,7 +8,7 @@ Partial Public Class maincad
     ''' Writes the marker for row _rowIndex as three line entities to the file _fileNumber, which
     ''' must already be open.
     ''' </summary>
-    Private Sub PrintTriangleVertices()
+    Private Sub WriteMirroredBraceTriangleSlanted()
         Dim slope, cosValue, sinValue As Object
         Dim pointX(4), pointY(4) As Object
         If SharedState.CadData(_rowIndex, 12) = 4 Then

@@ -12,7 +12,7 @@ Partial Public Class maincad
     ''' arithmetic is late-bound at run time. _fileNumber must already be open for output, and
     ''' _rowIndex must be a valid CadData row.
     ''' </summary>
-    Private Sub PrintReport()
+    Private Sub WriteDoubleBraceTrianglesHorizontal()
         '基本寸法
         '底板の中心 = (角パイプの幅 + 角パイプの幅) ÷ ２
         Dim plateCenter As Object = (SharedState.CadData(_rowIndex, 1) + SharedState.CadData(_rowIndex, 3)) / 2

@@ -8,7 +8,7 @@ Partial Public Class maincad
     ''' Writes the marker for row _rowIndex as three lines: apex to the first base corner, apex to
     ''' the second, then the base. _fileNumber must already be open for output.
     ''' </summary>
-    Private Sub WriteTriangleReport()
+    Private Sub WriteBraceTriangleSlanted()
         Dim slope, cosValue, sinValue As Object
         Dim pointX(4), pointY(4) As Object
         ' Column 12 picks the orientation, and only codes 4 and 3 compute corners. Columns 1-2 and
