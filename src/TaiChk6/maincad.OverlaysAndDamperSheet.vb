@@ -126,7 +126,7 @@ Partial Public Class maincad
     ''' Writes the damper sheet of the DXF: the damper name as title, then one line per floor with
     ''' the number of damper points (CadData type 200 and 201 rows) and their strength factors.
     ''' </summary>
-    Private Sub DANPER2()
+    Private Sub WriteDamperSheet()
         Dim i, kai As Integer
         Dim cnt1, cnt2 As Integer
         Dim buff As String

@@ -270,7 +270,7 @@ ProcessSelection_01:
 
 		If StructuralCalc.SharedState.WorkSentakuSyile = 0 And StructuralCalc.SharedState.Kaku3Count <> 0 Then
 			StructuralCalc.SharedState.Situmei2 = ""
-			Call CadSenKukeiReverce1()
+			Call SelectTriangleAtClick()
 			If _pendingLineCount <> 0 Then
 				CheckＤＦ床面積.Checked = False
 				Call ProcessCadData()

@@ -241,9 +241,9 @@ Partial Public Class maincad
         ' This also runs under WorkStyle 110, where only the Kaku3 path is tried.
         If Not Kaku4Selected Then
             SharedState.Situmei2 = ""
-            Call CadSenKukeiReverce1()
+            Call SelectTriangleAtClick()
             If SharedState.SentakuKaku3Count > 0 Then
-                ' Kaku3 rows are copied only in mode 0, and only when CadSenKukeiReverce1 left
+                ' Kaku3 rows are copied only in mode 0, and only when SelectTriangleAtClick left
                 ' SentakuZumiChk set.
                 If SharedState.WorkSentakuSyile = 0 And SharedState.SentakuZumiChk = True Then
                     For Index = 1 To SharedState.LineCount
@@ -300,7 +300,7 @@ Partial Public Class maincad
         ' skip the Kaku3 fallback.
         If SharedState.SentakuZumiChk = False Then
             SharedState.Situmei2 = ""
-            Call CadSenKukeiReverce1()
+            Call SelectTriangleAtClick()
         End If
 
         If SharedState.SentakuZumiChk = True Then

@@ -1444,14 +1444,14 @@ Partial Public Class maincad
             ElseIf JTCHK2 = True Then
                 WriteWallSpecPage2()
             End If
-            ' When neither damper flag is set, only DANPER2 is skipped. The jump lands before
+            ' When neither damper flag is set, only WriteDamperSheet is skipped. The jump lands before
             ' WriteKaku4Records, which runs for every floor. _baseValue is raised by 20000
             ' whatever was printed before. Example: both sheets plus dampers give 40000, 60000 and
-            ' 80000 at the three calls; no sheets plus dampers give 60000 for DANPER2.
+            ' 80000 at the three calls; no sheets plus dampers give 60000 for WriteDamperSheet.
             If SharedState.DanperUMUchk = False And SharedState.Danper2UMUchk = False Then GoTo 1397
             _baseValue = _baseValue + 20000
             _baseX = 30000
-            DANPER2()
+            WriteDamperSheet()
         End If
 1397:
         WriteKaku4Records()

@@ -5,7 +5,7 @@ Namespace TaiChk6
         Inherits Form
 
         '３角形選択
-        Private Sub CadSenKukeiReverce1()
+        Private Sub SelectTriangleAtClick()
 
             ' Picks the triangle on floor Kaisu whose interior holds the click. A horizontal probe
             ' line at y = BaseOffset is cut against each triangle edge, and the click is inside
