@@ -30,7 +30,7 @@ Partial Public Class insatu
         _currentY = _currentY + 5
         linePen.Width = 0.3
         _startY = _currentY
-        g.DrawLine(linePen, CSng(SharedState.PLeft), CSng(_currentY), CSng(SharedState.PLeft + 181), CSng(_currentY))
+        g.DrawLine(linePen, CSng(SharedState.PLeft), _currentY, CSng(SharedState.PLeft + 181), _currentY)
         fontSize = 9
         prnFont.Dispose()
         prnFont = New Font(SharedState.InsatuFont, fontSize, FontStyle.Regular)
@@ -56,7 +56,7 @@ Partial Public Class insatu
         linePen.Width = 0.1
         _currentY = _currentY + 3
         _bottomOffset = _currentY
-        g.DrawLine(linePen, CSng(SharedState.PLeft), CSng(_currentY), CSng(SharedState.PLeft + 181), CSng(_currentY))
+        g.DrawLine(linePen, CSng(SharedState.PLeft), _currentY, CSng(SharedState.PLeft + 181), _currentY)
         _currentY = _currentY + 3
 
         ' The alternate branch prints the Y-suffixed centre values but the X-suffixed eccentric
@@ -109,7 +109,7 @@ Partial Public Class insatu
         drawY = CSng(_currentY - textSize.Height / 2)
         g.DrawString(_currentText, prnFont, Brushes.Black, drawX, drawY)
         _currentY = _currentY + 3
-        g.DrawLine(linePen, CSng(SharedState.PLeft), CSng(_currentY), CSng(SharedState.PLeft + 181), CSng(_currentY))
+        g.DrawLine(linePen, CSng(SharedState.PLeft), _currentY, CSng(SharedState.PLeft + 181), _currentY)
         _currentY = _currentY + 3
 
         If _isAlternate = True Then
@@ -148,7 +148,7 @@ Partial Public Class insatu
         drawY = CSng(_currentY - textSize.Height / 2)
         g.DrawString(_currentText, prnFont, Brushes.Black, drawX, drawY)
         _currentY = _currentY + 3
-        g.DrawLine(linePen, CSng(SharedState.PLeft), CSng(_currentY), CSng(SharedState.PLeft + 181), CSng(_currentY))
+        g.DrawLine(linePen, CSng(SharedState.PLeft), _currentY, CSng(SharedState.PLeft + 181), _currentY)
 
         _currentY = _currentY + 3
         If _isAlternate = True Then
@@ -231,8 +231,8 @@ Partial Public Class insatu
         _currentY = _currentY + 3
 
         _bottomOffset = _currentY
-        g.DrawLine(linePen, CSng(SharedState.PLeft), CSng(_currentY), CSng(SharedState.PLeft + 181), CSng(_currentY))
-        g.DrawLine(linePen, CSng(SharedState.PLeft), CSng(_blockStartY), CSng(SharedState.PLeft + 181), CSng(_blockStartY))
+        g.DrawLine(linePen, CSng(SharedState.PLeft), _currentY, CSng(SharedState.PLeft + 181), _currentY)
+        g.DrawLine(linePen, CSng(SharedState.PLeft), _blockStartY, CSng(SharedState.PLeft + 181), _blockStartY)
         _currentY = _currentY + 3
         If _isAlternate = True Then
             If SharedState.TaiShindan = 1 Then
@@ -270,7 +270,7 @@ Partial Public Class insatu
         drawY = CSng(_currentY - textSize.Height / 2)
         g.DrawString(_currentText, prnFont, Brushes.Black, drawX, drawY)
         _currentY = _currentY + 3
-        g.DrawLine(linePen, CSng(SharedState.PLeft), CSng(_currentY), CSng(SharedState.PLeft + 181), CSng(_currentY))
+        g.DrawLine(linePen, CSng(SharedState.PLeft), _currentY, CSng(SharedState.PLeft + 181), _currentY)
         _currentY = _currentY + 3
         '変心率の計算
         If _isAlternate = True Then
@@ -297,7 +297,7 @@ Partial Public Class insatu
             g.DrawString(_currentText, prnFont, Brushes.Black, drawX, drawY)
         End If
         _currentY = _currentY + 3
-        g.DrawLine(linePen, CSng(SharedState.PLeft), CSng(_currentY), CSng(SharedState.PLeft + 181), CSng(_currentY))
+        g.DrawLine(linePen, CSng(SharedState.PLeft), _currentY, CSng(SharedState.PLeft + 181), _currentY)
         _currentY = _currentY + 3
         '変心率による設計
         _currentText = Messages.jlr()
@@ -358,10 +358,10 @@ Partial Public Class insatu
         ' Outer edges use the 0.3 pen and inner rules the 0.1 pen. The side rules are drawn last
         ' so they run from _startY down to the final bottom rule.
         linePen.Width = 0.3
-        g.DrawLine(linePen, CSng(SharedState.PLeft), CSng(_currentY), CSng(SharedState.PLeft + 181), CSng(_currentY))
+        g.DrawLine(linePen, CSng(SharedState.PLeft), _currentY, CSng(SharedState.PLeft + 181), _currentY)
 
-        g.DrawLine(linePen, CSng(SharedState.PLeft), CSng(_startY), CSng(SharedState.PLeft), CSng(_currentY))
-        g.DrawLine(linePen, CSng(SharedState.PLeft + 181), CSng(_startY), CSng(SharedState.PLeft + 181), CSng(_currentY))
+        g.DrawLine(linePen, CSng(SharedState.PLeft), _startY, CSng(SharedState.PLeft), _currentY)
+        g.DrawLine(linePen, CSng(SharedState.PLeft + 181), _startY, CSng(SharedState.PLeft + 181), _currentY)
 
         prnFont.Dispose()
         linePen.Dispose()

@@ -243,7 +243,7 @@ Partial Public Class insatu
 
             mojiBrush.Color = ColorTranslator.FromOle(RGB(208, 208, 208))
             SingleArray(1) = CSng(PLeft)
-            SingleArray(2) = CSng(_currentY)
+            SingleArray(2) = _currentY
             SingleArray(3) = 180
             SingleArray(4) = 10
             ' Filling before the rules keeps the grey from covering them.
@@ -329,7 +329,7 @@ Partial Public Class insatu
             _startY = _currentY
             mojiBrush.Color = ColorTranslator.FromOle(RGB(208, 208, 208))
             SingleArray(1) = CSng(PLeft)
-            SingleArray(2) = CSng(_currentY)
+            SingleArray(2) = _currentY
             SingleArray(3) = 180
             SingleArray(4) = 10
             g.FillRectangle(mojiBrush, SingleArray(1), SingleArray(2), SingleArray(3), SingleArray(4))
