@@ -25,12 +25,12 @@ Partial Public Class insatu
         ' An offset of 5 or less is taken off the default margin, so an offset of 3 gives PLeft
         ' 17. Above 5, a fixed 15 mm is used instead. A negative offset widens the margin.
         If _leftOffset <= 5 Then
-            SharedState.PLeft = CInt(20 - _leftOffset)
+            SharedState.PLeft = 20 - _leftOffset
         Else
             SharedState.PLeft = 15
         End If
         If _topOffset <= 5 Then
-            SharedState.PTop = CInt(15 - _topOffset)
+            SharedState.PTop = 15 - _topOffset
         Else
             SharedState.PTop = 10
         End If

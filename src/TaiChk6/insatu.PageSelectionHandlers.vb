@@ -71,7 +71,7 @@ Partial Public Class insatu
             '全頁選択
             Check全頁選択.Text = Messages.ilk()
             ' This color marks the selected state, the same one used for Check接合.
-            Check全頁選択.BackColor = Color.FromArgb(CType(192, Integer), CType(255, Integer), CType(255, Integer))
+            Check全頁選択.BackColor = Color.FromArgb(192, 255, 255)
             If Check軸組Ｘ方向.Enabled = True Then Check軸組Ｘ方向.Checked = True
             If Check軸組Ｙ方向.Enabled = True Then Check軸組Ｙ方向.Checked = True
             If Check軸組斜め方向.Enabled = True Then Check軸組斜め方向.Checked = True
@@ -232,9 +232,9 @@ Partial Public Class insatu
     ''' </summary>
     Private Sub OnJointCheckChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles Check接合.CheckedChanged
         If Check接合.Checked Then
-            Check接合.BackColor = Color.FromArgb(CType(192, Integer), CType(255, Integer), CType(255, Integer))
+            Check接合.BackColor = Color.FromArgb(192, 255, 255)
             maincad.Check接合.Checked = True
-            maincad.Check接合.BackColor = Color.FromArgb(CType(192, Integer), CType(255, Integer), CType(255, Integer))
+            maincad.Check接合.BackColor = Color.FromArgb(192, 255, 255)
             maincad.接合部仕様ToolStripMenuItem.Checked = True
             maincad.Check概要接合部.Checked = True
             SetugoSiyoChk = True

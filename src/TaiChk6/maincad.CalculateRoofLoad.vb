@@ -498,7 +498,7 @@ Finish:
 		Text屋根地震時重量2.Text = ""
 		' Colours the weight group pale green only when Check未計算 is checked.
 		If Check未計算.Checked = True Then
-			Group屋根重量2.BackColor = System.Drawing.Color.FromArgb((CType(230, Integer)), (CType(255, Integer)), (CType(230, Integer)))
+			Group屋根重量2.BackColor = System.Drawing.Color.FromArgb(230, 255, 230)
 		End If
 	End Sub
 

@@ -24,7 +24,7 @@ Partial Class maincad
         KSFont = New Font(Messages.hqg, FsizePoint, FontStyle.Regular)
 
         Dim stf As New StringFormat
-        Dim sba As New SolidBrush(ColorTranslator.FromOle(CInt(RGB(0, 0, 0))))
+        Dim sba As New SolidBrush(ColorTranslator.FromOle(RGB(0, 0, 0)))
         Dim sx, sy As Single
         Dim sbr As SizeF
         Dim Kmes As String = ""
@@ -154,8 +154,8 @@ Partial Class maincad
         Dim sbr As SolidBrush
         Dim sp As Rectangle
 
-        penCAD_KABE = New Pen(ColorTranslator.FromOle(CInt(RGB(100, 100, 100))))
-        sbr = New SolidBrush(ColorTranslator.FromOle(CInt(RGB(100, 100, 100))))
+        penCAD_KABE = New Pen(ColorTranslator.FromOle(RGB(100, 100, 100)))
+        sbr = New SolidBrush(ColorTranslator.FromOle(RGB(100, 100, 100)))
         ' Index 0 is unused. Indexes 1-4 take coordinates and 5-6 the perpendicular offset.
         ReDim S(6)
 

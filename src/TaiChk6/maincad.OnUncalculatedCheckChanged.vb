@@ -14,48 +14,48 @@ Partial Public Class maincad
     ''' </summary>
     Private Sub OnUncalculatedCheckChanged(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles Check未計算.CheckedChanged
         If Check未計算.Checked = True Then
-            Check未計算.BackColor = Color.FromArgb(CType(0, Integer), CType(192, Integer), CType(0, Integer))
+            Check未計算.BackColor = Color.FromArgb(0, 192, 0)
             'グループ枠の色
             If Val(Text屋根地震時重量1.Text) = 0 Then
-                Group屋根重量1.BackColor = Color.FromArgb(CType(230, Integer), CType(255, Integer), CType(230, Integer))
+                Group屋根重量1.BackColor = Color.FromArgb(230, 255, 230)
             End If
             If Val(Text外壁重量1.Text) = 0 Then
-                Group外壁重量1.BackColor = Color.FromArgb(CType(230, Integer), CType(255, Integer), CType(230, Integer))
+                Group外壁重量1.BackColor = Color.FromArgb(230, 255, 230)
             End If
             If Val(Text内壁重量1.Text) = 0 Then
-                Group内壁重量1.BackColor = Color.FromArgb(CType(230, Integer), CType(255, Integer), CType(230, Integer))
+                Group内壁重量1.BackColor = Color.FromArgb(230, 255, 230)
             End If
             If Val(Text床地震時重量1.Text) = 0 Then
-                Group床重量1.BackColor = Color.FromArgb(CType(230, Integer), CType(255, Integer), CType(230, Integer))
+                Group床重量1.BackColor = Color.FromArgb(230, 255, 230)
             End If
             If Val(Textバル地震時重量1.Text) = 0 Then
-                Groupバルコニー重量1.BackColor = Color.FromArgb(CType(230, Integer), CType(255, Integer), CType(230, Integer))
+                Groupバルコニー重量1.BackColor = Color.FromArgb(230, 255, 230)
             End If
             '----
             If Val(Text屋根地震時重量2.Text) = 0 Then
-                Group屋根重量2.BackColor = Color.FromArgb(CType(230, Integer), CType(255, Integer), CType(230, Integer))
+                Group屋根重量2.BackColor = Color.FromArgb(230, 255, 230)
             End If
             If Val(Text外壁重量2.Text) = 0 Then
-                Group外壁重量2.BackColor = Color.FromArgb(CType(230, Integer), CType(255, Integer), CType(230, Integer))
+                Group外壁重量2.BackColor = Color.FromArgb(230, 255, 230)
             End If
             If Val(Text内壁重量2.Text) = 0 Then
-                Group内壁重量2.BackColor = Color.FromArgb(CType(230, Integer), CType(255, Integer), CType(230, Integer))
+                Group内壁重量2.BackColor = Color.FromArgb(230, 255, 230)
             End If
             If Val(Text床地震時重量2.Text) = 0 Then
-                Group床重量2.BackColor = Color.FromArgb(CType(230, Integer), CType(255, Integer), CType(230, Integer))
+                Group床重量2.BackColor = Color.FromArgb(230, 255, 230)
             End If
             If Val(Textバル地震時重量2.Text) = 0 Then
-                Groupバルコニー重量2.BackColor = Color.FromArgb(CType(230, Integer), CType(255, Integer), CType(230, Integer))
+                Groupバルコニー重量2.BackColor = Color.FromArgb(230, 255, 230)
             End If
             '----
             If Val(Text屋根地震時重量3.Text) = 0 Then
-                Group屋根重量3.BackColor = Color.FromArgb(CType(230, Integer), CType(255, Integer), CType(230, Integer))
+                Group屋根重量3.BackColor = Color.FromArgb(230, 255, 230)
             End If
             If Val(Text外壁重量3.Text) = 0 Then
-                Group外壁重量3.BackColor = Color.FromArgb(CType(230, Integer), CType(255, Integer), CType(230, Integer))
+                Group外壁重量3.BackColor = Color.FromArgb(230, 255, 230)
             End If
             If Val(Text内壁重量3.Text) = 0 Then
-                Group内壁重量3.BackColor = Color.FromArgb(CType(230, Integer), CType(255, Integer), CType(230, Integer))
+                Group内壁重量3.BackColor = Color.FromArgb(230, 255, 230)
             End If
         Else
             Check未計算.BackColor = Color.Gray
