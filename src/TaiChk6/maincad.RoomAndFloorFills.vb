@@ -137,7 +137,7 @@ Partial Public Class maincad
                                 fillBrush = New System.Drawing.SolidBrush(System.Drawing.ColorTranslator.FromOle(RGB(245, 255, 255)))
                             End If
 
-                            _graphics.FillPolygon(CType(fillBrush, SolidBrush), polygon, System.Drawing.Drawing2D.FillMode.Winding)
+                            _graphics.FillPolygon(fillBrush, polygon, System.Drawing.Drawing2D.FillMode.Winding)
                         End If
 
                         _graphics.DrawPolygon(outlinePen, polygon)
@@ -288,7 +288,7 @@ Partial Public Class maincad
                             fillBrush.Dispose()
                             fillBrush = New System.Drawing.SolidBrush(System.Drawing.ColorTranslator.FromOle(RGB(245, 255, 255)))
 
-                            _graphics.FillPolygon(CType(fillBrush, SolidBrush), polygon, System.Drawing.Drawing2D.FillMode.Winding)
+                            _graphics.FillPolygon(fillBrush, polygon, System.Drawing.Drawing2D.FillMode.Winding)
                         End If
 
                         ' Replaces the blue pen for every rectangle drawn here.
