@@ -214,7 +214,7 @@ Partial Public Class maincad
         ' The tabs stay disabled until ApplyCorrectedWeights re-enables them, so the panel is the
         ' only thing the user can work in.
         Panel簡易重量算定.Visible = True
-        Panel簡易重量算定.Top = Int(TabControl1.Top + 50)
+        Panel簡易重量算定.Top = TabControl1.Top + 50
         ' Centres the panel over the tab control. Example: with tab Left 10 and Width 1000 and
         ' panel Width 600, Left becomes 10 + 200 = 210. A panel wider than the tabs starts left of
         ' the tab's edge.

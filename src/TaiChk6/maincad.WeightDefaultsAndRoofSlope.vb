@@ -363,7 +363,7 @@ Partial Public Class maincad
             Case = 1
 
                 SharedState.積雪算定No = 2
-                Panel積雪割増.Top = Int(TabControl1.Top + 100)
+                Panel積雪割増.Top = TabControl1.Top + 100
                 Panel積雪割増.Left = Int(TabControl1.Left + (TabControl1.Width - Panel積雪割増.Width) / 2)
                 TabControl1.Enabled = False
                 Label297.Visible = False : Text積割増計3.Visible = False : Text積割増計3.Text = ""
@@ -374,7 +374,7 @@ Partial Public Class maincad
             Case = 2
 
                 SharedState.積雪算定No = 3
-                Panel積雪割増.Top = Int(TabControl1.Top + 100)
+                Panel積雪割増.Top = TabControl1.Top + 100
                 Panel積雪割増.Left = Int(TabControl1.Left + (TabControl1.Width - Panel積雪割増.Width) / 2)
                 TabControl1.Enabled = False
                 Label297.Visible = False : Text積割増計3.Visible = False : Text積割増計3.Text = ""
@@ -384,7 +384,7 @@ Partial Public Class maincad
 
             Case = 3
                 SharedState.積雪算定No = 4
-                Panel積雪割増.Top = Int(TabControl1.Top + 100)
+                Panel積雪割増.Top = TabControl1.Top + 100
                 Panel積雪割増.Left = Int(TabControl1.Left + (TabControl1.Width - Panel積雪割増.Width) / 2)
                 TabControl1.Enabled = False
                 Label297.Visible = False : Text積割増計3.Visible = False : Text積割増計3.Text = ""
@@ -395,7 +395,7 @@ Partial Public Class maincad
             Case = 4
 
                 SharedState.積雪算定No = 5
-                Panel積雪割増.Top = Int(TabControl1.Top + 100)
+                Panel積雪割増.Top = TabControl1.Top + 100
                 Panel積雪割増.Left = Int(TabControl1.Left + (TabControl1.Width - Panel積雪割増.Width) / 2)
                 TabControl1.Enabled = False
                 Label296.Visible = False : Label297.Visible = False : Text積割増計3.Visible = False : Text積割増計2.Visible = False
@@ -404,7 +404,7 @@ Partial Public Class maincad
                 Panel積雪割増.Visible = True
             Case = 5
                 SharedState.積雪算定No = 6
-                Panel積雪割増.Top = Int(TabControl1.Top + 100)
+                Panel積雪割増.Top = TabControl1.Top + 100
                 Panel積雪割増.Left = Int(TabControl1.Left + (TabControl1.Width - Panel積雪割増.Width) / 2)
                 TabControl1.Enabled = False
                 Label296.Visible = False : Label297.Visible = False : Text積割増計3.Visible = False : Text積割増計2.Visible = False
