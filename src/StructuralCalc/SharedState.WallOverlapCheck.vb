@@ -148,36 +148,31 @@ err01:
             ' limit, the number picks that character of the table, so 3 gives the third character.
             ' Above the limit, the digits are shown, so 49 gives "49".
             If AxisNameNumber <= 48 Then
-                Dim stTF As String = Messages.nmh
-                JikuNameHen = Mid(stTF, AxisNameNumber, 1)
+                JikuNameHen = Mid(Messages.nmh, AxisNameNumber, 1)
             Else
                 JikuNameHen = CStr(AxisNameNumber)
             End If
         ElseIf Hoko = 2 Then
             If AxisNameNumber <= 48 Then
-                Dim stTF As String = Messages.nmi
-                JikuNameHen = Mid(stTF, AxisNameNumber, 1)
+                JikuNameHen = Mid(Messages.nmi, AxisNameNumber, 1)
             Else
                 JikuNameHen = CStr(AxisNameNumber)
             End If
         ElseIf Hoko = 4 Then
             If AxisNameNumber <= 20 Then
-                Dim stTF As String = Messages.qjk
-                JikuNameHen = Mid(stTF, AxisNameNumber, 1)
+                JikuNameHen = Mid(Messages.qjk, AxisNameNumber, 1)
             Else
                 JikuNameHen = CStr(AxisNameNumber)
             End If
         ElseIf Hoko = 5 Then
             If AxisNameNumber <= 26 Then
-                Dim stTF As String = Messages.nmj
-                JikuNameHen = Mid(stTF, AxisNameNumber, 1)
+                JikuNameHen = Mid(Messages.nmj, AxisNameNumber, 1)
             Else
                 JikuNameHen = CStr(AxisNameNumber)
             End If
         ElseIf Hoko = 6 Then
             If AxisNameNumber <= 26 Then
-                Dim stTF As String = Messages.nmk
-                JikuNameHen = Mid(stTF, AxisNameNumber, 1)
+                JikuNameHen = Mid(Messages.nmk, AxisNameNumber, 1)
             Else
                 JikuNameHen = CStr(AxisNameNumber)
             End If
