@@ -167,8 +167,7 @@ Partial Public Class insatu
         _currentText = Messages.iki() & Format(SharedState.TyokaKabeRituX(_sectionIndex - 1), Messages.ieo())
         ' The text is padded to 10 characters, then right-aligned so that its right edge sits at
         ' PW+53.
-        Dim Space4 As Integer = 10 - Len(_currentText)
-        _currentText = Space(Space4) & _currentText
+        _currentText = Space(10 - Len(_currentText)) & _currentText
         Dim Sisu5 As SizeF = Gps.MeasureString(_currentText, HFont, 1000, SF)
         XS = PW + 53 - Sisu5.Width
         YS = _currentY - Sisu5.Height / 2
@@ -176,8 +175,7 @@ Partial Public Class insatu
 
         ''Y軸
         _currentText = Messages.ikj() & Format(SharedState.TyokaKabeRituY(_sectionIndex - 1), Messages.ieo())
-        Dim Space6 As Integer = 10 - Len(_currentText)
-        _currentText = Space(Space6) & _currentText
+        _currentText = Space(10 - Len(_currentText)) & _currentText
         Dim Sisu6 As SizeF = Gps.MeasureString(_currentText, HFont, 1000, SF)
         ' The Y-direction value ends at PW+80, to the right of the X value in the same row.
         XS = PW + 80 - Sisu6.Width
@@ -194,8 +192,7 @@ Partial Public Class insatu
 
             ' The column ratio reuses the X-value slot that ends at PW+53.
             _currentText = Format(SharedState.TyokaHasiraRitu(_sectionIndex - 1), Messages.ieo())
-            Dim Space3 As Integer = 10 - Len(_currentText)
-            _currentText = Space(Space3) & _currentText
+            _currentText = Space(10 - Len(_currentText)) & _currentText
             Dim Sisu3 As SizeF = Gps.MeasureString(_currentText, HFont, 1000, SF)
             XS = PW + 53 - Sisu3.Width
             YS = _currentY - Sisu3.Height / 2

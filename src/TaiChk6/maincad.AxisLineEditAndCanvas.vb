@@ -349,8 +349,7 @@ Partial Public Class maincad
             Exit Sub
         End If
         Dim oldImage As Image = sub_bord.Image
-        Dim wkBmp As New Bitmap(sub_bord.Width, sub_bord.Height)
-        sub_bord.Image = wkBmp
+        sub_bord.Image = New Bitmap(sub_bord.Width, sub_bord.Height)
         If _drawGraphics IsNot Nothing Then _drawGraphics.Dispose()
         If oldImage IsNot Nothing Then oldImage.Dispose()
         _drawGraphics = Graphics.FromImage(sub_bord.Image)
