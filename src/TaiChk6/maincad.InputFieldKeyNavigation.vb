@@ -27,7 +27,7 @@ Namespace TaiChk6
         ''' goes to the same field as Down.
         ''' </summary>
         Private Sub NavigateEnterToBusinessReg(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles Text設計住所２.KeyPress
-            If e.KeyChar = Chr(13) Then
+            If e.KeyChar = ChrW(Keys.Enter) Then
                 Text設計事登録.Focus()
                 e.Handled = True
             End If
@@ -53,7 +53,7 @@ Namespace TaiChk6
             End Select
         End Sub
         Private Sub NavigateEnterToBusinessName1(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles Text設計事登録.KeyPress
-            If e.KeyChar = Chr(13) Then
+            If e.KeyChar = ChrW(Keys.Enter) Then
                 ProjectNameTextBox1.Focus()
                 e.Handled = True
             End If
@@ -74,7 +74,7 @@ Namespace TaiChk6
             End Select
         End Sub
         Private Sub NavigateEnterToBusinessName2(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles ProjectNameTextBox1.KeyPress
-            If e.KeyChar = Chr(13) Then
+            If e.KeyChar = ChrW(Keys.Enter) Then
                 ProjectNameTextBox2.Focus()
                 e.Handled = True
             End If
@@ -95,7 +95,7 @@ Namespace TaiChk6
             End Select
         End Sub
         Private Sub NavigateEnterToQualification(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles ProjectNameTextBox2.KeyPress
-            If e.KeyChar = Chr(13) Then
+            If e.KeyChar = ChrW(Keys.Enter) Then
                 Text設計資格.Focus()
                 e.Handled = True
             End If
@@ -116,7 +116,7 @@ Namespace TaiChk6
             End Select
         End Sub
         Private Sub NavigateEnterToName(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles Text設計資格.KeyPress
-            If e.KeyChar = Chr(13) Then
+            If e.KeyChar = ChrW(Keys.Enter) Then
                 Text設計氏名.Focus()
                 e.Handled = True
             End If
@@ -138,7 +138,7 @@ Namespace TaiChk6
             End Select
         End Sub
         Private Sub NavigateEnterToPhone(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles Text設計氏名.KeyPress
-            If e.KeyChar = Chr(13) Then
+            If e.KeyChar = ChrW(Keys.Enter) Then
                 Text設計電話.Focus()
                 e.Handled = True
             End If
@@ -163,7 +163,7 @@ Namespace TaiChk6
         ''' Enter on Text設計電話 goes to Text設計郵便, matching Down.
         ''' </summary>
         Private Sub NavigateEnterToPostal(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles Text設計電話.KeyPress
-            If e.KeyChar = Chr(13) Then
+            If e.KeyChar = ChrW(Keys.Enter) Then
                 Text設計郵便.Focus()
                 e.Handled = True
             End If
@@ -237,19 +237,19 @@ Namespace TaiChk6
         ''' Enter walks the same ring as Down: 1, 2, 3, 4, then back to 1.
         ''' </summary>
         Private Sub NavigateEnterToCylatixConsultant2(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles TextCylatixConsultant1.KeyPress
-            If e.KeyChar = Chr(13) Then
+            If e.KeyChar = ChrW(Keys.Enter) Then
                 TextCylatixConsultant2.Focus()
                 e.Handled = True
             End If
         End Sub
         Private Sub NavigateEnterToCylatixConsultant3(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles TextCylatixConsultant2.KeyPress
-            If e.KeyChar = Chr(13) Then
+            If e.KeyChar = ChrW(Keys.Enter) Then
                 TextCylatixConsultant3.Focus()
                 e.Handled = True
             End If
         End Sub
         Private Sub NavigateEnterToCylatixConsultant4(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles TextCylatixConsultant3.KeyPress
-            If e.KeyChar = Chr(13) Then
+            If e.KeyChar = ChrW(Keys.Enter) Then
                 TextCylatixConsultant4.Focus()
                 e.Handled = True
             End If
@@ -259,7 +259,7 @@ Namespace TaiChk6
         ''' the group.
         ''' </summary>
         Private Sub NavigateEnterToCylatixConsultant1(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles TextCylatixConsultant4.KeyPress
-            If e.KeyChar = Chr(13) Then
+            If e.KeyChar = ChrW(Keys.Enter) Then
                 TextCylatixConsultant1.Focus()
                 e.Handled = True
             End If
@@ -394,7 +394,7 @@ Namespace TaiChk6
         ''' matches Down.
         ''' </summary>
         Private Sub NavigateEnterToWallDampStrength(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles Text制震壁付.KeyPress
-            If e.KeyChar = Chr(13) Then
+            If e.KeyChar = ChrW(Keys.Enter) Then
                 Text制震壁付耐力.Focus()
                 e.Handled = True
             End If
@@ -406,7 +406,7 @@ Namespace TaiChk6
         ''' the Down key, including the skip of a disabled Text制震壁付剛性.
         ''' </summary>
         Private Sub NavigateEnterToWallDampStiffness(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles Text制震壁付耐力.KeyPress
-            If e.KeyChar = Chr(13) Then
+            If e.KeyChar = ChrW(Keys.Enter) Then
                 If Text制震壁付剛性.Enabled Then
                     Text制震壁付剛性.Focus()
                 Else
@@ -422,7 +422,7 @@ Namespace TaiChk6
         ''' The filter is the same as for Text制震壁付耐力. Enter closes the ring back to Text制震壁付.
         ''' </summary>
         Private Sub NavigateEnterToWallDamp(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles Text制震壁付剛性.KeyPress
-            If e.KeyChar = Chr(13) Then
+            If e.KeyChar = ChrW(Keys.Enter) Then
                 Text制震壁付.Focus()
                 e.Handled = True
             ElseIf (e.KeyChar < StructuralCalc.Messages.П() Or e.KeyChar > StructuralCalc.Messages.hrp()) AndAlso (e.KeyChar <> StructuralCalc.Messages.ilm() And e.KeyChar <> StructuralCalc.Messages.iln()) Then
@@ -434,7 +434,7 @@ Namespace TaiChk6
         ''' Enter on Text制震仕口 goes to Text制震仕口耐力, matching Down.
         ''' </summary>
         Private Sub NavigateEnterToJointDampStrength(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles Text制震仕口.KeyPress
-            If e.KeyChar = Chr(13) Then
+            If e.KeyChar = ChrW(Keys.Enter) Then
                 Text制震仕口耐力.Focus()
                 e.Handled = True
             End If
@@ -445,7 +445,7 @@ Namespace TaiChk6
         ''' and wraps to Text制震仕口.
         ''' </summary>
         Private Sub NavigateEnterToJointDampStiffness(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles Text制震仕口耐力.KeyPress
-            If e.KeyChar = Chr(13) Then
+            If e.KeyChar = ChrW(Keys.Enter) Then
                 If Text制震仕口剛性.Enabled Then
                     Text制震仕口剛性.Focus()
                 Else
@@ -462,7 +462,7 @@ Namespace TaiChk6
         ''' start of the joint ring.
         ''' </summary>
         Private Sub NavigateEnterToJointDamp(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles Text制震仕口剛性.KeyPress
-            If e.KeyChar = Chr(13) Then
+            If e.KeyChar = ChrW(Keys.Enter) Then
                 Text制震仕口.Focus()
                 e.Handled = True
             ElseIf (e.KeyChar < StructuralCalc.Messages.П() Or e.KeyChar > StructuralCalc.Messages.hrp()) AndAlso (e.KeyChar <> StructuralCalc.Messages.ilm() And e.KeyChar <> StructuralCalc.Messages.iln()) Then
@@ -704,7 +704,7 @@ Namespace TaiChk6
         ''' so on to Text床倍率5, then back to Text床倍率仕様1.
         ''' </summary>
         Private Sub NavigateEnterToFloorRatio1(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles Text床倍率仕様1.KeyPress
-            If e.KeyChar = Chr(13) Then
+            If e.KeyChar = ChrW(Keys.Enter) Then
                 Text床倍率1.Focus()
                 e.Handled = True
             End If
@@ -716,7 +716,7 @@ Namespace TaiChk6
         ''' spec field.
         ''' </summary>
         Private Sub NavigateEnterToFloorRatioSpec2(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles Text床倍率1.KeyPress
-            If e.KeyChar = Chr(13) Then
+            If e.KeyChar = ChrW(Keys.Enter) Then
                 Text床倍率仕様2.Focus()
                 e.Handled = True
             ElseIf (e.KeyChar < StructuralCalc.Messages.П() Or e.KeyChar > StructuralCalc.Messages.hrp()) AndAlso (e.KeyChar <> StructuralCalc.Messages.ilm() And e.KeyChar <> StructuralCalc.Messages.iln()) Then
@@ -725,14 +725,14 @@ Namespace TaiChk6
         End Sub
 
         Private Sub NavigateEnterToFloorRatio2(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles Text床倍率仕様2.KeyPress
-            If e.KeyChar = Chr(13) Then
+            If e.KeyChar = ChrW(Keys.Enter) Then
                 Text床倍率2.Focus()
                 e.Handled = True
             End If
         End Sub
 
         Private Sub NavigateEnterToFloorRatioSpec3(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles Text床倍率2.KeyPress
-            If e.KeyChar = Chr(13) Then
+            If e.KeyChar = ChrW(Keys.Enter) Then
                 Text床倍率仕様3.Focus()
                 e.Handled = True
             ElseIf (e.KeyChar < StructuralCalc.Messages.П() Or e.KeyChar > StructuralCalc.Messages.hrp()) AndAlso (e.KeyChar <> StructuralCalc.Messages.ilm() And e.KeyChar <> StructuralCalc.Messages.iln()) Then
@@ -741,14 +741,14 @@ Namespace TaiChk6
         End Sub
 
         Private Sub NavigateEnterToFloorRatio3(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles Text床倍率仕様3.KeyPress
-            If e.KeyChar = Chr(13) Then
+            If e.KeyChar = ChrW(Keys.Enter) Then
                 Text床倍率3.Focus()
                 e.Handled = True
             End If
         End Sub
 
         Private Sub NavigateEnterToFloorRatioSpec4(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles Text床倍率3.KeyPress
-            If e.KeyChar = Chr(13) Then
+            If e.KeyChar = ChrW(Keys.Enter) Then
                 Text床倍率仕様4.Focus()
                 e.Handled = True
             ElseIf (e.KeyChar < StructuralCalc.Messages.П() Or e.KeyChar > StructuralCalc.Messages.hrp()) AndAlso (e.KeyChar <> StructuralCalc.Messages.ilm() And e.KeyChar <> StructuralCalc.Messages.iln()) Then
@@ -757,14 +757,14 @@ Namespace TaiChk6
         End Sub
 
         Private Sub NavigateEnterToFloorRatio4(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles Text床倍率仕様4.KeyPress
-            If e.KeyChar = Chr(13) Then
+            If e.KeyChar = ChrW(Keys.Enter) Then
                 Text床倍率4.Focus()
                 e.Handled = True
             End If
         End Sub
 
         Private Sub NavigateEnterToFloorRatioSpec5(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles Text床倍率4.KeyPress
-            If e.KeyChar = Chr(13) Then
+            If e.KeyChar = ChrW(Keys.Enter) Then
                 Text床倍率仕様5.Focus()
                 e.Handled = True
             ElseIf (e.KeyChar < StructuralCalc.Messages.П() Or e.KeyChar > StructuralCalc.Messages.hrp()) AndAlso (e.KeyChar <> StructuralCalc.Messages.ilm() And e.KeyChar <> StructuralCalc.Messages.iln()) Then
@@ -773,7 +773,7 @@ Namespace TaiChk6
         End Sub
 
         Private Sub NavigateEnterToFloorRatio5(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles Text床倍率仕様5.KeyPress
-            If e.KeyChar = Chr(13) Then
+            If e.KeyChar = ChrW(Keys.Enter) Then
                 Text床倍率5.Focus()
                 e.Handled = True
             End If
@@ -784,7 +784,7 @@ Namespace TaiChk6
         ''' closing the loop.
         ''' </summary>
         Private Sub NavigateEnterToFloorRatioSpec1(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles Text床倍率5.KeyPress
-            If e.KeyChar = Chr(13) Then
+            If e.KeyChar = ChrW(Keys.Enter) Then
                 Text床倍率仕様1.Focus()
                 e.Handled = True
             ElseIf (e.KeyChar < StructuralCalc.Messages.П() Or e.KeyChar > StructuralCalc.Messages.hrp()) AndAlso (e.KeyChar <> StructuralCalc.Messages.ilm() And e.KeyChar <> StructuralCalc.Messages.iln()) Then
