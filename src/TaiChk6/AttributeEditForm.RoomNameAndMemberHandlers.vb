@@ -80,7 +80,7 @@ Partial Public Class AttributeEditForm
         ' must be read into _labels first.
         If CallByName(sender, Messages.SenderIndexProperty(), CallType.Get) = 0 Then
             ' 部屋名追加ボタンを押した時の処理
-            If MessageBox.Show(Messages.ConfirmAddRoomName(), Messages.ConfirmTitle(), MessageBoxButtons.YesNo, MessageBoxIcon.Question, MessageBoxDefaultButton.Button2) = 7 Then
+            If MessageBox.Show(Messages.ConfirmAddRoomName(), Messages.ConfirmTitle(), MessageBoxButtons.YesNo, MessageBoxIcon.Question, MessageBoxDefaultButton.Button2) = DialogResult.No Then
                 Exit Sub
             End If
             Command = Dir(SharedState.KihonFolder & Messages.RoomNameFile(), FileAttribute.Normal)
@@ -144,7 +144,7 @@ Partial Public Class AttributeEditForm
 
         ElseIf CallByName(sender, Messages.SenderIndexProperty(), CallType.Get) = 1 Then
             ' 部屋名削除ボタンを押した時の処理
-            If MessageBox.Show(Messages.ConfirmDeleteRoomName(), Messages.ConfirmTitle(), MessageBoxButtons.YesNo, MessageBoxIcon.Question, MessageBoxDefaultButton.Button2) = 7 Then
+            If MessageBox.Show(Messages.ConfirmDeleteRoomName(), Messages.ConfirmTitle(), MessageBoxButtons.YesNo, MessageBoxIcon.Question, MessageBoxDefaultButton.Button2) = DialogResult.No Then
                 Exit Sub
             End If
             Command = Dir(SharedState.KihonFolder & Messages.RoomNameFile(), FileAttribute.Normal)
