@@ -46,7 +46,7 @@ Partial Public Class maincad
             ' Dir$ returns an empty string when no file matches, so the missing file is reported
             ' here instead of FileOpen raising an error. The caption has already flipped by this
             ' point.
-            If Dir$(SharedState.KihonFolder & File1, 0) = "" Then
+            If Dir$(SharedState.KihonFolder & File1, FileAttribute.Normal) = "" Then
                 MessageBox.Show(Messages.nss() _
                        & File1 & Messages.nst(), Messages.kyh(), _
                         MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
@@ -91,7 +91,7 @@ Partial Public Class maincad
                 End If
             End If
 
-            If Dir$(SharedState.KihonFolder & File1, 0) = "" Then
+            If Dir$(SharedState.KihonFolder & File1, FileAttribute.Normal) = "" Then
                 MessageBox.Show(Messages.nss() _
                 & File1 & Messages.nst(), Messages.kyh(), _
                         MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
