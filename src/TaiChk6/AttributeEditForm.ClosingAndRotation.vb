@@ -9,7 +9,7 @@ Partial Public Class AttributeEditForm
         Dim Hensyuu As String = ""
         ' WorkStyle 35 skips this block, and the last Else branch below re-enables the menus for
         ' that case instead.
-        If WorkStyle <> 35 And _flagOne = True Then
+        If WorkStyle <> TypeWorkStyle.StairView And _flagOne = True Then
             MyServices.Forms.maincad.ファイルToolStripMenuItem.Enabled = True
             If KOJIFOLDACount > 0 Then
                 MyServices.Forms.maincad.読込履歴ToolStripMenuItem.Enabled = True
@@ -32,7 +32,7 @@ Partial Public Class AttributeEditForm
             MyServices.Forms.maincad.main_bord.Enabled = True
             System.Windows.Forms.Application.DoEvents()
             MyServices.Forms.maincad.Panelグリッド分割.Enabled = True
-        ElseIf WorkStyle <> 35 Then
+        ElseIf WorkStyle <> TypeWorkStyle.StairView Then
             If WorkSentakuSyile = 1 Then
                 MapCadTypes()
             ElseIf WorkSentakuSyile = 11 Then

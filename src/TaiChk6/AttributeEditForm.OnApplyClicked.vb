@@ -284,7 +284,7 @@ Partial Public Class AttributeEditForm
 
                     ' Single-row edit of the line at WWorkLine. WorkStyle 35 is excluded here
                     ' because the numeric input branch below handles it.
-                    If SharedState.WWorkLine <> 0 And SharedState.WorkSentakuSyile = 1 And SharedState.WorkStyle <> 35 Then
+                    If SharedState.WWorkLine <> 0 And SharedState.WorkSentakuSyile = 1 And SharedState.WorkStyle <> TypeWorkStyle.StairView Then
                         '印刷物の時は部屋名の変更はしない（旧プログラムでは部屋名の変更をしていたが）
                         If SharedState.CadData(SharedState.WWorkLine, 12) = 1 Then
                             ' Column 12 is the direction code: 1 for a line with equal y, 2 for
@@ -664,7 +664,7 @@ Partial Public Class AttributeEditForm
                             Me.Group筋かい方向.Enabled = False
                         End If
                         '印刷物の時は部屋名の変更はしない
-                    ElseIf SharedState.WorkSentakuSyile = 1 And SharedState.WorkStyle = 35 Then
+                    ElseIf SharedState.WorkSentakuSyile = 1 And SharedState.WorkStyle = TypeWorkStyle.StairView Then
                         ' Numeric input mode. SutiNyurokuData(0) = 0 checks the X length and 1
                         ' checks the Y length.
                         If SharedState.SutiNyurokuData(0) = 0 Then
@@ -910,7 +910,7 @@ Partial Public Class AttributeEditForm
                                     Exit Sub
                                 End If
 
-                                If SharedState.WorkStyle = 35 Then
+                                If SharedState.WorkStyle = TypeWorkStyle.StairView Then
                                     SharedState.SutiNyurokuData(21) = Val(TextXDirectionChange.Text)
                                     SharedState.SutiNyurokuData(22) = Val(TextYDirectionChange.Text)
                                 End If
@@ -919,7 +919,7 @@ Partial Public Class AttributeEditForm
 
                             ' Outside numeric input mode, the room name, hide flag and floor
                             ' attribute go to every matching edge row.
-                            If SharedState.WorkStyle <> 35 Then
+                            If SharedState.WorkStyle <> TypeWorkStyle.StairView Then
                                 ' FloorAttribute changes only when one of the three radios is
                                 ' checked.
                                 If Radio面積重心考慮有.Checked = True Then
@@ -1315,13 +1315,13 @@ Partial Public Class AttributeEditForm
                             MessageBox.Show(Messages.kza, Messages.imf, MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
                             Exit Sub
                         End If
-                        If SharedState.WorkStyle = 35 Then
+                        If SharedState.WorkStyle = TypeWorkStyle.StairView Then
                             SharedState.SutiNyurokuData(21) = Val(TextXDirectionChange.Text)
                             SharedState.SutiNyurokuData(22) = Val(TextYDirectionChange.Text)
                         End If
 
                         ComputeBounds()
-                        If SharedState.WorkStyle <> 35 Then
+                        If SharedState.WorkStyle <> TypeWorkStyle.StairView Then
                             m = 0
                             For i = 1 To SharedState.LineCount
                                 ' The same edge-order rule as for rooms applies to type-10 rows.

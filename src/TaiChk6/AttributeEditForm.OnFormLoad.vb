@@ -89,7 +89,7 @@ Partial Public Class AttributeEditForm
         ' Timer1 ticks every 500 ms, but stays off for WorkStyle 35 and 112 and when
         ' ZokuseiHensyuChk is 1.
         Me.Timer1.Interval = 500
-        If SharedState.WorkStyle = 35 Then
+        If SharedState.WorkStyle = TypeWorkStyle.StairView Then
             Me.Timer1.Enabled = False
         ElseIf SharedState.WorkStyle = 112 Then
             Me.Timer1.Enabled = False
@@ -365,7 +365,7 @@ Partial Public Class AttributeEditForm
 
                 ' WorkStyle 35 takes the Else below, which fills the fields from SutiNyurokuData
                 ' and clears the WWCoord endpoints. Other styles read the selected CadData row.
-                If SharedState.WorkStyle <> 35 Then
+                If SharedState.WorkStyle <> TypeWorkStyle.StairView Then
                     Me.Width = 360
 
                     If SharedState.TaiShindan = 1 Then
@@ -851,7 +851,7 @@ Partial Public Class AttributeEditForm
             End If
             ' WorkStyle 35 widens the form so Group帖数 at Left 354 fits. The room name and the two
             ' lengths come from SutiNyurokuData 9, 7 and 8.
-            If SharedState.WorkStyle = 35 Then
+            If SharedState.WorkStyle = TypeWorkStyle.StairView Then
                 Me.Width = 416
                 Me.Height = 380
                 Me.Group回転.Visible = True
@@ -1293,7 +1293,7 @@ Partial Public Class AttributeEditForm
 
             Me.Button7.Enabled = False
             Me.Label4.Enabled = False
-            If SharedState.WorkStyle <> 35 Then
+            If SharedState.WorkStyle <> TypeWorkStyle.StairView Then
                 ' With KaitenChk set, the four values are zeroed instead of taken from the
                 ' endpoints. RefreshOverlay runs after they are set.
                 If SharedState.KaitenChk = True Then
@@ -1322,7 +1322,7 @@ Partial Public Class AttributeEditForm
                 Me.Top = My.Forms.maincad.Top + 30
             End If
 
-            If SharedState.WorkStyle <> 35 Then
+            If SharedState.WorkStyle <> TypeWorkStyle.StairView Then
                 Me.Button設定.Left = 56
                 Me.Button設定.Top = 186
                 Me.Button終了.Left = 190

@@ -2199,7 +2199,7 @@ ano13:
 
         ElseIf SharedState.WorkSentakuSyile = 3 Or SharedState.WorkSentakuSyile = 11 Then
 
-        ElseIf SharedState.WorkStyle = 35 Then
+        ElseIf SharedState.WorkStyle = TypeWorkStyle.StairView Then
 
         Else
             Dim ASCoord(2) As Integer

@@ -236,7 +236,7 @@ Partial Public Class AttributeEditForm
 
 		' The brace-direction group is changed only under these three conditions. In every other
 		' case it keeps whatever state it already had.
-		If WWorkLine <> 0 And WorkSentakuSyile = 1 And WorkStyle <> 35 Then
+		If WWorkLine <> 0 And WorkSentakuSyile = 1 And WorkStyle <> TypeWorkStyle.StairView Then
             If _flagFour = True Then
                 Group筋かい方向.Enabled = True
             Else
