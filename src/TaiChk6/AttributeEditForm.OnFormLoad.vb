@@ -459,43 +459,43 @@ Partial Public Class AttributeEditForm
                         Me.RadioBaseCu.Visible = True
                         Me.RadioBaseCm.Visible = True
                         Me.RadioBaseCd.Visible = True
-                        If SharedState.Kijunten <> 1 And SharedState.Kijunten <> 2 Then SharedState.Kijunten = 1
+                        If SharedState.Kijunten <> TypeKijunten.CenterUpper And SharedState.Kijunten <> TypeKijunten.CenterDown Then SharedState.Kijunten = TypeKijunten.CenterUpper
                     ElseIf SharedState.WWCoordY1 = SharedState.WWCoordY2 Then
                         Me.RadioBaseLm.Visible = True
                         Me.RadioBaseCm.Visible = True
                         Me.RadioBaseRm.Visible = True
-                        If SharedState.Kijunten <> 3 And SharedState.Kijunten <> 4 Then SharedState.Kijunten = 3
+                        If SharedState.Kijunten <> TypeKijunten.LeftCenter And SharedState.Kijunten <> TypeKijunten.RightCenter Then SharedState.Kijunten = TypeKijunten.LeftCenter
                     ElseIf SharedState.WWCoordY1 < SharedState.WWCoordY2 Then
                         If SharedState.WWCoordX1 < SharedState.WWCoordX2 Then
                             Me.RadioBaseLd.Visible = True
                             Me.RadioBaseCm.Visible = True
                             Me.RadioBaseRu.Visible = True
-                            If SharedState.Kijunten <> 5 And SharedState.Kijunten <> 7 Then SharedState.Kijunten = 5
+                            If SharedState.Kijunten <> TypeKijunten.RightUpper And SharedState.Kijunten <> TypeKijunten.LeftDown Then SharedState.Kijunten = TypeKijunten.RightUpper
                         Else
                             Me.RadioBaseLu.Visible = True
                             Me.RadioBaseCm.Visible = True
                             Me.RadioBaseRd.Visible = True
-                            If SharedState.Kijunten <> 6 And SharedState.Kijunten <> 8 Then SharedState.Kijunten = 6
+                            If SharedState.Kijunten <> TypeKijunten.RightDown And SharedState.Kijunten <> TypeKijunten.LeftUpper Then SharedState.Kijunten = TypeKijunten.RightDown
                         End If
                     ElseIf SharedState.WWCoordY1 > SharedState.WWCoordY2 Then
                         If SharedState.WWCoordX1 < SharedState.WWCoordX2 Then
                             Me.RadioBaseLu.Visible = True
                             Me.RadioBaseCm.Visible = True
                             Me.RadioBaseRd.Visible = True
-                            If SharedState.Kijunten <> 6 And SharedState.Kijunten <> 8 Then SharedState.Kijunten = 6
+                            If SharedState.Kijunten <> TypeKijunten.RightDown And SharedState.Kijunten <> TypeKijunten.LeftUpper Then SharedState.Kijunten = TypeKijunten.RightDown
                         Else
                             Me.RadioBaseLd.Visible = True
                             Me.RadioBaseCm.Visible = True
                             Me.RadioBaseRu.Visible = True
-                            If SharedState.Kijunten <> 5 And SharedState.Kijunten <> 7 Then SharedState.Kijunten = 5
+                            If SharedState.Kijunten <> TypeKijunten.RightUpper And SharedState.Kijunten <> TypeKijunten.LeftDown Then SharedState.Kijunten = TypeKijunten.RightUpper
                         End If
                     End If
                     ' The writes to SharedState.Kijunten above persist after this dialog. Here,
                     ' only codes 1, 3, 5 and 6 check a radio.
-                    If SharedState.Kijunten = 1 Then Me.RadioBaseCu.Checked = True
-                    If SharedState.Kijunten = 3 Then Me.RadioBaseLm.Checked = True
-                    If SharedState.Kijunten = 5 Then Me.RadioBaseRu.Checked = True
-                    If SharedState.Kijunten = 6 Then Me.RadioBaseRd.Checked = True
+                    If SharedState.Kijunten = TypeKijunten.CenterUpper Then Me.RadioBaseCu.Checked = True
+                    If SharedState.Kijunten = TypeKijunten.LeftCenter Then Me.RadioBaseLm.Checked = True
+                    If SharedState.Kijunten = TypeKijunten.RightUpper Then Me.RadioBaseRu.Checked = True
+                    If SharedState.Kijunten = TypeKijunten.RightDown Then Me.RadioBaseRd.Checked = True
                     ' CadData column 0 is the element type code. Type 4 shows Group壁番号. Type 1
                     ' also hides Group接合部仕様, Group基礎仕様 and Group制震金具.
                     If SharedState.CadData(SharedState.WWorkLine, 0) = 4 Then
@@ -908,15 +908,15 @@ Partial Public Class AttributeEditForm
                 Me.Button6.Enabled = False
             End If
             ' Same code-to-radio map as in the mode-1 layout above.
-            If SharedState.Kijunten = 8 Then Me.RadioBaseLu.Checked = True
-            If SharedState.Kijunten = 3 Then Me.RadioBaseLm.Checked = True
-            If SharedState.Kijunten = 7 Then Me.RadioBaseLd.Checked = True
-            If SharedState.Kijunten = 1 Then Me.RadioBaseCu.Checked = True
-            If SharedState.Kijunten = 0 Then Me.RadioBaseCm.Checked = True
-            If SharedState.Kijunten = 2 Then Me.RadioBaseCd.Checked = True
-            If SharedState.Kijunten = 5 Then Me.RadioBaseRu.Checked = True
-            If SharedState.Kijunten = 4 Then Me.RadioBaseRm.Checked = True
-            If SharedState.Kijunten = 6 Then Me.RadioBaseRd.Checked = True
+            If SharedState.Kijunten = TypeKijunten.LeftUpper Then Me.RadioBaseLu.Checked = True
+            If SharedState.Kijunten = TypeKijunten.LeftCenter Then Me.RadioBaseLm.Checked = True
+            If SharedState.Kijunten = TypeKijunten.LeftDown Then Me.RadioBaseLd.Checked = True
+            If SharedState.Kijunten = TypeKijunten.CenterUpper Then Me.RadioBaseCu.Checked = True
+            If SharedState.Kijunten = TypeKijunten.CenterCenter Then Me.RadioBaseCm.Checked = True
+            If SharedState.Kijunten = TypeKijunten.CenterDown Then Me.RadioBaseCd.Checked = True
+            If SharedState.Kijunten = TypeKijunten.RightUpper Then Me.RadioBaseRu.Checked = True
+            If SharedState.Kijunten = TypeKijunten.RightCenter Then Me.RadioBaseRm.Checked = True
+            If SharedState.Kijunten = TypeKijunten.RightDown Then Me.RadioBaseRd.Checked = True
             Exit Sub
 
         ElseIf SharedState.WorkSentakuSyile = 2 And SharedState.WorkStyle = 6 Then
@@ -1230,7 +1230,7 @@ Partial Public Class AttributeEditForm
                 Me.Button2.Enabled = True
                 Me.Button5.Enabled = True
 
-                If SharedState.Kijunten <> 1 And SharedState.Kijunten <> 2 Then SharedState.Kijunten = 1
+                If SharedState.Kijunten <> TypeKijunten.CenterUpper And SharedState.Kijunten <> TypeKijunten.CenterDown Then SharedState.Kijunten = TypeKijunten.CenterUpper
             ElseIf SharedState.WWCoordY1 = SharedState.WWCoordY2 Then
                 Me.RadioBaseLm.Visible = True
                 Me.RadioBaseCm.Visible = True
@@ -1246,17 +1246,17 @@ Partial Public Class AttributeEditForm
                 Me.Button2.Enabled = False
                 Me.Button5.Enabled = False
 
-                If SharedState.Kijunten <> 3 And SharedState.Kijunten <> 4 Then SharedState.Kijunten = 3
+                If SharedState.Kijunten <> TypeKijunten.LeftCenter And SharedState.Kijunten <> TypeKijunten.RightCenter Then SharedState.Kijunten = TypeKijunten.LeftCenter
             End If
-            If SharedState.Kijunten = 8 Then Me.RadioBaseLu.Checked = True
-            If SharedState.Kijunten = 3 Then Me.RadioBaseLm.Checked = True
-            If SharedState.Kijunten = 7 Then Me.RadioBaseLd.Checked = True
-            If SharedState.Kijunten = 1 Then Me.RadioBaseCu.Checked = True
-            If SharedState.Kijunten = 0 Then Me.RadioBaseCm.Checked = True
-            If SharedState.Kijunten = 2 Then Me.RadioBaseCd.Checked = True
-            If SharedState.Kijunten = 5 Then Me.RadioBaseRu.Checked = True
-            If SharedState.Kijunten = 4 Then Me.RadioBaseRm.Checked = True
-            If SharedState.Kijunten = 6 Then Me.RadioBaseRd.Checked = True
+            If SharedState.Kijunten = TypeKijunten.LeftUpper Then Me.RadioBaseLu.Checked = True
+            If SharedState.Kijunten = TypeKijunten.LeftCenter Then Me.RadioBaseLm.Checked = True
+            If SharedState.Kijunten = TypeKijunten.LeftDown Then Me.RadioBaseLd.Checked = True
+            If SharedState.Kijunten = TypeKijunten.CenterUpper Then Me.RadioBaseCu.Checked = True
+            If SharedState.Kijunten = TypeKijunten.CenterCenter Then Me.RadioBaseCm.Checked = True
+            If SharedState.Kijunten = TypeKijunten.CenterDown Then Me.RadioBaseCd.Checked = True
+            If SharedState.Kijunten = TypeKijunten.RightUpper Then Me.RadioBaseRu.Checked = True
+            If SharedState.Kijunten = TypeKijunten.RightCenter Then Me.RadioBaseRm.Checked = True
+            If SharedState.Kijunten = TypeKijunten.RightDown Then Me.RadioBaseRd.Checked = True
 
             ' Both endpoints are kept, unlike the layout for mode 3.
             _firstRowValues(0) = SharedState.WWCoordX1
@@ -1368,28 +1368,28 @@ Partial Public Class AttributeEditForm
                 If SharedState.TatamiMai = 12 Then Me.Radio帖数10h.Checked = True
                 If SharedState.TatamiMai = 13 Then Me.Radio帖数125.Checked = True
 
-                If SharedState.Kijunten = 8 Then Me.RadioBaseLu.Checked = True
-                If SharedState.Kijunten = 3 Then Me.RadioBaseLm.Checked = True
-                If SharedState.Kijunten = 7 Then Me.RadioBaseLd.Checked = True
-                If SharedState.Kijunten = 1 Then Me.RadioBaseCu.Checked = True
-                If SharedState.Kijunten = 0 Then Me.RadioBaseCm.Checked = True
-                If SharedState.Kijunten = 2 Then Me.RadioBaseCd.Checked = True
-                If SharedState.Kijunten = 5 Then Me.RadioBaseRu.Checked = True
-                If SharedState.Kijunten = 4 Then Me.RadioBaseRm.Checked = True
-                If SharedState.Kijunten = 6 Then Me.RadioBaseRd.Checked = True
+                If SharedState.Kijunten = TypeKijunten.LeftUpper Then Me.RadioBaseLu.Checked = True
+                If SharedState.Kijunten = TypeKijunten.LeftCenter Then Me.RadioBaseLm.Checked = True
+                If SharedState.Kijunten = TypeKijunten.LeftDown Then Me.RadioBaseLd.Checked = True
+                If SharedState.Kijunten = TypeKijunten.CenterUpper Then Me.RadioBaseCu.Checked = True
+                If SharedState.Kijunten = TypeKijunten.CenterCenter Then Me.RadioBaseCm.Checked = True
+                If SharedState.Kijunten = TypeKijunten.CenterDown Then Me.RadioBaseCd.Checked = True
+                If SharedState.Kijunten = TypeKijunten.RightUpper Then Me.RadioBaseRu.Checked = True
+                If SharedState.Kijunten = TypeKijunten.RightCenter Then Me.RadioBaseRm.Checked = True
+                If SharedState.Kijunten = TypeKijunten.RightDown Then Me.RadioBaseRd.Checked = True
 
             End If
             ' Runs for both WorkStyle paths, repeating the selection already made inside the
             ' WorkStyle 35 branch.
-            If SharedState.Kijunten = 8 Then Me.RadioBaseLu.Checked = True
-            If SharedState.Kijunten = 3 Then Me.RadioBaseLm.Checked = True
-            If SharedState.Kijunten = 7 Then Me.RadioBaseLd.Checked = True
-            If SharedState.Kijunten = 1 Then Me.RadioBaseCu.Checked = True
-            If SharedState.Kijunten = 0 Then Me.RadioBaseCm.Checked = True
-            If SharedState.Kijunten = 2 Then Me.RadioBaseCd.Checked = True
-            If SharedState.Kijunten = 5 Then Me.RadioBaseRu.Checked = True
-            If SharedState.Kijunten = 4 Then Me.RadioBaseRm.Checked = True
-            If SharedState.Kijunten = 6 Then Me.RadioBaseRd.Checked = True
+            If SharedState.Kijunten = TypeKijunten.LeftUpper Then Me.RadioBaseLu.Checked = True
+            If SharedState.Kijunten = TypeKijunten.LeftCenter Then Me.RadioBaseLm.Checked = True
+            If SharedState.Kijunten = TypeKijunten.LeftDown Then Me.RadioBaseLd.Checked = True
+            If SharedState.Kijunten = TypeKijunten.CenterUpper Then Me.RadioBaseCu.Checked = True
+            If SharedState.Kijunten = TypeKijunten.CenterCenter Then Me.RadioBaseCm.Checked = True
+            If SharedState.Kijunten = TypeKijunten.CenterDown Then Me.RadioBaseCd.Checked = True
+            If SharedState.Kijunten = TypeKijunten.RightUpper Then Me.RadioBaseRu.Checked = True
+            If SharedState.Kijunten = TypeKijunten.RightCenter Then Me.RadioBaseRm.Checked = True
+            If SharedState.Kijunten = TypeKijunten.RightDown Then Me.RadioBaseRd.Checked = True
 
             ' Shown values are KoyaTakasa times 1000: 2.4 shows as 2400. Zero shows the
             ' Messages.kzu text instead of a number. MaxKoyaTakasa is read per Kaisu and scaled
