@@ -290,24 +290,24 @@ Partial Public Class AttributeEditForm
                 ' a line. Control.Visible reads False while any parent is hidden, so with the
                 ' group or the form hidden every stored point is replaced. A code outside 0 to 8
                 ' matches no test, goes to ano2 and checks no radio.
-                If SharedState.Kijunten <> 0 Then
-                    If SharedState.Kijunten = 8 And RadioBaseLu.Enabled = False Then
-                    ElseIf SharedState.Kijunten = 3 And RadioBaseLm.Enabled = False Then
-                    ElseIf SharedState.Kijunten = 7 And RadioBaseLd.Enabled = False Then
-                    ElseIf SharedState.Kijunten = 1 And RadioBaseCu.Enabled = False Then
-                    ElseIf SharedState.Kijunten = 2 And RadioBaseCd.Enabled = False Then
-                    ElseIf SharedState.Kijunten = 5 And RadioBaseRu.Enabled = False Then
-                    ElseIf SharedState.Kijunten = 4 And RadioBaseRm.Enabled = False Then
-                    ElseIf SharedState.Kijunten = 6 And RadioBaseRd.Enabled = False Then
+                If SharedState.Kijunten <> TypeKijunten.CenterCenter Then
+                    If SharedState.Kijunten = TypeKijunten.LeftUpper And RadioBaseLu.Enabled = False Then
+                    ElseIf SharedState.Kijunten = TypeKijunten.LeftCenter And RadioBaseLm.Enabled = False Then
+                    ElseIf SharedState.Kijunten = TypeKijunten.LeftDown And RadioBaseLd.Enabled = False Then
+                    ElseIf SharedState.Kijunten = TypeKijunten.CenterUpper And RadioBaseCu.Enabled = False Then
+                    ElseIf SharedState.Kijunten = TypeKijunten.CenterDown And RadioBaseCd.Enabled = False Then
+                    ElseIf SharedState.Kijunten = TypeKijunten.RightUpper And RadioBaseRu.Enabled = False Then
+                    ElseIf SharedState.Kijunten = TypeKijunten.RightCenter And RadioBaseRm.Enabled = False Then
+                    ElseIf SharedState.Kijunten = TypeKijunten.RightDown And RadioBaseRd.Enabled = False Then
 
-                    ElseIf SharedState.Kijunten = 8 And RadioBaseLu.visible = False Then
-                    ElseIf SharedState.Kijunten = 3 And RadioBaseLm.visible = False Then
-                    ElseIf SharedState.Kijunten = 7 And RadioBaseLd.visible = False Then
-                    ElseIf SharedState.Kijunten = 1 And RadioBaseCu.visible = False Then
-                    ElseIf SharedState.Kijunten = 2 And RadioBaseCd.visible = False Then
-                    ElseIf SharedState.Kijunten = 5 And RadioBaseRu.visible = False Then
-                    ElseIf SharedState.Kijunten = 4 And RadioBaseRm.visible = False Then
-                    ElseIf SharedState.Kijunten = 6 And RadioBaseRd.visible = False Then
+                    ElseIf SharedState.Kijunten = TypeKijunten.LeftUpper And RadioBaseLu.visible = False Then
+                    ElseIf SharedState.Kijunten = TypeKijunten.LeftCenter And RadioBaseLm.visible = False Then
+                    ElseIf SharedState.Kijunten = TypeKijunten.LeftDown And RadioBaseLd.visible = False Then
+                    ElseIf SharedState.Kijunten = TypeKijunten.CenterUpper And RadioBaseCu.visible = False Then
+                    ElseIf SharedState.Kijunten = TypeKijunten.CenterDown And RadioBaseCd.visible = False Then
+                    ElseIf SharedState.Kijunten = TypeKijunten.RightUpper And RadioBaseRu.visible = False Then
+                    ElseIf SharedState.Kijunten = TypeKijunten.RightCenter And RadioBaseRm.visible = False Then
+                    ElseIf SharedState.Kijunten = TypeKijunten.RightDown And RadioBaseRd.visible = False Then
                     Else
                         GoTo ano2
                     End If
@@ -318,33 +318,33 @@ Partial Public Class AttributeEditForm
 ' checked.
 ano1:
                 If SharedState.WWCoordX1 = SharedState.WWCoordX2 Then
-                    SharedState.Kijunten = 1
+                    SharedState.Kijunten = TypeKijunten.CenterUpper
                     RadioBaseCu.Checked = True
                 ElseIf SharedState.WWCoordY1 = SharedState.WWCoordY2 Then
-                    SharedState.Kijunten = 3
+                    SharedState.Kijunten = TypeKijunten.LeftCenter
                     RadioBaseLm.Checked = True
                 Else
                     If SharedState.WWCoordY1 < SharedState.WWCoordY2 Then
                         If SharedState.WWCoordX1 < SharedState.WWCoordX2 Then
-                            If SharedState.Kijunten <> 5 And SharedState.Kijunten <> 7 Then
-                                SharedState.Kijunten = 5
+                            If SharedState.Kijunten <> TypeKijunten.RightUpper And SharedState.Kijunten <> TypeKijunten.LeftDown Then
+                                SharedState.Kijunten = TypeKijunten.RightUpper
                                 RadioBaseRu.Checked = True
                             End If
                         Else
-                            If SharedState.Kijunten <> 6 And SharedState.Kijunten <> 8 Then
-                                SharedState.Kijunten = 6
+                            If SharedState.Kijunten <> TypeKijunten.RightDown And SharedState.Kijunten <> TypeKijunten.LeftUpper Then
+                                SharedState.Kijunten = TypeKijunten.RightDown
                                 RadioBaseRd.Checked = True
                             End If
                         End If
                     ElseIf SharedState.WWCoordY1 > SharedState.WWCoordY2 Then
                         If SharedState.WWCoordX1 < SharedState.WWCoordX2 Then
-                            If SharedState.Kijunten <> 6 And SharedState.Kijunten <> 8 Then
-                                SharedState.Kijunten = 6
+                            If SharedState.Kijunten <> TypeKijunten.RightDown And SharedState.Kijunten <> TypeKijunten.LeftUpper Then
+                                SharedState.Kijunten = TypeKijunten.RightDown
                                 RadioBaseRd.Checked = True
                             End If
                         Else
-                            If SharedState.Kijunten <> 5 And SharedState.Kijunten <> 7 Then
-                                SharedState.Kijunten = 5
+                            If SharedState.Kijunten <> TypeKijunten.RightUpper And SharedState.Kijunten <> TypeKijunten.LeftDown Then
+                                SharedState.Kijunten = TypeKijunten.RightUpper
                                 RadioBaseRu.Checked = True
                             End If
                         End If
@@ -356,31 +356,31 @@ ano1:
 ano2:
                 ' Base-point codes map to radios as 8 Lu, 3 Lm, 7 Ld, 1 Cu, 0 Cm, 2 Cd, 5 Ru, 4
                 ' Rm, 6 Rd. Every mode below uses the same mapping.
-                If SharedState.Kijunten = 8 Then
+                If SharedState.Kijunten = TypeKijunten.LeftUpper Then
                     RadioBaseLu.Checked = True
                 End If
-                If SharedState.Kijunten = 3 Then
+                If SharedState.Kijunten = TypeKijunten.LeftCenter Then
                     RadioBaseLm.Checked = True
                 End If
-                If SharedState.Kijunten = 7 Then
+                If SharedState.Kijunten = TypeKijunten.LeftDown Then
                     RadioBaseLd.Checked = True
                 End If
-                If SharedState.Kijunten = 1 Then
+                If SharedState.Kijunten = TypeKijunten.CenterUpper Then
                     RadioBaseCu.Checked = True
                 End If
-                If SharedState.Kijunten = 0 Then
+                If SharedState.Kijunten = TypeKijunten.CenterCenter Then
                     RadioBaseCm.Checked = True
                 End If
-                If SharedState.Kijunten = 2 Then
+                If SharedState.Kijunten = TypeKijunten.CenterDown Then
                     RadioBaseCd.Checked = True
                 End If
-                If SharedState.Kijunten = 5 Then
+                If SharedState.Kijunten = TypeKijunten.RightUpper Then
                     RadioBaseRu.Checked = True
                 End If
-                If SharedState.Kijunten = 4 Then
+                If SharedState.Kijunten = TypeKijunten.RightCenter Then
                     RadioBaseRm.Checked = True
                 End If
-                If SharedState.Kijunten = 6 Then
+                If SharedState.Kijunten = TypeKijunten.RightDown Then
                     RadioBaseRd.Checked = True
                 End If
 ano3:
@@ -1062,57 +1062,57 @@ ano4:
 
 
                     ' Same base-point check and defaults as in mode 1.
-                    If SharedState.Kijunten <> 0 Then
-                        If SharedState.Kijunten = 8 And RadioBaseLu.Enabled = False Then
-                        ElseIf SharedState.Kijunten = 3 And RadioBaseLm.Enabled = False Then
-                        ElseIf SharedState.Kijunten = 7 And RadioBaseLd.Enabled = False Then
-                        ElseIf SharedState.Kijunten = 1 And RadioBaseCu.Enabled = False Then
-                        ElseIf SharedState.Kijunten = 2 And RadioBaseCd.Enabled = False Then
-                        ElseIf SharedState.Kijunten = 5 And RadioBaseRu.Enabled = False Then
-                        ElseIf SharedState.Kijunten = 4 And RadioBaseRm.Enabled = False Then
-                        ElseIf SharedState.Kijunten = 6 And RadioBaseRd.Enabled = False Then
+                    If SharedState.Kijunten <> TypeKijunten.CenterCenter Then
+                        If SharedState.Kijunten = TypeKijunten.LeftUpper And RadioBaseLu.Enabled = False Then
+                        ElseIf SharedState.Kijunten = TypeKijunten.LeftCenter And RadioBaseLm.Enabled = False Then
+                        ElseIf SharedState.Kijunten = TypeKijunten.LeftDown And RadioBaseLd.Enabled = False Then
+                        ElseIf SharedState.Kijunten = TypeKijunten.CenterUpper And RadioBaseCu.Enabled = False Then
+                        ElseIf SharedState.Kijunten = TypeKijunten.CenterDown And RadioBaseCd.Enabled = False Then
+                        ElseIf SharedState.Kijunten = TypeKijunten.RightUpper And RadioBaseRu.Enabled = False Then
+                        ElseIf SharedState.Kijunten = TypeKijunten.RightCenter And RadioBaseRm.Enabled = False Then
+                        ElseIf SharedState.Kijunten = TypeKijunten.RightDown And RadioBaseRd.Enabled = False Then
 
-                        ElseIf SharedState.Kijunten = 8 And RadioBaseLu.visible = False Then
-                        ElseIf SharedState.Kijunten = 3 And RadioBaseLm.visible = False Then
-                        ElseIf SharedState.Kijunten = 7 And RadioBaseLd.visible = False Then
-                        ElseIf SharedState.Kijunten = 1 And RadioBaseCu.visible = False Then
-                        ElseIf SharedState.Kijunten = 2 And RadioBaseCd.visible = False Then
-                        ElseIf SharedState.Kijunten = 5 And RadioBaseRu.visible = False Then
-                        ElseIf SharedState.Kijunten = 4 And RadioBaseRm.visible = False Then
-                        ElseIf SharedState.Kijunten = 6 And RadioBaseRd.visible = False Then
+                        ElseIf SharedState.Kijunten = TypeKijunten.LeftUpper And RadioBaseLu.visible = False Then
+                        ElseIf SharedState.Kijunten = TypeKijunten.LeftCenter And RadioBaseLm.visible = False Then
+                        ElseIf SharedState.Kijunten = TypeKijunten.LeftDown And RadioBaseLd.visible = False Then
+                        ElseIf SharedState.Kijunten = TypeKijunten.CenterUpper And RadioBaseCu.visible = False Then
+                        ElseIf SharedState.Kijunten = TypeKijunten.CenterDown And RadioBaseCd.visible = False Then
+                        ElseIf SharedState.Kijunten = TypeKijunten.RightUpper And RadioBaseRu.visible = False Then
+                        ElseIf SharedState.Kijunten = TypeKijunten.RightCenter And RadioBaseRm.visible = False Then
+                        ElseIf SharedState.Kijunten = TypeKijunten.RightDown And RadioBaseRd.visible = False Then
                         Else
                             GoTo ano6
                         End If
                     End If
 ano5:
                     If SharedState.WWCoordX1 = SharedState.WWCoordX2 Then
-                        SharedState.Kijunten = 1
+                        SharedState.Kijunten = TypeKijunten.CenterUpper
                         RadioBaseCu.Checked = True
                     ElseIf SharedState.WWCoordY1 = SharedState.WWCoordY2 Then
-                        SharedState.Kijunten = 3
+                        SharedState.Kijunten = TypeKijunten.LeftCenter
                         RadioBaseLm.Checked = True
                     Else
                         If SharedState.WWCoordY1 < SharedState.WWCoordY2 Then
                             If SharedState.WWCoordX1 < SharedState.WWCoordX2 Then
-                                If SharedState.Kijunten <> 5 And SharedState.Kijunten <> 7 Then
-                                    SharedState.Kijunten = 5
+                                If SharedState.Kijunten <> TypeKijunten.RightUpper And SharedState.Kijunten <> TypeKijunten.LeftDown Then
+                                    SharedState.Kijunten = TypeKijunten.RightUpper
                                     RadioBaseRu.Checked = True
                                 End If
                             Else
-                                If SharedState.Kijunten <> 6 And SharedState.Kijunten <> 8 Then
-                                    SharedState.Kijunten = 6
+                                If SharedState.Kijunten <> TypeKijunten.RightDown And SharedState.Kijunten <> TypeKijunten.LeftUpper Then
+                                    SharedState.Kijunten = TypeKijunten.RightDown
                                     RadioBaseRd.Checked = True
                                 End If
                             End If
                         ElseIf SharedState.WWCoordY1 > SharedState.WWCoordY2 Then
                             If SharedState.WWCoordX1 < SharedState.WWCoordX2 Then
-                                If SharedState.Kijunten <> 6 And SharedState.Kijunten <> 8 Then
-                                    SharedState.Kijunten = 6
+                                If SharedState.Kijunten <> TypeKijunten.RightDown And SharedState.Kijunten <> TypeKijunten.LeftUpper Then
+                                    SharedState.Kijunten = TypeKijunten.RightDown
                                     RadioBaseRd.Checked = True
                                 End If
                             Else
-                                If SharedState.Kijunten <> 5 And SharedState.Kijunten <> 7 Then
-                                    SharedState.Kijunten = 5
+                                If SharedState.Kijunten <> TypeKijunten.RightUpper And SharedState.Kijunten <> TypeKijunten.LeftDown Then
+                                    SharedState.Kijunten = TypeKijunten.RightUpper
                                     RadioBaseRu.Checked = True
                                 End If
                             End If
@@ -1120,31 +1120,31 @@ ano5:
                     End If
                     GoTo ano7
 ano6:
-                    If SharedState.Kijunten = 8 Then
+                    If SharedState.Kijunten = TypeKijunten.LeftUpper Then
                         RadioBaseLu.Checked = True
                     End If
-                    If SharedState.Kijunten = 3 Then
+                    If SharedState.Kijunten = TypeKijunten.LeftCenter Then
                         RadioBaseLm.Checked = True
                     End If
-                    If SharedState.Kijunten = 7 Then
+                    If SharedState.Kijunten = TypeKijunten.LeftDown Then
                         RadioBaseLd.Checked = True
                     End If
-                    If SharedState.Kijunten = 1 Then
+                    If SharedState.Kijunten = TypeKijunten.CenterUpper Then
                         RadioBaseCu.Checked = True
                     End If
-                    If SharedState.Kijunten = 0 Then
+                    If SharedState.Kijunten = TypeKijunten.CenterCenter Then
                         RadioBaseCm.Checked = True
                     End If
-                    If SharedState.Kijunten = 2 Then
+                    If SharedState.Kijunten = TypeKijunten.CenterDown Then
                         RadioBaseCd.Checked = True
                     End If
-                    If SharedState.Kijunten = 5 Then
+                    If SharedState.Kijunten = TypeKijunten.RightUpper Then
                         RadioBaseRu.Checked = True
                     End If
-                    If SharedState.Kijunten = 4 Then
+                    If SharedState.Kijunten = TypeKijunten.RightCenter Then
                         RadioBaseRm.Checked = True
                     End If
-                    If SharedState.Kijunten = 6 Then
+                    If SharedState.Kijunten = TypeKijunten.RightDown Then
                         RadioBaseRd.Checked = True
                     End If
 ano7:
@@ -1248,36 +1248,36 @@ ano7:
                     RadioBaseCm.Enabled = True
                     ' The centre radio is tinted light cyan (192, 255, 255) while it is the stored
                     ' base point, and reset to the control colour otherwise.
-                    If SharedState.Kijunten = 0 Then
+                    If SharedState.Kijunten = TypeKijunten.CenterCenter Then
                         RadioBaseCm.BackColor = Color.FromArgb(192, 255, 255)
                     Else
                         RadioBaseCm.BackColor = Color.FromKnownColor(KnownColor.Control)
                     End If
-                    If SharedState.Kijunten = 8 Then
+                    If SharedState.Kijunten = TypeKijunten.LeftUpper Then
                         RadioBaseLu.Checked = True
                     End If
-                    If SharedState.Kijunten = 3 Then
+                    If SharedState.Kijunten = TypeKijunten.LeftCenter Then
                         RadioBaseLm.Checked = True
                     End If
-                    If SharedState.Kijunten = 7 Then
+                    If SharedState.Kijunten = TypeKijunten.LeftDown Then
                         RadioBaseLd.Checked = True
                     End If
-                    If SharedState.Kijunten = 1 Then
+                    If SharedState.Kijunten = TypeKijunten.CenterUpper Then
                         RadioBaseCu.Checked = True
                     End If
-                    If SharedState.Kijunten = 0 Then
+                    If SharedState.Kijunten = TypeKijunten.CenterCenter Then
                         RadioBaseCm.Checked = True
                     End If
-                    If SharedState.Kijunten = 2 Then
+                    If SharedState.Kijunten = TypeKijunten.CenterDown Then
                         RadioBaseCd.Checked = True
                     End If
-                    If SharedState.Kijunten = 5 Then
+                    If SharedState.Kijunten = TypeKijunten.RightUpper Then
                         RadioBaseRu.Checked = True
                     End If
-                    If SharedState.Kijunten = 4 Then
+                    If SharedState.Kijunten = TypeKijunten.RightCenter Then
                         RadioBaseRm.Checked = True
                     End If
-                    If SharedState.Kijunten = 6 Then
+                    If SharedState.Kijunten = TypeKijunten.RightDown Then
                         RadioBaseRd.Checked = True
                     End If
                 End If
@@ -1630,24 +1630,24 @@ ano7:
                 End If
 
                 ' Same check as in mode 1, but a point that fails it falls to ano8.
-                If SharedState.Kijunten <> 0 Then
-                    If SharedState.Kijunten = 8 And RadioBaseLu.Enabled = False Then
-                    ElseIf SharedState.Kijunten = 3 And RadioBaseLm.Enabled = False Then
-                    ElseIf SharedState.Kijunten = 7 And RadioBaseLd.Enabled = False Then
-                    ElseIf SharedState.Kijunten = 1 And RadioBaseCu.Enabled = False Then
-                    ElseIf SharedState.Kijunten = 2 And RadioBaseCd.Enabled = False Then
-                    ElseIf SharedState.Kijunten = 5 And RadioBaseRu.Enabled = False Then
-                    ElseIf SharedState.Kijunten = 4 And RadioBaseRm.Enabled = False Then
-                    ElseIf SharedState.Kijunten = 6 And RadioBaseRd.Enabled = False Then
+                If SharedState.Kijunten <> TypeKijunten.CenterCenter Then
+                    If SharedState.Kijunten = TypeKijunten.LeftUpper And RadioBaseLu.Enabled = False Then
+                    ElseIf SharedState.Kijunten = TypeKijunten.LeftCenter And RadioBaseLm.Enabled = False Then
+                    ElseIf SharedState.Kijunten = TypeKijunten.LeftDown And RadioBaseLd.Enabled = False Then
+                    ElseIf SharedState.Kijunten = TypeKijunten.CenterUpper And RadioBaseCu.Enabled = False Then
+                    ElseIf SharedState.Kijunten = TypeKijunten.CenterDown And RadioBaseCd.Enabled = False Then
+                    ElseIf SharedState.Kijunten = TypeKijunten.RightUpper And RadioBaseRu.Enabled = False Then
+                    ElseIf SharedState.Kijunten = TypeKijunten.RightCenter And RadioBaseRm.Enabled = False Then
+                    ElseIf SharedState.Kijunten = TypeKijunten.RightDown And RadioBaseRd.Enabled = False Then
 
-                    ElseIf SharedState.Kijunten = 8 And RadioBaseLu.visible = False Then
-                    ElseIf SharedState.Kijunten = 3 And RadioBaseLm.visible = False Then
-                    ElseIf SharedState.Kijunten = 7 And RadioBaseLd.visible = False Then
-                    ElseIf SharedState.Kijunten = 1 And RadioBaseCu.visible = False Then
-                    ElseIf SharedState.Kijunten = 2 And RadioBaseCd.visible = False Then
-                    ElseIf SharedState.Kijunten = 5 And RadioBaseRu.visible = False Then
-                    ElseIf SharedState.Kijunten = 4 And RadioBaseRm.visible = False Then
-                    ElseIf SharedState.Kijunten = 6 And RadioBaseRd.visible = False Then
+                    ElseIf SharedState.Kijunten = TypeKijunten.LeftUpper And RadioBaseLu.visible = False Then
+                    ElseIf SharedState.Kijunten = TypeKijunten.LeftCenter And RadioBaseLm.visible = False Then
+                    ElseIf SharedState.Kijunten = TypeKijunten.LeftDown And RadioBaseLd.visible = False Then
+                    ElseIf SharedState.Kijunten = TypeKijunten.CenterUpper And RadioBaseCu.visible = False Then
+                    ElseIf SharedState.Kijunten = TypeKijunten.CenterDown And RadioBaseCd.visible = False Then
+                    ElseIf SharedState.Kijunten = TypeKijunten.RightUpper And RadioBaseRu.visible = False Then
+                    ElseIf SharedState.Kijunten = TypeKijunten.RightCenter And RadioBaseRm.visible = False Then
+                    ElseIf SharedState.Kijunten = TypeKijunten.RightDown And RadioBaseRd.visible = False Then
                     Else
                         GoTo ano9
                     End If
@@ -1655,36 +1655,36 @@ ano7:
 ano8:
                 ' The default in mode 4 is the centre (0), not an end point as in the other line
                 ' modes.
-                SharedState.Kijunten = 0
+                SharedState.Kijunten = TypeKijunten.CenterCenter
                 RadioBaseCm.Checked = True
                 GoTo ano10
 
 ano9:
-                If SharedState.Kijunten = 8 Then
+                If SharedState.Kijunten = TypeKijunten.LeftUpper Then
                     RadioBaseLu.Checked = True
                 End If
-                If SharedState.Kijunten = 3 Then
+                If SharedState.Kijunten = TypeKijunten.LeftCenter Then
                     RadioBaseLm.Checked = True
                 End If
-                If SharedState.Kijunten = 7 Then
+                If SharedState.Kijunten = TypeKijunten.LeftDown Then
                     RadioBaseLd.Checked = True
                 End If
-                If SharedState.Kijunten = 1 Then
+                If SharedState.Kijunten = TypeKijunten.CenterUpper Then
                     RadioBaseCu.Checked = True
                 End If
-                If SharedState.Kijunten = 0 Then
+                If SharedState.Kijunten = TypeKijunten.CenterCenter Then
                     RadioBaseCm.Checked = True
                 End If
-                If SharedState.Kijunten = 2 Then
+                If SharedState.Kijunten = TypeKijunten.CenterDown Then
                     RadioBaseCd.Checked = True
                 End If
-                If SharedState.Kijunten = 5 Then
+                If SharedState.Kijunten = TypeKijunten.RightUpper Then
                     RadioBaseRu.Checked = True
                 End If
-                If SharedState.Kijunten = 4 Then
+                If SharedState.Kijunten = TypeKijunten.RightCenter Then
                     RadioBaseRm.Checked = True
                 End If
-                If SharedState.Kijunten = 6 Then
+                If SharedState.Kijunten = TypeKijunten.RightDown Then
                     RadioBaseRd.Checked = True
                 End If
 ano10:
@@ -2093,57 +2093,57 @@ ano10:
                 End If
 
                 ' Same base-point check and defaults as in mode 1.
-                If SharedState.Kijunten <> 0 Then
-                    If SharedState.Kijunten = 8 And RadioBaseLu.Enabled = False Then
-                    ElseIf SharedState.Kijunten = 3 And RadioBaseLm.Enabled = False Then
-                    ElseIf SharedState.Kijunten = 7 And RadioBaseLd.Enabled = False Then
-                    ElseIf SharedState.Kijunten = 1 And RadioBaseCu.Enabled = False Then
-                    ElseIf SharedState.Kijunten = 2 And RadioBaseCd.Enabled = False Then
-                    ElseIf SharedState.Kijunten = 5 And RadioBaseRu.Enabled = False Then
-                    ElseIf SharedState.Kijunten = 4 And RadioBaseRm.Enabled = False Then
-                    ElseIf SharedState.Kijunten = 6 And RadioBaseRd.Enabled = False Then
+                If SharedState.Kijunten <> TypeKijunten.CenterCenter Then
+                    If SharedState.Kijunten = TypeKijunten.LeftUpper And RadioBaseLu.Enabled = False Then
+                    ElseIf SharedState.Kijunten = TypeKijunten.LeftCenter And RadioBaseLm.Enabled = False Then
+                    ElseIf SharedState.Kijunten = TypeKijunten.LeftDown And RadioBaseLd.Enabled = False Then
+                    ElseIf SharedState.Kijunten = TypeKijunten.CenterUpper And RadioBaseCu.Enabled = False Then
+                    ElseIf SharedState.Kijunten = TypeKijunten.CenterDown And RadioBaseCd.Enabled = False Then
+                    ElseIf SharedState.Kijunten = TypeKijunten.RightUpper And RadioBaseRu.Enabled = False Then
+                    ElseIf SharedState.Kijunten = TypeKijunten.RightCenter And RadioBaseRm.Enabled = False Then
+                    ElseIf SharedState.Kijunten = TypeKijunten.RightDown And RadioBaseRd.Enabled = False Then
 
-                    ElseIf SharedState.Kijunten = 8 And RadioBaseLu.visible = False Then
-                    ElseIf SharedState.Kijunten = 3 And RadioBaseLm.visible = False Then
-                    ElseIf SharedState.Kijunten = 7 And RadioBaseLd.visible = False Then
-                    ElseIf SharedState.Kijunten = 1 And RadioBaseCu.visible = False Then
-                    ElseIf SharedState.Kijunten = 2 And RadioBaseCd.visible = False Then
-                    ElseIf SharedState.Kijunten = 5 And RadioBaseRu.visible = False Then
-                    ElseIf SharedState.Kijunten = 4 And RadioBaseRm.visible = False Then
-                    ElseIf SharedState.Kijunten = 6 And RadioBaseRd.visible = False Then
+                    ElseIf SharedState.Kijunten = TypeKijunten.LeftUpper And RadioBaseLu.visible = False Then
+                    ElseIf SharedState.Kijunten = TypeKijunten.LeftCenter And RadioBaseLm.visible = False Then
+                    ElseIf SharedState.Kijunten = TypeKijunten.LeftDown And RadioBaseLd.visible = False Then
+                    ElseIf SharedState.Kijunten = TypeKijunten.CenterUpper And RadioBaseCu.visible = False Then
+                    ElseIf SharedState.Kijunten = TypeKijunten.CenterDown And RadioBaseCd.visible = False Then
+                    ElseIf SharedState.Kijunten = TypeKijunten.RightUpper And RadioBaseRu.visible = False Then
+                    ElseIf SharedState.Kijunten = TypeKijunten.RightCenter And RadioBaseRm.visible = False Then
+                    ElseIf SharedState.Kijunten = TypeKijunten.RightDown And RadioBaseRd.visible = False Then
                     Else
                         GoTo ano12
                     End If
                 End If
 ano11:
                 If SharedState.WWCoordX1 = SharedState.WWCoordX2 Then
-                    SharedState.Kijunten = 1
+                    SharedState.Kijunten = TypeKijunten.CenterUpper
                     RadioBaseCu.Checked = True
                 ElseIf SharedState.WWCoordY1 = SharedState.WWCoordY2 Then
-                    SharedState.Kijunten = 3
+                    SharedState.Kijunten = TypeKijunten.LeftCenter
                     RadioBaseLm.Checked = True
                 Else
                     If SharedState.WWCoordY1 < SharedState.WWCoordY2 Then
                         If SharedState.WWCoordX1 < SharedState.WWCoordX2 Then
-                            If SharedState.Kijunten <> 5 And SharedState.Kijunten <> 7 Then
-                                SharedState.Kijunten = 5
+                            If SharedState.Kijunten <> TypeKijunten.RightUpper And SharedState.Kijunten <> TypeKijunten.LeftDown Then
+                                SharedState.Kijunten = TypeKijunten.RightUpper
                                 RadioBaseRu.Checked = True
                             End If
                         Else
-                            If SharedState.Kijunten <> 6 And SharedState.Kijunten <> 8 Then
-                                SharedState.Kijunten = 6
+                            If SharedState.Kijunten <> TypeKijunten.RightDown And SharedState.Kijunten <> TypeKijunten.LeftUpper Then
+                                SharedState.Kijunten = TypeKijunten.RightDown
                                 RadioBaseRd.Checked = True
                             End If
                         End If
                     ElseIf SharedState.WWCoordY1 > SharedState.WWCoordY2 Then
                         If SharedState.WWCoordX1 < SharedState.WWCoordX2 Then
-                            If SharedState.Kijunten <> 6 And SharedState.Kijunten <> 8 Then
-                                SharedState.Kijunten = 6
+                            If SharedState.Kijunten <> TypeKijunten.RightDown And SharedState.Kijunten <> TypeKijunten.LeftUpper Then
+                                SharedState.Kijunten = TypeKijunten.RightDown
                                 RadioBaseRd.Checked = True
                             End If
                         Else
-                            If SharedState.Kijunten <> 5 And SharedState.Kijunten <> 7 Then
-                                SharedState.Kijunten = 5
+                            If SharedState.Kijunten <> TypeKijunten.RightUpper And SharedState.Kijunten <> TypeKijunten.LeftDown Then
+                                SharedState.Kijunten = TypeKijunten.RightUpper
                                 RadioBaseRu.Checked = True
                             End If
                         End If
@@ -2151,31 +2151,31 @@ ano11:
                 End If
                 GoTo ano13
 ano12:
-                If SharedState.Kijunten = 8 Then
+                If SharedState.Kijunten = TypeKijunten.LeftUpper Then
                     RadioBaseLu.Checked = True
                 End If
-                If SharedState.Kijunten = 3 Then
+                If SharedState.Kijunten = TypeKijunten.LeftCenter Then
                     RadioBaseLm.Checked = True
                 End If
-                If SharedState.Kijunten = 7 Then
+                If SharedState.Kijunten = TypeKijunten.LeftDown Then
                     RadioBaseLd.Checked = True
                 End If
-                If SharedState.Kijunten = 1 Then
+                If SharedState.Kijunten = TypeKijunten.CenterUpper Then
                     RadioBaseCu.Checked = True
                 End If
-                If SharedState.Kijunten = 0 Then
+                If SharedState.Kijunten = TypeKijunten.CenterCenter Then
                     RadioBaseCm.Checked = True
                 End If
-                If SharedState.Kijunten = 2 Then
+                If SharedState.Kijunten = TypeKijunten.CenterDown Then
                     RadioBaseCd.Checked = True
                 End If
-                If SharedState.Kijunten = 5 Then
+                If SharedState.Kijunten = TypeKijunten.RightUpper Then
                     RadioBaseRu.Checked = True
                 End If
-                If SharedState.Kijunten = 4 Then
+                If SharedState.Kijunten = TypeKijunten.RightCenter Then
                     RadioBaseRm.Checked = True
                 End If
-                If SharedState.Kijunten = 6 Then
+                If SharedState.Kijunten = TypeKijunten.RightDown Then
                     RadioBaseRd.Checked = True
                 End If
 ano13:
