@@ -166,7 +166,7 @@ Public Class zokuseihensyu1
             End If
         End If
     End Sub
-    Private Sub 基準点情報変更_Closed(ByVal sender As Object, ByVal e As System.EventArgs) Handles Buttonキャンセル.Click, ButtonＯＫ.Click, Button図示.Click
+    Private Sub 基準点情報変更_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles Buttonキャンセル.Click, ButtonＯＫ.Click, Button図示.Click
 
         '⇛ボタン入力が行われた場合の処理
 

@@ -187,7 +187,7 @@ Public Class EditPlanTests
         Next
         z.Text移動Ｘ.Text = "910" : z.Text移動Ｙ.Text = "-455"
         Program.Answer = DialogResult.Yes
-        Raise(z, "基準点情報変更_Closed", z.ButtonＯＫ)
+        Raise(z, "基準点情報変更_Click", z.ButtonＯＫ)
         Program.Answer = DialogResult.Cancel
         Assert.False(z.Visible)
         Assert.Equal({({4.0, -910, -455, 2730, -455}), ({4.0, -910, 1365, 2730, 1365})}, Rows())
@@ -207,7 +207,7 @@ Public Class EditPlanTests
         Dim z = Global.My.MyProject.Forms.zokuseihensyu1
         z.Text移動Ｘ.Text = "910" : z.Text移動Ｙ.Text = "-455"
         Program.Answer = DialogResult.Yes
-        Raise(z, "基準点情報変更_Closed", z.ButtonＯＫ)
+        Raise(z, "基準点情報変更_Click", z.ButtonＯＫ)
         Program.Answer = DialogResult.Cancel
         Raise(main, "CheckAndSaveChanges")
         Assert.Equal({2.0, 910, -455, 910, 455}, Rows()(0))

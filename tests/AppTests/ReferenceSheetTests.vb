@@ -143,7 +143,7 @@ Public Class ReferenceSheetTests
             Dim z = Global.My.MyProject.Forms.zokuseihensyu1
             z.Text移動Ｘ.Text = d : z.Text移動Ｙ.Text = d
             Answer = DialogResult.Yes
-            Raise(z, "基準点情報変更_Closed", z.ButtonＯＫ)
+            Raise(z, "基準点情報変更_Click", z.ButtonＯＫ)
             Answer = DialogResult.OK
         Next
         main.耐力壁配置確認ToolStripMenuItem.PerformClick()
@@ -377,7 +377,7 @@ Public Class ReferenceSheetTests
         Dim z = Global.My.MyProject.Forms.zokuseihensyu1
         z.Text移動Ｘ.Text = "910" : z.Text移動Ｙ.Text = "-455"
         Answer = DialogResult.Yes
-        Raise(z, "基準点情報変更_Closed", z.ButtonＯＫ)
+        Raise(z, "基準点情報変更_Click", z.ButtonＯＫ)
         Answer = DialogResult.Cancel
         Assert.Equal({x + 910, x + 910, y - 455, y - 455}, {Val(t1(2, 0)), Val(t2(2, 0)), Val(t1(0, 2)), Val(t2(0, 2))})
     End Sub
