@@ -1,4 +1,3 @@
-Imports App.Startup
 Imports StructuralCalc
 
 Namespace TaiChk6
@@ -10,28 +9,28 @@ Partial Public Class AttributeEditForm
         ' WorkStyle 35 skips this block, and the last Else branch below re-enables the menus for
         ' that case instead.
         If WorkStyle <> TypeWorkStyle.StairView And _flagOne = True Then
-            MyServices.Forms.maincad.ファイルToolStripMenuItem.Enabled = True
+            My.Forms.maincad.ファイルToolStripMenuItem.Enabled = True
             If KOJIFOLDACount > 0 Then
-                MyServices.Forms.maincad.読込履歴ToolStripMenuItem.Enabled = True
+                My.Forms.maincad.読込履歴ToolStripMenuItem.Enabled = True
             End If
-            MyServices.Forms.maincad.編集ToolStripMenuItem.Enabled = True
-            MyServices.Forms.maincad.表示ToolStripMenuItem.Enabled = True
-            MyServices.Forms.maincad.環境設定ToolStripMenuItem.Enabled = True
-            MyServices.Forms.maincad.ヘルプToolStripMenuItem.Enabled = True
+            My.Forms.maincad.編集ToolStripMenuItem.Enabled = True
+            My.Forms.maincad.表示ToolStripMenuItem.Enabled = True
+            My.Forms.maincad.環境設定ToolStripMenuItem.Enabled = True
+            My.Forms.maincad.ヘルプToolStripMenuItem.Enabled = True
             ' DoEvents runs here, after the menus are enabled and before the panels and toolbars.
             System.Windows.Forms.Application.DoEvents()
-            MyServices.Forms.maincad.Panel入力状態.Enabled = True
-            MyServices.Forms.maincad.GroupBox1.Enabled = True
-            MyServices.Forms.maincad.GroupBox2.Enabled = True
-            MyServices.Forms.maincad.ToolStrip1.Enabled = True
-            MyServices.Forms.maincad.TabControl1.Enabled = True
-            MyServices.Forms.maincad.Timer1.Enabled = False
+            My.Forms.maincad.Panel入力状態.Enabled = True
+            My.Forms.maincad.GroupBox1.Enabled = True
+            My.Forms.maincad.GroupBox2.Enabled = True
+            My.Forms.maincad.ToolStrip1.Enabled = True
+            My.Forms.maincad.TabControl1.Enabled = True
+            My.Forms.maincad.Timer1.Enabled = False
             SentakuZumiChk = False
         End If
         If ZokuseiHensyuChk = 1 Then
-            MyServices.Forms.maincad.main_bord.Enabled = True
+            My.Forms.maincad.main_bord.Enabled = True
             System.Windows.Forms.Application.DoEvents()
-            MyServices.Forms.maincad.Panelグリッド分割.Enabled = True
+            My.Forms.maincad.Panelグリッド分割.Enabled = True
         ElseIf WorkStyle <> TypeWorkStyle.StairView Then
             If WorkSentakuSyile = 1 Then
                 MapCadTypes()
@@ -43,13 +42,13 @@ Partial Public Class AttributeEditForm
                 ' Answering No sets the 環境設定内容 check and clears the other two axis-name items.
                 If ToriSinHen = komonji() Then
                     If System.Windows.Forms.MessageBox.Show(kome21(), kome16(), System.Windows.Forms.MessageBoxButtons.YesNo, System.Windows.Forms.MessageBoxIcon.Question, System.Windows.Forms.MessageBoxDefaultButton.Button1) = System.Windows.Forms.DialogResult.No Then
-                        MyServices.Forms.maincad.環境設定内容ToolStripMenuItem.Checked = True
-                        MyServices.Forms.maincad.任意軸名ToolStripMenuItem.Checked = False
-                        MyServices.Forms.maincad.デフォルトToolStripMenuItem.Checked = False
+                        My.Forms.maincad.環境設定内容ToolStripMenuItem.Checked = True
+                        My.Forms.maincad.任意軸名ToolStripMenuItem.Checked = False
+                        My.Forms.maincad.デフォルトToolStripMenuItem.Checked = False
                     End If
                 End If
-                MyServices.Forms.maincad.Group原点.Enabled = True
-                MyServices.Forms.maincad.XDirection.Checked = True
+                My.Forms.maincad.Group原点.Enabled = True
+                My.Forms.maincad.XDirection.Checked = True
             Else
                 ReclassifyCadLines()
                 MapCadTypes()
@@ -59,66 +58,66 @@ Partial Public Class AttributeEditForm
             If WorkStyle = 6 Then
                 If WorkSentakuSyile = 1 Then
                     If KanaKeisanCHK = 1 Then
-                        MyServices.Forms.maincad.ToolStripStatusLabel1.Text = kome28()
+                        My.Forms.maincad.ToolStripStatusLabel1.Text = kome28()
                     Else
-                        MyServices.Forms.maincad.ToolStripStatusLabel1.Text = kome29()
+                        My.Forms.maincad.ToolStripStatusLabel1.Text = kome29()
                     End If
                 ElseIf WorkSentakuSyile = 0 Then
-                    MyServices.Forms.maincad.ToolStripStatusLabel1.Text = kome30()
+                    My.Forms.maincad.ToolStripStatusLabel1.Text = kome30()
                 ElseIf WorkSentakuSyile = 6 Then
-                    MyServices.Forms.maincad.ToolStripStatusLabel1.Text = kome30()
+                    My.Forms.maincad.ToolStripStatusLabel1.Text = kome30()
                 ElseIf WorkSentakuSyile = 3 Then
-                    MyServices.Forms.maincad.ToolStripStatusLabel1.Text = kome31()
+                    My.Forms.maincad.ToolStripStatusLabel1.Text = kome31()
                 ElseIf WorkSentakuSyile = 4 Then
                     If TaiShindanKOHO = 1 Then
-                        MyServices.Forms.maincad.ToolStripStatusLabel1.Text = kome32()
+                        My.Forms.maincad.ToolStripStatusLabel1.Text = kome32()
                     ElseIf TaiShindanKOHO = 2 Then
-                        MyServices.Forms.maincad.ToolStripStatusLabel1.Text = kome33()
+                        My.Forms.maincad.ToolStripStatusLabel1.Text = kome33()
                     End If
                 ElseIf WorkSentakuSyile = 11 Then
-                    MyServices.Forms.maincad.ToolStripStatusLabel1.Text = kome34()
+                    My.Forms.maincad.ToolStripStatusLabel1.Text = kome34()
                 End If
             End If
         Else
             If _flagOne = True Then
-                MyServices.Forms.maincad.RadioButton選択.Checked = True
+                My.Forms.maincad.RadioButton選択.Checked = True
                 drawFlag = False
                 If WorkStyle = 6 Then
                     If WorkSentakuSyile = 1 Then
                         If KanaKeisanCHK = 1 Then
-                            MyServices.Forms.maincad.ToolStripStatusLabel1.Text = kome28()
+                            My.Forms.maincad.ToolStripStatusLabel1.Text = kome28()
                         Else
-                            MyServices.Forms.maincad.ToolStripStatusLabel1.Text = kome29()
+                            My.Forms.maincad.ToolStripStatusLabel1.Text = kome29()
                         End If
                     ElseIf WorkSentakuSyile = 0 Then
-                        MyServices.Forms.maincad.ToolStripStatusLabel1.Text = kome30()
+                        My.Forms.maincad.ToolStripStatusLabel1.Text = kome30()
                     ElseIf WorkSentakuSyile = 6 Then
-                        MyServices.Forms.maincad.ToolStripStatusLabel1.Text = kome30()
+                        My.Forms.maincad.ToolStripStatusLabel1.Text = kome30()
                     ElseIf WorkSentakuSyile = 3 Then
-                        MyServices.Forms.maincad.ToolStripStatusLabel1.Text = kome31()
+                        My.Forms.maincad.ToolStripStatusLabel1.Text = kome31()
                     ElseIf WorkSentakuSyile = 4 Then
                         If TaiShindanKOHO = 1 Then
-                            MyServices.Forms.maincad.ToolStripStatusLabel1.Text = kome32()
+                            My.Forms.maincad.ToolStripStatusLabel1.Text = kome32()
                         ElseIf TaiShindanKOHO = 2 Then
-                            MyServices.Forms.maincad.ToolStripStatusLabel1.Text = kome33()
+                            My.Forms.maincad.ToolStripStatusLabel1.Text = kome33()
                         End If
                     ElseIf WorkSentakuSyile = 11 Then
-                        MyServices.Forms.maincad.ToolStripStatusLabel1.Text = kome34()
+                        My.Forms.maincad.ToolStripStatusLabel1.Text = kome34()
                     End If
                 End If
-                MyServices.Forms.maincad.ファイルToolStripMenuItem.Enabled = True
+                My.Forms.maincad.ファイルToolStripMenuItem.Enabled = True
                 If KOJIFOLDACount > 0 Then
-                    MyServices.Forms.maincad.読込履歴ToolStripMenuItem.Enabled = True
+                    My.Forms.maincad.読込履歴ToolStripMenuItem.Enabled = True
                 End If
-                MyServices.Forms.maincad.編集ToolStripMenuItem.Enabled = True
-                MyServices.Forms.maincad.表示ToolStripMenuItem.Enabled = True
-                MyServices.Forms.maincad.環境設定ToolStripMenuItem.Enabled = True
-                MyServices.Forms.maincad.ヘルプToolStripMenuItem.Enabled = True
-                MyServices.Forms.maincad.GroupBox1.Enabled = True
-                MyServices.Forms.maincad.GroupBox2.Enabled = True
-                MyServices.Forms.maincad.ToolStrip1.Enabled = True
-                MyServices.Forms.maincad.TabControl1.Enabled = True
-                MyServices.Forms.maincad.Timer1.Enabled = False
+                My.Forms.maincad.編集ToolStripMenuItem.Enabled = True
+                My.Forms.maincad.表示ToolStripMenuItem.Enabled = True
+                My.Forms.maincad.環境設定ToolStripMenuItem.Enabled = True
+                My.Forms.maincad.ヘルプToolStripMenuItem.Enabled = True
+                My.Forms.maincad.GroupBox1.Enabled = True
+                My.Forms.maincad.GroupBox2.Enabled = True
+                My.Forms.maincad.ToolStrip1.Enabled = True
+                My.Forms.maincad.TabControl1.Enabled = True
+                My.Forms.maincad.Timer1.Enabled = False
                 SentakuZumiChk = False
             End If
         End If
@@ -151,7 +150,7 @@ Partial Public Class AttributeEditForm
             KoFormSettei(17, 1) = Me.Top
         End If
         If ZokuseiHensyu1FormChk = True Then
-            MyServices.Forms.zokuseihensyu1.Close()
+            My.Forms.zokuseihensyu1.Close()
         End If
 
         FloorAttribute = 0
@@ -166,13 +165,13 @@ Partial Public Class AttributeEditForm
         End If
 
         If JidoHozonChk = True Then
-            MyServices.Forms.maincad.Timer2.Enabled = True
+            My.Forms.maincad.Timer2.Enabled = True
         Else
-            MyServices.Forms.maincad.Timer2.Enabled = False
+            My.Forms.maincad.Timer2.Enabled = False
         End If
 
         ' This redraw comes last, so it sees the cleared editing state and the restored timers.
-        MyServices.Forms.maincad.GamenSaihyoji()
+        My.Forms.maincad.GamenSaihyoji()
     End Sub
 
     'ラジオボタン　多角形支点回転処理

@@ -1,5 +1,4 @@
 Imports StructuralCalc
-Imports App.Startup
 
 Namespace TaiChk6
 Partial Public Class AttributeEditForm
@@ -178,9 +177,9 @@ Partial Public Class AttributeEditForm
         ' Show is modeless, so this form and the main CAD form are disabled to keep input on the
         ' reference drawing.
         Me.Enabled = False
-        MyServices.Forms.maincad.Enabled = False
+        My.Forms.maincad.Enabled = False
         SharedState.ReferenceDrawing = 240
-        MyServices.Forms.SankozuSansyo.Show()
+        My.Forms.SankozuSansyo.Show()
     End Sub
 End Class
 End Namespace

@@ -1,4 +1,3 @@
-Imports App.Startup
 Imports StructuralCalc
 
 Namespace TaiChk6
@@ -21,9 +20,9 @@ Partial Public Class AttributeEditForm
         Dim myPen As New Pen(ColorTranslator.FromOle(RGB(245, 255, 255)))
         Try
         If _graphics IsNot Nothing Then _graphics.Dispose()
-        _graphics = MyServices.Forms.maincad.main_bord.CreateGraphics()
-        _canvasWidth = MyServices.Forms.maincad.main_bord.Width
-        _canvasHeight = MyServices.Forms.maincad.main_bord.Height
+        _graphics = My.Forms.maincad.main_bord.CreateGraphics()
+        _canvasWidth = My.Forms.maincad.main_bord.Width
+        _canvasHeight = My.Forms.maincad.main_bord.Height
         ' The origin is the board centre shifted by a fraction of the board size. For example,
         ' width 800 and GentenX 0.1 put X at 400 + 80 = 480 pixels.
         _graphics.TranslateTransform(_canvasWidth / 2 + _canvasWidth * SharedState.GentenX, _canvasHeight / 2 + _canvasHeight * SharedState.GentenY)

@@ -1,4 +1,3 @@
-Imports App.Startup
 Imports StructuralCalc
 
 Namespace TaiChk6
@@ -19,9 +18,9 @@ Public Class OffsetBord
         SharedState.OffsetFormChk = True
 
         '----タイマーを止める
-        MyServices.Forms.maincad.Timer2.Enabled = False
+        My.Forms.maincad.Timer2.Enabled = False
 
-        MyServices.Forms.maincad.main_bord.Enabled = True
+        My.Forms.maincad.main_bord.Enabled = True
 
         '----平行複写
         If SharedState.HiutiChk = 1 Then
@@ -29,12 +28,12 @@ Public Class OffsetBord
             ' FormClosing writes them back. A stored 0 means none was saved, so a position really
             ' at 0 also falls back to the default of 30 px right of and below the main window.
             If SharedState.KoFormSettei(9, 0) = 0 Then
-                Me.Left = MyServices.Forms.maincad.Left + 30
+                Me.Left = My.Forms.maincad.Left + 30
             Else
                 Me.Left = SharedState.KoFormSettei(9, 0)
             End If
             If SharedState.KoFormSettei(9, 1) = 0 Then
-                Me.Top = MyServices.Forms.maincad.Top + 30
+                Me.Top = My.Forms.maincad.Top + 30
             Else
                 Me.Top = SharedState.KoFormSettei(9, 1)
             End If
@@ -53,10 +52,10 @@ Public Class OffsetBord
                 ' example, with HyojiGamenW = 1920, Left = 1800 and Width = 205, the right edge is
                 ' 2005, which is past the screen, so the position is reset.
                 SharedState.KoFormSettei(9, 0) = 0
-                Me.Left = MyServices.Forms.maincad.Left + 30
+                Me.Left = My.Forms.maincad.Left + 30
 
                 SharedState.KoFormSettei(9, 1) = 0
-                Me.Top = MyServices.Forms.maincad.Top + 30
+                Me.Top = My.Forms.maincad.Top + 30
 
             End If
 
@@ -80,12 +79,12 @@ Public Class OffsetBord
             '----火打複写
         ElseIf SharedState.HiutiChk = 2 Then
             If SharedState.KoFormSettei(10, 0) = 0 Then
-                Me.Left = MyServices.Forms.maincad.Left + 30
+                Me.Left = My.Forms.maincad.Left + 30
             Else
                 Me.Left = SharedState.KoFormSettei(10, 0)
             End If
             If SharedState.KoFormSettei(10, 1) = 0 Then
-                Me.Top = MyServices.Forms.maincad.Top + 30
+                Me.Top = My.Forms.maincad.Top + 30
             Else
                 Me.Top = SharedState.KoFormSettei(10, 1)
             End If
@@ -99,10 +98,10 @@ Public Class OffsetBord
             Me.Top < 0 Then
 
                 SharedState.KoFormSettei(10, 0) = 0
-                Me.Left = MyServices.Forms.maincad.Left + 30
+                Me.Left = My.Forms.maincad.Left + 30
 
                 SharedState.KoFormSettei(10, 1) = 0
-                Me.Top = MyServices.Forms.maincad.Top + 30
+                Me.Top = My.Forms.maincad.Top + 30
 
             End If
 
@@ -145,12 +144,12 @@ Public Class OffsetBord
             '----耐震複写
         ElseIf SharedState.HiutiChk = 3 Then
             If SharedState.KoFormSettei(11, 0) = 0 Then
-                Me.Left = MyServices.Forms.maincad.Left + 30
+                Me.Left = My.Forms.maincad.Left + 30
             Else
                 Me.Left = SharedState.KoFormSettei(11, 0)
             End If
             If SharedState.KoFormSettei(11, 1) = 0 Then
-                Me.Top = MyServices.Forms.maincad.Top + 30
+                Me.Top = My.Forms.maincad.Top + 30
             Else
                 Me.Top = SharedState.KoFormSettei(11, 1)
             End If
@@ -163,10 +162,10 @@ Public Class OffsetBord
             Me.Top < 0 Then
 
                 SharedState.KoFormSettei(11, 0) = 0
-                Me.Left = MyServices.Forms.maincad.Left + 30
+                Me.Left = My.Forms.maincad.Left + 30
 
                 SharedState.KoFormSettei(11, 1) = 0
-                Me.Top = MyServices.Forms.maincad.Top + 30
+                Me.Top = My.Forms.maincad.Top + 30
 
             End If
 
@@ -238,62 +237,62 @@ Public Class OffsetBord
         Dim KOSEIREN_FLG As String = ""
 
         '----戻るでタイマーを始動させる
-        MyServices.Forms.maincad.main_bord.Enabled = True
+        My.Forms.maincad.main_bord.Enabled = True
 
         SharedState.ParallelCopyChk = False
 
         SharedState.OffsetFormChk = False
 
         '----マウス操作へ変更
-        MyServices.Forms.maincad.RadioButton選択.Checked = True
+        My.Forms.maincad.RadioButton選択.Checked = True
 
 
-        MyServices.Forms.maincad.ファイルToolStripMenuItem.Enabled = True
+        My.Forms.maincad.ファイルToolStripMenuItem.Enabled = True
         ' The history menu is enabled only when at least one folder is recorded.
         If SharedState.KOJIFOLDACount > 0 Then
-            MyServices.Forms.maincad.読込履歴ToolStripMenuItem.Enabled = True
+            My.Forms.maincad.読込履歴ToolStripMenuItem.Enabled = True
         End If
 
-        MyServices.Forms.maincad.編集ToolStripMenuItem.Enabled = True
-        MyServices.Forms.maincad.表示ToolStripMenuItem.Enabled = True
-        MyServices.Forms.maincad.環境設定ToolStripMenuItem.Enabled = True
-        MyServices.Forms.maincad.ヘルプToolStripMenuItem.Enabled = True
+        My.Forms.maincad.編集ToolStripMenuItem.Enabled = True
+        My.Forms.maincad.表示ToolStripMenuItem.Enabled = True
+        My.Forms.maincad.環境設定ToolStripMenuItem.Enabled = True
+        My.Forms.maincad.ヘルプToolStripMenuItem.Enabled = True
         System.Windows.Forms.Application.DoEvents()
-        MyServices.Forms.maincad.Panel入力状態.Enabled = True
-        MyServices.Forms.maincad.GroupBox1.Enabled = True
-        MyServices.Forms.maincad.GroupBox2.Enabled = True
-        MyServices.Forms.maincad.ToolStrip1.Enabled = True
-        MyServices.Forms.maincad.main_bord.Enabled = True
-        MyServices.Forms.maincad.ToolStrip新規作成.Enabled = True
-        MyServices.Forms.maincad.ToolStrip開く.Enabled = True
-        MyServices.Forms.maincad.ToolStrip保存.Enabled = True
-        MyServices.Forms.maincad.ToolStrip標準.Enabled = True
-        MyServices.Forms.maincad.ZoomInButton1.Enabled = True
-        MyServices.Forms.maincad.ToolStrip縮小.Enabled = True
-        MyServices.Forms.maincad.ZoomInButton2.Enabled = True
-        MyServices.Forms.maincad.ToolStrip上移動.Enabled = True
-        MyServices.Forms.maincad.ToolStrip下移動.Enabled = True
-        MyServices.Forms.maincad.ToolStrip左移動.Enabled = True
-        MyServices.Forms.maincad.ToolStrip右移動.Enabled = True
-        MyServices.Forms.maincad.ToolStrip概要.Enabled = True
-        MyServices.Forms.maincad.ToolStrip１階.Enabled = True
+        My.Forms.maincad.Panel入力状態.Enabled = True
+        My.Forms.maincad.GroupBox1.Enabled = True
+        My.Forms.maincad.GroupBox2.Enabled = True
+        My.Forms.maincad.ToolStrip1.Enabled = True
+        My.Forms.maincad.main_bord.Enabled = True
+        My.Forms.maincad.ToolStrip新規作成.Enabled = True
+        My.Forms.maincad.ToolStrip開く.Enabled = True
+        My.Forms.maincad.ToolStrip保存.Enabled = True
+        My.Forms.maincad.ToolStrip標準.Enabled = True
+        My.Forms.maincad.ZoomInButton1.Enabled = True
+        My.Forms.maincad.ToolStrip縮小.Enabled = True
+        My.Forms.maincad.ZoomInButton2.Enabled = True
+        My.Forms.maincad.ToolStrip上移動.Enabled = True
+        My.Forms.maincad.ToolStrip下移動.Enabled = True
+        My.Forms.maincad.ToolStrip左移動.Enabled = True
+        My.Forms.maincad.ToolStrip右移動.Enabled = True
+        My.Forms.maincad.ToolStrip概要.Enabled = True
+        My.Forms.maincad.ToolStrip１階.Enabled = True
 
         ' Kaidate 0 enables only floor 1, 1 adds floor 2, and 2 adds floors 2 and 3.
         If SharedState.Kaidate >= 1 Then
-            MyServices.Forms.maincad.ToolStrip２階.Enabled = True
+            My.Forms.maincad.ToolStrip２階.Enabled = True
         End If
 
         If SharedState.Kaidate = 2 Then
-            MyServices.Forms.maincad.ToolStrip３階.Enabled = True
+            My.Forms.maincad.ToolStrip３階.Enabled = True
         End If
-        MyServices.Forms.maincad.ToolStrip計算結果.Enabled = True
-        MyServices.Forms.maincad.ToolStripヘルプ.Enabled = True
+        My.Forms.maincad.ToolStrip計算結果.Enabled = True
+        My.Forms.maincad.ToolStripヘルプ.Enabled = True
 
         ' Load always stops Timer2. It restarts only when JidoHozonChk is set.
         If SharedState.JidoHozonChk = True Then
-            MyServices.Forms.maincad.Timer2.Enabled = True
+            My.Forms.maincad.Timer2.Enabled = True
         Else
-            MyServices.Forms.maincad.Timer2.Enabled = False
+            My.Forms.maincad.Timer2.Enabled = False
         End If
 
 

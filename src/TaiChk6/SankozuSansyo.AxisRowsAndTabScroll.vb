@@ -1,5 +1,4 @@
 Option Strict Off
-Imports App.Startup
 Imports StructuralCalc
 
 Namespace TaiChk6
@@ -13,35 +12,35 @@ Partial Public Class SankozuSansyo
     ''' </summary>
     Private Sub FillAxisRows() '軸単位
         If SharedState.SinCount = 0 Then Exit Sub
-        MyServices.Forms.mainCAD.ListBox2.Items.Clear()
+        My.Forms.mainCAD.ListBox2.Items.Clear()
         For i1 = 1 To SharedState.SinCount
             If SharedState.SinData(i1, 0) = 1 Then  'X線
-                MyServices.Forms.mainCAD.ListBox2.Items.Add(SharedState.SinData(i1, 1) * 10 + 500000)
+                My.Forms.mainCAD.ListBox2.Items.Add(SharedState.SinData(i1, 1) * 10 + 500000)
             End If
         Next i1
-        If MyServices.Forms.mainCAD.ListBox2.Items.Count <> 0 Then
-            For i = 0 To MyServices.Forms.mainCAD.ListBox2.Items.Count - 1
+        If My.Forms.mainCAD.ListBox2.Items.Count <> 0 Then
+            For i = 0 To My.Forms.mainCAD.ListBox2.Items.Count - 1
                 For i1 = 1 To SharedState.SinCount
                     ' Exact match. Two X lines at the same position give two list items, and each
                     ' item matches both lines, so each line appears twice.
-                    If SharedState.SinData(i1, 0) = 1 And SharedState.SinData(i1, 1) = (Val(MyServices.Forms.mainCAD.ListBox2.Items.Item(i).ToString) - 500000) / 10 Then
+                    If SharedState.SinData(i1, 0) = 1 And SharedState.SinData(i1, 1) = (Val(My.Forms.mainCAD.ListBox2.Items.Item(i).ToString) - 500000) / 10 Then
                         DataGridViewFreeX.Rows.Add(Messages.ist() & SharedState.SinData(i1, 9), CStr(SharedState.SinData(i1, 18)))
                     End If
                 Next i1
             Next i
         End If
 
-        MyServices.Forms.mainCAD.ListBox2.Items.Clear()
+        My.Forms.mainCAD.ListBox2.Items.Clear()
         For i1 = 1 To SharedState.SinCount
             If SharedState.SinData(i1, 0) = 2 Then  'Y線
-                MyServices.Forms.mainCAD.ListBox2.Items.Add(SharedState.SinData(i1, 2) * 10 + 500000)
+                My.Forms.mainCAD.ListBox2.Items.Add(SharedState.SinData(i1, 2) * 10 + 500000)
             End If
         Next i1
 
-        If MyServices.Forms.mainCAD.ListBox2.Items.Count = 0 Then Exit Sub
-        For i = 0 To MyServices.Forms.mainCAD.ListBox2.Items.Count - 1
+        If My.Forms.mainCAD.ListBox2.Items.Count = 0 Then Exit Sub
+        For i = 0 To My.Forms.mainCAD.ListBox2.Items.Count - 1
             For i1 = 1 To SharedState.SinCount
-                If SharedState.SinData(i1, 0) = 2 And SharedState.SinData(i1, 2) = (Val(MyServices.Forms.mainCAD.ListBox2.Items.Item(i).ToString) - 500000) / 10 Then
+                If SharedState.SinData(i1, 0) = 2 And SharedState.SinData(i1, 2) = (Val(My.Forms.mainCAD.ListBox2.Items.Item(i).ToString) - 500000) / 10 Then
                     DataGridViewFreeY.Rows.Add(Messages.isu() & SharedState.SinData(i1, 9), CStr(SharedState.SinData(i1, 18)))
                 End If
             Next i1
@@ -110,23 +109,23 @@ Partial Public Class SankozuSansyo
 
 
         If SharedState.SinCount = 0 Then Exit Sub
-        MyServices.Forms.mainCAD.ListBox2.Items.Clear()
+        My.Forms.mainCAD.ListBox2.Items.Clear()
         ListBox1.Items.Clear()
         For i1 = 1 To SharedState.SinCount
             If SharedState.SinData(i1, 0) = 1 Then  'X線
-                MyServices.Forms.mainCAD.ListBox2.Items.Add(SharedState.SinData(i1, 1) * 10 + 500000)
+                My.Forms.mainCAD.ListBox2.Items.Add(SharedState.SinData(i1, 1) * 10 + 500000)
             End If
         Next i1
         Dim 軸名 As String
-        If MyServices.Forms.mainCAD.ListBox2.Items.Count <> 0 Then
-            For i = 0 To MyServices.Forms.mainCAD.ListBox2.Items.Count - 1
+        If My.Forms.mainCAD.ListBox2.Items.Count <> 0 Then
+            For i = 0 To My.Forms.mainCAD.ListBox2.Items.Count - 1
                 For i1 = 1 To SharedState.SinCount
                     ' With a non-zero SakuzuGosa, lines that lie close together match each other's
                     ' items. Each of those lines then adds one row per matching item.
                     If SharedState.SinData(i1, 0) = 1 And _
-                        SharedState.SinData(i1, 1) - SharedState.SakuzuGosa <= (Val(MyServices.Forms.mainCAD.ListBox2.Items.Item(i).ToString) - 500000) / 10 And _
-                        SharedState.SinData(i1, 1) + SharedState.SakuzuGosa >= (Val(MyServices.Forms.mainCAD.ListBox2.Items.Item(i).ToString) - 500000) / 10 Then
-                        If MyServices.Forms.mainCAD.任意軸名ToolStripMenuItem.Checked = True Then
+                        SharedState.SinData(i1, 1) - SharedState.SakuzuGosa <= (Val(My.Forms.mainCAD.ListBox2.Items.Item(i).ToString) - 500000) / 10 And _
+                        SharedState.SinData(i1, 1) + SharedState.SakuzuGosa >= (Val(My.Forms.mainCAD.ListBox2.Items.Item(i).ToString) - 500000) / 10 Then
+                        If My.Forms.mainCAD.任意軸名ToolStripMenuItem.Checked = True Then
                             軸名 = ""
                             軸名 = SharedState.SinData(i1, 18)
                             ' A name equal to Messages.П() is shown as an empty cell.
@@ -135,7 +134,7 @@ Partial Public Class SankozuSansyo
                             Else
                                 DataGridViewFreeX.Rows.Add(SharedState.SinData(i1, 18), SharedState.SinData(i1, 1))
                             End If
-                        ElseIf MyServices.Forms.mainCAD.デフォルトToolStripMenuItem.Checked = True Then
+                        ElseIf My.Forms.mainCAD.デフォルトToolStripMenuItem.Checked = True Then
                             'デフォルト
                             DataGridViewFreeX.Rows.Add(Messages.ist() & SharedState.SinData(i1, 9), SharedState.SinData(i1, 1))
                         ElseIf SharedState.XAxisLabel = 0 Then
@@ -156,21 +155,21 @@ Partial Public Class SankozuSansyo
             Next i
         End If
 
-        MyServices.Forms.mainCAD.ListBox2.Items.Clear()
+        My.Forms.mainCAD.ListBox2.Items.Clear()
         ListBox2.Items.Clear()
         For i1 = 1 To SharedState.SinCount
             If SharedState.SinData(i1, 0) = 2 Then  'Y線
-                MyServices.Forms.mainCAD.ListBox2.Items.Add(SharedState.SinData(i1, 2) * 10 + 500000)
+                My.Forms.mainCAD.ListBox2.Items.Add(SharedState.SinData(i1, 2) * 10 + 500000)
             End If
         Next i1
         ' Leaves the X rows in place when there are no Y lines.
-        If MyServices.Forms.mainCAD.ListBox2.Items.Count = 0 Then Exit Sub
-        For i = 0 To MyServices.Forms.mainCAD.ListBox2.Items.Count - 1
+        If My.Forms.mainCAD.ListBox2.Items.Count = 0 Then Exit Sub
+        For i = 0 To My.Forms.mainCAD.ListBox2.Items.Count - 1
             For i1 = 1 To SharedState.SinCount
                 If SharedState.SinData(i1, 0) = 2 And _
-                    SharedState.SinData(i1, 2) - SharedState.SakuzuGosa <= (Val(MyServices.Forms.mainCAD.ListBox2.Items.Item(i).ToString) - 500000) / 10 And _
-                    SharedState.SinData(i1, 2) + SharedState.SakuzuGosa >= (Val(MyServices.Forms.mainCAD.ListBox2.Items.Item(i).ToString) - 500000) / 10 Then
-                    If MyServices.Forms.mainCAD.任意軸名ToolStripMenuItem.Checked = True Then
+                    SharedState.SinData(i1, 2) - SharedState.SakuzuGosa <= (Val(My.Forms.mainCAD.ListBox2.Items.Item(i).ToString) - 500000) / 10 And _
+                    SharedState.SinData(i1, 2) + SharedState.SakuzuGosa >= (Val(My.Forms.mainCAD.ListBox2.Items.Item(i).ToString) - 500000) / 10 Then
+                    If My.Forms.mainCAD.任意軸名ToolStripMenuItem.Checked = True Then
                         軸名 = ""
                         軸名 = SharedState.SinData(i1, 18)
                         If 軸名 = Messages.П() Then
@@ -178,7 +177,7 @@ Partial Public Class SankozuSansyo
                         Else
                             DataGridViewFreeY.Rows.Add(SharedState.SinData(i1, 18), SharedState.SinData(i1, 2))
                         End If
-                    ElseIf MyServices.Forms.mainCAD.デフォルトToolStripMenuItem.Checked = True Then
+                    ElseIf My.Forms.mainCAD.デフォルトToolStripMenuItem.Checked = True Then
                         'デフォルト
                         DataGridViewFreeY.Rows.Add(Messages.isu() & SharedState.SinData(i1, 9), SharedState.SinData(i1, 2))
                     ElseIf SharedState.YAxisLabel = 0 Then

@@ -1,5 +1,4 @@
 Imports StructuralCalc
-Imports App.Startup
 
 Namespace TaiChk6
 Partial Public Class SetugoKekka
@@ -106,7 +105,7 @@ Partial Public Class SetugoKekka
             Exit Do
         Loop
 
-        MyServices.Forms.maincad.ProgressBar進捗.Value = 12
+        My.Forms.maincad.ProgressBar進捗.Value = 12
         ' Adds the positions of the vertical grid lines themselves, after the drawn lines. A grid
         ' line with no member end on it still gets a column entry.
         For k = 1 To SharedState.SinCount
@@ -195,7 +194,7 @@ Partial Public Class SetugoKekka
             Exit Do
         Loop
 
-        MyServices.Forms.maincad.ProgressBar進捗.Value = 14
+        My.Forms.maincad.ProgressBar進捗.Value = 14
         '通り心だけの切断線
         For k = 1 To SharedState.SinCount
             ' Adds the y of every type 2 grid line with column 7 equal to 2. A grid line with no
@@ -363,7 +362,7 @@ Partial Public Class SetugoKekka
             Next
         End If
         '柱芯結果出力
-        MyServices.Forms.maincad.ProgressBar進捗.Value = 16
+        My.Forms.maincad.ProgressBar進捗.Value = 16
         ' At most 50 column positions are written. Entries past the 50th in ListBox1 are ignored.
         If ListBox1.Items.Count < 51 Then
             SharedState.SetugoTenX = ListBox1.Items.Count
@@ -429,7 +428,7 @@ Partial Public Class SetugoKekka
         Next
 
         '======================記号==================================================
-        MyServices.Forms.maincad.ProgressBar進捗.Value = 18
+        My.Forms.maincad.ProgressBar進捗.Value = 18
         ' Type 8 symbols mark ToshiHasira at the grid crossing they sit on. Only slots 2 to 51 are
         ' scanned.
         For i = 1 To SharedState.LineCount

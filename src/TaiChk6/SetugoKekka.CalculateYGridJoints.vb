@@ -1,4 +1,3 @@
-Imports App.Startup
 Imports StructuralCalc
 
 Namespace TaiChk6
@@ -57,7 +56,7 @@ Partial Public Class SetugoKekka
                         SharedState.YTori = SharedState.SinData(ScanCount, 9)
                         ' Each processed level adds 20 / YSinCount to the bar. With YSinCount =
                         ' 10, that is 2 per level.
-                        MyServices.Forms.maincad.ProgressBar進捗.Value = MyServices.Forms.maincad.ProgressBar進捗.Value + (20 / SharedState.YSinCount)
+                        My.Forms.maincad.ProgressBar進捗.Value = My.Forms.maincad.ProgressBar進捗.Value + (20 / SharedState.YSinCount)
 
                         GoTo OOK
                     End If

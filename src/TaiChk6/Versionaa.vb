@@ -1,4 +1,3 @@
-Imports App.Startup
 Imports StructuralCalc
 
 Namespace TaiChk6
@@ -12,13 +11,13 @@ Public Class Versionaa
         Me.Height = 300
         ' Centers horizontally over the main window; Int truncates. With Left 100 and Width 1000:
         ' 100 + (1000 - 362) / 2 = 419.
-        Me.Left = Int(MyServices.Forms.maincad.Left + (MyServices.Forms.maincad.Width - Me.Width) / 2)
-        Me.Top = MyServices.Forms.maincad.Top + 100
+        Me.Left = Int(My.Forms.maincad.Left + (My.Forms.maincad.Width - Me.Width) / 2)
+        Me.Top = My.Forms.maincad.Top + 100
 
         Labelバージョン.Text = SharedState.VERSION & SharedState.VERSIONSUB
         SharedState.VersionFormChk = True
 
-        MyServices.Forms.maincad.Timer2.Enabled = False
+        My.Forms.maincad.Timer2.Enabled = False
         If SharedState.PTypeChk = 1 Then Label仕様２.Text = "機能制限なし"
 
         LinkLabel1.Links.Add(0, 33, "http://www.syvilin.com/taitei.html")
@@ -28,9 +27,9 @@ Public Class Versionaa
     Private Sub Versionaa_FormClosing(ByVal sender As System.Object, ByVal e As System.Windows.Forms.FormClosingEventArgs) Handles Me.FormClosing
         SharedState.VersionFormChk = False
         ' Re-enables the main window; the caller is expected to have disabled it.
-        MyServices.Forms.maincad.Enabled = True
+        My.Forms.maincad.Enabled = True
         ' Timer2 is restored from the autosave setting, not from its state before opening.
-        If SharedState.JidoHozonChk Then MyServices.Forms.maincad.Timer2.Enabled = True Else MyServices.Forms.maincad.Timer2.Enabled = False
+        If SharedState.JidoHozonChk Then My.Forms.maincad.Timer2.Enabled = True Else My.Forms.maincad.Timer2.Enabled = False
     End Sub
 
     Private Sub LinkLabel1_LinkClicked(ByVal sender As System.Object, ByVal e As System.Windows.Forms.LinkLabelLinkClickedEventArgs) Handles LinkLabel1.LinkClicked

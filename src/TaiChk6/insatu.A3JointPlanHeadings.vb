@@ -1,4 +1,3 @@
-Imports App.Startup
 Imports StructuralCalc
 
 Namespace TaiChk6
@@ -367,9 +366,9 @@ Partial Public Class insatu
 
         ' When the matching Check非木造割増 box is ticked, the section 1 or 2 caption is deliberately
         ' left out.
-        If _sectionIndex = 1 And MyServices.Forms.maincad.Check非木造割増1.Checked = True Then
+        If _sectionIndex = 1 And My.Forms.maincad.Check非木造割増1.Checked = True Then
 
-        ElseIf _sectionIndex = 2 And MyServices.Forms.maincad.Check非木造割増2.Checked = True Then
+        ElseIf _sectionIndex = 2 And My.Forms.maincad.Check非木造割増2.Checked = True Then
 
         Else
             If out_zu <> 0 Then

@@ -3,7 +3,6 @@ Option Explicit On
 
 Imports VB = Microsoft.VisualBasic
 Imports StructuralCalc
-Imports App.Startup
 
 Namespace TaiChk6
 Partial Public Class insatu
@@ -177,7 +176,7 @@ Partial Public Class insatu
                         '表示？
                         If SharedState.AxisDisplay = 1 Or (SharedState.AxisDisplay = 3 And SharedState.NanameSinData(SharedState.NTori, 0) = 3) Then
                             'ラベル21専用名称が選択されているが参照データがデフォルトなら名称は削除
-                            If MyServices.Forms.maincad.任意軸名ToolStripMenuItem.Checked = True Then
+                            If My.Forms.maincad.任意軸名ToolStripMenuItem.Checked = True Then
                                 ' A custom name equal to Messages.П prints as blank instead of
                                 ' showing that text.
                                 If SharedState.KenkokuSetugo1(i, 20) = Messages.П Then
@@ -186,7 +185,7 @@ Partial Public Class insatu
                                     _currentText = SharedState.KenkokuSetugo1(i, 20)
                                 End If
                                 'デフォルト
-                            ElseIf MyServices.Forms.maincad.デフォルトToolStripMenuItem.Checked = True Then
+                            ElseIf My.Forms.maincad.デフォルトToolStripMenuItem.Checked = True Then
                                 ' X-direction names use the Messages.ist prefix and Y-direction
                                 ' names use Messages.isu, each followed by the axis number.
                                 _currentText = Messages.ist & SharedState.KenkokuSetugo1(i, 0)
@@ -210,14 +209,14 @@ Partial Public Class insatu
 
                         ElseIf SharedState.AxisDisplay = 2 Or (SharedState.AxisDisplay = 3 And SharedState.NanameSinData(SharedState.NTori, 0) = 4) Then
                             'ラベル21専用名称が選択されているが参照データがデフォルトなら名称は削除
-                            If MyServices.Forms.maincad.任意軸名ToolStripMenuItem.Checked = True Then
+                            If My.Forms.maincad.任意軸名ToolStripMenuItem.Checked = True Then
                                 If SharedState.KenkokuSetugo1(i, 20) = Messages.П Then
                                     _currentText = ""
                                 Else
                                     _currentText = SharedState.KenkokuSetugo1(i, 20)
                                 End If
                                 'デフォルト
-                            ElseIf MyServices.Forms.maincad.デフォルトToolStripMenuItem.Checked = True Then
+                            ElseIf My.Forms.maincad.デフォルトToolStripMenuItem.Checked = True Then
                                 _currentText = Messages.isu & SharedState.KenkokuSetugo1(i, 0)
                             Else
                                 'メニュー

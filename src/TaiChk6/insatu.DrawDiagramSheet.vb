@@ -125,9 +125,9 @@ Partial Public Class insatu
 
         ' The empty Then branches skip the whole legend for section 1 or 2 when that section's
         ' checkbox is ticked. Section 3 always gets a legend.
-        If _sectionIndex = 1 And App.Startup.MyServices.Forms.maincad.Check非木造割増1.Checked = True Then
+        If _sectionIndex = 1 And My.Forms.maincad.Check非木造割増1.Checked = True Then
         Else
-            If _sectionIndex = 2 And App.Startup.MyServices.Forms.maincad.Check非木造割増2.Checked = True Then
+            If _sectionIndex = 2 And My.Forms.maincad.Check非木造割増2.Checked = True Then
             Else
 
                 ' The legend table is 60 mm wide with three 20 mm columns. Each row is 7 mm, and

@@ -1,5 +1,4 @@
 Imports StructuralCalc
-Imports App.Startup
 
 Namespace TaiChk6
 Partial Public Class insatu
@@ -222,10 +221,10 @@ Partial Public Class insatu
                         ' The label source is the custom-name menu first, then the default menu,
                         ' then XAxisLabel: 0 gives the ist prefix plus the number, 3 gives the
                         ' bare number, and other values ask JikumeiHenko.
-                        If MyServices.Forms.maincad.任意軸名ToolStripMenuItem.Checked Then
+                        If My.Forms.maincad.任意軸名ToolStripMenuItem.Checked Then
                             ' A custom name equal to Messages.П() prints as blank.
                             If SharedState.KenkokuSetugo1(i, 20) = Messages.П() Then _currentText = "" Else _currentText = SharedState.KenkokuSetugo1(i, 20)
-                        ElseIf MyServices.Forms.maincad.デフォルトToolStripMenuItem.Checked Then
+                        ElseIf My.Forms.maincad.デフォルトToolStripMenuItem.Checked Then
                             _currentText = Messages.ist() & SharedState.KenkokuSetugo1(i, 0)
                         Else
                             If SharedState.XAxisLabel = 0 Then
@@ -253,9 +252,9 @@ Partial Public Class insatu
                     Sps_Str = SharedState.KenkokuSetugo1(i, 15)
                     If Sps_Str = Messages.isr() Then
                         If SharedState.KenkokuSetugo1(i, 0) = 0 Then GoTo lod000
-                        If MyServices.Forms.maincad.任意軸名ToolStripMenuItem.Checked Then
+                        If My.Forms.maincad.任意軸名ToolStripMenuItem.Checked Then
                             If SharedState.KenkokuSetugo1(i, 20) = Messages.П() Then _currentText = "" Else _currentText = SharedState.KenkokuSetugo1(i, 20)
-                        ElseIf MyServices.Forms.maincad.デフォルトToolStripMenuItem.Checked Then
+                        ElseIf My.Forms.maincad.デフォルトToolStripMenuItem.Checked Then
                             _currentText = Messages.isu() & SharedState.KenkokuSetugo1(i, 0)
                         Else
                             If SharedState.YAxisLabel = 0 Then
@@ -280,9 +279,9 @@ Partial Public Class insatu
                     Sps_Str = SharedState.KenkokuSetugo2(i, 15)
                     If Sps_Str = Messages.isr() Then
                         If SharedState.KenkokuSetugo2(i, 0) = 0 Then GoTo lod000
-                        If MyServices.Forms.maincad.任意軸名ToolStripMenuItem.Checked Then
+                        If My.Forms.maincad.任意軸名ToolStripMenuItem.Checked Then
                             If SharedState.KenkokuSetugo2(i, 20) = Messages.П() Then _currentText = "" Else _currentText = SharedState.KenkokuSetugo2(i, 20)
-                        ElseIf MyServices.Forms.maincad.デフォルトToolStripMenuItem.Checked Then
+                        ElseIf My.Forms.maincad.デフォルトToolStripMenuItem.Checked Then
                             _currentText = Messages.ist() & SharedState.KenkokuSetugo2(i, 0)
                         Else
                             If SharedState.XAxisLabel = 0 Then
@@ -305,9 +304,9 @@ Partial Public Class insatu
                     Sps_Str = SharedState.KenkokuSetugo2(i, 15)
                     If Sps_Str = Messages.isr() Then
                         If SharedState.KenkokuSetugo2(i, 0) = 0 Then GoTo lod000
-                        If MyServices.Forms.maincad.任意軸名ToolStripMenuItem.Checked Then
+                        If My.Forms.maincad.任意軸名ToolStripMenuItem.Checked Then
                             If SharedState.KenkokuSetugo2(i, 20) = Messages.П() Then _currentText = "" Else _currentText = SharedState.KenkokuSetugo2(i, 20)
-                        ElseIf MyServices.Forms.maincad.デフォルトToolStripMenuItem.Checked Then
+                        ElseIf My.Forms.maincad.デフォルトToolStripMenuItem.Checked Then
                             _currentText = Messages.isu() & SharedState.KenkokuSetugo2(i, 0)
                         Else
                             If SharedState.YAxisLabel = 0 Then

@@ -1,4 +1,3 @@
-Imports App.Startup
 Imports StructuralCalc
 
 Namespace TaiChk6
@@ -230,7 +229,7 @@ Partial Public Class insatu
                         ' Val takes the leading number of the box text and yields 0 for an empty
                         ' or non-numeric box, so such a box prints as a formatted zero instead of
                         ' failing.
-                        _currentText = Format(Val(MyServices.Forms.maincad.Text床面積1.Text), Messages.ieo()) & Messages.iep()
+                        _currentText = Format(Val(My.Forms.maincad.Text床面積1.Text), Messages.ieo()) & Messages.iep()
                         fnSm = e.MeasureString(_currentText, fn, 1000, fnSf)
                         ' Right-aligns the value so it ends 1 mm inside the grid's right edge; a
                         ' string 20 mm wide starts at fScal + 69.
@@ -239,13 +238,13 @@ Partial Public Class insatu
                         e.DrawString(_currentText, fn, System.Drawing.Brushes.Black, x, y)
                     ElseIf SharedState.Kaidate = 1 Then
                         If _sectionIndex = 1 Then
-                            _currentText = Format(Val(MyServices.Forms.maincad.Text床面積2.Text), Messages.ieo()) & Messages.iep()
+                            _currentText = Format(Val(My.Forms.maincad.Text床面積2.Text), Messages.ieo()) & Messages.iep()
                             fnSm = e.MeasureString(_currentText, fn, 1000, fnSf)
                             x = fScal + 89 - fnSm.Width
                             y = _currentY - fnSm.Height / 2
                             e.DrawString(_currentText, fn, System.Drawing.Brushes.Black, x, y)
                         ElseIf _sectionIndex = 2 Then
-                            _currentText = Format(Val(MyServices.Forms.maincad.Text床面積1.Text), Messages.ieo()) & Messages.iep()
+                            _currentText = Format(Val(My.Forms.maincad.Text床面積1.Text), Messages.ieo()) & Messages.iep()
                             fnSm = e.MeasureString(_currentText, fn, 1000, fnSf)
                             x = fScal + 89 - fnSm.Width
                             y = _currentY - fnSm.Height / 2
@@ -253,19 +252,19 @@ Partial Public Class insatu
                         End If
                     ElseIf SharedState.Kaidate = 2 Then
                         If _sectionIndex = 1 Then
-                            _currentText = Format(Val(MyServices.Forms.maincad.Text床面積3.Text), Messages.ieo()) & Messages.iep()
+                            _currentText = Format(Val(My.Forms.maincad.Text床面積3.Text), Messages.ieo()) & Messages.iep()
                             fnSm = e.MeasureString(_currentText, fn, 1000, fnSf)
                             x = fScal + 89 - fnSm.Width
                             y = _currentY - fnSm.Height / 2
                             e.DrawString(_currentText, fn, System.Drawing.Brushes.Black, x, y)
                         ElseIf _sectionIndex = 2 Then
-                            _currentText = Format(Val(MyServices.Forms.maincad.Text床面積2.Text), Messages.ieo()) & Messages.iep()
+                            _currentText = Format(Val(My.Forms.maincad.Text床面積2.Text), Messages.ieo()) & Messages.iep()
                             fnSm = e.MeasureString(_currentText, fn, 1000, fnSf)
                             x = fScal + 89 - fnSm.Width
                             y = _currentY - fnSm.Height / 2
                             e.DrawString(_currentText, fn, System.Drawing.Brushes.Black, x, y)
                         ElseIf _sectionIndex = 3 Then
-                            _currentText = Format(Val(MyServices.Forms.maincad.Text床面積1.Text), Messages.ieo()) & Messages.iep()
+                            _currentText = Format(Val(My.Forms.maincad.Text床面積1.Text), Messages.ieo()) & Messages.iep()
                             fnSm = e.MeasureString(_currentText, fn, 1000, fnSf)
                             x = fScal + 89 - fnSm.Width
                             y = _currentY - fnSm.Height / 2
@@ -297,13 +296,13 @@ Partial Public Class insatu
                     ' Section 4 reads 屋根面積01 and section 2 reads 屋根面積02; section 3 prints the
                     ' marker with no value.
                     If _sectionIndex = 4 Then
-                        _currentText = Format(Val(MyServices.Forms.maincad.Text屋根面積01.Text), Messages.ieo()) & Messages.iep()
+                        _currentText = Format(Val(My.Forms.maincad.Text屋根面積01.Text), Messages.ieo()) & Messages.iep()
                         fnSm = e.MeasureString(_currentText, fn, 1000, fnSf)
                         x = fScal + 89 - fnSm.Width
                         y = _currentY - fnSm.Height / 2
                         e.DrawString(_currentText, fn, System.Drawing.Brushes.Black, x, y)
                     ElseIf _sectionIndex = 2 Then
-                        _currentText = Format(Val(MyServices.Forms.maincad.Text屋根面積02.Text), Messages.ieo()) & Messages.iep()
+                        _currentText = Format(Val(My.Forms.maincad.Text屋根面積02.Text), Messages.ieo()) & Messages.iep()
                         fnSm = e.MeasureString(_currentText, fn, 1000, fnSf)
                         x = fScal + 89 - fnSm.Width
                         y = _currentY - fnSm.Height / 2
@@ -330,7 +329,7 @@ Partial Public Class insatu
                         x = fScal + 92
                         y = _currentY - fnSm.Height / 2
                         e.DrawString(_currentText, fn, System.Drawing.Brushes.Black, x, y)
-                        _currentText = Format(Val(MyServices.Forms.maincad.Textバル面積1.Text), Messages.ieo()) & Messages.iep()
+                        _currentText = Format(Val(My.Forms.maincad.Textバル面積1.Text), Messages.ieo()) & Messages.iep()
                         fnSm = e.MeasureString(_currentText, fn, 1000, fnSf)
                         x = fScal + 89 - fnSm.Width
                         y = _currentY - fnSm.Height / 2
@@ -358,13 +357,13 @@ Partial Public Class insatu
                     ' Sections 4 and 2 both read 小屋裏面積1; section 3 prints the marker with no
                     ' value.
                     If _sectionIndex = 4 Then
-                        _currentText = Format(Val(MyServices.Forms.maincad.Text小屋裏面積1.Text), Messages.ieo()) & Messages.iep()
+                        _currentText = Format(Val(My.Forms.maincad.Text小屋裏面積1.Text), Messages.ieo()) & Messages.iep()
                         fnSm = e.MeasureString(_currentText, fn, 1000, fnSf)
                         x = fScal + 89 - fnSm.Width
                         y = _currentY - fnSm.Height / 2
                         e.DrawString(_currentText, fn, System.Drawing.Brushes.Black, x, y)
                     ElseIf _sectionIndex = 2 Then
-                        _currentText = Format(Val(MyServices.Forms.maincad.Text小屋裏面積1.Text), Messages.ieo()) & Messages.iep()
+                        _currentText = Format(Val(My.Forms.maincad.Text小屋裏面積1.Text), Messages.ieo()) & Messages.iep()
                         fnSm = e.MeasureString(_currentText, fn, 1000, fnSf)
                         x = fScal + 89 - fnSm.Width
                         y = _currentY - fnSm.Height / 2
@@ -484,20 +483,20 @@ Partial Public Class insatu
             ' reads 外壁長2 for section 1 and 外壁長1 for section 2. Kaidate 2 has no branch, so only
             ' the labels print.
             If SharedState.Kaidate = 0 Then
-                _currentText = Format(Val(MyServices.Forms.maincad.Text外壁長1.Text), Messages.ieo()) & Messages.iep()
+                _currentText = Format(Val(My.Forms.maincad.Text外壁長1.Text), Messages.ieo()) & Messages.iep()
                 fnSm = e.MeasureString(_currentText, fn, 1000, fnSf)
                 x = fScal + 89 - fnSm.Width
                 y = _currentY - fnSm.Height / 2
                 e.DrawString(_currentText, fn, System.Drawing.Brushes.Black, x, y)
             ElseIf SharedState.Kaidate = 1 Then
                 If _sectionIndex = 1 Then
-                    _currentText = Format(Val(MyServices.Forms.maincad.Text外壁長2.Text), Messages.ieo()) & Messages.iep()
+                    _currentText = Format(Val(My.Forms.maincad.Text外壁長2.Text), Messages.ieo()) & Messages.iep()
                     fnSm = e.MeasureString(_currentText, fn, 1000, fnSf)
                     x = fScal + 89 - fnSm.Width
                     y = _currentY - fnSm.Height / 2
                     e.DrawString(_currentText, fn, System.Drawing.Brushes.Black, x, y)
                 ElseIf _sectionIndex = 2 Then
-                    _currentText = Format(Val(MyServices.Forms.maincad.Text外壁長1.Text), Messages.ieo()) & Messages.iep()
+                    _currentText = Format(Val(My.Forms.maincad.Text外壁長1.Text), Messages.ieo()) & Messages.iep()
                     fnSm = e.MeasureString(_currentText, fn, 1000, fnSf)
                     x = fScal + 89 - fnSm.Width
                     y = _currentY - fnSm.Height / 2
@@ -518,20 +517,20 @@ Partial Public Class insatu
             e.DrawString(_currentText, fn, System.Drawing.Brushes.Black, x, y)
             ' The box choice matches the outer-wall row, using the 内壁長 boxes.
             If SharedState.Kaidate = 0 Then
-                _currentText = Format(Val(MyServices.Forms.maincad.Text内壁長1.Text), Messages.ieo()) & Messages.iep()
+                _currentText = Format(Val(My.Forms.maincad.Text内壁長1.Text), Messages.ieo()) & Messages.iep()
                 fnSm = e.MeasureString(_currentText, fn, 1000, fnSf)
                 x = fScal + 89 - fnSm.Width
                 y = _currentY - fnSm.Height / 2
                 e.DrawString(_currentText, fn, System.Drawing.Brushes.Black, x, y)
             ElseIf SharedState.Kaidate = 1 Then
                 If _sectionIndex = 1 Then
-                    _currentText = Format(Val(MyServices.Forms.maincad.Text内壁長2.Text), Messages.ieo()) & Messages.iep()
+                    _currentText = Format(Val(My.Forms.maincad.Text内壁長2.Text), Messages.ieo()) & Messages.iep()
                     fnSm = e.MeasureString(_currentText, fn, 1000, fnSf)
                     x = fScal + 89 - fnSm.Width
                     y = _currentY - fnSm.Height / 2
                     e.DrawString(_currentText, fn, System.Drawing.Brushes.Black, x, y)
                 ElseIf _sectionIndex = 2 Then
-                    _currentText = Format(Val(MyServices.Forms.maincad.Text内壁長1.Text), Messages.ieo()) & Messages.iep()
+                    _currentText = Format(Val(My.Forms.maincad.Text内壁長1.Text), Messages.ieo()) & Messages.iep()
                     fnSm = e.MeasureString(_currentText, fn, 1000, fnSf)
                     x = fScal + 89 - fnSm.Width
                     y = _currentY - fnSm.Height / 2

@@ -1,6 +1,5 @@
 Imports System.Drawing.Drawing2D
 Imports System.Drawing.Printing
-Imports App.Startup
 Imports StructuralCalc
 
 Namespace TaiChk6
@@ -708,10 +707,10 @@ Partial Public Class insatu
             y = _currentY - sizef1.Height / 2
             g.DrawString(_currentText, printFont, Brushes.Black, x, y)
 
-            ' The check box on MyServices.Forms.maincad is read at print time rather than taken
+            ' The check box on My.Forms.maincad is read at print time rather than taken
             ' from SharedState. While Check非木造割増2 is ticked, the hqa row keeps its label but all
             ' its values stay blank. The index-3 row above has no such switch.
-            If MyServices.Forms.maincad.Check非木造割増2.Checked = False Then
+            If My.Forms.maincad.Check非木造割増2.Checked = False Then
 
                 If SharedState.TyokuYukaMensekiChk = True Then
                     _currentText = Format(SharedState.TyokuYukaMenseki(2), Messages.ieo)
@@ -789,7 +788,7 @@ Partial Public Class insatu
 
         ' Same rule for the hpy row, driven by Check非木造割増1. When it is ticked the row shows only
         ' its label.
-        If MyServices.Forms.maincad.Check非木造割増1.Checked = False Then
+        If My.Forms.maincad.Check非木造割増1.Checked = False Then
 
             If SharedState.TyokuYukaMensekiChk = True Then
                 _currentText = Format(SharedState.TyokuYukaMenseki(1), Messages.ieo)
@@ -1120,7 +1119,7 @@ Partial Public Class insatu
                 ' The rating is copied from the label's current Text on maincad, not recomputed
                 ' here. The sheet therefore shows whatever that form last displayed for this floor
                 ' and direction.
-                _currentText = MyServices.Forms.maincad.Label精評3階X点.Text
+                _currentText = My.Forms.maincad.Label精評3階X点.Text
                 Dim sizef1f As SizeF = g.MeasureString(_currentText, printFont, 5000, sf)
                 x = SharedState.PLeft + 170 - sizef1f.Width / 2
                 y = _currentY - sizef1f.Height / 2
@@ -1195,7 +1194,7 @@ Partial Public Class insatu
                 y = _currentY - sizef2e.Height / 2
                 g.DrawString(_currentText, printFont, Brushes.Black, x, y)
 
-                _currentText = MyServices.Forms.maincad.Label精評3階Y点.Text
+                _currentText = My.Forms.maincad.Label精評3階Y点.Text
                 Dim sizef2f As SizeF = g.MeasureString(_currentText, printFont, 5000, sf)
                 x = SharedState.PLeft + 170 - sizef2f.Width / 2
                 y = _currentY - sizef2f.Height / 2
@@ -1223,7 +1222,7 @@ Partial Public Class insatu
 
             ' Check非木造割増2 blanks the X values of the hqa rows here, and again separately for the Y
             ' row further down. The X/Y labels are drawn either way.
-            If MyServices.Forms.maincad.Check非木造割増2.Checked = False Then
+            If My.Forms.maincad.Check非木造割増2.Checked = False Then
 
                 If SharedState.TaiShindanKOHO = 1 Or SharedState.TaiShindanKOHO = 3 Then
                     _currentText = Format(SharedState.SumKabeRyoXK(2) - SharedState.SumZatuKabeRyoXK(2), Messages.ieo)
@@ -1281,7 +1280,7 @@ Partial Public Class insatu
                 y = _currentY - sizef1e.Height / 2
                 g.DrawString(_currentText, printFont, Brushes.Black, x, y)
 
-                _currentText = MyServices.Forms.maincad.Label精評2階X点.Text
+                _currentText = My.Forms.maincad.Label精評2階X点.Text
                 Dim sizef1f As SizeF = g.MeasureString(_currentText, printFont, 5000, sf)
                 x = SharedState.PLeft + 170 - sizef1f.Width / 2
                 y = _currentY - sizef1f.Height / 2
@@ -1299,7 +1298,7 @@ Partial Public Class insatu
             y = _currentY - sizef10abc.Height / 2
             g.DrawString(_currentText, printFont, Brushes.Black, x, y)
 
-            If MyServices.Forms.maincad.Check非木造割増2.Checked = False Then
+            If My.Forms.maincad.Check非木造割増2.Checked = False Then
 
                 If SharedState.TaiShindanKOHO = 1 Or SharedState.TaiShindanKOHO = 3 Then
                     _currentText = Format(SharedState.SumKabeRyoYK(2) - SharedState.SumZatuKabeRyoYK(2), Messages.ieo)
@@ -1358,7 +1357,7 @@ Partial Public Class insatu
                 y = _currentY - sizef2ee.Height / 2
                 g.DrawString(_currentText, printFont, Brushes.Black, x, y)
 
-                _currentText = MyServices.Forms.maincad.Label精評2階Y点.Text
+                _currentText = My.Forms.maincad.Label精評2階Y点.Text
                 Dim sizef2ef As SizeF = g.MeasureString(_currentText, printFont, 5000, sf)
                 x = SharedState.PLeft + 170 - sizef2ef.Width / 2
                 y = _currentY - sizef2ef.Height / 2
@@ -1386,7 +1385,7 @@ Partial Public Class insatu
         g.DrawString(_currentText, printFont, Brushes.Black, x, y)
 
         ' Check非木造割増1 blanks the values of both hpy rows, tested once per row.
-        If MyServices.Forms.maincad.Check非木造割増1.Checked = False Then
+        If My.Forms.maincad.Check非木造割増1.Checked = False Then
 
             If SharedState.TaiShindanKOHO = 1 Or SharedState.TaiShindanKOHO = 3 Then
                 _currentText = Format(SharedState.SumKabeRyoXK(1) - SharedState.SumZatuKabeRyoXK(1), Messages.ieo)
@@ -1445,7 +1444,7 @@ Partial Public Class insatu
             y = _currentY - sizef1e.Height / 2
             g.DrawString(_currentText, printFont, Brushes.Black, x, y)
 
-            _currentText = MyServices.Forms.maincad.Label精評1階X点.Text
+            _currentText = My.Forms.maincad.Label精評1階X点.Text
             Dim sizef1f As SizeF = g.MeasureString(_currentText, printFont, 5000, sf)
             x = SharedState.PLeft + 170 - sizef1f.Width / 2
             y = _currentY - sizef1f.Height / 2
@@ -1463,7 +1462,7 @@ Partial Public Class insatu
         y = _currentY - sizef2eh.Height / 2
         g.DrawString(_currentText, printFont, Brushes.Black, x, y)
 
-        If MyServices.Forms.maincad.Check非木造割増1.Checked = False Then
+        If My.Forms.maincad.Check非木造割増1.Checked = False Then
 
             If SharedState.TaiShindanKOHO = 1 Or SharedState.TaiShindanKOHO = 3 Then
                 _currentText = Format(SharedState.SumKabeRyoYK(1) - SharedState.SumZatuKabeRyoYK(1), Messages.ieo)
@@ -1522,7 +1521,7 @@ Partial Public Class insatu
             y = _currentY - sizef2ee.Height / 2
             g.DrawString(_currentText, printFont, Brushes.Black, x, y)
 
-            _currentText = MyServices.Forms.maincad.Label精評1階Y点.Text
+            _currentText = My.Forms.maincad.Label精評1階Y点.Text
             Dim sizef2ef As SizeF = g.MeasureString(_currentText, printFont, 5000, sf)
             x = SharedState.PLeft + 170 - sizef2ef.Width / 2
             y = _currentY - sizef2ef.Height / 2

@@ -1,4 +1,3 @@
-Imports App.Startup
 Imports StructuralCalc
 
 Namespace TaiChk6
@@ -152,8 +151,8 @@ Partial Public Class insatu
 
         ' A ticked surcharge box for the matching section suppresses the note. Any section other
         ' than 1 or 2 always gets the note when it is needed.
-        If _sectionIndex = 1 And MyServices.Forms.maincad.Check非木造割増1.Checked = True Then
-        ElseIf _sectionIndex = 2 And MyServices.Forms.maincad.Check非木造割増2.Checked = True Then
+        If _sectionIndex = 1 And My.Forms.maincad.Check非木造割増1.Checked = True Then
+        ElseIf _sectionIndex = 2 And My.Forms.maincad.Check非木造割増2.Checked = True Then
         Else
 
             If kaisuu <> 0 Then
@@ -282,8 +281,8 @@ Partial Public Class insatu
             pm = 305 - 5
         End If
 
-        If _sectionIndex = 1 And MyServices.Forms.maincad.Check非木造割増1.Checked = True Then
-        ElseIf _sectionIndex = 2 And MyServices.Forms.maincad.Check非木造割増2.Checked = True Then
+        If _sectionIndex = 1 And My.Forms.maincad.Check非木造割増1.Checked = True Then
+        ElseIf _sectionIndex = 2 And My.Forms.maincad.Check非木造割増2.Checked = True Then
         Else
 
             If kaisuu <> 0 Then

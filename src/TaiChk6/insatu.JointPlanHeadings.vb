@@ -309,8 +309,8 @@ Partial Class insatu
         End If
         ' When the non-wood surcharge box is checked for section 1 or 2, nothing is printed here.
         ' Otherwise the note appears only when a matching row was found.
-        If _sectionIndex = 1 And App.Startup.MyServices.Forms.maincad.Check非木造割増1.Checked Then
-        ElseIf _sectionIndex = 2 And App.Startup.MyServices.Forms.maincad.Check非木造割増2.Checked Then
+        If _sectionIndex = 1 And My.Forms.maincad.Check非木造割増1.Checked Then
+        ElseIf _sectionIndex = 2 And My.Forms.maincad.Check非木造割増2.Checked Then
         ElseIf found <> 0 Then
             _currentText = Messages.iyv()
             ' Only the height of this measurement is used, to centre the line drawn below.

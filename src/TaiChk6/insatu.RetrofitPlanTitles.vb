@@ -140,9 +140,9 @@ Partial Public Class insatu
         End If
 
         '非木造建築物の表示は非木造選択の場合
-        If (_sectionIndex = 1 And App.Startup.MyServices.Forms.maincad.Check非木造割増1.Checked = True) Then
+        If (_sectionIndex = 1 And My.Forms.maincad.Check非木造割増1.Checked = True) Then
             '表示不要
-        ElseIf (_sectionIndex = 2 And App.Startup.MyServices.Forms.maincad.Check非木造割増2.Checked = True) Then
+        ElseIf (_sectionIndex = 2 And My.Forms.maincad.Check非木造割増2.Checked = True) Then
             '表示不要
         Else
             'on 2013.01.18
@@ -294,9 +294,9 @@ Partial Public Class insatu
             kk = 300
         End If
         '非木造建築物の表示は非木造選択の場合
-        If (_sectionIndex = 1 And App.Startup.MyServices.Forms.maincad.Check非木造割増1.Checked = True) Then
+        If (_sectionIndex = 1 And My.Forms.maincad.Check非木造割増1.Checked = True) Then
             '表示不要
-        ElseIf (_sectionIndex = 2 And App.Startup.MyServices.Forms.maincad.Check非木造割増2.Checked = True) Then
+        ElseIf (_sectionIndex = 2 And My.Forms.maincad.Check非木造割増2.Checked = True) Then
             '表示不要
         Else
             'on 2013.01.18

@@ -1,4 +1,3 @@
-Imports App.Startup
 Imports StructuralCalc
 
 Namespace TaiChk6
@@ -157,7 +156,7 @@ Partial Public Class insatu
         yyy = _currentY - pt.Height / 2  '  Y座標
         aa.DrawString(_currentText, drawFont, Brushes.Black, xxx, yyy)
         ' A checked box draws one mark in the first column, and an unchecked box draws the other.
-        If MyServices.Forms.maincad.PrecisionPlaneCheck1.Checked = True Then
+        If My.Forms.maincad.PrecisionPlaneCheck1.Checked = True Then
             _currentText = Messages.jzj()
         Else
             _currentText = Messages.jzk()
@@ -175,7 +174,7 @@ Partial Public Class insatu
         xxx = SharedState.PLeft + 20 '  X座標
         yyy = _currentY - pt.Height / 2 '  Y座標
         aa.DrawString(_currentText, drawFont, Brushes.Black, xxx, yyy)
-        If MyServices.Forms.maincad.PrecisionPlaneCheck2.Checked = True Then
+        If My.Forms.maincad.PrecisionPlaneCheck2.Checked = True Then
             _currentText = Messages.jzj()
         Else
             _currentText = Messages.jzk()
@@ -191,7 +190,7 @@ Partial Public Class insatu
         xxx = SharedState.PLeft + 20 '  X座標
         yyy = _currentY - pt.Height / 2 '  Y座標
         aa.DrawString(_currentText, drawFont, Brushes.Black, xxx, yyy)
-        If MyServices.Forms.maincad.PrecisionPlaneCheck3.Checked = True Then
+        If My.Forms.maincad.PrecisionPlaneCheck3.Checked = True Then
             _currentText = Messages.jzj()
         Else
             _currentText = Messages.jzk()
@@ -207,7 +206,7 @@ Partial Public Class insatu
         xxx = SharedState.PLeft + 20 '  X座標
         yyy = _currentY - pt.Height / 2 '  Y座標
         aa.DrawString(_currentText, drawFont, Brushes.Black, xxx, yyy)
-        If MyServices.Forms.maincad.PrecisionPlaneCheck4.Checked = True Then
+        If My.Forms.maincad.PrecisionPlaneCheck4.Checked = True Then
             _currentText = Messages.jzj()
         Else
             _currentText = Messages.jzk()
@@ -223,7 +222,7 @@ Partial Public Class insatu
         xxx = SharedState.PLeft + 20 '  X座標
         yyy = _currentY - pt.Height / 2 '  Y座標
         aa.DrawString(_currentText, drawFont, Brushes.Black, xxx, yyy)
-        If MyServices.Forms.maincad.PrecisionPlaneCheck5.Checked = True Then
+        If My.Forms.maincad.PrecisionPlaneCheck5.Checked = True Then
             _currentText = Messages.jzj()
         Else
             _currentText = Messages.jzk()
@@ -241,13 +240,13 @@ Partial Public Class insatu
         xxx = SharedState.PLeft + 20 '  X座標
         yyy = _currentY - pt.Height / 2 '  Y座標
         aa.DrawString(_currentText, drawFont, Brushes.Black, xxx, yyy)
-        If MyServices.Forms.maincad.PrecisionPlaneCheck6.Checked = True Then
+        If My.Forms.maincad.PrecisionPlaneCheck6.Checked = True Then
             _currentText = Messages.jzj()
             pt = aa.MeasureString(_currentText, drawFont, 5000, strFormat9)
             xxx = SharedState.PLeft + 7.5 - pt.Width / 2 '  X座標
             yyy = _currentY - pt.Height / 2  '  Y座標
             aa.DrawString(_currentText, drawFont, Brushes.Black, xxx, yyy)
-            _currentText = MyServices.Forms.maincad.Text精密構面所見.Text
+            _currentText = My.Forms.maincad.Text精密構面所見.Text
             ' The notes are wrapped through the shared fields: _currentText holds the text,
             ' _byteLimit is set to 66, and the result is read back from _lineCount and
             ' _lineBuffer. A wrap limit set for another table must not carry over, so it is set
@@ -319,7 +318,7 @@ Partial Public Class insatu
         xxx = SharedState.PLeft + 20 '  X座標
         yyy = _currentY - pt.Height / 2 '  Y座標
         aa.DrawString(_currentText, drawFont, Brushes.Black, xxx, yyy)
-        If MyServices.Forms.maincad.CheckPrecisionBeamMaterial1.Checked = True Then
+        If My.Forms.maincad.CheckPrecisionBeamMaterial1.Checked = True Then
             _currentText = Messages.jzj()
         Else
             _currentText = Messages.jzk()
@@ -336,7 +335,7 @@ Partial Public Class insatu
         xxx = SharedState.PLeft + 20 '  X座標
         yyy = _currentY - pt.Height / 2 '  Y座標
         aa.DrawString(_currentText, drawFont, Brushes.Black, xxx, yyy)
-        If MyServices.Forms.maincad.PrecisionFramingCheck2.Checked = True Then
+        If My.Forms.maincad.PrecisionFramingCheck2.Checked = True Then
             _currentText = Messages.jzj()
         Else
             _currentText = Messages.jzk()
@@ -352,7 +351,7 @@ Partial Public Class insatu
         xxx = SharedState.PLeft + 20 '  X座標
         yyy = _currentY - pt.Height / 2 '  Y座標
         aa.DrawString(_currentText, drawFont, Brushes.Black, xxx, yyy)
-        If MyServices.Forms.maincad.PrecisionFramingCheck3.Checked = True Then
+        If My.Forms.maincad.PrecisionFramingCheck3.Checked = True Then
             _currentText = Messages.jzj()
         Else
             _currentText = Messages.jzk()
@@ -370,13 +369,13 @@ Partial Public Class insatu
         xxx = SharedState.PLeft + 20 '  X座標
         yyy = _currentY - pt.Height / 2 '  Y座標
         aa.DrawString(_currentText, drawFont, Brushes.Black, xxx, yyy)
-        If MyServices.Forms.maincad.PrecisionFramingCheck4.Checked = True Then
+        If My.Forms.maincad.PrecisionFramingCheck4.Checked = True Then
             _currentText = Messages.jzj()
             pt = aa.MeasureString(_currentText, drawFont, 5000, strFormat9)
             xxx = SharedState.PLeft + 7.5 - pt.Width / 2 '  X座標
             yyy = _currentY - pt.Height / 2 '  Y座標
             aa.DrawString(_currentText, drawFont, Brushes.Black, xxx, yyy)
-            _currentText = MyServices.Forms.maincad.Text精密横架材所見.Text
+            _currentText = My.Forms.maincad.Text精密横架材所見.Text
             _byteLimit = 66
             Call WrapTextToLines()
             If _lineCount > 2 Then
@@ -458,7 +457,7 @@ Partial Public Class insatu
         aa.DrawLine(P1, SharedState.PLeft, _currentY, SharedState.PLeft + 180, _currentY)
         _currentY = _currentY + 3.5
         ' The tile and metal radio buttons each choose the mark for their own section.
-        If MyServices.Forms.maincad.Radio屋根落下瓦.Checked = True Then
+        If My.Forms.maincad.Radio屋根落下瓦.Checked = True Then
             _currentText = Messages.isc()
         Else
             _currentText = Messages.jnu()
@@ -477,7 +476,7 @@ Partial Public Class insatu
         xxx = SharedState.PLeft + 35 '  X座標
         yyy = _currentY - pt.Height / 2 '  Y座標
         aa.DrawString(_currentText, drawFont, Brushes.Black, xxx, yyy)
-        If MyServices.Forms.maincad.RoofFallingRidgeTile1CheckBox.Checked = True Then
+        If My.Forms.maincad.RoofFallingRidgeTile1CheckBox.Checked = True Then
             _currentText = Messages.jzj()
         Else
             _currentText = Messages.jzk()
@@ -500,7 +499,7 @@ Partial Public Class insatu
         ' into one cell.
         aa.DrawLine(P1, SharedState.PLeft + 60, _currentY, SharedState.PLeft + 180, _currentY)
         _currentY = _currentY + 3.5
-        If MyServices.Forms.maincad.RoofFallingRidgeTile2CheckBox.Checked = True Then
+        If My.Forms.maincad.RoofFallingRidgeTile2CheckBox.Checked = True Then
             _currentText = Messages.jzj()
         Else
             _currentText = Messages.jzk()
@@ -526,7 +525,7 @@ Partial Public Class insatu
         xxx = SharedState.PLeft + 35 '  X座標
         yyy = _currentY - pt.Height / 2 '  Y座標
         aa.DrawString(_currentText, drawFont, Brushes.Black, xxx, yyy)
-        If MyServices.Forms.maincad.RoofFallingFlatTile1CheckBox.Checked = True Then
+        If My.Forms.maincad.RoofFallingFlatTile1CheckBox.Checked = True Then
             _currentText = Messages.jzj()
         Else
             _currentText = Messages.jzk()
@@ -546,7 +545,7 @@ Partial Public Class insatu
         _currentY = _currentY + 3.5
         aa.DrawLine(P1, SharedState.PLeft + 60, _currentY, SharedState.PLeft + 180, _currentY)
         _currentY = _currentY + 3.5
-        If MyServices.Forms.maincad.RoofFallingFlatTile2CheckBox.Checked = True Then
+        If My.Forms.maincad.RoofFallingFlatTile2CheckBox.Checked = True Then
             _currentText = Messages.jzj()
         Else
             _currentText = Messages.jzk()
@@ -566,7 +565,7 @@ Partial Public Class insatu
         _currentY = _currentY + 3.5
         aa.DrawLine(P1, SharedState.PLeft + 60, _currentY, SharedState.PLeft + 180, _currentY)
         _currentY = _currentY + 3.5
-        If MyServices.Forms.maincad.RoofFallingFlatTile3CheckBox.Checked = True Then
+        If My.Forms.maincad.RoofFallingFlatTile3CheckBox.Checked = True Then
             _currentText = Messages.jzj()
         Else
             _currentText = Messages.jzk()
@@ -590,7 +589,7 @@ Partial Public Class insatu
         aa.DrawLine(P1, SharedState.PLeft + 30, _bottomOffset, SharedState.PLeft + 30, _currentY)
         aa.DrawLine(P1, SharedState.PLeft + 60, _bottomOffset, SharedState.PLeft + 60, _currentY)
         _currentY = _currentY + 3.5
-        If MyServices.Forms.maincad.Radio屋根落下金属.Checked = True Then
+        If My.Forms.maincad.Radio屋根落下金属.Checked = True Then
             _currentText = Messages.isc()
         Else
             _currentText = Messages.jnu()

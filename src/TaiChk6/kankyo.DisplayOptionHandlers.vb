@@ -154,7 +154,7 @@ Partial Public Class kankyo
                 For ai = 1 To SharedState.HyoList1Count
 
                     '接合部仕様のチェックがオンの場合は接合部仕様欄のチェックをおこなう。
-                    If App.Startup.MyServices.Forms.maincad.接合部仕様ToolStripMenuItem.Checked Then
+                    If My.Forms.maincad.接合部仕様ToolStripMenuItem.Checked Then
                         ' With the joint-spec menu item checked, a cell counts only if its
                         ' SetugoSiyo entry equals Messages.sm(). Other cells are blanked, not
                         ' skipped.
@@ -184,7 +184,7 @@ Partial Public Class kankyo
                         W3 = W3 + 1
                     Loop
 
-                    If App.Startup.MyServices.Forms.maincad.接合部仕様ToolStripMenuItem.Checked Then
+                    If My.Forms.maincad.接合部仕様ToolStripMenuItem.Checked Then
                         If SharedState.SetugoSiyo2(ai + 1, Wd + 1) = Messages.sm() Then
                             curr = SharedState.Table3Result2(ai + 1, Wd + 1)
                         Else

@@ -28,7 +28,7 @@ Partial Public Class kankyo
         SharedState.DfGRID = SharedState.DfGRIDReg
         ' GRID is a quarter of the base size. For example, 910 gives 227.5.
         SharedState.GRID = SharedState.DfGRID / 4
-        App.Startup.MyServices.Forms.maincad.Text１間寸法.Text = SharedState.DfGRID
+        My.Forms.maincad.Text１間寸法.Text = SharedState.DfGRID
         'グリッドの淡さ
         If Radioグリッド淡.Checked = True Then SharedState.KankyoSettei(24) = 0
         If Radioグリッドやや淡.Checked = True Then SharedState.KankyoSettei(24) = 1
@@ -167,15 +167,15 @@ Partial Public Class kankyo
         '　　　サブパネル表示
         If サブパネル表示Check.Checked Then
             SharedState.SubPaneiHyoji = True
-            App.Startup.MyServices.Forms.maincad.サブパネルToolStripMenuItem.Checked = True
+            My.Forms.maincad.サブパネルToolStripMenuItem.Checked = True
             ' The brace table is shown only when WorkSentakuSyile is 1, but the Else branch always
             ' hides it.
-            If SharedState.WorkSentakuSyile = 1 Then App.Startup.MyServices.Forms.maincad.Panel筋かい表.Visible = True
+            If SharedState.WorkSentakuSyile = 1 Then My.Forms.maincad.Panel筋かい表.Visible = True
             SharedState.KankyoSettei(28) = Messages.jue()
         Else
             SharedState.SubPaneiHyoji = False
-            App.Startup.MyServices.Forms.maincad.サブパネルToolStripMenuItem.Checked = False
-            App.Startup.MyServices.Forms.maincad.Panel筋かい表.Visible = False
+            My.Forms.maincad.サブパネルToolStripMenuItem.Checked = False
+            My.Forms.maincad.Panel筋かい表.Visible = False
             SharedState.KankyoSettei(28) = Messages.iss()
         End If
         '--------------------------------
@@ -197,11 +197,11 @@ Partial Public Class kankyo
         If Check自動保存.Checked Then
             ' Timer2 ticks every 1000 ms. HozonTime is reset to 0 each time these settings are
             ' confirmed with auto-save on.
-            App.Startup.MyServices.Forms.maincad.Timer2.Enabled = True
-            App.Startup.MyServices.Forms.maincad.Timer2.Interval = 1000
+            My.Forms.maincad.Timer2.Enabled = True
+            My.Forms.maincad.Timer2.Interval = 1000
             SharedState.HozonTime = 0
         Else
-            App.Startup.MyServices.Forms.maincad.Timer2.Enabled = False
+            My.Forms.maincad.Timer2.Enabled = False
         End If
         ''----------------------------------------------------------------
         ''床重複
@@ -508,32 +508,32 @@ Partial Public Class kankyo
         If Radio文字3.Checked Then
             SharedState.SitumeiHyoHaba = 3
             SharedState.KankyoSettei(26) = Messages.hnl()
-            App.Startup.MyServices.Forms.maincad.List室名一覧.Width = 68
+            My.Forms.maincad.List室名一覧.Width = 68
         ElseIf Radio文字4.Checked Then
             SharedState.SitumeiHyoHaba = 4
             SharedState.KankyoSettei(26) = Messages.ª()
-            App.Startup.MyServices.Forms.maincad.List室名一覧.Width = 78
+            My.Forms.maincad.List室名一覧.Width = 78
         ElseIf Radio文字5.Checked Then
             SharedState.SitumeiHyoHaba = 5
             SharedState.KankyoSettei(26) = Messages.hng()
-            App.Startup.MyServices.Forms.maincad.List室名一覧.Width = 89
+            My.Forms.maincad.List室名一覧.Width = 89
         ElseIf Radio文字6.Checked Then
             SharedState.SitumeiHyoHaba = 6
             SharedState.KankyoSettei(26) = Messages.Ϋ()
-            App.Startup.MyServices.Forms.maincad.List室名一覧.Width = 100
+            My.Forms.maincad.List室名一覧.Width = 100
         End If
         'EV-ELE
         If Check室名リスト行間.Checked Then
             SharedState.GyokanChk = True
             SharedState.KankyoSettei(25) = Messages.jue()
-            App.Startup.MyServices.Forms.maincad.List室名一覧.DrawMode = DrawMode.OwnerDrawFixed
+            My.Forms.maincad.List室名一覧.DrawMode = DrawMode.OwnerDrawFixed
             ' ItemHeight is set only in owner-draw mode. Switching back to Normal does not reset
             ' it.
-            App.Startup.MyServices.Forms.maincad.List室名一覧.ItemHeight = 17
+            My.Forms.maincad.List室名一覧.ItemHeight = 17
         Else
             SharedState.GyokanChk = False
             SharedState.KankyoSettei(25) = Messages.iss()
-            App.Startup.MyServices.Forms.maincad.List室名一覧.DrawMode = DrawMode.Normal
+            My.Forms.maincad.List室名一覧.DrawMode = DrawMode.Normal
         End If
 
         '6.06  ハスプチェック表示
@@ -578,7 +578,7 @@ Partial Public Class kankyo
         ' When PTypeChk is 1, the auto-open menu is always hidden, and neither the auto-save
         ' message nor the file check runs.
         If SharedState.PTypeChk = 1 Then
-            App.Startup.MyServices.Forms.maincad.AUTO開くToolStripMenuItem.Visible = False
+            My.Forms.maincad.AUTO開くToolStripMenuItem.Visible = False
         Else
             '自動保存
             If _isDirty = False Then
@@ -595,12 +595,12 @@ Partial Public Class kankyo
                 ' KihonFolder.
                 FName = SharedState.KihonFolder & Messages.ΙҖ()
                 If Dir(FName, FileAttribute.Normal) = "" Then
-                    App.Startup.MyServices.Forms.maincad.AUTO開くToolStripMenuItem.Visible = False
+                    My.Forms.maincad.AUTO開くToolStripMenuItem.Visible = False
                 Else
-                    App.Startup.MyServices.Forms.maincad.AUTO開くToolStripMenuItem.Visible = True
+                    My.Forms.maincad.AUTO開くToolStripMenuItem.Visible = True
                 End If
             Else
-                App.Startup.MyServices.Forms.maincad.AUTO開くToolStripMenuItem.Visible = False
+                My.Forms.maincad.AUTO開くToolStripMenuItem.Visible = False
             End If
         End If
 

@@ -1,5 +1,4 @@
 Imports StructuralCalc
-Imports App.Startup
 
 Namespace TaiChk6
 Partial Public Class maincad
@@ -12,7 +11,7 @@ Partial Public Class maincad
         ' Opens the reference window only when SankoFormChk is False.
         If SharedState.SankoFormChk = False Then
             SharedState.ReferenceDrawing = 100
-            MyServices.Forms.SankozuSansyo.Show()
+            My.Forms.SankozuSansyo.Show()
         End If
     End Sub
 

@@ -1,5 +1,4 @@
 Imports StructuralCalc
-Imports App.Startup
 
 Namespace TaiChk6
 Partial Public Class maincad
@@ -82,7 +81,7 @@ Partial Public Class maincad
 
         ' Show is modeless, so the main form's controls were disabled above while settings stay
         ' open.
-        MyServices.Forms.kankyo.Show()
+        My.Forms.kankyo.Show()
     End Sub
 
 End Class

@@ -100,7 +100,7 @@ Partial Public Class maincad
         Cursor.Current = Cursors.Default
 
         ' Show is modeless, which is why the main screen's controls are disabled first.
-        App.Startup.MyServices.Forms.SankozuSansyo.Show()
+        My.Forms.SankozuSansyo.Show()
 
     End Sub
 

@@ -4,7 +4,7 @@ Public Class StartTests
     Public Sub MainWindowOpensWithItsSettingsFolder()
         Dim main = MainWindow()
         Assert.True(main.Visible)
-        Assert.Same(main, App.Startup.MyServices.Forms.maincad)
+        Assert.Same(main, Global.My.MyProject.Forms.maincad)
         Assert.True(IO.Directory.Exists(IO.Path.Combine(Global.My.MyProject.Computer.FileSystem.SpecialDirectories.MyDocuments, "サポートツール")))
     End Sub
 
