@@ -3,10 +3,10 @@ Partial Public Class insatu
     Inherits System.Windows.Forms.Form
 
     ''' <summary>
-    ''' Draws sheet 7 starting at _currentY and leaves _currentY on the last line drawn, so the
-    ''' caller can place what follows. All content comes from StructuralCalc.SharedState and
-    ''' StructuralCalc.Messages. The method writes _currentY, _startY, _bottomOffset and
-    ''' _currentText.
+    ''' Draws the diaphragm spec table starting at _currentY and leaves _currentY on the last line
+    ''' drawn, so the caller can place what follows. All content comes from
+    ''' StructuralCalc.SharedState and StructuralCalc.Messages. The method writes _currentY,
+    ''' _startY, _bottomOffset and _currentText.
     ''' </summary>
     Private Sub DrawDiaphragmSpecTable(ByVal g As Graphics)
 

@@ -959,7 +959,7 @@ Hyousi_2nobori:
         Exit Sub
 Hyousi_mokuji:
         '目次
-        DrawContentsPage(e.Graphics)
+        DrawTableOfContentsPage(e.Graphics)
         If Check総合評価.Checked = False And Check建物概要調査.Checked = False And Check聞取調査.Checked = False And Check伝統老朽度.Checked = False And _
                        Check平面図.Checked = False And Check水平構面.Checked = False And Check建物概要.Checked = False And Check壁仕様一覧.Checked = False And _
                        Check床面積.Checked = False And Check耐力要素.Checked = False And Check劣化度低減.Checked = False And Check必要保有耐力.Checked = False And _
@@ -985,7 +985,7 @@ IKkatu_2:
         '総合評価
         DrawGeneralEvaluationPage(e.Graphics)
         If _sheetCounts(1) = 0 Then _sheetCounts(1) = _pageNumber - 1
-        DrawOverallEvaluationPage(e.Graphics)
+        DrawGeneralOverallEvaluation(e.Graphics)
         If Check建物概要調査.Checked = False And Check聞取調査.Checked = False And Check伝統老朽度.Checked = False And _
                        Check平面図.Checked = False And Check水平構面.Checked = False And Check建物概要.Checked = False And Check壁仕様一覧.Checked = False And _
                        Check床面積.Checked = False And Check耐力要素.Checked = False And Check劣化度低減.Checked = False And Check必要保有耐力.Checked = False And _
@@ -1013,7 +1013,7 @@ NItoukei_2:
         ' Only NItoukei_2 records the section start; the two pages after it belong to the same
         ' section.
         If _sheetCounts(1) = 0 Then _sheetCounts(1) = _pageNumber - 1
-        DrawPrecisionEvaluationPage(e.Graphics)
+        DrawPreciseOverallEvaluation(e.Graphics)
         SubStepIndex = 2
         e.HasMorePages = True
         Exit Sub
@@ -1050,7 +1050,7 @@ NItoukei_4:
         Exit Sub
 AtoB_shindan_A:
         '建物概要調査Ａ
-        DrawOutlineSurveyAPage(e.Graphics)
+        DrawBuildingSurveyAPage(e.Graphics)
         If _sheetCounts(2) = 0 Then _sheetCounts(2) = _pageNumber - 1
         DrawBuildingSurveySheetA(e.Graphics)
         ' With sheet B ticked, the next call prints it as SubStepIndex 2 of the same section.
@@ -1085,7 +1085,7 @@ AtoB_shindan_A:
         Exit Sub
 AtoB_shindan_B:
         '建物概要調査Ｂ
-        DrawOutlineSurveyBPage(e.Graphics)
+        DrawBuildingSurveyBPage(e.Graphics)
         ' The section start is recorded here only when sheet A is unticked; otherwise sheet A has
         ' already recorded it.
         If Check建物概要調査Ａ.Checked = False And _sheetCounts(2) = 0 Then _sheetCounts(2) = _pageNumber - 1
@@ -1141,7 +1141,7 @@ Kikitori:
         Exit Sub
 Rokyudo:
         '伝統老朽度
-        DrawTraditionalAgeingPage(e.Graphics)
+        DrawTraditionalAgingPage(e.Graphics)
         If _sheetCounts(4) = 0 Then _sheetCounts(4) = _pageNumber - 1
         DrawTraditionalAgingSheet(e.Graphics)
         ' With A3 plans, the plan section always runs from kind 6 (see Kasyonaisiyou6), so the
@@ -1246,7 +1246,7 @@ Heimen_1:
         Exit Sub
 Heimen_kaisyu:
         '平面改修
-        DrawRetrofitOrA3PlanPage(e.Graphics)
+        DrawRetrofitOrA3BasePlanPage(e.Graphics)
         DrawRetrofitPlanHeading(e.Graphics)
         DrawPlot(e.Graphics)
         PaintRoomShapesWithNames(e.Graphics)
@@ -1610,7 +1610,7 @@ Heimen_line:
         Exit Sub
 Suihei_1:
         '水平構面
-        DrawDiaphragmOrA3DeteriorationPage(e.Graphics)
+        DrawDiaphragmOrA3DeteriorationPlanPage(e.Graphics)
         If _sheetCounts(6) = 0 Then _sheetCounts(6) = _pageNumber - 1
         DrawDiaphragmPlanHeading(e.Graphics)
         DrawPlot(e.Graphics)
@@ -1633,7 +1633,7 @@ Suihei_1:
         e.HasMorePages = True
         Exit Sub
 Suihei_2:
-        DrawDiaphragmListOrA3HardwarePage(e.Graphics)
+        DrawDiaphragmListOrA3HardwarePlanPage(e.Graphics)
         DrawDiaphragmListTitle(e.Graphics)
         DrawDiaphragmSpecTable(e.Graphics)
         If Check建物概要.Checked = False And Check壁仕様一覧.Checked = False And _
@@ -2211,7 +2211,7 @@ Tairyoku2:
         e.HasMorePages = True
         Exit Sub
 Tairyoku3:
-        DrawPreciseWallTablePage(e.Graphics)
+        DrawPreciseWallElementOverflowPage(e.Graphics)
         DrawSummaryBlock(e.Graphics)
         PrintWallReport(e.Graphics)
         If _sheetCount = 1 Then

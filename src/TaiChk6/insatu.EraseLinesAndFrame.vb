@@ -236,7 +236,7 @@ Namespace TaiChk6
                     ForeColorPName.Dispose()
                     ForeColorPName = New System.Drawing.Pen( _
                     System.Drawing.Brushes.White)
-                    ' The width is in g's current page unit, so after DrawWallSpec2LowerPage it is 50 mm.
+                    ' The width is in g's current page unit, so after the page frame has set millimetres it is 50 mm.
                     ForeColorPName.Width = 50.0
                     ForeColorPName.DashStyle = DashStyle.Solid
                     g.DrawLine(ForeColorPName, Lx(1), Lx(2), Lx(3), Lx(4))

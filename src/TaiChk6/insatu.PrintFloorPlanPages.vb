@@ -111,8 +111,8 @@ A1:
             End Select
 
 PL1:
-            DrawRetrofitOrA3PlanPage(e.Graphics)
-            DrawA3PlanHeading(e.Graphics)    '枠
+            DrawRetrofitOrA3BasePlanPage(e.Graphics)
+            DrawA3BasePlanHeading(e.Graphics)    '枠
             DrawA3PlanGrid(e.Graphics)
             PaintRoomShapesWithNames(e.Graphics) '枠
 
@@ -348,7 +348,7 @@ PL4:
             End If
 
 PL5:
-            DrawDiaphragmOrA3DeteriorationPage(e.Graphics)
+            DrawDiaphragmOrA3DeteriorationPlanPage(e.Graphics)
             DrawSectionTable(e.Graphics)
             DrawA3PlanGrid(e.Graphics)
 
@@ -400,7 +400,7 @@ PL5:
 
 PL6:
             IsDrawingFrame = True
-            DrawDiaphragmListOrA3HardwarePage(e.Graphics)
+            DrawDiaphragmListOrA3HardwarePlanPage(e.Graphics)
             DrawHardwarePlanHeading(e.Graphics)
             DrawA3PlanGrid(e.Graphics)
 

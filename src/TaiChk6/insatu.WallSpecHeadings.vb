@@ -11,7 +11,7 @@ Partial Public Class insatu
     ''' Draws the header lines, watermark and page number, and sets PLeft and PTop. The box methods
     ''' read those margins without setting them, so this runs first on each page.
     ''' </summary>
-    Private Sub DrawRetrofitOrA3PlanPage(ByVal g As Graphics)
+    Private Sub DrawRetrofitOrA3BasePlanPage(ByVal g As Graphics)
         Dim mojiPen As New Pen(ColorTranslator.FromOle(RGB(0, 0, 0)))
         Dim mojiBrush As New SolidBrush(ColorTranslator.FromOle(RGB(0, 0, 0)))
         Dim familyName As String = SharedState.InsatuFont

@@ -54,7 +54,7 @@ Public Class SettingsDxfPrintTests
         Try
             Using page As New TaiChk6.insatu(), bmp As New Drawing.Bitmap(220, 60), g = Drawing.Graphics.FromImage(bmp)
                 g.Clear(Drawing.Color.White)
-                page.GetType().GetMethod("DrawOverallEvaluationPage", BindingFlags.Instance Or BindingFlags.NonPublic).Invoke(page, {g})
+                page.GetType().GetMethod("DrawGeneralOverallEvaluation", BindingFlags.Instance Or BindingFlags.NonPublic).Invoke(page, {g})
                 Dim ink As New Text.StringBuilder
                 For y = 26 To 32
                     For x = 16 + x0 To 14 + x1

@@ -4,7 +4,7 @@ Namespace TaiChk6
 Partial Public Class insatu
     Inherits System.Windows.Forms.Form
 
-    Private Sub DrawDiaphragmOrA3DeteriorationPage(ByVal g As Graphics)
+    Private Sub DrawDiaphragmOrA3DeteriorationPlanPage(ByVal g As Graphics)
 
         Dim drawFont As Font
         Dim fontSize As Single

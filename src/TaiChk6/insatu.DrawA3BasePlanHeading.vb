@@ -10,7 +10,7 @@ Partial Public Class insatu
     ''' _sectionIndex, and a legend of plan marks. It advances _currentY as it goes and leaves
     ''' _lastState at 1.
     ''' </summary>
-    Private Sub DrawA3PlanHeading(ByVal g As System.Drawing.Graphics)
+    Private Sub DrawA3BasePlanHeading(ByVal g As System.Drawing.Graphics)
         Dim nn As System.Drawing.Pen
         Dim [not] As Single
 

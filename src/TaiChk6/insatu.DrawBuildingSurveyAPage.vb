@@ -5,7 +5,7 @@ Partial Public Class insatu
     Inherits Form
 
 
-    Private Sub DrawOutlineSurveyAPage(ByVal aa As System.Drawing.Graphics)
+    Private Sub DrawBuildingSurveyAPage(ByVal aa As System.Drawing.Graphics)
         Dim ab As Font
         Dim ac As Single
         Dim ad As SolidBrush

@@ -5,7 +5,7 @@ Partial Public Class insatu
     Inherits System.Windows.Forms.Form
 
     '印刷物を作成する
-    Private Sub DrawDiaphragmListOrA3HardwarePage(ByVal g As Graphics)
+    Private Sub DrawDiaphragmListOrA3HardwarePlanPage(ByVal g As Graphics)
 
         Dim The_Font As Font
         Dim Font_Size_PDF As Single

@@ -8,7 +8,7 @@ Partial Public Class insatu
     ''' Draws the header of one report page in millimetres, and advances the running page counter
     ''' when page numbers are printed.
     ''' </summary>
-    Private Sub DrawOutlineSurveyBPage(baps As System.Drawing.Graphics)
+    Private Sub DrawBuildingSurveyBPage(baps As System.Drawing.Graphics)
         'A4 = 幅210・高さ297
         Dim fnt As System.Drawing.Font
         Dim sf As Single

@@ -10,7 +10,7 @@ Partial Public Class insatu
     ''' order and the per-section counts here must match what the report actually prints, or every
     ''' later page number shifts.
     ''' </summary>
-    Private Sub DrawContentsPage(ByVal g As Graphics)
+    Private Sub DrawTableOfContentsPage(ByVal g As Graphics)
         Dim 式() As Single, PenA As Pen, PenB As SolidBrush
         Dim J1, J2, I2, i, S1, S2 As Integer 'カウンタ変数
         Dim aaa, ccc, ddd, eee As Integer

@@ -10,7 +10,7 @@ Partial Public Class insatu
     ''' SharedState.PLeft and PTop, and the tables are 180 units wide. _currentY is the running
     ''' vertical cursor. Any runtime error jumps to L1 and prints a watermark.
     ''' </summary>
-    Private Sub DrawPrecisionEvaluationPage(ByVal g As Graphics)
+    Private Sub DrawPreciseOverallEvaluation(ByVal g As Graphics)
         Dim ボールペン0 As New Pen(ColorTranslator.FromOle(RGB(0, 0, 0)))
         Dim ブラシ0 As New SolidBrush(ColorTranslator.FromOle(RGB(0, 0, 0)))
         Dim 文字サイズ As Single = 9

@@ -16,7 +16,7 @@ Partial Public Class insatu
     '   【変数】   aa    : 描画オブジェクト
     '
     '============================================================================
-    Private Sub DrawPreciseWallTablePage(ByVal aa As Drawing.Graphics)
+    Private Sub DrawPreciseWallElementOverflowPage(ByVal aa As Drawing.Graphics)
         Dim bb As New Drawing.Pen(Drawing.ColorTranslator.FromOle(RGB(0, 0, 0)))
         Dim jj As New Drawing.SolidBrush(Drawing.ColorTranslator.FromOle(RGB(0, 0, 0)))
         '文字の単位サイズ設定

@@ -9,7 +9,7 @@ Namespace TaiChk6
 Partial Public Class insatu
     Inherits System.Windows.Forms.Form
 
-    Private Sub DrawTraditionalAgeingPage(ByVal g As System.Drawing.Graphics)
+    Private Sub DrawTraditionalAgingPage(ByVal g As System.Drawing.Graphics)
         Dim textFont As System.Drawing.Font
         Dim fontSize As Single
         Dim brush As System.Drawing.SolidBrush

@@ -10,7 +10,7 @@ Partial Public Class insatu
     ''' SharedState.PLeft across a 180-wide table. Scores, check marks and notes are read from
     ''' My.Forms.maincad at the moment of printing.
     ''' </summary>
-    Private Sub DrawOverallEvaluationPage(ByVal aa As System.Drawing.Graphics)
+    Private Sub DrawGeneralOverallEvaluation(ByVal aa As System.Drawing.Graphics)
         ' One pen serves the whole page, and each DrawLine uses whatever Width was set last, so
         ' moving a block can change its line weights. Box outlines use 0.3, inner rules use 0.1,
         ' and the top of the score box uses 0.5.
