@@ -289,6 +289,8 @@ Partial Public Class maincad
         RadioButton選択.Checked = True
     End Sub
 
+    ' Runs before OnOriginRadioChanged (maincad.DefaultEnvironmentSettings.vb): the handlers of one
+    ' event are wired in the order of their files' names.
     ''' <summary>
     ''' Tag 1 to 4 map to SinGenten 0 to 3 (lower left, upper left, upper right, lower right). The
     ''' chosen button is highlighted and the other three are reset to the Control colour. Checked is

@@ -188,6 +188,8 @@ Partial Public Class maincad
     End Sub
 
 
+    ' Runs before FocusWallSpecPanelSecond (maincad.HandleRecentFileClick.vb): the handlers of one
+    ' event are wired in the order of their files' names.
     Private Sub WallSpecCombo2_SelectedIndexChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles WallSpecCombo2.SelectedIndexChanged
         ' 建具枠複数選択対応　接合仕様　低減OFF
         If InStr(WallSpecCombo2.Text, StructuralCalc.Messages.jnp) > 0 Then
