@@ -70,7 +70,7 @@ Partial Public Class AttributeEditForm
         End If
     End Sub
 
-    Private Sub OnWallNumberCheckChanged(aa As System.Object, ab As System.EventArgs) Handles Check壁番号.CheckedChanged
+    Private Sub OnWallNumberCheckChanged(sender As System.Object, e As System.EventArgs) Handles Check壁番号.CheckedChanged
 
         If Check壁番号.Checked Then
 
@@ -175,7 +175,7 @@ Partial Public Class AttributeEditForm
 
     End Sub
 
-    Private Sub OnOpeningReductionCheckChanged(aa As System.Object, ab As System.EventArgs) Handles Check開口低減の根拠.CheckedChanged
+    Private Sub OnOpeningReductionCheckChanged(sender As System.Object, e As System.EventArgs) Handles Check開口低減の根拠.CheckedChanged
         If Check開口低減の根拠.Checked Then
 
             Me.GroupBox3.Enabled = True

@@ -9,7 +9,7 @@ Namespace TaiChk6
         ''' Results go into CadData and into one table per floor, the walls are counted, and the
         ''' result form is offered. Walls with neither condition are left untouched and get no row.
         ''' </summary>
-        Private Sub CalculateWallResults(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles 階高変更低減ToolStripMenuItem.Click
+        Private Sub CalculateHeightReductions(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles 階高変更低減ToolStripMenuItem.Click
             '階高変更低減
             Dim Kekkak As Single
             Dim FanH As Boolean

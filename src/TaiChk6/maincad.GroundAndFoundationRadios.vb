@@ -425,7 +425,7 @@ SkipConversion:
     ''' Each detailed-inspection checkbox owns the note field next to it. The field can be edited
     ''' only while the box is checked.
     ''' </summary>
-    Private Sub OnPrecisionGroundCheckChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles PrecisionGroundCheck7.CheckedChanged
+    Private Sub OnPrecisionGroundNoteCheckChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles PrecisionGroundCheck7.CheckedChanged
         If PrecisionGroundCheck7.Checked Then
             Text精密地盤所見.Enabled = True
         Else
