@@ -824,12 +824,13 @@ Partial Public Class AttributeEditForm
             AddHandler Me.Combo部屋名.DrawItem, AddressOf Me.Combo部屋名_DrawItem
             Me.Combo部屋名.Items.Clear()
             ' The room-name list comes from the file Messages.RoomNameFile in KihonFolder, one item per
-            ' line. If Dir finds no file, the list stays empty. FreeFile supplies an unused file
-            ' number, kept in _countFour.
+            ' line. If Dir finds no file, or the file can't be opened, the list stays empty.
+            ' FreeFile supplies an unused file number, kept in _countFour.
             If Dir(SharedState.KihonFolder & Messages.RoomNameFile) <> "" Then
                 _countFour = FreeFile()
+                Err.Clear()
                 FileOpen(_countFour, SharedState.KihonFolder & Messages.RoomNameFile, OpenMode.Input)
-                Do Until EOF(_countFour)
+                Do Until Err.Number <> 0 OrElse EOF(_countFour)
                     Me.Combo部屋名.Items.Add(LineInput(_countFour))
                 Loop
                 FileClose(_countFour)
