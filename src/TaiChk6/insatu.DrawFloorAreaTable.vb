@@ -1311,9 +1311,8 @@ L1:
         g.DrawString(_currentText, printFont, Brushes.Black, x, y)
 
         ' Deduction mode adds the KoryoHosei area. When KoyauraSakujoMenseki(_sectionIndex) is not
-        ' 0, the area is shown as jql, area, jsd, deducted area, ihu. The Tyoku variant reads the
-        ' deducted area from TyokuKoyaMenseki at _sectionIndex + 1, while the summed variant reads
-        ' KoyauraSakujoMenseki at _sectionIndex.
+        ' 0, the area is shown as jql, area, jsd, deducted area, ihu. The deducted area is the
+        ' storey's own: TyokuKoyaMenseki or KoyauraSakujoMenseki at _sectionIndex.
         If SharedState.YukamensekiKoryoChk And SharedState.TairyokuKeisan > 1 Then
             If SharedState.KoyauraSakujoMenseki(_sectionIndex) = 0 Then
                 If SharedState.TyokuYukaMensekiChk Then
@@ -1323,7 +1322,7 @@ L1:
                 End If
             Else
                 If SharedState.TyokuYukaMensekiChk Then
-                    _currentText = Messages.jql() & Format(SharedState.TyokuYukaMenseki(_sectionIndex) + SharedState.TyokuKoryoHoseiMenseki(_sectionIndex), Messages.ieo) & Messages.jsd & Format(SharedState.TyokuKoyaMenseki(_sectionIndex + 1), Messages.ieo) & Messages.ihu
+                    _currentText = Messages.jql() & Format(SharedState.TyokuYukaMenseki(_sectionIndex) + SharedState.TyokuKoryoHoseiMenseki(_sectionIndex), Messages.ieo) & Messages.jsd & Format(SharedState.TyokuKoyaMenseki(_sectionIndex), Messages.ieo) & Messages.ihu
                 Else
                     _currentText = Messages.jql() & Format(SharedState.SumYukaMenseki(_sectionIndex) + SharedState.SumKoryoHoseiMenseki(_sectionIndex), Messages.ieo) & Messages.jsd & Format(SharedState.KoyauraSakujoMenseki(_sectionIndex), Messages.ieo) & Messages.ihu
                 End If
@@ -1337,7 +1336,7 @@ L1:
                 End If
             Else
                 If SharedState.TyokuYukaMensekiChk Then
-                    _currentText = Messages.jql() & Format(SharedState.TyokuYukaMenseki(_sectionIndex), Messages.ieo) & Messages.jsd & Format(SharedState.TyokuKoyaMenseki(_sectionIndex + 1), Messages.ieo) & Messages.ihu
+                    _currentText = Messages.jql() & Format(SharedState.TyokuYukaMenseki(_sectionIndex), Messages.ieo) & Messages.jsd & Format(SharedState.TyokuKoyaMenseki(_sectionIndex), Messages.ieo) & Messages.ihu
                 Else
                     _currentText = Messages.jql() & Format(SharedState.SumYukaMenseki(_sectionIndex), Messages.ieo) & Messages.jsd & Format(SharedState.KoyauraSakujoMenseki(_sectionIndex), Messages.ieo) & Messages.ihu
                 End If
@@ -1365,14 +1364,14 @@ L1:
         ' 46.5 * 1.3 gives 60.45. The deducted area is subtracted here even when it is 0.
         If SharedState.YukamensekiKoryoChk And SharedState.TairyokuKeisan > 1 Then
             If SharedState.TyokuYukaMensekiChk Then
-                _currentText = Format((SharedState.TyokuYukaMenseki(_sectionIndex) + SharedState.TyokuKoryoHoseiMenseki(_sectionIndex) - SharedState.TyokuKoyaMenseki(_sectionIndex + 1)) * SharedState.YaneJuryo, Messages.ieo)
+                _currentText = Format((SharedState.TyokuYukaMenseki(_sectionIndex) + SharedState.TyokuKoryoHoseiMenseki(_sectionIndex) - SharedState.TyokuKoyaMenseki(_sectionIndex)) * SharedState.YaneJuryo, Messages.ieo)
             Else
                 _currentText = Format((SharedState.SumYukaMenseki(_sectionIndex) + SharedState.SumKoryoHoseiMenseki(_sectionIndex) - SharedState.KoyauraSakujoMenseki(_sectionIndex)) * SharedState.YaneJuryo, Messages.ieo)
             End If
 
         Else
             If SharedState.TyokuYukaMensekiChk Then
-                _currentText = Format((SharedState.TyokuYukaMenseki(_sectionIndex) - SharedState.TyokuKoyaMenseki(_sectionIndex + 1)) * SharedState.YaneJuryo, Messages.ieo)
+                _currentText = Format((SharedState.TyokuYukaMenseki(_sectionIndex) - SharedState.TyokuKoyaMenseki(_sectionIndex)) * SharedState.YaneJuryo, Messages.ieo)
             Else
                 _currentText = Format((SharedState.SumYukaMenseki(_sectionIndex) - SharedState.KoyauraSakujoMenseki(_sectionIndex)) * SharedState.YaneJuryo, Messages.ieo)
             End If
@@ -1459,7 +1458,7 @@ L2:
                     End If
                 Else
                     If SharedState.TyokuYukaMensekiChk Then
-                        _currentText = Messages.jql() & Format(SharedState.TyokuYukaMenseki(2) + SharedState.TyokuKoryoHoseiMenseki(2), Messages.ieo) & Messages.jsd & Format(SharedState.TyokuKoyaMenseki(3), Messages.ieo) & Messages.ihu
+                        _currentText = Messages.jql() & Format(SharedState.TyokuYukaMenseki(2) + SharedState.TyokuKoryoHoseiMenseki(2), Messages.ieo) & Messages.jsd & Format(SharedState.TyokuKoyaMenseki(2), Messages.ieo) & Messages.ihu
                     Else
                         _currentText = Messages.jql() & Format(SharedState.SumYukaMenseki(2) + SharedState.SumKoryoHoseiMenseki(2), Messages.ieo) & Messages.jsd & Format(SharedState.KoyauraSakujoMenseki(2), Messages.ieo) & Messages.ihu
                     End If
@@ -1482,7 +1481,7 @@ L2:
                     If SharedState.KoyauraSakujoMenseki(_sectionIndex) = 0 Then
                         _currentText = Format(SharedState.TyokuYukaMenseki(_sectionIndex) + SharedState.TyokuKoryoMenseki(_sectionIndex), Messages.ieo)
                     Else
-                        _currentText = Messages.jql & Format(SharedState.TyokuYukaMenseki(_sectionIndex) + SharedState.TyokuKoryoMenseki(_sectionIndex), Messages.ieo) & Messages.jsd & Format(SharedState.TyokuKoyaMenseki(_sectionIndex + 1), Messages.ieo) & Messages.ihu()
+                        _currentText = Messages.jql & Format(SharedState.TyokuYukaMenseki(_sectionIndex) + SharedState.TyokuKoryoMenseki(_sectionIndex), Messages.ieo) & Messages.jsd & Format(SharedState.TyokuKoyaMenseki(_sectionIndex), Messages.ieo) & Messages.ihu()
                     End If
                 Else
                     If SharedState.KoyauraSakujoMenseki(_sectionIndex) = 0 Then
@@ -1527,7 +1526,7 @@ L2:
                     If SharedState.KoyauraSakujoMenseki(_sectionIndex) = 0 Then
                         _currentText = Format((SharedState.TyokuYukaMenseki(_sectionIndex) + SharedState.TyokuKoryoHoseiMenseki(_sectionIndex)) * SharedState.YaneJuryo, Messages.ieo)
                     Else
-                        _currentText = Format(((SharedState.TyokuYukaMenseki(_sectionIndex) + SharedState.TyokuKoryoHoseiMenseki(_sectionIndex) - SharedState.TyokuKoyaMenseki(_sectionIndex + 1)) * SharedState.YaneJuryo), Messages.ieo)
+                        _currentText = Format(((SharedState.TyokuYukaMenseki(_sectionIndex) + SharedState.TyokuKoryoHoseiMenseki(_sectionIndex) - SharedState.TyokuKoyaMenseki(_sectionIndex)) * SharedState.YaneJuryo), Messages.ieo)
                     End If
                 Else
                     If SharedState.KoyauraSakujoMenseki(_sectionIndex) = 0 Then
