@@ -198,8 +198,8 @@ STEP_CHK_NEXT_J:
                         If (lastSlope >= otherSlope - 0.001) And (lastSlope <= otherSlope + 0.001) Then
 
                             '3-1ŒðŽ»“_
-                            If (StructuralCalc.SharedState.CadData(StructuralCalc.SharedState.LineCount, 1) >= StructuralCalc.SharedState.CadData(i, 1) + StructuralCalc.SharedState.SakuzuGosa) And _
-                               (StructuralCalc.SharedState.CadData(StructuralCalc.SharedState.LineCount, 1) <= StructuralCalc.SharedState.CadData(i, 3) - StructuralCalc.SharedState.SakuzuGosa) Then
+                            If (StructuralCalc.SharedState.CadData(StructuralCalc.SharedState.LineCount, 1) >= Math.Min(Val(StructuralCalc.SharedState.CadData(i, 1)), Val(StructuralCalc.SharedState.CadData(i, 3))) + StructuralCalc.SharedState.SakuzuGosa) And _
+                               (StructuralCalc.SharedState.CadData(StructuralCalc.SharedState.LineCount, 1) <= Math.Max(Val(StructuralCalc.SharedState.CadData(i, 1)), Val(StructuralCalc.SharedState.CadData(i, 3))) - StructuralCalc.SharedState.SakuzuGosa) Then
                                 ' The new start must lie within SakuzuGosa, in column 2, of the
                                 ' existing line's value at the same column 1 position. Parallel
                                 ' lines with a different offset fail this test.
@@ -208,8 +208,8 @@ STEP_CHK_NEXT_J:
                                     GoTo STEP_CHK_ERROR
                                 End If
                             '3-2ŒðŽ»“_
-                            ElseIf (StructuralCalc.SharedState.CadData(StructuralCalc.SharedState.LineCount, 3) >= StructuralCalc.SharedState.CadData(i, 1) + StructuralCalc.SharedState.SakuzuGosa) And _
-                                   (StructuralCalc.SharedState.CadData(StructuralCalc.SharedState.LineCount, 3) <= StructuralCalc.SharedState.CadData(i, 3) - StructuralCalc.SharedState.SakuzuGosa) Then
+                            ElseIf (StructuralCalc.SharedState.CadData(StructuralCalc.SharedState.LineCount, 3) >= Math.Min(Val(StructuralCalc.SharedState.CadData(i, 1)), Val(StructuralCalc.SharedState.CadData(i, 3))) + StructuralCalc.SharedState.SakuzuGosa) And _
+                                   (StructuralCalc.SharedState.CadData(StructuralCalc.SharedState.LineCount, 3) <= Math.Max(Val(StructuralCalc.SharedState.CadData(i, 1)), Val(StructuralCalc.SharedState.CadData(i, 3))) - StructuralCalc.SharedState.SakuzuGosa) Then
                                 ' Only the first of the three range tests that holds is followed.
                                 ' If that point is off the line, the other two are not tried.
                                 If (StructuralCalc.SharedState.CadData(StructuralCalc.SharedState.LineCount, 4) >= ((StructuralCalc.SharedState.CadData(StructuralCalc.SharedState.LineCount, 3) - StructuralCalc.SharedState.CadData(i, 1)) * otherSlope + StructuralCalc.SharedState.CadData(i, 2) - StructuralCalc.SharedState.SakuzuGosa)) And _
@@ -217,10 +217,10 @@ STEP_CHK_NEXT_J:
                                     GoTo STEP_CHK_ERROR
                                 End If
                             '4-1ŒðŽ»“_Ü¹Ü°Œ`
-                            ElseIf (StructuralCalc.SharedState.CadData(i, 1) >= StructuralCalc.SharedState.CadData(StructuralCalc.SharedState.LineCount, 1) - StructuralCalc.SharedState.SakuzuGosa) And _
-                                   (StructuralCalc.SharedState.CadData(i, 1) <= StructuralCalc.SharedState.CadData(StructuralCalc.SharedState.LineCount, 3) + StructuralCalc.SharedState.SakuzuGosa) And _
-                                   (StructuralCalc.SharedState.CadData(i, 3) >= StructuralCalc.SharedState.CadData(StructuralCalc.SharedState.LineCount, 1) - StructuralCalc.SharedState.SakuzuGosa) And _
-                                   (StructuralCalc.SharedState.CadData(i, 3) <= StructuralCalc.SharedState.CadData(StructuralCalc.SharedState.LineCount, 3) + StructuralCalc.SharedState.SakuzuGosa) Then
+                            ElseIf (StructuralCalc.SharedState.CadData(i, 1) >= Math.Min(Val(StructuralCalc.SharedState.CadData(StructuralCalc.SharedState.LineCount, 1)), Val(StructuralCalc.SharedState.CadData(StructuralCalc.SharedState.LineCount, 3))) - StructuralCalc.SharedState.SakuzuGosa) And _
+                                   (StructuralCalc.SharedState.CadData(i, 1) <= Math.Max(Val(StructuralCalc.SharedState.CadData(StructuralCalc.SharedState.LineCount, 1)), Val(StructuralCalc.SharedState.CadData(StructuralCalc.SharedState.LineCount, 3))) + StructuralCalc.SharedState.SakuzuGosa) And _
+                                   (StructuralCalc.SharedState.CadData(i, 3) >= Math.Min(Val(StructuralCalc.SharedState.CadData(StructuralCalc.SharedState.LineCount, 1)), Val(StructuralCalc.SharedState.CadData(StructuralCalc.SharedState.LineCount, 3))) - StructuralCalc.SharedState.SakuzuGosa) And _
+                                   (StructuralCalc.SharedState.CadData(i, 3) <= Math.Max(Val(StructuralCalc.SharedState.CadData(StructuralCalc.SharedState.LineCount, 1)), Val(StructuralCalc.SharedState.CadData(StructuralCalc.SharedState.LineCount, 3))) + StructuralCalc.SharedState.SakuzuGosa) Then
                                 ' Here the existing line's start is tested against the new line,
                                 ' using the new line's slope.
                                 If (StructuralCalc.SharedState.CadData(i, 2) >= ((StructuralCalc.SharedState.CadData(i, 1) - StructuralCalc.SharedState.CadData(StructuralCalc.SharedState.LineCount, 1)) * lastSlope + StructuralCalc.SharedState.CadData(StructuralCalc.SharedState.LineCount, 2) - StructuralCalc.SharedState.SakuzuGosa)) And _
