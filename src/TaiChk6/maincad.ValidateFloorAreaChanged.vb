@@ -265,11 +265,11 @@ Partial Public Class maincad
                     End If
             End Select
             If SharedState.YukamensekiKoryoChk Then
-                ' On the third floor, the excluded area is always subtracted. The attic area is
-                ' subtracted only when YukamensekiKoryoChk is set.
+                ' On the third floor, the attic and atrium areas are always subtracted. The excluded
+                ' area is subtracted only when YukamensekiKoryoChk is set.
                 SharedState.TyokuSinseiMenseki(3) = Val(ThirdFloorAreaUpDown.Value) - Val(ThirdFloorExcludedUpDown.Value) - Val(ThirdFloorAtticUpDown.Value) - Val(ThirdFloorAtriumUpDown.Value)
             Else
-                SharedState.TyokuSinseiMenseki(3) = Val(ThirdFloorAreaUpDown.Value) - Val(ThirdFloorExcludedUpDown.Value) - Val(ThirdFloorAtriumUpDown.Value)
+                SharedState.TyokuSinseiMenseki(3) = Val(ThirdFloorAreaUpDown.Value) - Val(ThirdFloorAtticUpDown.Value) - Val(ThirdFloorAtriumUpDown.Value)
             End If
 
             Me.ThirdFloorApplicationAreaLabel.Text = Format(SharedState.TyokuSinseiMenseki(3), Messages.ieo())
