@@ -358,15 +358,18 @@ pass_sekkei:
     Private Sub OnNonWoodenSurcharge2Changed(ByVal sender As Object, ByVal e As EventArgs) Handles Check非木造割増2.CheckedChanged
         SharedState.HozonCHK = True
         If Check非木造割増2.Checked = False Then
-            SharedState.KonKozoWarimasi = 1.0
-            Label必耐非木割.Text = Messages.NonWoodenFactor10Text()      '必耐震強度の割増値に１．０を使用
+            ' While Check非木造割増1 stays checked, its factor 1.2, labels and height box stay.
+            If Check非木造割増1.Checked = False Then
+                SharedState.KonKozoWarimasi = 1.0
+                Label必耐非木割.Text = Messages.NonWoodenFactor10Text()      '必耐震強度の割増値に１．０を使用
 
-            Label一般木造住宅.Visible = True
-            Label混構造住宅1.Visible = False
-            Label混構造住宅2.Visible = False
-            Label混構造住宅3.Visible = False
-            Text混構造住宅高.Visible = False
-            Text混構造住宅高.Text = ""
+                Label一般木造住宅.Visible = True
+                Label混構造住宅1.Visible = False
+                Label混構造住宅2.Visible = False
+                Label混構造住宅3.Visible = False
+                Text混構造住宅高.Visible = False
+                Text混構造住宅高.Text = ""
+            End If
             ' Check非木造割増1 is re-enabled but keeps its state, so the non-wooden notice remains if
             ' it is still checked.
             Check非木造割増1.Enabled = True
