@@ -329,6 +329,25 @@ Public Class SettingsDxfPrintTests
         End Try
     End Sub
 
+    ' Job 26: a room-name list that can't be opened, held by another handle, leaves the room
+    ' list of the attribute editor empty, and the editor opens.
+    <Fact>
+    Public Sub UnopenableRoomNameListLeavesTheEditorsListEmpty()
+        Dim main = NewPlan()
+        Dim held As New IO.FileStream(SharedState.KihonFolder & "室名一覧.csv", IO.FileMode.Open, IO.FileAccess.ReadWrite, IO.FileShare.None)
+        Dim f = Global.My.MyProject.Forms.AttributeEditForm
+        Try
+            main.RadioButton床入力.Checked = True
+            main.RadioButton数値入力.Checked = True
+            Assert.True(f.Visible)
+            Assert.Equal(0, f.Combo部屋名.Items.Count)
+        Finally
+            If f.Visible Then Raise(f, "OnApplyClicked", f.Button終了)
+            held.Dispose()
+            main.RadioButton壁入力.Checked = True
+        End Try
+    End Sub
+
     <Fact>
     Public Sub DxfFileIsReadUnderThePlan()
         Dim main = MainWindow()
