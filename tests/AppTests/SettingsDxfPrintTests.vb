@@ -109,6 +109,35 @@ Public Class SettingsDxfPrintTests
         End Try
     End Sub
 
+    ' Job 20: on a two-storey house with direct-entered areas, the 1階 floor-area table's roof row
+    ' shows and deducts storey 1's own attic area (6 of 50), as its total and the calculation do;
+    ' storey 2's attic area leaves the table as it is.
+    <Fact>
+    Public Sub ReportFloorAreaTableDeductsTheStoreysOwnAtticArea()
+        MainWindow()
+        Dim saved = {SharedState.Kaidate, SharedState.TyokuYukaMensekiChk, SharedState.YukamensekiKoryoChk, SharedState.YukaMaisu(1), SharedState.KoyauraSakujoMenseki(1), SharedState.TyokuYukaMenseki(1), SharedState.TyokuKoyaMenseki(1), SharedState.TyokuKoyaMenseki(2), SharedState.PLeft}
+        SharedState.Kaidate = 1 : SharedState.TyokuYukaMensekiChk = True : SharedState.YukamensekiKoryoChk = False
+        SharedState.YukaMaisu(1) = 0 : SharedState.KoyauraSakujoMenseki(1) = 6 : SharedState.TyokuYukaMenseki(1) = 50 : SharedState.PLeft = 15
+        Dim table = Function(own As Single, above As Single) As String
+                        SharedState.TyokuKoyaMenseki(1) = own : SharedState.TyokuKoyaMenseki(2) = above
+                        Using page As New TaiChk6.insatu(), bmp As New Drawing.Bitmap(220, 100), g = Drawing.Graphics.FromImage(bmp)
+                            g.Clear(Drawing.Color.White)
+                            page.GetType().GetField("_sectionIndex", BindingFlags.Instance Or BindingFlags.NonPublic).SetValue(page, 1)
+                            page.GetType().GetMethod("DrawFloorAreaTable", BindingFlags.Instance Or BindingFlags.NonPublic).Invoke(page, {g})
+                            Return String.Concat(From y In Enumerable.Range(0, 100) From x In Enumerable.Range(0, 220) Select If(bmp.GetPixel(x, y).GetBrightness() < 0.5, "#", "."))
+                        End Using
+                    End Function
+        Try
+            Dim ink = table(6, 4)
+            Assert.Equal(ink, table(6, 9))
+            Assert.NotEqual(ink, table(9, 4))
+        Finally
+            SharedState.Kaidate = saved(0) : SharedState.TyokuYukaMensekiChk = saved(1) : SharedState.YukamensekiKoryoChk = saved(2)
+            SharedState.YukaMaisu(1) = saved(3) : SharedState.KoyauraSakujoMenseki(1) = saved(4) : SharedState.TyokuYukaMenseki(1) = saved(5)
+            SharedState.TyokuKoyaMenseki(1) = saved(6) : SharedState.TyokuKoyaMenseki(2) = saved(7) : SharedState.PLeft = saved(8)
+        End Try
+    End Sub
+
     <Fact>
     Public Sub VersionDialogShowsTheVersion()
         Dim main = MainWindow()
