@@ -341,6 +341,33 @@ Public Class ConditionsTests
         End Try
     End Sub
 
+    ' Job 11: on three storeys with a storey-1 floor drawn and 考慮無床面有 off, the 3F areas typed on
+    ' the 床面積 page give the application area less attic and atrium, 50 - 6 - 2 (the attic stayed in).
+    <Fact>
+    Public Sub ThirdFloorApplicationAreaSubtractsTheAttic()
+        Dim main = NewPlan()
+        Dim storeys = {main.Radio平家建, main.Radio２階建, main.Radio３階建}.First(Function(r) r.Checked)
+        Dim spinners = {main.ThirdFloorAreaUpDown, main.ThirdFloorAtticUpDown, main.ThirdFloorAtriumUpDown}
+        Try
+            main.Radio３階建.Checked = True
+            main.RadioButton床入力.Checked = True
+            main.RadioButton四角床.Checked = True
+            Click(main, 0, 0) : Click(main, 7280, 5460)
+            Raise(main, "UpdateFormForMode", main.ToolStrip概要)
+            main.TabControl1.SelectedTab = main.TabPage7
+            Raise(main, "OnTabControlClick", main.TabControl1)
+            main.ThirdFloorAreaUpDown.Value = 50
+            main.ThirdFloorAtticUpDown.Value = 6
+            main.ThirdFloorAtriumUpDown.Value = 2
+            Assert.Equal("42.00", main.ThirdFloorApplicationAreaLabel.Text)
+        Finally
+            For Each s In spinners : s.Value = 0 : Next
+            storeys.Checked = True
+            main.TabControl1.SelectedTab = main.TabPage1
+            Application.DoEvents()
+        End Try
+    End Sub
+
     ' The house of DiagnosisTests (four walls of spec A on storey 1, rows of type 4), with the 概要
     ' tab shown.
     Private Shared Function BuildWalls() As TaiChk6.maincad
