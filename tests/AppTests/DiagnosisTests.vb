@@ -396,6 +396,45 @@ Public Class DiagnosisTests
         End Try
     End Sub
 
+    ' Job 11: unchecking 非木造割増2 leaves 非木造割増1 checked with its factor 1.2 and the 建物重量
+    ' page's height box showing the typed height (they were reset to 1.0 and an emptied box).
+    <Fact>
+    Public Sub UncheckingNonWood2KeepsNonWood1FactorAndHeight()
+        Dim main = MainWindow()
+        Raise(main, "NewFileClick")
+        Dim storeys = {main.Radio平家建, main.Radio２階建, main.Radio３階建}.First(Function(r) r.Checked)
+        Dim chosen = main.GroupBox57.Controls.OfType(Of RadioButton)().First(Function(r) r.Checked)
+        Dim reduction = SharedState.耐力低減計算
+        Answer = DialogResult.OK
+        Try
+            main.Radio精密診断.Checked = True
+            main.Radio必耐精算重量.Checked = True
+            main.Radio３階建.Checked = True
+            Raise(main, "UpdateFormForMode", main.ToolStrip概要)
+            main.Check非木造割増1.Checked = True
+            main.TabControl1.SelectedTab = main.TabPage8
+            Raise(main, "OnTabControlClick", main.TabControl1)
+            main.Text混構造住宅高.Text = "0.5"
+            main.TabControl1.SelectedTab = main.TabPage1
+            main.Check非木造割増2.Checked = True
+            main.Check非木造割増2.Checked = False
+            main.TabControl1.SelectedTab = main.TabPage8
+            Raise(main, "OnTabControlClick", main.TabControl1)
+            Assert.True(main.Check非木造割増1.Checked)
+            Assert.Equal(1.2, CDbl(SharedState.KonKozoWarimasi), 3)
+            Assert.True(main.Text混構造住宅高.Visible)
+            Assert.Equal("0.5", main.Text混構造住宅高.Text)
+        Finally
+            main.Check非木造割増1.Checked = False
+            main.Radio一般診断.Checked = True
+            storeys.Checked = True
+            chosen.Checked = True
+            SharedState.耐力低減計算 = reduction
+            main.TabControl1.SelectedTab = main.TabPage1
+            Application.DoEvents()
+        End Try
+    End Sub
+
     ' Job 11: the second balcony's seismic weight under 多雪 adds the snow load once to its loads
     ' (1 + 0.6 + 0.2 + 0.5) x 10 = 23, not the insulation load twice.
     <Fact>
