@@ -342,7 +342,7 @@ Public Class ConditionsTests
     End Sub
 
     ' Job 11: on three storeys with a storey-1 floor drawn and 考慮無床面有 off, the 3F areas typed on
-    ' the 床面積 page give the application area less attic and atrium, 50 - 6 - 2 (the attic stayed in).
+    ' the 床面積 page give the application area less attic and atrium, 50 - 6 - 2 (it gave 50 - 2, the attic left in).
     <Fact>
     Public Sub ThirdFloorApplicationAreaSubtractsTheAttic()
         Dim main = NewPlan()
